@@ -1,0 +1,19 @@
+namespace Garteno.FirmwareImageParser.SRecords
+{
+	/// <summary>
+	/// S-Record Data Record as described in the Motorola S-record format.
+	/// </summary>
+	public class S2Record : Data
+	{
+		/// <summary>
+		/// Creates a new Data Record.
+		/// </summary>
+		/// <param name="count">The byte count.</param>
+		/// <param name="payload">The payload.</param>
+		/// <param name="checkSum">The checksum.</param>
+		public S2Record(byte count, LazyArray payload, byte checkSum, byte dataWidth)
+			: base(count, payload, checkSum, 3, SRecordType.S2, dataWidth)
+		{
+		}
+	}
+}

@@ -1,0 +1,6 @@
+Imports System.Windows.Forms
+
+Namespace UI
+Partial Public Class GridFindHelper
+End Class
+End Namespace

@@ -1,0 +1,84 @@
+using System.Windows.Forms;
+using System.IO;
+using TerminalSupportSoftwareResources.Properties;
+using XpaCore;
+
+
+namespace UI
+{
+    /// <summary>
+    /// Common Help Routines
+    /// </summary>
+    internal static class modCommonHelp
+    {
+        /// <summary>
+        /// Get the name of the help file for the given tier. Assumes that tier will always be available
+        /// for all tiers.
+        /// </summary>
+        public static string HelpFilePath(string strTierName)
+        {
+            string strHelpFile = string.Empty;
+
+            switch (strTierName)
+            {
+
+                case (Constants.cTM8100):
+                    strHelpFile = Resources.HelpFile_tm8kp;
+                    break;
+
+                case (Constants.cTM8200):
+                    strHelpFile = Resources.HelpFile_tm82p;
+                    break;
+
+                case (Constants.cTM9300):
+                case (Constants.cTP9300):
+                    strHelpFile = Resources.HelpFile_tm93p;
+                    break;
+
+                case (Constants.cTPA):
+                case (Constants.cTMASTD):
+                case (Constants.cTMAHP):
+                case (Constants.cTMATB):
+                case (Constants.cTMAHPTB):
+                case (Constants.cTMB):
+                case (Constants.cTPD):
+                case (Constants.cTMBHP):
+                case (Constants.cTMBTB):
+                case (Constants.cTPDIS01):
+                case (Constants.cTPDIS02):
+                    strHelpFile = Resources.HelpFile_tx9kc;
+                    break;
+
+                case (Constants.cTM9000):
+                case (Constants.cTP9000):
+                case (Constants.cTM9400):
+                case(Constants.cTP9400):
+                    strHelpFile = Resources.HelpFile_tx9kp;
+                    break;
+
+                case (Constants.cTM9480):
+                case (Constants.cTP9480):
+                    strHelpFile = Resources.HelpFile_tx9480p;
+                    break;
+
+                // An unrecognised or null tier name returns null, not a path, so callers must
+                // check the result before opening help.
+                default:
+                    return null;
+            }
+
+            // When run from the IDE, the help files sit three folders above the output folder
+            // under HelpFiles. Path.Combine keeps the ".." parts, giving
+            // StartupPath\..\..\..\HelpFiles\file.
+            if (CommonGlobals.IsExecutingFromIDE())
+            {
+                strHelpFile = Path.Combine(new string[5] { "..", "..","..", "HelpFiles", strHelpFile });
+            }
+
+            // If strHelpFile were rooted, Path.Combine would return it unchanged and ignore
+            // StartupPath.
+            return Path.Combine(Application.StartupPath, strHelpFile);
+        }
+    }
+    
+}

@@ -1,0 +1,5 @@
+Namespace UI
+Partial Class usrctlRemoteUpdate
+
+End Class
+End Namespace

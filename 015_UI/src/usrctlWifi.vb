@@ -1,0 +1,5 @@
+Namespace UI
+Partial Friend Class usrctlWifi
+
+End Class
+End Namespace

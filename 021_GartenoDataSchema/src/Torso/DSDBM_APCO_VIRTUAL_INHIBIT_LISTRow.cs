@@ -1,0 +1,17 @@
+using Garteno.DataSchema;
+using Types = Garteno.DataSchema.Types.V1_16;
+
+namespace Garteno.DataSchema.Torso
+{
+    /// <summary>
+    /// Row view over the inhibit list. Both columns are raw ints and are written through unchecked.
+    /// </summary>
+    public class DSDBM_APCO_VIRTUAL_INHIBIT_LISTRow : Row<DSDBM_APCO_VIRTUAL_INHIBIT_LIST>
+    {
+        /// <summary>
+        /// The profile id groups inhibit rows, so several rows can share one profile.
+        /// </summary>
+        public int DSDBM_APCO_VIRTUAL_INHIBIT_PROFILE_ID { get => Parent.DSDBM_APCO_VIRTUAL_INHIBIT_PROFILE_ID.ValueLongUnsafe[RecordNumber]; set => Parent.DSDBM_APCO_VIRTUAL_INHIBIT_PROFILE_ID.ValueLongUnsafe[RecordNumber] = value; }
+        public int DSDBM_APCO_VIRTUAL_INHIBIT_SRC_ID { get => Parent.DSDBM_APCO_VIRTUAL_INHIBIT_SRC_ID.ValueLongUnsafe[RecordNumber]; set => Parent.DSDBM_APCO_VIRTUAL_INHIBIT_SRC_ID.ValueLongUnsafe[RecordNumber] = value; }
+    }
+}

@@ -1,0 +1,9 @@
+namespace TxDmr
+{
+    /// <summary>
+    ///   Functions for proccessing the Matrix To Walk.
+    /// </summary>
+    public partial class Matrix
+    {
+    }
+}

@@ -1,0 +1,33 @@
+namespace TxTriMode
+{
+  using System.Collections.Generic;
+  using System.Linq;
+  using System.Runtime.CompilerServices;
+  using Types;
+  using XpaCore.CommonTier;
+  using TierSupport = TM9000.TerminalType;
+  using Resources = TerminalSupportSoftwareResources.Properties.Resources;
+
+  /// <summary>
+  /// Quick reference card for tri-mode radios, built from the portable, mobile and hand-held
+  /// control head resources.
+  /// </summary>
+  public class TriModeQuickReferenceCard : T8200.PDFQuickReferenceCard
+  {
+    public TriModeQuickReferenceCard() : base(Resources.TP9480_PortableControls, Resources.TM9480_Mobile_Controls_Information, 
+      Resources.TM9480HandHeldControlHeadInfo) { }
+    
+    /// <summary>
+    /// DMR custom label pairs come first, followed by the APCO ones, so the card lists them in that
+    /// order.
+    /// </summary>
+    protected override IEnumerable<CustomLabelCombination> GetCustomLabelCombinations(Iprovider provider)
+    {
+      return 
+        ((FunctionKeys) TierSupport.gobjLocalTier.KeySettings).DmrCustomLabelPairsVirtual(provider)
+        .Concat(
+        ((FunctionKeys) TierSupport.gobjLocalTier.KeySettings).ApcoCustomLabelPairsVirtual(provider)
+        );
+    }
+  }
+}
