@@ -210,6 +210,46 @@ namespace Garteno.Utilities.IO.Serial
             ReceiveSerialWrapper.PutDataOnSerialPort(data);
         }
 
+        public string PortName { get; set; }
+
+        public int ReadBufferSize { get; set; }
+
+        public int WriteBufferSize { get; set; }
+
+        public string ReadTo(string value)
+        {
+            PerformDisposeCheck();
+
+            var text = new System.Text.StringBuilder();
+            while (!text.ToString().EndsWith(value, StringComparison.Ordinal))
+            {
+                if (SerialQueue.Count == 0)
+                {
+                    throw new TimeoutException();
+                }
+                text.Append((char)SerialQueue.Dequeue());
+            }
+            return text.ToString(0, text.Length - value.Length);
+        }
+
+        public void Write(string text)
+        {
+            var data = System.Text.Encoding.ASCII.GetBytes(text);
+            Write(data, 0, data.Length);
+        }
+
+        public void DiscardInBuffer()
+        {
+            PerformDisposeCheck();
+
+            SerialQueue.Clear();
+        }
+
+        public void DiscardOutBuffer()
+        {
+            PerformDisposeCheck();
+        }
+
         #region Not Implemented
 
         private void PerformDisposeCheck()

@@ -1,0 +1,44 @@
+using System.Linq;
+using System.Text;
+using Garteno.Utilities;
+using Garteno.Utilities.IO.Serial;
+using log4net;
+using Xunit;
+
+namespace GartenoUtilities.Tests
+{
+    public class UtilitiesTests
+    {
+        [Fact]
+        public void TeaEncryptsAndDecryptsBack()
+        {
+            var key = Enumerable.Range(1, 16).Select(i => (byte)i).ToArray();
+            var plain = Encoding.ASCII.GetBytes("8 bytes!");
+            var cipher = TinyEncryptionAlgorithm.Encrypt(plain, key);
+            Assert.NotEqual(plain, cipher);
+            Assert.Equal(plain, TinyEncryptionAlgorithm.Decrypt(cipher, key));
+        }
+
+        [Fact]
+        public void HexFormatFormatsInBlocksAndParsesBack()
+        {
+            var format = new HexFormat(2, " ");
+            var text = format.Format(new byte[] { 0x01, 0xAB, 0xFF, 0x10 });
+            Assert.Equal("01AB FF10", text);
+            Assert.Equal(new byte[] { 0x01, 0xAB, 0xFF, 0x10 }, format.Parse(text));
+        }
+
+        [Fact]
+        public void PairedTestSerialWrappersCarryTextBothWays()
+        {
+            var log = LogManager.GetLogger(typeof(UtilitiesTests));
+            var a = new TestSerialWrapper(log);
+            var b = new TestSerialWrapper(log);
+            a.ReceiveSerialWrapper = b;
+            b.ReceiveSerialWrapper = a;
+            a.Write("LOGIN\r");
+            Assert.Equal("LOGIN", b.ReadTo("\r"));
+            Assert.Equal(0, b.BytesToRead);
+        }
+    }
+}
