@@ -86,7 +86,7 @@ namespace Garteno.FirmwareImageParser
                 count++;
             }
 
-            var result = GetNumber(buffer.ReadTo(strOffset, count, ref newOffset));
+            var result = GetNumber(buffer.ReadTo(strOffset, count, out newOffset));
             return result;
         }
 

@@ -1,0 +1,9 @@
+namespace Garteno.XpaPublicInterface
+{
+    /// <summary>
+    /// Factory for <see cref="ISoftwareFeatureEnablerFacade"/> instances.
+    /// </summary>
+    public interface ISfeFacadeFactory : IXpaFacadeFactory<ISoftwareFeatureEnablerFacade>
+    {
+    }
+}
