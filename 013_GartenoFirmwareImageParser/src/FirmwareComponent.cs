@@ -80,7 +80,7 @@ namespace Garteno.FirmwareImageParser
 
             // Devices go through AddMemoryDevice again, so duplicates by hash code collapse and
             // the count can shrink from what was stored.
-            return new FirmwareComponent(memdevices, sRecords);
+            return new FirmwareComponent(memdevices, sRecords) { DataWidth = dataWidth };
         }
 
         public void Serialize(string path)
