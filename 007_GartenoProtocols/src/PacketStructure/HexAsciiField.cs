@@ -107,15 +107,18 @@ namespace Garteno.Protocols.PacketStructure
         public HexAsciiField(Func<Int32> deferredLength, Func<HexAsciiByte[]> deferredValue) : base(deferredLength, deferredValue) { }
         public HexAsciiField(Func<HexAsciiByte[]> deferredValue, Boolean fixedLength) : base(deferredValue, fixedLength) { }
 
+        /// <summary>
+        /// Counted in characters, two for each value.
+        /// </summary>
         public override Int32 Length
         {
             get
             {
-                return base.Length;
+                return base.Length * 2;
             }
             set
             {
-                base.Length = value;
+                base.Length = value / 2;
             }
         }
         #region Field Strategy Implementation
