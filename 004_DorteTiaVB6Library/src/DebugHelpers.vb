@@ -227,7 +227,7 @@ Public Class DebugHelpers
     If TraceLevel = 0 Then Return
 
     message = String.Format(message, args)
-    message = "[" & VBMigrationPartner_Support.Format6(Now, "yy/MM/dd hh:mm:ss") & "] " & message
+    message = "[" & VB6Methods.Format6(Now, "yy/MM/dd hh:mm:ss") & "] " & message
 
     Global.System.Diagnostics.Trace.WriteLine(message)
 

@@ -1,7 +1,6 @@
 #If CONFIG <> "PocketPC" Then
 Imports System.Text.RegularExpressions
 Imports System.Windows.Forms
-Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 
 ''' <summary>
 ''' VB6 printer collection. This class is similar to the VB6Forms class.
@@ -474,7 +473,7 @@ Public Class VB6Screen
     ''' <remarks></remarks>
     Public ReadOnly Property TwipsPerPixelX() As Single
         Get
-            Return CInt(VB6.PixelsToTwipsX(1))
+            Return CInt(VB6Utils.PixelsToTwipsX(1))
         End Get
     End Property
 
@@ -484,7 +483,7 @@ Public Class VB6Screen
     ''' <remarks></remarks>
     Public ReadOnly Property TwipsPerPixelY() As Single
         Get
-            Return CInt(VB6.PixelsToTwipsY(1))
+            Return CInt(VB6Utils.PixelsToTwipsY(1))
         End Get
     End Property
 

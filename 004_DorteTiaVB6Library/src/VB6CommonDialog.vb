@@ -1,9 +1,9 @@
-Imports DorteTia.VB6Library.Internal
 Imports DorteTia.VB6Library.APIWrappers
 Imports DorteTia.VB6Library.FileSystemUtils
 Imports System.ComponentModel
 Imports System.Security.Permissions
 Imports System.Windows.Forms
+Imports VB6HelpCommands = DorteTia.VB6Library.MSComDlg.HelpConstants
 
 ''' <summary>
 ''' Implements the VB6 CommonDialog ActiveX control.

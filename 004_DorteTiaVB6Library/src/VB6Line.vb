@@ -1,8 +1,7 @@
 Imports System.ComponentModel
 Imports System.Drawing
 Imports System.Windows.Forms
-Imports VBRUN
-Imports DorteTia.VB6Library.Internals
+Imports DorteTia.VB6Library.VBRUN
 
 <ToolboxItem(True)> _
 <VB6Object("VB.Line", DefaultMember:="Visible")> _

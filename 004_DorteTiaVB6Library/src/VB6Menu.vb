@@ -25,7 +25,7 @@ Public Class VB6Menu
 
 #Region "Public properties"
 
-    Public Shadows Property Name() As String
+    Public Shadows Property Name() As String Implements IVB6Component.Name
         Get
             Return MyBase.Name
         End Get
@@ -42,7 +42,7 @@ Public Class VB6Menu
     End Property
 
     <System.ComponentModel.Browsable(False), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)> _
-    Public Shadows ReadOnly Property Parent() As Object
+    Public Shadows ReadOnly Property Parent() As Object Implements IVB6Component.Parent
         Get
             ' Shadows the ToolStrip Parent with the owning form or user control, or Nothing.
             Return GetMenuParent(Me)

@@ -10,7 +10,7 @@ Public Class VB6MenuSeparator
     Inherits System.Windows.Forms.ToolStripSeparator
     Implements IVB6Component
 
-    Public Shadows Property Name() As String
+    Public Shadows Property Name() As String Implements IVB6Component.Name
         Get
             Return MyBase.Name
         End Get
@@ -28,7 +28,7 @@ Public Class VB6MenuSeparator
     End Property
 
     <System.ComponentModel.Browsable(False), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)> _
-    Public ReadOnly Property Parent() As Object
+    Public ReadOnly Property Parent() As Object Implements IVB6Component.Parent
         Get
             ' This isn't a VB6Menu, so only the owner strip's user control or form is checked,
             ' and the climb through owner items is skipped.

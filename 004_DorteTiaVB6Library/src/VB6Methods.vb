@@ -6,7 +6,6 @@ Imports System.IO
 Imports System.Text
 Imports System.Text.RegularExpressions
 Imports System.Runtime.InteropServices
-Imports Microsoft.VisualBasic.Compatibility
 Imports System.Diagnostics
 
 Public Module VB6Methods
@@ -487,14 +486,16 @@ Public Module VB6Methods
    End Function
 
    Public Function Format6(ByVal expression As Object, Optional ByVal style As String = Nothing, Optional ByVal firstDayOfWeek As Integer = 0, Optional ByVal firstWeekOfYear As Integer = 0) As String
-      ' Null becomes DBNull so Format applies its null handling. A 0 for either week argument
-      ' means the system setting.
+      ' Null takes the fourth section of the style ("positive;negative;zero;null"), or "" when
+      ' there is none. Strings.Format has no week settings, so firstDayOfWeek and
+      ' firstWeekOfYear aren't used.
       If IsNull6(expression) Then
-         expression = DBNull.Value
+         Dim sections() As String = If(style, "").Split(";"c)
+         Return If(sections.Length > 3, sections(3), "")
       Else
          expression = GetDefaultMember6(expression)
       End If
-      Return VB6.Support.Format(expression, style, CType(firstDayOfWeek, FirstDayOfWeek), CType(firstWeekOfYear, FirstWeekOfYear))
+      Return Microsoft.VisualBasic.Strings.Format(expression, style)
    End Function
 
    Public Function Str6(ByVal value As Object) As String

@@ -1,7 +1,7 @@
 Imports System.ComponentModel
 Imports System.Windows.Forms
 Imports System.Drawing
-Imports Threed
+Imports DorteTia.VB6Library.Threed
 
 Imports DorteTia.VB6Library.Events
 

@@ -1,7 +1,7 @@
 Imports System.ComponentModel
 Imports DorteTia.VB6Library.Events
 
-Imports Threed
+Imports DorteTia.VB6Library.Threed
 
 ''' <summary>
 ''' Legacy settings for the panel: BackColor defaults to &amp;H8000000F, Caption is the default

@@ -37,7 +37,7 @@ Public Class VB6StdDataFormat
     ''' When set, the COM object owns every setting, and the fields only cache the values last read
     ''' from it.
     ''' </summary>
-    Dim WithEvents m_InnerComObject As StdFormat.StdDataFormatClass
+    Dim WithEvents m_InnerComObject As Global.StdFormat.StdDataFormatClass
     Dim m_Type As StdFormat.FormatType
 
     Public Property Format() As String
@@ -217,8 +217,11 @@ Public Class VB6StdDataFormat
     ''' Attaching a COM object redirects all later reads and writes to it; the cached fields aren't
     ''' copied to it.
     ''' </summary>
-    Public WriteOnly Property InnerComObject() As StdFormat.StdDataFormatClass
-        Set(ByVal value As StdFormat.StdDataFormatClass)
+    Public Property InnerComObject() As Global.StdFormat.StdDataFormatClass
+        Get
+            Return m_InnerComObject
+        End Get
+        Set(ByVal value As Global.StdFormat.StdDataFormatClass)
             m_InnerComObject = value
         End Set
     End Property

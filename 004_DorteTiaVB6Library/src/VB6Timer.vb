@@ -62,7 +62,7 @@ Public Class VB6Timer
         End Set
     End Property
     <ParenthesizePropertyName(True)> _
-    Public Property Name6() As String Implements IVB6Component.Name6
+    Public Property Name6() As String
         Get
             Return Name
         End Get

@@ -128,9 +128,8 @@ Public Module VBMigrationPartner_Support
         value = GetDefaultMember6(Of Boolean)(value)
 
         ' Manage the case of a Variant with a Boolean nested value
-        Dim v As VB6Variant = TryCast(value, VB6Variant)
         ' Recursing sends a nested value through the Null check again.
-        If v IsNot Nothing Then Return CBool6(v.Value)
+        If TypeOf value Is VB6Variant Then Return CBool6(DirectCast(value, VB6Variant).Value)
         Return CBool(value)
     End Function
 
@@ -146,8 +145,7 @@ Public Module VBMigrationPartner_Support
         End If
 
         ' Manage the case of a Variant with a String nested value
-        Dim v As VB6Variant = TryCast(value, VB6Variant)
-        If v IsNot Nothing Then Return CStr6(v.Value)
+        If TypeOf value Is VB6Variant Then Return CStr6(DirectCast(value, VB6Variant).Value)
 
         If TypeOf value Is String Then
             Return value.ToString
@@ -164,9 +162,8 @@ Public Module VBMigrationPartner_Support
     <VB6Signature("CDbl")>
     Public Function CDbl6(ByVal value As Object) As Double
         ' Manage the case of a Variant with a true Double nested value
-        Dim v As VB6Variant = TryCast(value, VB6Variant)
-
-        If v IsNot Nothing Then
+        If TypeOf value Is VB6Variant Then
+            Dim v As VB6Variant = DirectCast(value, VB6Variant)
             ' An Empty Variant converts to 0 with no error.
             If v.IsEmpty() Then Return 0
 
@@ -951,42 +948,42 @@ Public Module VBMigrationPartner_Support
     Public Sub FontChangeName6(ByRef font As System.Drawing.Font, ByVal name As String)
         ' Font is immutable, so the helper returns a new Font and the ByRef argument is
         ' repointed; the old Font isn't disposed here.
-        font = Microsoft.VisualBasic.Compatibility.VB6.Support.FontChangeName(font, name)
+        font = New System.Drawing.Font(name, font.Size, font.Style, font.Unit, font.GdiCharSet, font.GdiVerticalFont)
     End Sub
 
     ''' <exclude/>
     <VB6Signature("VB6.FontChangeSize6", "6", True)>
     Public Sub FontChangeSize6(ByRef font As System.Drawing.Font, ByVal size As Single)
-        font = Microsoft.VisualBasic.Compatibility.VB6.Support.FontChangeSize(font, size)
+        font = New System.Drawing.Font(font.FontFamily, size, font.Style, font.Unit, font.GdiCharSet, font.GdiVerticalFont)
     End Sub
 
     ''' <exclude/>
     <VB6Signature("VB6.FontChangeBold6", "6", True)>
     Public Sub FontChangeBold6(ByRef font As System.Drawing.Font, ByVal value As Boolean)
-        font = Microsoft.VisualBasic.Compatibility.VB6.Support.FontChangeBold(font, value)
+        font = New System.Drawing.Font(font, If(value, font.Style Or System.Drawing.FontStyle.Bold, font.Style And Not System.Drawing.FontStyle.Bold))
     End Sub
 
     ''' <exclude/>
     <VB6Signature("VB6.FontChangeItalic6", "6", True)>
     Public Sub FontChangeItalic6(ByRef font As System.Drawing.Font, ByVal value As Boolean)
-        font = Microsoft.VisualBasic.Compatibility.VB6.Support.FontChangeItalic(font, value)
+        font = New System.Drawing.Font(font, If(value, font.Style Or System.Drawing.FontStyle.Italic, font.Style And Not System.Drawing.FontStyle.Italic))
     End Sub
 
     ''' <exclude/>
     <VB6Signature("VB6.FontChangeStrikeout6", "6", True)>
     Public Sub FontChangeStrikeout6(ByRef font As System.Drawing.Font, ByVal value As Boolean)
-        font = Microsoft.VisualBasic.Compatibility.VB6.Support.FontChangeStrikeout(font, value)
+        font = New System.Drawing.Font(font, If(value, font.Style Or System.Drawing.FontStyle.Strikeout, font.Style And Not System.Drawing.FontStyle.Strikeout))
     End Sub
 
     ''' <exclude/>
     <VB6Signature("VB6.FontChangeUnderline6", "6", True)>
     Public Sub FontChangeUnderline6(ByRef font As System.Drawing.Font, ByVal value As Boolean)
-        font = Microsoft.VisualBasic.Compatibility.VB6.Support.FontChangeUnderline(font, value)
+        font = New System.Drawing.Font(font, If(value, font.Style Or System.Drawing.FontStyle.Underline, font.Style And Not System.Drawing.FontStyle.Underline))
     End Sub
 
     <VB6Signature("VB6.FontChangeGdiCharSet6", "6", True)>
     Public Sub FontChangeGdiCharSet6(ByRef font As System.Drawing.Font, ByVal charset As Byte)
-        font = Microsoft.VisualBasic.Compatibility.VB6.Support.FontChangeGdiCharSet(font, charset)
+        font = New System.Drawing.Font(font.FontFamily, font.Size, font.Style, font.Unit, charset, font.GdiVerticalFont)
     End Sub
 
     ''' <exclude/>
@@ -1209,7 +1206,7 @@ Public Module VBMigrationPartner_Support
             GetHandleMethodInfo = tpIPicture.GetMethod("GetHandle", Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance)
         End If
 
-        iPict = Microsoft.VisualBasic.Compatibility.VB6.Support.ImageToIPicture(image)
+        iPict = AxHostSupport.GetIPictureFromPicture(image)
         Dim result As IntPtr = CType(GetHandleMethodInfo.Invoke(iPict, Nothing), IntPtr)
         Return result.ToInt32
     End Function
@@ -1249,10 +1246,10 @@ Public Module VBMigrationPartner_Support
         ' exception propagates.
         Try
             ' Assume it's an IPictureDisp object
-            image = Microsoft.VisualBasic.Compatibility.VB6.Support.IPictureDispToImage(pict)
+            image = AxHostSupport.GetPictureFromIPictureDisp(pict)
         Catch ex As Exception
             ' If it failed assume it's an IPicture object
-            image = Microsoft.VisualBasic.Compatibility.VB6.Support.IPictureToImage(pict)
+            image = AxHostSupport.GetPictureFromIPicture(pict)
         End Try
         Return image
     End Function
@@ -1267,22 +1264,22 @@ Public Module VBMigrationPartner_Support
         ' ImageToIPictureDisp is tried first and ImageToIPicture after any failure; a second
         ' failure propagates.
         Try
-            pict = Microsoft.VisualBasic.Compatibility.VB6.Support.ImageToIPictureDisp(image)
+            pict = AxHostSupport.GetIPictureDispFromPicture(image)
         Catch ex As Exception
             ' if it failed assume it's an IPicture object
-            pict = Microsoft.VisualBasic.Compatibility.VB6.Support.ImageToIPicture(image)
+            pict = AxHostSupport.GetIPictureFromPicture(image)
         End Try
         Return pict
     End Function
 
     <VB6Signature("VB6.ToStdPicture6", "6 stdole.IPictureDisp_1")>
     Public Function ToStdPicture6(ByVal cursor As System.Windows.Forms.Cursor) As Object
-        Return Microsoft.VisualBasic.Compatibility.VB6.Support.CursorToIPicture(cursor)
+        Return AxHostSupport.GetIPictureFromCursor(cursor)
     End Function
 
     <VB6Signature("VB6.ToStdPicture6", "6 stdole.IPictureDisp_1")>
     Public Function ToStdPicture6(ByVal icon As System.Drawing.Icon) As Object
-        Return Microsoft.VisualBasic.Compatibility.VB6.Support.IconToIPicture(icon)
+        Return AxHostSupport.GetIPictureFromPicture(icon.ToBitmap())
     End Function
 
     ''' <exclude/>
@@ -1307,14 +1304,14 @@ Public Module VBMigrationPartner_Support
         ' If font is already a Font return immediately
         If TypeOf font Is System.Drawing.Font Then Return DirectCast(font, System.Drawing.Font)
 
-        Return Microsoft.VisualBasic.Compatibility.VB6.Support.IFontToFont(font)
+        Return AxHostSupport.GetFontFromIFont(font)
     End Function
 
     ''' <include file='DorteTia.VB6Library.xml' path="DorteTia.VB6Library/VBMigrationPartner_Support/ToStdFont6/*" />
     <VB6Signature("VB6.ToStdFont6", "6 stdole.IFontDisp_1")>
     Public Function ToStdFont6(ByVal font As System.Drawing.Font) As Object
         If font Is Nothing Then Return Nothing
-        Return Microsoft.VisualBasic.Compatibility.VB6.Support.FontToIFont(font)
+        Return AxHostSupport.GetIFontFromFont(font)
     End Function
 
     <VB6Signature("VB6.ToStdFont6", "6 stdole.IFontDisp_1")>

@@ -1,4 +1,5 @@
 Imports System.Runtime.InteropServices
+Imports DorteTia.VB6Library.VB6DataFormatConstants
 #Region "VB6DataBindings"
 <VB6Object("VBRUN.DataBindings", DefaultMember:="Item")>
 Public Class VB6DataBindings
