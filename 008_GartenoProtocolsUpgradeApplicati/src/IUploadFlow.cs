@@ -27,5 +27,6 @@ namespace Garteno.Protocols.UpgradeApplication
 
         void EraseFlashBlocks(IEnumerable<IFlashBlock> blocks, IComponent component);
         bool IsUnprotectedUpgradeRequired(IComponent component);
+        bool IsFpgaUpgrade<TSourceComponent>(TSourceComponent component) where TSourceComponent : IComponent;
     }
 }

@@ -15,7 +15,7 @@ namespace Garteno.Protocols.UpgradeApplication
     /// <summary>
     /// Loads system firmware files (SRecords) and Garteno Firmware Image file (.ttfi)
     /// </summary>
-    public class SRecordFileLoader : IFileLoader
+    public class SRecordFileLoader : ISRecordFileLoader
     {
         #region Private members
 

@@ -5,9 +5,9 @@ using Garteno.FirmwareImageParser;
 using Garteno.Protocols.UpgradeApplication.Packets.Fields;
 using Garteno.Protocols.UpgradeApplication.Products;
 using Garteno.Protocols.UpgradeApplication.Properties;
-using Garteno.Protocols.UpgradeApplication.Security;
 using Garteno.Utilities;
 using Garteno.Protocols.UpgradeApplication.Commander;
+using Garteno.Protocols.UpgradeApplication.Commander.Commands;
 using Garteno.Threading;
 
 namespace Garteno.Protocols.UpgradeApplication

@@ -6,7 +6,7 @@ using Garteno.Protocols.UpgradeApplication.Layers;
 using Garteno.Protocols.UpgradeApplication.Serial;
 using Garteno.Terminals.LoginManager;
 using Garteno.Utilities;
-using Garteno.Utilities.IO.Serial.Interface;
+using Garteno.Utilities.IO.Serial;
 
 namespace Garteno.Protocols.UpgradeApplication
 {

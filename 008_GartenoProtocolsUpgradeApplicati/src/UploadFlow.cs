@@ -123,18 +123,23 @@ namespace Garteno.Protocols.UpgradeApplication
         }
 
         /// <summary>
-        /// True when any device holds a component with the same firmware id and a higher QCode
-        /// version than the one offered. Both QCodes must parse as Version or Version.Parse throws.
+        /// True when any device holds a component with the same QCode and a higher version than
+        /// the one offered. Both versions must parse as Version or Version.Parse throws.
         /// </summary>
         public bool IsBootCodeDowngrade<TSourceComponent>(IEnumerable<IDevice> devices, IEnumerable<TSourceComponent> toUpgrade) where TSourceComponent : IExtendedComponent
 		{
 			return (from device in devices
 					from bootCode in device.Configuration
 					from sourceComponent in toUpgrade
-					where bootCode.FirmwareId == sourceComponent.FirmwareId
-					&& Version.Parse(bootCode.QCode) > Version.Parse(sourceComponent.QCode)
+					where bootCode.QCode == sourceComponent.QCode
+					&& Version.Parse(bootCode.Version) > Version.Parse(sourceComponent.Version)
 					select device).Any();
 		}
+
+        public bool IsFpgaUpgrade<TSourceComponent>(TSourceComponent component) where TSourceComponent : IComponent
+        {
+            return Regex.IsMatch(component.QCode, Resources.QNumberFpga);
+        }
 
         public bool IsUnprotectedUpgradeRequired(IComponent component)
         {

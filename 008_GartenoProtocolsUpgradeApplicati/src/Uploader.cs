@@ -227,7 +227,7 @@ namespace Garteno.Protocols.UpgradeApplication
                 {
                     // _currentId tags progress events. It is set to the device id first, then
                     // overwritten with each component id during loading.
-                    _currentId = image.First.Id;
+                    _currentId = image.First.Id.ToString();
                     if (LogIsDebugEnabled)
                     {
                         Log.DebugFormat(

@@ -9,7 +9,6 @@ using Garteno.Protocols.Layering;
 using Garteno.Threading;
 using Garteno.Utilities;
 using Garteno.Protocols.UpgradeApplication.Packets.Responses;
-using Garteno.Protocols.UpgradeApplication.Packets.Requests;
 using Garteno.Protocols.UpgradeApplication.Packets.Fields;
 
 

@@ -110,8 +110,8 @@ namespace Garteno.Protocols.UpgradeApplication.Products
                                                                       operationMode);
 
 
-            // Duplicates are found through ProductFirmwareComponent's Equals. If that isn't
-            // overridden, this compares references and a new object is never found.
+            // Duplicates are found through ProductFirmwareComponent's Equals, which compares the
+            // reported values.
             if (ConfigurationList.Contains(c) == false)
             {
                 // This may not be right - we need to have the 2053 check its components

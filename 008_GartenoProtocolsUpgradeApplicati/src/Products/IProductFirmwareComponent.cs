@@ -16,5 +16,9 @@ namespace Garteno.Protocols.UpgradeApplication.Products
         /// </summary>
         uint GroupId { get; }
         OperationMode OperationMode { get; }
+        /// <summary>
+        /// True when the given component is this one (same QCode and version).
+        /// </summary>
+        bool Matches(IComponent component);
     }
 }

@@ -47,6 +47,29 @@ namespace Garteno.Protocols.UpgradeApplication.Products
 
         public bool CameFromFile { get; set; }
 
+        public bool Matches(IComponent component)
+        {
+            return Id == component.Id;
+        }
+
+        /// <summary>
+        /// Components are equal when they report the same values, so a device from one report
+        /// equals the same device from a later one.
+        /// </summary>
+        public override bool Equals(object obj)
+        {
+            var other = obj as ProductFirmwareComponent;
+            return other != null && other.Id == Id &&
+                   other.CodeDefinitionTableAddress == CodeDefinitionTableAddress &&
+                   other.CodeDefinitionStatus == CodeDefinitionStatus && other.AlgorithmId == AlgorithmId &&
+                   other.GroupId == GroupId && other.OperationMode == OperationMode;
+        }
+
+        public override int GetHashCode()
+        {
+            return Id.GetHashCode();
+        }
+
         #endregion
 
         public ProductFirmwareComponent(string id, uint codeDefinitionTableAddress,

@@ -155,11 +155,10 @@ namespace Garteno.Protocols.UpgradeApplication.Serial
         /// </summary>
         private Boolean ProcessIncomingPacket(Int32 packetTimeout)
         {
+            UInt32 fullPacketSize = 0;
+            Boolean expectingMorePackets = false;
             lock(SerialWrapperLock)
             {
-                UInt32 fullPacketSize = 0;
-                Boolean expectingMorePackets = false;
-
                 try
                 {
                     // At this point, we are on a new (thread-pool) thread

@@ -267,7 +267,7 @@ namespace Garteno.Protocols.UpgradeApplication.Commander.Commands
                     try
                     {
                         // ConfirmReady is sent at the new rate and waits for RadioReady.
-                        Transactor.SendAndWaitOnPacket(new ConfirmReady(), (UpgradeApplicationPacket prototypePacket) => PacketTimer.NormalResponse, ResponseType.RadioReady);
+                        Transactor.SendAndWaitOnPacket(new ConfirmReady(), (UpgradeApplicationPacket prototypePacket) => PacketTimer.NormalResponse, ResponseType.RadioReady, null);
                     }
                     catch (TimeoutException)
                     {

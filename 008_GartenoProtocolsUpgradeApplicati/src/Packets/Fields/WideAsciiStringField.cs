@@ -18,6 +18,14 @@ namespace Garteno.Protocols.UpgradeApplication.Packets.Fields
         }
 
         /// <summary>
+        /// Instantiates a new wide ascii string field of the given byte length, as received.
+        /// </summary>
+        /// <param name="byteLength">The length in bytes.</param>
+        public WideAsciiStringField(int byteLength) : base(() => byteLength)
+        {
+        }
+
+        /// <summary>
         /// Instantiates a new wide ascii string field and sets the value.
         /// </summary>
         /// <param name="asciiValue">The wide ascii encoded string.</param>

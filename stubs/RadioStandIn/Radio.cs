@@ -1,0 +1,194 @@
+// Part of the radio stand-in (see Program.cs): the radio terminal itself, its login handshake,
+// resets, power cycles and line rate. In upgrade mode it hands the line to UpgradeApplication.
+using System;
+using System.Collections.Generic;
+using System.Linq;
+using System.Text;
+using System.Threading;
+
+namespace RadioStandIn
+{
+    /// <summary>
+    /// A radio with its memory devices. In its normal (application) mode it answers '^' with a reset
+    /// and its login prompt 'v', and '!' (or '&amp;@*' for unprotected mode) with its hardware id and
+    /// '*', then '?' and Radio Ready as its upgrade application starts.
+    /// </summary>
+    internal sealed class Radio
+    {
+        /// <summary>How long the radio takes to restart before it shows its login prompt.</summary>
+        private const int RestartTime = 300;
+
+        private volatile bool _powerCycleRequested;
+
+        public Radio()
+        {
+            HardwareId = "TMAB2";
+            BaudRate = 19200;
+
+            var main = new MemoryDevice(0, 0, "QMA2B", "TMAB2", "QMA2A", "SCT");
+            main.AddRegion(0x000000, 0x800, 2, true);
+            main.AddRegion(0x010000, 0x800, 8, false);
+            main.SystemConfigurationTableAddress = 0x013800;
+            main.Load(0x000000, "QMA2B_1.0.0.0");
+            main.Load(0x000800, "TMAB2_1.0");
+            main.Load(0x010000, "QMA2A_1.0.0.0");
+            main.Load(0x013800, "SCT_1.0");
+
+            var fpga = new MemoryDevice(0, 1, "QMA2F");
+            fpga.AddRegion(0x000000, 0x800, 4, true);
+            fpga.Load(0x000000, "QMA2F_1.0.0.0");
+
+            Devices = new List<MemoryDevice> { main, fpga };
+        }
+
+        public PseudoTerminal Line { get; set; }
+        public IList<MemoryDevice> Devices { get; private set; }
+        public string HardwareId { get; private set; }
+
+        /// <summary>The rate the radio's serial port runs at.</summary>
+        public int BaudRate { get; set; }
+
+        /// <summary>The radio's authorisation key, or null when it has none.</summary>
+        public byte[] Key { get; set; }
+
+        /// <summary>The read/write protection group; 0 when the radio is not protected.</summary>
+        public uint ProtectionGroup { get; set; }
+
+        public bool Verbose { get; set; }
+
+        /// <summary>Set while the upgrade application runs; null in the radio's normal mode.</summary>
+        private UpgradeApplication UpgradeApplication { get; set; }
+
+        public void Run()
+        {
+            while (true)
+            {
+                try
+                {
+                    if (UpgradeApplication != null)
+                    {
+                        UpgradeApplication.ServeCommand();
+                    }
+                    else
+                    {
+                        ServeApplicationMode();
+                    }
+                }
+                catch (PowerCycledException)
+                {
+                    Log("power cycled");
+                    Restart();
+                }
+            }
+        }
+
+        /// <summary>Switches the radio off and on; taken from the control thread.</summary>
+        public void PowerCycle()
+        {
+            _powerCycleRequested = true;
+        }
+
+        private void ServeApplicationMode()
+        {
+            switch (ReadByte())
+            {
+                case '^':
+                    Restart();
+                    break;
+                case '!':
+                    StartUpgradeApplication(false);
+                    break;
+                case '&':
+                    if (ReadByte(100) == '@' && ReadByte(100) == '*')
+                    {
+                        StartUpgradeApplication(true);
+                    }
+                    break;
+            }
+        }
+
+        private void StartUpgradeApplication(bool unprotected)
+        {
+            Log(unprotected ? "unprotected upgrade mode" : "upgrade mode");
+            // '*' invites an upgrade application to be loaded; none comes, so the radio aborts the
+            // load ('?') and starts its own, which says Radio Ready.
+            Send(Encoding.ASCII.GetBytes(HardwareId + "*?"));
+            Send(new byte[] { 0xAF, 0xAF });
+            UpgradeApplication = new UpgradeApplication(this, unprotected);
+        }
+
+        /// <summary>
+        /// Restarts the radio in its normal mode at 19200 baud; it then sends its login prompt.
+        /// </summary>
+        public void Restart()
+        {
+            Log("restart");
+            UpgradeApplication = null;
+            BaudRate = 19200;
+            Thread.Sleep(RestartTime);
+            _powerCycleRequested = false;
+            Send(new[] { (byte) 'v' });
+        }
+
+        public MemoryDevice FindDevice(byte networkId, byte deviceId)
+        {
+            return Devices.FirstOrDefault(d => d.NetworkId == networkId && d.Id == deviceId);
+        }
+
+        /// <summary>
+        /// The next byte the radio receives. Bytes sent at another rate than the radio's arrive
+        /// garbled, so they are dropped. Returns -1 after the timeout (milliseconds; -1 waits on).
+        /// </summary>
+        public int ReadByte(int timeout = -1)
+        {
+            var waited = 0;
+            while (timeout < 0 || waited < timeout)
+            {
+                if (_powerCycleRequested)
+                {
+                    throw new PowerCycledException();
+                }
+                var value = Line.ReadByte(50);
+                if (value < 0)
+                {
+                    waited += 50;
+                }
+                else if (Line.FarEndBaudRate == BaudRate)
+                {
+                    return value;
+                }
+            }
+            return -1;
+        }
+
+        /// <summary>
+        /// Sends bytes at the radio's rate. They are lost unless the far end listens at that rate;
+        /// a far end that is still changing its rate is given a second to follow.
+        /// </summary>
+        public void Send(byte[] data)
+        {
+            for (var waited = 0; Line.FarEndBaudRate != BaudRate; waited += 10)
+            {
+                if (waited >= 1000)
+                {
+                    Log("sent at {0} baud to a line at {1}: lost", BaudRate, Line.FarEndBaudRate);
+                    return;
+                }
+                Thread.Sleep(10);
+            }
+            Line.Write(data);
+        }
+
+        public void Log(string format, params object[] args)
+        {
+            if (Verbose)
+            {
+                Console.Error.WriteLine("radio: " + format, args);
+            }
+        }
+
+        private sealed class PowerCycledException : Exception
+        {
+        }
+    }
+}
