@@ -9,5 +9,7 @@ Namespace Types
         SaveDontSaveCancel
         ValidationError
         YesNoRevert
+        ' The name GartenoMessageBox asks for.
+        Informational = Information
     End Enum
 End Namespace

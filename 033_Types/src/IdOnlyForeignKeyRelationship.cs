@@ -1,6 +1,5 @@
 using System;
 using System.Collections.Generic;
-using Garteno.Utilities.Validation;
 using TerminalSupportSoftwareResources.Properties;
 using TerminalSupportSoftwareResources;
 

@@ -5,17 +5,6 @@ using ComVectorLib1;
 namespace Types
 {
   /// <summary>
-  /// Chooses which hit FindMatch returns when several records match: the unique one, the first or
-  /// the last.
-  /// </summary>
-  public enum MatchType
-  {
-    mtUnique,
-    mtFirst,
-    mtLast
-  }
-
-  /// <summary>
   /// Table of records for one item, addressed by record number. Fields are reached by key or
   /// through the Fields collection.
   /// </summary>

@@ -11,6 +11,19 @@ namespace Types
         ePhoenixVarString,
         ePhoenixFixedString,
         ePhoenixFixLenNumeric = 14,
-        eBitNoStepTransformation = 15
+        eBitNoStepTransformation = 15,
+
+        // The same codes under the names the field store uses.
+        Undefined = eDTUndefined,
+        Integer = eBit,
+        Array = eNumericArray,
+        String = ePhoenixVarString,
+        Label = ePhoenixFixedString,
+        ArrayNum = ePhoenixFixLenNumeric,
+        Enum = eBitNoStepTransformation,
+        /// <summary>
+        /// A code no schema type uses: setting it leaves the field's vector type as it was.
+        /// </summary>
+        Bool = 13
     }
 }
