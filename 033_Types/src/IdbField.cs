@@ -127,7 +127,7 @@ namespace Types
 
         void set_ValueLongUnsafe(int recordNumber, int value);
 
-        int get_ValueLong(int lngRecordNr);
+        int get_ValueLong(int lngRecordNr = 1);
 
         void set_ValueLong(int lngRecordNr, int value);
 
@@ -143,7 +143,7 @@ namespace Types
 
         void set_ValueStringUnsafe(int recordNumber, string value);
 
-        string get_ValueString(int lngRecordNr);
+        string get_ValueString(int lngRecordNr = 1);
 
         void set_ValueString(int lngRecordNr, string value);
 
