@@ -5,6 +5,8 @@ using System.Threading;
 using Garteno.XPASerial;
 using Xunit;
 
+using GartenoTerminalsLoginManager.Tests;
+
 namespace GartenoXPASerial.Tests
 {
     public class WorkerTests
