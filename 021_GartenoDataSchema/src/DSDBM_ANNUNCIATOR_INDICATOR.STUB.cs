@@ -1,7 +1,7 @@
+using XpaCore;
 using System;
 
-using Garteno.Comvec;
-using Garteno.Types;
+using Types;
 
 
 namespace Garteno.DataSchema

@@ -18,6 +18,11 @@ namespace Garteno.DataSchema {
   public abstract class DataSchemaItem<RowType> : DataSchemaItem, IEnumerable<RowType>
      where RowType : Row, new() {
   
+    /// <summary>
+    /// The older generated tables wrap each field name in these; names are looked up as they stand.
+    /// </summary>
+    protected const string preamble = "", postamble = "";
+
     private List<RowType>       _rows = new List<RowType>();
     private IdbItem             _item;
 

@@ -7,6 +7,11 @@ namespace Garteno.DataSchema {
     internal abstract DataSchemaItem ParentObject { set; }
 
     public int RecordNumber;
+
+    /// <summary>
+    /// RecordNumber under the name that the older generated rows read it by.
+    /// </summary>
+    protected int m_nRecordNumber { get { return RecordNumber; } }
   }
 
   public abstract class Row<ParentItem> : Row where ParentItem : DataSchemaItem {

@@ -1,3 +1,4 @@
+using XpaCore;
 namespace Garteno.DataSchema.Calibration {
 	/// <summary>
 	/// Typed view of one record in the frequency generation table. Every property reads or writes

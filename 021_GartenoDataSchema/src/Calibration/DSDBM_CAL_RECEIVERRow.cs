@@ -1,3 +1,4 @@
+using XpaCore;
 namespace Garteno.DataSchema.Calibration {
     using ComVectorLib1;
     

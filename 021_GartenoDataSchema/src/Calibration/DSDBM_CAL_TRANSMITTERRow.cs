@@ -1,4 +1,3 @@
-using ApplicationLog;
 
 using ComVectorLib1;
 namespace Garteno.DataSchema.Calibration {

@@ -570,15 +570,4 @@ namespace Garteno.DataSchema.Calibration
 			set { Parent.DSDBM_PCA_FIELD_FINALBIAS2_INSTRUCTIONS.set_ValueStringUnsafe(RecordNumber, value); }
 		}
 	}
-
-	/// <summary>Tx Driver Limit</summary>
-	public class DSDBM_PCA_ITEM_1205 : DataSchemaItem<DSDBM_PCA_ITEM_1205Row>
-	{
-		public readonly Types.IdbField DSDBM_PCA_FIELD_TXDRIVERLIMIT_INSTRUCTIONS;
-		public DSDBM_PCA_ITEM_1205(Types.IdbPartition partition)
-			: base(1205, partition)
-		{
-			DSDBM_PCA_FIELD_TXDRIVERLIMIT_INSTRUCTIONS = GetField("TXDRIVERLIMIT_INSTRUCTIONS");
-		}
-	}
 }

@@ -1,4 +1,4 @@
-using Variant;
+using XpaCore;
 namespace Garteno.DataSchema.Head
 {
   // *************************************

@@ -1,4 +1,3 @@
-using Variant;
 namespace Garteno.DataSchema.Head
 {
   // *************************************

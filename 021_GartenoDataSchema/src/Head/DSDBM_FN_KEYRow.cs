@@ -1,4 +1,4 @@
-using Garteno.Database.DataSchema;
+using XpaCore;
 using Types;
 namespace Garteno.DataSchema.Head
 {

@@ -1,4 +1,3 @@
-using Garteno.Database.DataSchema;
 using Types;
 namespace Garteno.DataSchema.Head
 {

@@ -7,12 +7,12 @@ namespace Garteno.DataSchema.Head
     /// </summary>
     public class DSDBM_UIRow : Row<DSDBM_UI>
     {
-        public Garteno.DataSchema.Head.dsdbm_enable_t DSDBM_LIST_OPERATION_WRAP_AROUND
+        public Garteno.DataSchema.dsdbm_enable_t DSDBM_LIST_OPERATION_WRAP_AROUND
         {
             // The cast from the stored int to the enum does not check the number. A stored value
             // with no named member comes back as an unnamed enum value rather than an error, so
             // callers that switch on it need a default branch.
-            get{ return (Garteno.DataSchema.Head.dsdbm_enable_t)Parent.DSDBM_LIST_OPERATION_WRAP_AROUND.get_ValueLongUnsafe(RecordNumber); }
+            get{ return (Garteno.DataSchema.dsdbm_enable_t)Parent.DSDBM_LIST_OPERATION_WRAP_AROUND.get_ValueLongUnsafe(RecordNumber); }
             // The enum is written back as its plain number. Values read and then written return
             // unchanged, including unnamed ones.
             set{ Parent.DSDBM_LIST_OPERATION_WRAP_AROUND.set_ValueLongUnsafe(RecordNumber, (int)value); }
@@ -22,9 +22,9 @@ namespace Garteno.DataSchema.Head
         /// Uses the same read-cast and write-cast pattern as the wrap-around setting above, with
         /// the backlight-mode enum in place of the enable flag.
         /// </summary>
-        public Garteno.DataSchema.Head.uicmbl_backlightMode_t DSDBM_BACKLIGHT_MODE
+        public Garteno.DataSchema.uicmbl_backlightMode_t DSDBM_BACKLIGHT_MODE
         {
-            get{ return (Garteno.DataSchema.Head.uicmbl_backlightMode_t)Parent.DSDBM_BACKLIGHT_MODE.get_ValueLongUnsafe(RecordNumber); }
+            get{ return (Garteno.DataSchema.uicmbl_backlightMode_t)Parent.DSDBM_BACKLIGHT_MODE.get_ValueLongUnsafe(RecordNumber); }
             set{ Parent.DSDBM_BACKLIGHT_MODE.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
@@ -46,9 +46,9 @@ namespace Garteno.DataSchema.Head
         /// Shares its enum type with the minimum backlight intensity setting further down. Because
         /// the types match, values can be compared or copied between the two without conversion.
         /// </summary>
-        public Garteno.DataSchema.Head.uichbl_backlightIntensityLevel_t DSDBM_BACKLIGHT_INTENSITY
+        public Garteno.DataSchema.uichbl_backlightIntensityLevel_t DSDBM_BACKLIGHT_INTENSITY
         {
-            get{ return (Garteno.DataSchema.Head.uichbl_backlightIntensityLevel_t)Parent.DSDBM_BACKLIGHT_INTENSITY.get_ValueLongUnsafe(RecordNumber); }
+            get{ return (Garteno.DataSchema.uichbl_backlightIntensityLevel_t)Parent.DSDBM_BACKLIGHT_INTENSITY.get_ValueLongUnsafe(RecordNumber); }
             set{ Parent.DSDBM_BACKLIGHT_INTENSITY.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
@@ -67,9 +67,9 @@ namespace Garteno.DataSchema.Head
         /// even though both hold levels. Assigning one to the other needs an explicit cast through
         /// int.
         /// </summary>
-        public Garteno.DataSchema.Head.uicmin_audibleIndicatorLevel_t DSDBM_UI_AUDIBLE_INDICATORS_LEVEL
+        public Garteno.DataSchema.uicmin_audibleIndicatorLevel_t DSDBM_UI_AUDIBLE_INDICATORS_LEVEL
         {
-            get{ return (Garteno.DataSchema.Head.uicmin_audibleIndicatorLevel_t)Parent.DSDBM_UI_AUDIBLE_INDICATORS_LEVEL.get_ValueLongUnsafe(RecordNumber); }
+            get{ return (Garteno.DataSchema.uicmin_audibleIndicatorLevel_t)Parent.DSDBM_UI_AUDIBLE_INDICATORS_LEVEL.get_ValueLongUnsafe(RecordNumber); }
             set{ Parent.DSDBM_UI_AUDIBLE_INDICATORS_LEVEL.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
@@ -77,15 +77,15 @@ namespace Garteno.DataSchema.Head
         /// This is the on/off switch for confidence tones. Their level is kept in a separate
         /// column, so turning the tones off does not clear the stored level.
         /// </summary>
-        public Garteno.DataSchema.Head.dsdbm_enable_t DSDBM_UI_CONFIDENCE_TONES
+        public Garteno.DataSchema.dsdbm_enable_t DSDBM_UI_CONFIDENCE_TONES
         {
-            get{ return (Garteno.DataSchema.Head.dsdbm_enable_t)Parent.DSDBM_UI_CONFIDENCE_TONES.get_ValueLongUnsafe(RecordNumber); }
+            get{ return (Garteno.DataSchema.dsdbm_enable_t)Parent.DSDBM_UI_CONFIDENCE_TONES.get_ValueLongUnsafe(RecordNumber); }
             set{ Parent.DSDBM_UI_CONFIDENCE_TONES.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
-        public Garteno.DataSchema.Head.uicmin_confidenceToneLevel_t DSDBM_UI_CONFIDENCE_TONES_LEVEL
+        public Garteno.DataSchema.uicmin_confidenceToneLevel_t DSDBM_UI_CONFIDENCE_TONES_LEVEL
         {
-            get{ return (Garteno.DataSchema.Head.uicmin_confidenceToneLevel_t)Parent.DSDBM_UI_CONFIDENCE_TONES_LEVEL.get_ValueLongUnsafe(RecordNumber); }
+            get{ return (Garteno.DataSchema.uicmin_confidenceToneLevel_t)Parent.DSDBM_UI_CONFIDENCE_TONES_LEVEL.get_ValueLongUnsafe(RecordNumber); }
             set{ Parent.DSDBM_UI_CONFIDENCE_TONES_LEVEL.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
@@ -93,15 +93,15 @@ namespace Garteno.DataSchema.Head
         /// Silent mode and quiet mode are stored in two independent columns. This property does not
         /// force one to change when the other is set.
         /// </summary>
-        public Garteno.DataSchema.Head.dsdbm_enable_t DSDBM_UI_SILENT_MODE
+        public Garteno.DataSchema.dsdbm_enable_t DSDBM_UI_SILENT_MODE
         {
-            get{ return (Garteno.DataSchema.Head.dsdbm_enable_t)Parent.DSDBM_UI_SILENT_MODE.get_ValueLongUnsafe(RecordNumber); }
+            get{ return (Garteno.DataSchema.dsdbm_enable_t)Parent.DSDBM_UI_SILENT_MODE.get_ValueLongUnsafe(RecordNumber); }
             set{ Parent.DSDBM_UI_SILENT_MODE.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
-        public Garteno.DataSchema.Head.dsdbm_enable_t DSDBM_UI_QUIET_MODE
+        public Garteno.DataSchema.dsdbm_enable_t DSDBM_UI_QUIET_MODE
         {
-            get{ return (Garteno.DataSchema.Head.dsdbm_enable_t)Parent.DSDBM_UI_QUIET_MODE.get_ValueLongUnsafe(RecordNumber); }
+            get{ return (Garteno.DataSchema.dsdbm_enable_t)Parent.DSDBM_UI_QUIET_MODE.get_ValueLongUnsafe(RecordNumber); }
             set{ Parent.DSDBM_UI_QUIET_MODE.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
@@ -109,15 +109,15 @@ namespace Garteno.DataSchema.Head
         /// Each of the two timeouts has its own enum type, so they cannot be assigned to each other
         /// without a cast.
         /// </summary>
-        public Garteno.DataSchema.Head.dsdbm_backToIdleTimeout_t DSDBM_BACK_TO_IDLE_TIMEOUT
+        public Garteno.DataSchema.dsdbm_backToIdleTimeout_t DSDBM_BACK_TO_IDLE_TIMEOUT
         {
-            get{ return (Garteno.DataSchema.Head.dsdbm_backToIdleTimeout_t)Parent.DSDBM_BACK_TO_IDLE_TIMEOUT.get_ValueLongUnsafe(RecordNumber); }
+            get{ return (Garteno.DataSchema.dsdbm_backToIdleTimeout_t)Parent.DSDBM_BACK_TO_IDLE_TIMEOUT.get_ValueLongUnsafe(RecordNumber); }
             set{ Parent.DSDBM_BACK_TO_IDLE_TIMEOUT.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
-        public Garteno.DataSchema.Head.dsdbm_groupSelectionTimeout_t DSDBM_GROUP_SELECTION_TIMEOUT
+        public Garteno.DataSchema.dsdbm_groupSelectionTimeout_t DSDBM_GROUP_SELECTION_TIMEOUT
         {
-            get{ return (Garteno.DataSchema.Head.dsdbm_groupSelectionTimeout_t)Parent.DSDBM_GROUP_SELECTION_TIMEOUT.get_ValueLongUnsafe(RecordNumber); }
+            get{ return (Garteno.DataSchema.dsdbm_groupSelectionTimeout_t)Parent.DSDBM_GROUP_SELECTION_TIMEOUT.get_ValueLongUnsafe(RecordNumber); }
             set{ Parent.DSDBM_GROUP_SELECTION_TIMEOUT.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
@@ -144,9 +144,9 @@ namespace Garteno.DataSchema.Head
             set{ Parent.DSDBM_POWERUP_MESSAGE_LINE2.set_ValueStringUnsafe(RecordNumber, value); }
         }
 
-        public Garteno.DataSchema.Head.dsdbm_enable_t DSDBM_CHANNEL_FREED_INDIC
+        public Garteno.DataSchema.dsdbm_enable_t DSDBM_CHANNEL_FREED_INDIC
         {
-            get{ return (Garteno.DataSchema.Head.dsdbm_enable_t)Parent.DSDBM_CHANNEL_FREED_INDIC.get_ValueLongUnsafe(RecordNumber); }
+            get{ return (Garteno.DataSchema.dsdbm_enable_t)Parent.DSDBM_CHANNEL_FREED_INDIC.get_ValueLongUnsafe(RecordNumber); }
             set{ Parent.DSDBM_CHANNEL_FREED_INDIC.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
@@ -154,9 +154,9 @@ namespace Garteno.DataSchema.Head
         /// The language is stored as the number of a ui_lang_t member, with the same unchecked cast
         /// on read as the other enum columns.
         /// </summary>
-        public Garteno.DataSchema.Head.ui_lang_t DSDBM_UI_LANGUAGE
+        public Garteno.DataSchema.ui_lang_t DSDBM_UI_LANGUAGE
         {
-            get{ return (Garteno.DataSchema.Head.ui_lang_t)Parent.DSDBM_UI_LANGUAGE.get_ValueLongUnsafe(RecordNumber); }
+            get{ return (Garteno.DataSchema.ui_lang_t)Parent.DSDBM_UI_LANGUAGE.get_ValueLongUnsafe(RecordNumber); }
             set{ Parent.DSDBM_UI_LANGUAGE.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
@@ -164,39 +164,39 @@ namespace Garteno.DataSchema.Head
         /// The protective power-down setting uses its own enum rather than the shared enable flag,
         /// so it may carry more than two states.
         /// </summary>
-        public Garteno.DataSchema.Head.uicmin_portableProtectivePowerDown_t DSDBM_UI_PROTECTIVE_POWER_DOWN
+        public Garteno.DataSchema.uicmin_portableProtectivePowerDown_t DSDBM_UI_PROTECTIVE_POWER_DOWN
         {
-            get{ return (Garteno.DataSchema.Head.uicmin_portableProtectivePowerDown_t)Parent.DSDBM_UI_PROTECTIVE_POWER_DOWN.get_ValueLongUnsafe(RecordNumber); }
+            get{ return (Garteno.DataSchema.uicmin_portableProtectivePowerDown_t)Parent.DSDBM_UI_PROTECTIVE_POWER_DOWN.get_ValueLongUnsafe(RecordNumber); }
             set{ Parent.DSDBM_UI_PROTECTIVE_POWER_DOWN.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
-        public Garteno.DataSchema.Head.uicmum_measurementUnits_t DSDBM_UI_MEASUREMENT_UNITS
+        public Garteno.DataSchema.uicmum_measurementUnits_t DSDBM_UI_MEASUREMENT_UNITS
         {
-            get{ return (Garteno.DataSchema.Head.uicmum_measurementUnits_t)Parent.DSDBM_UI_MEASUREMENT_UNITS.get_ValueLongUnsafe(RecordNumber); }
+            get{ return (Garteno.DataSchema.uicmum_measurementUnits_t)Parent.DSDBM_UI_MEASUREMENT_UNITS.get_ValueLongUnsafe(RecordNumber); }
             set{ Parent.DSDBM_UI_MEASUREMENT_UNITS.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
-        public Garteno.DataSchema.Head.dsdbm_enable_t DSDBM_UI_LED
+        public Garteno.DataSchema.dsdbm_enable_t DSDBM_UI_LED
         {
-            get{ return (Garteno.DataSchema.Head.dsdbm_enable_t)Parent.DSDBM_UI_LED.get_ValueLongUnsafe(RecordNumber); }
+            get{ return (Garteno.DataSchema.dsdbm_enable_t)Parent.DSDBM_UI_LED.get_ValueLongUnsafe(RecordNumber); }
             set{ Parent.DSDBM_UI_LED.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
-        public Garteno.DataSchema.Head.dsdbm_enable_t DSDBM_UI_DYNAMIC_VOLUME_LEVEL
+        public Garteno.DataSchema.dsdbm_enable_t DSDBM_UI_DYNAMIC_VOLUME_LEVEL
         {
-            get{ return (Garteno.DataSchema.Head.dsdbm_enable_t)Parent.DSDBM_UI_DYNAMIC_VOLUME_LEVEL.get_ValueLongUnsafe(RecordNumber); }
+            get{ return (Garteno.DataSchema.dsdbm_enable_t)Parent.DSDBM_UI_DYNAMIC_VOLUME_LEVEL.get_ValueLongUnsafe(RecordNumber); }
             set{ Parent.DSDBM_UI_DYNAMIC_VOLUME_LEVEL.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
-        public Garteno.DataSchema.Head.dsdbm_enable_t DSDBM_ACROSS_ZONE_CHANNEL_DIALLING
+        public Garteno.DataSchema.dsdbm_enable_t DSDBM_ACROSS_ZONE_CHANNEL_DIALLING
         {
-            get{ return (Garteno.DataSchema.Head.dsdbm_enable_t)Parent.DSDBM_ACROSS_ZONE_CHANNEL_DIALLING.get_ValueLongUnsafe(RecordNumber); }
+            get{ return (Garteno.DataSchema.dsdbm_enable_t)Parent.DSDBM_ACROSS_ZONE_CHANNEL_DIALLING.get_ValueLongUnsafe(RecordNumber); }
             set{ Parent.DSDBM_ACROSS_ZONE_CHANNEL_DIALLING.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
-        public Garteno.DataSchema.Head.dsdbm_enable_t DSDBM_VOTING_INDICATION_VISIBLE
+        public Garteno.DataSchema.dsdbm_enable_t DSDBM_VOTING_INDICATION_VISIBLE
         {
-            get{ return (Garteno.DataSchema.Head.dsdbm_enable_t)Parent.DSDBM_VOTING_INDICATION_VISIBLE.get_ValueLongUnsafe(RecordNumber); }
+            get{ return (Garteno.DataSchema.dsdbm_enable_t)Parent.DSDBM_VOTING_INDICATION_VISIBLE.get_ValueLongUnsafe(RecordNumber); }
             set{ Parent.DSDBM_VOTING_INDICATION_VISIBLE.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
@@ -210,9 +210,9 @@ namespace Garteno.DataSchema.Head
             set{ Parent.DSDBM_MANUAL_RESPONSE_ALERT_TIMER.set_ValueLongUnsafe(RecordNumber, value); }
         }
 
-        public Garteno.DataSchema.Head.dsdbm_enable_t DSDBM_KEYPAD_LOCK_RSK
+        public Garteno.DataSchema.dsdbm_enable_t DSDBM_KEYPAD_LOCK_RSK
         {
-            get{ return (Garteno.DataSchema.Head.dsdbm_enable_t)Parent.DSDBM_KEYPAD_LOCK_RSK.get_ValueLongUnsafe(RecordNumber); }
+            get{ return (Garteno.DataSchema.dsdbm_enable_t)Parent.DSDBM_KEYPAD_LOCK_RSK.get_ValueLongUnsafe(RecordNumber); }
             set{ Parent.DSDBM_KEYPAD_LOCK_RSK.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
@@ -220,27 +220,27 @@ namespace Garteno.DataSchema.Head
         /// The two backlight triggers, for incoming calls and for received voice, are independent
         /// enable flags. Each can be set without affecting the other.
         /// </summary>
-        public Garteno.DataSchema.Head.dsdbm_enable_t DSDBM_BACKLIGHT_WITH_INCOMING_CALLS
+        public Garteno.DataSchema.dsdbm_enable_t DSDBM_BACKLIGHT_WITH_INCOMING_CALLS
         {
-            get{ return (Garteno.DataSchema.Head.dsdbm_enable_t)Parent.DSDBM_BACKLIGHT_WITH_INCOMING_CALLS.get_ValueLongUnsafe(RecordNumber); }
+            get{ return (Garteno.DataSchema.dsdbm_enable_t)Parent.DSDBM_BACKLIGHT_WITH_INCOMING_CALLS.get_ValueLongUnsafe(RecordNumber); }
             set{ Parent.DSDBM_BACKLIGHT_WITH_INCOMING_CALLS.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
-        public Garteno.DataSchema.Head.dsdbm_enable_t DSDBM_BACKLIGHT_FOR_RX_VOICE
+        public Garteno.DataSchema.dsdbm_enable_t DSDBM_BACKLIGHT_FOR_RX_VOICE
         {
-            get{ return (Garteno.DataSchema.Head.dsdbm_enable_t)Parent.DSDBM_BACKLIGHT_FOR_RX_VOICE.get_ValueLongUnsafe(RecordNumber); }
+            get{ return (Garteno.DataSchema.dsdbm_enable_t)Parent.DSDBM_BACKLIGHT_FOR_RX_VOICE.get_ValueLongUnsafe(RecordNumber); }
             set{ Parent.DSDBM_BACKLIGHT_FOR_RX_VOICE.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
-        public Garteno.DataSchema.Head.dsdbm_enable_t DSDBM_CONFIRMED_CHANNEL_SELECTION
+        public Garteno.DataSchema.dsdbm_enable_t DSDBM_CONFIRMED_CHANNEL_SELECTION
         {
-            get{ return (Garteno.DataSchema.Head.dsdbm_enable_t)Parent.DSDBM_CONFIRMED_CHANNEL_SELECTION.get_ValueLongUnsafe(RecordNumber); }
+            get{ return (Garteno.DataSchema.dsdbm_enable_t)Parent.DSDBM_CONFIRMED_CHANNEL_SELECTION.get_ValueLongUnsafe(RecordNumber); }
             set{ Parent.DSDBM_CONFIRMED_CHANNEL_SELECTION.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
-        public Garteno.DataSchema.Head.dsdbm_enable_t DSDBM_STARTUP_ON_SELECTORS
+        public Garteno.DataSchema.dsdbm_enable_t DSDBM_STARTUP_ON_SELECTORS
         {
-            get{ return (Garteno.DataSchema.Head.dsdbm_enable_t)Parent.DSDBM_STARTUP_ON_SELECTORS.get_ValueLongUnsafe(RecordNumber); }
+            get{ return (Garteno.DataSchema.dsdbm_enable_t)Parent.DSDBM_STARTUP_ON_SELECTORS.get_ValueLongUnsafe(RecordNumber); }
             set{ Parent.DSDBM_STARTUP_ON_SELECTORS.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
@@ -248,9 +248,9 @@ namespace Garteno.DataSchema.Head
         /// The clock enable flag and the time format are separate columns. The format stays stored
         /// while the clock is disabled.
         /// </summary>
-        public Garteno.DataSchema.Head.dsdbm_enable_t DSDBM_CLOCK_ENABLED
+        public Garteno.DataSchema.dsdbm_enable_t DSDBM_CLOCK_ENABLED
         {
-            get{ return (Garteno.DataSchema.Head.dsdbm_enable_t)Parent.DSDBM_CLOCK_ENABLED.get_ValueLongUnsafe(RecordNumber); }
+            get{ return (Garteno.DataSchema.dsdbm_enable_t)Parent.DSDBM_CLOCK_ENABLED.get_ValueLongUnsafe(RecordNumber); }
             set{ Parent.DSDBM_CLOCK_ENABLED.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
@@ -258,9 +258,9 @@ namespace Garteno.DataSchema.Head
         /// Time format and date format use different enum types. The date format type comes from a
         /// different prefix group.
         /// </summary>
-        public Garteno.DataSchema.Head.dsdbm_timeFormat_t DSDBM_TIME_FORMAT
+        public Garteno.DataSchema.dsdbm_timeFormat_t DSDBM_TIME_FORMAT
         {
-            get{ return (Garteno.DataSchema.Head.dsdbm_timeFormat_t)Parent.DSDBM_TIME_FORMAT.get_ValueLongUnsafe(RecordNumber); }
+            get{ return (Garteno.DataSchema.dsdbm_timeFormat_t)Parent.DSDBM_TIME_FORMAT.get_ValueLongUnsafe(RecordNumber); }
             set{ Parent.DSDBM_TIME_FORMAT.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
@@ -268,27 +268,27 @@ namespace Garteno.DataSchema.Head
         /// Voice announcement has an overall switch plus separate switches for announcing the
         /// channel and the battery at startup. This class does not link any of them.
         /// </summary>
-        public Garteno.DataSchema.Head.dsdbm_enable_t DSDBM_VOICE_ANNUNCIATION
+        public Garteno.DataSchema.dsdbm_enable_t DSDBM_VOICE_ANNUNCIATION
         {
-            get{ return (Garteno.DataSchema.Head.dsdbm_enable_t)Parent.DSDBM_VOICE_ANNUNCIATION.get_ValueLongUnsafe(RecordNumber); }
+            get{ return (Garteno.DataSchema.dsdbm_enable_t)Parent.DSDBM_VOICE_ANNUNCIATION.get_ValueLongUnsafe(RecordNumber); }
             set{ Parent.DSDBM_VOICE_ANNUNCIATION.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
-        public Garteno.DataSchema.Head.dsdbm_enable_t DSDBM_ANNUNCIATE_CHANNEL_ON_STARTUP
+        public Garteno.DataSchema.dsdbm_enable_t DSDBM_ANNUNCIATE_CHANNEL_ON_STARTUP
         {
-            get{ return (Garteno.DataSchema.Head.dsdbm_enable_t)Parent.DSDBM_ANNUNCIATE_CHANNEL_ON_STARTUP.get_ValueLongUnsafe(RecordNumber); }
+            get{ return (Garteno.DataSchema.dsdbm_enable_t)Parent.DSDBM_ANNUNCIATE_CHANNEL_ON_STARTUP.get_ValueLongUnsafe(RecordNumber); }
             set{ Parent.DSDBM_ANNUNCIATE_CHANNEL_ON_STARTUP.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
-        public Garteno.DataSchema.Head.uimdts_dateFormat_t DSDBM_DATE_FORMAT
+        public Garteno.DataSchema.uimdts_dateFormat_t DSDBM_DATE_FORMAT
         {
-            get{ return (Garteno.DataSchema.Head.uimdts_dateFormat_t)Parent.DSDBM_DATE_FORMAT.get_ValueLongUnsafe(RecordNumber); }
+            get{ return (Garteno.DataSchema.uimdts_dateFormat_t)Parent.DSDBM_DATE_FORMAT.get_ValueLongUnsafe(RecordNumber); }
             set{ Parent.DSDBM_DATE_FORMAT.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
-        public Garteno.DataSchema.Head.dsdbm_enable_t DSDBM_ANNUNCIATE_BATTERY_ON_STARTUP
+        public Garteno.DataSchema.dsdbm_enable_t DSDBM_ANNUNCIATE_BATTERY_ON_STARTUP
         {
-            get{ return (Garteno.DataSchema.Head.dsdbm_enable_t)Parent.DSDBM_ANNUNCIATE_BATTERY_ON_STARTUP.get_ValueLongUnsafe(RecordNumber); }
+            get{ return (Garteno.DataSchema.dsdbm_enable_t)Parent.DSDBM_ANNUNCIATE_BATTERY_ON_STARTUP.get_ValueLongUnsafe(RecordNumber); }
             set{ Parent.DSDBM_ANNUNCIATE_BATTERY_ON_STARTUP.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
@@ -297,39 +297,39 @@ namespace Garteno.DataSchema.Head
         /// repeat and the missed call indicator. Each member of a pair is its own column and must
         /// be set on its own.
         /// </summary>
-        public Garteno.DataSchema.Head.dsdbm_enable_t DSDBM_VOICE_ANNUNCIATION_INITIAL_STATE
+        public Garteno.DataSchema.dsdbm_enable_t DSDBM_VOICE_ANNUNCIATION_INITIAL_STATE
         {
-            get{ return (Garteno.DataSchema.Head.dsdbm_enable_t)Parent.DSDBM_VOICE_ANNUNCIATION_INITIAL_STATE.get_ValueLongUnsafe(RecordNumber); }
+            get{ return (Garteno.DataSchema.dsdbm_enable_t)Parent.DSDBM_VOICE_ANNUNCIATION_INITIAL_STATE.get_ValueLongUnsafe(RecordNumber); }
             set{ Parent.DSDBM_VOICE_ANNUNCIATION_INITIAL_STATE.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
-        public Garteno.DataSchema.Head.dsdbm_enable_t DSDBM_VOICE_ANNUNCIATION_PERSIST_STATE
+        public Garteno.DataSchema.dsdbm_enable_t DSDBM_VOICE_ANNUNCIATION_PERSIST_STATE
         {
-            get{ return (Garteno.DataSchema.Head.dsdbm_enable_t)Parent.DSDBM_VOICE_ANNUNCIATION_PERSIST_STATE.get_ValueLongUnsafe(RecordNumber); }
+            get{ return (Garteno.DataSchema.dsdbm_enable_t)Parent.DSDBM_VOICE_ANNUNCIATION_PERSIST_STATE.get_ValueLongUnsafe(RecordNumber); }
             set{ Parent.DSDBM_VOICE_ANNUNCIATION_PERSIST_STATE.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
-        public Garteno.DataSchema.Head.dsdbm_enable_t DSDBM_LAST_OVER_REPEAT_INITIAL_STATE
+        public Garteno.DataSchema.dsdbm_enable_t DSDBM_LAST_OVER_REPEAT_INITIAL_STATE
         {
-            get{ return (Garteno.DataSchema.Head.dsdbm_enable_t)Parent.DSDBM_LAST_OVER_REPEAT_INITIAL_STATE.get_ValueLongUnsafe(RecordNumber); }
+            get{ return (Garteno.DataSchema.dsdbm_enable_t)Parent.DSDBM_LAST_OVER_REPEAT_INITIAL_STATE.get_ValueLongUnsafe(RecordNumber); }
             set{ Parent.DSDBM_LAST_OVER_REPEAT_INITIAL_STATE.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
-        public Garteno.DataSchema.Head.dsdbm_enable_t DSDBM_LAST_OVER_REPEAT_PERSIST_STATE
+        public Garteno.DataSchema.dsdbm_enable_t DSDBM_LAST_OVER_REPEAT_PERSIST_STATE
         {
-            get{ return (Garteno.DataSchema.Head.dsdbm_enable_t)Parent.DSDBM_LAST_OVER_REPEAT_PERSIST_STATE.get_ValueLongUnsafe(RecordNumber); }
+            get{ return (Garteno.DataSchema.dsdbm_enable_t)Parent.DSDBM_LAST_OVER_REPEAT_PERSIST_STATE.get_ValueLongUnsafe(RecordNumber); }
             set{ Parent.DSDBM_LAST_OVER_REPEAT_PERSIST_STATE.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
-        public Garteno.DataSchema.Head.dsdbm_enable_t DSDBM_MISSED_CALL_INDICATOR_INITIAL_STATE
+        public Garteno.DataSchema.dsdbm_enable_t DSDBM_MISSED_CALL_INDICATOR_INITIAL_STATE
         {
-            get{ return (Garteno.DataSchema.Head.dsdbm_enable_t)Parent.DSDBM_MISSED_CALL_INDICATOR_INITIAL_STATE.get_ValueLongUnsafe(RecordNumber); }
+            get{ return (Garteno.DataSchema.dsdbm_enable_t)Parent.DSDBM_MISSED_CALL_INDICATOR_INITIAL_STATE.get_ValueLongUnsafe(RecordNumber); }
             set{ Parent.DSDBM_MISSED_CALL_INDICATOR_INITIAL_STATE.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
-        public Garteno.DataSchema.Head.dsdbm_enable_t DSDBM_MISSED_CALL_INDICATOR_PERSIST_STATE
+        public Garteno.DataSchema.dsdbm_enable_t DSDBM_MISSED_CALL_INDICATOR_PERSIST_STATE
         {
-            get{ return (Garteno.DataSchema.Head.dsdbm_enable_t)Parent.DSDBM_MISSED_CALL_INDICATOR_PERSIST_STATE.get_ValueLongUnsafe(RecordNumber); }
+            get{ return (Garteno.DataSchema.dsdbm_enable_t)Parent.DSDBM_MISSED_CALL_INDICATOR_PERSIST_STATE.get_ValueLongUnsafe(RecordNumber); }
             set{ Parent.DSDBM_MISSED_CALL_INDICATOR_PERSIST_STATE.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
@@ -343,9 +343,9 @@ namespace Garteno.DataSchema.Head
             set{ Parent.DSDBM_POWERUP_MESSAGE_LINE3.set_ValueStringUnsafe(RecordNumber, value); }
         }
 
-        public Garteno.DataSchema.Head.dsdbm_enable_t DSDBM_SHOW_HARDWARE_WARNINGS_ONLY_ONCE
+        public Garteno.DataSchema.dsdbm_enable_t DSDBM_SHOW_HARDWARE_WARNINGS_ONLY_ONCE
         {
-            get{ return (Garteno.DataSchema.Head.dsdbm_enable_t)Parent.DSDBM_SHOW_HARDWARE_WARNINGS_ONLY_ONCE.get_ValueLongUnsafe(RecordNumber); }
+            get{ return (Garteno.DataSchema.dsdbm_enable_t)Parent.DSDBM_SHOW_HARDWARE_WARNINGS_ONLY_ONCE.get_ValueLongUnsafe(RecordNumber); }
             set{ Parent.DSDBM_SHOW_HARDWARE_WARNINGS_ONLY_ONCE.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
@@ -353,15 +353,15 @@ namespace Garteno.DataSchema.Head
         /// The minimum intensity uses the same enum as the main backlight intensity. Nothing here
         /// keeps the minimum at or below the main setting.
         /// </summary>
-        public Garteno.DataSchema.Head.uichbl_backlightIntensityLevel_t DSDBM_MINIMUM_BACKLIGHT_INTENSITY
+        public Garteno.DataSchema.uichbl_backlightIntensityLevel_t DSDBM_MINIMUM_BACKLIGHT_INTENSITY
         {
-            get{ return (Garteno.DataSchema.Head.uichbl_backlightIntensityLevel_t)Parent.DSDBM_MINIMUM_BACKLIGHT_INTENSITY.get_ValueLongUnsafe(RecordNumber); }
+            get{ return (Garteno.DataSchema.uichbl_backlightIntensityLevel_t)Parent.DSDBM_MINIMUM_BACKLIGHT_INTENSITY.get_ValueLongUnsafe(RecordNumber); }
             set{ Parent.DSDBM_MINIMUM_BACKLIGHT_INTENSITY.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
-        public Garteno.DataSchema.Head.dsdbm_enable_t DSDBM_IGNORE_HOOKSWITCH_CALL_OPERATION
+        public Garteno.DataSchema.dsdbm_enable_t DSDBM_IGNORE_HOOKSWITCH_CALL_OPERATION
         {
-            get{ return (Garteno.DataSchema.Head.dsdbm_enable_t)Parent.DSDBM_IGNORE_HOOKSWITCH_CALL_OPERATION.get_ValueLongUnsafe(RecordNumber); }
+            get{ return (Garteno.DataSchema.dsdbm_enable_t)Parent.DSDBM_IGNORE_HOOKSWITCH_CALL_OPERATION.get_ValueLongUnsafe(RecordNumber); }
             set{ Parent.DSDBM_IGNORE_HOOKSWITCH_CALL_OPERATION.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 

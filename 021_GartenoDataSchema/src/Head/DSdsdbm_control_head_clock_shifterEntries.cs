@@ -31,18 +31,18 @@ public class DSDBM_CONTROL_HEAD_CLOCK_SHIFTERRow : Row<DSDBM_CONTROL_HEAD_CLOCK_
   /// </summary>
   public int DSDBM_CLOCK_SHIFTED_DACVALUE
   {
-    get { return Parent.DSDBM_CLOCK_SHIFTED_DACVALUE.ValueLongUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_CLOCK_SHIFTED_DACVALUE.ValueLongUnsafe[RecordNumber] = value; }
+    get { return Parent.DSDBM_CLOCK_SHIFTED_DACVALUE.get_ValueLongUnsafe(RecordNumber); }
+    set { Parent.DSDBM_CLOCK_SHIFTED_DACVALUE.set_ValueLongUnsafe(RecordNumber, value); }
   }
   public int DSDBM_NON_CLOCK_SHIFTED_DACVALUE
   {
-    get { return Parent.DSDBM_NON_CLOCK_SHIFTED_DACVALUE.ValueLongUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_NON_CLOCK_SHIFTED_DACVALUE.ValueLongUnsafe[RecordNumber] = value; }
+    get { return Parent.DSDBM_NON_CLOCK_SHIFTED_DACVALUE.get_ValueLongUnsafe(RecordNumber); }
+    set { Parent.DSDBM_NON_CLOCK_SHIFTED_DACVALUE.set_ValueLongUnsafe(RecordNumber, value); }
   }
   public dsdbm_enable_t DSDBM_CLOCK_SHIFTER_ENABLED
   {
-    get { return (dsdbm_enable_t)Parent.DSDBM_CLOCK_SHIFTER_ENABLED.ValueLongUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_CLOCK_SHIFTER_ENABLED.ValueLongUnsafe[RecordNumber] = (int)value; }
+    get { return (dsdbm_enable_t)Parent.DSDBM_CLOCK_SHIFTER_ENABLED.get_ValueLongUnsafe(RecordNumber); }
+    set { Parent.DSDBM_CLOCK_SHIFTER_ENABLED.set_ValueLongUnsafe(RecordNumber, (int)value); }
   }
 }
 }

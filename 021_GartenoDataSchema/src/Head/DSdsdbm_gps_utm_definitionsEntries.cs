@@ -1,3 +1,4 @@
+using XpaCore;
 using Types;
 
 namespace Garteno.DataSchema.Head
@@ -50,18 +51,18 @@ public class DSDBM_GPS_UTM_DEFINITIONSRow : Row<DSDBM_GPS_UTM_DEFINITIONS>
   /// </summary>
   public string DSDBM_UTM_SEMI_MAJOR_AXIS_VALUE
   {
-    get { return Parent.DSDBM_UTM_SEMI_MAJOR_AXIS_VALUE.ValueStringUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_UTM_SEMI_MAJOR_AXIS_VALUE.ValueStringUnsafe[RecordNumber] = value; }
+    get { return Parent.DSDBM_UTM_SEMI_MAJOR_AXIS_VALUE.get_ValueStringUnsafe(RecordNumber); }
+    set { Parent.DSDBM_UTM_SEMI_MAJOR_AXIS_VALUE.set_ValueStringUnsafe(RecordNumber, value); }
   }
   public string DSDBM_UTM_INVERSE_FLATTENING_VALUE
   {
-    get { return Parent.DSDBM_UTM_INVERSE_FLATTENING_VALUE.ValueStringUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_UTM_INVERSE_FLATTENING_VALUE.ValueStringUnsafe[RecordNumber] = value; }
+    get { return Parent.DSDBM_UTM_INVERSE_FLATTENING_VALUE.get_ValueStringUnsafe(RecordNumber); }
+    set { Parent.DSDBM_UTM_INVERSE_FLATTENING_VALUE.set_ValueStringUnsafe(RecordNumber, value); }
   }
   public string DSDBM_UTM_CENTRAL_SCALE_FACTOR
   {
-    get { return Parent.DSDBM_UTM_CENTRAL_SCALE_FACTOR.ValueStringUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_UTM_CENTRAL_SCALE_FACTOR.ValueStringUnsafe[RecordNumber] = value; }
+    get { return Parent.DSDBM_UTM_CENTRAL_SCALE_FACTOR.get_ValueStringUnsafe(RecordNumber); }
+    set { Parent.DSDBM_UTM_CENTRAL_SCALE_FACTOR.set_ValueStringUnsafe(RecordNumber, value); }
   }
   /// <summary>
   /// The easting, northing, meridian and zone-width values are whole integers, so these fields
@@ -69,28 +70,28 @@ public class DSDBM_GPS_UTM_DEFINITIONSRow : Row<DSDBM_GPS_UTM_DEFINITIONS>
   /// </summary>
   public int DSDBM_UTM_FALSE_EASTING
   {
-    get { return Parent.DSDBM_UTM_FALSE_EASTING.ValueLongUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_UTM_FALSE_EASTING.ValueLongUnsafe[RecordNumber] = value; }
+    get { return Parent.DSDBM_UTM_FALSE_EASTING.get_ValueLongUnsafe(RecordNumber); }
+    set { Parent.DSDBM_UTM_FALSE_EASTING.set_ValueLongUnsafe(RecordNumber, value); }
   }
   public int DSDBM_UTM_FALSE_NORTHING
   {
-    get { return Parent.DSDBM_UTM_FALSE_NORTHING.ValueLongUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_UTM_FALSE_NORTHING.ValueLongUnsafe[RecordNumber] = value; }
+    get { return Parent.DSDBM_UTM_FALSE_NORTHING.get_ValueLongUnsafe(RecordNumber); }
+    set { Parent.DSDBM_UTM_FALSE_NORTHING.set_ValueLongUnsafe(RecordNumber, value); }
   }
   public int DSDBM_UTM_CENTRAL_MERIDIAN
   {
-    get { return Parent.DSDBM_UTM_CENTRAL_MERIDIAN.ValueLongUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_UTM_CENTRAL_MERIDIAN.ValueLongUnsafe[RecordNumber] = value; }
+    get { return Parent.DSDBM_UTM_CENTRAL_MERIDIAN.get_ValueLongUnsafe(RecordNumber); }
+    set { Parent.DSDBM_UTM_CENTRAL_MERIDIAN.set_ValueLongUnsafe(RecordNumber, value); }
   }
   public int DSDBM_UTM_ZONE_WIDTH
   {
-    get { return Parent.DSDBM_UTM_ZONE_WIDTH.ValueLongUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_UTM_ZONE_WIDTH.ValueLongUnsafe[RecordNumber] = value; }
+    get { return Parent.DSDBM_UTM_ZONE_WIDTH.get_ValueLongUnsafe(RecordNumber); }
+    set { Parent.DSDBM_UTM_ZONE_WIDTH.set_ValueLongUnsafe(RecordNumber, value); }
   }
   public dsdbm_enable_t DSDBM_UTM_ENABLED
   {
-    get { return (dsdbm_enable_t)Parent.DSDBM_UTM_ENABLED.ValueLongUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_UTM_ENABLED.ValueLongUnsafe[RecordNumber] = (int)value; }
+    get { return (dsdbm_enable_t)Parent.DSDBM_UTM_ENABLED.get_ValueLongUnsafe(RecordNumber); }
+    set { Parent.DSDBM_UTM_ENABLED.set_ValueLongUnsafe(RecordNumber, (int)value); }
   }
   /// <summary>
   /// Ellipsoid and projection choices are stored as integers and cast to their enums without
@@ -98,13 +99,13 @@ public class DSDBM_GPS_UTM_DEFINITIONSRow : Row<DSDBM_GPS_UTM_DEFINITIONS>
   /// </summary>
   public pcapps_gpsEllipsoidType_t DSDBM_ELIPSOID_DEFINITION
   {
-    get { return (pcapps_gpsEllipsoidType_t)Parent.DSDBM_ELIPSOID_DEFINITION.ValueLongUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_ELIPSOID_DEFINITION.ValueLongUnsafe[RecordNumber] = (int)value; }
+    get { return (pcapps_gpsEllipsoidType_t)Parent.DSDBM_ELIPSOID_DEFINITION.get_ValueLongUnsafe(RecordNumber); }
+    set { Parent.DSDBM_ELIPSOID_DEFINITION.set_ValueLongUnsafe(RecordNumber, (int)value); }
   }
   public pcapps_gpsMercatorType_t DSDBM_TRANSVERSE_MERCATOR
   {
-    get { return (pcapps_gpsMercatorType_t)Parent.DSDBM_TRANSVERSE_MERCATOR.ValueLongUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_TRANSVERSE_MERCATOR.ValueLongUnsafe[RecordNumber] = (int)value; }
+    get { return (pcapps_gpsMercatorType_t)Parent.DSDBM_TRANSVERSE_MERCATOR.get_ValueLongUnsafe(RecordNumber); }
+    set { Parent.DSDBM_TRANSVERSE_MERCATOR.set_ValueLongUnsafe(RecordNumber, (int)value); }
   }
 }
 }

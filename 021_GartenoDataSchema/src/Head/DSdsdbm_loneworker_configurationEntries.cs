@@ -1,3 +1,4 @@
+using XpaCore;
 using Types;
 
 namespace Garteno.DataSchema.Head
@@ -56,23 +57,23 @@ public class DSDBM_LONEWORKER_CONFIGURATIONRow : Row<DSDBM_LONEWORKER_CONFIGURAT
   /// </summary>
   public uichlw_loneworkerStartup_t DSDBM_LONEWORKER_STARTUP
   {
-    get { return (uichlw_loneworkerStartup_t)Parent.DSDBM_LONEWORKER_STARTUP.ValueLongUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_LONEWORKER_STARTUP.ValueLongUnsafe[RecordNumber] = (int)value; }
+    get { return (uichlw_loneworkerStartup_t)Parent.DSDBM_LONEWORKER_STARTUP.get_ValueLongUnsafe(RecordNumber); }
+    set { Parent.DSDBM_LONEWORKER_STARTUP.set_ValueLongUnsafe(RecordNumber, (int)value); }
   }
   public uichlw_loneworkerEmergencyType_t DSDBM_LONEWORKER_EMERGENCY_TYPE
   {
-    get { return (uichlw_loneworkerEmergencyType_t)Parent.DSDBM_LONEWORKER_EMERGENCY_TYPE.ValueLongUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_LONEWORKER_EMERGENCY_TYPE.ValueLongUnsafe[RecordNumber] = (int)value; }
+    get { return (uichlw_loneworkerEmergencyType_t)Parent.DSDBM_LONEWORKER_EMERGENCY_TYPE.get_ValueLongUnsafe(RecordNumber); }
+    set { Parent.DSDBM_LONEWORKER_EMERGENCY_TYPE.set_ValueLongUnsafe(RecordNumber, (int)value); }
   }
   public uichlw_loneworkerSensorType_t DSDBM_LONEWORKER_MONITOR_TYPE
   {
-    get { return (uichlw_loneworkerSensorType_t)Parent.DSDBM_LONEWORKER_MONITOR_TYPE.ValueLongUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_LONEWORKER_MONITOR_TYPE.ValueLongUnsafe[RecordNumber] = (int)value; }
+    get { return (uichlw_loneworkerSensorType_t)Parent.DSDBM_LONEWORKER_MONITOR_TYPE.get_ValueLongUnsafe(RecordNumber); }
+    set { Parent.DSDBM_LONEWORKER_MONITOR_TYPE.set_ValueLongUnsafe(RecordNumber, (int)value); }
   }
   public dsdbm_enable_t DSDBM_LONEWORKER_ENABLE_DISPLAY
   {
-    get { return (dsdbm_enable_t)Parent.DSDBM_LONEWORKER_ENABLE_DISPLAY.ValueLongUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_LONEWORKER_ENABLE_DISPLAY.ValueLongUnsafe[RecordNumber] = (int)value; }
+    get { return (dsdbm_enable_t)Parent.DSDBM_LONEWORKER_ENABLE_DISPLAY.get_ValueLongUnsafe(RecordNumber); }
+    set { Parent.DSDBM_LONEWORKER_ENABLE_DISPLAY.set_ValueLongUnsafe(RecordNumber, (int)value); }
   }
   /// <summary>
   /// The checking, reset and delay times for each alarm are raw integers with no unit or range
@@ -81,33 +82,33 @@ public class DSDBM_LONEWORKER_CONFIGURATIONRow : Row<DSDBM_LONEWORKER_CONFIGURAT
   /// </summary>
   public int DSDBM_LONEWORKER_CHECKING_TIME
   {
-    get { return Parent.DSDBM_LONEWORKER_CHECKING_TIME.ValueLongUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_LONEWORKER_CHECKING_TIME.ValueLongUnsafe[RecordNumber] = value; }
+    get { return Parent.DSDBM_LONEWORKER_CHECKING_TIME.get_ValueLongUnsafe(RecordNumber); }
+    set { Parent.DSDBM_LONEWORKER_CHECKING_TIME.set_ValueLongUnsafe(RecordNumber, value); }
   }
   public int DSDBM_LONEWORKER_RESET_TIME
   {
-    get { return Parent.DSDBM_LONEWORKER_RESET_TIME.ValueLongUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_LONEWORKER_RESET_TIME.ValueLongUnsafe[RecordNumber] = value; }
+    get { return Parent.DSDBM_LONEWORKER_RESET_TIME.get_ValueLongUnsafe(RecordNumber); }
+    set { Parent.DSDBM_LONEWORKER_RESET_TIME.set_ValueLongUnsafe(RecordNumber, value); }
   }
   public int DSDBM_LONEWORKER_DELAY_TIME
   {
-    get { return Parent.DSDBM_LONEWORKER_DELAY_TIME.ValueLongUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_LONEWORKER_DELAY_TIME.ValueLongUnsafe[RecordNumber] = value; }
+    get { return Parent.DSDBM_LONEWORKER_DELAY_TIME.get_ValueLongUnsafe(RecordNumber); }
+    set { Parent.DSDBM_LONEWORKER_DELAY_TIME.set_ValueLongUnsafe(RecordNumber, value); }
   }
   public int DSDBM_MANDOWN_CHECKING_TIME
   {
-    get { return Parent.DSDBM_MANDOWN_CHECKING_TIME.ValueLongUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_MANDOWN_CHECKING_TIME.ValueLongUnsafe[RecordNumber] = value; }
+    get { return Parent.DSDBM_MANDOWN_CHECKING_TIME.get_ValueLongUnsafe(RecordNumber); }
+    set { Parent.DSDBM_MANDOWN_CHECKING_TIME.set_ValueLongUnsafe(RecordNumber, value); }
   }
   public int DSDBM_MANDOWN_RESET_TIME
   {
-    get { return Parent.DSDBM_MANDOWN_RESET_TIME.ValueLongUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_MANDOWN_RESET_TIME.ValueLongUnsafe[RecordNumber] = value; }
+    get { return Parent.DSDBM_MANDOWN_RESET_TIME.get_ValueLongUnsafe(RecordNumber); }
+    set { Parent.DSDBM_MANDOWN_RESET_TIME.set_ValueLongUnsafe(RecordNumber, value); }
   }
   public int DSDBM_MANDOWN_DELAY_TIME
   {
-    get { return Parent.DSDBM_MANDOWN_DELAY_TIME.ValueLongUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_MANDOWN_DELAY_TIME.ValueLongUnsafe[RecordNumber] = value; }
+    get { return Parent.DSDBM_MANDOWN_DELAY_TIME.get_ValueLongUnsafe(RecordNumber); }
+    set { Parent.DSDBM_MANDOWN_DELAY_TIME.set_ValueLongUnsafe(RecordNumber, value); }
   }
   /// <summary>
   /// Stored as a portable selector-setting enum. The cast accepts any integer, including values
@@ -115,8 +116,8 @@ public class DSDBM_LONEWORKER_CONFIGURATIONRow : Row<DSDBM_LONEWORKER_CONFIGURAT
   /// </summary>
   public iohp_portableSelectorSettings_t DSDBM_MANDOWN_CONVENTIONAL_OR_TRUNKED
   {
-    get { return (iohp_portableSelectorSettings_t)Parent.DSDBM_MANDOWN_CONVENTIONAL_OR_TRUNKED.ValueLongUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_MANDOWN_CONVENTIONAL_OR_TRUNKED.ValueLongUnsafe[RecordNumber] = (int)value; }
+    get { return (iohp_portableSelectorSettings_t)Parent.DSDBM_MANDOWN_CONVENTIONAL_OR_TRUNKED.get_ValueLongUnsafe(RecordNumber); }
+    set { Parent.DSDBM_MANDOWN_CONVENTIONAL_OR_TRUNKED.set_ValueLongUnsafe(RecordNumber, (int)value); }
   }
   /// <summary>
   /// The retry period and the attempt count are independent integers. A zero attempt count is
@@ -124,13 +125,13 @@ public class DSDBM_LONEWORKER_CONFIGURATIONRow : Row<DSDBM_LONEWORKER_CONFIGURAT
   /// </summary>
   public int DSDBM_MANDOWN_ERROR_RETRY_PERIOD
   {
-    get { return Parent.DSDBM_MANDOWN_ERROR_RETRY_PERIOD.ValueLongUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_MANDOWN_ERROR_RETRY_PERIOD.ValueLongUnsafe[RecordNumber] = value; }
+    get { return Parent.DSDBM_MANDOWN_ERROR_RETRY_PERIOD.get_ValueLongUnsafe(RecordNumber); }
+    set { Parent.DSDBM_MANDOWN_ERROR_RETRY_PERIOD.set_ValueLongUnsafe(RecordNumber, value); }
   }
   public int DSDBM_MANDOWN_RETRY_ATTEMPTS
   {
-    get { return Parent.DSDBM_MANDOWN_RETRY_ATTEMPTS.ValueLongUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_MANDOWN_RETRY_ATTEMPTS.ValueLongUnsafe[RecordNumber] = value; }
+    get { return Parent.DSDBM_MANDOWN_RETRY_ATTEMPTS.get_ValueLongUnsafe(RecordNumber); }
+    set { Parent.DSDBM_MANDOWN_RETRY_ATTEMPTS.set_ValueLongUnsafe(RecordNumber, value); }
   }
 }
 }

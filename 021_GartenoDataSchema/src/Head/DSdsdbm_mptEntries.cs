@@ -1,3 +1,4 @@
+using XpaCore;
 using Types;
 
 namespace Garteno.DataSchema.Head
@@ -61,23 +62,23 @@ public class DSDBM_MPT_IDLE_DISPLAY_BEHAVIOURRow : Row<DSDBM_MPT_IDLE_DISPLAY_BE
   /// </summary>
   public uichwm_mptQuickAccessMenu_t DSDBM_MPT_QUICK_ACCESS_MENU
   {
-    get { return (uichwm_mptQuickAccessMenu_t)Parent.DSDBM_MPT_QUICK_ACCESS_MENU.ValueLongUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_MPT_QUICK_ACCESS_MENU.ValueLongUnsafe[RecordNumber] = (int)value; }
+    get { return (uichwm_mptQuickAccessMenu_t)Parent.DSDBM_MPT_QUICK_ACCESS_MENU.get_ValueLongUnsafe(RecordNumber); }
+    set { Parent.DSDBM_MPT_QUICK_ACCESS_MENU.set_ValueLongUnsafe(RecordNumber, (int)value); }
   }
   public uichwm_mptLskAccessMenu_t DSDBM_MPT_LSK_ACCESS_MENU
   {
-    get { return (uichwm_mptLskAccessMenu_t)Parent.DSDBM_MPT_LSK_ACCESS_MENU.ValueLongUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_MPT_LSK_ACCESS_MENU.ValueLongUnsafe[RecordNumber] = (int)value; }
+    get { return (uichwm_mptLskAccessMenu_t)Parent.DSDBM_MPT_LSK_ACCESS_MENU.get_ValueLongUnsafe(RecordNumber); }
+    set { Parent.DSDBM_MPT_LSK_ACCESS_MENU.set_ValueLongUnsafe(RecordNumber, (int)value); }
   }
   public uichwm_mptIdleDisplay_t DSDBM_MPT_IDLE_DISPLAY
   {
-    get { return (uichwm_mptIdleDisplay_t)Parent.DSDBM_MPT_IDLE_DISPLAY.ValueLongUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_MPT_IDLE_DISPLAY.ValueLongUnsafe[RecordNumber] = (int)value; }
+    get { return (uichwm_mptIdleDisplay_t)Parent.DSDBM_MPT_IDLE_DISPLAY.get_ValueLongUnsafe(RecordNumber); }
+    set { Parent.DSDBM_MPT_IDLE_DISPLAY.set_ValueLongUnsafe(RecordNumber, (int)value); }
   }
   public dsdbm_enable_t DSDBM_MPT_CHANNEL_DISPLAY
   {
-    get { return (dsdbm_enable_t)Parent.DSDBM_MPT_CHANNEL_DISPLAY.ValueLongUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_MPT_CHANNEL_DISPLAY.ValueLongUnsafe[RecordNumber] = (int)value; }
+    get { return (dsdbm_enable_t)Parent.DSDBM_MPT_CHANNEL_DISPLAY.get_ValueLongUnsafe(RecordNumber); }
+    set { Parent.DSDBM_MPT_CHANNEL_DISPLAY.set_ValueLongUnsafe(RecordNumber, (int)value); }
   }
   /// <summary>
   /// Plain integer properties pass the stored value through unchanged. Their units and limits are
@@ -85,13 +86,13 @@ public class DSDBM_MPT_IDLE_DISPLAY_BEHAVIOURRow : Row<DSDBM_MPT_IDLE_DISPLAY_BE
   /// </summary>
   public int DSDBM_MPT_CALL_QUEUED_ALERT_TIME
   {
-    get { return Parent.DSDBM_MPT_CALL_QUEUED_ALERT_TIME.ValueLongUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_MPT_CALL_QUEUED_ALERT_TIME.ValueLongUnsafe[RecordNumber] = value; }
+    get { return Parent.DSDBM_MPT_CALL_QUEUED_ALERT_TIME.get_ValueLongUnsafe(RecordNumber); }
+    set { Parent.DSDBM_MPT_CALL_QUEUED_ALERT_TIME.set_ValueLongUnsafe(RecordNumber, value); }
   }
   public int DSDBM_MPT_OUT_OF_SERVICE_HOLD_TIME
   {
-    get { return Parent.DSDBM_MPT_OUT_OF_SERVICE_HOLD_TIME.ValueLongUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_MPT_OUT_OF_SERVICE_HOLD_TIME.ValueLongUnsafe[RecordNumber] = value; }
+    get { return Parent.DSDBM_MPT_OUT_OF_SERVICE_HOLD_TIME.get_ValueLongUnsafe(RecordNumber); }
+    set { Parent.DSDBM_MPT_OUT_OF_SERVICE_HOLD_TIME.set_ValueLongUnsafe(RecordNumber, value); }
   }
   /// <summary>
   /// Unlike the other display flags, this one has its own enum rather than the shared enable type,
@@ -99,43 +100,43 @@ public class DSDBM_MPT_IDLE_DISPLAY_BEHAVIOURRow : Row<DSDBM_MPT_IDLE_DISPLAY_BE
   /// </summary>
   public dsdbm_displayLastDialledCall_t DSDBM_MPT_DISPLAY_LAST_DIALLED_CALL
   {
-    get { return (dsdbm_displayLastDialledCall_t)Parent.DSDBM_MPT_DISPLAY_LAST_DIALLED_CALL.ValueLongUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_MPT_DISPLAY_LAST_DIALLED_CALL.ValueLongUnsafe[RecordNumber] = (int)value; }
+    get { return (dsdbm_displayLastDialledCall_t)Parent.DSDBM_MPT_DISPLAY_LAST_DIALLED_CALL.get_ValueLongUnsafe(RecordNumber); }
+    set { Parent.DSDBM_MPT_DISPLAY_LAST_DIALLED_CALL.set_ValueLongUnsafe(RecordNumber, (int)value); }
   }
   public dsdbm_enable_t DSDBM_MPT_DISPLAY_LAST_INCOMING_CALL
   {
-    get { return (dsdbm_enable_t)Parent.DSDBM_MPT_DISPLAY_LAST_INCOMING_CALL.ValueLongUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_MPT_DISPLAY_LAST_INCOMING_CALL.ValueLongUnsafe[RecordNumber] = (int)value; }
+    get { return (dsdbm_enable_t)Parent.DSDBM_MPT_DISPLAY_LAST_INCOMING_CALL.get_ValueLongUnsafe(RecordNumber); }
+    set { Parent.DSDBM_MPT_DISPLAY_LAST_INCOMING_CALL.set_ValueLongUnsafe(RecordNumber, (int)value); }
   }
   public dsdbm_enable_t DSDBM_MPT_PTT_LAST_DIALLED_CALL
   {
-    get { return (dsdbm_enable_t)Parent.DSDBM_MPT_PTT_LAST_DIALLED_CALL.ValueLongUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_MPT_PTT_LAST_DIALLED_CALL.ValueLongUnsafe[RecordNumber] = (int)value; }
+    get { return (dsdbm_enable_t)Parent.DSDBM_MPT_PTT_LAST_DIALLED_CALL.get_ValueLongUnsafe(RecordNumber); }
+    set { Parent.DSDBM_MPT_PTT_LAST_DIALLED_CALL.set_ValueLongUnsafe(RecordNumber, (int)value); }
   }
   public dsdbm_enable_t DSDBM_MPT_PTT_LAST_INCOMING_CALL
   {
-    get { return (dsdbm_enable_t)Parent.DSDBM_MPT_PTT_LAST_INCOMING_CALL.ValueLongUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_MPT_PTT_LAST_INCOMING_CALL.ValueLongUnsafe[RecordNumber] = (int)value; }
+    get { return (dsdbm_enable_t)Parent.DSDBM_MPT_PTT_LAST_INCOMING_CALL.get_ValueLongUnsafe(RecordNumber); }
+    set { Parent.DSDBM_MPT_PTT_LAST_INCOMING_CALL.set_ValueLongUnsafe(RecordNumber, (int)value); }
   }
   public int DSDBM_MPT_LAST_DIALLED_CALL_DISPLAY_TIME
   {
-    get { return Parent.DSDBM_MPT_LAST_DIALLED_CALL_DISPLAY_TIME.ValueLongUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_MPT_LAST_DIALLED_CALL_DISPLAY_TIME.ValueLongUnsafe[RecordNumber] = value; }
+    get { return Parent.DSDBM_MPT_LAST_DIALLED_CALL_DISPLAY_TIME.get_ValueLongUnsafe(RecordNumber); }
+    set { Parent.DSDBM_MPT_LAST_DIALLED_CALL_DISPLAY_TIME.set_ValueLongUnsafe(RecordNumber, value); }
   }
   public int DSDBM_MPT_LAST_INCOMING_CALL_DISPLAY_TIME
   {
-    get { return Parent.DSDBM_MPT_LAST_INCOMING_CALL_DISPLAY_TIME.ValueLongUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_MPT_LAST_INCOMING_CALL_DISPLAY_TIME.ValueLongUnsafe[RecordNumber] = value; }
+    get { return Parent.DSDBM_MPT_LAST_INCOMING_CALL_DISPLAY_TIME.get_ValueLongUnsafe(RecordNumber); }
+    set { Parent.DSDBM_MPT_LAST_INCOMING_CALL_DISPLAY_TIME.set_ValueLongUnsafe(RecordNumber, value); }
   }
   public dsdbm_enable_t DSDBM_MPT_SCANNING_ICON_DISPLAY
   {
-    get { return (dsdbm_enable_t)Parent.DSDBM_MPT_SCANNING_ICON_DISPLAY.ValueLongUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_MPT_SCANNING_ICON_DISPLAY.ValueLongUnsafe[RecordNumber] = (int)value; }
+    get { return (dsdbm_enable_t)Parent.DSDBM_MPT_SCANNING_ICON_DISPLAY.get_ValueLongUnsafe(RecordNumber); }
+    set { Parent.DSDBM_MPT_SCANNING_ICON_DISPLAY.set_ValueLongUnsafe(RecordNumber, (int)value); }
   }
   public dsdbm_enable_t DSDBM_MPT_IDLE_DISPLAY_CALL_QUEUE
   {
-    get { return (dsdbm_enable_t)Parent.DSDBM_MPT_IDLE_DISPLAY_CALL_QUEUE.ValueLongUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_MPT_IDLE_DISPLAY_CALL_QUEUE.ValueLongUnsafe[RecordNumber] = (int)value; }
+    get { return (dsdbm_enable_t)Parent.DSDBM_MPT_IDLE_DISPLAY_CALL_QUEUE.get_ValueLongUnsafe(RecordNumber); }
+    set { Parent.DSDBM_MPT_IDLE_DISPLAY_CALL_QUEUE.set_ValueLongUnsafe(RecordNumber, (int)value); }
   }
   /// <summary>
   /// Stored as a raw integer like the other timing fields. Zero or negative values are written
@@ -143,8 +144,8 @@ public class DSDBM_MPT_IDLE_DISPLAY_BEHAVIOURRow : Row<DSDBM_MPT_IDLE_DISPLAY_BE
   /// </summary>
   public int DSDBM_MPT_WORKGROUP_SELECTION_TIMEOUT
   {
-    get { return Parent.DSDBM_MPT_WORKGROUP_SELECTION_TIMEOUT.ValueLongUnsafe[RecordNumber]; }
-    set { Parent.DSDBM_MPT_WORKGROUP_SELECTION_TIMEOUT.ValueLongUnsafe[RecordNumber] = value; }
+    get { return Parent.DSDBM_MPT_WORKGROUP_SELECTION_TIMEOUT.get_ValueLongUnsafe(RecordNumber); }
+    set { Parent.DSDBM_MPT_WORKGROUP_SELECTION_TIMEOUT.set_ValueLongUnsafe(RecordNumber, value); }
   }
 }
 }

@@ -11,13 +11,13 @@ namespace Garteno.DataSchema.Torso
     {
         public int DSDBM_ADDRESS_BOOK_ROLE_ID
         {
-            get { return Parent.DSDBM_ADDRESS_BOOK_ROLE_ID.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_ADDRESS_BOOK_ROLE_ID.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_ADDRESS_BOOK_ROLE_ID.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_ADDRESS_BOOK_ROLE_ID.set_ValueLongUnsafe(RecordNumber, value); }
         }
         public int DSDBM_ADDRESS_BOOK_ROLE_LABEL_REF
         {
-            get { return Parent.DSDBM_ADDRESS_BOOK_ROLE_LABEL_REF.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_ADDRESS_BOOK_ROLE_LABEL_REF.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_ADDRESS_BOOK_ROLE_LABEL_REF.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_ADDRESS_BOOK_ROLE_LABEL_REF.set_ValueLongUnsafe(RecordNumber, value); }
         }
         /// <summary>
         /// A number-list field: the whole VLong is read or written at once. Changing one entry
@@ -26,8 +26,8 @@ namespace Garteno.DataSchema.Torso
         /// </summary>
         public VLong DSDBM_ADDRESS_BOOK_ROLE_MPT_ROLE_USED
         {
-            get { return Parent.DSDBM_ADDRESS_BOOK_ROLE_MPT_ROLE_USED.ValueNumListUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_ADDRESS_BOOK_ROLE_MPT_ROLE_USED.ValueNumListUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_ADDRESS_BOOK_ROLE_MPT_ROLE_USED.get_ValueNumListUnsafe(RecordNumber); }
+            set { Parent.DSDBM_ADDRESS_BOOK_ROLE_MPT_ROLE_USED.set_ValueNumListUnsafe(RecordNumber, value); }
         }
         /// <summary>
         /// The cast does not check the value. A stored integer outside dsdbm_enable_t comes back as
@@ -35,21 +35,21 @@ namespace Garteno.DataSchema.Torso
         /// </summary>
         public dsdbm_enable_t DSDBM_ADDRESS_BOOK_ROLE_ANALOG_FM_ROLE_USED
         {
-            get { return (dsdbm_enable_t)Parent.DSDBM_ADDRESS_BOOK_ROLE_ANALOG_FM_ROLE_USED.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_ADDRESS_BOOK_ROLE_ANALOG_FM_ROLE_USED.ValueLongUnsafe[RecordNumber] = (int)value; }
+            get { return (dsdbm_enable_t)Parent.DSDBM_ADDRESS_BOOK_ROLE_ANALOG_FM_ROLE_USED.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_ADDRESS_BOOK_ROLE_ANALOG_FM_ROLE_USED.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
         public dsdbm_enable_t DSDBM_ADDRESS_BOOK_ROLE_P25_CONV_ROLE_USED
         {
-            get { return (dsdbm_enable_t)Parent.DSDBM_ADDRESS_BOOK_ROLE_P25_CONV_ROLE_USED.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_ADDRESS_BOOK_ROLE_P25_CONV_ROLE_USED.ValueLongUnsafe[RecordNumber] = (int)value; }
+            get { return (dsdbm_enable_t)Parent.DSDBM_ADDRESS_BOOK_ROLE_P25_CONV_ROLE_USED.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_ADDRESS_BOOK_ROLE_P25_CONV_ROLE_USED.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
         /// <summary>
         /// A string field read and written as is, with no length or null checks in this class.
         /// </summary>
         public string DSDBM_ADDRESS_BOOK_ROLE_LABEL_VIRTUAL
         {
-            get { return Parent.DSDBM_ADDRESS_BOOK_ROLE_LABEL_VIRTUAL.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_ADDRESS_BOOK_ROLE_LABEL_VIRTUAL.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_ADDRESS_BOOK_ROLE_LABEL_VIRTUAL.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_ADDRESS_BOOK_ROLE_LABEL_VIRTUAL.set_ValueStringUnsafe(RecordNumber, value); }
         }
     }
 }

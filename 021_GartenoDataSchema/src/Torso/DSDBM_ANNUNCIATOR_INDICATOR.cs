@@ -1,8 +1,4 @@
 using Garteno.DataSchema;
-using Garteno.PcRadioTypes.Uic;
-using Garteno.PcRadioTypes.Uimisc;
-using Garteno.PcRadioTypes.Uicmin;
-using Garteno.PcRadioTypes.Uicac;
 
 namespace Garteno.DataSchema.Torso
 {

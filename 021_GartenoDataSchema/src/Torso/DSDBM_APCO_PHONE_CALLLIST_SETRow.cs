@@ -1,5 +1,4 @@
 using Garteno.DataSchema;
-using Types = Garteno.DataSchema.Types.V1_16;
 
 namespace Garteno.DataSchema.Torso
 {
@@ -13,8 +12,8 @@ namespace Garteno.DataSchema.Torso
         /// ValueLongUnsafe is read and written as an int here, with no range check on the record
         /// number.
         /// </summary>
-        public int DSDBM_APCO_PHONE_CALLLIST_SET_ID { get => Parent.DSDBM_APCO_PHONE_CALLLIST_SET_ID.ValueLongUnsafe[RecordNumber]; set => Parent.DSDBM_APCO_PHONE_CALLLIST_SET_ID.ValueLongUnsafe[RecordNumber] = value; }
-        public int DSDBM_APCO_PHONE_CALLLIST_SET_LABEL_POINTER { get => Parent.DSDBM_APCO_PHONE_CALLLIST_SET_LABEL_POINTER.ValueLongUnsafe[RecordNumber]; set => Parent.DSDBM_APCO_PHONE_CALLLIST_SET_LABEL_POINTER.ValueLongUnsafe[RecordNumber] = value; }
-        public string DSDBM_APCO_PHONE_CALL_LIST_VFIELD_LABEL { get => Parent.DSDBM_APCO_PHONE_CALL_LIST_VFIELD_LABEL.ValueStringUnsafe[RecordNumber]; set => Parent.DSDBM_APCO_PHONE_CALL_LIST_VFIELD_LABEL.ValueStringUnsafe[RecordNumber] = value; }
+        public int DSDBM_APCO_PHONE_CALLLIST_SET_ID { get => Parent.DSDBM_APCO_PHONE_CALLLIST_SET_ID.get_ValueLongUnsafe(RecordNumber); set => Parent.DSDBM_APCO_PHONE_CALLLIST_SET_ID.set_ValueLongUnsafe(RecordNumber, value); }
+        public int DSDBM_APCO_PHONE_CALLLIST_SET_LABEL_POINTER { get => Parent.DSDBM_APCO_PHONE_CALLLIST_SET_LABEL_POINTER.get_ValueLongUnsafe(RecordNumber); set => Parent.DSDBM_APCO_PHONE_CALLLIST_SET_LABEL_POINTER.set_ValueLongUnsafe(RecordNumber, value); }
+        public string DSDBM_APCO_PHONE_CALL_LIST_VFIELD_LABEL { get => Parent.DSDBM_APCO_PHONE_CALL_LIST_VFIELD_LABEL.get_ValueStringUnsafe(RecordNumber); set => Parent.DSDBM_APCO_PHONE_CALL_LIST_VFIELD_LABEL.set_ValueStringUnsafe(RecordNumber, value); }
     }
 }

@@ -1,5 +1,4 @@
 using Garteno.DataSchema;
-using Types = Garteno.DataSchema.Types.V1_16;
 
 namespace Garteno.DataSchema.Torso
 {
@@ -12,13 +11,13 @@ namespace Garteno.DataSchema.Torso
         /// <summary>
         /// The profile id ties this channel row to a repeater setup profile by int value only.
         /// </summary>
-        public int DSDBM_TERMINAL_REPEATER_CHANNEL_PROFILE_ID { get => Parent.DSDBM_TERMINAL_REPEATER_CHANNEL_PROFILE_ID.ValueLongUnsafe[RecordNumber]; set => Parent.DSDBM_TERMINAL_REPEATER_CHANNEL_PROFILE_ID.ValueLongUnsafe[RecordNumber] = value; }
-        public int DSDBM_TERMINAL_REPEATER_CHANNEL_IDENTIFIER { get => Parent.DSDBM_TERMINAL_REPEATER_CHANNEL_IDENTIFIER.ValueLongUnsafe[RecordNumber]; set => Parent.DSDBM_TERMINAL_REPEATER_CHANNEL_IDENTIFIER.ValueLongUnsafe[RecordNumber] = value; }
+        public int DSDBM_TERMINAL_REPEATER_CHANNEL_PROFILE_ID { get => Parent.DSDBM_TERMINAL_REPEATER_CHANNEL_PROFILE_ID.get_ValueLongUnsafe(RecordNumber); set => Parent.DSDBM_TERMINAL_REPEATER_CHANNEL_PROFILE_ID.set_ValueLongUnsafe(RecordNumber, value); }
+        public int DSDBM_TERMINAL_REPEATER_CHANNEL_IDENTIFIER { get => Parent.DSDBM_TERMINAL_REPEATER_CHANNEL_IDENTIFIER.get_ValueLongUnsafe(RecordNumber); set => Parent.DSDBM_TERMINAL_REPEATER_CHANNEL_IDENTIFIER.set_ValueLongUnsafe(RecordNumber, value); }
         /// <summary>
         /// The frequency is stored as an int. The text in FREQ_UI is a separate column and is not
         /// derived from it here.
         /// </summary>
-        public int DSDBM_TERMINAL_REPEATER_CHANNEL_BASE_FREQUENCY { get => Parent.DSDBM_TERMINAL_REPEATER_CHANNEL_BASE_FREQUENCY.ValueLongUnsafe[RecordNumber]; set => Parent.DSDBM_TERMINAL_REPEATER_CHANNEL_BASE_FREQUENCY.ValueLongUnsafe[RecordNumber] = value; }
-        public string DSDBM_TERMINAL_REPEATER_CHANNEL_FREQ_UI { get => Parent.DSDBM_TERMINAL_REPEATER_CHANNEL_FREQ_UI.ValueStringUnsafe[RecordNumber]; set => Parent.DSDBM_TERMINAL_REPEATER_CHANNEL_FREQ_UI.ValueStringUnsafe[RecordNumber] = value; }
+        public int DSDBM_TERMINAL_REPEATER_CHANNEL_BASE_FREQUENCY { get => Parent.DSDBM_TERMINAL_REPEATER_CHANNEL_BASE_FREQUENCY.get_ValueLongUnsafe(RecordNumber); set => Parent.DSDBM_TERMINAL_REPEATER_CHANNEL_BASE_FREQUENCY.set_ValueLongUnsafe(RecordNumber, value); }
+        public string DSDBM_TERMINAL_REPEATER_CHANNEL_FREQ_UI { get => Parent.DSDBM_TERMINAL_REPEATER_CHANNEL_FREQ_UI.get_ValueStringUnsafe(RecordNumber); set => Parent.DSDBM_TERMINAL_REPEATER_CHANNEL_FREQ_UI.set_ValueStringUnsafe(RecordNumber, value); }
     }
 }

@@ -1,5 +1,4 @@
 using Garteno.DataSchema;
-using Types = Garteno.DataSchema.Types.V1_16;
 
 namespace Garteno.DataSchema.Torso
 {

@@ -1,5 +1,4 @@
 using Garteno.DataSchema;
-using Types = Garteno.DataSchema.Types.V1_16;
 
 namespace Garteno.DataSchema.Torso
 {
@@ -11,7 +10,7 @@ namespace Garteno.DataSchema.Torso
         /// <summary>
         /// The profile id groups inhibit rows, so several rows can share one profile.
         /// </summary>
-        public int DSDBM_APCO_VIRTUAL_INHIBIT_PROFILE_ID { get => Parent.DSDBM_APCO_VIRTUAL_INHIBIT_PROFILE_ID.ValueLongUnsafe[RecordNumber]; set => Parent.DSDBM_APCO_VIRTUAL_INHIBIT_PROFILE_ID.ValueLongUnsafe[RecordNumber] = value; }
-        public int DSDBM_APCO_VIRTUAL_INHIBIT_SRC_ID { get => Parent.DSDBM_APCO_VIRTUAL_INHIBIT_SRC_ID.ValueLongUnsafe[RecordNumber]; set => Parent.DSDBM_APCO_VIRTUAL_INHIBIT_SRC_ID.ValueLongUnsafe[RecordNumber] = value; }
+        public int DSDBM_APCO_VIRTUAL_INHIBIT_PROFILE_ID { get => Parent.DSDBM_APCO_VIRTUAL_INHIBIT_PROFILE_ID.get_ValueLongUnsafe(RecordNumber); set => Parent.DSDBM_APCO_VIRTUAL_INHIBIT_PROFILE_ID.set_ValueLongUnsafe(RecordNumber, value); }
+        public int DSDBM_APCO_VIRTUAL_INHIBIT_SRC_ID { get => Parent.DSDBM_APCO_VIRTUAL_INHIBIT_SRC_ID.get_ValueLongUnsafe(RecordNumber); set => Parent.DSDBM_APCO_VIRTUAL_INHIBIT_SRC_ID.set_ValueLongUnsafe(RecordNumber, value); }
     }
 }

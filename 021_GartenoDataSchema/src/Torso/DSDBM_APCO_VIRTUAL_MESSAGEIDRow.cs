@@ -1,5 +1,4 @@
 using Garteno.DataSchema;
-using Types = Garteno.DataSchema.Types.V1_16;
 
 namespace Garteno.DataSchema.Torso
 {
@@ -11,7 +10,7 @@ namespace Garteno.DataSchema.Torso
         /// <summary>
         /// The id is read and written as an int through ValueLongUnsafe, with no range check.
         /// </summary>
-        public int DSDBM_APCO_VIRTUAL_MESSAGE_ID { get => Parent.DSDBM_APCO_VIRTUAL_MESSAGE_ID.ValueLongUnsafe[RecordNumber]; set => Parent.DSDBM_APCO_VIRTUAL_MESSAGE_ID.ValueLongUnsafe[RecordNumber] = value; }
-        public string DSDBM_APCO_VIRTUAL_MESSAGEID_LABEL { get => Parent.DSDBM_APCO_VIRTUAL_MESSAGEID_LABEL.ValueStringUnsafe[RecordNumber]; set => Parent.DSDBM_APCO_VIRTUAL_MESSAGEID_LABEL.ValueStringUnsafe[RecordNumber] = value; }
+        public int DSDBM_APCO_VIRTUAL_MESSAGE_ID { get => Parent.DSDBM_APCO_VIRTUAL_MESSAGE_ID.get_ValueLongUnsafe(RecordNumber); set => Parent.DSDBM_APCO_VIRTUAL_MESSAGE_ID.set_ValueLongUnsafe(RecordNumber, value); }
+        public string DSDBM_APCO_VIRTUAL_MESSAGEID_LABEL { get => Parent.DSDBM_APCO_VIRTUAL_MESSAGEID_LABEL.get_ValueStringUnsafe(RecordNumber); set => Parent.DSDBM_APCO_VIRTUAL_MESSAGEID_LABEL.set_ValueStringUnsafe(RecordNumber, value); }
     }
 }

@@ -9,9 +9,9 @@ namespace Garteno.DataSchema.Torso {
 		/// </summary>
 		public uicmau_audibleIndicatorIdList_t DSDBM_AUDIBLE_INDICATORS_ID {
 			get {
-				return (uicmau_audibleIndicatorIdList_t)Parent.DSDBM_AUDIBLE_INDICATORS_ID.ValueLongUnsafe[RecordNumber];
+				return (uicmau_audibleIndicatorIdList_t)Parent.DSDBM_AUDIBLE_INDICATORS_ID.get_ValueLongUnsafe(RecordNumber);
 			} set {
-				Parent.DSDBM_AUDIBLE_INDICATORS_ID.ValueLongUnsafe[RecordNumber] = (int)value;
+				Parent.DSDBM_AUDIBLE_INDICATORS_ID.set_ValueLongUnsafe(RecordNumber, (int)value);
 			}
 		}
 	
@@ -22,9 +22,9 @@ namespace Garteno.DataSchema.Torso {
 			// This value is cast to the same uicmau_audibleIndicatorIdList_t enum as the indicator
 			// ID, so both fields are read through one set of enum members.
 			get {
-				return (uicmau_audibleIndicatorIdList_t)Parent.DSDBM_AUDIBLE_INDICATORS_PROG_DATA_ID.ValueLongUnsafe[RecordNumber];
+				return (uicmau_audibleIndicatorIdList_t)Parent.DSDBM_AUDIBLE_INDICATORS_PROG_DATA_ID.get_ValueLongUnsafe(RecordNumber);
 			} set {
-				Parent.DSDBM_AUDIBLE_INDICATORS_PROG_DATA_ID.ValueLongUnsafe[RecordNumber] = (int)value;
+				Parent.DSDBM_AUDIBLE_INDICATORS_PROG_DATA_ID.set_ValueLongUnsafe(RecordNumber, (int)value);
 			}
 		}
 	
@@ -34,9 +34,9 @@ namespace Garteno.DataSchema.Torso {
 		public string DSDBM_AUDIBLE_INDICATORS_T_9K {
 			get {
 				// The label is read and written as text, with no enum or number conversion.
-				return Parent.DSDBM_AUDIBLE_INDICATORS_T_9K.ValueStringUnsafe[RecordNumber];
+				return Parent.DSDBM_AUDIBLE_INDICATORS_T_9K.get_ValueStringUnsafe(RecordNumber);
 			} set {
-				Parent.DSDBM_AUDIBLE_INDICATORS_T_9K.ValueStringUnsafe[RecordNumber] = value;
+				Parent.DSDBM_AUDIBLE_INDICATORS_T_9K.set_ValueStringUnsafe(RecordNumber, value);
 			}
 		}
 	
@@ -45,9 +45,9 @@ namespace Garteno.DataSchema.Torso {
 		/// </summary>
 		public dsdbm_enable_t DSDBM_ENABLED_FLAG {
 			get {
-				return (dsdbm_enable_t)Parent.DSDBM_ENABLED_FLAG.ValueLongUnsafe[RecordNumber];
+				return (dsdbm_enable_t)Parent.DSDBM_ENABLED_FLAG.get_ValueLongUnsafe(RecordNumber);
 			} set {
-				Parent.DSDBM_ENABLED_FLAG.ValueLongUnsafe[RecordNumber] = (int)value;
+				Parent.DSDBM_ENABLED_FLAG.set_ValueLongUnsafe(RecordNumber, (int)value);
 			}
 		}
 	
@@ -57,9 +57,9 @@ namespace Garteno.DataSchema.Torso {
 		public int DSDBM_AUDIBLE_INDICATORS_OPTION {
 			// The option index is passed through as an int, and no bounds are applied here.
 			get {
-				return Parent.DSDBM_AUDIBLE_INDICATORS_OPTION.ValueLongUnsafe[RecordNumber];
+				return Parent.DSDBM_AUDIBLE_INDICATORS_OPTION.get_ValueLongUnsafe(RecordNumber);
 			} set {
-				Parent.DSDBM_AUDIBLE_INDICATORS_OPTION.ValueLongUnsafe[RecordNumber] = value;
+				Parent.DSDBM_AUDIBLE_INDICATORS_OPTION.set_ValueLongUnsafe(RecordNumber, value);
 			}
 		}
 	}

@@ -1,10 +1,5 @@
+using XpaCore;
 using Garteno.DataSchema;
-using Garteno.PcRadioTypes.Pcapps;
-using Garteno.PcRadioTypes.Uic;
-using Garteno.PcRadioTypes.Uimisc;
-using Garteno.PcRadioTypes.Uicmau;
-using Garteno.PcRadioTypes.Prgmsg;
-using Garteno.PcRadioTypes.Dsdbm;
 
 namespace Garteno.DataSchema.Torso
 {

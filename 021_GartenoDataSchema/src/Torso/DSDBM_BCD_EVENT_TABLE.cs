@@ -1,5 +1,4 @@
 using Types;
-using Garteno.DataSchema.Helpers;
 
 namespace Garteno.DataSchema.Torso {
 /// <summary>

@@ -40,8 +40,8 @@ namespace Garteno.DataSchema.Torso
 		/// </summary>
 		public dsdbm_callQueue_t DSDBM_CALL_QUEUING
 		{
-			get { return (dsdbm_callQueue_t)Parent.DSDBM_CALL_QUEUING.ValueLongUnsafe[RecordNumber]; }
-			set { Parent.DSDBM_CALL_QUEUING.ValueLongUnsafe[RecordNumber] = (int)value; }
+			get { return (dsdbm_callQueue_t)Parent.DSDBM_CALL_QUEUING.get_ValueLongUnsafe(RecordNumber); }
+			set { Parent.DSDBM_CALL_QUEUING.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
         #endregion

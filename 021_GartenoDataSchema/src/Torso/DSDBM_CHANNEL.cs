@@ -1,9 +1,4 @@
 using Garteno.DataSchema;
-using Garteno.PcRadioTypes.Pcapps;
-using Garteno.PcRadioTypes.Uic;
-using Garteno.PcRadioTypes.Uimisc;
-using Garteno.PcRadioTypes.Uicmau;
-using Garteno.PcRadioTypes.Prgmsg;
 
 namespace Garteno.DataSchema.Torso
 {

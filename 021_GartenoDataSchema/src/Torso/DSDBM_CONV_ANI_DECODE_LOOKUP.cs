@@ -39,8 +39,8 @@ namespace Garteno.DataSchema.Torso
         /// </summary>
         public int DSDBM_CONV_ANI_DECODE_NETWORK_ID
         {
-            get { return Parent.DSDBM_CONV_ANI_DECODE_NETWORK_ID.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_CONV_ANI_DECODE_NETWORK_ID.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_CONV_ANI_DECODE_NETWORK_ID.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_CONV_ANI_DECODE_NETWORK_ID.set_ValueLongUnsafe(RecordNumber, value); }
         }
         /// <summary>
         /// A number list per record, exposed as the VLong type rather than an int array, so callers
@@ -48,13 +48,13 @@ namespace Garteno.DataSchema.Torso
         /// </summary>
         public ComVectorLib1.VLong DSDBM_CONV_ANI_DECODE_SEQUENCE
         {
-            get { return Parent.DSDBM_CONV_ANI_DECODE_SEQUENCE.ValueNumListUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_CONV_ANI_DECODE_SEQUENCE.ValueNumListUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_CONV_ANI_DECODE_SEQUENCE.get_ValueNumListUnsafe(RecordNumber); }
+            set { Parent.DSDBM_CONV_ANI_DECODE_SEQUENCE.set_ValueNumListUnsafe(RecordNumber, value); }
         }
         public int DSDBM_CONV_ANI_DECODE_ALPHA_LABEL_REF
         {
-            get { return Parent.DSDBM_CONV_ANI_DECODE_ALPHA_LABEL_REF.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_CONV_ANI_DECODE_ALPHA_LABEL_REF.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_CONV_ANI_DECODE_ALPHA_LABEL_REF.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_CONV_ANI_DECODE_ALPHA_LABEL_REF.set_ValueLongUnsafe(RecordNumber, value); }
         }
         /// <summary>
         /// The sequence is kept twice, as a number list and as a string for display. Setting one
@@ -62,13 +62,13 @@ namespace Garteno.DataSchema.Torso
         /// </summary>
         public string DSDBM_CONV_ANI_DECODE_SEQUENCE_UI
         {
-            get { return Parent.DSDBM_CONV_ANI_DECODE_SEQUENCE_UI.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_CONV_ANI_DECODE_SEQUENCE_UI.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_CONV_ANI_DECODE_SEQUENCE_UI.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_CONV_ANI_DECODE_SEQUENCE_UI.set_ValueStringUnsafe(RecordNumber, value); }
         }
         public string DSDBM_CONV_ANI_DECODE_LABEL
         {
-            get { return Parent.DSDBM_CONV_ANI_DECODE_LABEL.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_CONV_ANI_DECODE_LABEL.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_CONV_ANI_DECODE_LABEL.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_CONV_ANI_DECODE_LABEL.set_ValueStringUnsafe(RecordNumber, value); }
         }
     }
 }

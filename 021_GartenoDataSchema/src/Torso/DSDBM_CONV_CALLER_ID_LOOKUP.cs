@@ -31,26 +31,26 @@ namespace Garteno.DataSchema.Torso
         /// </summary>
         public int DSDBM_CONV_CALLER_ID_NETWORK_ID
         {
-            get { return Parent.DSDBM_CONV_CALLER_ID_NETWORK_ID.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_CONV_CALLER_ID_NETWORK_ID.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_CONV_CALLER_ID_NETWORK_ID.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_CONV_CALLER_ID_NETWORK_ID.set_ValueLongUnsafe(RecordNumber, value); }
         }
         public ComVectorLib1.VLong DSDBM_CONV_CALLER_ID_SEQUENCE
         {
-            get { return Parent.DSDBM_CONV_CALLER_ID_SEQUENCE.ValueNumListUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_CONV_CALLER_ID_SEQUENCE.ValueNumListUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_CONV_CALLER_ID_SEQUENCE.get_ValueNumListUnsafe(RecordNumber); }
+            set { Parent.DSDBM_CONV_CALLER_ID_SEQUENCE.set_ValueNumListUnsafe(RecordNumber, value); }
         }
         public int DSDBM_CONV_CALLER_ID_ALPHA_LABEL_REF
         {
-            get { return Parent.DSDBM_CONV_CALLER_ID_ALPHA_LABEL_REF.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_CONV_CALLER_ID_ALPHA_LABEL_REF.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_CONV_CALLER_ID_ALPHA_LABEL_REF.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_CONV_CALLER_ID_ALPHA_LABEL_REF.set_ValueLongUnsafe(RecordNumber, value); }
         }
         /// <summary>
         /// Stored as a string, so any ordering on it is by text, not by number.
         /// </summary>
         public string DSDBM_CONV_CALLER_ID_SORT_SEQUENCE
         {
-            get { return Parent.DSDBM_CONV_CALLER_ID_SORT_SEQUENCE.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_CONV_CALLER_ID_SORT_SEQUENCE.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_CONV_CALLER_ID_SORT_SEQUENCE.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_CONV_CALLER_ID_SORT_SEQUENCE.set_ValueStringUnsafe(RecordNumber, value); }
         }
     }
 }

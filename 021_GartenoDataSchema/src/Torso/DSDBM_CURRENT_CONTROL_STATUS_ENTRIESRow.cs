@@ -1,3 +1,4 @@
+using XpaCore;
 namespace Garteno.DataSchema.Torso {
 
 	/// <summary>
@@ -9,9 +10,9 @@ namespace Garteno.DataSchema.Torso {
 		/// </summary>
 		public int DSDBM_1115_SELCALL_ID {
 			get {
-				return Parent.DSDBM_1115_SELCALL_ID.ValueLongUnsafe[RecordNumber];
+				return Parent.DSDBM_1115_SELCALL_ID.get_ValueLongUnsafe(RecordNumber);
 			} set {
-				Parent.DSDBM_1115_SELCALL_ID.ValueLongUnsafe[RecordNumber] = value;
+				Parent.DSDBM_1115_SELCALL_ID.set_ValueLongUnsafe(RecordNumber, value);
 			}
 		}
 	
@@ -22,9 +23,9 @@ namespace Garteno.DataSchema.Torso {
 		/// </summary>
 		public int DSDBM_1115_VALUE_TRACKER {
 			get {
-				return Parent.DSDBM_1115_VALUE_TRACKER.ValueLongUnsafe[RecordNumber];
+				return Parent.DSDBM_1115_VALUE_TRACKER.get_ValueLongUnsafe(RecordNumber);
 			} set {
-				Parent.DSDBM_1115_VALUE_TRACKER.ValueLongUnsafe[RecordNumber] = value;
+				Parent.DSDBM_1115_VALUE_TRACKER.set_ValueLongUnsafe(RecordNumber, value);
 			}
 		}
 	
@@ -35,9 +36,9 @@ namespace Garteno.DataSchema.Torso {
 			// The type is stored as a plain number and cast to rdclcm_controlType_t, so changing
 			// that enum's member values changes how stored rows are read.
 			get {
-				return (rdclcm_controlType_t)Parent.DSDBM_1115_TYPE.ValueLongUnsafe[RecordNumber];
+				return (rdclcm_controlType_t)Parent.DSDBM_1115_TYPE.get_ValueLongUnsafe(RecordNumber);
 			} set {
-				Parent.DSDBM_1115_TYPE.ValueLongUnsafe[RecordNumber] = (int)value;
+				Parent.DSDBM_1115_TYPE.set_ValueLongUnsafe(RecordNumber, (int)value);
 			}
 		}
 	
@@ -48,9 +49,9 @@ namespace Garteno.DataSchema.Torso {
 			// The receive and transmit statuses use pcapps_controlStatus_t, and any stored number
 			// is accepted by the cast.
 			get {
-				return (pcapps_controlStatus_t)Parent.DSDBM_1115_RX.ValueLongUnsafe[RecordNumber];
+				return (pcapps_controlStatus_t)Parent.DSDBM_1115_RX.get_ValueLongUnsafe(RecordNumber);
 			} set {
-				Parent.DSDBM_1115_RX.ValueLongUnsafe[RecordNumber] = (int)value;
+				Parent.DSDBM_1115_RX.set_ValueLongUnsafe(RecordNumber, (int)value);
 			}
 		}
 	
@@ -59,9 +60,9 @@ namespace Garteno.DataSchema.Torso {
 		/// </summary>
 		public pcapps_controlStatus_t DSDBM_1115_TX {
 			get {
-				return (pcapps_controlStatus_t)Parent.DSDBM_1115_TX.ValueLongUnsafe[RecordNumber];
+				return (pcapps_controlStatus_t)Parent.DSDBM_1115_TX.get_ValueLongUnsafe(RecordNumber);
 			} set {
-				Parent.DSDBM_1115_TX.ValueLongUnsafe[RecordNumber] = (int)value;
+				Parent.DSDBM_1115_TX.set_ValueLongUnsafe(RecordNumber, (int)value);
 			}
 		}
 	}

@@ -1,3 +1,4 @@
+using XpaCore;
 using System;
 using Garteno.DataSchema;
 using Garteno.DataSchema.Torso;

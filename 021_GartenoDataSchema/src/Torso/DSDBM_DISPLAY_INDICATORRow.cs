@@ -5,7 +5,7 @@ namespace Garteno.DataSchema.Torso {
 	/// writes at once.
 	/// </summary>
 	public class DSDBM_DISPLAY_INDICATORRow :
-		Garteno.DataSchema.Torso.Row<Garteno.DataSchema.Torso.DSDBM_DISPLAY_INDICATOR> {
+		Row<Garteno.DataSchema.Torso.DSDBM_DISPLAY_INDICATOR> {
 
 		#region Fields
 #pragma warning disable 1591
@@ -20,8 +20,8 @@ namespace Garteno.DataSchema.Torso {
         /// including ones with no named member, and the setter writes the enum's underlying number
         /// back.
         /// </summary>
-        public global::uicmin_displayModeId_t DSDBM_DISPLAY_INDICATOR_MODE {
-            get { return (global::uicmin_displayModeId_t)Parent.DSDBM_DISPLAY_INDICATOR_MODE.get_ValueLongUnsafe(RecordNumber); }
+        public uicmin_displayModeId_t DSDBM_DISPLAY_INDICATOR_MODE {
+            get { return (uicmin_displayModeId_t)Parent.DSDBM_DISPLAY_INDICATOR_MODE.get_ValueLongUnsafe(RecordNumber); }
             set { Parent.DSDBM_DISPLAY_INDICATOR_MODE.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
@@ -30,13 +30,13 @@ namespace Garteno.DataSchema.Torso {
             set { Parent.DSDBM_DISPLAY_INDICATOR_DURATION.set_ValueLongUnsafe(RecordNumber, value); }
         }
 
-        public global::dsdbm_enable_t DSDBM_DISPLAY_INDICATOR_OPAQUE {
-            get { return (global::dsdbm_enable_t)Parent.DSDBM_DISPLAY_INDICATOR_OPAQUE.get_ValueLongUnsafe(RecordNumber); }
+        public dsdbm_enable_t DSDBM_DISPLAY_INDICATOR_OPAQUE {
+            get { return (dsdbm_enable_t)Parent.DSDBM_DISPLAY_INDICATOR_OPAQUE.get_ValueLongUnsafe(RecordNumber); }
             set { Parent.DSDBM_DISPLAY_INDICATOR_OPAQUE.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
-        public global::uifmwm_stringId_t DSDBM_DISPLAY_STRING_ID {
-            get { return (global::uifmwm_stringId_t)Parent.DSDBM_DISPLAY_STRING_ID.get_ValueLongUnsafe(RecordNumber); }
+        public uifmwm_stringId_t DSDBM_DISPLAY_STRING_ID {
+            get { return (uifmwm_stringId_t)Parent.DSDBM_DISPLAY_STRING_ID.get_ValueLongUnsafe(RecordNumber); }
             set { Parent.DSDBM_DISPLAY_STRING_ID.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 

@@ -1,7 +1,5 @@
 using System;
 using Types;
-using Garteno.Data;
-using Garteno.Data.GUI;
 namespace Garteno.DataSchema.Torso
 {
 	/// <summary>

@@ -5,7 +5,7 @@ namespace Garteno.DataSchema.Torso {
 	/// proxy references, one for each kind of press event.
 	/// </summary>
 	public class DSDBM_FN_KEY :
-		Garteno.DataSchema.Torso.DataSchemaItem<Garteno.DataSchema.Torso.DSDBM_FN_KEYRow> {
+		DataSchemaItem<Garteno.DataSchema.Torso.DSDBM_FN_KEYRow> {
 		public DSDBM_FN_KEY(IdbPartition partition) : base(15, partition) {
 			DSDBM_FN_KEY_DOWN_PROXY_REF = GetField("DSDBM_FN_KEY_DOWN_PROXY_REF");
 			DSDBM_FN_KEY_UP_PROXY_REF = GetField("DSDBM_FN_KEY_UP_PROXY_REF");

@@ -1,10 +1,11 @@
+using XpaCore;
 namespace Garteno.DataSchema.Torso {
 	/// <summary>
 	/// One key record. The four *_PROXY_REF properties are plain integers, so nothing in this class
 	/// checks that they point at an existing record.
 	/// </summary>
 	public class DSDBM_FN_KEYRow :
-		Garteno.DataSchema.Torso.Row<Garteno.DataSchema.Torso.DSDBM_FN_KEY> {
+		Row<Garteno.DataSchema.Torso.DSDBM_FN_KEY> {
 #pragma warning disable 1591
 		public int DSDBM_FN_KEY_DOWN_PROXY_REF {
 			get { return Parent.DSDBM_FN_KEY_DOWN_PROXY_REF.get_ValueLongUnsafe(RecordNumber); }
@@ -25,20 +26,20 @@ namespace Garteno.DataSchema.Torso {
 		/// <summary>
 		/// The key id is typed as a UI request source, not as a plain number.
 		/// </summary>
-		public global::rdclcm_uiRequestSource_t DSDBM_FN_KEY_ID {
-			get { return (global::rdclcm_uiRequestSource_t)Parent.DSDBM_FN_KEY_ID.get_ValueLongUnsafe(RecordNumber); }
+		public rdclcm_uiRequestSource_t DSDBM_FN_KEY_ID {
+			get { return (rdclcm_uiRequestSource_t)Parent.DSDBM_FN_KEY_ID.get_ValueLongUnsafe(RecordNumber); }
 			set { Parent.DSDBM_FN_KEY_ID.set_ValueLongUnsafe(RecordNumber, (int)value); }
 		}
-		public global::rdclcm_uiOpMode_t DSDBM_FN_KEY_OP_MODE {
-			get { return (global::rdclcm_uiOpMode_t)Parent.DSDBM_FN_KEY_OP_MODE.get_ValueLongUnsafe(RecordNumber); }
+		public rdclcm_uiOpMode_t DSDBM_FN_KEY_OP_MODE {
+			get { return (rdclcm_uiOpMode_t)Parent.DSDBM_FN_KEY_OP_MODE.get_ValueLongUnsafe(RecordNumber); }
 			set { Parent.DSDBM_FN_KEY_OP_MODE.set_ValueLongUnsafe(RecordNumber, (int)value); }
 		}
 		/// <summary>
 		/// This flag and DSDBM_FN_KEY_CUSTOM_PRESS_DURATION are separate columns. Writing one does
 		/// not change the other.
 		/// </summary>
-		public global::dsdbm_enable_t DSDBM_FN_KEY_ENABLE_CUSTOM_PRESS_DURATION {
-			get { return (global::dsdbm_enable_t)Parent.DSDBM_FN_KEY_ENABLE_CUSTOM_PRESS_DURATION.get_ValueLongUnsafe(RecordNumber); }
+		public dsdbm_enable_t DSDBM_FN_KEY_ENABLE_CUSTOM_PRESS_DURATION {
+			get { return (dsdbm_enable_t)Parent.DSDBM_FN_KEY_ENABLE_CUSTOM_PRESS_DURATION.get_ValueLongUnsafe(RecordNumber); }
 			set { Parent.DSDBM_FN_KEY_ENABLE_CUSTOM_PRESS_DURATION.set_ValueLongUnsafe(RecordNumber, (int)value); }
 		}
 		/// <summary>

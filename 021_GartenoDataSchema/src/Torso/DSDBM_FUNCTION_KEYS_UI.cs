@@ -1,3 +1,4 @@
+using XpaCore;
 using System.Collections.Generic;
 using System.Linq;
 using Types;

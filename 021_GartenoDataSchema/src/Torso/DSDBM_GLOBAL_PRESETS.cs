@@ -91,52 +91,52 @@ namespace Garteno.DataSchema.Torso
 		{
 			// The stored number is cast straight to the enumeration without any range check. A
 			// stored value that has no named member still comes back as that raw number.
-			get { return (pscmgp_globalPresetsChannelType_t)Parent.DSDBM_GLOBAL_PRESET_CHANNEL_TYPE.ValueLongUnsafe[RecordNumber]; }
+			get { return (pscmgp_globalPresetsChannelType_t)Parent.DSDBM_GLOBAL_PRESET_CHANNEL_TYPE.get_ValueLongUnsafe(RecordNumber); }
 			// Writing stores the enumeration's underlying integer, so reading the value back
 			// returns the same member.
-			set { Parent.DSDBM_GLOBAL_PRESET_CHANNEL_TYPE.ValueLongUnsafe[RecordNumber] = (int)value; }
+			set { Parent.DSDBM_GLOBAL_PRESET_CHANNEL_TYPE.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
         public int DSDBM_GLOBAL_PRESET_DEFAULT_CHANNEL
         {
-            get { return Parent.DSDBM_GLOBAL_PRESET_DEFAULT_CHANNEL.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_GLOBAL_PRESET_DEFAULT_CHANNEL.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_GLOBAL_PRESET_DEFAULT_CHANNEL.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_GLOBAL_PRESET_DEFAULT_CHANNEL.set_ValueLongUnsafe(RecordNumber, value); }
         }
 
         public pscvgp_globalPresetsSignallingType_t DSDBM_GLOBAL_PRESET_SIGNALLING_TYPE
         {
-            get { return (pscvgp_globalPresetsSignallingType_t)Parent.DSDBM_GLOBAL_PRESET_SIGNALLING_TYPE.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_GLOBAL_PRESET_SIGNALLING_TYPE.ValueLongUnsafe[RecordNumber] = (int)value; }
+            get { return (pscvgp_globalPresetsSignallingType_t)Parent.DSDBM_GLOBAL_PRESET_SIGNALLING_TYPE.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_GLOBAL_PRESET_SIGNALLING_TYPE.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
         public int DSDBM_GLOBAL_PRESET_REF_ITEM_ID
         {
-            get { return Parent.DSDBM_GLOBAL_PRESET_REF_ITEM_ID.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_GLOBAL_PRESET_REF_ITEM_ID.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_GLOBAL_PRESET_REF_ITEM_ID.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_GLOBAL_PRESET_REF_ITEM_ID.set_ValueLongUnsafe(RecordNumber, value); }
         }
 
         public int DSDBM_GLOBAL_PRESET_STATUS_VALUE
         {
-            get { return Parent.DSDBM_GLOBAL_PRESET_STATUS_VALUE.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_GLOBAL_PRESET_STATUS_VALUE.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_GLOBAL_PRESET_STATUS_VALUE.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_GLOBAL_PRESET_STATUS_VALUE.set_ValueLongUnsafe(RecordNumber, value); }
         }
 
         public int DSDBM_GLOBAL_PRESET_ADDRESS_BOOK_ENTRY_ID
         {
-            get { return Parent.DSDBM_GLOBAL_PRESET_ADDRESS_BOOK_ENTRY_ID.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_GLOBAL_PRESET_ADDRESS_BOOK_ENTRY_ID.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_GLOBAL_PRESET_ADDRESS_BOOK_ENTRY_ID.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_GLOBAL_PRESET_ADDRESS_BOOK_ENTRY_ID.set_ValueLongUnsafe(RecordNumber, value); }
         }
 
         public int DSDBM_GLOBAL_PRESET_ADDRESS_BOOK_ENTRY_REF
         {
-            get { return Parent.DSDBM_GLOBAL_PRESET_ADDRESS_BOOK_ENTRY_REF.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_GLOBAL_PRESET_ADDRESS_BOOK_ENTRY_REF.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_GLOBAL_PRESET_ADDRESS_BOOK_ENTRY_REF.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_GLOBAL_PRESET_ADDRESS_BOOK_ENTRY_REF.set_ValueLongUnsafe(RecordNumber, value); }
         }
 
         public int DSDBM_GLOBAL_PRESET_NETWORK_ID
         {
-            get { return Parent.DSDBM_GLOBAL_PRESET_NETWORK_ID.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_GLOBAL_PRESET_NETWORK_ID.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_GLOBAL_PRESET_NETWORK_ID.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_GLOBAL_PRESET_NETWORK_ID.set_ValueLongUnsafe(RecordNumber, value); }
         }
 
         /// <summary>
@@ -145,14 +145,14 @@ namespace Garteno.DataSchema.Torso
         /// </summary>
         public string DSDBM_GLOBAL_PRESET_NAME
         {
-            get { return Parent.DSDBM_GLOBAL_PRESET_NAME.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_GLOBAL_PRESET_NAME.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_GLOBAL_PRESET_NAME.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_GLOBAL_PRESET_NAME.set_ValueStringUnsafe(RecordNumber, value); }
         }
 
         public int DSDBM_GLOBAL_PRESET_ZONE
         {
-            get { return Parent.DSDBM_GLOBAL_PRESET_ZONE.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_GLOBAL_PRESET_ZONE.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_GLOBAL_PRESET_ZONE.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_GLOBAL_PRESET_ZONE.set_ValueLongUnsafe(RecordNumber, value); }
         }
 
         /// <summary>
@@ -161,20 +161,20 @@ namespace Garteno.DataSchema.Torso
         /// </summary>
         public string DSDBM_GLOBAL_PRESET_STATUS_VALUE_VIRTUAL
         {
-            get { return Parent.DSDBM_GLOBAL_PRESET_STATUS_VALUE_VIRTUAL.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_GLOBAL_PRESET_STATUS_VALUE_VIRTUAL.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_GLOBAL_PRESET_STATUS_VALUE_VIRTUAL.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_GLOBAL_PRESET_STATUS_VALUE_VIRTUAL.set_ValueStringUnsafe(RecordNumber, value); }
         }
 
         public int DSDBM_GLOBAL_PRESET_CHAN_GROUP
         {
-            get { return Parent.DSDBM_GLOBAL_PRESET_CHAN_GROUP.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_GLOBAL_PRESET_CHAN_GROUP.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_GLOBAL_PRESET_CHAN_GROUP.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_GLOBAL_PRESET_CHAN_GROUP.set_ValueLongUnsafe(RecordNumber, value); }
         }
 
         public string DSDBM_GLOBAL_PRESET_CALL_SEQUENCE
         {
-            get { return Parent.DSDBM_GLOBAL_PRESET_CALL_SEQUENCE.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_GLOBAL_PRESET_CALL_SEQUENCE.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_GLOBAL_PRESET_CALL_SEQUENCE.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_GLOBAL_PRESET_CALL_SEQUENCE.set_ValueStringUnsafe(RecordNumber, value); }
         }
 
         /// <summary>
@@ -183,50 +183,50 @@ namespace Garteno.DataSchema.Torso
         /// </summary>
         public string DSDBM_GLOBAL_PRESET_REPEATER_BURST
         {
-            get { return Parent.DSDBM_GLOBAL_PRESET_REPEATER_BURST.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_GLOBAL_PRESET_REPEATER_BURST.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_GLOBAL_PRESET_REPEATER_BURST.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_GLOBAL_PRESET_REPEATER_BURST.set_ValueStringUnsafe(RecordNumber, value); }
         }
 
         public string DSDBM_GLOBAL_PRESET_CALLER_ID_BURST
         {
-            get { return Parent.DSDBM_GLOBAL_PRESET_CALLER_ID_BURST.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_GLOBAL_PRESET_CALLER_ID_BURST.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_GLOBAL_PRESET_CALLER_ID_BURST.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_GLOBAL_PRESET_CALLER_ID_BURST.set_ValueStringUnsafe(RecordNumber, value); }
         }
 
         public string DSDBM_GLOBAL_PRESET_TX_CALL_BURST
         {
-            get { return Parent.DSDBM_GLOBAL_PRESET_TX_CALL_BURST.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_GLOBAL_PRESET_TX_CALL_BURST.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_GLOBAL_PRESET_TX_CALL_BURST.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_GLOBAL_PRESET_TX_CALL_BURST.set_ValueStringUnsafe(RecordNumber, value); }
         }
 
         public string DSDBM_GLOBAL_PRESET_STATUS_BURST
         {
-            get { return Parent.DSDBM_GLOBAL_PRESET_STATUS_BURST.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_GLOBAL_PRESET_STATUS_BURST.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_GLOBAL_PRESET_STATUS_BURST.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_GLOBAL_PRESET_STATUS_BURST.set_ValueStringUnsafe(RecordNumber, value); }
         }
 
         public string DSDBM_GLOBAL_PRESET_LINE_CAPTURE
         {
-            get { return Parent.DSDBM_GLOBAL_PRESET_LINE_CAPTURE.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_GLOBAL_PRESET_LINE_CAPTURE.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_GLOBAL_PRESET_LINE_CAPTURE.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_GLOBAL_PRESET_LINE_CAPTURE.set_ValueStringUnsafe(RecordNumber, value); }
         }
 
         public string DSDBM_GLOBAL_PRESET_PATCH_SEQUENCE
         {
-            get { return Parent.DSDBM_GLOBAL_PRESET_PATCH_SEQUENCE.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_GLOBAL_PRESET_PATCH_SEQUENCE.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_GLOBAL_PRESET_PATCH_SEQUENCE.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_GLOBAL_PRESET_PATCH_SEQUENCE.set_ValueStringUnsafe(RecordNumber, value); }
         }
 
         public string DSDBM_GLOBAL_PRESET_LINE_RELEASE
         {
-            get { return Parent.DSDBM_GLOBAL_PRESET_LINE_RELEASE.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_GLOBAL_PRESET_LINE_RELEASE.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_GLOBAL_PRESET_LINE_RELEASE.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_GLOBAL_PRESET_LINE_RELEASE.set_ValueStringUnsafe(RecordNumber, value); }
         }
 
         public string DSDBM_GLOBAL_PRESET_DTMF_SEQUENCE
         {
-            get { return Parent.DSDBM_GLOBAL_PRESET_DTMF_SEQUENCE.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_GLOBAL_PRESET_DTMF_SEQUENCE.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_GLOBAL_PRESET_DTMF_SEQUENCE.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_GLOBAL_PRESET_DTMF_SEQUENCE.set_ValueStringUnsafe(RecordNumber, value); }
         }
 
         #endregion

@@ -10,9 +10,9 @@ namespace Garteno.DataSchema.Torso {
 		public string DSDBM_1122_BURST_1ID {
 			// This accessor mirrors the network preset row, and adds Zone and Channel.
 			get {
-				return Parent.DSDBM_1122_BURST_1ID.ValueStringUnsafe[RecordNumber];
+				return Parent.DSDBM_1122_BURST_1ID.get_ValueStringUnsafe(RecordNumber);
 			} set {
-				Parent.DSDBM_1122_BURST_1ID.ValueStringUnsafe[RecordNumber] = value;
+				Parent.DSDBM_1122_BURST_1ID.set_ValueStringUnsafe(RecordNumber, value);
 			}
 		}
 	
@@ -24,9 +24,9 @@ namespace Garteno.DataSchema.Torso {
 			// The second, third and fourth burst IDs follow the same pattern as the first, each in
 			// its own field.
 			get {
-				return Parent.DSDBM_1122_BURST_2ID.ValueStringUnsafe[RecordNumber];
+				return Parent.DSDBM_1122_BURST_2ID.get_ValueStringUnsafe(RecordNumber);
 			} set {
-				Parent.DSDBM_1122_BURST_2ID.ValueStringUnsafe[RecordNumber] = value;
+				Parent.DSDBM_1122_BURST_2ID.set_ValueStringUnsafe(RecordNumber, value);
 			}
 		}
 	
@@ -36,9 +36,9 @@ namespace Garteno.DataSchema.Torso {
 		/// </summary>
 		public string DSDBM_1122_BURST_3ID {
 			get {
-				return Parent.DSDBM_1122_BURST_3ID.ValueStringUnsafe[RecordNumber];
+				return Parent.DSDBM_1122_BURST_3ID.get_ValueStringUnsafe(RecordNumber);
 			} set {
-				Parent.DSDBM_1122_BURST_3ID.ValueStringUnsafe[RecordNumber] = value;
+				Parent.DSDBM_1122_BURST_3ID.set_ValueStringUnsafe(RecordNumber, value);
 			}
 		}
 	
@@ -48,9 +48,9 @@ namespace Garteno.DataSchema.Torso {
 		/// </summary>
 		public string DSDBM_1122_BURST_4ID {
 			get {
-				return Parent.DSDBM_1122_BURST_4ID.ValueStringUnsafe[RecordNumber];
+				return Parent.DSDBM_1122_BURST_4ID.get_ValueStringUnsafe(RecordNumber);
 			} set {
-				Parent.DSDBM_1122_BURST_4ID.ValueStringUnsafe[RecordNumber] = value;
+				Parent.DSDBM_1122_BURST_4ID.set_ValueStringUnsafe(RecordNumber, value);
 			}
 		}
 	
@@ -61,9 +61,9 @@ namespace Garteno.DataSchema.Torso {
 		public string DSDBM_1122_CALL_STRING {
 			// The call string holds a multi-character ASCII value, stored as text.
 			get {
-				return Parent.DSDBM_1122_CALL_STRING.ValueStringUnsafe[RecordNumber];
+				return Parent.DSDBM_1122_CALL_STRING.get_ValueStringUnsafe(RecordNumber);
 			} set {
-				Parent.DSDBM_1122_CALL_STRING.ValueStringUnsafe[RecordNumber] = value;
+				Parent.DSDBM_1122_CALL_STRING.set_ValueStringUnsafe(RecordNumber, value);
 			}
 		}
 	
@@ -74,9 +74,9 @@ namespace Garteno.DataSchema.Torso {
 		public string DSDBM_1122_LABEL {
 			// The label is translatable text and is passed through unchanged.
 			get {
-				return Parent.DSDBM_1122_LABEL.ValueStringUnsafe[RecordNumber];
+				return Parent.DSDBM_1122_LABEL.get_ValueStringUnsafe(RecordNumber);
 			} set {
-				Parent.DSDBM_1122_LABEL.ValueStringUnsafe[RecordNumber] = value;
+				Parent.DSDBM_1122_LABEL.set_ValueStringUnsafe(RecordNumber, value);
 			}
 		}
 	
@@ -87,9 +87,9 @@ namespace Garteno.DataSchema.Torso {
 			// The zone is read and written through the field's string value, so callers work with
 			// text rather than a number.
 			get {
-				return Parent.DSDBM_ZONE.ValueStringUnsafe[RecordNumber];
+				return Parent.DSDBM_ZONE.get_ValueStringUnsafe(RecordNumber);
 			} set {
-				Parent.DSDBM_ZONE.ValueStringUnsafe[RecordNumber] = value;
+				Parent.DSDBM_ZONE.set_ValueStringUnsafe(RecordNumber, value);
 			}
 		}
 	
@@ -99,9 +99,9 @@ namespace Garteno.DataSchema.Torso {
 		public string DSDBM_CHANNEL {
 			// The channel is likewise exchanged as text through the field's string value.
 			get {
-				return Parent.DSDBM_CHANNEL.ValueStringUnsafe[RecordNumber];
+				return Parent.DSDBM_CHANNEL.get_ValueStringUnsafe(RecordNumber);
 			} set {
-				Parent.DSDBM_CHANNEL.ValueStringUnsafe[RecordNumber] = value;
+				Parent.DSDBM_CHANNEL.set_ValueStringUnsafe(RecordNumber, value);
 			}
 		}	
 		

@@ -1,7 +1,7 @@
+using XpaCore;
 using System;
 using Garteno.DataSchema;
 using Types;
-using Garteno.DataSchema.Helpers;
 using ComVectorLib1;
 
 namespace Garteno.DataSchema.Torso

@@ -4,7 +4,7 @@ namespace Garteno.DataSchema.Torso {
 	/// Table accessor for channel group scanning and voting settings, opened as table number 16.
 	/// </summary>
 	public class DSDBM_GROUP :
-		Garteno.DataSchema.Torso.DataSchemaItem<Garteno.DataSchema.Torso.DSDBM_GROUPRow> {
+		DataSchemaItem<Garteno.DataSchema.Torso.DSDBM_GROUPRow> {
 		/// <summary>
 		/// Unlike the other tables, most of these handles are bound to schema column names that
 		/// differ from the C# field names. For example, DSDBM_GROUP_ALIAS reads the column

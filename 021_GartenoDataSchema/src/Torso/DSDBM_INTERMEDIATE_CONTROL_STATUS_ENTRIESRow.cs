@@ -10,11 +10,11 @@ namespace Garteno.DataSchema.Torso {
 		/// </summary>
 		public int DSDBM_SELCALL_ID {
 			get {
-				return Parent.DSDBM_SELCALL_ID.ValueLongUnsafe[RecordNumber];
+				return Parent.DSDBM_SELCALL_ID.get_ValueLongUnsafe(RecordNumber);
 			} set {
 				// The value is stored as the field's long value for this record with no range
 				// check here.
-				Parent.DSDBM_SELCALL_ID.ValueLongUnsafe[RecordNumber] = value;
+				Parent.DSDBM_SELCALL_ID.set_ValueLongUnsafe(RecordNumber, value);
 			}
 		}
 	
@@ -25,9 +25,9 @@ namespace Garteno.DataSchema.Torso {
 		/// </summary>
 		public int DSDBM_VALUE_TRACKER {
 			get {
-				return Parent.DSDBM_VALUE_TRACKER.ValueLongUnsafe[RecordNumber];
+				return Parent.DSDBM_VALUE_TRACKER.get_ValueLongUnsafe(RecordNumber);
 			} set {
-				Parent.DSDBM_VALUE_TRACKER.ValueLongUnsafe[RecordNumber] = value;
+				Parent.DSDBM_VALUE_TRACKER.set_ValueLongUnsafe(RecordNumber, value);
 			}
 		}
 	
@@ -36,9 +36,9 @@ namespace Garteno.DataSchema.Torso {
 		/// </summary>
 		public int DSDBM_TYPE {
 			get {
-				return Parent.DSDBM_TYPE.ValueLongUnsafe[RecordNumber];
+				return Parent.DSDBM_TYPE.get_ValueLongUnsafe(RecordNumber);
 			} set {
-				Parent.DSDBM_TYPE.ValueLongUnsafe[RecordNumber] = value;
+				Parent.DSDBM_TYPE.set_ValueLongUnsafe(RecordNumber, value);
 			}
 		}
 	
@@ -49,10 +49,10 @@ namespace Garteno.DataSchema.Torso {
 			// The stored number is cast straight to dsdbm_enable_t, so a number with no matching
 			// enum member comes back as an unnamed enum value rather than failing.
 			get {
-				return (dsdbm_enable_t)Parent.DSDBM_RX.ValueLongUnsafe[RecordNumber];
+				return (dsdbm_enable_t)Parent.DSDBM_RX.get_ValueLongUnsafe(RecordNumber);
 			} set {
 				// The enum is written back as its underlying int value.
-				Parent.DSDBM_RX.ValueLongUnsafe[RecordNumber] = (int)value;
+				Parent.DSDBM_RX.set_ValueLongUnsafe(RecordNumber, (int)value);
 			}
 		}
 	
@@ -61,9 +61,9 @@ namespace Garteno.DataSchema.Torso {
 		/// </summary>
 		public dsdbm_enable_t DSDBM_TX {
 			get {
-				return (dsdbm_enable_t)Parent.DSDBM_TX.ValueLongUnsafe[RecordNumber];
+				return (dsdbm_enable_t)Parent.DSDBM_TX.get_ValueLongUnsafe(RecordNumber);
 			} set {
-				Parent.DSDBM_TX.ValueLongUnsafe[RecordNumber] = (int)value;
+				Parent.DSDBM_TX.set_ValueLongUnsafe(RecordNumber, (int)value);
 			}
 		}
 	}

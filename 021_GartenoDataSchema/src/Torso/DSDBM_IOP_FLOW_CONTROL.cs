@@ -1,3 +1,4 @@
+using XpaCore;
 using Garteno.DataSchema;
 using Garteno.DataSchema.Torso;
 using Types;

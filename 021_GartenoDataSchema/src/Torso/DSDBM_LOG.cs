@@ -32,23 +32,23 @@ namespace Garteno.DataSchema.Torso
         /// </summary>
         public int DSDBM_LOG_ENTRY_COUNT
         {
-            get { return Parent.DSDBM_LOG_ENTRY_COUNT.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_LOG_ENTRY_COUNT.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_LOG_ENTRY_COUNT.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_LOG_ENTRY_COUNT.set_ValueLongUnsafe(RecordNumber, value); }
         }
         public int DSDBM_LAST_LOG_ENTRY
         {
-            get { return Parent.DSDBM_LAST_LOG_ENTRY.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_LAST_LOG_ENTRY.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_LAST_LOG_ENTRY.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_LAST_LOG_ENTRY.set_ValueLongUnsafe(RecordNumber, value); }
         }
         public int DSDBM_LOG_ENTITIES_COUNT
         {
-            get { return Parent.DSDBM_LOG_ENTITIES_COUNT.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_LOG_ENTITIES_COUNT.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_LOG_ENTITIES_COUNT.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_LOG_ENTITIES_COUNT.set_ValueLongUnsafe(RecordNumber, value); }
         }
         public int DSDBM_LAST_ENTITIES_ENTRY
         {
-            get { return Parent.DSDBM_LAST_ENTITIES_ENTRY.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_LAST_ENTITIES_ENTRY.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_LAST_ENTITIES_ENTRY.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_LAST_ENTITIES_ENTRY.set_ValueLongUnsafe(RecordNumber, value); }
         }
     }
 }

@@ -41,8 +41,8 @@ namespace Garteno.DataSchema.Torso
         /// </summary>
         public int DSDBM_LOG_ENTITY_REFERENCE
         {
-            get { return Parent.DSDBM_LOG_ENTITY_REFERENCE.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_LOG_ENTITY_REFERENCE.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_LOG_ENTITY_REFERENCE.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_LOG_ENTITY_REFERENCE.set_ValueLongUnsafe(RecordNumber, value); }
         }
         /// <summary>
         /// Stored as int and cast to syopsy_logEntry_t, so a stored value outside the enum comes
@@ -50,16 +50,16 @@ namespace Garteno.DataSchema.Torso
         /// </summary>
         public syopsy_logEntry_t DSDBM_LOG_ENTRY_TYPE
         {
-            get { return (syopsy_logEntry_t)Parent.DSDBM_LOG_ENTRY_TYPE.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_LOG_ENTRY_TYPE.ValueLongUnsafe[RecordNumber] = (int)value; }
+            get { return (syopsy_logEntry_t)Parent.DSDBM_LOG_ENTRY_TYPE.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_LOG_ENTRY_TYPE.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
         /// <summary>
         /// Entry data is a number list whose meaning depends on the entry type.
         /// </summary>
         public ComVectorLib1.VLong DSDBM_LOG_ENTRY_DATA
         {
-            get { return Parent.DSDBM_LOG_ENTRY_DATA.ValueNumListUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_LOG_ENTRY_DATA.ValueNumListUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_LOG_ENTRY_DATA.get_ValueNumListUnsafe(RecordNumber); }
+            set { Parent.DSDBM_LOG_ENTRY_DATA.set_ValueNumListUnsafe(RecordNumber, value); }
         }
         /// <summary>
         /// The timestamp parts are separate ints with no range checks, so a row can hold a date
@@ -68,33 +68,33 @@ namespace Garteno.DataSchema.Torso
         /// </summary>
         public int DSDBM_LOG_ENTRY_YEAR
         {
-            get { return Parent.DSDBM_LOG_ENTRY_YEAR.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_LOG_ENTRY_YEAR.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_LOG_ENTRY_YEAR.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_LOG_ENTRY_YEAR.set_ValueLongUnsafe(RecordNumber, value); }
         }
         public int DSDBM_LOG_ENTRY_MONTH
         {
-            get { return Parent.DSDBM_LOG_ENTRY_MONTH.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_LOG_ENTRY_MONTH.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_LOG_ENTRY_MONTH.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_LOG_ENTRY_MONTH.set_ValueLongUnsafe(RecordNumber, value); }
         }
         public int DSDBM_LOG_ENTRY_DAY
         {
-            get { return Parent.DSDBM_LOG_ENTRY_DAY.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_LOG_ENTRY_DAY.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_LOG_ENTRY_DAY.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_LOG_ENTRY_DAY.set_ValueLongUnsafe(RecordNumber, value); }
         }
         public int DSDBM_LOG_ENTRY_HOUR
         {
-            get { return Parent.DSDBM_LOG_ENTRY_HOUR.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_LOG_ENTRY_HOUR.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_LOG_ENTRY_HOUR.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_LOG_ENTRY_HOUR.set_ValueLongUnsafe(RecordNumber, value); }
         }
         public int DSDBM_LOG_ENTRY_MINUTE
         {
-            get { return Parent.DSDBM_LOG_ENTRY_MINUTE.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_LOG_ENTRY_MINUTE.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_LOG_ENTRY_MINUTE.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_LOG_ENTRY_MINUTE.set_ValueLongUnsafe(RecordNumber, value); }
         }
         public int DSDBM_LOG_ENTRY_SECOND
         {
-            get { return Parent.DSDBM_LOG_ENTRY_SECOND.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_LOG_ENTRY_SECOND.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_LOG_ENTRY_SECOND.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_LOG_ENTRY_SECOND.set_ValueLongUnsafe(RecordNumber, value); }
         }
     }
 }

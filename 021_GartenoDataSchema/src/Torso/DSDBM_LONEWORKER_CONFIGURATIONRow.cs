@@ -1,3 +1,4 @@
+using XpaCore;
 using System;
 using ComVectorLib1;
 using Types;

@@ -57,18 +57,18 @@ namespace Garteno.DataSchema.Torso
 
         public int DSDBM_MDC1200_NETWORK_SIG_SYSTEM_ID
         {
-            get { return Parent.DSDBM_MDC1200_NETWORK_SIG_SYSTEM_ID.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_MDC1200_NETWORK_SIG_SYSTEM_ID.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_MDC1200_NETWORK_SIG_SYSTEM_ID.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_MDC1200_NETWORK_SIG_SYSTEM_ID.set_ValueLongUnsafe(RecordNumber, value); }
         }
         public int DSDBM_MDC1200_LEAD_IN_DELAY
         {
-            get { return Parent.DSDBM_MDC1200_LEAD_IN_DELAY.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_MDC1200_LEAD_IN_DELAY.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_MDC1200_LEAD_IN_DELAY.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_MDC1200_LEAD_IN_DELAY.set_ValueLongUnsafe(RecordNumber, value); }
         }
         public int DSDBM_MDC1200_LEAD_OUT_DELAY
         {
-            get { return Parent.DSDBM_MDC1200_LEAD_OUT_DELAY.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_MDC1200_LEAD_OUT_DELAY.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_MDC1200_LEAD_OUT_DELAY.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_MDC1200_LEAD_OUT_DELAY.set_ValueLongUnsafe(RecordNumber, value); }
         }
         /// <summary>
         /// The radio id is held as an int and again as a hex string. This layer keeps no link
@@ -76,8 +76,8 @@ namespace Garteno.DataSchema.Torso
         /// </summary>
         public int DSDBM_MDC1200_RADIO_ID
         {
-            get { return Parent.DSDBM_MDC1200_RADIO_ID.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_MDC1200_RADIO_ID.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_MDC1200_RADIO_ID.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_MDC1200_RADIO_ID.set_ValueLongUnsafe(RecordNumber, value); }
         }
         /// <summary>
         /// Enable flags are stored as ints and cast to dsdbm_enable_t. An unnamed stored value
@@ -85,18 +85,18 @@ namespace Garteno.DataSchema.Torso
         /// </summary>
         public dsdbm_enable_t DSDBM_MDC1200_INHIBIT_ENABLE
         {
-            get { return (dsdbm_enable_t)Parent.DSDBM_MDC1200_INHIBIT_ENABLE.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_MDC1200_INHIBIT_ENABLE.ValueLongUnsafe[RecordNumber] = (int)value; }
+            get { return (dsdbm_enable_t)Parent.DSDBM_MDC1200_INHIBIT_ENABLE.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_MDC1200_INHIBIT_ENABLE.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
         public dsdbm_enable_t DSDBM_MDC1200_UNINHIBIT_ENABLE
         {
-            get { return (dsdbm_enable_t)Parent.DSDBM_MDC1200_UNINHIBIT_ENABLE.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_MDC1200_UNINHIBIT_ENABLE.ValueLongUnsafe[RecordNumber] = (int)value; }
+            get { return (dsdbm_enable_t)Parent.DSDBM_MDC1200_UNINHIBIT_ENABLE.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_MDC1200_UNINHIBIT_ENABLE.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
         public string DSDBM_MDC1200_RADIO_ID_HEX
         {
-            get { return Parent.DSDBM_MDC1200_RADIO_ID_HEX.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_MDC1200_RADIO_ID_HEX.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_MDC1200_RADIO_ID_HEX.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_MDC1200_RADIO_ID_HEX.set_ValueStringUnsafe(RecordNumber, value); }
         }
         /// <summary>
         /// The sequence fields are plain strings. Nothing here checks that they hold valid hex or
@@ -104,46 +104,46 @@ namespace Garteno.DataSchema.Torso
         /// </summary>
         public string DSDBM_MDC1200_ANI_SEQUENCE_HEX
         {
-            get { return Parent.DSDBM_MDC1200_ANI_SEQUENCE_HEX.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_MDC1200_ANI_SEQUENCE_HEX.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_MDC1200_ANI_SEQUENCE_HEX.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_MDC1200_ANI_SEQUENCE_HEX.set_ValueStringUnsafe(RecordNumber, value); }
         }
         public string DSDBM_MDC1200_EMERGENCY_SEQUENCE_HEX
         {
-            get { return Parent.DSDBM_MDC1200_EMERGENCY_SEQUENCE_HEX.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_MDC1200_EMERGENCY_SEQUENCE_HEX.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_MDC1200_EMERGENCY_SEQUENCE_HEX.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_MDC1200_EMERGENCY_SEQUENCE_HEX.set_ValueStringUnsafe(RecordNumber, value); }
         }
         public string DSDBM_MDC1200_STUN_SEQUENCE_HEX
         {
-            get { return Parent.DSDBM_MDC1200_STUN_SEQUENCE_HEX.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_MDC1200_STUN_SEQUENCE_HEX.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_MDC1200_STUN_SEQUENCE_HEX.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_MDC1200_STUN_SEQUENCE_HEX.set_ValueStringUnsafe(RecordNumber, value); }
         }
         public string DSDBM_MDC1200_REVIVE_SEQUENCE_HEX
         {
-            get { return Parent.DSDBM_MDC1200_REVIVE_SEQUENCE_HEX.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_MDC1200_REVIVE_SEQUENCE_HEX.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_MDC1200_REVIVE_SEQUENCE_HEX.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_MDC1200_REVIVE_SEQUENCE_HEX.set_ValueStringUnsafe(RecordNumber, value); }
         }
         public string DSDBM_MDC1200_STUN_ACK_SEQUENCE_HEX
         {
-            get { return Parent.DSDBM_MDC1200_STUN_ACK_SEQUENCE_HEX.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_MDC1200_STUN_ACK_SEQUENCE_HEX.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_MDC1200_STUN_ACK_SEQUENCE_HEX.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_MDC1200_STUN_ACK_SEQUENCE_HEX.set_ValueStringUnsafe(RecordNumber, value); }
         }
         public string DSDBM_MDC1200_REVIVE_ACK_SEQUENCE_HEX
         {
-            get { return Parent.DSDBM_MDC1200_REVIVE_ACK_SEQUENCE_HEX.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_MDC1200_REVIVE_ACK_SEQUENCE_HEX.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_MDC1200_REVIVE_ACK_SEQUENCE_HEX.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_MDC1200_REVIVE_ACK_SEQUENCE_HEX.set_ValueStringUnsafe(RecordNumber, value); }
         }
         /// <summary>
         /// Both UI flags use the same int-to-enum cast as the inhibit flags.
         /// </summary>
         public dsdbm_enable_t DSDBM_NETWORK_MDC_DECODE_ENABLED_UI
         {
-            get { return (dsdbm_enable_t)Parent.DSDBM_NETWORK_MDC_DECODE_ENABLED_UI.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_NETWORK_MDC_DECODE_ENABLED_UI.ValueLongUnsafe[RecordNumber] = (int)value; }
+            get { return (dsdbm_enable_t)Parent.DSDBM_NETWORK_MDC_DECODE_ENABLED_UI.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_NETWORK_MDC_DECODE_ENABLED_UI.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
         public dsdbm_enable_t DSDBM_MDC_TONE_BLANKING_ENABLED_UI
         {
-            get { return (dsdbm_enable_t)Parent.DSDBM_MDC_TONE_BLANKING_ENABLED_UI.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_MDC_TONE_BLANKING_ENABLED_UI.ValueLongUnsafe[RecordNumber] = (int)value; }
+            get { return (dsdbm_enable_t)Parent.DSDBM_MDC_TONE_BLANKING_ENABLED_UI.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_MDC_TONE_BLANKING_ENABLED_UI.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
     }
 }

@@ -30,8 +30,8 @@ namespace Garteno.DataSchema.Torso
         /// </summary>
         public int DSDBM_MDC1200_NETWORK_PRESET_SEQ_SIG_SYSTEM_ID
         {
-            get { return Parent.DSDBM_MDC1200_NETWORK_PRESET_SEQ_SIG_SYSTEM_ID.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_MDC1200_NETWORK_PRESET_SEQ_SIG_SYSTEM_ID.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_MDC1200_NETWORK_PRESET_SEQ_SIG_SYSTEM_ID.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_MDC1200_NETWORK_PRESET_SEQ_SIG_SYSTEM_ID.set_ValueLongUnsafe(RecordNumber, value); }
         }
         /// <summary>
         /// The sequence type is stored as an int and cast to cpcvnw_callSequenceType_t without a
@@ -39,16 +39,16 @@ namespace Garteno.DataSchema.Torso
         /// </summary>
         public cpcvnw_callSequenceType_t DSDBM_MDC1200_NETWORK_PRESET_SEQ_SEQ_TYPE
         {
-            get { return (cpcvnw_callSequenceType_t)Parent.DSDBM_MDC1200_NETWORK_PRESET_SEQ_SEQ_TYPE.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_MDC1200_NETWORK_PRESET_SEQ_SEQ_TYPE.ValueLongUnsafe[RecordNumber] = (int)value; }
+            get { return (cpcvnw_callSequenceType_t)Parent.DSDBM_MDC1200_NETWORK_PRESET_SEQ_SEQ_TYPE.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_MDC1200_NETWORK_PRESET_SEQ_SEQ_TYPE.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
         /// <summary>
         /// Unlike the MDC1200 table, the sequence here is one int, not a hex string.
         /// </summary>
         public int DSDBM_MDC1200_NETWORK_PRESET_SEQ_SEQUENCE
         {
-            get { return Parent.DSDBM_MDC1200_NETWORK_PRESET_SEQ_SEQUENCE.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_MDC1200_NETWORK_PRESET_SEQ_SEQUENCE.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_MDC1200_NETWORK_PRESET_SEQ_SEQUENCE.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_MDC1200_NETWORK_PRESET_SEQ_SEQUENCE.set_ValueLongUnsafe(RecordNumber, value); }
         }
     }
 }

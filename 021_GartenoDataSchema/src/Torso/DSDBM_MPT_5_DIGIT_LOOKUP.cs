@@ -1,5 +1,4 @@
-using Garteno.Types;
-using Garteno.PCEngine.TypesAndEnums;
+using Types;
 
 namespace Garteno.DataSchema.Torso
 {

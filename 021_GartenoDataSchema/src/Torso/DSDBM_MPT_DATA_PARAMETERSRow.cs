@@ -1,5 +1,4 @@
-using Garteno.PCEngine.TypesAndEnums;
-using Garteno.Types;
+using Types;
 
 namespace Garteno.DataSchema.Torso
 {

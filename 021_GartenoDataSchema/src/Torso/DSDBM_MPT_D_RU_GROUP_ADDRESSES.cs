@@ -1,7 +1,5 @@
 using Garteno.DataSchema;
-using Garteno.DataSchema.Aids;
-using Garteno.Diagnostics.Sphere;
-using Garteno.Types;
+using Types;
 
 namespace Garteno.DataSchema.Torso
 {
@@ -18,7 +16,7 @@ namespace Garteno.DataSchema.Torso
         /// GetField lookups fail or bind to the wrong columns.
         /// </summary>
         public DSDBM_MPT_D_RU_GROUP_ADDRESSES ( IdbPartition partition )
-            : base ( (IDBM_DATA_SCHEMA_TB_ID) 121, partition )
+            : base ( 121, partition )
         {
             DSDBM_MPT_GROUP_PREFIX = GetField ( "DSDBM_MPT_GROUP_PREFIX" );
             DSDBM_MPT_GROUP_IDENT = GetField ( "DSDBM_MPT_GROUP_IDENT" );

@@ -1,7 +1,5 @@
 using Garteno.DataSchema;
-using Garteno.DataSchema.Aids;
-using Garteno.Diagnostics.Sphere;
-using Garteno.Types;
+using Types;
 
 namespace Garteno.DataSchema.Torso
 {
@@ -15,11 +13,11 @@ namespace Garteno.DataSchema.Torso
         #region Construction & Destruction
 
         /// <summary>
-        /// The table ID is passed as a fixed number cast to the enum; it must match the table whose
+        /// The table ID is passed as a fixed number; it must match the table whose
         /// field names follow, or GetField below resolves names against the wrong table.
         /// </summary>
         public DSDBM_MPT_D_RU_RADIO_UNIT ( IdbPartition partition )
-            : base ( (IDBM_DATA_SCHEMA_TB_ID) 120, partition )
+            : base ( 120, partition )
         {
             // Every field is looked up by its literal column name, so renaming a field here
             // without renaming it in the schema breaks the lookup. The string and the member name

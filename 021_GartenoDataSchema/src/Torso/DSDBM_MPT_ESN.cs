@@ -4,13 +4,13 @@ namespace Garteno.DataSchema.Torso
    /// Schema for the radio electronic serial number table, number 99. It has four integer fields
    /// per record.
    /// </summary>
-   public class DSDBM_MPT_ESN : Garteno.Types.DataSchemaItem< DSDBM_MPT_ESNRow >
+   public class DSDBM_MPT_ESN : DataSchemaItem< DSDBM_MPT_ESNRow >
    {
-      public readonly Garteno.Types.IdbField DSDBM_MPT_ESN_MANUFACTURERS_CODE;
-      public readonly Garteno.Types.IdbField DSDBM_MPT_ESN_MODEL_NUMBER;
-      public readonly Garteno.Types.IdbField DSDBM_MPT_ESN_SERIAL_NUMBER;
-      public readonly Garteno.Types.IdbField DSDBM_MPT_ESN_CHECKBITS;
-      public DSDBM_MPT_ESN( Garteno.Types.IdbPartition partition )
+      public readonly Types.IdbField DSDBM_MPT_ESN_MANUFACTURERS_CODE;
+      public readonly Types.IdbField DSDBM_MPT_ESN_MODEL_NUMBER;
+      public readonly Types.IdbField DSDBM_MPT_ESN_SERIAL_NUMBER;
+      public readonly Types.IdbField DSDBM_MPT_ESN_CHECKBITS;
+      public DSDBM_MPT_ESN( Types.IdbPartition partition )
          : base( 99, partition )
       {
          // These names must match the stored field names exactly, as with every GetField lookup.
@@ -25,23 +25,23 @@ namespace Garteno.DataSchema.Torso
    /// returned like the other fields, and nothing here computes them or checks them against the
    /// other three fields.
    /// </summary>
-   public class DSDBM_MPT_ESNRow : Garteno.Types.Row< DSDBM_MPT_ESN >
+   public class DSDBM_MPT_ESNRow : Row< DSDBM_MPT_ESN >
    {
       public int DSDBM_MPT_ESN_MANUFACTURERS_CODE {
-         get { return Parent.DSDBM_MPT_ESN_MANUFACTURERS_CODE.ValueLongUnsafe[ RecordNumber ] ; }
-         set { Parent.DSDBM_MPT_ESN_MANUFACTURERS_CODE.ValueLongUnsafe[ RecordNumber ] = value; }
+         get { return Parent.DSDBM_MPT_ESN_MANUFACTURERS_CODE.get_ValueLongUnsafe(RecordNumber) ; }
+         set { Parent.DSDBM_MPT_ESN_MANUFACTURERS_CODE.set_ValueLongUnsafe(RecordNumber, value); }
       }
       public int DSDBM_MPT_ESN_MODEL_NUMBER {
-         get { return Parent.DSDBM_MPT_ESN_MODEL_NUMBER.ValueLongUnsafe[ RecordNumber ] ; }
-         set { Parent.DSDBM_MPT_ESN_MODEL_NUMBER.ValueLongUnsafe[ RecordNumber ] = value; }
+         get { return Parent.DSDBM_MPT_ESN_MODEL_NUMBER.get_ValueLongUnsafe(RecordNumber) ; }
+         set { Parent.DSDBM_MPT_ESN_MODEL_NUMBER.set_ValueLongUnsafe(RecordNumber, value); }
       }
       public int DSDBM_MPT_ESN_SERIAL_NUMBER {
-         get { return Parent.DSDBM_MPT_ESN_SERIAL_NUMBER.ValueLongUnsafe[ RecordNumber ] ; }
-         set { Parent.DSDBM_MPT_ESN_SERIAL_NUMBER.ValueLongUnsafe[ RecordNumber ] = value; }
+         get { return Parent.DSDBM_MPT_ESN_SERIAL_NUMBER.get_ValueLongUnsafe(RecordNumber) ; }
+         set { Parent.DSDBM_MPT_ESN_SERIAL_NUMBER.set_ValueLongUnsafe(RecordNumber, value); }
       }
       public int DSDBM_MPT_ESN_CHECKBITS {
-         get { return Parent.DSDBM_MPT_ESN_CHECKBITS.ValueLongUnsafe[ RecordNumber ] ; }
-         set { Parent.DSDBM_MPT_ESN_CHECKBITS.ValueLongUnsafe[ RecordNumber ] = value; }
+         get { return Parent.DSDBM_MPT_ESN_CHECKBITS.get_ValueLongUnsafe(RecordNumber) ; }
+         set { Parent.DSDBM_MPT_ESN_CHECKBITS.set_ValueLongUnsafe(RecordNumber, value); }
       }
    }
 }

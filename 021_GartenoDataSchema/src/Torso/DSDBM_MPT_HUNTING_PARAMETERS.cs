@@ -1,6 +1,6 @@
 namespace Garteno.DataSchema.Torso
 {
-	using Garteno.Types;
+	using Types;
 	
 	/// <summary>
 	/// Binds the hunting parameters table, passed to the base class as table 108. Each row carries

@@ -1,8 +1,7 @@
 namespace Garteno.DataSchema.Torso
 {
 	using System.Linq.Expressions;
-	using Garteno.Exceptions;
-	using Garteno.Types;
+	using Types;
 	
 	public class DSDBM_MPT_HUNTING_PARAMETERSRow:
 		Row<DSDBM_MPT_HUNTING_PARAMETERS>

@@ -1,6 +1,6 @@
 namespace Garteno.DataSchema.Torso
 {
-	using Garteno.Types;
+	using Types;
 	
 	/// <summary>
 	/// Binds the networks table, passed to the base class as table 106, and looks up each named

@@ -1,8 +1,7 @@
 namespace Garteno.DataSchema.Torso
 {
 	using System.Linq.Expressions;
-	using Garteno.Exceptions;
-	using Garteno.Types;
+	using Types;
 	
 	/// <summary>
 	/// Row accessor for a single network record: the label references, identifier, type, label text

@@ -1,6 +1,6 @@
 namespace Garteno.DataSchema.Torso
 {
-	using Garteno.Types;
+	using Types;
 	
 	
 	/// <summary>

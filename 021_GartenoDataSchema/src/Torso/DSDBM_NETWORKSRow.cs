@@ -1,3 +1,4 @@
+using XpaCore;
 namespace Garteno.DataSchema.Torso
 {
     
@@ -9,14 +10,14 @@ namespace Garteno.DataSchema.Torso
     public class DSDBM_NETWORKSRow : Row<DSDBM_NETWORKS>
     {
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_CALL_MUTE
+        public dsdbm_enable_t DSDBM_NETWORK_CALL_MUTE
         {
             get
             {
                 // The column stores an int, and the cast to the enum does no range check. A stored
                 // number that no member of dsdbm_enable_t defines still comes back as that raw
                 // number, so switch statements over the result need a default branch.
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_CALL_MUTE.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_CALL_MUTE.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -27,11 +28,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_INHIBIT_PTTTX_WHEN_CALL_INACTIVE
+        public dsdbm_enable_t DSDBM_NETWORK_INHIBIT_PTTTX_WHEN_CALL_INACTIVE
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_INHIBIT_PTTTX_WHEN_CALL_INACTIVE.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_INHIBIT_PTTTX_WHEN_CALL_INACTIVE.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -39,11 +40,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_INHIBIT_EPTT1_TX_WHEN_CALL_INACTIVE
+        public dsdbm_enable_t DSDBM_NETWORK_INHIBIT_EPTT1_TX_WHEN_CALL_INACTIVE
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_INHIBIT_EPTT1_TX_WHEN_CALL_INACTIVE.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_INHIBIT_EPTT1_TX_WHEN_CALL_INACTIVE.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -51,11 +52,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_INHIBIT_EPTT2_TX_WHEN_CALL_INACTIVE
+        public dsdbm_enable_t DSDBM_NETWORK_INHIBIT_EPTT2_TX_WHEN_CALL_INACTIVE
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_INHIBIT_EPTT2_TX_WHEN_CALL_INACTIVE.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_INHIBIT_EPTT2_TX_WHEN_CALL_INACTIVE.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -68,11 +69,11 @@ namespace Garteno.DataSchema.Torso
         /// casts only keep the value consistent while the enum's numbering matches the column's
         /// stored codes.
         /// </summary>
-        public Garteno.Types.cpcmbd_busyDetectType_t DSDBM_NETWORK_BUSY_DETECT_TYPE
+        public cpcmbd_busyDetectType_t DSDBM_NETWORK_BUSY_DETECT_TYPE
         {
             get
             {
-                return ((Garteno.Types.cpcmbd_busyDetectType_t)(Parent.DSDBM_NETWORK_BUSY_DETECT_TYPE.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((cpcmbd_busyDetectType_t)(Parent.DSDBM_NETWORK_BUSY_DETECT_TYPE.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -80,11 +81,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_PRE_DE_EMPHASISE_SIGNALLING
+        public dsdbm_enable_t DSDBM_NETWORK_PRE_DE_EMPHASISE_SIGNALLING
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_PRE_DE_EMPHASISE_SIGNALLING.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_PRE_DE_EMPHASISE_SIGNALLING.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -92,11 +93,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_TX_DURATION_TIMING_ENABLED
+        public dsdbm_enable_t DSDBM_NETWORK_TX_DURATION_TIMING_ENABLED
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_TX_DURATION_TIMING_ENABLED.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_TX_DURATION_TIMING_ENABLED.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -104,11 +105,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_AUDIBLE_SIDETONES
+        public dsdbm_enable_t DSDBM_NETWORK_AUDIBLE_SIDETONES
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_AUDIBLE_SIDETONES.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_AUDIBLE_SIDETONES.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -116,11 +117,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_TONE_BLANKING_ENABLED
+        public dsdbm_enable_t DSDBM_NETWORK_TONE_BLANKING_ENABLED
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_TONE_BLANKING_ENABLED.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_TONE_BLANKING_ENABLED.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -128,11 +129,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_EMERGENCY_ENABLE
+        public dsdbm_enable_t DSDBM_NETWORK_EMERGENCY_ENABLE
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_EMERGENCY_ENABLE.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_EMERGENCY_ENABLE.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -140,11 +141,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_HOOKSWITCH_MONITOR
+        public dsdbm_enable_t DSDBM_NETWORK_HOOKSWITCH_MONITOR
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_HOOKSWITCH_MONITOR.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_HOOKSWITCH_MONITOR.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -156,11 +157,11 @@ namespace Garteno.DataSchema.Torso
         /// This and DSDBM_NETWORK_MON_OVERRIDES_ALL_MUTES share the enum type dsdbm_monOverrides_t,
         /// but they are separate columns. Setting one leaves the other unchanged.
         /// </summary>
-        public Garteno.Types.dsdbm_monOverrides_t DSDBM_NETWORK_HOOKSWITCH_MON_OVERRIDES_ALL_MUTES
+        public dsdbm_monOverrides_t DSDBM_NETWORK_HOOKSWITCH_MON_OVERRIDES_ALL_MUTES
         {
             get
             {
-                return ((Garteno.Types.dsdbm_monOverrides_t)(Parent.DSDBM_NETWORK_HOOKSWITCH_MON_OVERRIDES_ALL_MUTES.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_monOverrides_t)(Parent.DSDBM_NETWORK_HOOKSWITCH_MON_OVERRIDES_ALL_MUTES.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -172,11 +173,11 @@ namespace Garteno.DataSchema.Torso
         /// The acknowledgement side uses dsdbm_monitorOnTx_t and the received side, below, uses
         /// dsdbm_monitorOnRx_t. The two enums are not interchangeable without an explicit cast.
         /// </summary>
-        public Garteno.Types.dsdbm_monitorOnTx_t DSDBM_NETWORK_MON_ON_CALL_ACK
+        public dsdbm_monitorOnTx_t DSDBM_NETWORK_MON_ON_CALL_ACK
         {
             get
             {
-                return ((Garteno.Types.dsdbm_monitorOnTx_t)(Parent.DSDBM_NETWORK_MON_ON_CALL_ACK.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_monitorOnTx_t)(Parent.DSDBM_NETWORK_MON_ON_CALL_ACK.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -184,11 +185,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_monitorOnRx_t DSDBM_NETWORK_MON_ON_CALL_RECEIVED
+        public dsdbm_monitorOnRx_t DSDBM_NETWORK_MON_ON_CALL_RECEIVED
         {
             get
             {
-                return ((Garteno.Types.dsdbm_monitorOnRx_t)(Parent.DSDBM_NETWORK_MON_ON_CALL_RECEIVED.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_monitorOnRx_t)(Parent.DSDBM_NETWORK_MON_ON_CALL_RECEIVED.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -196,11 +197,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_monOverrides_t DSDBM_NETWORK_MON_OVERRIDES_ALL_MUTES
+        public dsdbm_monOverrides_t DSDBM_NETWORK_MON_OVERRIDES_ALL_MUTES
         {
             get
             {
-                return ((Garteno.Types.dsdbm_monOverrides_t)(Parent.DSDBM_NETWORK_MON_OVERRIDES_ALL_MUTES.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_monOverrides_t)(Parent.DSDBM_NETWORK_MON_OVERRIDES_ALL_MUTES.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -212,11 +213,11 @@ namespace Garteno.DataSchema.Torso
         /// This countdown type is stored separately from the number in
         /// DSDBM_NETWORK_AUTO_QUIET_TIMER. Changing one does not update the other.
         /// </summary>
-        public Garteno.Types.pscvmo_autoQuietCountdownType_t DSDBM_NETWORK_AUTO_QUIET_COUNTDOWN
+        public pscvmo_autoQuietCountdownType_t DSDBM_NETWORK_AUTO_QUIET_COUNTDOWN
         {
             get
             {
-                return ((Garteno.Types.pscvmo_autoQuietCountdownType_t)(Parent.DSDBM_NETWORK_AUTO_QUIET_COUNTDOWN.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((pscvmo_autoQuietCountdownType_t)(Parent.DSDBM_NETWORK_AUTO_QUIET_COUNTDOWN.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -224,11 +225,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_RX_SEQ_ONE_MONITOR_ON
+        public dsdbm_enable_t DSDBM_NETWORK_RX_SEQ_ONE_MONITOR_ON
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_RX_SEQ_ONE_MONITOR_ON.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_RX_SEQ_ONE_MONITOR_ON.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -236,11 +237,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_RX_SEQ_TWO_MONITOR_ON
+        public dsdbm_enable_t DSDBM_NETWORK_RX_SEQ_TWO_MONITOR_ON
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_RX_SEQ_TWO_MONITOR_ON.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_RX_SEQ_TWO_MONITOR_ON.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -248,11 +249,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_EXPECT_ACK
+        public dsdbm_enable_t DSDBM_NETWORK_EXPECT_ACK
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_EXPECT_ACK.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_EXPECT_ACK.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -260,11 +261,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_IND_ONE_AUTO_ACK
+        public dsdbm_enable_t DSDBM_NETWORK_IND_ONE_AUTO_ACK
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_IND_ONE_AUTO_ACK.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_IND_ONE_AUTO_ACK.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -272,11 +273,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_IND_TWO_AUTO_ACK
+        public dsdbm_enable_t DSDBM_NETWORK_IND_TWO_AUTO_ACK
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_IND_TWO_AUTO_ACK.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_IND_TWO_AUTO_ACK.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -284,11 +285,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_PRIORITY_AUTO_ACK
+        public dsdbm_enable_t DSDBM_NETWORK_PRIORITY_AUTO_ACK
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_PRIORITY_AUTO_ACK.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_PRIORITY_AUTO_ACK.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -296,11 +297,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_RMRACKNOWLEDGE
+        public dsdbm_enable_t DSDBM_NETWORK_RMRACKNOWLEDGE
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_RMRACKNOWLEDGE.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_RMRACKNOWLEDGE.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -308,11 +309,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_RMRALERT
+        public dsdbm_enable_t DSDBM_NETWORK_RMRALERT
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_RMRALERT.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_RMRALERT.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -320,11 +321,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_RMRCALL_CLEAR
+        public dsdbm_enable_t DSDBM_NETWORK_RMRCALL_CLEAR
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_RMRCALL_CLEAR.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_RMRCALL_CLEAR.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -332,11 +333,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_REPEATER_ACCESS_TONE_ON_PTT_PRESS
+        public dsdbm_enable_t DSDBM_NETWORK_REPEATER_ACCESS_TONE_ON_PTT_PRESS
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_REPEATER_ACCESS_TONE_ON_PTT_PRESS.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_REPEATER_ACCESS_TONE_ON_PTT_PRESS.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -344,11 +345,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_AUTO_OVER_BEEP_ON_PTT_RELEASE
+        public dsdbm_enable_t DSDBM_NETWORK_AUTO_OVER_BEEP_ON_PTT_RELEASE
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_AUTO_OVER_BEEP_ON_PTT_RELEASE.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_AUTO_OVER_BEEP_ON_PTT_RELEASE.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -356,11 +357,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_TRAILING_ANI
+        public dsdbm_enable_t DSDBM_NETWORK_TRAILING_ANI
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_TRAILING_ANI.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_TRAILING_ANI.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -368,11 +369,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_INCLUDE_PTTSIGNALLING_WITH_PTT
+        public dsdbm_enable_t DSDBM_NETWORK_INCLUDE_PTTSIGNALLING_WITH_PTT
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_INCLUDE_PTTSIGNALLING_WITH_PTT.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_INCLUDE_PTTSIGNALLING_WITH_PTT.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -380,11 +381,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_INCLUDE_PTTSIGNALLING_WITH_EPTT1
+        public dsdbm_enable_t DSDBM_NETWORK_INCLUDE_PTTSIGNALLING_WITH_EPTT1
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_INCLUDE_PTTSIGNALLING_WITH_EPTT1.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_INCLUDE_PTTSIGNALLING_WITH_EPTT1.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -392,11 +393,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_INCLUDE_PTTSIGNALLING_WITH_EPTT2
+        public dsdbm_enable_t DSDBM_NETWORK_INCLUDE_PTTSIGNALLING_WITH_EPTT2
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_INCLUDE_PTTSIGNALLING_WITH_EPTT2.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_INCLUDE_PTTSIGNALLING_WITH_EPTT2.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -404,11 +405,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_SUPPRESS_PTTPRESS_SIGNALLING_WHEN_CHANNEL_BUSY
+        public dsdbm_enable_t DSDBM_NETWORK_SUPPRESS_PTTPRESS_SIGNALLING_WHEN_CHANNEL_BUSY
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_SUPPRESS_PTTPRESS_SIGNALLING_WHEN_CHANNEL_BUSY.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_SUPPRESS_PTTPRESS_SIGNALLING_WHEN_CHANNEL_BUSY.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -416,11 +417,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_DEFERRED_CALLING_ENABLED
+        public dsdbm_enable_t DSDBM_NETWORK_DEFERRED_CALLING_ENABLED
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_DEFERRED_CALLING_ENABLED.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_DEFERRED_CALLING_ENABLED.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -428,11 +429,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.cpcvsl_autoAckType_t DSDBM_NETWORK_AUTO_ACK_TYPE
+        public cpcvsl_autoAckType_t DSDBM_NETWORK_AUTO_ACK_TYPE
         {
             get
             {
-                return ((Garteno.Types.cpcvsl_autoAckType_t)(Parent.DSDBM_NETWORK_AUTO_ACK_TYPE.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((cpcvsl_autoAckType_t)(Parent.DSDBM_NETWORK_AUTO_ACK_TYPE.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -472,11 +473,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_LEADING_ANI
+        public dsdbm_enable_t DSDBM_NETWORK_LEADING_ANI
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_LEADING_ANI.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_LEADING_ANI.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -503,11 +504,11 @@ namespace Garteno.DataSchema.Torso
         /// The network type is cast from the stored int without validation, in the same way as the
         /// flag columns.
         /// </summary>
-        public Garteno.Types.cpcvnw_networkType_t DSDBM_NETWORK_TYPE
+        public cpcvnw_networkType_t DSDBM_NETWORK_TYPE
         {
             get
             {
-                return ((Garteno.Types.cpcvnw_networkType_t)(Parent.DSDBM_NETWORK_TYPE.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((cpcvnw_networkType_t)(Parent.DSDBM_NETWORK_TYPE.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -778,11 +779,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_DISPLAY_INCOMING_ANI
+        public dsdbm_enable_t DSDBM_NETWORK_DISPLAY_INCOMING_ANI
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_DISPLAY_INCOMING_ANI.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_DISPLAY_INCOMING_ANI.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -790,11 +791,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_DISPLAY_CALLER_ID
+        public dsdbm_enable_t DSDBM_NETWORK_DISPLAY_CALLER_ID
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_DISPLAY_CALLER_ID.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_DISPLAY_CALLER_ID.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -802,11 +803,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_progSignallingEnabledMode_t DSDBM_NETWORK_PROG_SIGNALLING_TEMPORARY_ENABLED
+        public dsdbm_progSignallingEnabledMode_t DSDBM_NETWORK_PROG_SIGNALLING_TEMPORARY_ENABLED
         {
             get
             {
-                return ((Garteno.Types.dsdbm_progSignallingEnabledMode_t)(Parent.DSDBM_NETWORK_PROG_SIGNALLING_TEMPORARY_ENABLED.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_progSignallingEnabledMode_t)(Parent.DSDBM_NETWORK_PROG_SIGNALLING_TEMPORARY_ENABLED.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -814,11 +815,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_guiProfileType_t DSDBM_NETWORK_GUI_PROFILE_TYPE
+        public dsdbm_guiProfileType_t DSDBM_NETWORK_GUI_PROFILE_TYPE
         {
             get
             {
-                return ((Garteno.Types.dsdbm_guiProfileType_t)(Parent.DSDBM_NETWORK_GUI_PROFILE_TYPE.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_guiProfileType_t)(Parent.DSDBM_NETWORK_GUI_PROFILE_TYPE.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -854,11 +855,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_MDC_DECODE_ENABLED
+        public dsdbm_enable_t DSDBM_NETWORK_MDC_DECODE_ENABLED
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_MDC_DECODE_ENABLED.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_MDC_DECODE_ENABLED.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -878,11 +879,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_SUSPEND_SCANNING
+        public dsdbm_enable_t DSDBM_NETWORK_SUSPEND_SCANNING
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_SUSPEND_SCANNING.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_SUSPEND_SCANNING.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -890,11 +891,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_EMERGENCY_MANUAL_RESPONSE_ENABLED
+        public dsdbm_enable_t DSDBM_NETWORK_EMERGENCY_MANUAL_RESPONSE_ENABLED
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_EMERGENCY_MANUAL_RESPONSE_ENABLED.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_EMERGENCY_MANUAL_RESPONSE_ENABLED.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -902,11 +903,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_MDC_TONE_BLANKING_ENABLED
+        public dsdbm_enable_t DSDBM_MDC_TONE_BLANKING_ENABLED
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_MDC_TONE_BLANKING_ENABLED.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_MDC_TONE_BLANKING_ENABLED.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -926,11 +927,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_STATUS_UPDATE_TX_ENABLE
+        public dsdbm_enable_t DSDBM_NETWORK_STATUS_UPDATE_TX_ENABLE
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_STATUS_UPDATE_TX_ENABLE.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_STATUS_UPDATE_TX_ENABLE.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -938,11 +939,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_STATUS_UPDATE_RX_ENABLE
+        public dsdbm_enable_t DSDBM_NETWORK_STATUS_UPDATE_RX_ENABLE
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_STATUS_UPDATE_RX_ENABLE.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_STATUS_UPDATE_RX_ENABLE.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -950,11 +951,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.psapcv_statusMsgUpdateDestination_t DSDBM_NETWORK_STATUS_UPDATE_TX_DESTINATION
+        public psapcv_statusMsgUpdateDestination_t DSDBM_NETWORK_STATUS_UPDATE_TX_DESTINATION
         {
             get
             {
-                return ((Garteno.Types.psapcv_statusMsgUpdateDestination_t)(Parent.DSDBM_NETWORK_STATUS_UPDATE_TX_DESTINATION.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((psapcv_statusMsgUpdateDestination_t)(Parent.DSDBM_NETWORK_STATUS_UPDATE_TX_DESTINATION.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -974,11 +975,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_INDIVIDUAL_CALL_TX_ENABLE
+        public dsdbm_enable_t DSDBM_NETWORK_INDIVIDUAL_CALL_TX_ENABLE
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_INDIVIDUAL_CALL_TX_ENABLE.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_INDIVIDUAL_CALL_TX_ENABLE.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -986,11 +987,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.psapcv_apcoStrappedSelectable_t DSDBM_NETWORK_TALKGROUP_SELECTABLE
+        public psapcv_apcoStrappedSelectable_t DSDBM_NETWORK_TALKGROUP_SELECTABLE
         {
             get
             {
-                return ((Garteno.Types.psapcv_apcoStrappedSelectable_t)(Parent.DSDBM_NETWORK_TALKGROUP_SELECTABLE.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((psapcv_apcoStrappedSelectable_t)(Parent.DSDBM_NETWORK_TALKGROUP_SELECTABLE.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -1074,11 +1075,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_INDIVIDUAL_CALL_CONFIRMED
+        public dsdbm_enable_t DSDBM_NETWORK_INDIVIDUAL_CALL_CONFIRMED
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_INDIVIDUAL_CALL_CONFIRMED.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_INDIVIDUAL_CALL_CONFIRMED.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -1086,11 +1087,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_STATUS_UPDATE_CONFIRMED
+        public dsdbm_enable_t DSDBM_NETWORK_STATUS_UPDATE_CONFIRMED
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_STATUS_UPDATE_CONFIRMED.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_STATUS_UPDATE_CONFIRMED.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -1098,11 +1099,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_MESSAGE_UPDATE_CONFIRMED
+        public dsdbm_enable_t DSDBM_NETWORK_MESSAGE_UPDATE_CONFIRMED
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_MESSAGE_UPDATE_CONFIRMED.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_MESSAGE_UPDATE_CONFIRMED.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -1126,11 +1127,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.locrep_gpsReportingFormat_t DSDBM_NETWORK_GPS_REPORTING_FORMAT
+        public locrep_gpsReportingFormat_t DSDBM_NETWORK_GPS_REPORTING_FORMAT
         {
             get
             {
-                return ((Garteno.Types.locrep_gpsReportingFormat_t)(Parent.DSDBM_NETWORK_GPS_REPORTING_FORMAT.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((locrep_gpsReportingFormat_t)(Parent.DSDBM_NETWORK_GPS_REPORTING_FORMAT.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -1150,11 +1151,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_CALL_ALERT_RX_ENABLE
+        public dsdbm_enable_t DSDBM_NETWORK_CALL_ALERT_RX_ENABLE
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_CALL_ALERT_RX_ENABLE.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_CALL_ALERT_RX_ENABLE.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -1162,11 +1163,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_CALL_ALERT_TX_ENABLE
+        public dsdbm_enable_t DSDBM_NETWORK_CALL_ALERT_TX_ENABLE
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_CALL_ALERT_TX_ENABLE.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_CALL_ALERT_TX_ENABLE.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -1174,11 +1175,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_RADIO_CHECK_RX_ENABLE
+        public dsdbm_enable_t DSDBM_NETWORK_RADIO_CHECK_RX_ENABLE
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_RADIO_CHECK_RX_ENABLE.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_RADIO_CHECK_RX_ENABLE.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -1186,11 +1187,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_RADIO_CHECK_TX_ENABLE
+        public dsdbm_enable_t DSDBM_NETWORK_RADIO_CHECK_TX_ENABLE
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_RADIO_CHECK_TX_ENABLE.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_RADIO_CHECK_TX_ENABLE.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -1198,11 +1199,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_RADIO_UNIT_MONITOR_RX_ENABLE
+        public dsdbm_enable_t DSDBM_NETWORK_RADIO_UNIT_MONITOR_RX_ENABLE
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_RADIO_UNIT_MONITOR_RX_ENABLE.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_RADIO_UNIT_MONITOR_RX_ENABLE.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -1226,11 +1227,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_RADIO_UNIT_MONITOR_TX_ENABLE
+        public dsdbm_enable_t DSDBM_NETWORK_RADIO_UNIT_MONITOR_TX_ENABLE
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_RADIO_UNIT_MONITOR_TX_ENABLE.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_RADIO_UNIT_MONITOR_TX_ENABLE.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -1238,11 +1239,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_INHIBIT_RX_ENABLE
+        public dsdbm_enable_t DSDBM_NETWORK_INHIBIT_RX_ENABLE
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_INHIBIT_RX_ENABLE.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_INHIBIT_RX_ENABLE.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -1250,11 +1251,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_UNINHIBIT_RX_ENABLE
+        public dsdbm_enable_t DSDBM_NETWORK_UNINHIBIT_RX_ENABLE
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_UNINHIBIT_RX_ENABLE.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_UNINHIBIT_RX_ENABLE.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -1262,11 +1263,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_INHIBIT_UNINHIBIT_TX_ENABLE
+        public dsdbm_enable_t DSDBM_NETWORK_INHIBIT_UNINHIBIT_TX_ENABLE
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_INHIBIT_UNINHIBIT_TX_ENABLE.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_INHIBIT_UNINHIBIT_TX_ENABLE.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -1274,11 +1275,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.dsdbm_enable_t DSDBM_NETWORK_LATE_ENTRY_FAST_UNMUTE
+        public dsdbm_enable_t DSDBM_NETWORK_LATE_ENTRY_FAST_UNMUTE
         {
             get
             {
-                return ((Garteno.Types.dsdbm_enable_t)(Parent.DSDBM_NETWORK_LATE_ENTRY_FAST_UNMUTE.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((dsdbm_enable_t)(Parent.DSDBM_NETWORK_LATE_ENTRY_FAST_UNMUTE.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -1372,11 +1373,11 @@ namespace Garteno.DataSchema.Torso
         /// pcapps_signalOnPttPress_t and pcapps_signallingOnPTTRelease_t. Each is cast only to and
         /// from its own column's int.
         /// </summary>
-        public Garteno.Types.pcapps_signalOnPttPress_t DSDBM_SIGNALLING_ON_PTTPRESS
+        public pcapps_signalOnPttPress_t DSDBM_SIGNALLING_ON_PTTPRESS
         {
             get
             {
-                return ((Garteno.Types.pcapps_signalOnPttPress_t)(Parent.DSDBM_SIGNALLING_ON_PTTPRESS.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((pcapps_signalOnPttPress_t)(Parent.DSDBM_SIGNALLING_ON_PTTPRESS.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -1384,11 +1385,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.pcapps_signallingOnPTTRelease_t DSDBM_SIGNALLING_ON_PTTRELEASE
+        public pcapps_signallingOnPTTRelease_t DSDBM_SIGNALLING_ON_PTTRELEASE
         {
             get
             {
-                return ((Garteno.Types.pcapps_signallingOnPTTRelease_t)(Parent.DSDBM_SIGNALLING_ON_PTTRELEASE.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((pcapps_signallingOnPTTRelease_t)(Parent.DSDBM_SIGNALLING_ON_PTTRELEASE.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -1416,11 +1417,11 @@ namespace Garteno.DataSchema.Torso
         /// The alert types share uicm_callAlertType_t but each maps to its own column. The same
         /// holds for every external alert 1 and 2 priority pair that follows.
         /// </summary>
-        public Garteno.Types.uicm_callAlertType_t DSDBM_SEQUENCE_1ALERT_TYPE
+        public uicm_callAlertType_t DSDBM_SEQUENCE_1ALERT_TYPE
         {
             get
             {
-                return ((Garteno.Types.uicm_callAlertType_t)(Parent.DSDBM_SEQUENCE_1ALERT_TYPE.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((uicm_callAlertType_t)(Parent.DSDBM_SEQUENCE_1ALERT_TYPE.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -1432,11 +1433,11 @@ namespace Garteno.DataSchema.Torso
         /// Each decode, group, all call, priority and emergency case has its own pair of external
         /// alert priority columns, one for alert 1 and one for alert 2.
         /// </summary>
-        public Garteno.Types.uiexdb_externalAlertPriority_t DSDBM_EXTERNAL_ALERT_1_PRIORITY_DECODE_1
+        public uiexdb_externalAlertPriority_t DSDBM_EXTERNAL_ALERT_1_PRIORITY_DECODE_1
         {
             get
             {
-                return ((Garteno.Types.uiexdb_externalAlertPriority_t)(Parent.DSDBM_EXTERNAL_ALERT_1_PRIORITY_DECODE_1.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((uiexdb_externalAlertPriority_t)(Parent.DSDBM_EXTERNAL_ALERT_1_PRIORITY_DECODE_1.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -1444,11 +1445,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.uiexdb_externalAlertPriority_t DSDBM_EXTERNAL_ALERT_2_PRIORITY_DECODE_1
+        public uiexdb_externalAlertPriority_t DSDBM_EXTERNAL_ALERT_2_PRIORITY_DECODE_1
         {
             get
             {
-                return ((Garteno.Types.uiexdb_externalAlertPriority_t)(Parent.DSDBM_EXTERNAL_ALERT_2_PRIORITY_DECODE_1.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((uiexdb_externalAlertPriority_t)(Parent.DSDBM_EXTERNAL_ALERT_2_PRIORITY_DECODE_1.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -1468,11 +1469,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.uicm_callAlertType_t DSDBM_SEQUENCE_2ALERT_TYPE
+        public uicm_callAlertType_t DSDBM_SEQUENCE_2ALERT_TYPE
         {
             get
             {
-                return ((Garteno.Types.uicm_callAlertType_t)(Parent.DSDBM_SEQUENCE_2ALERT_TYPE.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((uicm_callAlertType_t)(Parent.DSDBM_SEQUENCE_2ALERT_TYPE.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -1480,11 +1481,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.uiexdb_externalAlertPriority_t DSDBM_EXTERNAL_ALERT_1_PRIORITY_DECODE_2
+        public uiexdb_externalAlertPriority_t DSDBM_EXTERNAL_ALERT_1_PRIORITY_DECODE_2
         {
             get
             {
-                return ((Garteno.Types.uiexdb_externalAlertPriority_t)(Parent.DSDBM_EXTERNAL_ALERT_1_PRIORITY_DECODE_2.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((uiexdb_externalAlertPriority_t)(Parent.DSDBM_EXTERNAL_ALERT_1_PRIORITY_DECODE_2.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -1492,11 +1493,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.uiexdb_externalAlertPriority_t DSDBM_EXTERNAL_ALERT_2_PRIORITY_DECODE_2
+        public uiexdb_externalAlertPriority_t DSDBM_EXTERNAL_ALERT_2_PRIORITY_DECODE_2
         {
             get
             {
-                return ((Garteno.Types.uiexdb_externalAlertPriority_t)(Parent.DSDBM_EXTERNAL_ALERT_2_PRIORITY_DECODE_2.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((uiexdb_externalAlertPriority_t)(Parent.DSDBM_EXTERNAL_ALERT_2_PRIORITY_DECODE_2.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -1528,11 +1529,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.uicm_callAlertType_t DSDBM_GROUP_CALL_ALERT_TYPE
+        public uicm_callAlertType_t DSDBM_GROUP_CALL_ALERT_TYPE
         {
             get
             {
-                return ((Garteno.Types.uicm_callAlertType_t)(Parent.DSDBM_GROUP_CALL_ALERT_TYPE.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((uicm_callAlertType_t)(Parent.DSDBM_GROUP_CALL_ALERT_TYPE.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -1540,11 +1541,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.uiexdb_externalAlertPriority_t DSDBM_EXTERNAL_ALERT_1_PRIORITY_GROUP
+        public uiexdb_externalAlertPriority_t DSDBM_EXTERNAL_ALERT_1_PRIORITY_GROUP
         {
             get
             {
-                return ((Garteno.Types.uiexdb_externalAlertPriority_t)(Parent.DSDBM_EXTERNAL_ALERT_1_PRIORITY_GROUP.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((uiexdb_externalAlertPriority_t)(Parent.DSDBM_EXTERNAL_ALERT_1_PRIORITY_GROUP.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -1552,11 +1553,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.uiexdb_externalAlertPriority_t DSDBM_EXTERNAL_ALERT_2_PRIORITY_GROUP
+        public uiexdb_externalAlertPriority_t DSDBM_EXTERNAL_ALERT_2_PRIORITY_GROUP
         {
             get
             {
-                return ((Garteno.Types.uiexdb_externalAlertPriority_t)(Parent.DSDBM_EXTERNAL_ALERT_2_PRIORITY_GROUP.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((uiexdb_externalAlertPriority_t)(Parent.DSDBM_EXTERNAL_ALERT_2_PRIORITY_GROUP.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -1576,11 +1577,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.uicm_callAlertType_t DSDBM_ALL_CALL_ALERT_TYPE
+        public uicm_callAlertType_t DSDBM_ALL_CALL_ALERT_TYPE
         {
             get
             {
-                return ((Garteno.Types.uicm_callAlertType_t)(Parent.DSDBM_ALL_CALL_ALERT_TYPE.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((uicm_callAlertType_t)(Parent.DSDBM_ALL_CALL_ALERT_TYPE.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -1588,11 +1589,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.uiexdb_externalAlertPriority_t DSDBM_EXTERNAL_ALERT_1_PRIORITY_ALL
+        public uiexdb_externalAlertPriority_t DSDBM_EXTERNAL_ALERT_1_PRIORITY_ALL
         {
             get
             {
-                return ((Garteno.Types.uiexdb_externalAlertPriority_t)(Parent.DSDBM_EXTERNAL_ALERT_1_PRIORITY_ALL.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((uiexdb_externalAlertPriority_t)(Parent.DSDBM_EXTERNAL_ALERT_1_PRIORITY_ALL.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -1600,11 +1601,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.uiexdb_externalAlertPriority_t DSDBM_EXTERNAL_ALERT_2_PRIORITY_ALL
+        public uiexdb_externalAlertPriority_t DSDBM_EXTERNAL_ALERT_2_PRIORITY_ALL
         {
             get
             {
-                return ((Garteno.Types.uiexdb_externalAlertPriority_t)(Parent.DSDBM_EXTERNAL_ALERT_2_PRIORITY_ALL.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((uiexdb_externalAlertPriority_t)(Parent.DSDBM_EXTERNAL_ALERT_2_PRIORITY_ALL.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -1624,11 +1625,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.uicm_callAlertType_t DSDBM_PRIORITY_CALL_ALERT_TYPE
+        public uicm_callAlertType_t DSDBM_PRIORITY_CALL_ALERT_TYPE
         {
             get
             {
-                return ((Garteno.Types.uicm_callAlertType_t)(Parent.DSDBM_PRIORITY_CALL_ALERT_TYPE.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((uicm_callAlertType_t)(Parent.DSDBM_PRIORITY_CALL_ALERT_TYPE.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -1636,11 +1637,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.uiexdb_externalAlertPriority_t DSDBM_EXTERNAL_ALERT_1_PRIORITY_PRIORITY
+        public uiexdb_externalAlertPriority_t DSDBM_EXTERNAL_ALERT_1_PRIORITY_PRIORITY
         {
             get
             {
-                return ((Garteno.Types.uiexdb_externalAlertPriority_t)(Parent.DSDBM_EXTERNAL_ALERT_1_PRIORITY_PRIORITY.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((uiexdb_externalAlertPriority_t)(Parent.DSDBM_EXTERNAL_ALERT_1_PRIORITY_PRIORITY.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -1648,11 +1649,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.uiexdb_externalAlertPriority_t DSDBM_EXTERNAL_ALERT_2_PRIORITY_PRIORITY
+        public uiexdb_externalAlertPriority_t DSDBM_EXTERNAL_ALERT_2_PRIORITY_PRIORITY
         {
             get
             {
-                return ((Garteno.Types.uiexdb_externalAlertPriority_t)(Parent.DSDBM_EXTERNAL_ALERT_2_PRIORITY_PRIORITY.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((uiexdb_externalAlertPriority_t)(Parent.DSDBM_EXTERNAL_ALERT_2_PRIORITY_PRIORITY.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -1672,11 +1673,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.uicm_callAlertType_t DSDBM_EMERGENCY_CALL_ALERT_TYPE
+        public uicm_callAlertType_t DSDBM_EMERGENCY_CALL_ALERT_TYPE
         {
             get
             {
-                return ((Garteno.Types.uicm_callAlertType_t)(Parent.DSDBM_EMERGENCY_CALL_ALERT_TYPE.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((uicm_callAlertType_t)(Parent.DSDBM_EMERGENCY_CALL_ALERT_TYPE.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -1684,11 +1685,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.uiexdb_externalAlertPriority_t DSDBM_EXTERNAL_ALERT_1_PRIORITY_EMERGENCY
+        public uiexdb_externalAlertPriority_t DSDBM_EXTERNAL_ALERT_1_PRIORITY_EMERGENCY
         {
             get
             {
-                return ((Garteno.Types.uiexdb_externalAlertPriority_t)(Parent.DSDBM_EXTERNAL_ALERT_1_PRIORITY_EMERGENCY.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((uiexdb_externalAlertPriority_t)(Parent.DSDBM_EXTERNAL_ALERT_1_PRIORITY_EMERGENCY.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -1696,11 +1697,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.uiexdb_externalAlertPriority_t DSDBM_EXTERNAL_ALERT_2_PRIORITY_EMERGENCY
+        public uiexdb_externalAlertPriority_t DSDBM_EXTERNAL_ALERT_2_PRIORITY_EMERGENCY
         {
             get
             {
-                return ((Garteno.Types.uiexdb_externalAlertPriority_t)(Parent.DSDBM_EXTERNAL_ALERT_2_PRIORITY_EMERGENCY.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((uiexdb_externalAlertPriority_t)(Parent.DSDBM_EXTERNAL_ALERT_2_PRIORITY_EMERGENCY.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -1712,11 +1713,11 @@ namespace Garteno.DataSchema.Torso
         /// PTT, EPTT1 and EPTT2 each have their own send-position column of type
         /// gps_sendOnPttType_t. Setting one leaves the other two unchanged.
         /// </summary>
-        public Garteno.Types.gps_sendOnPttType_t DSDBM_CBO_GPSNETWORK_SEND_POS_ON_PTT
+        public gps_sendOnPttType_t DSDBM_CBO_GPSNETWORK_SEND_POS_ON_PTT
         {
             get
             {
-                return ((Garteno.Types.gps_sendOnPttType_t)(Parent.DSDBM_CBO_GPSNETWORK_SEND_POS_ON_PTT.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((gps_sendOnPttType_t)(Parent.DSDBM_CBO_GPSNETWORK_SEND_POS_ON_PTT.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -1724,11 +1725,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.gps_sendOnPttType_t DSDBM_CBO_GPSNETWORK_SEND_POS_ON_EPTT1
+        public gps_sendOnPttType_t DSDBM_CBO_GPSNETWORK_SEND_POS_ON_EPTT1
         {
             get
             {
-                return ((Garteno.Types.gps_sendOnPttType_t)(Parent.DSDBM_CBO_GPSNETWORK_SEND_POS_ON_EPTT1.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((gps_sendOnPttType_t)(Parent.DSDBM_CBO_GPSNETWORK_SEND_POS_ON_EPTT1.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {
@@ -1736,11 +1737,11 @@ namespace Garteno.DataSchema.Torso
             }
         }
         
-        public Garteno.Types.gps_sendOnPttType_t DSDBM_CBO_GPSNETWORK_SEND_POS_ON_EPTT2
+        public gps_sendOnPttType_t DSDBM_CBO_GPSNETWORK_SEND_POS_ON_EPTT2
         {
             get
             {
-                return ((Garteno.Types.gps_sendOnPttType_t)(Parent.DSDBM_CBO_GPSNETWORK_SEND_POS_ON_EPTT2.get_ValueLongUnsafe(this.RecordNumber)));
+                return ((gps_sendOnPttType_t)(Parent.DSDBM_CBO_GPSNETWORK_SEND_POS_ON_EPTT2.get_ValueLongUnsafe(this.RecordNumber)));
             }
             set
             {

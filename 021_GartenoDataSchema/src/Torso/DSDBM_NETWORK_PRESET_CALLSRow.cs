@@ -10,9 +10,9 @@ namespace Garteno.DataSchema.Torso {
 		public string DSDBM_1121_BURST_1ID {
 			// Burst IDs 1 to 4 are separate fields, so each one is read and written on its own.
 			get {
-				return Parent.DSDBM_1121_BURST_1ID.ValueStringUnsafe[RecordNumber];
+				return Parent.DSDBM_1121_BURST_1ID.get_ValueStringUnsafe(RecordNumber);
 			} set {
-				Parent.DSDBM_1121_BURST_1ID.ValueStringUnsafe[RecordNumber] = value;
+				Parent.DSDBM_1121_BURST_1ID.set_ValueStringUnsafe(RecordNumber, value);
 			}
 		}
 	
@@ -21,9 +21,9 @@ namespace Garteno.DataSchema.Torso {
 		/// </summary>
 		public string DSDBM_1121_BURST_2ID {
 			get {
-				return Parent.DSDBM_1121_BURST_2ID.ValueStringUnsafe[RecordNumber];
+				return Parent.DSDBM_1121_BURST_2ID.get_ValueStringUnsafe(RecordNumber);
 			} set {
-				Parent.DSDBM_1121_BURST_2ID.ValueStringUnsafe[RecordNumber] = value;
+				Parent.DSDBM_1121_BURST_2ID.set_ValueStringUnsafe(RecordNumber, value);
 			}
 		}
 	
@@ -32,9 +32,9 @@ namespace Garteno.DataSchema.Torso {
 		/// </summary>
 		public string DSDBM_1121_BURST_3ID {
 			get {
-				return Parent.DSDBM_1121_BURST_3ID.ValueStringUnsafe[RecordNumber];
+				return Parent.DSDBM_1121_BURST_3ID.get_ValueStringUnsafe(RecordNumber);
 			} set {
-				Parent.DSDBM_1121_BURST_3ID.ValueStringUnsafe[RecordNumber] = value;
+				Parent.DSDBM_1121_BURST_3ID.set_ValueStringUnsafe(RecordNumber, value);
 			}
 		}
 	
@@ -43,9 +43,9 @@ namespace Garteno.DataSchema.Torso {
 		/// </summary>
 		public string DSDBM_1121_BURST_4ID {
 			get {
-				return Parent.DSDBM_1121_BURST_4ID.ValueStringUnsafe[RecordNumber];
+				return Parent.DSDBM_1121_BURST_4ID.get_ValueStringUnsafe(RecordNumber);
 			} set {
-				Parent.DSDBM_1121_BURST_4ID.ValueStringUnsafe[RecordNumber] = value;
+				Parent.DSDBM_1121_BURST_4ID.set_ValueStringUnsafe(RecordNumber, value);
 			}
 		}
 	
@@ -55,9 +55,9 @@ namespace Garteno.DataSchema.Torso {
 		public string DSDBM_1121_CALL_STRING {
 			// The call string is stored as one text value.
 			get {
-				return Parent.DSDBM_1121_CALL_STRING.ValueStringUnsafe[RecordNumber];
+				return Parent.DSDBM_1121_CALL_STRING.get_ValueStringUnsafe(RecordNumber);
 			} set {
-				Parent.DSDBM_1121_CALL_STRING.ValueStringUnsafe[RecordNumber] = value;
+				Parent.DSDBM_1121_CALL_STRING.set_ValueStringUnsafe(RecordNumber, value);
 			}
 		}
 	
@@ -66,9 +66,9 @@ namespace Garteno.DataSchema.Torso {
 		/// </summary>
 		public string DSDBM_1121_LABEL {
 			get {
-				return Parent.DSDBM_1121_LABEL.ValueStringUnsafe[RecordNumber];
+				return Parent.DSDBM_1121_LABEL.get_ValueStringUnsafe(RecordNumber);
 			} set {
-				Parent.DSDBM_1121_LABEL.ValueStringUnsafe[RecordNumber] = value;
+				Parent.DSDBM_1121_LABEL.set_ValueStringUnsafe(RecordNumber, value);
 			}
 		}
 	}

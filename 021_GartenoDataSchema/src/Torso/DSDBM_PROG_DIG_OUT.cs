@@ -1,3 +1,4 @@
+using XpaCore;
 using Types;
 namespace Garteno.DataSchema.Torso
 {

@@ -12,9 +12,9 @@ namespace Garteno.DataSchema.Torso {
 			// This first-beep cadence pairs with cadence 2 below, and the two make up the
 			// individual call alert.
 			get {
-				return Parent.DSDBM_SELCALL_INDIV_CALL_RX_CADENCE_1.ValueStringUnsafe[RecordNumber];
+				return Parent.DSDBM_SELCALL_INDIV_CALL_RX_CADENCE_1.get_ValueStringUnsafe(RecordNumber);
 			} set {
-				Parent.DSDBM_SELCALL_INDIV_CALL_RX_CADENCE_1.ValueStringUnsafe[RecordNumber] = value;
+				Parent.DSDBM_SELCALL_INDIV_CALL_RX_CADENCE_1.set_ValueStringUnsafe(RecordNumber, value);
 			}
 		}
 	
@@ -23,9 +23,9 @@ namespace Garteno.DataSchema.Torso {
 		/// </summary>
 		public string DSDBM_SELCALL_INDIV_CALL_RX_CADENCE_2 {
 			get {
-				return Parent.DSDBM_SELCALL_INDIV_CALL_RX_CADENCE_2.ValueStringUnsafe[RecordNumber];
+				return Parent.DSDBM_SELCALL_INDIV_CALL_RX_CADENCE_2.get_ValueStringUnsafe(RecordNumber);
 			} set {
-				Parent.DSDBM_SELCALL_INDIV_CALL_RX_CADENCE_2.ValueStringUnsafe[RecordNumber] = value;
+				Parent.DSDBM_SELCALL_INDIV_CALL_RX_CADENCE_2.set_ValueStringUnsafe(RecordNumber, value);
 			}
 		}
 	
@@ -37,9 +37,9 @@ namespace Garteno.DataSchema.Torso {
 			// Each alert cadence string is read and written exactly as stored, with no trimming or
 			// validation.
 			get {
-				return Parent.DSDBM_SELCALL_GROUP_CALL_RX_CADENCE.ValueStringUnsafe[RecordNumber];
+				return Parent.DSDBM_SELCALL_GROUP_CALL_RX_CADENCE.get_ValueStringUnsafe(RecordNumber);
 			} set {
-				Parent.DSDBM_SELCALL_GROUP_CALL_RX_CADENCE.ValueStringUnsafe[RecordNumber] = value;
+				Parent.DSDBM_SELCALL_GROUP_CALL_RX_CADENCE.set_ValueStringUnsafe(RecordNumber, value);
 			}
 		}
 	
@@ -51,9 +51,9 @@ namespace Garteno.DataSchema.Torso {
 			// The property and field names carry a T99 prefix, unlike the Selcall names around
 			// them, so the names must be used exactly as written.
 			get {
-				return Parent.DSDBM_T99ALL_CALL_RX_CADENCE.ValueStringUnsafe[RecordNumber];
+				return Parent.DSDBM_T99ALL_CALL_RX_CADENCE.get_ValueStringUnsafe(RecordNumber);
 			} set {
-				Parent.DSDBM_T99ALL_CALL_RX_CADENCE.ValueStringUnsafe[RecordNumber] = value;
+				Parent.DSDBM_T99ALL_CALL_RX_CADENCE.set_ValueStringUnsafe(RecordNumber, value);
 			}
 		}
 	
@@ -63,9 +63,9 @@ namespace Garteno.DataSchema.Torso {
 		/// </summary>
 		public string DSDBM_SELCALL_PRIORITY_CALL_RX_CADENCE {
 			get {
-				return Parent.DSDBM_SELCALL_PRIORITY_CALL_RX_CADENCE.ValueStringUnsafe[RecordNumber];
+				return Parent.DSDBM_SELCALL_PRIORITY_CALL_RX_CADENCE.get_ValueStringUnsafe(RecordNumber);
 			} set {
-				Parent.DSDBM_SELCALL_PRIORITY_CALL_RX_CADENCE.ValueStringUnsafe[RecordNumber] = value;
+				Parent.DSDBM_SELCALL_PRIORITY_CALL_RX_CADENCE.set_ValueStringUnsafe(RecordNumber, value);
 			}
 		}
 	
@@ -75,9 +75,9 @@ namespace Garteno.DataSchema.Torso {
 		/// </summary>
 		public string DSDBM_SELCALL_EMERGENCY_CALL_RX_CADENCE {
 			get {
-				return Parent.DSDBM_SELCALL_EMERGENCY_CALL_RX_CADENCE.ValueStringUnsafe[RecordNumber];
+				return Parent.DSDBM_SELCALL_EMERGENCY_CALL_RX_CADENCE.get_ValueStringUnsafe(RecordNumber);
 			} set {
-				Parent.DSDBM_SELCALL_EMERGENCY_CALL_RX_CADENCE.ValueStringUnsafe[RecordNumber] = value;
+				Parent.DSDBM_SELCALL_EMERGENCY_CALL_RX_CADENCE.set_ValueStringUnsafe(RecordNumber, value);
 			}
 		}
 	}

@@ -1,6 +1,6 @@
+using XpaCore;
 using ComVectorLib1;
-using Garteno.DataSchema.Types;
-using Garteno.DataSchema.Interfaces;
+using Types;
 
 
 namespace Garteno.DataSchema.Torso {

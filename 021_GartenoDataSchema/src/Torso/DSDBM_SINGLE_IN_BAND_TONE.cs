@@ -1,11 +1,6 @@
 using System;
-using Garteno.Disk;
-using Garteno.DBMGR.Database;
-using Garteno.DBMGR.Database.Types;
-using Garteno.DBMGR.Database.Types.Mapped;
 using Garteno.DataSchema;
-using Garteno.Types;
-using Garteno.Torso;
+using Types;
 
 namespace Garteno.DataSchema.Torso
 {

@@ -1,3 +1,4 @@
+using XpaCore;
 //---------------------------------------------------------------------------
 using System;
 using Types;
@@ -92,8 +93,8 @@ namespace Garteno.DataSchema.Torso
 	{
 		public Int32 DSDBM_SPECS_RADIO_SERIAL_NUMBER
 		{
-			get { return Parent.DSDBM_SPECS_RADIO_SERIAL_NUMBER.ValueLongUnsafe[RecordNumber]; }
-			set { Parent.DSDBM_SPECS_RADIO_SERIAL_NUMBER.ValueLongUnsafe[RecordNumber] = value; }
+			get { return Parent.DSDBM_SPECS_RADIO_SERIAL_NUMBER.get_ValueLongUnsafe(RecordNumber); }
+			set { Parent.DSDBM_SPECS_RADIO_SERIAL_NUMBER.set_ValueLongUnsafe(RecordNumber, value); }
 		}
 		/// <summary>
 		/// Enum-typed properties cast the stored integer in both directions. No range check is
@@ -102,58 +103,58 @@ namespace Garteno.DataSchema.Torso
 		/// </summary>
 		public dsdbm_enable_t DSDBM_SPECS_RESET_ON_ERROR
 		{
-			get { return (dsdbm_enable_t)Parent.DSDBM_SPECS_RESET_ON_ERROR.ValueLongUnsafe[RecordNumber]; }
-			set { Parent.DSDBM_SPECS_RESET_ON_ERROR.ValueLongUnsafe[RecordNumber] = (int)value; }
+			get { return (dsdbm_enable_t)Parent.DSDBM_SPECS_RESET_ON_ERROR.get_ValueLongUnsafe(RecordNumber); }
+			set { Parent.DSDBM_SPECS_RESET_ON_ERROR.set_ValueLongUnsafe(RecordNumber, (int)value); }
 		}
 		public Int32 DSDBM_SPECS_PUBLIC_ADD_TIMER
 		{
-			get { return Parent.DSDBM_SPECS_PUBLIC_ADD_TIMER.ValueLongUnsafe[RecordNumber]; }
-			set { Parent.DSDBM_SPECS_PUBLIC_ADD_TIMER.ValueLongUnsafe[RecordNumber] = value; }
+			get { return Parent.DSDBM_SPECS_PUBLIC_ADD_TIMER.get_ValueLongUnsafe(RecordNumber); }
+			set { Parent.DSDBM_SPECS_PUBLIC_ADD_TIMER.set_ValueLongUnsafe(RecordNumber, value); }
 		}
 		public Int32 DSDBM_SPECS_PUBLIC_ADD_VOLUME
 		{
-			get { return Parent.DSDBM_SPECS_PUBLIC_ADD_VOLUME.ValueLongUnsafe[RecordNumber]; }
-			set { Parent.DSDBM_SPECS_PUBLIC_ADD_VOLUME.ValueLongUnsafe[RecordNumber] = value; }
+			get { return Parent.DSDBM_SPECS_PUBLIC_ADD_VOLUME.get_ValueLongUnsafe(RecordNumber); }
+			set { Parent.DSDBM_SPECS_PUBLIC_ADD_VOLUME.set_ValueLongUnsafe(RecordNumber, value); }
 		}
 		public cpcmch_powerLevel_t DSDBM_SPECS_LOW_POWER_TRANSMIT_LEVEL
 		{
-			get { return (cpcmch_powerLevel_t)Parent.DSDBM_SPECS_LOW_POWER_TRANSMIT_LEVEL.ValueLongUnsafe[RecordNumber]; }
-			set { Parent.DSDBM_SPECS_LOW_POWER_TRANSMIT_LEVEL.ValueLongUnsafe[RecordNumber] = (int)value; }
+			get { return (cpcmch_powerLevel_t)Parent.DSDBM_SPECS_LOW_POWER_TRANSMIT_LEVEL.get_ValueLongUnsafe(RecordNumber); }
+			set { Parent.DSDBM_SPECS_LOW_POWER_TRANSMIT_LEVEL.set_ValueLongUnsafe(RecordNumber, (int)value); }
 		}
 		public Int32 DSDBM_SPECS_MINIMUM_VOLUME_LEVEL
 		{
-			get { return Parent.DSDBM_SPECS_MINIMUM_VOLUME_LEVEL.ValueLongUnsafe[RecordNumber]; }
-			set { Parent.DSDBM_SPECS_MINIMUM_VOLUME_LEVEL.ValueLongUnsafe[RecordNumber] = value; }
+			get { return Parent.DSDBM_SPECS_MINIMUM_VOLUME_LEVEL.get_ValueLongUnsafe(RecordNumber); }
+			set { Parent.DSDBM_SPECS_MINIMUM_VOLUME_LEVEL.set_ValueLongUnsafe(RecordNumber, value); }
 		}
 		public uicm_powerUpOption_t DSDBM_SPECS_POWER_ON_MODE
 		{
-			get { return (uicm_powerUpOption_t)Parent.DSDBM_SPECS_POWER_ON_MODE.ValueLongUnsafe[RecordNumber]; }
-			set { Parent.DSDBM_SPECS_POWER_ON_MODE.ValueLongUnsafe[RecordNumber] = (int)value; }
+			get { return (uicm_powerUpOption_t)Parent.DSDBM_SPECS_POWER_ON_MODE.get_ValueLongUnsafe(RecordNumber); }
+			set { Parent.DSDBM_SPECS_POWER_ON_MODE.set_ValueLongUnsafe(RecordNumber, (int)value); }
 		}
 		public dsdbm_enable_t DSDBM_SPECS_T2000_MIC
 		{
-			get { return (dsdbm_enable_t)Parent.DSDBM_SPECS_T2000_MIC.ValueLongUnsafe[RecordNumber]; }
-			set { Parent.DSDBM_SPECS_T2000_MIC.ValueLongUnsafe[RecordNumber] = (int)value; }
+			get { return (dsdbm_enable_t)Parent.DSDBM_SPECS_T2000_MIC.get_ValueLongUnsafe(RecordNumber); }
+			set { Parent.DSDBM_SPECS_T2000_MIC.set_ValueLongUnsafe(RecordNumber, (int)value); }
 		}
 		public uicmem_emergencyAudioSrc_t DSDBM_SPECS_EMERGENCY_MIC
 		{
-			get { return (uicmem_emergencyAudioSrc_t)Parent.DSDBM_SPECS_EMERGENCY_MIC.ValueLongUnsafe[RecordNumber]; }
-			set { Parent.DSDBM_SPECS_EMERGENCY_MIC.ValueLongUnsafe[RecordNumber] = (int)value; }
+			get { return (uicmem_emergencyAudioSrc_t)Parent.DSDBM_SPECS_EMERGENCY_MIC.get_ValueLongUnsafe(RecordNumber); }
+			set { Parent.DSDBM_SPECS_EMERGENCY_MIC.set_ValueLongUnsafe(RecordNumber, (int)value); }
 		}
 		public pcapps_radiobands_t DSDBM_SPECS_RADIO_BAND
 		{
-			get { return (pcapps_radiobands_t)Parent.DSDBM_SPECS_RADIO_BAND.ValueLongUnsafe[RecordNumber]; }
-			set { Parent.DSDBM_SPECS_RADIO_BAND.ValueLongUnsafe[RecordNumber] = (int)value; }
+			get { return (pcapps_radiobands_t)Parent.DSDBM_SPECS_RADIO_BAND.get_ValueLongUnsafe(RecordNumber); }
+			set { Parent.DSDBM_SPECS_RADIO_BAND.set_ValueLongUnsafe(RecordNumber, (int)value); }
 		}
 		public Int32 DSDBM_SPECS_MINIMUM_TONE_VOLUME_LEVEL
 		{
-			get { return Parent.DSDBM_SPECS_MINIMUM_TONE_VOLUME_LEVEL.ValueLongUnsafe[RecordNumber]; }
-			set { Parent.DSDBM_SPECS_MINIMUM_TONE_VOLUME_LEVEL.ValueLongUnsafe[RecordNumber] = value; }
+			get { return Parent.DSDBM_SPECS_MINIMUM_TONE_VOLUME_LEVEL.get_ValueLongUnsafe(RecordNumber); }
+			set { Parent.DSDBM_SPECS_MINIMUM_TONE_VOLUME_LEVEL.set_ValueLongUnsafe(RecordNumber, value); }
 		}
 		public dsdbm_startupMode_t DSDBM_SPECS_STARTUP_MODE
 		{
-			get { return (dsdbm_startupMode_t)Parent.DSDBM_SPECS_STARTUP_MODE.ValueLongUnsafe[RecordNumber]; }
-			set { Parent.DSDBM_SPECS_STARTUP_MODE.ValueLongUnsafe[RecordNumber] = (int)value; }
+			get { return (dsdbm_startupMode_t)Parent.DSDBM_SPECS_STARTUP_MODE.get_ValueLongUnsafe(RecordNumber); }
+			set { Parent.DSDBM_SPECS_STARTUP_MODE.set_ValueLongUnsafe(RecordNumber, (int)value); }
 		}
 		/// <summary>
 		/// String columns use ValueStringUnsafe instead of ValueLongUnsafe; the accessor has to
@@ -161,33 +162,33 @@ namespace Garteno.DataSchema.Torso
 		/// </summary>
 		public String DSDBM_SPECS_TORSO_NAME
 		{
-			get { return Parent.DSDBM_SPECS_TORSO_NAME.ValueStringUnsafe[RecordNumber]; }
-			set { Parent.DSDBM_SPECS_TORSO_NAME.ValueStringUnsafe[RecordNumber] = value; }
+			get { return Parent.DSDBM_SPECS_TORSO_NAME.get_ValueStringUnsafe(RecordNumber); }
+			set { Parent.DSDBM_SPECS_TORSO_NAME.set_ValueStringUnsafe(RecordNumber, value); }
 		}
 		public dsdbm_enable_t DSDBM_EXTN_ALERT_IS_PERSISTENT
 		{
-			get { return (dsdbm_enable_t)Parent.DSDBM_EXTN_ALERT_IS_PERSISTENT.ValueLongUnsafe[RecordNumber]; }
-			set { Parent.DSDBM_EXTN_ALERT_IS_PERSISTENT.ValueLongUnsafe[RecordNumber] = (int)value; }
+			get { return (dsdbm_enable_t)Parent.DSDBM_EXTN_ALERT_IS_PERSISTENT.get_ValueLongUnsafe(RecordNumber); }
+			set { Parent.DSDBM_EXTN_ALERT_IS_PERSISTENT.set_ValueLongUnsafe(RecordNumber, (int)value); }
 		}
 		public Int32 DSDBM_SPECS_AUTO_POWER_DOWN_TIMER
 		{
-			get { return Parent.DSDBM_SPECS_AUTO_POWER_DOWN_TIMER.ValueLongUnsafe[RecordNumber]; }
-			set { Parent.DSDBM_SPECS_AUTO_POWER_DOWN_TIMER.ValueLongUnsafe[RecordNumber] = value; }
+			get { return Parent.DSDBM_SPECS_AUTO_POWER_DOWN_TIMER.get_ValueLongUnsafe(RecordNumber); }
+			set { Parent.DSDBM_SPECS_AUTO_POWER_DOWN_TIMER.set_ValueLongUnsafe(RecordNumber, value); }
 		}
 		public dsdbm_standardsCompliance_t DSDBM_GLOBAL_STANDARDS_COMPLIANCE
 		{
-			get { return (dsdbm_standardsCompliance_t)Parent.DSDBM_GLOBAL_STANDARDS_COMPLIANCE.ValueLongUnsafe[RecordNumber]; }
-			set { Parent.DSDBM_GLOBAL_STANDARDS_COMPLIANCE.ValueLongUnsafe[RecordNumber] = (int)value; }
+			get { return (dsdbm_standardsCompliance_t)Parent.DSDBM_GLOBAL_STANDARDS_COMPLIANCE.get_ValueLongUnsafe(RecordNumber); }
+			set { Parent.DSDBM_GLOBAL_STANDARDS_COMPLIANCE.set_ValueLongUnsafe(RecordNumber, (int)value); }
 		}
 		public dsdbm_enable_t DSDBM_EXTN_ALERT_ACTIVE_ON_STARTUP
 		{
-			get { return (dsdbm_enable_t)Parent.DSDBM_EXTN_ALERT_ACTIVE_ON_STARTUP.ValueLongUnsafe[RecordNumber]; }
-			set { Parent.DSDBM_EXTN_ALERT_ACTIVE_ON_STARTUP.ValueLongUnsafe[RecordNumber] = (int)value; }
+			get { return (dsdbm_enable_t)Parent.DSDBM_EXTN_ALERT_ACTIVE_ON_STARTUP.get_ValueLongUnsafe(RecordNumber); }
+			set { Parent.DSDBM_EXTN_ALERT_ACTIVE_ON_STARTUP.set_ValueLongUnsafe(RecordNumber, (int)value); }
 		}
 		public pcapps_micSensitivity_t DSDBM_MIC_SENSITIVITY_LEVEL
 		{
-			get { return (pcapps_micSensitivity_t)Parent.DSDBM_MIC_SENSITIVITY_LEVEL.ValueLongUnsafe[RecordNumber]; }
-			set { Parent.DSDBM_MIC_SENSITIVITY_LEVEL.ValueLongUnsafe[RecordNumber] = (int)value; }
+			get { return (pcapps_micSensitivity_t)Parent.DSDBM_MIC_SENSITIVITY_LEVEL.get_ValueLongUnsafe(RecordNumber); }
+			set { Parent.DSDBM_MIC_SENSITIVITY_LEVEL.set_ValueLongUnsafe(RecordNumber, (int)value); }
 		}
 		/// <summary>
 		/// This is held as a plain Int32 rather than an enum, so any stored integer passes through
@@ -195,33 +196,33 @@ namespace Garteno.DataSchema.Torso
 		/// </summary>
 		public Int32 DSDBM_MIC_SENSITIVITY_COVERT_MODE_DIFF
 		{
-			get { return Parent.DSDBM_MIC_SENSITIVITY_COVERT_MODE_DIFF.ValueLongUnsafe[RecordNumber]; }
-			set { Parent.DSDBM_MIC_SENSITIVITY_COVERT_MODE_DIFF.ValueLongUnsafe[RecordNumber] = value; }
+			get { return Parent.DSDBM_MIC_SENSITIVITY_COVERT_MODE_DIFF.get_ValueLongUnsafe(RecordNumber); }
+			set { Parent.DSDBM_MIC_SENSITIVITY_COVERT_MODE_DIFF.set_ValueLongUnsafe(RecordNumber, value); }
 		}
 		public dsdbm_enable_t DSDBM_SPECS_PERMIT_REPEATER_OPERATIONS
 		{
-			get { return (dsdbm_enable_t)Parent.DSDBM_SPECS_PERMIT_REPEATER_OPERATIONS.ValueLongUnsafe[RecordNumber]; }
-			set { Parent.DSDBM_SPECS_PERMIT_REPEATER_OPERATIONS.ValueLongUnsafe[RecordNumber] = (int)value; }
+			get { return (dsdbm_enable_t)Parent.DSDBM_SPECS_PERMIT_REPEATER_OPERATIONS.get_ValueLongUnsafe(RecordNumber); }
+			set { Parent.DSDBM_SPECS_PERMIT_REPEATER_OPERATIONS.set_ValueLongUnsafe(RecordNumber, (int)value); }
 		}
 		public String DSDBM_SPECS_CUSTOMER_INFORMATION
 		{
-			get { return Parent.DSDBM_SPECS_CUSTOMER_INFORMATION.ValueStringUnsafe[RecordNumber]; }
-			set { Parent.DSDBM_SPECS_CUSTOMER_INFORMATION.ValueStringUnsafe[RecordNumber] = value; }
+			get { return Parent.DSDBM_SPECS_CUSTOMER_INFORMATION.get_ValueStringUnsafe(RecordNumber); }
+			set { Parent.DSDBM_SPECS_CUSTOMER_INFORMATION.set_ValueStringUnsafe(RecordNumber, value); }
 		}
 		public dsdbm_enable_t DSDBM_SPECS_ALLOW_PROG_MODE_WHEN_INHIBITED
 		{
-			get { return (dsdbm_enable_t)Parent.DSDBM_SPECS_ALLOW_PROG_MODE_WHEN_INHIBITED.ValueLongUnsafe[RecordNumber]; }
-			set { Parent.DSDBM_SPECS_ALLOW_PROG_MODE_WHEN_INHIBITED.ValueLongUnsafe[RecordNumber] = (int)value; }
+			get { return (dsdbm_enable_t)Parent.DSDBM_SPECS_ALLOW_PROG_MODE_WHEN_INHIBITED.get_ValueLongUnsafe(RecordNumber); }
+			set { Parent.DSDBM_SPECS_ALLOW_PROG_MODE_WHEN_INHIBITED.set_ValueLongUnsafe(RecordNumber, (int)value); }
 		}
 		public dsdbm_enable_t DSDBM_SPECS_ALLOW_UNINHIBIT_VIA_PROGRAMMING
 		{
-			get { return (dsdbm_enable_t)Parent.DSDBM_SPECS_ALLOW_UNINHIBIT_VIA_PROGRAMMING.ValueLongUnsafe[RecordNumber]; }
-			set { Parent.DSDBM_SPECS_ALLOW_UNINHIBIT_VIA_PROGRAMMING.ValueLongUnsafe[RecordNumber] = (int)value; }
+			get { return (dsdbm_enable_t)Parent.DSDBM_SPECS_ALLOW_UNINHIBIT_VIA_PROGRAMMING.get_ValueLongUnsafe(RecordNumber); }
+			set { Parent.DSDBM_SPECS_ALLOW_UNINHIBIT_VIA_PROGRAMMING.set_ValueLongUnsafe(RecordNumber, (int)value); }
 		}
 		public pcapps_radiobands_t DSDBM_BAND_T_9K
 		{
-			get { return (pcapps_radiobands_t)Parent.DSDBM_BAND_T_9K.ValueLongUnsafe[RecordNumber]; }
-			set { Parent.DSDBM_BAND_T_9K.ValueLongUnsafe[RecordNumber] = (int)value; }
+			get { return (pcapps_radiobands_t)Parent.DSDBM_BAND_T_9K.get_ValueLongUnsafe(RecordNumber); }
+			set { Parent.DSDBM_BAND_T_9K.set_ValueLongUnsafe(RecordNumber, (int)value); }
 		}
 		/// <summary>
 		/// These generate flags are plain integers, not dsdbm_enable_t, so callers compare raw
@@ -229,23 +230,23 @@ namespace Garteno.DataSchema.Torso
 		/// </summary>
 		public Int32 DSDBM_GENERATE_PTT
 		{
-			get { return Parent.DSDBM_GENERATE_PTT.ValueLongUnsafe[RecordNumber]; }
-			set { Parent.DSDBM_GENERATE_PTT.ValueLongUnsafe[RecordNumber] = value; }
+			get { return Parent.DSDBM_GENERATE_PTT.get_ValueLongUnsafe(RecordNumber); }
+			set { Parent.DSDBM_GENERATE_PTT.set_ValueLongUnsafe(RecordNumber, value); }
 		}
 		public Int32 DSDBM_GENRATE_FIXED_FORMAT_BURSTS_GRID
 		{
-			get { return Parent.DSDBM_GENRATE_FIXED_FORMAT_BURSTS_GRID.ValueLongUnsafe[RecordNumber]; }
-			set { Parent.DSDBM_GENRATE_FIXED_FORMAT_BURSTS_GRID.ValueLongUnsafe[RecordNumber] = value; }
+			get { return Parent.DSDBM_GENRATE_FIXED_FORMAT_BURSTS_GRID.get_ValueLongUnsafe(RecordNumber); }
+			set { Parent.DSDBM_GENRATE_FIXED_FORMAT_BURSTS_GRID.set_ValueLongUnsafe(RecordNumber, value); }
 		}
 		public Int32 DSDBM_PATIMER
 		{
-			get { return Parent.DSDBM_PATIMER.ValueLongUnsafe[RecordNumber]; }
-			set { Parent.DSDBM_PATIMER.ValueLongUnsafe[RecordNumber] = value; }
+			get { return Parent.DSDBM_PATIMER.get_ValueLongUnsafe(RecordNumber); }
+			set { Parent.DSDBM_PATIMER.set_ValueLongUnsafe(RecordNumber, value); }
 		}
 		public Int32 DSDBM_GENERATE_CONTROL_STATUS
 		{
-			get { return Parent.DSDBM_GENERATE_CONTROL_STATUS.ValueLongUnsafe[RecordNumber]; }
-			set { Parent.DSDBM_GENERATE_CONTROL_STATUS.ValueLongUnsafe[RecordNumber] = value; }
+			get { return Parent.DSDBM_GENERATE_CONTROL_STATUS.get_ValueLongUnsafe(RecordNumber); }
+			set { Parent.DSDBM_GENERATE_CONTROL_STATUS.set_ValueLongUnsafe(RecordNumber, value); }
 		}
 	}
 }

@@ -34,13 +34,13 @@ namespace Garteno.DataSchema.Torso
         /// </summary>
         public pscvcs_startupOnChannelOrGroup_t DSDBM_STARTUP_ON_CHANNEL_OR_GROUP
         {
-            get { return (pscvcs_startupOnChannelOrGroup_t)Parent.DSDBM_STARTUP_ON_CHANNEL_OR_GROUP.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_STARTUP_ON_CHANNEL_OR_GROUP.ValueLongUnsafe[RecordNumber] = (int)value; }
+            get { return (pscvcs_startupOnChannelOrGroup_t)Parent.DSDBM_STARTUP_ON_CHANNEL_OR_GROUP.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_STARTUP_ON_CHANNEL_OR_GROUP.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
         public int DSDBM_STARTUP_CHANNEL
         {
-            get { return Parent.DSDBM_STARTUP_CHANNEL.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_STARTUP_CHANNEL.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_STARTUP_CHANNEL.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_STARTUP_CHANNEL.set_ValueLongUnsafe(RecordNumber, value); }
         }
         /// <summary>
         /// The group is kept both as an int and as a display string; the two are not tied together
@@ -48,18 +48,18 @@ namespace Garteno.DataSchema.Torso
         /// </summary>
         public int DSDBM_STARTUP_GROUP
         {
-            get { return Parent.DSDBM_STARTUP_GROUP.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_STARTUP_GROUP.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_STARTUP_GROUP.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_STARTUP_GROUP.set_ValueLongUnsafe(RecordNumber, value); }
         }
         public string DSDBM_STARTUP_GROUP_UI
         {
-            get { return Parent.DSDBM_STARTUP_GROUP_UI.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_STARTUP_GROUP_UI.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_STARTUP_GROUP_UI.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_STARTUP_GROUP_UI.set_ValueStringUnsafe(RecordNumber, value); }
         }
         public int DSDBM_STARTUP_ZONE_ID
         {
-            get { return Parent.DSDBM_STARTUP_ZONE_ID.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_STARTUP_ZONE_ID.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_STARTUP_ZONE_ID.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_STARTUP_ZONE_ID.set_ValueLongUnsafe(RecordNumber, value); }
         }
     }
 }

@@ -51,13 +51,13 @@ namespace Garteno.DataSchema.Torso
 	{
 		public dsdbm_enable_t DSDBM_SUBAUD_VALIDATE_WHEN_CALL_RECEIVED
 		{
-			get { return (dsdbm_enable_t)Parent.DSDBM_SUBAUD_VALIDATE_WHEN_CALL_RECEIVED.ValueLongUnsafe[RecordNumber]; }
-			set { Parent.DSDBM_SUBAUD_VALIDATE_WHEN_CALL_RECEIVED.ValueLongUnsafe[RecordNumber] = (int)value; }
+			get { return (dsdbm_enable_t)Parent.DSDBM_SUBAUD_VALIDATE_WHEN_CALL_RECEIVED.get_ValueLongUnsafe(RecordNumber); }
+			set { Parent.DSDBM_SUBAUD_VALIDATE_WHEN_CALL_RECEIVED.set_ValueLongUnsafe(RecordNumber, (int)value); }
 		}
 		public cpcvsa_subAudibleFilterEnable_t DSDBM_SUBAUD_FILTER_ENABLED
 		{
-			get { return (cpcvsa_subAudibleFilterEnable_t)Parent.DSDBM_SUBAUD_FILTER_ENABLED.ValueLongUnsafe[RecordNumber]; }
-			set { Parent.DSDBM_SUBAUD_FILTER_ENABLED.ValueLongUnsafe[RecordNumber] = (int)value; }
+			get { return (cpcvsa_subAudibleFilterEnable_t)Parent.DSDBM_SUBAUD_FILTER_ENABLED.get_ValueLongUnsafe(RecordNumber); }
+			set { Parent.DSDBM_SUBAUD_FILTER_ENABLED.set_ValueLongUnsafe(RecordNumber, (int)value); }
 		}
 		/// <summary>
 		/// TX and RX polarity share one enum type but are separate columns, so setting one leaves
@@ -65,13 +65,13 @@ namespace Garteno.DataSchema.Torso
 		/// </summary>
 		public cpcvsa_subAudiblePolarity_t DSDBM_SUBAUD_DCS_TX_POLARITY
 		{
-			get { return (cpcvsa_subAudiblePolarity_t)Parent.DSDBM_SUBAUD_DCS_TX_POLARITY.ValueLongUnsafe[RecordNumber]; }
-			set { Parent.DSDBM_SUBAUD_DCS_TX_POLARITY.ValueLongUnsafe[RecordNumber] = (int)value; }
+			get { return (cpcvsa_subAudiblePolarity_t)Parent.DSDBM_SUBAUD_DCS_TX_POLARITY.get_ValueLongUnsafe(RecordNumber); }
+			set { Parent.DSDBM_SUBAUD_DCS_TX_POLARITY.set_ValueLongUnsafe(RecordNumber, (int)value); }
 		}
 		public cpcvsa_subAudiblePolarity_t DSDBM_SUBAUD_DCS_RX_POLARITY
 		{
-			get { return (cpcvsa_subAudiblePolarity_t)Parent.DSDBM_SUBAUD_DCS_RX_POLARITY.ValueLongUnsafe[RecordNumber]; }
-			set { Parent.DSDBM_SUBAUD_DCS_RX_POLARITY.ValueLongUnsafe[RecordNumber] = (int)value; }
+			get { return (cpcvsa_subAudiblePolarity_t)Parent.DSDBM_SUBAUD_DCS_RX_POLARITY.get_ValueLongUnsafe(RecordNumber); }
+			set { Parent.DSDBM_SUBAUD_DCS_RX_POLARITY.set_ValueLongUnsafe(RecordNumber, (int)value); }
 		}
 		/// <summary>
 		/// Like the other enum properties, the stored integer is cast both ways without a range
@@ -79,8 +79,8 @@ namespace Garteno.DataSchema.Torso
 		/// </summary>
 		public cpcvsa_subAudibleRTBPhase_t DSDBM_SUBAUD_CTCSS_RTB_PHASE_SHIFT
 		{
-			get { return (cpcvsa_subAudibleRTBPhase_t)Parent.DSDBM_SUBAUD_CTCSS_RTB_PHASE_SHIFT.ValueLongUnsafe[RecordNumber]; }
-			set { Parent.DSDBM_SUBAUD_CTCSS_RTB_PHASE_SHIFT.ValueLongUnsafe[RecordNumber] = (int)value; }
+			get { return (cpcvsa_subAudibleRTBPhase_t)Parent.DSDBM_SUBAUD_CTCSS_RTB_PHASE_SHIFT.get_ValueLongUnsafe(RecordNumber); }
+			set { Parent.DSDBM_SUBAUD_CTCSS_RTB_PHASE_SHIFT.set_ValueLongUnsafe(RecordNumber, (int)value); }
 		}
 		/// <summary>
 		/// Delays and durations are raw integers with no unit conversion, so the stored value is
@@ -88,33 +88,33 @@ namespace Garteno.DataSchema.Torso
 		/// </summary>
 		public Int32 DSDBM_SUBAUD_CTCSS_LEAD_OUT_DELAY
 		{
-			get { return Parent.DSDBM_SUBAUD_CTCSS_LEAD_OUT_DELAY.ValueLongUnsafe[RecordNumber]; }
-			set { Parent.DSDBM_SUBAUD_CTCSS_LEAD_OUT_DELAY.ValueLongUnsafe[RecordNumber] = value; }
+			get { return Parent.DSDBM_SUBAUD_CTCSS_LEAD_OUT_DELAY.get_ValueLongUnsafe(RecordNumber); }
+			set { Parent.DSDBM_SUBAUD_CTCSS_LEAD_OUT_DELAY.set_ValueLongUnsafe(RecordNumber, value); }
 		}
 		public Int32 DSDBM_SUBAUD_DCS_LEAD_OUT_DELAY
 		{
-			get { return Parent.DSDBM_SUBAUD_DCS_LEAD_OUT_DELAY.ValueLongUnsafe[RecordNumber]; }
-			set { Parent.DSDBM_SUBAUD_DCS_LEAD_OUT_DELAY.ValueLongUnsafe[RecordNumber] = value; }
+			get { return Parent.DSDBM_SUBAUD_DCS_LEAD_OUT_DELAY.get_ValueLongUnsafe(RecordNumber); }
+			set { Parent.DSDBM_SUBAUD_DCS_LEAD_OUT_DELAY.set_ValueLongUnsafe(RecordNumber, value); }
 		}
 		public Int32 DSDBM_SUBAUD_CTCSS_RTB_DURATION
 		{
-			get { return Parent.DSDBM_SUBAUD_CTCSS_RTB_DURATION.ValueLongUnsafe[RecordNumber]; }
-			set { Parent.DSDBM_SUBAUD_CTCSS_RTB_DURATION.ValueLongUnsafe[RecordNumber] = value; }
+			get { return Parent.DSDBM_SUBAUD_CTCSS_RTB_DURATION.get_ValueLongUnsafe(RecordNumber); }
+			set { Parent.DSDBM_SUBAUD_CTCSS_RTB_DURATION.set_ValueLongUnsafe(RecordNumber, value); }
 		}
 		public Int32 DSDBM_SUBAUD_DCS_STOP_TONE_DURATION
 		{
-			get { return Parent.DSDBM_SUBAUD_DCS_STOP_TONE_DURATION.ValueLongUnsafe[RecordNumber]; }
-			set { Parent.DSDBM_SUBAUD_DCS_STOP_TONE_DURATION.ValueLongUnsafe[RecordNumber] = value; }
+			get { return Parent.DSDBM_SUBAUD_DCS_STOP_TONE_DURATION.get_ValueLongUnsafe(RecordNumber); }
+			set { Parent.DSDBM_SUBAUD_DCS_STOP_TONE_DURATION.set_ValueLongUnsafe(RecordNumber, value); }
 		}
 		public Int32 DSDBM_SUBAUD_INVALID_CONFIRMATION_DELAY
 		{
-			get { return Parent.DSDBM_SUBAUD_INVALID_CONFIRMATION_DELAY.ValueLongUnsafe[RecordNumber]; }
-			set { Parent.DSDBM_SUBAUD_INVALID_CONFIRMATION_DELAY.ValueLongUnsafe[RecordNumber] = value; }
+			get { return Parent.DSDBM_SUBAUD_INVALID_CONFIRMATION_DELAY.get_ValueLongUnsafe(RecordNumber); }
+			set { Parent.DSDBM_SUBAUD_INVALID_CONFIRMATION_DELAY.set_ValueLongUnsafe(RecordNumber, value); }
 		}
 		public Int32 DSDBM_SUBAUD_SIGNALLING_NETWORK_ID
 		{
-			get { return Parent.DSDBM_SUBAUD_SIGNALLING_NETWORK_ID.ValueLongUnsafe[RecordNumber]; }
-			set { Parent.DSDBM_SUBAUD_SIGNALLING_NETWORK_ID.ValueLongUnsafe[RecordNumber] = value; }
+			get { return Parent.DSDBM_SUBAUD_SIGNALLING_NETWORK_ID.get_ValueLongUnsafe(RecordNumber); }
+			set { Parent.DSDBM_SUBAUD_SIGNALLING_NETWORK_ID.set_ValueLongUnsafe(RecordNumber, value); }
 		}
 	}
 }

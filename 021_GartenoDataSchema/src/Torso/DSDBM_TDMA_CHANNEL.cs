@@ -79,8 +79,8 @@ namespace Garteno.DataSchema.Torso
         /// </summary>
         public int DSDBM_TDMA_CHANNEL_TX_FREQUENCY
         {
-            get { return Parent.DSDBM_TDMA_CHANNEL_TX_FREQUENCY.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_TDMA_CHANNEL_TX_FREQUENCY.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_TDMA_CHANNEL_TX_FREQUENCY.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_TDMA_CHANNEL_TX_FREQUENCY.set_ValueLongUnsafe(RecordNumber, value); }
         }
 
         /// <summary>
@@ -89,8 +89,8 @@ namespace Garteno.DataSchema.Torso
         /// </summary>
         public int DSDBM_TDMA_CHANNEL_RX_FREQUENCY
         {
-            get { return Parent.DSDBM_TDMA_CHANNEL_RX_FREQUENCY.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_TDMA_CHANNEL_RX_FREQUENCY.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_TDMA_CHANNEL_RX_FREQUENCY.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_TDMA_CHANNEL_RX_FREQUENCY.set_ValueLongUnsafe(RecordNumber, value); }
         }
 
         /// <summary>
@@ -99,14 +99,14 @@ namespace Garteno.DataSchema.Torso
         /// </summary>
         public cpcmch_channelBandwidth_t DSDBM_TDMA_CHANNEL_BANDWIDTH
         {
-            get { return (cpcmch_channelBandwidth_t)Parent.DSDBM_TDMA_CHANNEL_BANDWIDTH.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_TDMA_CHANNEL_BANDWIDTH.ValueLongUnsafe[RecordNumber] = (int)value; }
+            get { return (cpcmch_channelBandwidth_t)Parent.DSDBM_TDMA_CHANNEL_BANDWIDTH.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_TDMA_CHANNEL_BANDWIDTH.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
         public cpcmch_powerLevel_t DSDBM_TDMA_CHANNEL_TX_POWER_LEVEL
         {
-            get { return (cpcmch_powerLevel_t)Parent.DSDBM_TDMA_CHANNEL_TX_POWER_LEVEL.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_TDMA_CHANNEL_TX_POWER_LEVEL.ValueLongUnsafe[RecordNumber] = (int)value; }
+            get { return (cpcmch_powerLevel_t)Parent.DSDBM_TDMA_CHANNEL_TX_POWER_LEVEL.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_TDMA_CHANNEL_TX_POWER_LEVEL.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
         /// <summary>
@@ -115,68 +115,68 @@ namespace Garteno.DataSchema.Torso
         /// </summary>
         public dsdbm_enable_t DSDBM_TDMA_CHANNEL_IS_BIRDIE_CHANNEL
         {
-            get { return (dsdbm_enable_t)Parent.DSDBM_TDMA_CHANNEL_IS_BIRDIE_CHANNEL.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_TDMA_CHANNEL_IS_BIRDIE_CHANNEL.ValueLongUnsafe[RecordNumber] = (int)value; }
+            get { return (dsdbm_enable_t)Parent.DSDBM_TDMA_CHANNEL_IS_BIRDIE_CHANNEL.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_TDMA_CHANNEL_IS_BIRDIE_CHANNEL.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
         public dsdbm_enable_t DSDBM_TDMA_CHANNEL_IS_USER_DEFINED_BIRDIE_CHANNEL
         {
-            get { return (dsdbm_enable_t)Parent.DSDBM_TDMA_CHANNEL_IS_USER_DEFINED_BIRDIE_CHANNEL.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_TDMA_CHANNEL_IS_USER_DEFINED_BIRDIE_CHANNEL.ValueLongUnsafe[RecordNumber] = (int)value; }
+            get { return (dsdbm_enable_t)Parent.DSDBM_TDMA_CHANNEL_IS_USER_DEFINED_BIRDIE_CHANNEL.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_TDMA_CHANNEL_IS_USER_DEFINED_BIRDIE_CHANNEL.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
         public dsdbm_enable_t DSDBM_TDMA_CHANNEL_NOISE_BLANKER_ENABLED
         {
-            get { return (dsdbm_enable_t)Parent.DSDBM_TDMA_CHANNEL_NOISE_BLANKER_ENABLED.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_TDMA_CHANNEL_NOISE_BLANKER_ENABLED.ValueLongUnsafe[RecordNumber] = (int)value; }
+            get { return (dsdbm_enable_t)Parent.DSDBM_TDMA_CHANNEL_NOISE_BLANKER_ENABLED.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_TDMA_CHANNEL_NOISE_BLANKER_ENABLED.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
         public dsdbm_enable_t DSDBM_TDMA_CHANNEL_COMPRESSION_DESIRED
         {
-            get { return (dsdbm_enable_t)Parent.DSDBM_TDMA_CHANNEL_COMPRESSION_DESIRED.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_TDMA_CHANNEL_COMPRESSION_DESIRED.ValueLongUnsafe[RecordNumber] = (int)value; }
+            get { return (dsdbm_enable_t)Parent.DSDBM_TDMA_CHANNEL_COMPRESSION_DESIRED.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_TDMA_CHANNEL_COMPRESSION_DESIRED.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
         public cpcmtd_tdmaOverAirProtocol_t DSDBM_TDMA_CHANNEL_OVER_AIR_PROTOCOL
         {
-            get { return (cpcmtd_tdmaOverAirProtocol_t)Parent.DSDBM_TDMA_CHANNEL_OVER_AIR_PROTOCOL.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_TDMA_CHANNEL_OVER_AIR_PROTOCOL.ValueLongUnsafe[RecordNumber] = (int)value; }
+            get { return (cpcmtd_tdmaOverAirProtocol_t)Parent.DSDBM_TDMA_CHANNEL_OVER_AIR_PROTOCOL.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_TDMA_CHANNEL_OVER_AIR_PROTOCOL.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
         public int DSDBM_TDMA_CHANNEL_PACKET_SIZE
         {
-            get { return Parent.DSDBM_TDMA_CHANNEL_PACKET_SIZE.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_TDMA_CHANNEL_PACKET_SIZE.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_TDMA_CHANNEL_PACKET_SIZE.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_TDMA_CHANNEL_PACKET_SIZE.set_ValueLongUnsafe(RecordNumber, value); }
         }
 
         public cpcmtd_tdmaModulationScheme_t DSDBM_TDMA_MOD_SCHEME
         {
-            get { return (cpcmtd_tdmaModulationScheme_t)Parent.DSDBM_TDMA_MOD_SCHEME.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_TDMA_MOD_SCHEME.ValueLongUnsafe[RecordNumber] = (int)value; }
+            get { return (cpcmtd_tdmaModulationScheme_t)Parent.DSDBM_TDMA_MOD_SCHEME.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_TDMA_MOD_SCHEME.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
         public dsdbm_enable_t DSDBM_TDMA_CHANNEL_SCRAMBLER
         {
-            get { return (dsdbm_enable_t)Parent.DSDBM_TDMA_CHANNEL_SCRAMBLER.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_TDMA_CHANNEL_SCRAMBLER.ValueLongUnsafe[RecordNumber] = (int)value; }
+            get { return (dsdbm_enable_t)Parent.DSDBM_TDMA_CHANNEL_SCRAMBLER.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_TDMA_CHANNEL_SCRAMBLER.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
         public int DSDBM_TDMA_CHANNEL_LEAD_IN_DELAY
         {
-            get { return Parent.DSDBM_TDMA_CHANNEL_LEAD_IN_DELAY.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_TDMA_CHANNEL_LEAD_IN_DELAY.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_TDMA_CHANNEL_LEAD_IN_DELAY.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_TDMA_CHANNEL_LEAD_IN_DELAY.set_ValueLongUnsafe(RecordNumber, value); }
         }
 
         public int DSDBM_TDMA_CHANNEL_LEAD_OUT_DELAY
         {
-            get { return Parent.DSDBM_TDMA_CHANNEL_LEAD_OUT_DELAY.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_TDMA_CHANNEL_LEAD_OUT_DELAY.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_TDMA_CHANNEL_LEAD_OUT_DELAY.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_TDMA_CHANNEL_LEAD_OUT_DELAY.set_ValueLongUnsafe(RecordNumber, value); }
         }
 
         public dsdbm_enable_t DSDBM_TDMA_FEC
         {
-            get { return (dsdbm_enable_t)Parent.DSDBM_TDMA_FEC.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_TDMA_FEC.ValueLongUnsafe[RecordNumber] = (int)value; }
+            get { return (dsdbm_enable_t)Parent.DSDBM_TDMA_FEC.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_TDMA_FEC.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
 
         /// <summary>
@@ -185,14 +185,14 @@ namespace Garteno.DataSchema.Torso
         /// </summary>
         public int DSDBM_TDMA_CHANNEL_FFSK_SYNC_WORD
         {
-            get { return Parent.DSDBM_TDMA_CHANNEL_FFSK_SYNC_WORD.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_TDMA_CHANNEL_FFSK_SYNC_WORD.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_TDMA_CHANNEL_FFSK_SYNC_WORD.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_TDMA_CHANNEL_FFSK_SYNC_WORD.set_ValueLongUnsafe(RecordNumber, value); }
         }
 
         public int DSDBM_TDMA_CHANNEL_ID
         {
-            get { return Parent.DSDBM_TDMA_CHANNEL_ID.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_TDMA_CHANNEL_ID.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_TDMA_CHANNEL_ID.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_TDMA_CHANNEL_ID.set_ValueLongUnsafe(RecordNumber, value); }
         }
 
         /// <summary>
@@ -201,20 +201,20 @@ namespace Garteno.DataSchema.Torso
         /// </summary>
         public string DSDBM_TDMA_CHANNEL_RX_FREQ_UI
         {
-            get { return Parent.DSDBM_TDMA_CHANNEL_RX_FREQ_UI.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_TDMA_CHANNEL_RX_FREQ_UI.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_TDMA_CHANNEL_RX_FREQ_UI.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_TDMA_CHANNEL_RX_FREQ_UI.set_ValueStringUnsafe(RecordNumber, value); }
         }
 
         public string DSDBM_TDMA_CHANNEL_TX_FREQ_UI
         {
-            get { return Parent.DSDBM_TDMA_CHANNEL_TX_FREQ_UI.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_TDMA_CHANNEL_TX_FREQ_UI.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_TDMA_CHANNEL_TX_FREQ_UI.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_TDMA_CHANNEL_TX_FREQ_UI.set_ValueStringUnsafe(RecordNumber, value); }
         }
 
         public string DSDBM_TDMA_CHANNEL_FFSK_SYNC_WORD_HEX
         {
-            get { return Parent.DSDBM_TDMA_CHANNEL_FFSK_SYNC_WORD_HEX.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_TDMA_CHANNEL_FFSK_SYNC_WORD_HEX.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_TDMA_CHANNEL_FFSK_SYNC_WORD_HEX.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_TDMA_CHANNEL_FFSK_SYNC_WORD_HEX.set_ValueStringUnsafe(RecordNumber, value); }
         }
 
         #endregion

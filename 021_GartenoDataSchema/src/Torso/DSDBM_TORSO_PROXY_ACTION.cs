@@ -5,7 +5,7 @@ namespace Garteno.DataSchema.Torso {
 	/// DSDBM_TORSO_PROXY_ACTIONRow read and write through the field handles looked up here.
 	/// </summary>
 	public class DSDBM_TORSO_PROXY_ACTION :
-		Garteno.DataSchema.Torso.DataSchemaItem<Garteno.DataSchema.Torso.DSDBM_TORSO_PROXY_ACTIONRow> {
+		DataSchemaItem<Garteno.DataSchema.Torso.DSDBM_TORSO_PROXY_ACTIONRow> {
 		/// <summary>
 		/// Each GetField name must match the column name in the partition exactly. The handles are
 		/// resolved once here and stay fixed, since the fields are readonly.

@@ -1,10 +1,11 @@
+using XpaCore;
 namespace Garteno.DataSchema.Torso {
 	/// <summary>
 	/// One programmable action record. Every property goes straight to the parent table's field at
 	/// RecordNumber, so a write lands in the partition with no separate save step in this class.
 	/// </summary>
 	public class DSDBM_TORSO_PROXY_ACTIONRow :
-		Garteno.DataSchema.Torso.Row<Garteno.DataSchema.Torso.DSDBM_TORSO_PROXY_ACTION> {
+		Row<Garteno.DataSchema.Torso.DSDBM_TORSO_PROXY_ACTION> {
 #pragma warning disable 1591
 		public int DSDBM_TORSO_FN_PROXY_ID {
 			get { return Parent.DSDBM_TORSO_FN_PROXY_ID.get_ValueLongUnsafe(RecordNumber); }
@@ -14,16 +15,16 @@ namespace Garteno.DataSchema.Torso {
 		/// The enum casts do not check range, so an out-of-range stored number comes back as an
 		/// unnamed enum value instead of failing.
 		/// </summary>
-		public global::rdclcm_uiOpMode_t DSDBM_TORSO_FN_PROXY_OP_MODE {
-			get { return (global::rdclcm_uiOpMode_t)Parent.DSDBM_TORSO_FN_PROXY_OP_MODE.get_ValueLongUnsafe(RecordNumber); }
+		public rdclcm_uiOpMode_t DSDBM_TORSO_FN_PROXY_OP_MODE {
+			get { return (rdclcm_uiOpMode_t)Parent.DSDBM_TORSO_FN_PROXY_OP_MODE.get_ValueLongUnsafe(RecordNumber); }
 			set { Parent.DSDBM_TORSO_FN_PROXY_OP_MODE.set_ValueLongUnsafe(RecordNumber, (int)value); }
 		}
 		public int DSDBM_FN_PROXY_GROUP {
 			get { return Parent.DSDBM_FN_PROXY_GROUP.get_ValueLongUnsafe(RecordNumber); }
 			set { Parent.DSDBM_FN_PROXY_GROUP.set_ValueLongUnsafe(RecordNumber, value); }
 		}
-		public global::uicmpa_radioProgrammableActionType_t DSDBM_FN_PROXY_ACTION_TYPE {
-			get { return (global::uicmpa_radioProgrammableActionType_t)Parent.DSDBM_FN_PROXY_ACTION_TYPE.get_ValueLongUnsafe(RecordNumber); }
+		public uicmpa_radioProgrammableActionType_t DSDBM_FN_PROXY_ACTION_TYPE {
+			get { return (uicmpa_radioProgrammableActionType_t)Parent.DSDBM_FN_PROXY_ACTION_TYPE.get_ValueLongUnsafe(RecordNumber); }
 			set { Parent.DSDBM_FN_PROXY_ACTION_TYPE.set_ValueLongUnsafe(RecordNumber, (int)value); }
 		}
 		/// <summary>
@@ -45,8 +46,8 @@ namespace Garteno.DataSchema.Torso {
 		/// Flag column stored as an integer and exposed as dsdbm_enable_t, the same type the
 		/// display and key tables use for their on and off settings.
 		/// </summary>
-		public global::dsdbm_enable_t DSDBM_CUSTOM_TOSRO_PROG_ACTION_LABEL_DEFINED {
-			get { return (global::dsdbm_enable_t)Parent.DSDBM_CUSTOM_TOSRO_PROG_ACTION_LABEL_DEFINED.get_ValueLongUnsafe(RecordNumber); }
+		public dsdbm_enable_t DSDBM_CUSTOM_TOSRO_PROG_ACTION_LABEL_DEFINED {
+			get { return (dsdbm_enable_t)Parent.DSDBM_CUSTOM_TOSRO_PROG_ACTION_LABEL_DEFINED.get_ValueLongUnsafe(RecordNumber); }
 			set { Parent.DSDBM_CUSTOM_TOSRO_PROG_ACTION_LABEL_DEFINED.set_ValueLongUnsafe(RecordNumber, (int)value); }
 		}
 		#pragma warning restore 1591

@@ -5,7 +5,7 @@ namespace Garteno.DataSchema.Torso {
 	/// Column names are looked up by string, so they must match the partition schema.
 	/// </summary>
 	public class DSDBM_UI_FK_PROXY_ASSOCIATION :
-		Garteno.DataSchema.Torso.DataSchemaItem<Garteno.DataSchema.Torso.DSDBM_UI_FK_PROXY_ASSOCIATIONRow> {
+		DataSchemaItem<Garteno.DataSchema.Torso.DSDBM_UI_FK_PROXY_ASSOCIATIONRow> {
 		public DSDBM_UI_FK_PROXY_ASSOCIATION(IdbPartition partition) : base(14, partition) {
 			DSDBM_FN_PROXY_ID = GetField("DSDBM_FN_PROXY_ID");
 			DSDBM_FN_PROXY_TYPE = GetField("DSDBM_FN_PROXY_TYPE");

@@ -40,8 +40,8 @@ namespace Garteno.DataSchema.Torso
         /// </summary>
         public int DSDBM_VOX_HANGTIME
         {
-            get { return Parent.DSDBM_VOX_HANGTIME.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_VOX_HANGTIME.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_VOX_HANGTIME.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_VOX_HANGTIME.set_ValueLongUnsafe(RecordNumber, value); }
         }
 
         #endregion

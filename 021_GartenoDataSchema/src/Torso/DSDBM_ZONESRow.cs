@@ -1,3 +1,4 @@
+using XpaCore;
 namespace Garteno.DataSchema.Torso {
 
 	/// <summary>
@@ -9,9 +10,9 @@ namespace Garteno.DataSchema.Torso {
 		/// </summary>
 		public int DSDBM_1119_ZONE_ID {
 			get {
-				return Parent.DSDBM_1119_ZONE_ID.ValueLongUnsafe[RecordNumber];
+				return Parent.DSDBM_1119_ZONE_ID.get_ValueLongUnsafe(RecordNumber);
 			} set {
-				Parent.DSDBM_1119_ZONE_ID.ValueLongUnsafe[RecordNumber] = value;
+				Parent.DSDBM_1119_ZONE_ID.set_ValueLongUnsafe(RecordNumber, value);
 			}
 		}
 	
@@ -21,9 +22,9 @@ namespace Garteno.DataSchema.Torso {
 		public string DSDBM_ZONE_LABEL {
 			// The zone label is text and is passed through unchanged.
 			get {
-				return Parent.DSDBM_ZONE_LABEL.ValueStringUnsafe[RecordNumber];
+				return Parent.DSDBM_ZONE_LABEL.get_ValueStringUnsafe(RecordNumber);
 			} set {
-				Parent.DSDBM_ZONE_LABEL.ValueStringUnsafe[RecordNumber] = value;
+				Parent.DSDBM_ZONE_LABEL.set_ValueStringUnsafe(RecordNumber, value);
 			}
 		}
 	
@@ -35,9 +36,9 @@ namespace Garteno.DataSchema.Torso {
 			// The selector type is stored as a number and cast to pcapps_chanListTypeSelect_t in
 			// both directions.
 			get {
-				return (pcapps_chanListTypeSelect_t)Parent.DSDBM_16_WAY_SELECTOR_TYPE.ValueLongUnsafe[RecordNumber];
+				return (pcapps_chanListTypeSelect_t)Parent.DSDBM_16_WAY_SELECTOR_TYPE.get_ValueLongUnsafe(RecordNumber);
 			} set {
-				Parent.DSDBM_16_WAY_SELECTOR_TYPE.ValueLongUnsafe[RecordNumber] = (int)value;
+				Parent.DSDBM_16_WAY_SELECTOR_TYPE.set_ValueLongUnsafe(RecordNumber, (int)value);
 			}
 		}
 	}

@@ -1,5 +1,4 @@
 using Types;
-using Types.DataModel;
 
 namespace Garteno.DataSchema.Torso
 {
@@ -17,18 +16,18 @@ namespace Garteno.DataSchema.Torso
         {
             // Values come back as int. A field is therefore only meant to hold numbers that fit in
             // 32 bits; the name ValueLongUnsafe does not widen the property type.
-            get { return Parent.DSDBM_TALKGROUP_ID.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_TALKGROUP_ID.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_TALKGROUP_ID.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_TALKGROUP_ID.set_ValueLongUnsafe(RecordNumber, value); }
         }
         public int DSDBM_TALKGROUP_MEMBER_SET_ID
         {
-            get { return Parent.DSDBM_TALKGROUP_MEMBER_SET_ID.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_TALKGROUP_MEMBER_SET_ID.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_TALKGROUP_MEMBER_SET_ID.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_TALKGROUP_MEMBER_SET_ID.set_ValueLongUnsafe(RecordNumber, value); }
         }
         public int DSDBM_TALKGROUP_LABEL_POINTER
         {
-            get { return Parent.DSDBM_TALKGROUP_LABEL_POINTER.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_TALKGROUP_LABEL_POINTER.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_TALKGROUP_LABEL_POINTER.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_TALKGROUP_LABEL_POINTER.set_ValueLongUnsafe(RecordNumber, value); }
         }
         /// <summary>
         /// Enumerated fields are stored as their integer value. The cast to the enum does not check
@@ -37,41 +36,41 @@ namespace Garteno.DataSchema.Torso
         /// </summary>
         public psapcv_apcoEncryptMode_t DSDBM_TALKGROUP_ENCRYPT_MODE
         {
-            get { return (psapcv_apcoEncryptMode_t)Parent.DSDBM_TALKGROUP_ENCRYPT_MODE.ValueLongUnsafe[RecordNumber]; }
+            get { return (psapcv_apcoEncryptMode_t)Parent.DSDBM_TALKGROUP_ENCRYPT_MODE.get_ValueLongUnsafe(RecordNumber); }
             // Writing casts the enum back to int, so the stored number is the member's underlying
             // value. Renumbering members of psapcv_apcoEncryptMode_t changes what existing records
             // mean.
-            set { Parent.DSDBM_TALKGROUP_ENCRYPT_MODE.ValueLongUnsafe[RecordNumber] = (int)value; }
+            set { Parent.DSDBM_TALKGROUP_ENCRYPT_MODE.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
         public int DSDBM_TALKGROUP_ENCRYPT_KEY_REFERENCE
         {
-            get { return Parent.DSDBM_TALKGROUP_ENCRYPT_KEY_REFERENCE.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_TALKGROUP_ENCRYPT_KEY_REFERENCE.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_TALKGROUP_ENCRYPT_KEY_REFERENCE.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_TALKGROUP_ENCRYPT_KEY_REFERENCE.set_ValueLongUnsafe(RecordNumber, value); }
         }
         public psapcv_apcoStrappedSelectable_t DSDBM_TALKGROUP_ENCRYPT_KEY_SELECTABLE
         {
-            get { return (psapcv_apcoStrappedSelectable_t)Parent.DSDBM_TALKGROUP_ENCRYPT_KEY_SELECTABLE.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_TALKGROUP_ENCRYPT_KEY_SELECTABLE.ValueLongUnsafe[RecordNumber] = (int)value; }
+            get { return (psapcv_apcoStrappedSelectable_t)Parent.DSDBM_TALKGROUP_ENCRYPT_KEY_SELECTABLE.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_TALKGROUP_ENCRYPT_KEY_SELECTABLE.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
         public dsdbm_enable_t DSDBM_TALKGROUP_FALLBACK_ENABLE
         {
-            get { return (dsdbm_enable_t)Parent.DSDBM_TALKGROUP_FALLBACK_ENABLE.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_TALKGROUP_FALLBACK_ENABLE.ValueLongUnsafe[RecordNumber] = (int)value; }
+            get { return (dsdbm_enable_t)Parent.DSDBM_TALKGROUP_FALLBACK_ENABLE.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_TALKGROUP_FALLBACK_ENABLE.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
         public int DSDBM_TALKGROUP_FALLBACK_CHANNEL
         {
-            get { return Parent.DSDBM_TALKGROUP_FALLBACK_CHANNEL.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_TALKGROUP_FALLBACK_CHANNEL.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_TALKGROUP_FALLBACK_CHANNEL.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_TALKGROUP_FALLBACK_CHANNEL.set_ValueLongUnsafe(RecordNumber, value); }
         }
         public int DSDBM_TALKGROUP_FAILSOFT_RX_FREQUENCY
         {
-            get { return Parent.DSDBM_TALKGROUP_FAILSOFT_RX_FREQUENCY.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_TALKGROUP_FAILSOFT_RX_FREQUENCY.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_TALKGROUP_FAILSOFT_RX_FREQUENCY.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_TALKGROUP_FAILSOFT_RX_FREQUENCY.set_ValueLongUnsafe(RecordNumber, value); }
         }
         public int DSDBM_TALKGROUP_FAILSOFT_TX_FREQUENCY
         {
-            get { return Parent.DSDBM_TALKGROUP_FAILSOFT_TX_FREQUENCY.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_TALKGROUP_FAILSOFT_TX_FREQUENCY.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_TALKGROUP_FAILSOFT_TX_FREQUENCY.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_TALKGROUP_FAILSOFT_TX_FREQUENCY.set_ValueLongUnsafe(RecordNumber, value); }
         }
         /// <summary>
         /// The talkgroup row also exposes the virtual talkgroup fields by the same names. Its
@@ -80,8 +79,8 @@ namespace Garteno.DataSchema.Torso
         /// </summary>
         public int DSDBM_VIRTUAL_TALKGROUP_ID
         {
-            get { return Parent.DSDBM_VIRTUAL_TALKGROUP_ID.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_VIRTUAL_TALKGROUP_ID.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_VIRTUAL_TALKGROUP_ID.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_VIRTUAL_TALKGROUP_ID.set_ValueLongUnsafe(RecordNumber, value); }
         }
         /// <summary>
         /// Text fields go through ValueStringUnsafe rather than ValueLongUnsafe. Pairing a string
@@ -89,33 +88,33 @@ namespace Garteno.DataSchema.Torso
         /// </summary>
         public string DSDBM_VIRTUAL_TALKGROUP_ID_HEX
         {
-            get { return Parent.DSDBM_VIRTUAL_TALKGROUP_ID_HEX.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_VIRTUAL_TALKGROUP_ID_HEX.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_VIRTUAL_TALKGROUP_ID_HEX.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_VIRTUAL_TALKGROUP_ID_HEX.set_ValueStringUnsafe(RecordNumber, value); }
         }
         public string DSDBM_VIRTUAL_TALKGROUP_LABEL
         {
-            get { return Parent.DSDBM_VIRTUAL_TALKGROUP_LABEL.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_VIRTUAL_TALKGROUP_LABEL.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_VIRTUAL_TALKGROUP_LABEL.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_VIRTUAL_TALKGROUP_LABEL.set_ValueStringUnsafe(RecordNumber, value); }
         }
         public string DSDBM_VIRTUAL_TG_TX_FREQ_UI
         {
-            get { return Parent.DSDBM_VIRTUAL_TG_TX_FREQ_UI.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_VIRTUAL_TG_TX_FREQ_UI.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_VIRTUAL_TG_TX_FREQ_UI.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_VIRTUAL_TG_TX_FREQ_UI.set_ValueStringUnsafe(RecordNumber, value); }
         }
         public string DSDBM_VIRTUAL_TG_RX_FREQ_UI
         {
-            get { return Parent.DSDBM_VIRTUAL_TG_RX_FREQ_UI.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_VIRTUAL_TG_RX_FREQ_UI.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_VIRTUAL_TG_RX_FREQ_UI.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_VIRTUAL_TG_RX_FREQ_UI.set_ValueStringUnsafe(RecordNumber, value); }
         }
         public psapcv_apcoEncryptMode_t DSDBM_VIRTUAL_TG_ENCRYPTION_MODE
         {
-            get { return (psapcv_apcoEncryptMode_t)Parent.DSDBM_VIRTUAL_TG_ENCRYPTION_MODE.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_VIRTUAL_TG_ENCRYPTION_MODE.ValueLongUnsafe[RecordNumber] = (int)value; }
+            get { return (psapcv_apcoEncryptMode_t)Parent.DSDBM_VIRTUAL_TG_ENCRYPTION_MODE.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_VIRTUAL_TG_ENCRYPTION_MODE.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
         public psapcv_apcoStrappedSelectable_t DSDBM_VIRTUAL_TG_ENCRYPTION_KEY_SELECTABLE
         {
-            get { return (psapcv_apcoStrappedSelectable_t)Parent.DSDBM_VIRTUAL_TG_ENCRYPTION_KEY_SELECTABLE.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_VIRTUAL_TG_ENCRYPTION_KEY_SELECTABLE.ValueLongUnsafe[RecordNumber] = (int)value; }
+            get { return (psapcv_apcoStrappedSelectable_t)Parent.DSDBM_VIRTUAL_TG_ENCRYPTION_KEY_SELECTABLE.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_VIRTUAL_TG_ENCRYPTION_KEY_SELECTABLE.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
         /// <summary>
         /// The same name, DSDBM_TALKGROUP_VFIELD_ENCR_KEY, is bound by the virtual talkgroup table
@@ -124,28 +123,28 @@ namespace Garteno.DataSchema.Torso
         /// </summary>
         public string DSDBM_TALKGROUP_VFIELD_ENCR_KEY
         {
-            get { return Parent.DSDBM_TALKGROUP_VFIELD_ENCR_KEY.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_TALKGROUP_VFIELD_ENCR_KEY.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_TALKGROUP_VFIELD_ENCR_KEY.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_TALKGROUP_VFIELD_ENCR_KEY.set_ValueStringUnsafe(RecordNumber, value); }
         }
         public string DSDBM_VIRTUAL_TG_FAILSOFT_ZONE
         {
-            get { return Parent.DSDBM_VIRTUAL_TG_FAILSOFT_ZONE.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_VIRTUAL_TG_FAILSOFT_ZONE.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_VIRTUAL_TG_FAILSOFT_ZONE.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_VIRTUAL_TG_FAILSOFT_ZONE.set_ValueStringUnsafe(RecordNumber, value); }
         }
         public string DSDBM_VIRTUAL_TG_FAILSOFT_CHANNEL
         {
-            get { return Parent.DSDBM_VIRTUAL_TG_FAILSOFT_CHANNEL.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_VIRTUAL_TG_FAILSOFT_CHANNEL.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_VIRTUAL_TG_FAILSOFT_CHANNEL.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_VIRTUAL_TG_FAILSOFT_CHANNEL.set_ValueStringUnsafe(RecordNumber, value); }
         }
         public string DSDBM_TALKGROUP_VIRTUAL_ENCR_KEY
         {
-            get { return Parent.DSDBM_TALKGROUP_VIRTUAL_ENCR_KEY.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_TALKGROUP_VIRTUAL_ENCR_KEY.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_TALKGROUP_VIRTUAL_ENCR_KEY.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_TALKGROUP_VIRTUAL_ENCR_KEY.set_ValueStringUnsafe(RecordNumber, value); }
         }
         public int DSDBM_VIRTUAL_TALKGROUP_MEMBER_SET_ID
         {
-            get { return Parent.DSDBM_VIRTUAL_TALKGROUP_MEMBER_SET_ID.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_VIRTUAL_TALKGROUP_MEMBER_SET_ID.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_VIRTUAL_TALKGROUP_MEMBER_SET_ID.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_VIRTUAL_TALKGROUP_MEMBER_SET_ID.set_ValueLongUnsafe(RecordNumber, value); }
         }
     }
     /// <summary>
@@ -181,18 +180,18 @@ namespace Garteno.DataSchema.Torso
     {
         public int DSDBM_CALLLIST_SET_ID
         {
-            get { return Parent.DSDBM_CALLLIST_SET_ID.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_CALLLIST_SET_ID.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_CALLLIST_SET_ID.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_CALLLIST_SET_ID.set_ValueLongUnsafe(RecordNumber, value); }
         }
         public int DSDBM_CALLLIST_SET_LABEL_POINTER
         {
-            get { return Parent.DSDBM_CALLLIST_SET_LABEL_POINTER.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_CALLLIST_SET_LABEL_POINTER.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_CALLLIST_SET_LABEL_POINTER.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_CALLLIST_SET_LABEL_POINTER.set_ValueLongUnsafe(RecordNumber, value); }
         }
         public string DSDBM_CALL_LIST_VFIELD_LABEL
         {
-            get { return Parent.DSDBM_CALL_LIST_VFIELD_LABEL.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_CALL_LIST_VFIELD_LABEL.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_CALL_LIST_VFIELD_LABEL.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_CALL_LIST_VFIELD_LABEL.set_ValueStringUnsafe(RecordNumber, value); }
         }
     }
     /// <summary>
@@ -219,23 +218,23 @@ namespace Garteno.DataSchema.Torso
     {
         public int DSDBM_CALL_ID
         {
-            get { return Parent.DSDBM_CALL_ID.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_CALL_ID.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_CALL_ID.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_CALL_ID.set_ValueLongUnsafe(RecordNumber, value); }
         }
         public int DSDBM_CALLID_MEMBER_SET_ID
         {
-            get { return Parent.DSDBM_CALLID_MEMBER_SET_ID.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_CALLID_MEMBER_SET_ID.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_CALLID_MEMBER_SET_ID.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_CALLID_MEMBER_SET_ID.set_ValueLongUnsafe(RecordNumber, value); }
         }
         public int DSDBM_CALLID_LABEL_POINTER
         {
-            get { return Parent.DSDBM_CALLID_LABEL_POINTER.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_CALLID_LABEL_POINTER.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_CALLID_LABEL_POINTER.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_CALLID_LABEL_POINTER.set_ValueLongUnsafe(RecordNumber, value); }
         }
         public string DSDBM_CALLID_VFIELD_LABEL
         {
-            get { return Parent.DSDBM_CALLID_VFIELD_LABEL.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_CALLID_VFIELD_LABEL.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_CALLID_VFIELD_LABEL.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_CALLID_VFIELD_LABEL.set_ValueStringUnsafe(RecordNumber, value); }
         }
     }
     /// <summary>
@@ -259,13 +258,13 @@ namespace Garteno.DataSchema.Torso
     {
         public int DSDBM_STATUSLIST_SET_ID
         {
-            get { return Parent.DSDBM_STATUSLIST_SET_ID.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_STATUSLIST_SET_ID.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_STATUSLIST_SET_ID.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_STATUSLIST_SET_ID.set_ValueLongUnsafe(RecordNumber, value); }
         }
         public int DSDBM_STATUSLIST_SET_LABEL_POINTER
         {
-            get { return Parent.DSDBM_STATUSLIST_SET_LABEL_POINTER.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_STATUSLIST_SET_LABEL_POINTER.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_STATUSLIST_SET_LABEL_POINTER.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_STATUSLIST_SET_LABEL_POINTER.set_ValueLongUnsafe(RecordNumber, value); }
         }
         /// <summary>
         /// Sublist size is kept as a plain int. Nothing here bounds it, so limits on its range
@@ -273,13 +272,13 @@ namespace Garteno.DataSchema.Torso
         /// </summary>
         public int DSDBM_STATUSLIST_SET_SUBLIST_SIZE
         {
-            get { return Parent.DSDBM_STATUSLIST_SET_SUBLIST_SIZE.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_STATUSLIST_SET_SUBLIST_SIZE.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_STATUSLIST_SET_SUBLIST_SIZE.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_STATUSLIST_SET_SUBLIST_SIZE.set_ValueLongUnsafe(RecordNumber, value); }
         }
         public string DSDBM_STATUS_LIST_VFIELD_LABEL
         {
-            get { return Parent.DSDBM_STATUS_LIST_VFIELD_LABEL.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_STATUS_LIST_VFIELD_LABEL.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_STATUS_LIST_VFIELD_LABEL.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_STATUS_LIST_VFIELD_LABEL.set_ValueStringUnsafe(RecordNumber, value); }
         }
     }
     /// <summary>
@@ -310,18 +309,18 @@ namespace Garteno.DataSchema.Torso
     {
         public int DSDBM_STATUS_ID
         {
-            get { return Parent.DSDBM_STATUS_ID.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_STATUS_ID.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_STATUS_ID.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_STATUS_ID.set_ValueLongUnsafe(RecordNumber, value); }
         }
         public int DSDBM_STATUSID_MEMBER_SET_ID
         {
-            get { return Parent.DSDBM_STATUSID_MEMBER_SET_ID.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_STATUSID_MEMBER_SET_ID.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_STATUSID_MEMBER_SET_ID.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_STATUSID_MEMBER_SET_ID.set_ValueLongUnsafe(RecordNumber, value); }
         }
         public int DSDBM_STATUSID_LABEL_POINTER
         {
-            get { return Parent.DSDBM_STATUSID_LABEL_POINTER.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_STATUSID_LABEL_POINTER.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_STATUSID_LABEL_POINTER.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_STATUSID_LABEL_POINTER.set_ValueLongUnsafe(RecordNumber, value); }
         }
         /// <summary>
         /// Stored as the integer value of pscvst_controlType_t. As with the other enum fields, an
@@ -329,8 +328,8 @@ namespace Garteno.DataSchema.Torso
         /// </summary>
         public pscvst_controlType_t DSDBM_STATUSID_CTRL_STATUS_TYPE
         {
-            get { return (pscvst_controlType_t)Parent.DSDBM_STATUSID_CTRL_STATUS_TYPE.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_STATUSID_CTRL_STATUS_TYPE.ValueLongUnsafe[RecordNumber] = (int)value; }
+            get { return (pscvst_controlType_t)Parent.DSDBM_STATUSID_CTRL_STATUS_TYPE.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_STATUSID_CTRL_STATUS_TYPE.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
         /// <summary>
         /// Receive and transmit enables are independent fields. Setting one never changes the
@@ -338,18 +337,18 @@ namespace Garteno.DataSchema.Torso
         /// </summary>
         public dsdbm_enable_t DSDBM_STATUSID_CTRL_STATUS_RX
         {
-            get { return (dsdbm_enable_t)Parent.DSDBM_STATUSID_CTRL_STATUS_RX.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_STATUSID_CTRL_STATUS_RX.ValueLongUnsafe[RecordNumber] = (int)value; }
+            get { return (dsdbm_enable_t)Parent.DSDBM_STATUSID_CTRL_STATUS_RX.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_STATUSID_CTRL_STATUS_RX.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
         public dsdbm_enable_t DSDBM_STATUSID_CTRL_STATUS_TX
         {
-            get { return (dsdbm_enable_t)Parent.DSDBM_STATUSID_CTRL_STATUS_TX.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_STATUSID_CTRL_STATUS_TX.ValueLongUnsafe[RecordNumber] = (int)value; }
+            get { return (dsdbm_enable_t)Parent.DSDBM_STATUSID_CTRL_STATUS_TX.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_STATUSID_CTRL_STATUS_TX.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
         public string DSDBM_STATUSID_VFIELD_LABEL
         {
-            get { return Parent.DSDBM_STATUSID_VFIELD_LABEL.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_STATUSID_VFIELD_LABEL.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_STATUSID_VFIELD_LABEL.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_STATUSID_VFIELD_LABEL.set_ValueStringUnsafe(RecordNumber, value); }
         }
     }
     /// <summary>
@@ -400,43 +399,43 @@ namespace Garteno.DataSchema.Torso
     {
         public int DSDBM_VIRTUAL_TALKGROUP_ID
         {
-            get { return Parent.DSDBM_VIRTUAL_TALKGROUP_ID.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_VIRTUAL_TALKGROUP_ID.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_VIRTUAL_TALKGROUP_ID.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_VIRTUAL_TALKGROUP_ID.set_ValueLongUnsafe(RecordNumber, value); }
         }
         public string DSDBM_VIRTUAL_TALKGROUP_LABEL
         {
-            get { return Parent.DSDBM_VIRTUAL_TALKGROUP_LABEL.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_VIRTUAL_TALKGROUP_LABEL.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_VIRTUAL_TALKGROUP_LABEL.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_VIRTUAL_TALKGROUP_LABEL.set_ValueStringUnsafe(RecordNumber, value); }
         }
         public psapcv_apcoEncryptMode_t DSDBM_VIRTUAL_TG_ENCRYPTION_MODE
         {
-            get { return (psapcv_apcoEncryptMode_t)Parent.DSDBM_VIRTUAL_TG_ENCRYPTION_MODE.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_VIRTUAL_TG_ENCRYPTION_MODE.ValueLongUnsafe[RecordNumber] = (int)value; }
+            get { return (psapcv_apcoEncryptMode_t)Parent.DSDBM_VIRTUAL_TG_ENCRYPTION_MODE.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_VIRTUAL_TG_ENCRYPTION_MODE.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
         public string DSDBM_TALKGROUP_VFIELD_ENCR_KEY
         {
-            get { return Parent.DSDBM_TALKGROUP_VFIELD_ENCR_KEY.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_TALKGROUP_VFIELD_ENCR_KEY.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_TALKGROUP_VFIELD_ENCR_KEY.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_TALKGROUP_VFIELD_ENCR_KEY.set_ValueStringUnsafe(RecordNumber, value); }
         }
         public psapcv_apcoStrappedSelectable_t DSDBM_VIRTUAL_TG_ENCRYPTION_KEY_SELECTABLE
         {
-            get { return (psapcv_apcoStrappedSelectable_t)Parent.DSDBM_VIRTUAL_TG_ENCRYPTION_KEY_SELECTABLE.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_VIRTUAL_TG_ENCRYPTION_KEY_SELECTABLE.ValueLongUnsafe[RecordNumber] = (int)value; }
+            get { return (psapcv_apcoStrappedSelectable_t)Parent.DSDBM_VIRTUAL_TG_ENCRYPTION_KEY_SELECTABLE.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_VIRTUAL_TG_ENCRYPTION_KEY_SELECTABLE.set_ValueLongUnsafe(RecordNumber, (int)value); }
         }
         public string DSDBM_VIRTUAL_TG_FAILSOFT_ZONE
         {
-            get { return Parent.DSDBM_VIRTUAL_TG_FAILSOFT_ZONE.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_VIRTUAL_TG_FAILSOFT_ZONE.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_VIRTUAL_TG_FAILSOFT_ZONE.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_VIRTUAL_TG_FAILSOFT_ZONE.set_ValueStringUnsafe(RecordNumber, value); }
         }
         public string DSDBM_VIRTUAL_TG_FAILSOFT_CHANNEL
         {
-            get { return Parent.DSDBM_VIRTUAL_TG_FAILSOFT_CHANNEL.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_VIRTUAL_TG_FAILSOFT_CHANNEL.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_VIRTUAL_TG_FAILSOFT_CHANNEL.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_VIRTUAL_TG_FAILSOFT_CHANNEL.set_ValueStringUnsafe(RecordNumber, value); }
         }
         public int DSDBM_VIRTUAL_TALKGROUP_MEMBER_SET_ID
         {
-            get { return Parent.DSDBM_VIRTUAL_TALKGROUP_MEMBER_SET_ID.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_VIRTUAL_TALKGROUP_MEMBER_SET_ID.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_VIRTUAL_TALKGROUP_MEMBER_SET_ID.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_VIRTUAL_TALKGROUP_MEMBER_SET_ID.set_ValueLongUnsafe(RecordNumber, value); }
         }
         /// <summary>
         /// The hex ID is a separate text field beside the numeric DSDBM_VIRTUAL_TALKGROUP_ID.
@@ -444,18 +443,18 @@ namespace Garteno.DataSchema.Torso
         /// </summary>
         public string DSDBM_VIRTUAL_TALKGROUP_ID_HEX
         {
-            get { return Parent.DSDBM_VIRTUAL_TALKGROUP_ID_HEX.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_VIRTUAL_TALKGROUP_ID_HEX.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_VIRTUAL_TALKGROUP_ID_HEX.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_VIRTUAL_TALKGROUP_ID_HEX.set_ValueStringUnsafe(RecordNumber, value); }
         }
         public string DSDBM_VIRTUAL_TG_RX_FREQ_UI
         {
-            get { return Parent.DSDBM_VIRTUAL_TG_RX_FREQ_UI.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_VIRTUAL_TG_RX_FREQ_UI.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_VIRTUAL_TG_RX_FREQ_UI.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_VIRTUAL_TG_RX_FREQ_UI.set_ValueStringUnsafe(RecordNumber, value); }
         }
         public string DSDBM_VIRTUAL_TG_TX_FREQ_UI
         {
-            get { return Parent.DSDBM_VIRTUAL_TG_TX_FREQ_UI.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_VIRTUAL_TG_TX_FREQ_UI.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_VIRTUAL_TG_TX_FREQ_UI.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_VIRTUAL_TG_TX_FREQ_UI.set_ValueStringUnsafe(RecordNumber, value); }
         }
     }
     /// <summary>
@@ -480,13 +479,13 @@ namespace Garteno.DataSchema.Torso
     {
         public int DSDBM_VIRTUAL_CALL_ID
         {
-            get { return Parent.DSDBM_VIRTUAL_CALL_ID.ValueLongUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_VIRTUAL_CALL_ID.ValueLongUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_VIRTUAL_CALL_ID.get_ValueLongUnsafe(RecordNumber); }
+            set { Parent.DSDBM_VIRTUAL_CALL_ID.set_ValueLongUnsafe(RecordNumber, value); }
         }
         public string DSDBM_VIRTUAL_CALLID_LABEL
         {
-            get { return Parent.DSDBM_VIRTUAL_CALLID_LABEL.ValueStringUnsafe[RecordNumber]; }
-            set { Parent.DSDBM_VIRTUAL_CALLID_LABEL.ValueStringUnsafe[RecordNumber] = value; }
+            get { return Parent.DSDBM_VIRTUAL_CALLID_LABEL.get_ValueStringUnsafe(RecordNumber); }
+            set { Parent.DSDBM_VIRTUAL_CALLID_LABEL.set_ValueStringUnsafe(RecordNumber, value); }
         }
     }
     #endregion

@@ -1,3 +1,4 @@
+using XpaCore;
 using System;
 
 namespace Garteno.DataSchema.Torso

@@ -5,7 +5,7 @@ namespace Garteno.DataSchema.Torso
   /// or writes the Parent field at this row's RecordNumber, so a value can change between two reads
   /// if the table is written elsewhere.
   /// </summary>
-  public class DSDBM_APCO_TRUNKED_CHANNELID_LISTRow : Garteno.DataSchema.Torso.Row<DSDBM_APCO_TRUNKED_CHANNELID_LIST>
+  public class DSDBM_APCO_TRUNKED_CHANNELID_LISTRow : Row<DSDBM_APCO_TRUNKED_CHANNELID_LIST>
   {
     public int DSDBM_CHANNEL_PROFILE_ID
     {
@@ -76,7 +76,7 @@ namespace Garteno.DataSchema.Torso
   /// Table wrapper for control channel lists. The number passed to base, together with the
   /// partition, selects the table. Each field handle is looked up by its schema name.
   /// </summary>
-  public class DSDBM_APCO_TRUNKED_CONTROL_CHANNEL_LISTS : Garteno.DataSchema.Torso.DataSchemaItem<DSDBM_APCO_TRUNKED_CONTROL_CHANNEL_LISTSRow>
+  public class DSDBM_APCO_TRUNKED_CONTROL_CHANNEL_LISTS : DataSchemaItem<DSDBM_APCO_TRUNKED_CONTROL_CHANNEL_LISTSRow>
   {
     /// <summary>
     /// The base constructor runs before this body, so GetField can rely on base state set from the
@@ -97,7 +97,7 @@ namespace Garteno.DataSchema.Torso
     public readonly Types.IdbField DSDBM_APCO_CONTROL_CHANNEL_LIST_LABEL_POINTER;
     public readonly Types.IdbField DSDBM_CONTROL_CHANNEL_LIST_VFIELD_LABEL;
   }
-  public class DSDBM_APCO_TRUNKED_CONTROL_CHANNEL_LISTSRow : Garteno.DataSchema.Torso.Row<DSDBM_APCO_TRUNKED_CONTROL_CHANNEL_LISTS>
+  public class DSDBM_APCO_TRUNKED_CONTROL_CHANNEL_LISTSRow : Row<DSDBM_APCO_TRUNKED_CONTROL_CHANNEL_LISTS>
   {
     public int DSDBM_APCO_CONTROL_CHANNEL_LIST_ID
     {
@@ -119,7 +119,7 @@ namespace Garteno.DataSchema.Torso
   /// Table wrapper for the individual control channels. A row's DSDBM_CC_CHANNEL_LIST_ID holds a
   /// list identifier as a plain int. Nothing in this class checks that the list exists.
   /// </summary>
-  public class DSDBM_APCO_TRUNKED_CONTROL_CHANNELS : Garteno.DataSchema.Torso.DataSchemaItem<DSDBM_APCO_TRUNKED_CONTROL_CHANNELSRow>
+  public class DSDBM_APCO_TRUNKED_CONTROL_CHANNELS : DataSchemaItem<DSDBM_APCO_TRUNKED_CONTROL_CHANNELSRow>
   {
     public DSDBM_APCO_TRUNKED_CONTROL_CHANNELS(Types.IdbPartition partition) : base(232,partition)
     {
@@ -147,7 +147,7 @@ namespace Garteno.DataSchema.Torso
   /// Row over the control channel table. Like the other rows here, it reads and writes through
   /// Parent at RecordNumber.
   /// </summary>
-  public class DSDBM_APCO_TRUNKED_CONTROL_CHANNELSRow : Garteno.DataSchema.Torso.Row<DSDBM_APCO_TRUNKED_CONTROL_CHANNELS>
+  public class DSDBM_APCO_TRUNKED_CONTROL_CHANNELSRow : Row<DSDBM_APCO_TRUNKED_CONTROL_CHANNELS>
   {
     public int DSDBM_CC_CHANNEL_LIST_ID
     {
@@ -207,7 +207,7 @@ namespace Garteno.DataSchema.Torso
   /// <summary>
   /// Table wrapper for key management profiles. The constructor binds seventeen fields by name.
   /// </summary>
-  public class DSDBM_APCO_KMF_PROFILES : Garteno.DataSchema.Torso.DataSchemaItem<DSDBM_APCO_KMF_PROFILESRow>
+  public class DSDBM_APCO_KMF_PROFILES : DataSchemaItem<DSDBM_APCO_KMF_PROFILESRow>
   {
     public DSDBM_APCO_KMF_PROFILES(Types.IdbPartition partition) : base(233,partition)
     {
@@ -254,7 +254,7 @@ namespace Garteno.DataSchema.Torso
   /// Row over the key management profile table. Enum-typed properties cast the stored int in both
   /// directions without validation.
   /// </summary>
-  public class DSDBM_APCO_KMF_PROFILESRow : Garteno.DataSchema.Torso.Row<DSDBM_APCO_KMF_PROFILES>
+  public class DSDBM_APCO_KMF_PROFILESRow : Row<DSDBM_APCO_KMF_PROFILES>
   {
     public int DSDBM_APCO_KMF_PROFILE_ID
     {
@@ -366,7 +366,7 @@ namespace Garteno.DataSchema.Torso
   /// <summary>
   /// Table wrapper for repeater activation settings.
   /// </summary>
-  public class DSDBM_REPEATER_ACTIVATION : Garteno.DataSchema.Torso.DataSchemaItem<DSDBM_REPEATER_ACTIVATIONRow>
+  public class DSDBM_REPEATER_ACTIVATION : DataSchemaItem<DSDBM_REPEATER_ACTIVATIONRow>
   {
     public DSDBM_REPEATER_ACTIVATION(Types.IdbPartition partition) : base(23,partition)
     {
@@ -388,7 +388,7 @@ namespace Garteno.DataSchema.Torso
   /// Row over repeater activation settings. Channel type and activation type come back as enum
   /// casts of the stored int. Unknown numbers pass through unchecked.
   /// </summary>
-  public class DSDBM_REPEATER_ACTIVATIONRow : Garteno.DataSchema.Torso.Row<DSDBM_REPEATER_ACTIVATION>
+  public class DSDBM_REPEATER_ACTIVATIONRow : Row<DSDBM_REPEATER_ACTIVATION>
   {
     public pscvcb_repeaterChannelType_t DSDBM_REPEATER_CHANNEL_TYPE
     {
@@ -429,7 +429,7 @@ namespace Garteno.DataSchema.Torso
   /// Table wrapper for phone call list sets. Like the control channel lists, it carries an ID, a
   /// label pointer stored as a number, and a label text held in a separate field.
   /// </summary>
-  public class DSDBM_APCO_PHONE_CALLLIST_SET : Garteno.DataSchema.Torso.DataSchemaItem<DSDBM_APCO_PHONE_CALLLIST_SETRow>
+  public class DSDBM_APCO_PHONE_CALLLIST_SET : DataSchemaItem<DSDBM_APCO_PHONE_CALLLIST_SETRow>
   {
     public DSDBM_APCO_PHONE_CALLLIST_SET(Types.IdbPartition partition) : base(234,partition)
     {

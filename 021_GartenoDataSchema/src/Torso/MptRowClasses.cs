@@ -1,6 +1,7 @@
+using XpaCore;
 namespace Garteno.DataSchema.Torso
 {
-    using Garteno.DataSchema.Types;
+    using Types;
 
     /// <summary>
     /// Typed view of one record in the diagnostics table. Every property reads and writes its

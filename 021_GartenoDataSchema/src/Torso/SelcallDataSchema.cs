@@ -1,11 +1,8 @@
+using XpaCore;
 using System;
 
-using Garteno.DataSchema.SelcallDatabaseMapping;
-using Garteno.SignallingField.InfoElement;
-using Garteno.Tokenised.Common;
 using ComVectorLib1;
 using Types;
-using Blocks;
 
 namespace Garteno.DataSchema.Torso
 {

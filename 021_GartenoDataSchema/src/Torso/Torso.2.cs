@@ -1,6 +1,6 @@
+using XpaCore;
 namespace Garteno.DataSchema.Torso
 {
-    using Utility.Modifiers;
     using Garteno.DataSchema;
 
 	#region Row Classes

@@ -43,13 +43,13 @@ namespace Garteno.DataSchema.Torso
 				// The stored value is read as a long and narrowed to int with an unchecked cast. A
 				// stored value above int.MaxValue comes back with its high bits dropped. For
 				// example, 4294967297 reads as 1.
-				return (int)Parent.DSDBM_APCO_MESSAGELIST_SET_ID.ValueLongUnsafe[RecordNumber];
+				return (int)Parent.DSDBM_APCO_MESSAGELIST_SET_ID.get_ValueLongUnsafe(RecordNumber);
 			}
 			set
 			{
 				// The int widens to long without loss, so every int written here can be read back
 				// unchanged.
-				Parent.DSDBM_APCO_MESSAGELIST_SET_ID.ValueLongUnsafe[RecordNumber] = value;
+				Parent.DSDBM_APCO_MESSAGELIST_SET_ID.set_ValueLongUnsafe(RecordNumber, value);
 			}
 		}
 
@@ -61,11 +61,11 @@ namespace Garteno.DataSchema.Torso
 		{
 			get
 			{
-				return (int)Parent.DSDBM_APCO_MESSAGELIST_SET_LABEL_POINTER.ValueLongUnsafe[RecordNumber];
+				return (int)Parent.DSDBM_APCO_MESSAGELIST_SET_LABEL_POINTER.get_ValueLongUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_APCO_MESSAGELIST_SET_LABEL_POINTER.ValueLongUnsafe[RecordNumber] = value;
+				Parent.DSDBM_APCO_MESSAGELIST_SET_LABEL_POINTER.set_ValueLongUnsafe(RecordNumber, value);
 			}
 		}
 
@@ -76,11 +76,11 @@ namespace Garteno.DataSchema.Torso
 			{
 				// The label is read and written per record by the same record number as the
 				// numeric fields, so one Row always sees one record across all its fields.
-				return Parent.DSDBM_APCO_MESSAGE_LIST_VFIELD_LABEL.ValueStringUnsafe[RecordNumber];
+				return Parent.DSDBM_APCO_MESSAGE_LIST_VFIELD_LABEL.get_ValueStringUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_APCO_MESSAGE_LIST_VFIELD_LABEL.ValueStringUnsafe[RecordNumber] = value;
+				Parent.DSDBM_APCO_MESSAGE_LIST_VFIELD_LABEL.set_ValueStringUnsafe(RecordNumber, value);
 			}
 		}
 	}//Row=DSDBM_APCO_MESSAGELIST_SET
@@ -127,11 +127,11 @@ namespace Garteno.DataSchema.Torso
 			{
 				// Narrowed from long to int the same way as the other numeric fields, so values
 				// outside the int range do not survive a read.
-				return (int)Parent.DSDBM_APCO_MESSAGE_ID.ValueLongUnsafe[RecordNumber];
+				return (int)Parent.DSDBM_APCO_MESSAGE_ID.get_ValueLongUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_APCO_MESSAGE_ID.ValueLongUnsafe[RecordNumber] = value;
+				Parent.DSDBM_APCO_MESSAGE_ID.set_ValueLongUnsafe(RecordNumber, value);
 			}
 		}
 
@@ -142,11 +142,11 @@ namespace Garteno.DataSchema.Torso
 			{
 				// This holds the ID of the message list set this message belongs to. Nothing here
 				// checks that such a set exists, so the link is kept only by whoever writes it.
-				return (int)Parent.DSDBM_APCO_MESSAGEID_MEMBER_SET_ID.ValueLongUnsafe[RecordNumber];
+				return (int)Parent.DSDBM_APCO_MESSAGEID_MEMBER_SET_ID.get_ValueLongUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_APCO_MESSAGEID_MEMBER_SET_ID.ValueLongUnsafe[RecordNumber] = value;
+				Parent.DSDBM_APCO_MESSAGEID_MEMBER_SET_ID.set_ValueLongUnsafe(RecordNumber, value);
 			}
 		}
 
@@ -154,11 +154,11 @@ namespace Garteno.DataSchema.Torso
 		{
 			get
 			{
-				return (int)Parent.DSDBM_APCO_MESSAGEID_LABEL_POINTER.ValueLongUnsafe[RecordNumber];
+				return (int)Parent.DSDBM_APCO_MESSAGEID_LABEL_POINTER.get_ValueLongUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_APCO_MESSAGEID_LABEL_POINTER.ValueLongUnsafe[RecordNumber] = value;
+				Parent.DSDBM_APCO_MESSAGEID_LABEL_POINTER.set_ValueLongUnsafe(RecordNumber, value);
 			}
 		}
 
@@ -167,11 +167,11 @@ namespace Garteno.DataSchema.Torso
 		{
 			get
 			{
-				return Parent.DSDBM_APCO_MESSAGEID_VFIELD_LABEL.ValueStringUnsafe[RecordNumber];
+				return Parent.DSDBM_APCO_MESSAGEID_VFIELD_LABEL.get_ValueStringUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_APCO_MESSAGEID_VFIELD_LABEL.ValueStringUnsafe[RecordNumber] = value;
+				Parent.DSDBM_APCO_MESSAGEID_VFIELD_LABEL.set_ValueStringUnsafe(RecordNumber, value);
 			}
 		}
 	}//Row=DSDBM_APCO_MESSAGEID
@@ -209,11 +209,11 @@ namespace Garteno.DataSchema.Torso
 		{
 			get
 			{
-				return (int)Parent.DSDBM_APCO_INHIBIT_PROFILE_ID.ValueLongUnsafe[RecordNumber];
+				return (int)Parent.DSDBM_APCO_INHIBIT_PROFILE_ID.get_ValueLongUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_APCO_INHIBIT_PROFILE_ID.ValueLongUnsafe[RecordNumber] = value;
+				Parent.DSDBM_APCO_INHIBIT_PROFILE_ID.set_ValueLongUnsafe(RecordNumber, value);
 			}
 		}
 
@@ -224,11 +224,11 @@ namespace Garteno.DataSchema.Torso
 		{
 			get
 			{
-				return (int)Parent.DSDBM_NETWORK_APCO_INHIBIT_SRC_ID.ValueLongUnsafe[RecordNumber];
+				return (int)Parent.DSDBM_NETWORK_APCO_INHIBIT_SRC_ID.get_ValueLongUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_NETWORK_APCO_INHIBIT_SRC_ID.ValueLongUnsafe[RecordNumber] = value;
+				Parent.DSDBM_NETWORK_APCO_INHIBIT_SRC_ID.set_ValueLongUnsafe(RecordNumber, value);
 			}
 		}
 	}//Row=DSDBM_APCO_INHIBIT_LIST
@@ -278,11 +278,11 @@ namespace Garteno.DataSchema.Torso
 		{
 			get
 			{
-				return (int)Parent.DSDBM_APCO_GLOBAL_MFID.ValueLongUnsafe[RecordNumber];
+				return (int)Parent.DSDBM_APCO_GLOBAL_MFID.get_ValueLongUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_APCO_GLOBAL_MFID.ValueLongUnsafe[RecordNumber] = value;
+				Parent.DSDBM_APCO_GLOBAL_MFID.set_ValueLongUnsafe(RecordNumber, value);
 			}
 		}
 
@@ -291,11 +291,11 @@ namespace Garteno.DataSchema.Torso
 		{
 			get
 			{
-				return (int)Parent.DSDBM_APCO_GLOBAL_GROUP_TO_UNITID_CONVERSION.ValueLongUnsafe[RecordNumber];
+				return (int)Parent.DSDBM_APCO_GLOBAL_GROUP_TO_UNITID_CONVERSION.get_ValueLongUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_APCO_GLOBAL_GROUP_TO_UNITID_CONVERSION.ValueLongUnsafe[RecordNumber] = value;
+				Parent.DSDBM_APCO_GLOBAL_GROUP_TO_UNITID_CONVERSION.set_ValueLongUnsafe(RecordNumber, value);
 			}
 		}
 
@@ -307,14 +307,14 @@ namespace Garteno.DataSchema.Torso
 				// The stored number is cast straight to dsdbm_enable_t with no range check. A
 				// number that matches no named member still comes back as that enum type, holding
 				// the raw number.
-				return (dsdbm_enable_t)Parent.DSDBM_APCO_GLOBAL_DECODE_MOTOTOLA_SPECIALS.ValueLongUnsafe[RecordNumber];
+				return (dsdbm_enable_t)Parent.DSDBM_APCO_GLOBAL_DECODE_MOTOTOLA_SPECIALS.get_ValueLongUnsafe(RecordNumber);
 			}
 			set
 			{
 				// The enum is written as its underlying int. Changing the numeric values of
 				// dsdbm_enable_t members would change what gets stored for every option of this
 				// type.
-				Parent.DSDBM_APCO_GLOBAL_DECODE_MOTOTOLA_SPECIALS.ValueLongUnsafe[RecordNumber] = (int)value;
+				Parent.DSDBM_APCO_GLOBAL_DECODE_MOTOTOLA_SPECIALS.set_ValueLongUnsafe(RecordNumber, (int)value);
 			}
 		}
 
@@ -323,11 +323,11 @@ namespace Garteno.DataSchema.Torso
 		{
 			get
 			{
-				return (dsdbm_enable_t)Parent.DSDBM_APCO_GLOBAL_TRUNKING_BAND_SCAN.ValueLongUnsafe[RecordNumber];
+				return (dsdbm_enable_t)Parent.DSDBM_APCO_GLOBAL_TRUNKING_BAND_SCAN.get_ValueLongUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_APCO_GLOBAL_TRUNKING_BAND_SCAN.ValueLongUnsafe[RecordNumber] = (int)value;
+				Parent.DSDBM_APCO_GLOBAL_TRUNKING_BAND_SCAN.set_ValueLongUnsafe(RecordNumber, (int)value);
 			}
 		}
 
@@ -336,11 +336,11 @@ namespace Garteno.DataSchema.Torso
 		{
 			get
 			{
-				return (dsdbm_enable_t)Parent.DSDBM_APCO_GLOBAL_ENABLE_INFRASTRUCTURE_FAILSOFT.ValueLongUnsafe[RecordNumber];
+				return (dsdbm_enable_t)Parent.DSDBM_APCO_GLOBAL_ENABLE_INFRASTRUCTURE_FAILSOFT.get_ValueLongUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_APCO_GLOBAL_ENABLE_INFRASTRUCTURE_FAILSOFT.ValueLongUnsafe[RecordNumber] = (int)value;
+				Parent.DSDBM_APCO_GLOBAL_ENABLE_INFRASTRUCTURE_FAILSOFT.set_ValueLongUnsafe(RecordNumber, (int)value);
 			}
 		}
 	}//Row=DSDBM_APCO_GLOBAL
@@ -381,11 +381,11 @@ namespace Garteno.DataSchema.Torso
 		{
 			get
 			{
-				return (int)Parent.DSDBM_APCO_SITELIST_SET_ID.ValueLongUnsafe[RecordNumber];
+				return (int)Parent.DSDBM_APCO_SITELIST_SET_ID.get_ValueLongUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_APCO_SITELIST_SET_ID.ValueLongUnsafe[RecordNumber] = value;
+				Parent.DSDBM_APCO_SITELIST_SET_ID.set_ValueLongUnsafe(RecordNumber, value);
 			}
 		}
 
@@ -393,11 +393,11 @@ namespace Garteno.DataSchema.Torso
 		{
 			get
 			{
-				return (int)Parent.DSDBM_APCO_SITE_SET_LABEL_POINTER.ValueLongUnsafe[RecordNumber];
+				return (int)Parent.DSDBM_APCO_SITE_SET_LABEL_POINTER.get_ValueLongUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_APCO_SITE_SET_LABEL_POINTER.ValueLongUnsafe[RecordNumber] = value;
+				Parent.DSDBM_APCO_SITE_SET_LABEL_POINTER.set_ValueLongUnsafe(RecordNumber, value);
 			}
 		}
 
@@ -408,11 +408,11 @@ namespace Garteno.DataSchema.Torso
 		{
 			get
 			{
-				return Parent.DSDBM_APCO_SITE_LIST_VFIELD_LABEL.ValueStringUnsafe[RecordNumber];
+				return Parent.DSDBM_APCO_SITE_LIST_VFIELD_LABEL.get_ValueStringUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_APCO_SITE_LIST_VFIELD_LABEL.ValueStringUnsafe[RecordNumber] = value;
+				Parent.DSDBM_APCO_SITE_LIST_VFIELD_LABEL.set_ValueStringUnsafe(RecordNumber, value);
 			}
 		}
 	}//Row=DSDBM_APCO_SITELIST_SET
@@ -469,11 +469,11 @@ namespace Garteno.DataSchema.Torso
 		{
 			get
 			{
-				return (int)Parent.DSDBM_APCO_SITE_ID.ValueLongUnsafe[RecordNumber];
+				return (int)Parent.DSDBM_APCO_SITE_ID.get_ValueLongUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_APCO_SITE_ID.ValueLongUnsafe[RecordNumber] = value;
+				Parent.DSDBM_APCO_SITE_ID.set_ValueLongUnsafe(RecordNumber, value);
 			}
 		}
 
@@ -486,11 +486,11 @@ namespace Garteno.DataSchema.Torso
 			{
 				// Links this site to a site list set by number only. The link is not checked
 				// against the set records.
-				return (int)Parent.DSDBM_APCO_SITE_LIST_ID.ValueLongUnsafe[RecordNumber];
+				return (int)Parent.DSDBM_APCO_SITE_LIST_ID.get_ValueLongUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_APCO_SITE_LIST_ID.ValueLongUnsafe[RecordNumber] = value;
+				Parent.DSDBM_APCO_SITE_LIST_ID.set_ValueLongUnsafe(RecordNumber, value);
 			}
 		}
 
@@ -498,11 +498,11 @@ namespace Garteno.DataSchema.Torso
 		{
 			get
 			{
-				return (int)Parent.DSDBM_APCO_SITEID_LABEL_POINTER.ValueLongUnsafe[RecordNumber];
+				return (int)Parent.DSDBM_APCO_SITEID_LABEL_POINTER.get_ValueLongUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_APCO_SITEID_LABEL_POINTER.ValueLongUnsafe[RecordNumber] = value;
+				Parent.DSDBM_APCO_SITEID_LABEL_POINTER.set_ValueLongUnsafe(RecordNumber, value);
 			}
 		}
 
@@ -515,11 +515,11 @@ namespace Garteno.DataSchema.Torso
 			{
 				// The summary calls this ID shared by all sites of one system, but each site
 				// record stores its own copy. Keeping the copies equal is left to the caller.
-				return (int)Parent.DSDBM_APCO_RFSS_ID.ValueLongUnsafe[RecordNumber];
+				return (int)Parent.DSDBM_APCO_RFSS_ID.get_ValueLongUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_APCO_RFSS_ID.ValueLongUnsafe[RecordNumber] = value;
+				Parent.DSDBM_APCO_RFSS_ID.set_ValueLongUnsafe(RecordNumber, value);
 			}
 		}
 
@@ -530,11 +530,11 @@ namespace Garteno.DataSchema.Torso
 			{
 				// The preference number is cast to dsdbm_sitePreferences_t with no check, so any
 				// stored number, named or not, comes back as that type.
-				return (dsdbm_sitePreferences_t)Parent.DSDBM_APCO_SITE_PREFERENCES.ValueLongUnsafe[RecordNumber];
+				return (dsdbm_sitePreferences_t)Parent.DSDBM_APCO_SITE_PREFERENCES.get_ValueLongUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_APCO_SITE_PREFERENCES.ValueLongUnsafe[RecordNumber] = (int)value;
+				Parent.DSDBM_APCO_SITE_PREFERENCES.set_ValueLongUnsafe(RecordNumber, (int)value);
 			}
 		}
 
@@ -543,11 +543,11 @@ namespace Garteno.DataSchema.Torso
 		{
 			get
 			{
-				return Parent.DSDBM_APCO_SITEID_VFIELD_LABEL.ValueStringUnsafe[RecordNumber];
+				return Parent.DSDBM_APCO_SITEID_VFIELD_LABEL.get_ValueStringUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_APCO_SITEID_VFIELD_LABEL.ValueStringUnsafe[RecordNumber] = value;
+				Parent.DSDBM_APCO_SITEID_VFIELD_LABEL.set_ValueStringUnsafe(RecordNumber, value);
 			}
 		}
 	}//Row=DSDBM_APCO_SITEID
@@ -582,11 +582,11 @@ namespace Garteno.DataSchema.Torso
 		{
 			get
 			{
-				return (dsdbm_enable_t)Parent.DSDBM_APCO_ADVANCED_ADMIN_SERVICE.ValueLongUnsafe[RecordNumber];
+				return (dsdbm_enable_t)Parent.DSDBM_APCO_ADVANCED_ADMIN_SERVICE.get_ValueLongUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_APCO_ADVANCED_ADMIN_SERVICE.ValueLongUnsafe[RecordNumber] = (int)value;
+				Parent.DSDBM_APCO_ADVANCED_ADMIN_SERVICE.set_ValueLongUnsafe(RecordNumber, (int)value);
 			}
 		}
 
@@ -595,11 +595,11 @@ namespace Garteno.DataSchema.Torso
 		{
 			get
 			{
-				return (dsdbm_enable_t)Parent.DSDBM_APCO_ENHANCED_LSM_ADJACENT_CHANNEL_FILTER.ValueLongUnsafe[RecordNumber];
+				return (dsdbm_enable_t)Parent.DSDBM_APCO_ENHANCED_LSM_ADJACENT_CHANNEL_FILTER.get_ValueLongUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_APCO_ENHANCED_LSM_ADJACENT_CHANNEL_FILTER.ValueLongUnsafe[RecordNumber] = (int)value;
+				Parent.DSDBM_APCO_ENHANCED_LSM_ADJACENT_CHANNEL_FILTER.set_ValueLongUnsafe(RecordNumber, (int)value);
 			}
 		}
 	}//Row=DSDBM_APCO_ADVANCED
@@ -650,11 +650,11 @@ namespace Garteno.DataSchema.Torso
 		{
 			get
 			{
-				return (int)Parent.DSDBM_APCO_ENCRYPT_LABEL_POINTER.ValueLongUnsafe[RecordNumber];
+				return (int)Parent.DSDBM_APCO_ENCRYPT_LABEL_POINTER.get_ValueLongUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_APCO_ENCRYPT_LABEL_POINTER.ValueLongUnsafe[RecordNumber] = value;
+				Parent.DSDBM_APCO_ENCRYPT_LABEL_POINTER.set_ValueLongUnsafe(RecordNumber, value);
 			}
 		}
 
@@ -664,11 +664,11 @@ namespace Garteno.DataSchema.Torso
 			get
 			{
 				// The key reference is narrowed from long to int like the other numeric fields.
-				return (int)Parent.DSDBM_APCO_ENCRYPT_KEY_REFERENCE.ValueLongUnsafe[RecordNumber];
+				return (int)Parent.DSDBM_APCO_ENCRYPT_KEY_REFERENCE.get_ValueLongUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_APCO_ENCRYPT_KEY_REFERENCE.ValueLongUnsafe[RecordNumber] = value;
+				Parent.DSDBM_APCO_ENCRYPT_KEY_REFERENCE.set_ValueLongUnsafe(RecordNumber, value);
 			}
 		}
 
@@ -678,11 +678,11 @@ namespace Garteno.DataSchema.Torso
 			{
 				// Read and written like any other numeric field. Nothing here gives its value a
 				// meaning.
-				return (int)Parent.DSDBM_APCO_ENCRYPT_RESERVED3.ValueLongUnsafe[RecordNumber];
+				return (int)Parent.DSDBM_APCO_ENCRYPT_RESERVED3.get_ValueLongUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_APCO_ENCRYPT_RESERVED3.ValueLongUnsafe[RecordNumber] = value;
+				Parent.DSDBM_APCO_ENCRYPT_RESERVED3.set_ValueLongUnsafe(RecordNumber, value);
 			}
 		}
 
@@ -697,11 +697,11 @@ namespace Garteno.DataSchema.Torso
 				// The summary says the least significant bit is ignored when the key is assigned
 				// to a radio type. This property stores all bits as given, so 5 and 4 would sort
 				// the same in that use but are stored as different numbers.
-				return (int)Parent.DSDBM_APCO_ENCRYPT_SORT_ORDER.ValueLongUnsafe[RecordNumber];
+				return (int)Parent.DSDBM_APCO_ENCRYPT_SORT_ORDER.get_ValueLongUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_APCO_ENCRYPT_SORT_ORDER.ValueLongUnsafe[RecordNumber] = value;
+				Parent.DSDBM_APCO_ENCRYPT_SORT_ORDER.set_ValueLongUnsafe(RecordNumber, value);
 			}
 		}
 
@@ -710,11 +710,11 @@ namespace Garteno.DataSchema.Torso
 		{
 			get
 			{
-				return Parent.DSDBM_APCO_ENCRYPT_VFIELD_LABEL.ValueStringUnsafe[RecordNumber];
+				return Parent.DSDBM_APCO_ENCRYPT_VFIELD_LABEL.get_ValueStringUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_APCO_ENCRYPT_VFIELD_LABEL.ValueStringUnsafe[RecordNumber] = value;
+				Parent.DSDBM_APCO_ENCRYPT_VFIELD_LABEL.set_ValueStringUnsafe(RecordNumber, value);
 			}
 		}
 	}//Row=DSDBM_APCO_ENCRYPT_KEY
@@ -797,11 +797,11 @@ namespace Garteno.DataSchema.Torso
 		{
 			get
 			{
-				return (dsdbm_enable_t)Parent.DSDBM_APCO_ENCRYPT_DELETE_ON_PROG.ValueLongUnsafe[RecordNumber];
+				return (dsdbm_enable_t)Parent.DSDBM_APCO_ENCRYPT_DELETE_ON_PROG.get_ValueLongUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_APCO_ENCRYPT_DELETE_ON_PROG.ValueLongUnsafe[RecordNumber] = (int)value;
+				Parent.DSDBM_APCO_ENCRYPT_DELETE_ON_PROG.set_ValueLongUnsafe(RecordNumber, (int)value);
 			}
 		}
 
@@ -810,11 +810,11 @@ namespace Garteno.DataSchema.Torso
 		{
 			get
 			{
-				return (dsdbm_enable_t)Parent.DSDBM_APCO_ENCRYPT_DELETE_ON_EMERGENCY.ValueLongUnsafe[RecordNumber];
+				return (dsdbm_enable_t)Parent.DSDBM_APCO_ENCRYPT_DELETE_ON_EMERGENCY.get_ValueLongUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_APCO_ENCRYPT_DELETE_ON_EMERGENCY.ValueLongUnsafe[RecordNumber] = (int)value;
+				Parent.DSDBM_APCO_ENCRYPT_DELETE_ON_EMERGENCY.set_ValueLongUnsafe(RecordNumber, (int)value);
 			}
 		}
 
@@ -823,11 +823,11 @@ namespace Garteno.DataSchema.Torso
 		{
 			get
 			{
-				return (dsdbm_enable_t)Parent.DSDBM_APCO_ENCRYPT_DELETE_ON_STUN.ValueLongUnsafe[RecordNumber];
+				return (dsdbm_enable_t)Parent.DSDBM_APCO_ENCRYPT_DELETE_ON_STUN.get_ValueLongUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_APCO_ENCRYPT_DELETE_ON_STUN.ValueLongUnsafe[RecordNumber] = (int)value;
+				Parent.DSDBM_APCO_ENCRYPT_DELETE_ON_STUN.set_ValueLongUnsafe(RecordNumber, (int)value);
 			}
 		}
 
@@ -836,11 +836,11 @@ namespace Garteno.DataSchema.Torso
 		{
 			get
 			{
-				return (dsdbm_enable_t)Parent.DSDBM_APCO_ENCRYPT_DISPLAY_NAME.ValueLongUnsafe[RecordNumber];
+				return (dsdbm_enable_t)Parent.DSDBM_APCO_ENCRYPT_DISPLAY_NAME.get_ValueLongUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_APCO_ENCRYPT_DISPLAY_NAME.ValueLongUnsafe[RecordNumber] = (int)value;
+				Parent.DSDBM_APCO_ENCRYPT_DISPLAY_NAME.set_ValueLongUnsafe(RecordNumber, (int)value);
 			}
 		}
 
@@ -849,11 +849,11 @@ namespace Garteno.DataSchema.Torso
 		{
 			get
 			{
-				return (dsdbm_enable_t)Parent.DSDBM_APCO_ENCRYPT_ERASE_ON_BATTERY_DISCONNECT.ValueLongUnsafe[RecordNumber];
+				return (dsdbm_enable_t)Parent.DSDBM_APCO_ENCRYPT_ERASE_ON_BATTERY_DISCONNECT.get_ValueLongUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_APCO_ENCRYPT_ERASE_ON_BATTERY_DISCONNECT.ValueLongUnsafe[RecordNumber] = (int)value;
+				Parent.DSDBM_APCO_ENCRYPT_ERASE_ON_BATTERY_DISCONNECT.set_ValueLongUnsafe(RecordNumber, (int)value);
 			}
 		}
 
@@ -861,11 +861,11 @@ namespace Garteno.DataSchema.Torso
 		{
 			get
 			{
-				return (int)Parent.DSDBM_APCO_ENCRYPT_LABEL_LIST_POINTER.ValueLongUnsafe[RecordNumber];
+				return (int)Parent.DSDBM_APCO_ENCRYPT_LABEL_LIST_POINTER.get_ValueLongUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_APCO_ENCRYPT_LABEL_LIST_POINTER.ValueLongUnsafe[RecordNumber] = value;
+				Parent.DSDBM_APCO_ENCRYPT_LABEL_LIST_POINTER.set_ValueLongUnsafe(RecordNumber, value);
 			}
 		}
 
@@ -873,26 +873,26 @@ namespace Garteno.DataSchema.Torso
 		{
 			get
 			{
-				return (int)Parent.DSDBM_APCO_ENCRYPT_DEMO_KEY_KID.ValueLongUnsafe[RecordNumber];
+				return (int)Parent.DSDBM_APCO_ENCRYPT_DEMO_KEY_KID.get_ValueLongUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_APCO_ENCRYPT_DEMO_KEY_KID.ValueLongUnsafe[RecordNumber] = value;
+				Parent.DSDBM_APCO_ENCRYPT_DEMO_KEY_KID.set_ValueLongUnsafe(RecordNumber, value);
 			}
 		}
 
-		///<summary>Demo encryption material in binary.</summary>
-		public byte[] DSDBM_APCO_ENCRYPT_DEMO_KEY_MATERIAL
+		///<summary>Demo encryption material, as the field stores it (text).</summary>
+		public string DSDBM_APCO_ENCRYPT_DEMO_KEY_MATERIAL
 		{
 			get
 			{
-				// Key material is passed through as a byte array per record. Its length is not
+				// Key material is passed through as stored per record. Its length is not
 				// checked here.
-				return Parent.DSDBM_APCO_ENCRYPT_DEMO_KEY_MATERIAL.ValueBytesUnsafe[RecordNumber];
+				return Parent.DSDBM_APCO_ENCRYPT_DEMO_KEY_MATERIAL.get_ValueStringUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_APCO_ENCRYPT_DEMO_KEY_MATERIAL.ValueBytesUnsafe[RecordNumber] = value;
+				Parent.DSDBM_APCO_ENCRYPT_DEMO_KEY_MATERIAL.set_ValueStringUnsafe(RecordNumber, value);
 			}
 		}
 
@@ -902,11 +902,11 @@ namespace Garteno.DataSchema.Torso
 			get
 			{
 				// The RSI is stored and read as a number, narrowed to int on read.
-				return (int)Parent.DSDBM_APCO_OTAR_INDIVIDUAL_RSI.ValueLongUnsafe[RecordNumber];
+				return (int)Parent.DSDBM_APCO_OTAR_INDIVIDUAL_RSI.get_ValueLongUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_APCO_OTAR_INDIVIDUAL_RSI.ValueLongUnsafe[RecordNumber] = value;
+				Parent.DSDBM_APCO_OTAR_INDIVIDUAL_RSI.set_ValueLongUnsafe(RecordNumber, value);
 			}
 		}
 
@@ -919,11 +919,11 @@ namespace Garteno.DataSchema.Torso
 			{
 				// The summary describes behavior on a keyset change, but the field is still typed
 				// as the same enable option as the other flags.
-				return (dsdbm_enable_t)Parent.DSDBM_APCO_OTAR_DELETE_KEY_ON_KEYSET_CHANGE.ValueLongUnsafe[RecordNumber];
+				return (dsdbm_enable_t)Parent.DSDBM_APCO_OTAR_DELETE_KEY_ON_KEYSET_CHANGE.get_ValueLongUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_APCO_OTAR_DELETE_KEY_ON_KEYSET_CHANGE.ValueLongUnsafe[RecordNumber] = (int)value;
+				Parent.DSDBM_APCO_OTAR_DELETE_KEY_ON_KEYSET_CHANGE.set_ValueLongUnsafe(RecordNumber, (int)value);
 			}
 		}
 
@@ -932,11 +932,11 @@ namespace Garteno.DataSchema.Torso
 		{
 			get
 			{
-				return (dsdbm_enable_t)Parent.DSDBM_APCO_ENCRYPT_CHANGE_ALL_VOICE.ValueLongUnsafe[RecordNumber];
+				return (dsdbm_enable_t)Parent.DSDBM_APCO_ENCRYPT_CHANGE_ALL_VOICE.get_ValueLongUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_APCO_ENCRYPT_CHANGE_ALL_VOICE.ValueLongUnsafe[RecordNumber] = (int)value;
+				Parent.DSDBM_APCO_ENCRYPT_CHANGE_ALL_VOICE.set_ValueLongUnsafe(RecordNumber, (int)value);
 			}
 		}
 
@@ -945,11 +945,11 @@ namespace Garteno.DataSchema.Torso
 		{
 			get
 			{
-				return (dsdbm_enable_t)Parent.DSDBM_APCO_ENCRYPT_CHANGE_ALL_DATA.ValueLongUnsafe[RecordNumber];
+				return (dsdbm_enable_t)Parent.DSDBM_APCO_ENCRYPT_CHANGE_ALL_DATA.get_ValueLongUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_APCO_ENCRYPT_CHANGE_ALL_DATA.ValueLongUnsafe[RecordNumber] = (int)value;
+				Parent.DSDBM_APCO_ENCRYPT_CHANGE_ALL_DATA.set_ValueLongUnsafe(RecordNumber, (int)value);
 			}
 		}
 
@@ -960,11 +960,11 @@ namespace Garteno.DataSchema.Torso
 			{
 				// Holds the demo key ID as a plain int. Any hex form exists only in the name: the
 				// value is stored as a number, not as text.
-				return (int)Parent.DSDBM_APCO_ENCRYPT_DEMO_KEY_KID_HEX.ValueLongUnsafe[RecordNumber];
+				return (int)Parent.DSDBM_APCO_ENCRYPT_DEMO_KEY_KID_HEX.get_ValueLongUnsafe(RecordNumber);
 			}
 			set
 			{
-				Parent.DSDBM_APCO_ENCRYPT_DEMO_KEY_KID_HEX.ValueLongUnsafe[RecordNumber] = value;
+				Parent.DSDBM_APCO_ENCRYPT_DEMO_KEY_KID_HEX.set_ValueLongUnsafe(RecordNumber, value);
 			}
 		}
 	}//Row=DSDBM_APCO_ENCRYPT_GLOBAL_DATA

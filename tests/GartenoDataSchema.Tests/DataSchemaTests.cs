@@ -1,0 +1,55 @@
+using System.Collections.Generic;
+using System.Linq;
+using Garteno.DataSchema.Torso;
+using Xunit;
+
+namespace Garteno.DataSchema.Tests
+{
+    public class DataSchemaTests
+    {
+        private static Dictionary<string, List<object>> MessageIds() => new Dictionary<string, List<object>>
+        {
+            ["DSDBM_APCO_VIRTUAL_MESSAGE_ID"] = new List<object> { 11, 12, 13, 14, 15 },
+            ["DSDBM_APCO_VIRTUAL_MESSAGEID_LABEL"] = new List<object> { "One", "Two", "Three", "Four", "Five" },
+        };
+
+        [Fact]
+        public void ATypedRowReadsAndWritesTheFieldsOfItsRecord()
+        {
+            var fields = MessageIds();
+            var provider = Fake.Provider(new Dictionary<int, Types.IdbItem> { [1202] = Fake.Item(fields) });
+
+            var table = provider.Torso().DSDBM_APCO_VIRTUAL_MESSAGEID;
+            Assert.Same(table, provider.Torso().DSDBM_APCO_VIRTUAL_MESSAGEID);
+            Assert.Equal("Two", table[2].DSDBM_APCO_VIRTUAL_MESSAGEID_LABEL);
+            Assert.Equal(12, table[2].DSDBM_APCO_VIRTUAL_MESSAGE_ID);
+
+            provider.Torso().DSDBM_APCO_VIRTUAL_MESSAGEID[4].DSDBM_APCO_VIRTUAL_MESSAGE_ID = 40;
+            provider.Torso().DSDBM_APCO_VIRTUAL_MESSAGEID[4].DSDBM_APCO_VIRTUAL_MESSAGEID_LABEL = "Forty";
+            Assert.Equal(new object[] { 11, 12, 13, 40, 15 }, fields["DSDBM_APCO_VIRTUAL_MESSAGE_ID"]);
+            Assert.Equal("Forty", fields["DSDBM_APCO_VIRTUAL_MESSAGEID_LABEL"][3]);
+        }
+
+        [Fact]
+        public void RowsFollowTheRecordsAndAreRemovedFromTheHighestDown()
+        {
+            var fields = MessageIds();
+            var deleted = new List<int>();
+            var provider = Fake.Provider(new Dictionary<int, Types.IdbItem> { [1202] = Fake.Item(fields, deleted) });
+            var table = new DSDBM_APCO_VIRTUAL_MESSAGEID(provider.TorsoPartition);
+
+            var rows = table.Where(r => r.DSDBM_APCO_VIRTUAL_MESSAGE_ID % 2 == 0).ToList();
+            Assert.Equal(new[] { 2, 4 }, rows.Select(r => r.RecordNumber));
+
+            // Deleting record 2 first would move record 4 to 3; the higher one goes first.
+            table.RemoveRows(rows);
+            Assert.Equal(new[] { 4, 2 }, deleted);
+            Assert.Equal(new[] { "One", "Three", "Five" }, table.Select(r => r.DSDBM_APCO_VIRTUAL_MESSAGEID_LABEL));
+
+            // Records added outside the table, without an event, are picked up on the next pass.
+            fields["DSDBM_APCO_VIRTUAL_MESSAGE_ID"].Add(16);
+            fields["DSDBM_APCO_VIRTUAL_MESSAGEID_LABEL"].Add("Six");
+            Assert.Equal(new[] { 1, 2, 3, 4 }, table.Select(r => r.RecordNumber));
+        }
+    }
+}
