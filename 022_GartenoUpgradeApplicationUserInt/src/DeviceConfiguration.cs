@@ -791,11 +791,11 @@ namespace Garteno.UpgradeApplication.UserInterface
 				{
 					if(device.WrittenToDevice)
 					{
-						((DataGridViewImageCell)_dataGridViewMultiDeviceConfig[clmStatusImage.Index, rowIndex]).Value = new Icon(Resources.green_traffic_light, new Size(16,16));
+						((DataGridViewImageCell)_dataGridViewMultiDeviceConfig[clmStatusImage.Index, rowIndex]).Value = new Icon(Resources.green_traffic_light, new Size(16,16)).ToBitmap();
 					}
 					else
 					{
-						((DataGridViewImageCell)_dataGridViewMultiDeviceConfig[clmStatusImage.Index, rowIndex]).Value = new Icon(Resources.red_traffic_light, new Size(16,16));
+						((DataGridViewImageCell)_dataGridViewMultiDeviceConfig[clmStatusImage.Index, rowIndex]).Value = new Icon(Resources.red_traffic_light, new Size(16,16)).ToBitmap();
 					}
 					rowIndex++;
 				}

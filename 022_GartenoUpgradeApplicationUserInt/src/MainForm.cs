@@ -124,6 +124,9 @@ namespace Garteno.UpgradeApplication.UserInterface
         private void InitialiseForm()
         {
             InitializeComponent();
+            // Under Mono a combo box takes the items of its data source only once it has a binding
+            // context, which it otherwise gets when shown: too late for the saved port to be chosen.
+            _comboBoxPort.BindingContext = BindingContext;
 
             if (Environment.OSVersion.Platform != PlatformID.Unix)
             {
@@ -563,7 +566,7 @@ namespace Garteno.UpgradeApplication.UserInterface
                 {
                     // The only configuration component which has operational mode set is EEPROM.  Only show one set of EEPROM information
                     configurationEntries = configurationEntries.Where(
-                        c => c.OperationMode == OperationMode.Operational
+                        c => c.OperationMode == OperationMode.Active
                         || (int) c.OperationMode == int.MaxValue
                         || _upgradeFacade.ConfigurationReport.Count(other => other.NetworkId == c.NetworkId && other.ConfigType == c.ConfigType) == 1);
                 }
@@ -612,7 +615,7 @@ namespace Garteno.UpgradeApplication.UserInterface
             }
 
             // convert the datagridview selection into an enumerable of bindingsource objects
-            var selected = _dataGridViewConfig.SelectedRows.AsTypedEnumerable()
+            var selected = _dataGridViewConfig.SelectedRows.AsTypedEnumerable<DataGridViewRow>()
                 .Select(row => new { row, config = row.DataBoundItem as ConfigBindingSource })
                 .Where(c => c.config != null).Select(c => c.config);
             
@@ -730,11 +733,11 @@ namespace Garteno.UpgradeApplication.UserInterface
                     // Hidden columns are written too, and values are joined with plain commas
                     // without quoting. The grid always has six columns, so Aggregate has something
                     // to join.
-                    var headings = _dataGridViewConfig.Columns.AsTypedEnumerable().Select(column => column.HeaderText);
+                    var headings = _dataGridViewConfig.Columns.AsTypedEnumerable<DataGridViewColumn>().Select(column => column.HeaderText);
                     writer.WriteLine(headings.Aggregate((first, second) => first + "," + second));
 
-                    var rows = _dataGridViewConfig.Rows.AsTypedEnumerable()
-                        .Select(row => new {row, cells = row.Cells.AsTypedEnumerable().Select(cell => cell.Value.ToString())})
+                    var rows = _dataGridViewConfig.Rows.AsTypedEnumerable<DataGridViewRow>()
+                        .Select(row => new {row, cells = row.Cells.AsTypedEnumerable<DataGridViewCell>().Select(cell => cell.Value.ToString())})
                         .Select(c => c.cells.Aggregate((first, second) => first + "," + second));
 
                     foreach (var row in rows)

@@ -11,8 +11,6 @@ using Garteno.Protocols.UpgradeApplication.Products;
 using Garteno.UpgradeApplication.UserInterface.Console;
 using Garteno.UpgradeApplication.UserInterface.Facade;
 using Garteno.Utilities;
-using Garteno.Utilities.Check;
-using Garteno.Utilities.FileLocations;
 
 namespace Garteno.UpgradeApplication.UserInterface
 {

@@ -1,7 +1,6 @@
 using System;
 using log4net.Config;
 using Garteno.UpgradeApplication.UserInterface.Facade;
-using Garteno.Utilities.FileLocations;
 using LogLevel = log4net.Core.Level;
 
 namespace Garteno.UpgradeApplication.UserInterface

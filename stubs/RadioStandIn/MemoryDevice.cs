@@ -26,7 +26,7 @@ namespace RadioStandIn
             UniqueId = new byte[] { 0x52, 0x41, 0x44, 0x49, 0x4F, 0x00, networkId, id };
         }
 
-        public byte NetworkId { get; private set; }
+        public byte NetworkId { get; set; }
         public byte Id { get; private set; }
 
         /// <summary>The Q codes of the firmware this device may be loaded with.</summary>
@@ -122,6 +122,48 @@ namespace RadioStandIn
                     }
                 }
             }
+        }
+
+        /// <summary>True when the two-byte block ids hold the block of the system configuration table.</summary>
+        public bool TableBlockIn(byte[] blockIds)
+        {
+            if (SystemConfigurationTableAddress == null)
+            {
+                return false;
+            }
+            var table = Blocks.IndexOf(BlockAt(SystemConfigurationTableAddress.Value));
+            for (var i = 0; i + 1 < blockIds.Length; i += 2)
+            {
+                if (((blockIds[i] << 8) | blockIds[i + 1]) == table)
+                {
+                    return true;
+                }
+            }
+            return false;
+        }
+
+        /// <summary>
+        /// The words that follow the identity of the image at a word address (its tag, its id one
+        /// character a word and a zero word), or null when no image starts there.
+        /// </summary>
+        public ushort[] WordsAfterImage(uint address, int count)
+        {
+            var block = BlockAt(address);
+            var i = (int) (2 * (address - block.StartAddress));
+            if (i + IdentityTag.Length > block.Data.Length || !IdentityTag.SequenceEqual(block.Data.Skip(i).Take(IdentityTag.Length)))
+            {
+                return null;
+            }
+            for (i += IdentityTag.Length; i + 1 < block.Data.Length && (block.Data[i] != 0 || block.Data[i + 1] != 0); i += 2)
+            {
+            }
+            i += 2;
+            var words = new ushort[count];
+            for (var w = 0; w < count && i + 1 < block.Data.Length; w++, i += 2)
+            {
+                words[w] = (ushort) ((block.Data[i] << 8) | block.Data[i + 1]);
+            }
+            return words;
         }
 
         /// <summary>Reads an id string: one character a word (high byte zero) or one a byte.</summary>

@@ -9,7 +9,9 @@
 // that opens that path with System.IO.Ports.SerialPort under Mono needs the modem-line shim in
 // LD_PRELOAD (stubs/ptyshim/bin/libptyshim.so, made by this project's build).
 //   --key HEX32   the radio's authorisation key (16 bytes); without it no key is accepted.
-//   --group HEX8  the read/write protection group the radio starts locked with (default 0: none).
+//   --group HEX8  the read/write protection group the radio starts locked with (default 0: none);
+//                 a system configuration table written to the radio sets it anew (and the
+//                 network id that all its devices answer to).
 //   --verbose     tells on standard error what the radio does.
 // Lines on standard input control the device: "power" switches it off and on (a power cycle).
 using System;

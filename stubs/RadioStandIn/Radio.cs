@@ -51,7 +51,10 @@ namespace RadioStandIn
         /// <summary>The radio's authorisation key, or null when it has none.</summary>
         public byte[] Key { get; set; }
 
-        /// <summary>The read/write protection group; 0 when the radio is not protected.</summary>
+        /// <summary>
+        /// The read/write protection group; 0 when the radio is not protected. It is set at the start
+        /// (--group) and by each system configuration table written to the radio.
+        /// </summary>
         public uint ProtectionGroup { get; set; }
 
         public bool Verbose { get; set; }
@@ -128,6 +131,26 @@ namespace RadioStandIn
             Thread.Sleep(RestartTime);
             _powerCycleRequested = false;
             Send(new[] { (byte) 'v' });
+        }
+
+        /// <summary>
+        /// Takes from the system configuration table just written to the device the read/write
+        /// protection group (the two words after the table's identity; 0: none) and the radio's
+        /// network id (the next word), which all its devices then answer to. Without a table the
+        /// radio is not protected.
+        /// </summary>
+        public void ReadSystemConfigurationTable(MemoryDevice device)
+        {
+            var table = device.WordsAfterImage(device.SystemConfigurationTableAddress.Value, 3);
+            ProtectionGroup = table == null ? 0 : (uint) ((table[0] << 16) | table[1]);
+            if (table != null)
+            {
+                foreach (var each in Devices)
+                {
+                    each.NetworkId = (byte) table[2];
+                }
+            }
+            Log("system configuration table: protection group {0:X8}, network id {1}", ProtectionGroup, device.NetworkId);
         }
 
         public MemoryDevice FindDevice(byte networkId, byte deviceId)

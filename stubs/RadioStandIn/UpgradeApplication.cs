@@ -118,6 +118,12 @@ namespace RadioStandIn
                     break;
                 case 0x39:
                     ForEachBlock(data, block => block.IsLocked = true);
+                    // Locking the blocks ends a write or an erase: a system configuration table
+                    // in them now sets the radio's read/write protection.
+                    if (_selected != null && _selected.TableBlockIn(data))
+                    {
+                        _radio.ReadSystemConfigurationTable(_selected);
+                    }
                     break;
                 case 0x33:
                     ForEachBlock(data, Erase);

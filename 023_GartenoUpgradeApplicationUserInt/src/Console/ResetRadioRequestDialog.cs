@@ -19,10 +19,10 @@ namespace Garteno.UpgradeApplication.UserInterface.Console
 
             switch (powerCycleManager.PowerCycleType)
             {
-                case ManualPowerCycleType.ResetRequired:
+                case ManualPowerCycleType.WaitForLoginPrompt:
                     System.Console.WriteLine(string.Format(UpgradeApplicationResources.Properties.Resources.ResetRadioRequestDialogPowerCycle, Environment.NewLine));
                     break;
-                case ManualPowerCycleType.ResetToUpgradeModeRequired:
+                case ManualPowerCycleType.WaitForUpgradeMode:
                     System.Console.WriteLine(UpgradeApplicationResources.Properties.Resources.ResetRadioRequestDialogUpgradeMode);
                     break;
             }
