@@ -664,5 +664,11 @@ namespace TerminalSupportSoftwareResources.Properties {
                 return ResourceManager.GetString("ZoneLabelsMustBeUniquePleaseEnterAUniqueZoneLabel", resourceCulture);
             }
         }
+        
+        public static string Zones {
+            get {
+                return ResourceManager.GetString("Zones", resourceCulture);
+            }
+        }
     }
 }

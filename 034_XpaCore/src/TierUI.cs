@@ -159,7 +159,7 @@ namespace XpaCore
                 if (provider.TierName == "TM8200") {
                     dbItem = provider.HeadPartition.Items[(int)dsdbm_items_main.DSDBM_ITEM_UI];
                 }
-                var units = (uicmum_measurementUnits_t)dbItem["DSDBM_UI_MEASUREMENT_UNITS"].ValueLong[1];
+                var units = (uicmum_measurementUnits_t)dbItem["DSDBM_UI_MEASUREMENT_UNITS"].get_ValueLong(1);
                 if (this._speedFields.Contains(uiidUpper)) {
                     // Any value other than the enum's default (zero) is treated as imperial.
                     if (units != default(uicmum_measurementUnits_t)) {

@@ -5,7 +5,6 @@ using Garteno.Utilities;
 using XpaCore.CommonTier;
 using Garteno.DataSchema;
 using Types;
-using Garteno.Utilities.Extensions;
 
 namespace XpaCore.CommonTier
 {
@@ -22,7 +21,7 @@ namespace XpaCore.CommonTier
         {
             // An empty address book is only an error when a conventional or trunked left selection
             // key opens the address book menu.
-            if (functionKeys.IsFunctionAssignedToConventionalLSK(tier, uichwm_convLskAccessMenu_t.uichwm_convLskAddressBook) ||
+            if (functionKeys.IsFunctionAssignedToConventionalLSK(tier, (uichwm_convLskAccessMenu_t)(-1)) ||
                 functionKeys. IsFunctionAssignedToTrunkedLSK(tier, uichwm_mptLskAccessMenu_t.uichwm_mptLskAddressBook))
             {
                 if (tier.CurrentProvider.Items[Constants.DsIndex.ADDRESS_BOOK].RecordCount == 0)
@@ -64,19 +63,19 @@ namespace XpaCore.CommonTier
             }
 
 
-            var filename = tier.CurrentProvider.Items[Constants.DsIndex.SYSTEM_DEFINITION].Fields[DsdbmItems.DSDBM_ADDRESS_BOOK_IMPORT_FILENAME].ValueString;
+            var filename = tier.CurrentProvider.Items[Constants.DsIndex.SYSTEM_DEFINITION].Fields[DsdbmItems.DSDBM_ADDRESS_BOOK_IMPORT_FILENAME].get_ValueString();
             var result = ImportAddressBookFromFile(tier, addressBookEntry, filename);
 
             if (result.Successful)
             {
                 // Selects entry 1 after a successful import. On failure the value is 0, because no
                 // entries remain.
-                tier.CurrentProvider.Items[Constants.DsIndex.CODEPLUG_DB_STATUS].Fields[DsdbmItems.DSDBM_CURRENT_ADDRESS_BOOK_ENTRY_NR].ValueLong = 1;
+                tier.CurrentProvider.Items[Constants.DsIndex.CODEPLUG_DB_STATUS].Fields[DsdbmItems.DSDBM_CURRENT_ADDRESS_BOOK_ENTRY_NR].set_ValueLong(1, 1);
                 ReportUnusedColumns(tier.Messenger);
             }
             else
             {
-                tier.CurrentProvider.Items[Constants.DsIndex.CODEPLUG_DB_STATUS].Fields[DsdbmItems.DSDBM_CURRENT_ADDRESS_BOOK_ENTRY_NR].ValueLong = 0;
+                tier.CurrentProvider.Items[Constants.DsIndex.CODEPLUG_DB_STATUS].Fields[DsdbmItems.DSDBM_CURRENT_ADDRESS_BOOK_ENTRY_NR].set_ValueLong(1, 0);
                 tier.Messenger.MsgBox(String.Format(Properties.Resources.AddressBookImportFailed_, result.ErrorMessage),
                     MsgBoxStyle.Exclamation);
                 // A failed import can leave partial data, so everything is cleared again. One
@@ -108,7 +107,7 @@ namespace XpaCore.CommonTier
             var p25RefItem = tier.CurrentProvider.Items[Constants.DsIndex.ADDRESS_BOOK_CONVENTIONAL_P25_AND_ANALOG_ENTRY];
 
             // Checked before the worksheets are opened, and before any data is cleared.
-            if (filename.IsNullOrEmpty())
+            if (string.IsNullOrEmpty(filename))
             {
                 return ValidationResult.Failure(Properties.Resources.AFileMustBeSpecifiedToImportData);
             }
@@ -218,7 +217,7 @@ namespace XpaCore.CommonTier
                 filename,
                 Properties.Resources.Analog,
                 DsdbmItems.DSDBM_ADDRESS_BOOK_CONVENTIONAL_ANALOG_REF,
-                DsdbmItems.DSDBM_GLOBAL_PRESET_ADDRESS_BOOK_ENTRY_ID,
+                DsdbmItems.DSDBM_GLOBAL_PRESET_ADDRESS_BOOK_ENTRY_ID, DsdbmItems.DSDBM_ADDRESS_BOOK_LABEL_VIRTUAL, DsdbmItems.DSDBM_ADDRESS_BOOK_ROLE_LABEL_VIRTUAL,
                 entryIdLookupByLabelRole);
         }
 
@@ -231,7 +230,7 @@ namespace XpaCore.CommonTier
                 filename,
                 Properties.Resources.P25,
                 DsdbmItems.DSDBM_ADDRESS_BOOK_CONVENTIONAL_P25_AND_ANALOG_ENTRY,
-                DsdbmItems.DSDBM_ADDRESS_BOOK_P25_AND_CONV_ENTRY_ID,
+                DsdbmItems.DSDBM_ADDRESS_BOOK_P25_AND_CONV_ENTRY_ID, DsdbmItems.DSDBM_ADDRESS_BOOK_LABEL_VIRTUAL, DsdbmItems.DSDBM_ADDRESS_BOOK_ROLE_LABEL_VIRTUAL,
                 entryIdLookupByLabelRole);
         }
 

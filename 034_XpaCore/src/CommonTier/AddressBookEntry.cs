@@ -324,7 +324,7 @@ namespace XpaCore.CommonTier
 
             MapP25ChannelOrGroupFromUi(provider, getCibRecord);
             UpdatePointers(provider);
-            labelUtil.CopyLabelsToAlphaLabelItem(provider, addressBookEntries, "DSDBM_ADDRESS_BOOK_LABEL_VIRTUAL", "DSDBM_ADDRESS_BOOK_ENTRY_NAME_REF", dsdbm_alphaLabelType_t.DSDBM_ALPHA_LABEL_TYPE_ADDRESS_BOOK_TTILE);
+            labelUtil.CopyLabelsToAlphaLabelItem(provider, addressBookEntries, "DSDBM_ADDRESS_BOOK_LABEL_VIRTUAL", "DSDBM_ADDRESS_BOOK_ENTRY_NAME_REF", dsdbm_alphaLabelType_t.DSDBM_ALT_ADDRESS_BOOK_ENTRY);
         }
 
         /// <summary>
@@ -683,7 +683,7 @@ namespace XpaCore.CommonTier
                     return true;
 
                 case "DSDBM_ADDRESS_BOOK_MPT_DIAL_STRING":
-                    return entryType == dsdbm_mptAddressBookEntry_t.DSDBM_ADDRESSBOOK_MPT_PROPERTIES_DIAL_STRING;
+                    return entryType == dsdbm_mptAddressBookEntry_t.DSDBM_ENTRY_DIAL_STRING;
 
                 // The 1343 number fields are used only on 1343 networks, and only by prefix/ident
                 // entries.
@@ -691,13 +691,13 @@ namespace XpaCore.CommonTier
                 case "DSDBM_ADDRESS_BOOK_MPT_1343_PREFIX_VIRTUAL":
                 case "DSDBM_ADDRESS_BOOK_MPT_1343_FLEET_VIRTUAL":
                     {
-                        if (diallingScheme != dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_1343)
+                        if (diallingScheme != dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_MPT1343)
                         {
                             return false;
                         }
 
-                        if (entryType != dsdbm_mptAddressBookEntry_t.DSDBM_ADDRESSBOOK_MPT_PROPERTIES_INDIVIDUAL_PREFIX_AND_IDENT
-                            && entryType != dsdbm_mptAddressBookEntry_t.DSDBM_ADDRESSBOOK_MPT_PROPERTIES_GROUP_PREFIX_AND_IDENT)
+                        if (entryType != dsdbm_mptAddressBookEntry_t.DSDBM_ENTRY_INDIVIDUAL
+                            && entryType != dsdbm_mptAddressBookEntry_t.DSDBM_ENTRY_GROUP)
                         {
                             return false;
                         }
@@ -712,13 +712,13 @@ namespace XpaCore.CommonTier
                 case "DSDBM_ADDRESS_BOOK_MPT_ANN_FLEET":
                 case "DSDBM_ADDRESS_BOOK_MPT_ANN_UIID":
                     {
-                        if (diallingScheme != dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_NOKIA)
+                        if (diallingScheme != dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_NOKIA_ANN)
                         {
                             return false;
                         }
 
-                        if (entryType != dsdbm_mptAddressBookEntry_t.DSDBM_ADDRESSBOOK_MPT_PROPERTIES_INDIVIDUAL_PREFIX_AND_IDENT
-                            && entryType != dsdbm_mptAddressBookEntry_t.DSDBM_ADDRESSBOOK_MPT_PROPERTIES_GROUP_PREFIX_AND_IDENT)
+                        if (entryType != dsdbm_mptAddressBookEntry_t.DSDBM_ENTRY_INDIVIDUAL
+                            && entryType != dsdbm_mptAddressBookEntry_t.DSDBM_ENTRY_GROUP)
                         {
                             return false;
                         }
@@ -737,8 +737,8 @@ namespace XpaCore.CommonTier
                 case "DSDBM_ADDRESS_BOOK_MPT_IDENT":
                 case "DSDBM_ADDRESS_BOOK_MPT_CALL_ATTRIBUTE":
                     {
-                        if (entryType != dsdbm_mptAddressBookEntry_t.DSDBM_ADDRESSBOOK_MPT_PROPERTIES_INDIVIDUAL_PREFIX_AND_IDENT
-                            && entryType != dsdbm_mptAddressBookEntry_t.DSDBM_ADDRESSBOOK_MPT_PROPERTIES_GROUP_PREFIX_AND_IDENT)
+                        if (entryType != dsdbm_mptAddressBookEntry_t.DSDBM_ENTRY_INDIVIDUAL
+                            && entryType != dsdbm_mptAddressBookEntry_t.DSDBM_ENTRY_GROUP)
                         {
                             return false;
                         }
@@ -749,7 +749,7 @@ namespace XpaCore.CommonTier
                 // Broadcast applies only to group prefix/ident entries.
                 case "DSDBM_ADDRESS_BOOK_MPT_BROADCAST":
                     {
-                        return entryType == dsdbm_mptAddressBookEntry_t.DSDBM_ADDRESSBOOK_MPT_PROPERTIES_GROUP_PREFIX_AND_IDENT;
+                        return entryType == dsdbm_mptAddressBookEntry_t.DSDBM_ENTRY_GROUP;
                     }
             }
 
@@ -890,14 +890,14 @@ namespace XpaCore.CommonTier
             }
 
             var entryType = (dsdbm_mptAddressBookEntry_t)mptAddressBookEntries.Fields["DSDBM_ADDRESS_BOOK_MPT_ENTRY_TYPE"].get_ValueLong(recordNumber);
-            if (entryType == dsdbm_mptAddressBookEntry_t.DSDBM_ADDRESSBOOK_MPT_PROPERTIES_INDIVIDUAL_PREFIX_AND_IDENT)
+            if (entryType == dsdbm_mptAddressBookEntry_t.DSDBM_ENTRY_INDIVIDUAL)
             {
                 int networkId = mptAddressBookEntries.Fields["DSDBM_ADDRESS_BOOK_MPT_ENTRY_NETWORK_ID"].get_ValueLong(recordNumber);
                 int networkRecord = trunkedNetworks.GetNetworkRecord(provider, networkId, "DSDBM_MPT_NETWORK_IDTRACKER");
                 var diallingScheme = fleetIdentity.GetDiallingScheme(provider, networkRecord);
                 // Individual entries on a Nokia network start with ANN_UIID set to 20. All other
                 // cases keep the default set above.
-                if (diallingScheme == dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_NOKIA)
+                if (diallingScheme == dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_NOKIA_ANN)
                 {
                     mptAddressBookEntries.Fields["DSDBM_ADDRESS_BOOK_MPT_ANN_UIID"].set_ValueLong(recordNumber, 20);
                 }
@@ -1082,13 +1082,13 @@ namespace XpaCore.CommonTier
         {
             var scheme = fleetIdentity.GetDiallingScheme(tier.CurrentProvider, recordNumber);
 
-            if (scheme == dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_1343)
+            if (scheme == dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_MPT1343)
             {
                 return tier.Messenger.MsgBox(Resources.ChangingDiallingSchemeWillClearNumberDetailsForAddressBook, MsgBoxStyle.YesNo | MsgBoxStyle.Information)
                     == MsgBoxResult.Yes;
             }
 
-            return scheme != dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_NOKIA ||
+            return scheme != dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_NOKIA_ANN ||
                 tier.Messenger.MsgBox(Resources.ChangingDiallingSchemeWillClearNokiaDetailsForAddressBook, MsgBoxStyle.YesNo | MsgBoxStyle.Information)
                     == MsgBoxResult.Yes;
         }
@@ -1102,12 +1102,12 @@ namespace XpaCore.CommonTier
         {
             var networkId = provider.Items[(int)dsdbm_items_main.DSDBM_MPT_FLEET].Fields["DSDBM_MPT_FLEET_ID_NETWORK_ID"].get_ValueLong(recordNumber);
 
-            if (oldValue == dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_1343)
+            if (oldValue == dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_MPT1343)
             {
                 ClearNumberForNetwork(provider, dsdbm_items_main.DSDBM_ADDRESS_BOOK_MPT_ENTRIES_POINTERS, networkId);
                 ClearNumberForNetwork(provider, dsdbm_items_main.DSDBM_ADDRESS_BOOK_MPT_ENTRIES_TEMP_4, networkId);
             }
-            else if (oldValue == dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_NOKIA)
+            else if (oldValue == dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_NOKIA_ANN)
             {
                 ClearNokiaFieldsForNetwork(provider, dsdbm_items_main.DSDBM_ADDRESS_BOOK_MPT_ENTRIES_POINTERS, networkId);
                 ClearNokiaFieldsForNetwork(provider, dsdbm_items_main.DSDBM_ADDRESS_BOOK_MPT_ENTRIES_TEMP_4, networkId);
@@ -1239,22 +1239,22 @@ namespace XpaCore.CommonTier
 
             switch (entryType)
             {
-                case dsdbm_mptAddressBookEntry_t.DSDBM_ADDRESSBOOK_MPT_PROPERTIES_INDIVIDUAL_PREFIX_AND_IDENT:
-                case dsdbm_mptAddressBookEntry_t.DSDBM_ADDRESSBOOK_MPT_PROPERTIES_GROUP_PREFIX_AND_IDENT:
+                case dsdbm_mptAddressBookEntry_t.DSDBM_ENTRY_INDIVIDUAL:
+                case dsdbm_mptAddressBookEntry_t.DSDBM_ENTRY_GROUP:
                     switch (networkDialScheme)
                     {
-                        case dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_1343:
+                        case dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_MPT1343:
                             return Validate1343Entry(provider, fleetIdentity, trunkedNetworks, itemNumber, recordNumber);
 
-                        case dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_NOKIA:
+                        case dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_NOKIA_ANN:
                             return validateNokiaEntry(tier, itemNumber, recordNumber);
 
-                        case dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_1327:
+                        case dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_MPT1327:
                             return Validate1327Entry(provider, fleetIdentity, trunkedNetworks, itemNumber, recordNumber);
                     }
                     break;
 
-                case dsdbm_mptAddressBookEntry_t.DSDBM_ADDRESSBOOK_MPT_PROPERTIES_DIAL_STRING:
+                case dsdbm_mptAddressBookEntry_t.DSDBM_ENTRY_DIAL_STRING:
                     var dialString = mptAddressBookEntries.Fields["DSDBM_ADDRESS_BOOK_MPT_DIAL_STRING"].get_ValueString(recordNumber);
                     // Dial strings are validated without a network, so the scheme of the row's
                     // network has no effect.
@@ -1291,7 +1291,7 @@ namespace XpaCore.CommonTier
             int networkRecord = trunkedNetworks.GetNetworkRecord(provider, networkId, "DSDBM_MPT_NETWORK_IDTRACKER");
             var networkLabel = trunkedNetworks.GetNetworkLabelForMessage(provider, networkRecord);
 
-            if (entryType == dsdbm_mptAddressBookEntry_t.DSDBM_ADDRESSBOOK_MPT_PROPERTIES_GROUP_PREFIX_AND_IDENT)
+            if (entryType == dsdbm_mptAddressBookEntry_t.DSDBM_ENTRY_GROUP)
             {
                 if (ident == 0)
                 {
@@ -1484,8 +1484,8 @@ namespace XpaCore.CommonTier
                         var networkId = profiles.Fields["ChannelNetworkIdUI"].get_ValueLong(r);
                         var profileType = GetProfileTypeByProfileId(p, networkId);
 
-                        return profileType == cpapcv_networkModulationType_t.DSDBM_NETWORK_MODULATION_TYPE_ANALOG
-                            || profileType == cpapcv_networkModulationType_t.DSDBM_NETWORK_MODULATION_TYPE_DUAL;
+                        return profileType == cpapcv_networkModulationType_t.DSDBM_ANALOG_NETWORK
+                            || profileType == cpapcv_networkModulationType_t.DSDBM_DUALMODE_NETWORK;
                     }
                 );
         }
@@ -1511,14 +1511,14 @@ namespace XpaCore.CommonTier
 
                         switch (profileType)
                         {
-                            case cpapcv_networkModulationType_t.DSDBM_NETWORK_MODULATION_TYPE_P25:
-                            case cpapcv_networkModulationType_t.DSDBM_NETWORK_MODULATION_TYPE_DUAL:
+                            case cpapcv_networkModulationType_t.DSDBM_APCO_P25_CONV_NETWORK:
+                            case cpapcv_networkModulationType_t.DSDBM_DUALMODE_NETWORK:
                                 return true;
-                            case cpapcv_networkModulationType_t.DSDBM_NETWORK_MODULATION_TYPE_ANALOG:
+                            case cpapcv_networkModulationType_t.DSDBM_ANALOG_NETWORK:
                                 return false;
                         }
 
-                        return profileType == cpapcv_networkModulationType_t.DSDBM_NETWORK_MODULATION_TYPE_MPT_DMR;
+                        return profileType == (cpapcv_networkModulationType_t)(-1);
                     }
                 );
         }

@@ -28,65 +28,65 @@ namespace XpaCore.CommonTier
                 // the signalling type supports that sequence. Otherwise they fall through to the
                 // final return of false.
                 case "ALERTRINGPATTERN1":
-                    int value = iItem["Sequence1AlertType"].ValueLong[currentProfileRecord];
+                    int value = iItem["Sequence1AlertType"].get_ValueLong(currentProfileRecord);
 
                     if (value == (int)cpcalp_alertType_t.cpcalp_USER_ALERT)
                     {
                         // This network set must match the one for the SEQUENCE1ALERTTYPE group
                         // below, so the pattern field is never editable where its type field is
                         // not.
-                        if ((currSigType == cpcvnw_networkType_t.cpcvnw_NET_CONVENTIONAL) || (currSigType == cpcvnw_networkType_t.cpcvnw_NET_SLA) || (currSigType == cpcvnw_networkType_t.cpcvnw_NET_P25_CONV))
+                        if ((currSigType == cpcvnw_networkType_t.CPCVNW_NO_SIGNALLING_SCHEME_SPECIFIED) || (currSigType == cpcvnw_networkType_t.CPCVNW_SELCALL_NETWORK) || (currSigType == cpcvnw_networkType_t.CPCVNW_APCO_NETWORK))
                             return true;
                     }
                     break;
                 case "ALERTRINGPATTERNGROUP":
-                    value = iItem["GroupCallAlertType"].ValueLong[currentProfileRecord];
+                    value = iItem["GroupCallAlertType"].get_ValueLong(currentProfileRecord);
 
                     if (value == (int)cpcalp_alertType_t.cpcalp_USER_ALERT)
                     {
-                        if ((currSigType == cpcvnw_networkType_t.cpcvnw_NET_CONVENTIONAL) || (currSigType == cpcvnw_networkType_t.cpcvnw_NET_SLA) || (currSigType == cpcvnw_networkType_t.cpcvnw_NET_P25_CONV))
+                        if ((currSigType == cpcvnw_networkType_t.CPCVNW_NO_SIGNALLING_SCHEME_SPECIFIED) || (currSigType == cpcvnw_networkType_t.CPCVNW_SELCALL_NETWORK) || (currSigType == cpcvnw_networkType_t.CPCVNW_APCO_NETWORK))
                             return true;
                     }
                     break;
                 case "ALERTRINGPATTERNALL":
-                    value = iItem["AllCallAlertType"].ValueLong[currentProfileRecord];
+                    value = iItem["AllCallAlertType"].get_ValueLong(currentProfileRecord);
 
                     if (value == (int)cpcalp_alertType_t.cpcalp_USER_ALERT)
                     {
                         // All-call alerting excludes P25 conventional, unlike group-call alerting.
-                        if ((currSigType == cpcvnw_networkType_t.cpcvnw_NET_CONVENTIONAL) || (currSigType == cpcvnw_networkType_t.cpcvnw_NET_SLA))
+                        if ((currSigType == cpcvnw_networkType_t.CPCVNW_NO_SIGNALLING_SCHEME_SPECIFIED) || (currSigType == cpcvnw_networkType_t.CPCVNW_SELCALL_NETWORK))
                             return true;
                     }
                     break;
                 #endregion
                 #region Alerting/Sequence 2
                 case "ALERTRINGPATTERN2":
-                    value = iItem["Sequence2AlertType"].ValueLong[currentProfileRecord];
+                    value = iItem["Sequence2AlertType"].get_ValueLong(currentProfileRecord);
 
                     if (value == (int)cpcalp_alertType_t.cpcalp_USER_ALERT)
                     {
                         // Sequence 2 and priority alerts apply to P25 conventional only.
-                        if ((currSigType == cpcvnw_networkType_t.cpcvnw_NET_P25_CONV))
+                        if ((currSigType == cpcvnw_networkType_t.CPCVNW_APCO_NETWORK))
                             return true;
                     }
                     break;
                 case "ALERTRINGPATTERNPRIORITY":
-                    value = iItem["PriorityCallAlertType"].ValueLong[currentProfileRecord];
+                    value = iItem["PriorityCallAlertType"].get_ValueLong(currentProfileRecord);
 
                     if (value == (int)cpcalp_alertType_t.cpcalp_USER_ALERT)
                     {
-                        if ((currSigType == cpcvnw_networkType_t.cpcvnw_NET_P25_CONV))
+                        if ((currSigType == cpcvnw_networkType_t.CPCVNW_APCO_NETWORK))
                             return true;
                     }
                     break;
                 case "ALERTRINGPATTERNEMERGENCY":
-                    value = iItem["EmergencyCallAlertType"].ValueLong[currentProfileRecord];
+                    value = iItem["EmergencyCallAlertType"].get_ValueLong(currentProfileRecord);
 
                     if (value == (int)cpcalp_alertType_t.cpcalp_USER_ALERT)
                     {
                         // Emergency alerting applies to SLA and P25 conventional, but not to plain
                         // conventional.
-                        if ((currSigType == cpcvnw_networkType_t.cpcvnw_NET_SLA) || (currSigType == cpcvnw_networkType_t.cpcvnw_NET_P25_CONV))
+                        if ((currSigType == cpcvnw_networkType_t.CPCVNW_SELCALL_NETWORK) || (currSigType == cpcvnw_networkType_t.CPCVNW_APCO_NETWORK))
                             return true;
                     }
                     break;
@@ -96,7 +96,7 @@ namespace XpaCore.CommonTier
                 // sequence-one settings allow it.
                 case "SELCALLINDAUTOACKONE":
                 case "RXSEQONEMONITORON":
-                    if ((currSigType == cpcvnw_networkType_t.cpcvnw_NET_P25_CONV) || (currSigType == cpcvnw_networkType_t.cpcvnw_NET_CONVENTIONAL))
+                    if ((currSigType == cpcvnw_networkType_t.CPCVNW_APCO_NETWORK) || (currSigType == cpcvnw_networkType_t.CPCVNW_NO_SIGNALLING_SCHEME_SPECIFIED))
                         return true;
                     break;
                 case "SEQUENCE1ALERTTYPE":
@@ -107,14 +107,14 @@ namespace XpaCore.CommonTier
                 case "ALERTDURATIONGROUP":
                 case "DSDBM_EXTERNAL_ALERT_1_PRIORITY_GROUP":
                 case "DSDBM_EXTERNAL_ALERT_2_PRIORITY_GROUP":
-                    if ((currSigType == cpcvnw_networkType_t.cpcvnw_NET_CONVENTIONAL) || (currSigType == cpcvnw_networkType_t.cpcvnw_NET_SLA) || (currSigType == cpcvnw_networkType_t.cpcvnw_NET_P25_CONV))
+                    if ((currSigType == cpcvnw_networkType_t.CPCVNW_NO_SIGNALLING_SCHEME_SPECIFIED) || (currSigType == cpcvnw_networkType_t.CPCVNW_SELCALL_NETWORK) || (currSigType == cpcvnw_networkType_t.CPCVNW_APCO_NETWORK))
                         return true;
                     break;
                 case "ALLCALLALERTTYPE":
                 case "ALERTDURATIONSUPERGROUP":
                 case "DSDBM_EXTERNAL_ALERT_1_PRIORITY_ALL":
                 case "DSDBM_EXTERNAL_ALERT_2_PRIORITY_ALL":
-                    if ((currSigType == cpcvnw_networkType_t.cpcvnw_NET_CONVENTIONAL) || (currSigType == cpcvnw_networkType_t.cpcvnw_NET_SLA))
+                    if ((currSigType == cpcvnw_networkType_t.CPCVNW_NO_SIGNALLING_SCHEME_SPECIFIED) || (currSigType == cpcvnw_networkType_t.CPCVNW_SELCALL_NETWORK))
                         return true;
                     break;
                 case "SEQUENCE2ALERTTYPE":
@@ -128,14 +128,14 @@ namespace XpaCore.CommonTier
                 case "DSDBM_EXTERNAL_ALERT_1_PRIORITY_PRIORITY":
                 case "DSDBM_EXTERNAL_ALERT_2_PRIORITY_PRIORITY":
                 case "PRIORITYAUTOACK_T9K":
-                    if ((currSigType == cpcvnw_networkType_t.cpcvnw_NET_P25_CONV))
+                    if ((currSigType == cpcvnw_networkType_t.CPCVNW_APCO_NETWORK))
                         return true;
                     break;
                 case "EMERGENCYCALLALERTTYPE":
                 case "ALERTDURATIONEMERGENCY":
                 case "DSDBM_EXTERNAL_ALERT_1_PRIORITY_EMERGENCY":
                 case "DSDBM_EXTERNAL_ALERT_2_PRIORITY_EMERGENCY":
-                    if ((currSigType == cpcvnw_networkType_t.cpcvnw_NET_SLA) || (currSigType == cpcvnw_networkType_t.cpcvnw_NET_P25_CONV))
+                    if ((currSigType == cpcvnw_networkType_t.CPCVNW_SELCALL_NETWORK) || (currSigType == cpcvnw_networkType_t.CPCVNW_APCO_NETWORK))
                         return true;
                     break;
                 #endregion

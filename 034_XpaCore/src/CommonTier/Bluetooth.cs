@@ -49,7 +49,7 @@ namespace XpaCore.CommonTier
                         i++;
                         s = string.Format("{0} {1}", deviceNameField.DefaultValueString, i);
                     }
-                    deviceNameField.set_ValueString(recordNumber: deviceItem.RecordCount, newValue: s);
+                    deviceNameField.set_ValueString(deviceItem.RecordCount, s);
                     break;
                 }
             }
@@ -65,8 +65,8 @@ namespace XpaCore.CommonTier
         {
             if (System.Text.Encoding.UTF8.GetByteCount(value) > field.Max)
             {
-                messenger.MsgBox(userMessage: string.Format(TerminalSupportSoftwareResources.Properties.Resources._Tk0_ContainsTooManyComplexChars, value),
-                    messageStyle: MsgBoxStyle.Exclamation);
+                messenger.MsgBox(string.Format(TerminalSupportSoftwareResources.Properties.Resources._Tk0_ContainsTooManyComplexChars, value),
+                    MsgBoxStyle.Exclamation);
                 return false;
             }
             return true;
@@ -102,8 +102,8 @@ namespace XpaCore.CommonTier
             foreach (var record in deviceNameField.RecordNumbers)
                 if (record != recordNumber && !hs.Add(deviceNameField.get_ValueString(record)))
                 {
-                    messenger.MsgBox(userMessage: string.Format(Resources._Tk0_IsADuplicateWirelessHeadsetDeviceName, newDeviceName),
-                        messageStyle: MsgBoxStyle.Exclamation);
+                    messenger.MsgBox(string.Format(Resources._Tk0_IsADuplicateWirelessHeadsetDeviceName, newDeviceName),
+                        MsgBoxStyle.Exclamation);
                     return false;
                 }
             return true;
@@ -120,12 +120,12 @@ namespace XpaCore.CommonTier
                 .Items[(int)dsdbm_items_main.eDSDBM_BLUETOOTH]
                 .Fields["DSDBM_BLUETOOTH_HEADSET_POWER_ON_ACTION"]
                 .get_ValueLong(1)
-                == (int)dsdbm_bluetoothPowerOnAction_t.eDSDBM_BT_POWER_ON_ACTION_CONNECT_TO_LAST_CONNECTED_HEADSET
-                && value == dsdbm_enable_t.eDSDBM_ENABLE_FALSE)
+                == (int)dsdbm_bluetoothPowerOnAction_t.DSDBM_RECONNECT_TO_LAST_HEADSET
+                && value == dsdbm_enable_t.DSDBM_DISABLED)
             {
                 tier.Messenger.MsgBox(
-                    userMessage: TerminalSupportSoftwareResources.Properties.Resources.HeadsetPowerOnActionCantBeConnectToMyWirelessHeadsetIfMultiDeviceUINotTicked,
-                    messageStyle: MsgBoxStyle.Exclamation);
+                    TerminalSupportSoftwareResources.Properties.Resources.HeadsetPowerOnActionCantBeConnectToMyWirelessHeadsetIfMultiDeviceUINotTicked,
+                    MsgBoxStyle.Exclamation);
                 return false;
             }
             return true;
@@ -134,11 +134,11 @@ namespace XpaCore.CommonTier
         public bool ValidatingHeadsetPowerOnAction(Itier tier, dsdbm_bluetoothPowerOnAction_t value)
         {
             if (tier.CurrentProvider.Items[(int)dsdbm_items_main.eDSDBM_BLUETOOTH].Fields["DSDBM_BLUETOOTH_USE_MULTI_DEVICE_UI"].get_ValueLong(1) == 0
-                && value == dsdbm_bluetoothPowerOnAction_t.eDSDBM_BT_POWER_ON_ACTION_CONNECT_TO_LAST_CONNECTED_HEADSET)
+                && value == dsdbm_bluetoothPowerOnAction_t.DSDBM_RECONNECT_TO_LAST_HEADSET)
             {
                 tier.Messenger.MsgBox(
-                    userMessage: Resources.HeadsetPowerOnActionCantBeConnectToMyWirelessHeadsetIfMultiDeviceUINotTicked,
-                    messageStyle: MsgBoxStyle.Exclamation);
+                    Resources.HeadsetPowerOnActionCantBeConnectToMyWirelessHeadsetIfMultiDeviceUINotTicked,
+                    MsgBoxStyle.Exclamation);
                 return false;
             }
             return true;
@@ -172,7 +172,7 @@ namespace XpaCore.CommonTier
             ComVectorLib1.VLong vector = new ComVectorLib1.VLong();
             foreach (var b in bytes)
                 vector.Add((int)b);
-            destination.set_ValueNumList(recordNumber: record, newValue: vector);
+            destination.set_ValueNumList(record, vector);
         }
 
         public void OnPostRead(Iprovider provider)
@@ -195,7 +195,7 @@ namespace XpaCore.CommonTier
         private void ConvertFromUtf8(IdbField source, IdbField destination, int record)
         {
             List<byte> bytes = new List<byte>();
-            ComVectorLib1.VLong vector = source.get_ValueNumList(recordNumber: record);
+            ComVectorLib1.VLong vector = source.get_ValueNumList(record);
             // Each element is cast to byte, so values above 255 would be truncated.
             foreach (int value in vector)
                 bytes.Add((byte)value);
@@ -203,7 +203,7 @@ namespace XpaCore.CommonTier
             byte[] array = bytes.ToArray();
             string value2 = new string(System.Text.Encoding.UTF8.GetChars(array));
 
-            destination.set_ValueString(recordNumber: record, newValue: value2);
+            destination.set_ValueString(record, value2);
         }
 
         public bool ShouldConfirmBeforeConnectingBeEnabled(Iprovider provider, int recordNumber)
@@ -219,10 +219,10 @@ namespace XpaCore.CommonTier
             if (provider.Items[(int)dsdbm_items_main.eDSDBM_BLUETOOTH_DEVICE].RecordCount > 0)
                 return true;
             IdbItem bluetooth = provider.Items[(int)dsdbm_items_main.eDSDBM_BLUETOOTH];
-            return bluetooth.Fields["DSDBM_BLUETOOTH_HEADSET_POWER_ON_ACTION"].get_ValueLong(1) != (int)dsdbm_bluetoothPowerOnAction_t.eDSDBM_BT_POWER_ON_ACTION_DISABLED
-                || bluetooth.Fields["DSDBM_BLUETOOTH_USE_MULTI_DEVICE_UI"].get_ValueLong(1) == (int)dsdbm_enable_t.eDSDBM_ENABLE_TRUE
-                || bluetooth.Fields["DSDBM_BLUETOOTH_ATTEMPT_AUTO_RECONNECT"].get_ValueLong(1) == (int)dsdbm_enable_t.eDSDBM_ENABLE_TRUE
-                || bluetooth.Fields["DSDBM_BLUETOOTH_ALLOW_ONLY_NAMED_DEVICES"].get_ValueLong(1) == (int)dsdbm_enable_t.eDSDBM_ENABLE_TRUE;
+            return bluetooth.Fields["DSDBM_BLUETOOTH_HEADSET_POWER_ON_ACTION"].get_ValueLong(1) != (int)dsdbm_bluetoothPowerOnAction_t.DSDBM_NO_ACTION
+                || bluetooth.Fields["DSDBM_BLUETOOTH_USE_MULTI_DEVICE_UI"].get_ValueLong(1) == (int)dsdbm_enable_t.DSDBM_ENABLED
+                || bluetooth.Fields["DSDBM_BLUETOOTH_ATTEMPT_AUTO_RECONNECT"].get_ValueLong(1) == (int)dsdbm_enable_t.DSDBM_ENABLED
+                || bluetooth.Fields["DSDBM_BLUETOOTH_ALLOW_ONLY_NAMED_DEVICES"].get_ValueLong(1) == (int)dsdbm_enable_t.DSDBM_ENABLED;
         }
 
         /// <summary>
@@ -265,8 +265,8 @@ namespace XpaCore.CommonTier
         {
             // Both items are emptied, then one profile record is added back, because the code here
             // reads profile record 1 without checking that it exists.
-            provider.Items[(int)dsdbm_items_main.eDSDBM_BLUETOOTH_DEVICE].EmptyItem(resetToDefaultValues: true);
-            provider.Items[(int)dsdbm_items_main.eDSDBM_BLUETOOTH].EmptyItem(resetToDefaultValues: true);
+            provider.Items[(int)dsdbm_items_main.eDSDBM_BLUETOOTH_DEVICE].EmptyItem(true);
+            provider.Items[(int)dsdbm_items_main.eDSDBM_BLUETOOTH].EmptyItem(true);
             provider.Items[(int)dsdbm_items_main.eDSDBM_BLUETOOTH].AddRecord();
         }
 
@@ -282,8 +282,8 @@ namespace XpaCore.CommonTier
 
             if (audioIoMic.get_ValueLong(recordNr) == (int)dsdbm_audioIOMicSource_t.eDSDBM_AUDIOIO_MICSRC_BLUETOOTH)
             {
-                audioIoMic.set_ValueLong(recordNumber: recordNr, newValue: (int)dsdbm_audioIOMicSource_t.eDSDBM_AUDIOIO_MICSRC_DFLT);
-                messenger.MsgBox(userMessage: Resources.TheMicPttAudioSourceHasBeenResetFrom_To_, messageStyle: MsgBoxStyle.Exclamation, options: new string[] { audioIoMic.GetEnumString((int)dsdbm_audioIOMicSource_t.eDSDBM_AUDIOIO_MICSRC_BLUETOOTH), audioIoMic.GetEnumString((int)dsdbm_audioIOMicSource_t.eDSDBM_AUDIOIO_MICSRC_DFLT) });
+                audioIoMic.set_ValueLong(recordNr, (int)dsdbm_audioIOMicSource_t.eDSDBM_AUDIOIO_MICSRC_DFLT);
+                messenger.MsgBox(Resources.TheMicPttAudioSourceHasBeenResetFrom_To_, MsgBoxStyle.Exclamation, new string[] { audioIoMic.GetEnumString((int)dsdbm_audioIOMicSource_t.eDSDBM_AUDIOIO_MICSRC_BLUETOOTH), audioIoMic.GetEnumString((int)dsdbm_audioIOMicSource_t.eDSDBM_AUDIOIO_MICSRC_DFLT) });
             }
         }
 
@@ -303,7 +303,7 @@ namespace XpaCore.CommonTier
 
             if (!HasDevices(provider))
             {
-                torso.DSDBM_BLUETOOTH_PROFILE[1].DSDBM_BLUETOOTH_ALLOW_ONLY_NAMED_DEVICES = dsdbm_enable_t.eDSDBM_ENABLE_FALSE;
+                torso.DSDBM_BLUETOOTH_PROFILE[1].DSDBM_BLUETOOTH_ALLOW_ONLY_NAMED_DEVICES = dsdbm_enable_t.DSDBM_DISABLED;
             }
         }
     }

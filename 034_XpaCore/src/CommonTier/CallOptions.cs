@@ -28,7 +28,7 @@ namespace XpaCore.CommonTier
             var callOptions = CallOptionsItem(provider);
             dsdbm_enable_t trunking = (dsdbm_enable_t)callOptions.Fields["DSDBM_COMMON_TRANSMISSION_TRUNKING"].get_ValueLong(recordNumber);
 
-            if (trunking == dsdbm_enable_t.eDSDBM_ENABLE_FALSE)
+            if (trunking == dsdbm_enable_t.DSDBM_DISABLED)
                 return;
 
             IdbItem pttRadSetup = provider.Items[(int)XpaMpiItems.eDSDBM_MPT_PTTASSIGNMENT];
@@ -53,8 +53,8 @@ namespace XpaCore.CommonTier
             IdbField call = pttRadSetup.Fields[callSetupFieldUiid];
             IdbField singlePress = pttRadSetup.Fields[singlePressFieldUiid];
 
-            call.set_ValueLong(recordNumber: 1, newValue: (int)dsdbm_call_t.eDSDBM_CALL_REPEATER);
-            singlePress.set_ValueLong(recordNumber: 1, newValue: (int)dsdbm_single_press_ptt_t.eDSDBM_SINGLE_PRESS_PTT_ENABLED);
+            call.set_ValueLong(1, (int)dsdbm_call_t.eDSDBM_CALL_REPEATER);
+            singlePress.set_ValueLong(1, (int)dsdbm_single_press_ptt_t.eDSDBM_SINGLE_PRESS_PTT_ENABLED);
         }
 
         /// <summary>
@@ -68,7 +68,7 @@ namespace XpaCore.CommonTier
             IdbField transmissionTrunking = callOptions.Fields["DSDBM_COMMON_TRANSMISSION_TRUNKING"];
 
             var onRecords = from record in transmissionTrunking.RecordNumbers
-                            where transmissionTrunking.get_ValueLong(record) == (int)dsdbm_enable_t.eDSDBM_ENABLE_TRUE
+                            where transmissionTrunking.get_ValueLong(record) == (int)dsdbm_enable_t.DSDBM_ENABLED
                             select record;
 
             if (onRecords.Any())
@@ -83,10 +83,10 @@ namespace XpaCore.CommonTier
         /// </summary>
         public virtual bool ValidateCheckboxFieldRequiredByTransmissionTrunking(Iprovider provider, ITransMessage messenger, dsdbm_enable_t newValue)
         {
-            if (newValue == dsdbm_enable_t.eDSDBM_ENABLE_FALSE
+            if (newValue == dsdbm_enable_t.DSDBM_DISABLED
                 && !CanUntickCheckboxFieldRequiredByTransmissionTrunking(provider))
             {
-                messenger.MsgBox(userMessage: Resources.CantDisableFieldRequiredForTransmissionTrunking, messageStyle: MsgBoxStyle.Exclamation);
+                messenger.MsgBox(Resources.CantDisableFieldRequiredForTransmissionTrunking, MsgBoxStyle.Exclamation);
                 return false;
             }
             return true;

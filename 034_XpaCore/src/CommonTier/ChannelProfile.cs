@@ -107,7 +107,7 @@ namespace XpaCore.CommonTier
         /// <returns>True if the network signal type is DMR Data, otherwise, false</returns>
         public virtual bool IsNetworkTypeDmrConventional(Iprovider provider, int recordNumber)
         {
-            return GetSignallingType(provider, recordNumber) == cpcvnw_networkType_t.cpcvnw_networkType_6_DMR_TYPE_2;
+            return GetSignallingType(provider, recordNumber) == cpcvnw_networkType_t.CPCVNW_DMR_NETWORK;
         }
 
         /// <summary>
@@ -129,7 +129,7 @@ namespace XpaCore.CommonTier
         public virtual bool IsProfileTrunked(Iprovider provider, int recordNumber)
         {
             return GetModulationType(provider, recordNumber) ==
-                cpapcv_networkModulationType_t.cpapcv_networkModulationType_3_TRUNKING;
+                cpapcv_networkModulationType_t.DSDBM_APCO_P25_TRUNKED_NETWORK;
         }
 
         /// <summary>
@@ -139,7 +139,7 @@ namespace XpaCore.CommonTier
         public virtual bool IsProfileAnalog(Iprovider provider, int recordNumber)
         {
             return GetModulationType(provider, recordNumber) ==
-                cpapcv_networkModulationType_t.cpapcv_networkModulationType_1_ANALOG;
+                cpapcv_networkModulationType_t.DSDBM_ANALOG_NETWORK;
         }
 
         /// <summary>
@@ -153,9 +153,9 @@ namespace XpaCore.CommonTier
 
             // The dual mode transmit setting only counts for APCO modulation. Trunked profiles
             // never count as analog here, whatever that setting holds.
-            return modType == cpapcv_networkModulationType_t.cpapcv_networkModulationType_1_ANALOG ||
-                (modType == cpapcv_networkModulationType_t.cpapcv_networkModulationType_2_APCO &&
-                    dualTx == dsdbm_apcoTalkback_t.dsdbm_apcoTalkback_0_ANALOG);
+            return modType == cpapcv_networkModulationType_t.DSDBM_ANALOG_NETWORK ||
+                (modType == cpapcv_networkModulationType_t.DSDBM_APCO_P25_CONV_NETWORK &&
+                    dualTx == dsdbm_apcoTalkback_t.DSDBM_ANALOG_TALKBACK);
         }
 
         /// <summary>
@@ -188,15 +188,15 @@ namespace XpaCore.CommonTier
             // Types with no signalling system item, including NONE, get an empty relationship.
             switch (GetSignallingType(provider, recordNumber))
             {
-                case cpcvnw_networkType_t.cpcvnw_networkType_1_SELCALL:
+                case cpcvnw_networkType_t.CPCVNW_SELCALL_NETWORK:
                     return new IdOnlyForeignKeyRelationship((int)dsdbm_items_main.DSDBM_NETWORK_SELCALL_ITEM, "SignalSystemId");
-                case cpcvnw_networkType_t.cpcvnw_networkType_2_DTMF:
+                case cpcvnw_networkType_t.CPCVNW_DTMF_NETWORK:
                     return new IdOnlyForeignKeyRelationship(64, "DTMFNetworkSigSystemID");
-                case cpcvnw_networkType_t.cpcvnw_networkType_3_T99:
+                case cpcvnw_networkType_t.CPCVNW_T99_NETWORK:
                     return new IdOnlyForeignKeyRelationship(37, "T99NetworkID");
-                case cpcvnw_networkType_t.cpcvnw_networkType_4_MDC1200:
+                case cpcvnw_networkType_t.CPCVNW_MDC1200_NETWORK:
                     return new IdOnlyForeignKeyRelationship(146, "DSDBM_MDC1200_NETWORK_SIG_SYSTEM_ID");
-                case cpcvnw_networkType_t.cpcvnw_networkType_6_DMR_TYPE_2:
+                case cpcvnw_networkType_t.CPCVNW_DMR_NETWORK:
                     return new IdOnlyForeignKeyRelationship(85, "DSDBM_NETWORK_DMR_T2_SYSTEM_ID");
                 default:
                     return new EmptyForeignKeyRelationship();
@@ -227,8 +227,8 @@ namespace XpaCore.CommonTier
             // profile's own ID as its signalling ID, rather than an ID from a signalling system
             // item.
             if (isPhase2Tier &&
-                signallingType != cpcvnw_networkType_t.cpcvnw_networkType_1_SELCALL &&
-                signallingType != cpcvnw_networkType_t.cpcvnw_networkType_0_NONE)
+                signallingType != cpcvnw_networkType_t.CPCVNW_SELCALL_NETWORK &&
+                signallingType != cpcvnw_networkType_t.CPCVNW_NO_SIGNALLING_SCHEME_SPECIFIED)
             {
                 networkItem.Fields["NetworkSignallingID"].set_ValueLong(recordNumber, profileId);
                 return;
@@ -252,8 +252,8 @@ namespace XpaCore.CommonTier
 
             // NONE and SELCALL keep their existing signalling ID. Every other type takes the
             // profile ID, matching the phase 2 rule in OnSignallingTypeChanged.
-            if (signallingType != cpcvnw_networkType_t.cpcvnw_networkType_0_NONE &&
-                signallingType != cpcvnw_networkType_t.cpcvnw_networkType_1_SELCALL)
+            if (signallingType != cpcvnw_networkType_t.CPCVNW_NO_SIGNALLING_SCHEME_SPECIFIED &&
+                signallingType != cpcvnw_networkType_t.CPCVNW_SELCALL_NETWORK)
             {
                 provider.Items[(int)dsdbm_items_main.DSDBM_NETWORK_CMN_ACTIVE_NETWORKS].Fields["NetworkSignallingID"]
                     .set_ValueLong(recordNumber, profileId);
@@ -271,7 +271,7 @@ namespace XpaCore.CommonTier
 
             // This is true if either press or release sends anything. Both must be None for it to
             // be false.
-            return onPress != pcapps_signalOnPttPress_t.pcapps_signalOnPttPress_0_None ||
+            return onPress != pcapps_signalOnPttPress_t.PCAPPS_SIGNAL_ON_PTT_PRESS_NONE ||
                 onRelease != pcapps_signallingOnPTTRelease_t.pcapps_signallingOnPTTRelease_0_None;
         }
 
@@ -285,7 +285,7 @@ namespace XpaCore.CommonTier
             var onRelease = (pcapps_signallingOnPTTRelease_t)networkItem.Fields["SignallingOnPTTRelease"].get_ValueLong(recordNumber);
 
             // This is true if ANI is sent on press, on release, or on both.
-            return onPress == pcapps_signalOnPttPress_t.pcapps_signalOnPttPress_1_ANI ||
+            return onPress == pcapps_signalOnPttPress_t.PCAPPS_SIGNAL_ON_PTT_PRESS_ANI ||
                 onRelease == pcapps_signallingOnPTTRelease_t.pcapps_signallingOnPTTRelease_1_ANI;
         }
 
@@ -341,10 +341,10 @@ namespace XpaCore.CommonTier
             foreach (var record in operationField.RecordNumbers)
             {
                 if (operationField.get_ValueLong(record) ==
-                    (long)cpapcv_phase2OperationPreference_t.cpapcv_phase2OperationPreference_1_Phase2Preffered)
+                    (int)cpapcv_phase2OperationPreference_t.cpapcv_phase2OperationPreference_1_Phase2Preffered)
                 {
                     operationField.set_ValueLong(record,
-                        (long)cpapcv_phase2OperationPreference_t.cpapcv_phase2OperationPreference_0_Disabled);
+                        (int)cpapcv_phase2OperationPreference_t.cpapcv_phase2OperationPreference_0_Disabled);
 
                     invalidSaccHandlingField.ResetToDefault(record);
                 }
@@ -389,7 +389,7 @@ namespace XpaCore.CommonTier
             // Only trunked profiles take part. Each profile is captured once into an array, so the
             // grouping below compares values as they were before any change.
             var trunkedNetworkProfiles = apcoNetwork
-                .Where(r => r.DSDBM_NETWORK_MODULATION_TYPE == cpapcv_networkModulationType_t.cpapcv_networkModulationType_3_TRUNKING)
+                .Where(r => r.DSDBM_NETWORK_MODULATION_TYPE == Garteno.DataSchema.cpapcv_networkModulationType_t.DSDBM_APCO_P25_TRUNKED_NETWORK)
 
                 // Key by rec -> name, systemId, wacn, Phase2
                 .Select(r => new
@@ -433,7 +433,7 @@ namespace XpaCore.CommonTier
                             profileToUpdate.RecordNumber, r =>
                             {
                                 apcoPhase2[r].DSDBM_APCO_TRUNKED_PHASE2_OPERATION =
-                                    dsdbm_enable_t.dsdbm_enable_1_Enabled;
+                                    dsdbm_enable_t.DSDBM_ENABLED;
                             },
                             Resources.Phase2OperationWillBeEnabledOnTheFollowingProfiles,
                             profileToUpdate.ProfileName);
@@ -476,7 +476,7 @@ namespace XpaCore.CommonTier
                 return true;
             }
 
-            if (newValue == cpcmbd_busyDetectType_t.cpcmbd_busyDetectType_2_DMR_Data)
+            if (newValue == cpcmbd_busyDetectType_t.CPCMBD_SYNC_BUSY_DETECT)
             {
                 var modulationName = (tier.CurrentProvider.Items[(int)dsdbm_items_main.DSDBM_NETWORK_CMN_ACTIVE_NETWORKS]
                     .Fields["RxBusyDetectType"].GetEnumString((int)newValue));
@@ -526,7 +526,7 @@ namespace XpaCore.CommonTier
             // error. This means that the profile item doesn't exist at this point during tiered task processing.
             if (!provider.Items.Exists((int) dsdbm_items_main.DSDBM_NETWORK_CMN_ACTIVE_NETWORKS))
             {
-                return locrep_gpsReportingFormat_t.locrep_gpsReportingFormat_1_SDM_AVL;
+                return locrep_gpsReportingFormat_t.LOCREP_FORMAT_GARTENO_SDM;
             }
 
             var networkItem = provider.Items[(int)dsdbm_items_main.DSDBM_NETWORK_CMN_ACTIVE_NETWORKS];
@@ -544,7 +544,7 @@ namespace XpaCore.CommonTier
             // share the fallback used for a missing item.
             var records = provider.Items[(int)dsdbm_items_main.DSDBM_NETWORK_CMN_ACTIVE_NETWORKS].RecordNumbers;
             return records.Any(r => GetGpsReportingFormat(provider, r)
-                == locrep_gpsReportingFormat_t.locrep_gpsReportingFormat_2_P25_NMEA);
+                == locrep_gpsReportingFormat_t.LOCREP_FORMAT_P25_NMEA);
         }
 
         /// <summary>
@@ -556,7 +556,7 @@ namespace XpaCore.CommonTier
         {
             var records = provider.Items[(int)dsdbm_items_main.DSDBM_NETWORK_CMN_ACTIVE_NETWORKS].RecordNumbers;
             return records.Any(r => GetGpsReportingFormat(provider, r)
-                == locrep_gpsReportingFormat_t.locrep_gpsReportingFormat_3_DEPI_LIP);
+                == (locrep_gpsReportingFormat_t)3);
         }
 
         /// <summary>
@@ -568,7 +568,7 @@ namespace XpaCore.CommonTier
         {
             var records = provider.Items[(int)dsdbm_items_main.DSDBM_NETWORK_CMN_ACTIVE_NETWORKS].RecordNumbers;
             return records.Any(r => GetGpsReportingFormat(provider, r)
-                == locrep_gpsReportingFormat_t.locrep_gpsReportingFormat_1_SDM_AVL);
+                == locrep_gpsReportingFormat_t.LOCREP_FORMAT_GARTENO_SDM);
         }
 
         /// <summary>
@@ -580,7 +580,7 @@ namespace XpaCore.CommonTier
         {
             var records = provider.Items[(int)dsdbm_items_main.DSDBM_NETWORK_CMN_ACTIVE_NETWORKS].RecordNumbers;
             return records.Any(r => GetGpsReportingFormat(provider, r)
-                == locrep_gpsReportingFormat_t.locrep_gpsReportingFormat_4_GARTENO_DMR_LIP);
+                == (locrep_gpsReportingFormat_t)4);
         }
 
         /// <summary>
@@ -612,7 +612,7 @@ namespace XpaCore.CommonTier
 
             // The stored format is checked first, so a profile with no reporting never queries
             // location services.
-            if (reportingType == locrep_gpsReportingFormat_t.locrep_gpsReportingFormat_0_NO_NMEA_GPS_REPORTING)
+            if (reportingType == locrep_gpsReportingFormat_t.LOCREP_FORMAT_NONE)
             {
                 return false;
             }
@@ -627,7 +627,7 @@ namespace XpaCore.CommonTier
             if (checkType)
             {
                 // DEPI LIP does not currently support analog/conventional so cannot be used in this case
-                if (reportingType == locrep_gpsReportingFormat_t.locrep_gpsReportingFormat_3_DEPI_LIP &&
+                if (reportingType == (locrep_gpsReportingFormat_t)3 &&
                     !IsProfileTrunked(provider, recordNumber))
                 {
                     return false;
@@ -799,10 +799,10 @@ namespace XpaCore.CommonTier
 
                 // Only trunked profiles are moved to IDAS SDM squelch detection. Every other
                 // profile keeps its stored type.
-                if (modulationType == cpapcv_networkModulationType_t.cpapcv_networkModulationType_3_TRUNKING)
+                if (modulationType == cpapcv_networkModulationType_t.DSDBM_APCO_P25_TRUNKED_NETWORK)
                 {
                     networksApco["RxBusyDetectType"]
-                        .set_ValueLong(network, (long)cpcmbd_busyDetectType_t.cpcmbd_busyDetectType_1_IDAS_SDM);
+                        .set_ValueLong(network, (int)cpcmbd_busyDetectType_t.CPCMBD_RSSI_BUSY_DETECT);
                 }
             }
         }

@@ -4,7 +4,6 @@ using System.Collections.Generic;
 using System.Windows.Forms;
 using Microsoft.VisualBasic;
 using Garteno.DataSchema;
-using Garteno.FleetData.Reader.Extensions;
 using Garteno.Utilities;
 using Types;
 
@@ -32,8 +31,8 @@ namespace XpaCore.CommonTier
             foreach (var table in tables)
             {
                 var channelsItem = provider.Items[(int)table];
-                var recordNumber = channelsItem.RecordNumbers.Where(record => channelsItem.Fields["ZoneID"].ValueLong(record) == zoneId)
-                                                              .Where(record => channelsItem.Fields["DSDBM_CHANNEL_CHANNEL_NUMBER"].ValueLong(record) == channelNumber)
+                var recordNumber = channelsItem.RecordNumbers.Where(record => channelsItem.Fields["ZoneID"].get_ValueLong(record) == zoneId)
+                                                              .Where(record => channelsItem.Fields["DSDBM_CHANNEL_CHANNEL_NUMBER"].get_ValueLong(record) == channelNumber)
                                                               .FirstOrDefault();
 
                 // FirstOrDefault yields 0 when nothing matches, so record number 0 counts as "not
@@ -42,7 +41,7 @@ namespace XpaCore.CommonTier
                 {
                     // The first match is returned; if several records share the zone and channel
                     // number, the later ones are never read.
-                    return channelsItem.Fields["ChannelLabel"].ValueString(recordNumber);
+                    return channelsItem.Fields["ChannelLabel"].get_ValueString(recordNumber);
                 }
             }
 
@@ -60,7 +59,7 @@ namespace XpaCore.CommonTier
         /// <returns>A usable ForeignKeyRelationship object filtering Channels to within the Selected Zone</returns>
         public ForeignKeyRelationship GetChannelInCurrentZoneRelationship(Iprovider provider, string foreignKeyZoneField, int foreignRecordNumber, bool allowHidden)
         {
-            var value = provider.Field(foreignKeyZoneField).ValueLong(foreignRecordNumber);
+            var value = provider.get_Field(foreignKeyZoneField).get_ValueLong(foreignRecordNumber);
             return GetChannelInZoneRelationship(value, allowHidden);
         }
 
@@ -75,7 +74,7 @@ namespace XpaCore.CommonTier
         public ForeignKeyRelationship GetChannelInCurrentZoneStringRelationship(Iprovider provider, string foreignKeyZoneField, int foreignRecordNumber, bool allowHidden)
         {
             // The zone is stored as text here, so it is parsed before building the zone filter.
-            var valueStr = provider.Field(foreignKeyZoneField).ValueString(foreignRecordNumber);
+            var valueStr = provider.get_Field(foreignKeyZoneField).get_ValueString(foreignRecordNumber);
 
             int value;
             // An empty or non-numeric zone value gets a relationship whose filter rejects every
@@ -102,8 +101,8 @@ namespace XpaCore.CommonTier
                     var channel = providerParam.Items[(int)dsdbm_items_main.PROG_TRANSMIT_CHANNELS];
                     // Hidden channels are let through only when allowHidden is set; otherwise just
                     // HHIDDEN_VISIBLE passes.
-                    return channel.Fields["ZoneId"].ValueLong(recordNumber) == zoneId &&
-                            (allowHidden || channel.Fields["HiddenChannel"].ValueLong(recordNumber) == (int)cpcmch_hHidden_t.HHIDDEN_VISIBLE);
+                    return channel.Fields["ZoneId"].get_ValueLong(recordNumber) == zoneId &&
+                            (allowHidden || channel.Fields["HiddenChannel"].get_ValueLong(recordNumber) == (int)cpcmch_hHidden_t.HHIDDEN_VISIBLE);
                 };
 
             return new ForeignKeyRelationship((int)(dsdbm_items_main.PROG_TRANSMIT_CHANNELS), "DSDBM_CHANNEL_CHANNEL_NUMBER", "ChannelLabel", true, filter);
@@ -119,7 +118,7 @@ namespace XpaCore.CommonTier
             var item = tier.CurrentProvider.HeadPartition.Items[(int)dsdbm_items_main.RF_USER_PREFERENCES];
             // User preferences are read from record 1 of the head partition, treated as a
             // single-record table.
-            var enableFlag = item.Fields["DSDBM_CHANNEL_GROUP_NUMBER_DISPLAY_IN_IDLE"].ValueLong(1);
+            var enableFlag = item.Fields["DSDBM_CHANNEL_GROUP_NUMBER_DISPLAY_IN_IDLE"].get_ValueLong(1);
             if (enableFlag == (int)prfDumbNumberEnable_t.prfDumbNumberEnable_Show)
             {
                 var locationName = CommonGlobals.IsApcoProgTier(tier.CurrentTierInfo.TierName) ? TerminalSupportSoftwareResources.Properties.Resources.FormName_usrctlUIPreferences : TerminalSupportSoftwareResources.Properties.Resources.FormName_usrctlUIPreferencesConv;
@@ -146,8 +145,8 @@ namespace XpaCore.CommonTier
             var zoneMap = new Dictionary<int, string>();
             foreach (int record in zoneItem.RecordNumbers)
             {
-                var zoneId = zoneItem.Fields["ZoneID"].ValueLong(record);
-                var zoneLabel = zoneItem.Fields["ZoneLabel"].ValueString(record);
+                var zoneId = zoneItem.Fields["ZoneID"].get_ValueLong(record);
+                var zoneLabel = zoneItem.Fields["ZoneLabel"].get_ValueString(record);
 
                 // Dictionary.Add throws if two zones share a ZoneID, so zone IDs are assumed
                 // unique.
@@ -166,7 +165,7 @@ namespace XpaCore.CommonTier
             // Iterate for Channels
             foreach (int record in channelItem.RecordNumbers)
             {
-                var zoneId = channelItem.Fields["ZoneID"].ValueLong(record);
+                var zoneId = channelItem.Fields["ZoneID"].get_ValueLong(record);
 
                 // Channels and groups share one label set per zone, so a group labelled like a
                 // channel in the same zone is reported as a duplicate.
@@ -175,12 +174,12 @@ namespace XpaCore.CommonTier
                     zoneLabelMap.Add(zoneId, new HashSet<string>());
                 }
 
-                var channelLabel = channelItem.Fields["ChannelLabel"].ValueString(record);
+                var channelLabel = channelItem.Fields["ChannelLabel"].get_ValueString(record);
                 // HashSet.Add returns false on a repeat, so only the second and later holders of a
                 // label are listed, never the first.
                 if (!zoneLabelMap[zoneId].Add(channelLabel))
                 {
-                    var channelNumber = channelItem.Fields["DSDBM_CHANNEL_CHANNEL_NUMBER"].ValueLong(record);
+                    var channelNumber = channelItem.Fields["DSDBM_CHANNEL_CHANNEL_NUMBER"].get_ValueLong(record);
                     // zoneMap[zoneId] throws KeyNotFoundException if a channel's zone is not in
                     // PROG_ZONES.
                     problemsDependency.Add(string.Format(TerminalSupportSoftwareResources.Properties.Resources.Channel_InZone_, channelNumber, channelLabel, zoneId, zoneMap[zoneId]));
@@ -190,17 +189,17 @@ namespace XpaCore.CommonTier
             // Iterate for Groups
             foreach (int record in groupItem.RecordNumbers)
             {
-                var zoneId = groupItem.Fields["ZoneID"].ValueLong(record);
+                var zoneId = groupItem.Fields["ZoneID"].get_ValueLong(record);
 
                 if (!zoneLabelMap.ContainsKey(zoneId))
                 {
                     zoneLabelMap.Add(zoneId, new HashSet<string>());
                 }
 
-                var groupLabel = groupItem.Fields["GroupLabel"].ValueString(record);
+                var groupLabel = groupItem.Fields["GroupLabel"].get_ValueString(record);
                 if (!zoneLabelMap[zoneId].Add(groupLabel))
                 {
-                    var groupNumber = groupItem.Fields["DSDBM_GROUP_GROUP_NUMBER_UI"].ValueLong(record);
+                    var groupNumber = groupItem.Fields["DSDBM_GROUP_GROUP_NUMBER_UI"].get_ValueLong(record);
                     problemsDependency.Add(string.Format(TerminalSupportSoftwareResources.Properties.Resources.Group_InZone_, groupNumber, groupLabel, zoneId, zoneMap[zoneId]));
                 }
             }
@@ -226,10 +225,10 @@ namespace XpaCore.CommonTier
         {
             if (useRaw)
             {
-                return channels.Fields["ChannelNetworkId"].ValueLong(record) + 1;
+                return channels.Fields["ChannelNetworkId"].get_ValueLong(record) + 1;
             }
 
-            int networkProfileId = channels.Fields["ChannelNetworkIdUI"].ValueLong(record);
+            int networkProfileId = channels.Fields["ChannelNetworkIdUI"].get_ValueLong(record);
             return channelProfile.GetProfileRecordNrByID(provider, networkProfileId);
         }
 
@@ -266,10 +265,10 @@ namespace XpaCore.CommonTier
 
         public void FormatFrequencykHz(Iprovider provider, string uiid, int recordNumber)
         {
-            var field = provider.Field(uiid);
+            var field = provider.get_Field(uiid);
             // double.Parse throws on empty or non-numeric text, so the field must already hold a
             // valid number.
-            field.ValueString(recordNumber, CommonGlobals.FormatkHz(double.Parse(field.ValueString(recordNumber))));
+            field.set_ValueString(recordNumber, CommonGlobals.FormatkHz(double.Parse(field.get_ValueString(recordNumber))));
         }
     }
 }

@@ -8,6 +8,8 @@ using XpaCore.CommonTier.MptDmrTrunking;
 
 namespace XpaCore.CommonTier
 {
+    using cpcmch_powerLevel_t = Garteno.DataSchema.cpcmch_powerLevel_t;
+
     public class Compliance
     {
         #region Member Variables
@@ -80,7 +82,7 @@ namespace XpaCore.CommonTier
 
             // FCC compliance applies only to the K5 band, and it is read from the first record of
             // the specs item.
-            if (specs.Fields["Band_t9k"].get_ValueLong(1) == (int)pcapps_radiobands_t.BAND_T9K_K5)
+            if (specs.Fields["Band_t9k"].get_ValueLong(1) == (int)pcapps_radiobands_t.PCAPPS_K5)
             {
                 if (!CommonGlobals.Is8200ProgTier(provider.TierName))
                 {
@@ -119,7 +121,7 @@ namespace XpaCore.CommonTier
         public bool IsPowerAllowedOnFrequency(double txFrequency, cpcmch_powerLevel_t power)
         {
             // the power has to be either low or minimal, if the frequency is FCC restricted
-            return ( !IsChannelFccRestricted( txFrequency ) || ( power == cpcmch_powerLevel_t.LOW ) || ( power == cpcmch_powerLevel_t.MINIMAL ) );
+            return ( !IsChannelFccRestricted( txFrequency ) || ( power == cpcmch_powerLevel_t.CPCMCH_POWER_LOW ) || ( power == cpcmch_powerLevel_t.CPCMCH_POWER_VERY_LOW ) );
         }
 
         #endregion Fcc Compliance
@@ -131,7 +133,7 @@ namespace XpaCore.CommonTier
             var specs = provider.Torso().DSDBM_SPECS[1];
 
             // Brazil compliance requires both a B1 or K5 band and the ANATEL standard.
-            return ((specs.DSDBM_BAND_T_9K == pcapps_radiobands_t.BAND_T9K_B1) || (specs.DSDBM_BAND_T_9K == pcapps_radiobands_t.BAND_T9K_K5))
+            return ((specs.DSDBM_BAND_T_9K == pcapps_radiobands_t.PCAPPS_B1) || (specs.DSDBM_BAND_T_9K == pcapps_radiobands_t.PCAPPS_K5))
                 && specs.DSDBM_GLOBAL_STANDARDS_COMPLIANCE == dsdbm_standardsCompliance_t.ANATEL;
         }
 
@@ -141,7 +143,7 @@ namespace XpaCore.CommonTier
 
             // no additional checks are required if the band is K5, because the K5 band is analog only, so checking the mode is redundant
             // if the band is B1, because B1 can be digital or analog, the mode needs to be checked to only return true for analog
-            return IsBrazilComplianceEnabled(provider) && ((band != pcapps_radiobands_t.BAND_T9K_B1) || _channelProfile.IsAnalogTx(provider, profileRecord));
+            return IsBrazilComplianceEnabled(provider) && ((band != pcapps_radiobands_t.PCAPPS_B1) || _channelProfile.IsAnalogTx(provider, profileRecord));
         }
 
         public virtual bool IsBrazilComplianceRequiredForConventionalOrP25Channel(Iprovider provider, int channelRecord)
@@ -149,7 +151,7 @@ namespace XpaCore.CommonTier
             var band = provider.Torso().DSDBM_SPECS[1].DSDBM_BAND_T_9K;
 
             // as above for profiles
-            return IsBrazilComplianceEnabled(provider) && ((band != pcapps_radiobands_t.BAND_T9K_B1) || _channels.IsAnalogTx(provider, dsdbm_items_main.DSINS_TORSO_CHANNELS, channelRecord, _channelProfile));
+            return IsBrazilComplianceEnabled(provider) && ((band != pcapps_radiobands_t.PCAPPS_B1) || _channels.IsAnalogTx(provider, dsdbm_items_main.DSINS_TORSO_CHANNELS, channelRecord, _channelProfile));
         }
 
         public virtual bool IsBrazilComplianceRequiredForMptDmrTrunkedChannel(Iprovider provider, dsdbm_items_main item, int recordNumber)
@@ -157,7 +159,7 @@ namespace XpaCore.CommonTier
             var band = provider.Torso().DSDBM_SPECS[1].DSDBM_BAND_T_9K;
 
             // as above, but for MPT tables
-            return IsBrazilComplianceEnabled(provider) && ((band != pcapps_radiobands_t.BAND_T9K_B1) || _mptTrunkedChannels.IsMptChannel(provider, item, recordNumber, _mptTrunkedNetworks));
+            return IsBrazilComplianceEnabled(provider) && ((band != pcapps_radiobands_t.PCAPPS_B1) || _mptTrunkedChannels.IsMptChannel(provider, item, recordNumber, _mptTrunkedNetworks));
         }
 
         public bool ValidatePowerLevelChangeConvOrP25(Itier tier, cpcmch_powerLevel_t newValue, int recordNumber)
@@ -177,15 +179,15 @@ namespace XpaCore.CommonTier
             // low power isn't permitted on certain channel types when Brazil compliance is enabled
 
             // medium is the minimum allowed on all channel types
-            if ((IsBrazilComplianceEnabled(tier.CurrentProvider)) && (newValue > cpcmch_powerLevel_t.MEDIUM))
+            if ((IsBrazilComplianceEnabled(tier.CurrentProvider)) && (newValue > cpcmch_powerLevel_t.CPCMCH_POWER_MEDIUM))
             {
                 // only digital channels can be low power on B1
                 // all K5 channels are analog so can't be low power
-                if ((band != pcapps_radiobands_t.BAND_T9K_B1) || (analogTx))
+                if ((band != pcapps_radiobands_t.PCAPPS_B1) || (analogTx))
                 {
                     var warning = TerminalSupportSoftwareResources.Properties.Resources.BrazilianComplianceStandardsTxPowerLimitK5;
                     
-                    if (band == pcapps_radiobands_t.BAND_T9K_B1)
+                    if (band == pcapps_radiobands_t.PCAPPS_B1)
                     {
                         warning = TerminalSupportSoftwareResources.Properties.Resources.BrazilianComplianceStandardsTxPowerLimitB1;
                     }
@@ -200,7 +202,7 @@ namespace XpaCore.CommonTier
 
         public bool ValidateEmergencyTxOnHighPowerForBrazil(Itier tier, dsdbm_enable_t newValue, int recordNumber)
         {
-            if ((newValue == dsdbm_enable_t.Enabled) && IsBrazilComplianceRequiredForConventionalOrP25Profile(tier.CurrentProvider, recordNumber))
+            if ((newValue == dsdbm_enable_t.DSDBM_ENABLED) && IsBrazilComplianceRequiredForConventionalOrP25Profile(tier.CurrentProvider, recordNumber))
             {
                 tier.Messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.BrazilianComplianceStandardsEmergencyTxOnHighPower, MsgBoxStyle.Exclamation);
                 return false;
@@ -292,19 +294,19 @@ namespace XpaCore.CommonTier
         {
             if (standard == dsdbm_standardsCompliance_t.ANATEL)
             {
-                if ((band == pcapps_radiobands_t.BAND_T9K_B1) || (band == pcapps_radiobands_t.BAND_T9K_K5))
+                if ((band == pcapps_radiobands_t.PCAPPS_B1) || (band == pcapps_radiobands_t.PCAPPS_K5))
                 {
                     // When ANATEL is already the stored standard on B1, the user is not asked
                     // again. On K5 the confirmation and reconfiguration always run.
                     if ((standard == provider.Torso().DSDBM_SPECS[1].DSDBM_GLOBAL_STANDARDS_COMPLIANCE)
-                        && (band == pcapps_radiobands_t.BAND_T9K_B1))
+                        && (band == pcapps_radiobands_t.PCAPPS_B1))
                     {
                         return true;
                     }
 
                     var waringMessage = TerminalSupportSoftwareResources.Properties.Resources
                         .WarningChannelsWillBeConfiguredToMeetBrazilComplianceK5;
-                    if (band == pcapps_radiobands_t.BAND_T9K_B1)
+                    if (band == pcapps_radiobands_t.PCAPPS_B1)
                     {
                         waringMessage = TerminalSupportSoftwareResources.Properties.Resources
                             .WarningChannelsWillBeConfiguredToMeetBrazilComplianceB1;
@@ -328,7 +330,7 @@ namespace XpaCore.CommonTier
                     return false;
                 }
             }
-            else if (band == pcapps_radiobands_t.BAND_T9K_K5)
+            else if (band == pcapps_radiobands_t.PCAPPS_K5)
             {
                 if (standard == dsdbm_standardsCompliance_t.FCC)
                 {
@@ -396,17 +398,17 @@ namespace XpaCore.CommonTier
             return UpdatePowerLevelForBrazil(torso.DSDBM_CHANNEL,
                 r => r.DSDBM_CHANNEL_TX_POWER_LEVEL,
                 (r, newValue) => r.DSDBM_CHANNEL_TX_POWER_LEVEL = newValue,
-                r => ((band != pcapps_radiobands_t.BAND_T9K_B1) || _channels.IsAnalogTx(provider, dsdbm_items_main.DSINS_TORSO_CHANNELS, r, _channelProfile)))
+                r => ((band != pcapps_radiobands_t.PCAPPS_B1) || _channels.IsAnalogTx(provider, dsdbm_items_main.DSINS_TORSO_CHANNELS, r, _channelProfile)))
             |
             UpdatePowerLevelForBrazil(torso.DSDBM_CHANNELS_IN_ZONE,
                 r => r.DSDBM_TX_POWER,
                 (r, newValue) => r.DSDBM_TX_POWER = newValue,
-                r => ((band != pcapps_radiobands_t.BAND_T9K_B1) || _channels.IsAnalogTx(provider, dsdbm_items_main.DSINS_TORSO_CHANNELS_IN_ZONE, r, _channelProfile)))
+                r => ((band != pcapps_radiobands_t.PCAPPS_B1) || _channels.IsAnalogTx(provider, dsdbm_items_main.DSINS_TORSO_CHANNELS_IN_ZONE, r, _channelProfile)))
             |
             UpdatePowerLevelForBrazil(torso.DSDBM_APCO_TRUNKED_SETUP,
                 r => r.DSDBM_APCO_TRUNKED_POWER_LEVEL,
                 (r, newValue) => r.DSDBM_APCO_TRUNKED_POWER_LEVEL = newValue,
-                r => !(band == pcapps_radiobands_t.BAND_T9K_B1))
+                r => !(band == pcapps_radiobands_t.PCAPPS_B1))
             |
             UpdateConventionalOrP25EmergencyConfigurationForBrazilCompliance(provider, band); ;
         }
@@ -433,12 +435,12 @@ namespace XpaCore.CommonTier
                 return UpdatePowerLevelForBrazil(torso.DSDBM_MPT_TRUNKED_CHANNELS,
                     r => r.DSDBM_MPT_TRK_TX_POWER,
                     (r, newValue) => r.DSDBM_MPT_TRK_TX_POWER = newValue,
-                    r => ((band != pcapps_radiobands_t.BAND_T9K_B1) || _mptTrunkedChannels.IsMptChannel(provider, dsdbm_items_main.DSINS_TORSO_MPT_TRUNKED_CHANNELS, r, _mptTrunkedNetworks)))
+                    r => ((band != pcapps_radiobands_t.PCAPPS_B1) || _mptTrunkedChannels.IsMptChannel(provider, dsdbm_items_main.DSINS_TORSO_MPT_TRUNKED_CHANNELS, r, _mptTrunkedNetworks)))
                 |
                 UpdatePowerLevelForBrazil(torso.DSDBM_TRKED_CHAN_BLOCK,
                     r => r.DSDBM_MPT_TRK_TX_POWER,
                     (r, newValue) => r.DSDBM_MPT_TRK_TX_POWER = newValue,
-                    r => ((band != pcapps_radiobands_t.BAND_T9K_B1) || _mptTrunkedChannels.IsMptChannel(provider, dsdbm_items_main.DSINS_TORSO_TRKED_CHAN_BLOCK, r, _mptTrunkedNetworks)));
+                    r => ((band != pcapps_radiobands_t.PCAPPS_B1) || _mptTrunkedChannels.IsMptChannel(provider, dsdbm_items_main.DSINS_TORSO_TRKED_CHAN_BLOCK, r, _mptTrunkedNetworks)));
             }
             return false;
         }
@@ -453,9 +455,9 @@ namespace XpaCore.CommonTier
                 {
                     // High-power emergency transmit is turned off on every band except B1. On B1
                     // it is turned off only for analog-transmit profiles.
-                    if ((band != pcapps_radiobands_t.BAND_T9K_B1) || _channelProfile.IsAnalogTx(provider, emergencySetting.RecordNumber))
+                    if ((band != pcapps_radiobands_t.PCAPPS_B1) || _channelProfile.IsAnalogTx(provider, emergencySetting.RecordNumber))
                     {
-                        emergencySetting.DSDBM_EMERG_HIGH_POWER_TX = dsdbm_enable_t.Disabled;
+                        emergencySetting.DSDBM_EMERG_HIGH_POWER_TX = dsdbm_enable_t.DSDBM_DISABLED;
                         updated = true;
                     }
                 }
@@ -478,9 +480,9 @@ namespace XpaCore.CommonTier
                 // Any level above MEDIUM is lowered to MEDIUM, so in this enum order a greater
                 // value means a lower power. Rows already at MEDIUM or higher power are left as
                 // they are.
-                if ((getPowerLevel(row) > cpcmch_powerLevel_t.MEDIUM) && includeRow(row.RecordNumber))
+                if ((getPowerLevel(row) > cpcmch_powerLevel_t.CPCMCH_POWER_MEDIUM) && includeRow(row.RecordNumber))
                 {
-                    setPowerLevel(row, cpcmch_powerLevel_t.MEDIUM);
+                    setPowerLevel(row, cpcmch_powerLevel_t.CPCMCH_POWER_MEDIUM);
                     updated = true;
                 }
             }
@@ -506,7 +508,7 @@ namespace XpaCore.CommonTier
 
             // Only band B1 with Brazil compliance enabled is validated before programming. Band K5
             // and every other band always pass.
-            if ((band != pcapps_radiobands_t.BAND_T9K_B1) || !IsBrazilComplianceEnabled(provider))
+            if ((band != pcapps_radiobands_t.PCAPPS_B1) || !IsBrazilComplianceEnabled(provider))
             {
                 return ValidationResult.Success();
             }
@@ -525,10 +527,10 @@ namespace XpaCore.CommonTier
             var channels = provider.Torso().DSDBM_CHANNEL;
             // At this stage anything above LOW is rejected, which is stricter than the MEDIUM
             // floor used when editing. Only high-power products reach this check.
-            var high_power_channels = channels.Any(r => (r.DSDBM_CHANNEL_TX_POWER_LEVEL > cpcmch_powerLevel_t.LOW) && IsBrazilComplianceRequiredForConventionalOrP25Channel(provider, r.RecordNumber));
+            var high_power_channels = channels.Any(r => (r.DSDBM_CHANNEL_TX_POWER_LEVEL > cpcmch_powerLevel_t.CPCMCH_POWER_LOW) && IsBrazilComplianceRequiredForConventionalOrP25Channel(provider, r.RecordNumber));
 
             var mptTrunkedChannels = provider.Torso().DSDBM_MPT_TRUNKED_CHANNELS;
-            var mpt_high_power_channels = mptTrunkedChannels.Exists() && mptTrunkedChannels.Any(r => (r.DSDBM_MPT_TRK_TX_POWER > cpcmch_powerLevel_t.LOW)
+            var mpt_high_power_channels = mptTrunkedChannels.Exists() && mptTrunkedChannels.Any(r => (r.DSDBM_MPT_TRK_TX_POWER > cpcmch_powerLevel_t.CPCMCH_POWER_LOW)
                 && IsBrazilComplianceRequiredForMptDmrTrunkedChannel(provider, dsdbm_items_main.DSINS_TORSO_MPT_TRUNKED_CHANNELS, r.RecordNumber));
             
             if (high_power_channels || mpt_high_power_channels)
@@ -558,9 +560,9 @@ namespace XpaCore.CommonTier
 
                     // MINIMAL is already low enough, so only levels other than LOW and MINIMAL are
                     // changed to LOW.
-                    if (currentPower != cpcmch_powerLevel_t.LOW && currentPower != cpcmch_powerLevel_t.MINIMAL)
+                    if (currentPower != cpcmch_powerLevel_t.CPCMCH_POWER_LOW && currentPower != cpcmch_powerLevel_t.CPCMCH_POWER_VERY_LOW)
                     {
-                        channels.Fields["TxPower"].set_ValueLong(record, (int)cpcmch_powerLevel_t.LOW);
+                        channels.Fields["TxPower"].set_ValueLong(record, (int)cpcmch_powerLevel_t.CPCMCH_POWER_LOW);
                     }
                 }
             }
@@ -581,7 +583,7 @@ namespace XpaCore.CommonTier
 
                 if (emergencyItem.Fields["ChannelType"].get_ValueLong(emergencyRecord) == (int)emgchanneltype_t.DEDICATED_CHANNEL)
                 {
-                    if (emergencyItem.Fields["TxOnHighPower"].get_ValueLong(emergencyRecord) == (int)dsdbm_enable_t.Enabled)
+                    if (emergencyItem.Fields["TxOnHighPower"].get_ValueLong(emergencyRecord) == (int)dsdbm_enable_t.DSDBM_ENABLED)
                     {
                         var channelId = emergencyItem.Fields["ChannelIDTracker"].get_ValueLong(emergencyRecord);
                         // Single() throws unless exactly one zone channel has this channel ID.
@@ -594,7 +596,7 @@ namespace XpaCore.CommonTier
                         // high-power emergency transmit stays enabled.
                         if (double.TryParse(frequencyString, out frequency) && IsChannelFccRestricted(frequency))
                         {
-                            emergencyItem.Fields["TxOnHighPower"].set_ValueLong(emergencyRecord, (int)dsdbm_enable_t.Disabled);
+                            emergencyItem.Fields["TxOnHighPower"].set_ValueLong(emergencyRecord, (int)dsdbm_enable_t.DSDBM_DISABLED);
                         }
                     }
                 }
@@ -659,7 +661,7 @@ namespace XpaCore.CommonTier
                     // A block that touches a restricted range passes only at low power or below.
                     // The first failing block stops the scan with a single message, so later
                     // blocks are not reported.
-                    if (cancel && power > (int)cpcmch_powerLevel_t.LOW)
+                    if (cancel && power > (int)cpcmch_powerLevel_t.CPCMCH_POWER_LOW)
                     {
                         messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.OneOrMoreTrunkedChannelBlocksHasTxPowerSettingsThatAreNotFccItinerantChannelCompliantYouMustSetTheTx,
                                     MsgBoxStyle.Exclamation,

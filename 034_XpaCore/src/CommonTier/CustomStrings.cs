@@ -202,7 +202,7 @@ namespace XpaCore.CommonTier
         internal virtual void GetSetCustomString(IdbPartition headPartition,CopyDirection direction,
             dsdbm_items_head rawItemId,string rawStringField,string rawCustomFlagField, string virtualField,int stringId)
         {
-            IdbItem virtualItem = headPartition.Items[(int)(dsdbm_items_head.DSDBM_VIRTUAL_HEAD_ITEMS)];
+            IdbItem virtualItem = headPartition.Items[(int)((dsdbm_items_head)20000)];
             IdbItem rawItem = headPartition.Items[(int)(rawItemId)];
             // Enum ids are zero-based and record numbers are one-based. Id 0 maps to record 1.
             int record = stringId + 1;
@@ -270,7 +270,7 @@ namespace XpaCore.CommonTier
         public virtual void CustomInfoStringValidated(Iprovider provider,int recordNumber)
         {
             IdbItem infoStrings = provider.HeadPartition.Items[(int)(dsdbm_items_head.DSDBM_INFO_STRINGS)];
-            IdbItem virtualItem = provider.HeadPartition.Items[(int)(dsdbm_items_head.DSDBM_VIRTUAL_HEAD_ITEMS)];
+            IdbItem virtualItem = provider.HeadPartition.Items[(int)((dsdbm_items_head)20000)];
             string customString = infoStrings.Fields["DSDBM_INFO_STRINGS_CUSTOM_STRING"].get_ValueString(recordNumber);
             if (string.IsNullOrEmpty(customString))
             {
@@ -291,7 +291,7 @@ namespace XpaCore.CommonTier
         public virtual void CustomLegacyInfoStringValidated(Iprovider provider,string uiid)
         {
             IdbItem infoStrings = provider.HeadPartition.Items[(int)(dsdbm_items_head.DSDBM_INFO_STRINGS)];
-            IdbItem virtualItem = provider.HeadPartition.Items[(int)(dsdbm_items_head.DSDBM_VIRTUAL_HEAD_ITEMS)];
+            IdbItem virtualItem = provider.HeadPartition.Items[(int)((dsdbm_items_head)20000)];
             string newValue = virtualItem.Fields[uiid].get_ValueString(1);
             // Try and find a matching label.
             int recordNumber = infoStrings.RecordNumbers

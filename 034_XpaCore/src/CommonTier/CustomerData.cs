@@ -19,10 +19,10 @@ namespace XpaCore.CommonTier
         /// </summary>
         Dictionary<dsdbm_customerData_t, string> _fixedFields = new Dictionary<dsdbm_customerData_t, string>()
         {
-            { dsdbm_customerData_t.DSDBM_CUSTOMER_DATA_TYPE_VIRTUAL_UNIT_ID,"DSDBM_CUSTOMER_DATA_VIRTUAL_UNIT_ID" },
-            { dsdbm_customerData_t.DSDBM_CUSTOMER_DATA_TYPE_VIRTUAL_ADDRESS_BOOK_VERSION,"DSDBM_CUSTOMER_DATA_VIRTUAL_ADDRESS_BOOK_VERSION" },
-            { dsdbm_customerData_t.DSDBM_CUSTOMER_DATA_TYPE_VIRTUAL_CHANNEL_TABLE_VERSION,"DSDBM_CUSTOMER_DATA_VIRTUAL_CHANNEL_TABLE_VERSION" },
-            { dsdbm_customerData_t.DSDBM_CUSTOMER_DATA_TYPE_VIRTUAL_PLATFORM_PROFILE_VERSION,"DSDBM_CUSTOMER_DATA_VIRTUAL_PLATFORM_PROFILE_VERSION" }
+            { dsdbm_customerData_t.DSDBM_CUSTOMER_DATA_UNIT_ID,"DSDBM_CUSTOMER_DATA_VIRTUAL_UNIT_ID" },
+            { dsdbm_customerData_t.DSDBM_CUSTOMER_DATA_ADDRESS_BOOK_VERSION,"DSDBM_CUSTOMER_DATA_VIRTUAL_ADDRESS_BOOK_VERSION" },
+            { dsdbm_customerData_t.DSDBM_CUSTOMER_DATA_CHANNEL_TABLE_VERSION,"DSDBM_CUSTOMER_DATA_VIRTUAL_CHANNEL_TABLE_VERSION" },
+            { dsdbm_customerData_t.DSDBM_CUSTOMER_DATA_PLATFORM_PROFILE_VERSION,"DSDBM_CUSTOMER_DATA_VIRTUAL_PLATFORM_PROFILE_VERSION" }
         };
         public const string GridId = "CustomerData";
 

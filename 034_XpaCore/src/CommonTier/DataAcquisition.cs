@@ -22,7 +22,7 @@ namespace XpaCore.CommonTier {
         protected override string ProfileIdUiid { get { return "DSDBM_DATA_ACQUISITION_PROFILE_ID"; } }
         protected override string ProfileLabelUiid { get { return "DSDBM_DATA_ACQUISITION_PROFILE_LABEL_VIRTUAL"; } }
         protected override string ProfileLabelPointerUiid { get { return "DSDBM_DATA_ACQUISITION_PROFILE_LABEL_POINTER"; } }
-        protected override dsdbm_alphaLabelType_t ProfileLabelType { get { return dsdbm_alphaLabelType_t.DSDBM_DATA_ACQUISITION_PROFILE_LABEL; } }
+        protected override dsdbm_alphaLabelType_t ProfileLabelType { get { return dsdbm_alphaLabelType_t.DSDBM_ALT_DATA_ACQUISITION_PROFILES; } }
         protected override string CannotDeleteProfileMessage { get { return TerminalSupportSoftwareResources.Properties.Resources.CannotDeleteDataAcquisitionProfileAsInUse; } }
         protected override dsdbm_items_main ProfileChildItem { get { return dsdbm_items_main.DSDBM_DATA_ACQUISITION_INPUT_CONFIGURATION; } }
         protected override dsdbm_items_main ProfileChildItemVirtual { get { return dsdbm_items_main.Virtual_DSDBM_DATA_ACQUISITION_INPUT_CONFIGURATION; } }
@@ -61,8 +61,8 @@ namespace XpaCore.CommonTier {
             IdbItem inputConfigurationItem = provider.Items[(int)dsdbm_items_main.DSDBM_DATA_ACQUISITION_INPUT_CONFIGURATION];
             foreach (var dataAcquisitionInput in dataAcquisitionInputs) {
                 Int32 inputConfigurationIndex = inputConfigurationItem.AddRecord();
-                inputConfigurationItem["DSDBM_DATA_ACQUISITION_INPUT_PROFILE_ID"].ValueLong(inputConfigurationIndex, dataAcquisitionIndex);
-                inputConfigurationItem["DSDBM_DATA_ACQUISITION_INPUT"].ValueLong(inputConfigurationIndex, (Int32)dataAcquisitionInput);
+                inputConfigurationItem["DSDBM_DATA_ACQUISITION_INPUT_PROFILE_ID"].set_ValueLong(inputConfigurationIndex, dataAcquisitionIndex);
+                inputConfigurationItem["DSDBM_DATA_ACQUISITION_INPUT"].set_ValueLong(inputConfigurationIndex, (Int32)dataAcquisitionInput);
             }
 
             return dataAcquisitionIndex;
@@ -102,7 +102,7 @@ namespace XpaCore.CommonTier {
 
             Int32 index = inputStateCodeItem.RecordCount;
             Int32 id = inputStateCodeItem.Fields["DSDBM_DATA_ACQUISITION_INPUT_STATE_CODE_ID"].GetNextAvailableId(index);
-            inputStateCodeItem.Fields["DSDBM_DATA_ACQUISITION_INPUT_STATE_CODE_ID"].ValueLong(index, id);
+            inputStateCodeItem.Fields["DSDBM_DATA_ACQUISITION_INPUT_STATE_CODE_ID"].set_ValueLong(index, id);
 
             String label = LabelUtil.GetNewLabel(
                 index,
@@ -113,7 +113,7 @@ namespace XpaCore.CommonTier {
                 TerminalSupportSoftwareResources.Properties.Resources.Code_Tk0_,
                 index - 1);
 
-            inputStateCodeItem.Fields["DSDBM_DATA_ACQUISITION_INPUT_STATE_CODE_DESCRIPTION"].ValueString(index, label);
+            inputStateCodeItem.Fields["DSDBM_DATA_ACQUISITION_INPUT_STATE_CODE_DESCRIPTION"].set_ValueString(index, label);
         }
 
         public void PopulateInputStateCodeIdCombo(Iprovider provider, ComboItems comboItems) {
@@ -123,7 +123,7 @@ namespace XpaCore.CommonTier {
             // Every code from Min to Max inclusive; for example, Min 1 and Max 4 gives 1, 2, 3 and
             // 4.
             var allCodesInRange = Enumerable.Range((int)inputStateCodeField.Min, (int)inputStateCodeField.Max - (int)inputStateCodeField.Min + 1);
-            var onlyUsedCodes = inputStateCodeField.RecordNumbers.Select(r => inputStateCodeField.ValueLong(r)).ToArray();
+            var onlyUsedCodes = inputStateCodeField.RecordNumbers.Select(r => inputStateCodeField.get_ValueLong(r)).ToArray();
 
             // Fill the combo box with only unused codes, so that no entries are duplicated
             foreach (var code in allCodesInRange.Except(onlyUsedCodes)) {
@@ -139,7 +139,7 @@ namespace XpaCore.CommonTier {
             FormValidation(provider);
             IdbItem profileChildItem = provider.Items[(int)dsdbm_items_main.DSDBM_DATA_ACQUISITION_INPUT_STATE_CODE];
 
-            Int32 oldValue = profileChildItem.Fields["DSDBM_DATA_ACQUISITION_INPUT_STATE_CODE_ID"].ValueLong(recordNumber);
+            Int32 oldValue = profileChildItem.Fields["DSDBM_DATA_ACQUISITION_INPUT_STATE_CODE_ID"].get_ValueLong(recordNumber);
             var activeAssignments = GetAssignmentsForInputStateCode(provider, "DSDBM_DATA_ACQUISITION_INPUT_ACTIVE_STATE_CODE", oldValue);
             var inactiveAssignments = GetAssignmentsForInputStateCode(provider, "DSDBM_DATA_ACQUISITION_INPUT_INACTIVE_STATE_CODE", oldValue);
             if (!activeAssignments.Any() && !inactiveAssignments.Any()) {
@@ -154,10 +154,10 @@ namespace XpaCore.CommonTier {
 
             IdbItem profileItem = provider.Items[(int)dsdbm_items_main.DSDBM_DATA_ACQUISITION_INPUT_CONFIGURATION];
             foreach (var recordNumber2 in activeAssignments) {
-                profileItem["DSDBM_DATA_ACQUISITION_INPUT_ACTIVE_STATE_CODE"].ValueLong(recordNumber2, newValue);
+                profileItem["DSDBM_DATA_ACQUISITION_INPUT_ACTIVE_STATE_CODE"].set_ValueLong(recordNumber2, newValue);
             }
             foreach (var recordNumber2 in inactiveAssignments) {
-                profileItem["DSDBM_DATA_ACQUISITION_INPUT_INACTIVE_STATE_CODE"].ValueLong(recordNumber2, newValue);
+                profileItem["DSDBM_DATA_ACQUISITION_INPUT_INACTIVE_STATE_CODE"].set_ValueLong(recordNumber2, newValue);
             }
             // Reloads the virtual rows so that the grid shows the rewritten codes.
             OnCurrentProfileChanged(provider, messenger);
@@ -173,7 +173,7 @@ namespace XpaCore.CommonTier {
             FormValidation(provider);
             IdbItem profileChildItem = provider.Items[(int)dsdbm_items_main.DSDBM_DATA_ACQUISITION_INPUT_STATE_CODE];
 
-            Int32 oldValue = profileChildItem.Fields["DSDBM_DATA_ACQUISITION_INPUT_STATE_CODE_ID"].ValueLong(recordNumber);
+            Int32 oldValue = profileChildItem.Fields["DSDBM_DATA_ACQUISITION_INPUT_STATE_CODE_ID"].get_ValueLong(recordNumber);
             if (GetAssignmentsForInputStateCode(provider, "DSDBM_DATA_ACQUISITION_INPUT_ACTIVE_STATE_CODE", oldValue).Any()
                 || GetAssignmentsForInputStateCode(provider, "DSDBM_DATA_ACQUISITION_INPUT_INACTIVE_STATE_CODE", oldValue).Any()) {
                 messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.CannotDeleteDataAcquisitionInputStateCodeAsInUse,
@@ -188,7 +188,7 @@ namespace XpaCore.CommonTier {
             var inputConfiguration = provider.Items[(int)dsdbm_items_main.DSDBM_DATA_ACQUISITION_INPUT_CONFIGURATION];
             // The query is lazy: it is evaluated again each time it is enumerated, so later writes
             // change what it yields.
-            return inputConfiguration.RecordNumbers.Where(r => inputConfiguration[uiid].ValueLong(r) == codeId);
+            return inputConfiguration.RecordNumbers.Where(r => inputConfiguration[uiid].get_ValueLong(r) == codeId);
         }
 
         /// <summary>

@@ -125,7 +125,7 @@ namespace XpaCore.CommonTier
                 // recordNr - 1 gives the zero-based index of the preset string that owns this
                 // label.
                 fldRefItemId.set_ValueLong(nrAdded, recordNr - 1);
-                fldType.set_ValueLong(nrAdded, (int)dsdbm_alphaLabelType_t.DSDBM_ALPHA_LABEL_TYPE_MPT_SDM);
+                fldType.set_ValueLong(nrAdded, (int)dsdbm_alphaLabelType_t.DSDBM_ALT_MPT_SDM);
                 // prevNrAdded is -1 for the first label of a run, so it gets no forward link from
                 // an earlier label.
                 if (prevNrAdded != -1)
@@ -322,7 +322,7 @@ namespace XpaCore.CommonTier
         public virtual ValidationResult IsPresetSdmValid(Iprovider provider, ITransMessage messenger, dsdbm_dmrTextType_t textType,  dsdbm_dmrNetworkType_t networkType, string presetSdm)
         {
             // Non-DMR networks put no length limit on preset strings.
-            if (networkType == dsdbm_dmrNetworkType_t.DSDBM_DMR_NETWORK_TYPE_NON_DMR) 
+            if (networkType == dsdbm_dmrNetworkType_t.DSDBM_MPT) 
             {
                 return ValidationResult.Success();
             }
@@ -450,11 +450,11 @@ namespace XpaCore.CommonTier
             // 23 for UTF-16.
             switch (textType)
             {
-                case dsdbm_dmrTextType_t.DSDBM_DMR_TEXT_TYPE_SEVEN_BIT:
+                case dsdbm_dmrTextType_t.DSDBM_DMR_TEXT_IS_ISO_7BIT:
                     return 52;
-                case dsdbm_dmrTextType_t.DSDBM_DMR_TEXT_TYPE_CP_1252:
+                case dsdbm_dmrTextType_t.DSDBM_DMR_TEXT_IS_ISO_8BIT:
                     return 46;
-                case dsdbm_dmrTextType_t.DSDBM_DMR_TEXT_TYPE_UTF_16:
+                case dsdbm_dmrTextType_t.DSDBM_DMR_TEXT_IS_UNICODE_16BIT:
                     return 23;
                 default:
                     throw new ArgumentOutOfRangeException("textType", textType, "textType not recognized.");

@@ -52,15 +52,15 @@ namespace XpaCore.CommonTier
         {
             var generalParameters = provider.Items[(int)dsdbm_items_main.DSDBM_ITEM_GENERAL_PARAMS];
 
-            if (generalParameters.Fields["Band_t9k"].ValueLong[1] == (int)pcapps_radiobands_t.PCAPPS_K5)
+            if (generalParameters.Fields["Band_t9k"].get_ValueLong(1) == (int)pcapps_radiobands_t.PCAPPS_K5)
             {
                 if (CommonGlobals.IsApcoProgTier(provider.TierName))
                 {
-                    return generalParameters.Fields["DSDBM_GLOBAL_STANDARDS_COMPLIANCE"].ValueLong[1] == (int)dsdbm_apcoStandards_t.DSDBM_APCO_FCC;
+                    return generalParameters.Fields["DSDBM_GLOBAL_STANDARDS_COMPLIANCE"].get_ValueLong(1) == (int)dsdbm_apcoStandards_t.DSDBM_APCO_FCC;
                 }
                 else
                 {
-                    return generalParameters.Fields["DSDBM_FCC_COMPLIANT"].ValueLong[1] == (int)dsdbm_switch_t.DSDBM_SWITCH_ON;
+                    return generalParameters.Fields["DSDBM_FCC_COMPLIANT"].get_ValueLong(1) == (int)dsdbm_switch_t.DSDBM_SWITCH_ON;
                 }
             }
 
@@ -153,7 +153,7 @@ namespace XpaCore.CommonTier
             
             if (CommonGlobals.IsApcoProgTier(provider.TierName))
             {
-                standard = (dsdbm_apcoStandards_t)generalParameters.Fields["DSDBM_GLOBAL_STANDARDS_COMPLIANCE"].ValueLong[1];
+                standard = (dsdbm_apcoStandards_t)generalParameters.Fields["DSDBM_GLOBAL_STANDARDS_COMPLIANCE"].get_ValueLong(1);
             }
             else
             {
@@ -172,7 +172,7 @@ namespace XpaCore.CommonTier
         /// </summary>
         public bool ValidateGlobalStandardsChange(Iprovider provider, ITransMessage messenger, dsdbm_apcoStandards_t newStandard)
         {
-            pcapps_radiobands_t band = (pcapps_radiobands_t)provider.Items[(int)dsdbm_items_main.DSDBM_ITEM_GENERAL_PARAMS].Fields["BAND_T9K"].ValueLong[1];
+            pcapps_radiobands_t band = (pcapps_radiobands_t)provider.Items[(int)dsdbm_items_main.DSDBM_ITEM_GENERAL_PARAMS].Fields["BAND_T9K"].get_ValueLong(1);
             return ValidateBandAndStandard(provider, messenger, band, newStandard);
         }
 

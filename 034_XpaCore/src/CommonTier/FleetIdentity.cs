@@ -1,7 +1,6 @@
 using Microsoft.VisualBasic;
 using TerminalSupportSoftwareResources.Properties;
 using Garteno.DataSchema;
-using Garteno.FleetData;
 using Types;
 
 namespace XpaCore.CommonTier
@@ -75,11 +74,11 @@ namespace XpaCore.CommonTier
         {
             // For ZVEI1 the range is 0 to 0x7f (127). For MPT1343 it is 200 to 327. Any other
             // dialling scheme accepts every value.
-            if ((diallingScheme == dsdbm_diallingScheme_t.DSDBM_DS_ZVEI1) && ((value > 0x7f) || (value < 0)))
+            if ((diallingScheme == (dsdbm_diallingScheme_t)(-1)) && ((value > 0x7f) || (value < 0)))
             {
                 return Garteno.Utilities.ValidationResult.Failure(string.Format(Resources.MPT1327FleetNumPrefixValidation, 0, 0x7f));
             }
-            if ((diallingScheme == dsdbm_diallingScheme_t.DSDBM_DS_MPT1343) && ((value > 327) || (value < 200)))
+            if ((diallingScheme == dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_MPT1343) && ((value > 327) || (value < 200)))
             {
                 return Garteno.Utilities.ValidationResult.Failure(string.Format(Resources.MPT1343FleetNumPrefixValidation, 200, 327));
             }
@@ -87,7 +86,7 @@ namespace XpaCore.CommonTier
         }
         public Garteno.Utilities.ValidationResult Validate1343NumberCanBeUsedInDiallingScheme(dsdbm_diallingScheme_t diallingScheme)
         {
-            if (diallingScheme != dsdbm_diallingScheme_t.DSDBM_DS_MPT1343)
+            if (diallingScheme != dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_MPT1343)
             {
                 return Garteno.Utilities.ValidationResult.Failure(Resources.GroupNumOnlyForMPT1343);
             }
@@ -158,14 +157,14 @@ namespace XpaCore.CommonTier
             return
                 (dsdbm_diallingScheme_t)
                     provider.Items[(int)dsdbm_items_main.DSDBM_ITEM_ID_MPT1327_TRUNKED]
-                        .Fields[dsdbm_trnk_fields.DSDBM_MPT_DIALLING_SCHEME].ValueLong(recordNumber);
+                        .Fields[dsdbm_trnk_fields.DSDBM_MPT_DIALLING_SCHEME].get_ValueLong(recordNumber);
         }
         public virtual dsdbm_annNumberingModel_t GetNokiaAnnNumberingModel(Types.Iprovider provider, int recordNumber)
         {
             return
                 (dsdbm_annNumberingModel_t)
                     provider.Items[(int)dsdbm_items_main.DSDBM_ITEM_ID_MPT1327_TRUNKED]
-                        .Fields[dsdbm_trnk_fields.DSDBM_MPT_ANN_NUMBERING_MODEL].ValueLong(recordNumber);
+                        .Fields[dsdbm_trnk_fields.DSDBM_MPT_ANN_NUMBERING_MODEL].get_ValueLong(recordNumber);
         }
         /// <summary>
         /// The ANN prefix applies only under the Nokia ANN scheme, and not under the XPA Nokia IPB
@@ -173,20 +172,20 @@ namespace XpaCore.CommonTier
         /// </summary>
         public virtual bool IsNokiaAnnPrefixApplicable(Types.Iprovider provider, int recordNumber)
         {
-            return ((GetDiallingScheme(provider, recordNumber) == dsdbm_diallingScheme_t.DSDBM_DS_NOKIA_ANN) && (GetNokiaAnnNumberingModel(provider, recordNumber) != dsdbm_annNumberingModel_t.DSDBM_ANN_MODEL_XPA_NOKIA_IPB));
+            return ((GetDiallingScheme(provider, recordNumber) == dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_NOKIA_ANN) && (GetNokiaAnnNumberingModel(provider, recordNumber) != (dsdbm_annNumberingModel_t)(-1)));
         }
         /// <summary>
         /// Enabled only under MPT1343 and only when the fleet group number is non-zero.
         /// </summary>
         public virtual bool IsMptNumberEnabled(Types.Iprovider provider, int recordNumber)
         {
-            if (GetDiallingScheme(provider, recordNumber) != dsdbm_diallingScheme_t.DSDBM_DS_MPT1343)
+            if (GetDiallingScheme(provider, recordNumber) != dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_MPT1343)
             {
                 return false;
             }
             var number =
                 provider.Items[(int)dsdbm_items_main.DSDBM_ITEM_ID_MPT1327_TRUNKED].Fields[
-                    dsdbm_trnk_fields.DSDBM_MPT_FLEET_GROUP_NUMBER].ValueLong(recordNumber);
+                    dsdbm_trnk_fields.DSDBM_MPT_FLEET_GROUP_NUMBER].get_ValueLong(recordNumber);
             return (number != 0);
         }
 
@@ -200,14 +199,14 @@ namespace XpaCore.CommonTier
             var item = provider.Items[(int)dsdbm_items_main.DSDBM_ITEM_MPT1327_FLEET];
             for (var recordNumber = 1; recordNumber <= item.RecordCount; recordNumber++)
             {
-                if (networkId == -1 || item.Fields[dsdbm_mpt1327_fleet_fields.DSDBM_MPT1327_FLEET_NETWORK_ID].ValueLong(recordNumber) == networkId)
+                if (networkId == -1 || item.Fields[dsdbm_mpt1327_fleet_fields.DSDBM_MPT1327_FLEET_NETWORK_ID].get_ValueLong(recordNumber) == networkId)
                 {
-                    var startPrefix = item.Fields[dsdbm_mpt1327_fleet_fields.DSDBM_MPT1327_PREFIX_START].ValueLong(recordNumber);
-                    var stopPrefix = item.Fields[dsdbm_mpt1327_fleet_fields.DSDBM_MPT1327_PREFIX_STOP].ValueLong(recordNumber);
+                    var startPrefix = item.Fields[dsdbm_mpt1327_fleet_fields.DSDBM_MPT1327_PREFIX_START].get_ValueLong(recordNumber);
+                    var stopPrefix = item.Fields[dsdbm_mpt1327_fleet_fields.DSDBM_MPT1327_PREFIX_STOP].get_ValueLong(recordNumber);
                     if (prefix >= startPrefix && prefix <= stopPrefix)
                     {
-                        var individualsLow = item.Fields[dsdbm_mpt1327_fleet_fields.DSDBM_MPT1327_IND_LOW].ValueLong(recordNumber);
-                        var individualsHigh = item.Fields[dsdbm_mpt1327_fleet_fields.DSDBM_MPT1327_IND_HIGH].ValueLong(recordNumber);
+                        var individualsLow = item.Fields[dsdbm_mpt1327_fleet_fields.DSDBM_MPT1327_IND_LOW].get_ValueLong(recordNumber);
+                        var individualsHigh = item.Fields[dsdbm_mpt1327_fleet_fields.DSDBM_MPT1327_IND_HIGH].get_ValueLong(recordNumber);
                         // The non-short-circuit & gives the same result as && here, because both
                         // operands are plain comparisons.
                         return ident >= individualsLow & ident <= individualsHigh;
@@ -226,10 +225,10 @@ namespace XpaCore.CommonTier
             var item = provider.Items[(int)itemNumber];
             for (var recordNumber = 1; recordNumber <= item.RecordCount; recordNumber++)
             {
-                if (networkId == -1 || item.Fields[dsdbm_mpt1327_fleet_fields.DSDBM_MPT1327_FLEET_NETWORK_ID].ValueLong(recordNumber) == networkId)
+                if (networkId == -1 || item.Fields[dsdbm_mpt1327_fleet_fields.DSDBM_MPT1327_FLEET_NETWORK_ID].get_ValueLong(recordNumber) == networkId)
                 {
-                    var startPrefix = item.Fields[dsdbm_mpt1327_fleet_fields.DSDBM_MPT1327_PREFIX_START].ValueLong(recordNumber);
-                    var stopPrefix = item.Fields[dsdbm_mpt1327_fleet_fields.DSDBM_MPT1327_PREFIX_STOP].ValueLong(recordNumber);
+                    var startPrefix = item.Fields[dsdbm_mpt1327_fleet_fields.DSDBM_MPT1327_PREFIX_START].get_ValueLong(recordNumber);
+                    var stopPrefix = item.Fields[dsdbm_mpt1327_fleet_fields.DSDBM_MPT1327_PREFIX_STOP].get_ValueLong(recordNumber);
                     if (prefix >= startPrefix && prefix <= stopPrefix)
                     {
                         if (checkPrefixOnly)
@@ -239,8 +238,8 @@ namespace XpaCore.CommonTier
                         // The group limits are stored as strings, and text that is empty or cannot
                         // be parsed becomes 0. With both limits at 0, only an ident of 0 can
                         // match.
-                        var groupsLowString = item.Fields[dsdbm_mpt1327_fleet_fields.DSDBM_VIRTUAL_MPT1327_GRP_LOW].ValueString(recordNumber);
-                        var groupsHighString = item.Fields[dsdbm_mpt1327_fleet_fields.DSDBM_VIRTUAL_MPT1327_GRP_HIGH].ValueString(recordNumber);
+                        var groupsLowString = item.Fields[dsdbm_mpt1327_fleet_fields.DSDBM_VIRTUAL_MPT1327_GRP_LOW].get_ValueString(recordNumber);
+                        var groupsHighString = item.Fields[dsdbm_mpt1327_fleet_fields.DSDBM_VIRTUAL_MPT1327_GRP_HIGH].get_ValueString(recordNumber);
                         var groupsLow = GetIntegerStartStopValue(groupsLowString);
                         var groupsHigh = GetIntegerStartStopValue(groupsHighString);
                         return ident >= groupsLow & ident <= groupsHigh;
@@ -272,10 +271,10 @@ namespace XpaCore.CommonTier
         {
             int mptCurrentIndex = networks.GetCurrentNetworkRecordNumber(provider);
             IdbItem item = provider.Items[(int)dsdbm_items_main.DSDBM_ITEM_ID_MPT1327_TRUNKED];
-            int UN = item.Fields[dsdbm_trnk_fields.DSDBM_MPT_FLEET_INDIVIDUAL_NUM].ValueLong(mptCurrentIndex);
-            int UN_Max = item.Fields[dsdbm_trnk_fields.DSDBM_MPT_FLEET_HIGH_INDIVIDUAL_NUM].ValueLong(mptCurrentIndex);
-            int GN = item.Fields[dsdbm_trnk_fields.DSDBM_MPT_FLEET_GROUP_NUMBER].ValueLong(mptCurrentIndex);
-            int GN_Max = item.Fields[dsdbm_trnk_fields.DSDBM_MPT_FLEET_HIGH_GROUP_NUMBER].ValueLong(mptCurrentIndex);
+            int UN = item.Fields[dsdbm_trnk_fields.DSDBM_MPT_FLEET_INDIVIDUAL_NUM].get_ValueLong(mptCurrentIndex);
+            int UN_Max = item.Fields[dsdbm_trnk_fields.DSDBM_MPT_FLEET_HIGH_INDIVIDUAL_NUM].get_ValueLong(mptCurrentIndex);
+            int GN = item.Fields[dsdbm_trnk_fields.DSDBM_MPT_FLEET_GROUP_NUMBER].get_ValueLong(mptCurrentIndex);
+            int GN_Max = item.Fields[dsdbm_trnk_fields.DSDBM_MPT_FLEET_HIGH_GROUP_NUMBER].get_ValueLong(mptCurrentIndex);
 
             int UNBaseIdent = networks.BaseIdent(UN);
             int UNBaseIdentMax = networks.IDENTfromUNandIBI(UN_Max, UNBaseIdent);

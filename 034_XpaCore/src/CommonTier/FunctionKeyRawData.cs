@@ -33,7 +33,7 @@ namespace XpaCore.CommonTier
             {
                 // The torso action is returned as it stands, with no mapping, unlike the head
                 // action.
-                return torsoAction;
+                return (pcapps_functionKey_t)torsoAction;
             }
         }
 	}

@@ -12,15 +12,15 @@ namespace XpaCore.CommonTier
   public class FunctionKeys
     {
         // this maps to the one in the DB
-        public const pcapps_functionKey_t PCAPPS_FK_PUB_ADDRESS = pcapps_functionKey_t.PublicAddress;
+        public const pcapps_functionKey_t PCAPPS_FK_PUB_ADDRESS = pcapps_functionKey_t.PCAPPS_FK_PUB_ADDRESS;
 
         private Dictionary<int, string> _functionKeyLabelLookup;
 
         public static pcapps_functionKey_t[] UpDownActionFunctionKeys 
             = new[]
                     {
-                        pcapps_functionKey_t.DecrementZoneFunctionKey, pcapps_functionKey_t.DecrementZoneKey,
-                        pcapps_functionKey_t.Up, pcapps_functionKey_t.Down, pcapps_functionKey_t.VirtualFunctionKeyDown
+                        VirtualFunctionKeys.DecrementZoneFunctionKey, VirtualFunctionKeys.DecrementZoneKey,
+                        VirtualFunctionKeys.Up, VirtualFunctionKeys.Down, VirtualFunctionKeys.VirtualFunctionKeyDown
                     };
 
         /// <summary>
@@ -31,22 +31,20 @@ namespace XpaCore.CommonTier
                                                                                        {
                                                                                            {
                                                                                                pcapps_functionKey_t.
-                                                                                                   IncrementZone,
+                                                                                                   PCAPPS_FK_INCREMENT_ZONE,
                                                                                                "DSDBM_CUSTOM_INCREMENT_ZONE_KEY_LABEL"
                                                                                                },
                                                                                            {
                                                                                                pcapps_functionKey_t.
-                                                                                                   DecrementZone,
+                                                                                                   PCAPPS_FK_DECREMENT_ZONE,
                                                                                                "DSDBM_CUSTOM_DECREMENT_ZONE_KEY_LABEL"
                                                                                                },
                                                                                            {
-                                                                                               pcapps_functionKey_t.
-                                                                                                   VirtualFunctionKeyIncrementZone,
+                                                                                               VirtualFunctionKeys.VirtualFunctionKeyIncrementZone,
                                                                                                "DSDBM_CUSTOM_INCREMENT_ZONE_FUNCTION_KEY_LABEL"
                                                                                                },
                                                                                            {
-                                                                                               pcapps_functionKey_t.
-                                                                                                   VirtualFunctionKeyDecrementZone,
+                                                                                               VirtualFunctionKeys.VirtualFunctionKeyDecrementZone,
                                                                                                "DSDBM_CUSTOM_DECREMENT_ZONE_FUNCTION_KEY_LABEL"
                                                                                                }
                                                                                        };
@@ -58,18 +56,18 @@ namespace XpaCore.CommonTier
         public static Tuple<pcapps_functionKey_t, pcapps_functionKey_t>[] OldValidCombinations
             = new[]
                   {
-                      new Tuple<pcapps_functionKey_t, pcapps_functionKey_t>(pcapps_functionKey_t.NullFunction, pcapps_functionKey_t.Monitor),
-                      new Tuple<pcapps_functionKey_t, pcapps_functionKey_t>(pcapps_functionKey_t.CustomFunctionKey, pcapps_functionKey_t.CustomFunctionKeyRelease),
-                      new Tuple<pcapps_functionKey_t, pcapps_functionKey_t>(pcapps_functionKey_t.VirtualFunctionKeyOpenAlternateSite, pcapps_functionKey_t.VirtualFunctionKeyCloseAlternateSite),
-                      new Tuple<pcapps_functionKey_t, pcapps_functionKey_t>(pcapps_functionKey_t.AcknowledgeRadioReset, pcapps_functionKey_t.PredefinedTextMessage),
-                      new Tuple<pcapps_functionKey_t, pcapps_functionKey_t>(pcapps_functionKey_t.VirtualFunctionKeyOpenConventionalSite, pcapps_functionKey_t.VirtualFunctionKeyCloseConventionalSite),
-                      new Tuple<pcapps_functionKey_t, pcapps_functionKey_t>(pcapps_functionKey_t.CreateEmergency, pcapps_functionKey_t.Emergency),
-                      new Tuple<pcapps_functionKey_t, pcapps_functionKey_t>(pcapps_functionKey_t.MenuDown, pcapps_functionKey_t.MenuRight),
-                      new Tuple<pcapps_functionKey_t, pcapps_functionKey_t>(pcapps_functionKey_t.MotorolaLTRRoam, pcapps_functionKey_t.VirtualFunctionKeyLockZone),
-                      new Tuple<pcapps_functionKey_t, pcapps_functionKey_t>(pcapps_functionKey_t.RSSI, pcapps_functionKey_t.SecurePaging),
-                      new Tuple<pcapps_functionKey_t, pcapps_functionKey_t>(pcapps_functionKey_t.IncrementZoneKey, pcapps_functionKey_t.ZoneLock),
-                      new Tuple<pcapps_functionKey_t, pcapps_functionKey_t>(pcapps_functionKey_t.PriorityMonitor, pcapps_functionKey_t.Mute),
-                      new Tuple<pcapps_functionKey_t, pcapps_functionKey_t>(pcapps_functionKey_t.RegroupKeyUp, pcapps_functionKey_t.RegroupKeyDown)
+                      new Tuple<pcapps_functionKey_t, pcapps_functionKey_t>(pcapps_functionKey_t.PCAPPS_FK_NONE, pcapps_functionKey_t.PCAPPS_FK_MONITOR),
+                      new Tuple<pcapps_functionKey_t, pcapps_functionKey_t>(VirtualFunctionKeys.CustomFunctionKey, VirtualFunctionKeys.CustomFunctionKeyRelease),
+                      new Tuple<pcapps_functionKey_t, pcapps_functionKey_t>(VirtualFunctionKeys.VirtualFunctionKeyOpenAlternateSite, VirtualFunctionKeys.VirtualFunctionKeyCloseAlternateSite),
+                      new Tuple<pcapps_functionKey_t, pcapps_functionKey_t>(VirtualFunctionKeys.AcknowledgeRadioReset, pcapps_functionKey_t.PCAPPS_APCO_MESSAGE_TX),
+                      new Tuple<pcapps_functionKey_t, pcapps_functionKey_t>(VirtualFunctionKeys.VirtualFunctionKeyOpenConventionalSite, VirtualFunctionKeys.VirtualFunctionKeyCloseConventionalSite),
+                      new Tuple<pcapps_functionKey_t, pcapps_functionKey_t>(VirtualFunctionKeys.CreateEmergency, pcapps_functionKey_t.PCAPPS_FK_EMERG_MODE),
+                      new Tuple<pcapps_functionKey_t, pcapps_functionKey_t>(VirtualFunctionKeys.MenuDown, VirtualFunctionKeys.MenuRight),
+                      new Tuple<pcapps_functionKey_t, pcapps_functionKey_t>(VirtualFunctionKeys.MotorolaLTRRoam, VirtualFunctionKeys.VirtualFunctionKeyLockZone),
+                      new Tuple<pcapps_functionKey_t, pcapps_functionKey_t>(VirtualFunctionKeys.RSSI, VirtualFunctionKeys.SecurePaging),
+                      new Tuple<pcapps_functionKey_t, pcapps_functionKey_t>(VirtualFunctionKeys.IncrementZoneKey, VirtualFunctionKeys.ZoneLock),
+                      new Tuple<pcapps_functionKey_t, pcapps_functionKey_t>(VirtualFunctionKeys.PriorityMonitor, VirtualFunctionKeys.Mute),
+                      new Tuple<pcapps_functionKey_t, pcapps_functionKey_t>(VirtualFunctionKeys.RegroupKeyUp, VirtualFunctionKeys.RegroupKeyDown)
                   };
 
         /// <summary>
@@ -78,19 +76,16 @@ namespace XpaCore.CommonTier
         /// </summary>
         public static pcapps_functionKey_t[] OldInvalidAsSingleOnly = new[]
                                                                           {
-                                                                              pcapps_functionKey_t.
-                                                                                  VirtualFunctionKeyOpenAlternateSite,
-                                                                              pcapps_functionKey_t.
-                                                                                  VirtualFunctionKeyCloseAlternateSite,
-                                                                              pcapps_functionKey_t.AcknowledgeRadioReset,
-                                                                              pcapps_functionKey_t.MotorolaLTRRoam,
-                                                                              pcapps_functionKey_t.
-                                                                                  VirtualFunctionKeyLockZone,
-                                                                              pcapps_functionKey_t.RSSI,
-                                                                              pcapps_functionKey_t.SecurePaging,
-                                                                              pcapps_functionKey_t.Emergency,
-                                                                              pcapps_functionKey_t.RegroupKeyUp,
-                                                                              pcapps_functionKey_t.RegroupKeyDown
+                                                                              VirtualFunctionKeys.VirtualFunctionKeyOpenAlternateSite,
+                                                                              VirtualFunctionKeys.VirtualFunctionKeyCloseAlternateSite,
+                                                                              VirtualFunctionKeys.AcknowledgeRadioReset,
+                                                                              VirtualFunctionKeys.MotorolaLTRRoam,
+                                                                              VirtualFunctionKeys.VirtualFunctionKeyLockZone,
+                                                                              VirtualFunctionKeys.RSSI,
+                                                                              VirtualFunctionKeys.SecurePaging,
+                                                                              pcapps_functionKey_t.PCAPPS_FK_EMERG_MODE,
+                                                                              VirtualFunctionKeys.RegroupKeyUp,
+                                                                              VirtualFunctionKeys.RegroupKeyDown
                                                                           };
 
         public static bool IsUpDownAction(pcapps_functionKey_t action)
@@ -107,144 +102,144 @@ namespace XpaCore.CommonTier
 
             switch (action)
             {
-                case pcapps_functionKey_t.Up:
+                case VirtualFunctionKeys.Up:
                     return CommonGlobals.IsMobile(provider);
-                case pcapps_functionKey_t.PowerLevel:
+                case pcapps_functionKey_t.PCAPPS_FK_LOW_POWER_TRANSMIT:
                     return isConventionalOrP25;
-                case pcapps_functionKey_t.VirtualFunctionKeyAddressBook:
+                case pcapps_functionKey_t.PCAPPS_FK_ADDRESS_BOOK:
                     return provider.Torso().DSDBM_ADDRESS_BOOK.Exists();
-                case pcapps_functionKey_t.SignalingOnOff:
+                case VirtualFunctionKeys.SignalingOnOff:
                     return isConventionalOrP25 && !CommonGlobals.IsApcoProgTier(provider.TierName);
-                case pcapps_functionKey_t.VirtualFunctionKeyAnnounceBattery:
+                case pcapps_functionKey_t.PCAPPS_FK_VOICE_ANNUNCIATE_BATTERY_LEVEL:
                     return isConventionalOrP25 && CommonGlobals.IsPortable(provider) && provider.Torso().DSDBM_VOICE_ANNUNCIATION_DESIRED.Exists();
-                case pcapps_functionKey_t.VirtualFunctionKeyAnnounceChannel:
+                case pcapps_functionKey_t.PCAPPS_FK_VOICE_ANNUNCIATE_CURRENT_CHANNEL:
                     return isConventionalOrP25 && provider.Torso().DSDBM_VOICE_ANNUNCIATION_DESIRED.Exists();
-                case pcapps_functionKey_t.CrossbandRepeat:
+                case pcapps_functionKey_t.PCAPPS_FK_REPEATER_TOGGLE:
                     return CommonGlobals.IsMobile(provider) && CommonGlobals.IsDmr9300Tier(provider.TierName);
-                case pcapps_functionKey_t.VirtualFunctionKeyExternalSpeaker:
+                case pcapps_functionKey_t.PCAPPS_FK_PA_SPEAKER_TOGGLE:
                     return CommonGlobals.IsMobile(provider);
-                case pcapps_functionKey_t.ZoneLock:
+                case VirtualFunctionKeys.ZoneLock:
                     return !CommonGlobals.IsApcoPhase1Tier(provider.TierName);
-                case pcapps_functionKey_t.VirtualFunctionKeyModeSelect:
+                case pcapps_functionKey_t.PCAPPS_FK_SWITCH_MODE:
                     return CommonGlobals.IsTriModeProgTier(provider.TierName);
-                case pcapps_functionKey_t.StatusSend:
+                case pcapps_functionKey_t.PCAPPS_APCO_STATUS_UPDATE_TX:
                     return !isConventionalOrP25;
-                case pcapps_functionKey_t.ChannelSelect:
+                case pcapps_functionKey_t.PCAPPS_FK_PRESET_CHAN:
                     return !CommonGlobals.IsApcoProgTier(provider.TierName) || CommonGlobals.IsTriModeProgTier(provider.TierName);
-                case pcapps_functionKey_t.KeySelect:
+                case VirtualFunctionKeys.KeySelect:
                     return isConventionalOrP25 && !CommonGlobals.IsApcoPhase1Tier(provider.TierName);
-                case pcapps_functionKey_t.VirtualFunctionKeyOpenAlternateSite:
-                case pcapps_functionKey_t.VirtualFunctionKeyCloseAlternateSite:
+                case VirtualFunctionKeys.VirtualFunctionKeyOpenAlternateSite:
+                case VirtualFunctionKeys.VirtualFunctionKeyCloseAlternateSite:
                     return CommonGlobals.IsTriModeProgTier(provider.TierName);
-                case pcapps_functionKey_t.AcknowledgeRadioReset:
-                case pcapps_functionKey_t.PredefinedTextMessage:
+                case VirtualFunctionKeys.AcknowledgeRadioReset:
+                case pcapps_functionKey_t.PCAPPS_APCO_MESSAGE_TX:
                     return isConventionalOrP25 && CommonGlobals.IsApcoProgTier(provider.TierName);
-                case pcapps_functionKey_t.VirtualFunctionKeyDecrementZone:
+                case VirtualFunctionKeys.VirtualFunctionKeyDecrementZone:
                     return isConventionalOrP25 && CommonGlobals.IsApcoProgTier(provider.TierName);
-                case pcapps_functionKey_t.DecrementZone:
+                case pcapps_functionKey_t.PCAPPS_FK_DECREMENT_ZONE:
                     return !isConventionalOrP25;
-                case pcapps_functionKey_t.VirtualFunctionKeyEncryptionOn:
-                case pcapps_functionKey_t.VirtualFunctionKeyEncryptionOff:
+                case VirtualFunctionKeys.VirtualFunctionKeyEncryptionOn:
+                case VirtualFunctionKeys.VirtualFunctionKeyEncryptionOff:
                     return isConventionalOrP25 && !CommonGlobals.IsApcoPhase1Tier(provider.TierName);
-                case pcapps_functionKey_t.ShortDataMessage:
+                case VirtualFunctionKeys.ShortDataMessage:
                     return !isConventionalOrP25;
-                case pcapps_functionKey_t.VirtualFunctionKeyOpenConventionalSite:
+                case VirtualFunctionKeys.VirtualFunctionKeyOpenConventionalSite:
                     return isConventionalOrP25;
-                case pcapps_functionKey_t.DecrementZoneFunctionKey:
+                case VirtualFunctionKeys.DecrementZoneFunctionKey:
                     return CommonGlobals.IsTriModeProgTier(provider.TierName);
-                case pcapps_functionKey_t.LoneWorker:
+                case pcapps_functionKey_t.PCAPPS_APCO_LONEWORKER_TOGGLE:
                     return !CommonGlobals.Is8200ProgTier(provider.TierName) && (isConventionalOrP25 || CommonGlobals.IsDmr9300Tier(provider.TierName));
-                case pcapps_functionKey_t.Down:
+                case VirtualFunctionKeys.Down:
                     return CommonGlobals.IsPortable(provider) && provider.Torso().DSDBM_BLUETOOTH_PROFILE.Exists();
-                case pcapps_functionKey_t.VirtualFunctionKeyTrunkedStatus:
+                case VirtualFunctionKeys.VirtualFunctionKeyTrunkedStatus:
                     return !isConventionalOrP25;
-                case pcapps_functionKey_t.PriorityMonitor:
+                case VirtualFunctionKeys.PriorityMonitor:
                     return isConventionalOrP25;
-                case pcapps_functionKey_t.CreateEmergency:
+                case VirtualFunctionKeys.CreateEmergency:
                     return !isConventionalOrP25;
-                case pcapps_functionKey_t.DecrementZoneKey:
+                case VirtualFunctionKeys.DecrementZoneKey:
                     return CommonGlobals.IsTriModeProgTier(provider.TierName);
-                case pcapps_functionKey_t.NuisanceDelete:
+                case pcapps_functionKey_t.PCAPPS_FK_NUISANCE_DELETE:
                     return isConventionalOrP25;
-                case pcapps_functionKey_t.VirtualFunctionKeyIncrementZone:
+                case VirtualFunctionKeys.VirtualFunctionKeyIncrementZone:
                     return isConventionalOrP25 && CommonGlobals.IsApcoProgTier(provider.TierName);
-                case pcapps_functionKey_t.IncrementZone:
+                case pcapps_functionKey_t.PCAPPS_FK_INCREMENT_ZONE:
                     return !isConventionalOrP25;
-                case pcapps_functionKey_t.VirtualFunctionKeyEmergencyCall:
+                case VirtualFunctionKeys.VirtualFunctionKeyEmergencyCall:
                     return isConventionalOrP25 && CommonGlobals.IsApcoProgTier(provider.TierName);
-                case pcapps_functionKey_t.VirtualFunctionKeyPhase2On:
-                case pcapps_functionKey_t.VirtualFunctionKeyPhase2Off:
+                case VirtualFunctionKeys.VirtualFunctionKeyPhase2On:
+                case VirtualFunctionKeys.VirtualFunctionKeyPhase2Off:
                     return isConventionalOrP25 && CommonGlobals.IsApcoPhase2Tier(provider.TierName);
-                case pcapps_functionKey_t.Scan:
+                case pcapps_functionKey_t.PCAPPS_FK_GRP_SCAN_ACTIVITY:
                     return isConventionalOrP25;
-                case pcapps_functionKey_t.VirtualFunctionKeyGroupCall:
+                case VirtualFunctionKeys.VirtualFunctionKeyGroupCall:
                     return isConventionalOrP25 && CommonGlobals.IsApcoProgTier(provider.TierName);
-                case pcapps_functionKey_t.MenuDown:
+                case VirtualFunctionKeys.MenuDown:
                     return isConventionalOrP25;
-                case pcapps_functionKey_t.EncryptionToggle:
+                case pcapps_functionKey_t.PCAPPS_FK_ENCRYPTION:
                     return isConventionalOrP25 && !CommonGlobals.IsApcoPhase1Tier(provider.TierName);
-                case pcapps_functionKey_t.VirtualFunctionKeyStatusMessage:
+                case VirtualFunctionKeys.VirtualFunctionKeyStatusMessage:
                     return isConventionalOrP25 && CommonGlobals.IsApcoProgTier(provider.TierName);
-                case pcapps_functionKey_t.Mute:
+                case VirtualFunctionKeys.Mute:
                     return isConventionalOrP25;
-                case pcapps_functionKey_t.MotorolaLTRRoam:
+                case VirtualFunctionKeys.MotorolaLTRRoam:
                     return !isLongPress && CommonGlobals.IsMobile(provider);
-                case pcapps_functionKey_t.VirtualFunctionKeyLockZone:
+                case VirtualFunctionKeys.VirtualFunctionKeyLockZone:
                     return isLongPress && CommonGlobals.IsMobile(provider);
-                case pcapps_functionKey_t.RSSI:
-                case pcapps_functionKey_t.SecurePaging:
+                case VirtualFunctionKeys.RSSI:
+                case VirtualFunctionKeys.SecurePaging:
                     return isConventionalOrP25 && !CommonGlobals.IsApcoProgTier(provider.TierName);
-                case pcapps_functionKey_t.TalkgroupSelect:
-                case pcapps_functionKey_t.VirtualFunctionKeyKeysetSelect:
+                case VirtualFunctionKeys.TalkgroupSelect:
+                case VirtualFunctionKeys.VirtualFunctionKeyKeysetSelect:
                     return isConventionalOrP25 && CommonGlobals.IsApcoProgTier(provider.TierName);
-                case pcapps_functionKey_t.CallQueue:
+                case pcapps_functionKey_t.PCAPPS_FK_CALL_QUEUE:
                     return !isConventionalOrP25;
-                case pcapps_functionKey_t.Talkaround:
+                case pcapps_functionKey_t.PCAPPS_FK_REPEATER_TALKAROUND:
                     return isConventionalOrP25;
-                case pcapps_functionKey_t.VirtualFunctionKeyDown:
+                case VirtualFunctionKeys.VirtualFunctionKeyDown:
                     return CommonGlobals.IsPortable(provider) && provider.Torso().DSDBM_BLUETOOTH_PROFILE.Exists();
-                case pcapps_functionKey_t.VirtualFunctionKeyTalkgroupScan:
+                case VirtualFunctionKeys.VirtualFunctionKeyTalkgroupScan:
                     return isConventionalOrP25 && CommonGlobals.IsApcoProgTier(provider.TierName);
-                case pcapps_functionKey_t.DirectMode:
+                case VirtualFunctionKeys.DirectMode:
                     return isConventionalOrP25 && !CommonGlobals.IsApcoPhase1Tier(provider.TierName);
-                case pcapps_functionKey_t.SquelchOverride:
+                case pcapps_functionKey_t.PCAPPS_FK_SQUELCH_OVERRIDE:
                     return isConventionalOrP25;
-                case pcapps_functionKey_t.VirtualFunctionKeyPublicAddress:
+                case pcapps_functionKey_t.PCAPPS_FK_PUB_ADDRESS:
                     return isConventionalOrP25 && CommonGlobals.IsMobile(provider);
-                case pcapps_functionKey_t.IncrementZoneKey:
+                case VirtualFunctionKeys.IncrementZoneKey:
                     return isConventionalOrP25 && !CommonGlobals.IsApcoPhase1Tier(provider.TierName);
-                case pcapps_functionKey_t.VirtualFunctionKeyTrunkedCall:
+                case VirtualFunctionKeys.VirtualFunctionKeyTrunkedCall:
                     return !isConventionalOrP25;
-                case pcapps_functionKey_t.VirtualFunctionKeyRegroup:
+                case VirtualFunctionKeys.VirtualFunctionKeyRegroup:
                     return isConventionalOrP25 && CommonGlobals.IsApcoProgTier(provider.TierName);
-                case pcapps_functionKey_t.CallDivert:
+                case VirtualFunctionKeys.CallDivert:
                     return !isConventionalOrP25;
-                case pcapps_functionKey_t.Emergency:
+                case pcapps_functionKey_t.PCAPPS_FK_EMERG_MODE:
                     return !isConventionalOrP25;
-                case pcapps_functionKey_t.VirtualFunctionKeyCloseConventionalSite:
+                case VirtualFunctionKeys.VirtualFunctionKeyCloseConventionalSite:
                     return isConventionalOrP25;
-                case pcapps_functionKey_t.TonePaging:
+                case VirtualFunctionKeys.TonePaging:
                     return isConventionalOrP25 && !CommonGlobals.IsApcoProgTier(provider.TierName);
-                case pcapps_functionKey_t.VirtualFunctionKeyRadioCheck:
+                case VirtualFunctionKeys.VirtualFunctionKeyRadioCheck:
                     return isConventionalOrP25 && CommonGlobals.IsApcoProgTier(provider.TierName);
-                case pcapps_functionKey_t.MenuRight:
+                case VirtualFunctionKeys.MenuRight:
                     return isConventionalOrP25;
-                case pcapps_functionKey_t.VirtualFunctionKeyUnitCall:
+                case pcapps_functionKey_t.PCAPPS_APCO_INDIVIDUAL_CALL:
                     return isConventionalOrP25 && CommonGlobals.IsApcoProgTier(provider.TierName);
-                case pcapps_functionKey_t.VirtualFunctionKeyScan:
+                case VirtualFunctionKeys.VirtualFunctionKeyScan:
                     return isConventionalOrP25;
-                case pcapps_functionKey_t.SiteLock:
+                case VirtualFunctionKeys.SiteLock:
                     return !isConventionalOrP25;
-                case pcapps_functionKey_t.VirtualFunctionKeyTextMessage:
+                case VirtualFunctionKeys.VirtualFunctionKeyTextMessage:
                     return CommonGlobals.IsApcoPhase2Tier(provider.TierName) || CommonGlobals.IsDmrProgTier(provider.TierName);
-                case pcapps_functionKey_t.VirtualFunctionKeyVoiceAnnunciation:
+                case pcapps_functionKey_t.PCAPPS_FK_TOGGLE_VOICE_ANNUNCIATION:
                     return isConventionalOrP25 && provider.Torso().DSDBM_VOICE_ANNUNCIATION_DESIRED.Exists();
-                case pcapps_functionKey_t.VirtualFunctionKeyLocation:
+                case pcapps_functionKey_t.PCAPPS_FK_GPS_DISPLAY_TOGGLE:
                     return isConventionalOrP25 && CommonGlobals.IsApcoProgTier(provider.TierName);
-                case pcapps_functionKey_t.Paging:
+                case VirtualFunctionKeys.Paging:
                     return !CommonGlobals.IsApcoProgTier(provider.TierName) || !isConventionalOrP25;
-                case pcapps_functionKey_t.RegroupKeyUp:
-                case pcapps_functionKey_t.RegroupKeyDown:
+                case VirtualFunctionKeys.RegroupKeyUp:
+                case VirtualFunctionKeys.RegroupKeyDown:
                     return CommonGlobals.IsPortable(provider) && provider.Torso().DSDBM_BLUETOOTH_PROFILE.Exists();
                 default:
                     return true;
@@ -260,14 +255,14 @@ namespace XpaCore.CommonTier
 
             if (isLongPress)
             {
-                if (action == pcapps_functionKey_t.Monitor)
+                if (action == pcapps_functionKey_t.PCAPPS_FK_MONITOR)
                 {
-                    return otherAction == pcapps_functionKey_t.NullFunction;
+                    return otherAction == pcapps_functionKey_t.PCAPPS_FK_NONE;
                 }
 
                 if (!OldValidCombinations.Any(c => c.Item1 == otherAction && c.Item2 == action))
                 {
-                    return action == pcapps_functionKey_t.NullFunction && !OldInvalidAsSingleOnly.Contains(otherAction);
+                    return action == pcapps_functionKey_t.PCAPPS_FK_NONE && !OldInvalidAsSingleOnly.Contains(otherAction);
                 }
             }
 
@@ -293,6 +288,20 @@ namespace XpaCore.CommonTier
         public virtual void ResetFunctionKeyComboLabels()
         {
             _functionKeyLabelLookup = null;
+        }
+
+        /// <summary>
+        /// The combo labels of one function key field, keyed by action value. The field given is the
+        /// function key field of that operating mode, so its own combo list holds the mode's actions.
+        /// </summary>
+        protected internal IDictionary<int, string> FunctionKeyComboLabels(IdbField functionKeyField, rdclcm_uiOpMode_t opMode)
+        {
+            var labels = new Dictionary<int, string>();
+            for (int index = 0; index < functionKeyField.ComboIndexArray.Length; index++)
+            {
+                labels[int.Parse(functionKeyField.ComboIndexArray[index])] = functionKeyField.ComboItemArray[index];
+            }
+            return labels;
         }
 
         private IDictionary<int, string> FunctionKeyComboLabels(Iprovider provider)
@@ -462,7 +471,7 @@ namespace XpaCore.CommonTier
                 .ToArray();
             foreach (FunctionKeyAction keyAction in actionsToReset)
             {
-                keyAction.Action = pcapps_functionKey_t.NullFunction;
+                keyAction.Action = pcapps_functionKey_t.PCAPPS_FK_NONE;
             }
             return actionsToReset.Any();
         }
@@ -471,7 +480,7 @@ namespace XpaCore.CommonTier
         {
             if (action == 0)
             {
-                return pcapps_functionKey_t.NullFunction;
+                return pcapps_functionKey_t.PCAPPS_FK_NONE;
             }
             return (pcapps_functionKey_t)((int)action + 200);
         }
@@ -486,8 +495,8 @@ namespace XpaCore.CommonTier
             {
                 pcapps_functionKey_t primaryAction = row.DSDBM_PRIMARY_ACTION;
                 pcapps_functionKey_t longAction = row.DSDBM_LONGPRESS_ACTION;
-                bool primaryIsNone = primaryAction == pcapps_functionKey_t.NullFunction;
-                bool longIsNone = longAction == pcapps_functionKey_t.NullFunction;
+                bool primaryIsNone = primaryAction == pcapps_functionKey_t.PCAPPS_FK_NONE;
+                bool longIsNone = longAction == pcapps_functionKey_t.PCAPPS_FK_NONE;
                 bool isValidCombination = OldValidCombinations.Any(c => c.Item1 == primaryAction && c.Item2 == longAction);
 
                 if ((primaryIsNone && longIsNone) || isValidCombination)
@@ -523,7 +532,7 @@ namespace XpaCore.CommonTier
                     IEnumerable<pcapps_functionKey_t> options = OldValidCombinations
                         .Where(c => c.Item1 == primaryAction)
                         .Select(c => c.Item2);
-                    options = new[] { pcapps_functionKey_t.NullFunction }.Concat(options);
+                    options = new[] { pcapps_functionKey_t.PCAPPS_FK_NONE }.Concat(options);
 
                     errors.Add(string.Format(Resources.FunctionKeyActionCombinationNotSupportedShortLong,
                                              GetFunctionKeyLabel(provider, primaryAction),

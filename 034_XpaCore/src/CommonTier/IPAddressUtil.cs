@@ -39,11 +39,11 @@ namespace XpaCore.CommonTier
                 for (int i = 1; i <= 4; i++)
                 {
                     string octetFieldName = string.Format("{0}{1}", virtualFieldNameWithoutNumber, i);
-                    ipNumList.Add(item.Fields[octetFieldName].ValueLong[recordNumber]);
+                    ipNumList.Add(item.Fields[octetFieldName].get_ValueLong(recordNumber));
                 }
 
                 // A new list is assigned each time rather than editing the stored one in place.
-                item.Fields[rawFieldName].ValueNumList[recordNumber] = ipNumList;
+                item.Fields[rawFieldName].set_ValueNumList(recordNumber, ipNumList);
             }
         }
 
@@ -69,12 +69,12 @@ namespace XpaCore.CommonTier
             {
                 // The stored list must hold at least four elements; index i - 1 maps element 0 to
                 // octet field 1.
-                VLong ipNumList = item.Fields[rawFieldName].ValueNumList[recordNumber];
+                VLong ipNumList = item.Fields[rawFieldName].get_ValueNumList(recordNumber);
 
                 for (int i = 1; i <= 4; i++)
                 {
                     string octetFieldName = string.Format("{0}{1}", virtualFieldNameWithoutNumber, i);
-                    item.Fields[octetFieldName].ValueLong[recordNumber] = ipNumList[i - 1];
+                    item.Fields[octetFieldName].set_ValueLong(recordNumber, ipNumList[i - 1]);
                 }
             }
         }

@@ -47,7 +47,7 @@ namespace XpaCore.CommonTier
         /// <param name="fileName">The excel file to read.</param>
         /// <param name="expectedWorksheets">The required worksheets.</param>
         /// <returns>A result object with a true value if all the worksheets were found.</returns>
-        internal virtual ValidationResult ValidateWorksheets(string fileName, IEnumerable<string> expectedWorksheets)
+        internal virtual ValidationResult ValidateWorksheets(string fileName, params string[] expectedWorksheets)
         {
             IEnumerable<string> worksheets;
             try
@@ -192,8 +192,9 @@ namespace XpaCore.CommonTier
                     var valueCount = primaryColumnValues.Count(v => v == primaryValue);
 
                     // Sheet rows are one-based relative to primaryColumnValues, because row 0 is
-                    // the header.
-                    if (!tier.Messenger.PasteData(tier.CurrentProvider, columnHelpers, i + 1, valueCount, gridId, string.Format(Resources.Importing_for__of_, primaryValue), worksheetName))
+                    // the header. The message keeps {0} and {1} for PasteData's progress, as the
+                    // plain Importing__of_ message below does.
+                    if (!tier.Messenger.PasteData(tier.CurrentProvider, columnHelpers, i + 1, valueCount, gridId, string.Format(Resources.Importing_for__of_, primaryValue, "{0}", "{1}"), worksheetName))
                     {
                         // An empty message means PasteData has already dealt with telling the
                         // user. The same pattern is used for the other paste failures.
@@ -430,7 +431,7 @@ namespace XpaCore.CommonTier
 
             // Each helper holds a copy of one column without its header, along with a combo helper
             // built for that uiid.
-            return new ColumnImportHelper(uiid, data[0, index], column, tier.Messenger.BuildComboHelper(tier.CurrentProvider, uiid), true);
+            return new ColumnImportHelper(uiid, data[0, index], column, () => tier.Messenger.BuildComboHelper(tier.CurrentProvider, uiid), true);
         }
 
         protected int FindColumn(string fieldLabel, string[,] data)

@@ -82,7 +82,7 @@ namespace XpaCore.CommonTier
             // 1.
             recordCount = -1; previousAlphaRecord = -1;
             //Local constants for convenience
-            Types.IdbItem alphaLabelItem = provider.Items[(int)Garteno.DataSchema.dsdbm_items_main.DSDBM_ALPHA_LABEL];
+            Types.IdbItem alphaLabelItem = provider.Items[(int)Garteno.DataSchema.dsdbm_items_main.DSDBM_ALPHA_LABELS];
             Types.IdbField virtualLabelField = item.Fields[virtualLabelFieldName];
             Types.IdbField referenceField = item.Fields[referenceFieldName];
 
@@ -117,7 +117,7 @@ namespace XpaCore.CommonTier
                         // The global list slot is the label type plus one, and the pointer stored
                         // is zero-based, so it points at the first alpha record made for this
                         // type.
-                        provider.Items[(int)Garteno.DataSchema.dsdbm_items_main.DSDBM_GLOBAL_LIST].Fields["DSDBM_GLOBAL_LIST_POINTER"].set_ValueLong((int)labelType + 1, newAlphaRecord - 1);
+                        provider.Items[(int)Garteno.DataSchema.dsdbm_items_main.DSDBM_GLOBAL_LIST_POINTERS].Fields["DSDBM_GLOBAL_LIST_POINTER"].set_ValueLong((int)labelType + 1, newAlphaRecord - 1);
                     }
                     //Set the reference to the item record in the new alpha label record
                     referenceField.set_ValueLong(itemRecord, newAlphaRecord - 1);
@@ -152,7 +152,7 @@ namespace XpaCore.CommonTier
 
         public virtual void CopyLabelsFromAlphaLabelItem(Types.Iprovider provider, Types.IdbItem item, string virtualLabelFieldName, string referenceFieldName)
         {
-            Types.IdbField alphaLabelField = provider.Items[(int)Garteno.DataSchema.dsdbm_items_main.DSDBM_ALPHA_LABEL].Fields[Garteno.DataSchema.uichwm_alphaLabelField_t.DSDBM_ALPHA_LABEL_LABEL.ToString()];
+            Types.IdbField alphaLabelField = provider.Items[(int)Garteno.DataSchema.dsdbm_items_main.DSDBM_ALPHA_LABELS].Fields[dsdbm_fieldid_t.DSDBM_ALPHA_LABEL_LABEL];
             for (var record = 1; record <= item.RecordCount; record++)
             {
                 int alphaLabelsReferenceRecord = item.Fields[referenceFieldName].get_ValueLong(record);

@@ -12,10 +12,10 @@ namespace XpaCore.CommonTier
     {
         private static uichwm_gpsScroll_t[] InvalidGpsDisplayOptions = new uichwm_gpsScroll_t[]
         {
-            uichwm_gpsScroll_t.DSDBM_GPS_UTM_EASTING,
-            uichwm_gpsScroll_t.DSDBM_GPS_UTM_GRID_ZONE,
-            uichwm_gpsScroll_t.DSDBM_GPS_UTM_NORTHING,
-            uichwm_gpsScroll_t.DSDBM_GPS_UTM_ZONE_EASTING_NORTHING
+            uichwm_gpsScroll_t.GPS_SCROLL_UTM_COORDS,
+            uichwm_gpsScroll_t.GPS_SCROLL_UTM_COORDS,
+            uichwm_gpsScroll_t.GPS_SCROLL_UTM_COORDS,
+            uichwm_gpsScroll_t.GPS_SCROLL_UTM_COORDS
         };
 
         private static string[] AdvancedLocationReportingFields = new string[]
@@ -74,7 +74,7 @@ namespace XpaCore.CommonTier
 
         protected override dsdbm_alphaLabelType_t ProfileLabelType
         {
-            get { return dsdbm_alphaLabelType_t.DSDBM_ALPHA_LABEL_TYPE_GPS_REPORT_TRIGGERS; }
+            get { return dsdbm_alphaLabelType_t.DSDBM_ALT_REPORT_TRIGGER_PROFILES; }
         }
 
         protected override string CannotDeleteProfileMessage
@@ -187,7 +187,7 @@ namespace XpaCore.CommonTier
         public virtual bool ValidateUTMConversion(Itier tier, dsdbm_enable_t utmValue)
         {
             // Enabling UTM conversion makes every display option valid, so nothing to check.
-            if (utmValue == dsdbm_enable_t.DSDBM_ENABLE)
+            if (utmValue == dsdbm_enable_t.DSDBM_ENABLED)
             {
                 return true;
             }
@@ -277,7 +277,7 @@ namespace XpaCore.CommonTier
             else
             {
                 //There are no valid gps display options that are not used already so just default it to the first one defaulting to Latitude / Longitude WGS 84 Decimal Degrees
-                gpsDisplayOptionField.set_ValueLong(newRecordNumber, (int)uichwm_gpsScroll_t.DSDBM_GPS_LAT_LNG_DEG);
+                gpsDisplayOptionField.set_ValueLong(newRecordNumber, (int)uichwm_gpsScroll_t.GPS_SCROLL_DECIMAL_POSITION);
             }
 
             return true;
@@ -333,9 +333,9 @@ namespace XpaCore.CommonTier
             }
 
             //If any enhanced reporting features are enabled then we need the SFE
-            return reportTriggers.Fields["DSDBM_GPS_AUTO_REPORT_SEND_ON_STARTUP"].get_ValueLong(recordNumber) == (int)dsdbm_enable_t.DSDBM_ENABLE ||
-                   reportTriggers.Fields["DSDBM_GPS_AUTO_REPORT_SEND_ON_CHANNEL_OR_NETWORK_CHANGE"].get_ValueLong(recordNumber) == (int)dsdbm_enable_t.DSDBM_ENABLE ||
-                   reportTriggers.Fields["DSDBM_GPS_AUTO_REPORT_SEND_WHEN_GPS_FIX_FIRST_LOST"].get_ValueLong(recordNumber) == (int)dsdbm_enable_t.DSDBM_ENABLE ||
+            return reportTriggers.Fields["DSDBM_GPS_AUTO_REPORT_SEND_ON_STARTUP"].get_ValueLong(recordNumber) == (int)dsdbm_enable_t.DSDBM_ENABLED ||
+                   reportTriggers.Fields["DSDBM_GPS_AUTO_REPORT_SEND_ON_CHANNEL_OR_NETWORK_CHANGE"].get_ValueLong(recordNumber) == (int)dsdbm_enable_t.DSDBM_ENABLED ||
+                   reportTriggers.Fields["DSDBM_GPS_AUTO_REPORT_SEND_WHEN_GPS_FIX_FIRST_LOST"].get_ValueLong(recordNumber) == (int)dsdbm_enable_t.DSDBM_ENABLED ||
                    reportTriggers.Fields["DSDBM_GPS_AUTO_REPORT_STATIONARY_CONDITION_TIME_THRESHOLD"].get_ValueLong(recordNumber) != 0 ||
                    reportTriggers.Fields["DSDBM_GPS_AUTO_REPORT_DELTA_ALTITUDE_THRESHOLD"].get_ValueLong(recordNumber) != 0 ||
                    reportTriggers.Fields["DSDBM_GPS_AUTO_REPORT_DELTA_BEARING_THRESHOLD"].get_ValueLong(recordNumber) != 0;
@@ -345,8 +345,8 @@ namespace XpaCore.CommonTier
         #region P25
         public virtual bool IsUtmConversionEnabled(Iprovider provider)
         {
-            IdbItem gpsMeasurement = provider.HeadPartition.Items[(int)dsdbm_items_head.DSDBM_Head_GPS_Measurement];
-            return gpsMeasurement.Fields["DSDBM_UTM_ENABLED"].get_ValueLong() == (int)dsdbm_enable_t.DSDBM_ENABLE;
+            IdbItem gpsMeasurement = provider.HeadPartition.Items[(int)dsdbm_items_head.DSDBM_GPS_UTM_DEFINITIONS];
+            return gpsMeasurement.Fields["DSDBM_UTM_ENABLED"].get_ValueLong() == (int)dsdbm_enable_t.DSDBM_ENABLED;
         }
 
         private string GetInvalidGpsDisplayOptionString(Iprovider provider)
@@ -368,7 +368,7 @@ namespace XpaCore.CommonTier
          * the SFE GARTENO_SDM_AVL would be using unnecessary data
         */
         public virtual void BackwardsCompatibilitySetGartenoSdmAvl(Iprovider currentProvider, Iprovider sourceProvider, 
-            Iprovider destProvider, XpaCore.Applications.ChannelProfile channelProfile)
+            Iprovider destProvider, ChannelProfile channelProfile)
         {
             IdbField gpsLocationServicesEnabled = destProvider.Items[(int)dsdbm_items_main.DSDBM_Items_GPS].Fields["DSDBM_GPS_LOCATION_SERVICES_ENABLED"];
 
@@ -385,7 +385,7 @@ namespace XpaCore.CommonTier
         }
 
         public virtual bool BackwardsCompatibilityCheckForMultipleReportingFormats(Iprovider provider, ITransMessage messenger,
-            XpaCore.Applications.ChannelProfile channelProfile)
+            ChannelProfile channelProfile)
         {
             // The target version cannot hold P25 NMEA and Garteno SDM AVL formats at the same time.
             if (channelProfile.AnyProfileSetToP25Nmea(provider) && channelProfile.AnyProfileSetToGartenoSdmAvl(provider))
@@ -398,10 +398,10 @@ namespace XpaCore.CommonTier
         }
 
         public virtual bool BackwardsCompatibilityCheckForP25NmeaOnTrunkedProfile(Iprovider provider, ITransMessage messenger,
-            XpaCore.Applications.ChannelProfile channelProfile)
+            ChannelProfile channelProfile)
         {
             IEnumerable<int> trunkedP25NmeaProfileRecords = from recordNumber in provider.Items[(int)dsdbm_items_main.DSDBM_Items_ChannelProfiles].RecordNumbers
-                                                            where channelProfile.IsProfileTrunked(provider, recordNumber) && channelProfile.GetGpsReportingFormat(provider, recordNumber) == locrep_gpsReportingFormat_t.P25_NMEA
+                                                            where channelProfile.IsProfileTrunked(provider, recordNumber) && channelProfile.GetGpsReportingFormat(provider, recordNumber) == locrep_gpsReportingFormat_t.LOCREP_FORMAT_P25_NMEA
                                                             select recordNumber;
 
             if (trunkedP25NmeaProfileRecords.Any())
@@ -421,9 +421,9 @@ namespace XpaCore.CommonTier
 
             // On upgrade, GPS is turned off when it was on only for emergency manual response:
             // location services off, some network with manual response, and no send-on-PTT.
-            if (gps["GPSEnabled"].get_ValueLong() == (int)dsdbm_enable_t.DSDBM_ENABLE
-                && gps["DSDBM_GPS_LOCATION_SERVICES_ENABLED"].get_ValueLong() == (int)dsdbm_enable_t.DSDBM_DISABLE
-                && networks.RecordNumbers.Any(r => networks["DSDBM_NETWORK_EMERGENCY_MANUAL_RESPONSE_ENABLED"].get_ValueLong(r) == (int)dsdbm_enable_t.DSDBM_ENABLE)
+            if (gps["GPSEnabled"].get_ValueLong() == (int)dsdbm_enable_t.DSDBM_ENABLED
+                && gps["DSDBM_GPS_LOCATION_SERVICES_ENABLED"].get_ValueLong() == (int)dsdbm_enable_t.DSDBM_DISABLED
+                && networks.RecordNumbers.Any(r => networks["DSDBM_NETWORK_EMERGENCY_MANUAL_RESPONSE_ENABLED"].get_ValueLong(r) == (int)dsdbm_enable_t.DSDBM_ENABLED)
                 && SendOnPttDisabled(gps, sendOnPttMenuEnabled))
             {
                 gps["GPSEnabled"].set_ValueLong(1, 0);
@@ -437,8 +437,8 @@ namespace XpaCore.CommonTier
             
             // On downgrade, GPS is turned on with location services off so manual response keeps
             // working when no send-on-PTT is set.
-            if (gps["GPSEnabled"].get_ValueLong() == (int)dsdbm_enable_t.DSDBM_DISABLE
-                && networks.RecordNumbers.Any(r => networks["DSDBM_NETWORK_EMERGENCY_MANUAL_RESPONSE_ENABLED"].get_ValueLong(r) == (int)dsdbm_enable_t.DSDBM_ENABLE)
+            if (gps["GPSEnabled"].get_ValueLong() == (int)dsdbm_enable_t.DSDBM_DISABLED
+                && networks.RecordNumbers.Any(r => networks["DSDBM_NETWORK_EMERGENCY_MANUAL_RESPONSE_ENABLED"].get_ValueLong(r) == (int)dsdbm_enable_t.DSDBM_ENABLED)
                 && SendOnPttDisabled(gps, sendOnPttMenuEnabled))
             {
                 gps["GPSEnabled"].set_ValueLong(1, 1);
@@ -451,9 +451,9 @@ namespace XpaCore.CommonTier
         {
             // True only when all three per-network PTT lists are never-send and the menu option is
             // off. An empty list passes, since All is true on empty.
-            return gps["GPSNetworkSendPosOnPTT"].get_ValueNumList().All(v => v == (int)locrep_networkSendPosOnPtt_t.LOCATION_NEVER_SEND) &&
-                              gps["GPSNetworkSendPosOnEPTT1"].get_ValueNumList().All(v => v == (int)locrep_networkSendPosOnPtt_t.LOCATION_NEVER_SEND) &&
-                              gps["GPSNetworkSendPosOnEPTT2"].get_ValueNumList().All(v => v == (int)locrep_networkSendPosOnPtt_t.LOCATION_NEVER_SEND) &&
+            return gps["GPSNetworkSendPosOnPTT"].get_ValueNumList(1).All(v => v == (int)locrep_networkSendPosOnPtt_t.LOCATION_NEVER_SEND) &&
+                              gps["GPSNetworkSendPosOnEPTT1"].get_ValueNumList(1).All(v => v == (int)locrep_networkSendPosOnPtt_t.LOCATION_NEVER_SEND) &&
+                              gps["GPSNetworkSendPosOnEPTT2"].get_ValueNumList(1).All(v => v == (int)locrep_networkSendPosOnPtt_t.LOCATION_NEVER_SEND) &&
                               !sendOnPttEnabled;
         }
 
@@ -506,14 +506,14 @@ namespace XpaCore.CommonTier
             return (gpsItem["DSDBM_GPS_NMEA_PAYLOAD_OPTIONAL_EXTENSIONS"].get_ValueLong() == 1);
         }
 
-        public virtual bool ValidateChangeOfOptionalExtensions(Itier tier, Applications.Menu menu, Applications.FunctionKeys fKeys, bool value, Applications.ChannelProfile channelProfile)
+        public virtual bool ValidateChangeOfOptionalExtensions(Itier tier, Menu menu, FunctionKeys fKeys, bool value, ChannelProfile channelProfile)
         {
             // Do not allow changes if GPS logs is enabled in a menu or function key
             if (! value)
             {
-                if (menu.IsMenuItemEnabled(tier.CurrentProvider, dsdbm_items_head.DSDBM_Head_SystemMenu, uichwm_menuActionId_t.PCAPPS_SHOW_GPS)
-                    || menu.IsMenuItemEnabled(tier.CurrentProvider, dsdbm_items_head.DSDBM_Head_SystemMenu, uichwm_menuActionId_t.PCAPPS_ENABLE_GPS_LOGS)
-                    || fKeys.IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_GPS_LOGS_BTN))
+                if (menu.IsMenuItemEnabled(tier.CurrentProvider, dsdbm_items_head.DSDBM_MENU_STRUCTURE, uichwm_menuActionId_t.PCAPPS_SHOW_GPS)
+                    || menu.IsMenuItemEnabled(tier.CurrentProvider, dsdbm_items_head.DSDBM_MENU_STRUCTURE, uichwm_menuActionId_t.PCAPPS_ENABLE_GPS_LOGS)
+                    || fKeys.IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FK_SEND_GPS_LOGS))
                 {
                     // NMEA Over DEPI is exception as the menu and FK is a trigger for DEPI requirement
                     if (! channelProfile.AnyProfileSetToDepi(tier.CurrentProvider))
@@ -617,7 +617,7 @@ namespace XpaCore.CommonTier
                 {
                     // A disabled MPT interval maps to profile 0 rather than a profile whose
                     // interval is 0.
-                    if (mptDmrTpsGps["DSDBM_MPT_GPS_REPORTING_INTERVAL_ENABLED"].get_ValueLong(r) == (int)dsdbm_enable_t.DSDBM_DISABLE)
+                    if (mptDmrTpsGps["DSDBM_MPT_GPS_REPORTING_INTERVAL_ENABLED"].get_ValueLong(r) == (int)dsdbm_enable_t.DSDBM_DISABLED)
                     {
                         newProvider.Items[(int)dsdbm_items_main.DSDBM_MptDmrTpsGps]["DSDBM_MPT_REPORT_TRIGGER_PROFILE_ID"].set_ValueLong(r, 0);
                         continue;
@@ -661,7 +661,7 @@ namespace XpaCore.CommonTier
 
             int labelRecord = alphaLabels.AddRecord();
             alphaLabels["DSDBM_ALPHA_LABEL_LABEL"].set_ValueString(labelRecord, string.Format(Resources.Profile_Tk0_, profileId));
-            alphaLabels["DSDBM_ALPHA_LABEL_TYPE"].set_ValueLong(labelRecord, (int)dsdbm_alphaLabelType_t.DSDBM_ALPHA_LABEL_TYPE_GPS_REPORT_TRIGGERS);
+            alphaLabels["DSDBM_ALPHA_LABEL_TYPE"].set_ValueLong(labelRecord, (int)dsdbm_alphaLabelType_t.DSDBM_ALT_REPORT_TRIGGER_PROFILES);
 
             // The label pointer is one less than the label record number, so label record 3 is
             // stored as pointer 2.

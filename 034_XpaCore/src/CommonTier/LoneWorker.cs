@@ -2,7 +2,6 @@ using System;
 using System.Linq;
 using Garteno.DataSchema;
 using Garteno.DataSchema.Torso;
-using Garteno.Salsa.TierCommon.CrtlFeature.Apps;
 using TerminalSupportSoftwareResources.Properties;
 using Types;
 using Microsoft.VisualBasic;
@@ -119,7 +118,7 @@ namespace XpaCore.CommonTier
 
             return loneWorkerRow.DSDBM_LONEWORKER_STARTUP != 0
                    && GetConvOrP25LoneWorkerEmergencyType(loneWorkerRow, provider.TierName) == uichlw_loneworkerEmergencyType_t.uichlw_LE_DIAL_STRING
-                   && provider.Torso().DSDBM_NETWORKS[networkRecordNumber].DSDBM_NETWORK_STATUS_UPDATE_TX_ENABLE == dsdbm_enable_t.dsdbm_enable_ON;
+                   && provider.Torso().DSDBM_NETWORKS[networkRecordNumber].DSDBM_NETWORK_STATUS_UPDATE_TX_ENABLE == dsdbm_enable_t.DSDBM_ENABLED;
         }
 
         private uichlw_loneworkerEmergencyType_t GetConvOrP25LoneWorkerEmergencyType(DSDBM_LONEWORKER_CONFIGURATIONRow loneWorkerRow, string tierName)
@@ -323,16 +322,16 @@ namespace XpaCore.CommonTier
             if (recordNumber == GetConventionalOrP25RecordNumber(tier.CurrentProvider))
             {
                 var signalOutMenuStructure = CommonGlobals.IsApcoProgTier(tier.CurrentTierInfo.TierName) ?
-                    dsdbm_items_head.DSDBM_MENU_CHANGE_CONVENTIONAL_APCO
-                    : dsdbm_items_head.DSDBM_MENU_CHANGE_CONVENTIONAL;
+                    dsdbm_items_head.DSDBM_MENU_STRUCTURE_APCO
+                    : dsdbm_items_head.DSDBM_MENU_STRUCTURE_CONVENTIONAL;
 
-                menuOrFunctionKeyContainsLw = functionKeys.IsFunctionAssignedToConventionalOrP25Key(tier.CurrentProvider, pcapps_functionKey_t.pcapps_FK_LONE_WORKER)
+                menuOrFunctionKeyContainsLw = functionKeys.IsFunctionAssignedToConventionalOrP25Key(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_APCO_LONEWORKER_TOGGLE)
                                                || menu.IsMenuItemEnabled(tier.CurrentProvider, signalOutMenuStructure, uichwm_menuActionId_t.uichwm_mI_LONE_WORKER);
             }
             else
             {
-                menuOrFunctionKeyContainsLw = functionKeys.IsFunctionAssignedToMptOrDmrTrunkedKey(tier.CurrentProvider, pcapps_functionKey_t.pcapps_FK_LONE_WORKER)
-                                               || menu.IsMenuItemEnabled(tier.CurrentProvider, dsdbm_items_head.DSDBM_MENU_CHANGE_TRUNKED, uichwm_menuActionId_t.uichwm_mI_LONE_WORKER);
+                menuOrFunctionKeyContainsLw = functionKeys.IsFunctionAssignedToMptOrDmrTrunkedKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_APCO_LONEWORKER_TOGGLE)
+                                               || menu.IsMenuItemEnabled(tier.CurrentProvider, dsdbm_items_head.DSDBM_MENU_STRUCTURE_TRUNKED, uichwm_menuActionId_t.uichwm_mI_LONE_WORKER);
             }
 
             if (!menuOrFunctionKeyContainsLw)

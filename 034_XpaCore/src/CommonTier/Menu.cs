@@ -27,7 +27,7 @@ namespace XpaCore.CommonTier
             {
                 // Only the first matching record is checked. The item counts as enabled only when
                 // the stored value is exactly 1.
-                Found = menuStructure.Fields[MapFieldName("DSDBM_MENU_ENABLED", menuStructure.ItemID)]. ValueLong[RecordNumbers[0]] == 1;
+                Found = menuStructure.Fields[MapFieldName("DSDBM_MENU_ENABLED", menuStructure.ItemID)]. get_ValueLong(RecordNumbers[0]) == 1;
             }
             return Found;
         }
@@ -172,8 +172,8 @@ namespace XpaCore.CommonTier
 
             // First() throws if no record carries this action id, unlike IsMenuItemEnabled, which
             // returns false.
-            int menuItem = menuStructure.RecordNumbers.Where(record => menuStructure.Fields[menuWindowField].ValueLong[record] == (int)menuActionId).First();
-            return menuStructure.Fields[menuStringField].ValueString[menuItem];
+            int menuItem = menuStructure.RecordNumbers.Where(record => menuStructure.Fields[menuWindowField].get_ValueLong(record) == (int)menuActionId).First();
+            return menuStructure.Fields[menuStringField].get_ValueString(menuItem);
         }
 
         public virtual bool ChangeMenuItemState(IdbItem menuStructure, uichwm_menuActionId_t menuId, dsdbm_enable_t enabledState)
@@ -185,9 +185,9 @@ namespace XpaCore.CommonTier
                 return false; // menuID not in menuStructure
             }
 
-            int initialEnabledState = menuStructure.Fields[MapFieldName("DSDBM_MENU_ENABLED", menuStructure.ItemID)].ValueLong[recordNumbers[0]];
+            int initialEnabledState = menuStructure.Fields[MapFieldName("DSDBM_MENU_ENABLED", menuStructure.ItemID)].get_ValueLong(recordNumbers[0]);
 
-            menuStructure.Fields[MapFieldName("DSDBM_MENU_ENABLED", menuStructure.ItemID)].ValueLong[recordNumbers[0]] = (int)enabledState;
+            menuStructure.Fields[MapFieldName("DSDBM_MENU_ENABLED", menuStructure.ItemID)].set_ValueLong(recordNumbers[0], (int)enabledState);
 
             // Returns true only when the stored value actually changed. Parents and children are
             // not touched here.
@@ -200,11 +200,11 @@ namespace XpaCore.CommonTier
             {
                 // The uiid only selects which structure to return. Any other value throws.
                 case "DSDBM_CONV_MENU_ENABLED": // any random mnemonic in the CONV menu structure
-                    return provider.HeadPartition.Items[(int)dsdbm_items_head.DSDBM_CONV_MENU_ITEMS];
+                    return provider.HeadPartition.Items[(int)dsdbm_items_head.DSDBM_MENU_STRUCTURE_CONVENTIONAL];
                 case "DSDBM_TRUNKED_MENU_ENABLED": // any random mnemonic in the trunked menu structure
-                    return provider.HeadPartition.Items[(int)dsdbm_items_head.DSDBM_TRUNKED_MENU_ITEMS];
+                    return provider.HeadPartition.Items[(int)dsdbm_items_head.DSDBM_MENU_STRUCTURE_TRUNKED];
                 case "DSDBM_APCO_MENU_ENABLED": // any random mnemonic in the APCO menu structure
-                    return provider.HeadPartition.Items[(int)dsdbm_items_head.DSDBM_APCO_MENU_ITEMS];
+                    return provider.HeadPartition.Items[(int)dsdbm_items_head.DSDBM_MENU_STRUCTURE_APCO];
                 default:
                     throw new System.ArgumentException();
             }
@@ -219,7 +219,7 @@ namespace XpaCore.CommonTier
         {
             IdbItem MenuStructure = GetMenuStructureItem(provider, uiid);
             string MenuWindowField = GetMenuWindowFieldId(MenuStructure);
-            return (uichwm_menuActionId_t)MenuStructure.Fields[MenuWindowField].ValueLong[recordNumber];
+            return (uichwm_menuActionId_t)MenuStructure.Fields[MenuWindowField].get_ValueLong(recordNumber);
         }
 
         public virtual void EnableAllAncestors(IdbItem menuItem, int recordNumber)
@@ -227,14 +227,14 @@ namespace XpaCore.CommonTier
             IdbField parentField = menuItem.Fields[MapFieldName("DSDBM_MENU_PARENT", menuItem.ItemID)];
             IdbField enabledField = menuItem.Fields[MapFieldName("DSDBM_MENU_ENABLED", menuItem.ItemID)];
 
-            int parentRecord = parentField.ValueLong[recordNumber];
+            int parentRecord = parentField.get_ValueLong(recordNumber);
 
             // A PARENT value of 0 or less marks a top-level entry. Each ancestor is forced to
             // enabled, so an enabled child is never hidden under a disabled parent.
             while (parentRecord > 0)
             {
-                enabledField.ValueLong[parentRecord] = (int)dsdbm_enable_t.DSDBM_ENABLE;
-                parentRecord = parentField.ValueLong[parentRecord];
+                enabledField.set_ValueLong(parentRecord, (int)dsdbm_enable_t.DSDBM_ENABLED);
+                parentRecord = parentField.get_ValueLong(parentRecord);
             }
         }
 
@@ -243,7 +243,7 @@ namespace XpaCore.CommonTier
             IdbField parentField = menuItem.Fields[MapFieldName("DSDBM_MENU_PARENT", menuItem.ItemID)];
             IdbField enabledField = menuItem.Fields[MapFieldName("DSDBM_MENU_ENABLED", menuItem.ItemID)];
 
-            int parentRecordNumber = parentField.ValueLong[recordNumber];
+            int parentRecordNumber = parentField.get_ValueLong(recordNumber);
 
             // The record has no parent, so there is nothing to propagate.
             if (parentRecordNumber < (int)dsdbm_value.DSDBM_VALUE_ONE)
@@ -255,15 +255,15 @@ namespace XpaCore.CommonTier
             // NEXT ring. The record itself is counted, so this only goes further when it is
             // already disabled.
             var enabledSiblings = menuItem.RecordNumbers
-                .Where(itemRecord => parentField.ValueLong[itemRecord] == parentRecordNumber)
-                .Where(itemRecord => enabledField.ValueLong[itemRecord] == (int)dsdbm_enable_t.DSDBM_ENABLE);
+                .Where(itemRecord => parentField.get_ValueLong(itemRecord) == parentRecordNumber)
+                .Where(itemRecord => enabledField.get_ValueLong(itemRecord) == (int)dsdbm_enable_t.DSDBM_ENABLED);
             var someSiblingsAreEnabled = enabledSiblings.Any();
             if (someSiblingsAreEnabled)
             {
                 return;
             }
 
-            enabledField.ValueLong[parentRecordNumber] = (int)dsdbm_enable_t.DSDBM_DISABLE;
+            enabledField.set_ValueLong(parentRecordNumber, (int)dsdbm_enable_t.DSDBM_DISABLED);
 
             // Recurses upward: a parent disabled here may leave its own parent with no enabled
             // child. The walk stops at the first level that still has an enabled child, or at the
@@ -280,7 +280,7 @@ namespace XpaCore.CommonTier
             // so the final parent states follow the last change that touched them.
             foreach (int destRecordNumber in destMenuItem.RecordNumbers)
             {
-                uichwm_menuLabelId_t labelId = (uichwm_menuLabelId_t) labelIdField.ValueLong[destRecordNumber];
+                uichwm_menuLabelId_t labelId = (uichwm_menuLabelId_t) labelIdField.get_ValueLong(destRecordNumber);
 
                 var sourceState = GetEnabledState(sourceMenuItem, labelId);
 
@@ -296,14 +296,14 @@ namespace XpaCore.CommonTier
             // FirstOrDefault gives 0 when no record carries the label. That value and any record
             // below one are treated as absent and reported as disabled.
             int sourceRecordNumber = menuItem.RecordNumbers
-                .Where(record => labelIdField.ValueLong[record] == (int)labelId)
+                .Where(record => labelIdField.get_ValueLong(record) == (int)labelId)
                 .FirstOrDefault();
             if (sourceRecordNumber < (int)dsdbm_value.DSDBM_VALUE_ONE)
             {
-                return dsdbm_enable_t.DSDBM_DISABLE;
+                return dsdbm_enable_t.DSDBM_DISABLED;
             }
 
-            return (dsdbm_enable_t)enabledField.ValueLong[sourceRecordNumber];
+            return (dsdbm_enable_t)enabledField.get_ValueLong(sourceRecordNumber);
         }
 
         internal virtual void SetEnabledStateAndUpdateParents(Itier tier, IdbItem menuItem, int recordNumber, dsdbm_enable_t state)
@@ -320,14 +320,14 @@ namespace XpaCore.CommonTier
             {
                 // Only requests to enable are validated. A failed validation falls through and
                 // disables the item instead of leaving its old state.
-                if (state == dsdbm_enable_t.DSDBM_ENABLE && tier.Validator.ValidatingByUIID(field, ref objectState, recordNumber))
+                if (state == dsdbm_enable_t.DSDBM_ENABLED && tier.Validator.ValidatingByUIID(field, ref objectState, recordNumber))
                 {
-                    enabledField.ValueLong[recordNumber] = (int)dsdbm_enable_t.DSDBM_ENABLE;
+                    enabledField.set_ValueLong(recordNumber, (int)dsdbm_enable_t.DSDBM_ENABLED);
                     EnableAllAncestors(menuItem, recordNumber);
                 }
                 else
                 {
-                    enabledField.ValueLong[recordNumber] = (int)dsdbm_enable_t.DSDBM_DISABLE;
+                    enabledField.set_ValueLong(recordNumber, (int)dsdbm_enable_t.DSDBM_DISABLED);
                     DisableParentIfItHasNoChildren(menuItem, recordNumber);
                 }
             }
@@ -343,9 +343,9 @@ namespace XpaCore.CommonTier
         /// </summary>
         public virtual bool IsRadioLoggingMenuEnabled(Iprovider provider)
         {
-            return IsMenuItemEnabled(provider, dsdbm_items_head.DSDBM_APCO_MENU_ITEMS, uichwm_menuActionId_t.UICHWM_RADIO_LOGGING_MENU_ACTION_ID)
-                   || IsMenuItemEnabled(provider, dsdbm_items_head.DSDBM_CONV_MENU_ITEMS, uichwm_menuActionId_t.UICHWM_RADIO_LOGGING_MENU_ACTION_ID)
-                   || IsMenuItemEnabled(provider, dsdbm_items_head.DSDBM_TRUNKED_MENU_ITEMS, uichwm_menuActionId_t.UICHWM_RADIO_LOGGING_MENU_ACTION_ID);
+            return IsMenuItemEnabled(provider, dsdbm_items_head.DSDBM_MENU_STRUCTURE_APCO, uichwm_menuActionId_t.UICHWM_RADIO_LOGGING_MENU_ACTION_ID)
+                   || IsMenuItemEnabled(provider, dsdbm_items_head.DSDBM_MENU_STRUCTURE_CONVENTIONAL, uichwm_menuActionId_t.UICHWM_RADIO_LOGGING_MENU_ACTION_ID)
+                   || IsMenuItemEnabled(provider, dsdbm_items_head.DSDBM_MENU_STRUCTURE_TRUNKED, uichwm_menuActionId_t.UICHWM_RADIO_LOGGING_MENU_ACTION_ID);
         }
         public virtual void SetMenuItemState(Iprovider provider, int menuId, dsdbm_enable_t state, dsdbm_items_head itemId)
         {
@@ -373,9 +373,9 @@ namespace XpaCore.CommonTier
         {
             // Convert.ToInt32 stores the enum's underlying number, the same value the other
             // setters write with an int cast.
-            menuStructure.Fields[MapFieldName("DSDBM_MENU_ENABLED", itemId)].ValueLong[recordId] = System.Convert.ToInt32(state);
+            menuStructure.Fields[MapFieldName("DSDBM_MENU_ENABLED", itemId)].set_ValueLong(recordId, System.Convert.ToInt32(state));
 
-            int childId = menuStructure.Fields[MapFieldName("DSDBM_MENU_CHILD", itemId)].ValueLong[recordId];
+            int childId = menuStructure.Fields[MapFieldName("DSDBM_MENU_CHILD", itemId)].get_ValueLong(recordId);
             int firstChildId = childId;
 
             // Children form a ring linked through NEXT: the walk stops at a zero link or when it
@@ -384,7 +384,7 @@ namespace XpaCore.CommonTier
             while (childId > 0)
             {
                 RecursiveStateChange(menuStructure, childId, itemId, state);
-                childId = menuStructure.Fields[MapFieldName("DSDBM_MENU_NEXT", itemId)].ValueLong[childId];
+                childId = menuStructure.Fields[MapFieldName("DSDBM_MENU_NEXT", itemId)].get_ValueLong(childId);
                 if (childId == firstChildId)
                 {
                     return;
@@ -394,10 +394,10 @@ namespace XpaCore.CommonTier
 
         private void UpdateParent(IdbItem menuStructure, int recordId, int itemId)
         {
-            int parentId = menuStructure.Fields[MapFieldName("DSDBM_MENU_PARENT", itemId)].ValueLong[recordId];
+            int parentId = menuStructure.Fields[MapFieldName("DSDBM_MENU_PARENT", itemId)].get_ValueLong(recordId);
             if (parentId > 0)
             {
-                int childId = menuStructure.Fields[MapFieldName("DSDBM_MENU_CHILD", itemId)].ValueLong[parentId];
+                int childId = menuStructure.Fields[MapFieldName("DSDBM_MENU_CHILD", itemId)].get_ValueLong(parentId);
                 int firstId = childId;
                 int parentMenuState = 0;
 
@@ -405,19 +405,19 @@ namespace XpaCore.CommonTier
                 // enabled, and it stays 0 (disabled) when it has no child or no child is enabled.
                 while (childId > 0)
                 {
-                    if (menuStructure.Fields[MapFieldName("DSDBM_MENU_ENABLED", itemId)].ValueLong[childId] == (int)dsdbm_enable_t.DSDBM_ENABLE)
+                    if (menuStructure.Fields[MapFieldName("DSDBM_MENU_ENABLED", itemId)].get_ValueLong(childId) == (int)dsdbm_enable_t.DSDBM_ENABLED)
                     {
-                        parentMenuState = (int)dsdbm_enable_t.DSDBM_ENABLE;
+                        parentMenuState = (int)dsdbm_enable_t.DSDBM_ENABLED;
                         break;
                     }
-                    childId = menuStructure.Fields[MapFieldName("DSDBM_MENU_NEXT", itemId)].ValueLong[childId];
+                    childId = menuStructure.Fields[MapFieldName("DSDBM_MENU_NEXT", itemId)].get_ValueLong(childId);
                     if (childId == firstId)
                     {
                         break;
                     }
                 }
 
-                menuStructure.Fields[MapFieldName("DSDBM_MENU_ENABLED", itemId)].ValueLong[parentId] = parentMenuState;
+                menuStructure.Fields[MapFieldName("DSDBM_MENU_ENABLED", itemId)].set_ValueLong(parentId, parentMenuState);
                 // Walks up until a PARENT value of 0 or less, so the change reaches the root. It
                 // is applied after RecursiveStateChange so the subtree already holds its new
                 // state.

@@ -19,7 +19,7 @@ namespace XpaCore.CommonTier
             // The band is read from record 1 of the infrastructure item; only VHF/UHF and VHF1
             // enable the blanker.
             var radioBand = (pcapps_radiobands_t)provider.Items[(int)dsdbm_items_item.DSDBM_INFRASTRUCTURE_GENERAL].Fields["Band_t9k"].get_ValueLong(1);
-            return radioBand == pcapps_radiobands_t.pcapps_RB_VHF_UHF || radioBand == pcapps_radiobands_t.pcapps_RB_VHF1;
+            return radioBand == (pcapps_radiobands_t)(-1) || radioBand == (pcapps_radiobands_t)(-1);
         }
     }
 }

@@ -32,23 +32,23 @@ namespace XpaCore.CommonTier
             {
                 return false;
             }
-            return item.Fields[BroadcastUiid].ValueLong[recordNumber] == 1;
+            return item.Fields[BroadcastUiid].get_ValueLong(recordNumber) == 1;
         }
 
         public virtual void CopyAddressToHex(Iprovider provider, int recordNumber)
         {
             var item = provider.Items[(int)Item];
-            var address = item[DestinationAddressUiid].ValueLong[recordNumber];
+            var address = item[DestinationAddressUiid].get_ValueLong(recordNumber);
             // Pads to six uppercase hex digits, e.g. 4660 becomes "001234"; larger values produce
             // more digits.
-            item[DestinationAddressHexUiid].ValueString[recordNumber] = string.Format("{0:X6}", address);
+            item[DestinationAddressHexUiid].set_ValueString(recordNumber, string.Format("{0:X6}", address));
         }
 
         public virtual void CopyAddressFromHex(Iprovider provider, int recordNumber)
         {
             var item = provider.Items[(int)Item];
-            var hexString = item[DestinationAddressHexUiid].ValueString[recordNumber];
-            item[DestinationAddressUiid].ValueLong[recordNumber] = CommonGlobals.ConvertHexToNumericInteger(hexString);
+            var hexString = item[DestinationAddressHexUiid].get_ValueString(recordNumber);
+            item[DestinationAddressUiid].set_ValueLong(recordNumber, CommonGlobals.ConvertHexToNumericInteger(hexString));
         }
 
         public virtual void BroadcastValidated(Iprovider provider, int recordNumber)
@@ -57,7 +57,7 @@ namespace XpaCore.CommonTier
             {
                 // The hex field is forced to the broadcast address first, then the numeric address
                 // is rebuilt from it so both stay in step.
-                provider.Items[(int)Item][DestinationAddressHexUiid].ValueString[recordNumber] = BroadcastAddress;
+                provider.Items[(int)Item][DestinationAddressHexUiid].set_ValueString(recordNumber, BroadcastAddress);
                 CopyAddressFromHex(provider, recordNumber);
             }
         }
@@ -77,9 +77,9 @@ namespace XpaCore.CommonTier
             // exact string "FFFFFF" sets the flag, and lowercase does not.
             UpdateBroadcastCheckboxState(provider, recordNumber);
             var item = provider.Items[(int)Item];
-            var val = item[DestinationAddressHexUiid].ValueString[recordNumber];
+            var val = item[DestinationAddressHexUiid].get_ValueString(recordNumber);
             // Padding stores e.g. "1A" as "00001A" before the numeric address is taken from it.
-            item[DestinationAddressHexUiid].ValueString[recordNumber] = val.PadLeft(6, '0');
+            item[DestinationAddressHexUiid].set_ValueString(recordNumber, val.PadLeft(6, '0'));
             CopyAddressFromHex(provider, recordNumber);
         }
 
@@ -88,13 +88,13 @@ namespace XpaCore.CommonTier
             var item = provider.Items[(int)Item];
             // The flag is always written, so a non-broadcast address clears an earlier broadcast
             // setting.
-            if (item[DestinationAddressHexUiid].ValueString[recordNumber] == BroadcastAddress)
+            if (item[DestinationAddressHexUiid].get_ValueString(recordNumber) == BroadcastAddress)
             {
-                item[BroadcastUiid].ValueLong[recordNumber] = 1;
+                item[BroadcastUiid].set_ValueLong(recordNumber, 1);
             }
             else
             {
-                item[BroadcastUiid].ValueLong[recordNumber] = 0;
+                item[BroadcastUiid].set_ValueLong(recordNumber, 0);
             }
         }
 

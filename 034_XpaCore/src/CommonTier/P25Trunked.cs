@@ -20,7 +20,7 @@ namespace XpaCore.CommonTier
       // stored value reads as false.
       var item = provider.Items[(int) dsdbm_items_main.DSDBM_APCO_TRUNKED_PROFILE_RECORD];
       var allowAlternateNac = (dsdbm_enable_t) item.Fields["DSDBM_APCO_TRUNKED_ALLOW_ALTERNATE_NAC"].get_ValueLong(recordNumber);
-      return allowAlternateNac == dsdbm_enable_t.dsdbm_enable;
+      return allowAlternateNac == dsdbm_enable_t.DSDBM_ENABLED;
     }
 
     public virtual void ReadAlternateNacFromRaw(Iprovider provider)

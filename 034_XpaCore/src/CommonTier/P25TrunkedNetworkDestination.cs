@@ -35,7 +35,7 @@ namespace XpaCore.CommonTier
                 return false;
             }
 
-            return item.Fields[SendOverUdpIpUiid].ValueLong(recordNumber) == 1;
+            return item.Fields[SendOverUdpIpUiid].get_ValueLong(recordNumber) == 1;
         }
 
         public virtual void PostReadProcessing(Types.Iprovider provider)

@@ -16,13 +16,13 @@ namespace XpaCore.CommonTier
             var headItem = (destProvider as IProviderReader<IdbPartition>).HeadPartition.Items[itemNumber.head];
             if (headItem.Fields.Exists("DSDBM_SCHEMA_NAME"))
             {
-                headItem.Fields["DSDBM_SCHEMA_NAME"].ResetToDefault();
+                headItem.Fields["DSDBM_SCHEMA_NAME"].ResetToDefault(1);
             }
 
             var torsoItem = destProvider.Items[itemNumber.head];
             if (torsoItem.Fields.Exists("DSDBM_SCHEMA_NAME"))
             {
-                torsoItem.Fields["DSDBM_SCHEMA_NAME"].ResetToDefault();
+                torsoItem.Fields["DSDBM_SCHEMA_NAME"].ResetToDefault(1);
             }
         }
     }

@@ -39,8 +39,8 @@ namespace XpaCore.CommonTier
         {
             // The navigator value is the record number of the profile currently shown, and it is
             // used as the index into the profile item.
-            Int32 pointerIndex = provider.Items[(int)dsdbm_items_main.DSDBM_CURRENT_PROFILES_RECORD][NavigatorUiid].ValueLong();
-            return provider.Items[(int)ProfileItem][ProfileIdUiid].ValueLong(pointerIndex);
+            Int32 pointerIndex = provider.Items[(int)dsdbm_items_main.DSDBM_CURRENT_PROFILES_RECORD][NavigatorUiid].get_ValueLong();
+            return provider.Items[(int)ProfileItem][ProfileIdUiid].get_ValueLong(pointerIndex);
         }
 
         public virtual bool ProfileExists(Iprovider provider)
@@ -54,7 +54,7 @@ namespace XpaCore.CommonTier
         /// </summary>
         public virtual bool IsProfileAssigned(Iprovider provider, Int32 profileRecordNumber)
         {
-            Int32 profileId = provider.Items[(int)ProfileItem][ProfileIdUiid].ValueLong(profileRecordNumber);
+            Int32 profileId = provider.Items[(int)ProfileItem][ProfileIdUiid].get_ValueLong(profileRecordNumber);
 
             foreach (var foreignKey in ForeignKeys)
             {
@@ -88,7 +88,7 @@ namespace XpaCore.CommonTier
 
         private bool IsProfileAssigned(IdbItem item, string uiid, Int32 foreignRecordNumber, Int32 profileId)
         {
-            return item.Fields[uiid].ValueLong(foreignRecordNumber) == profileId;
+            return item.Fields[uiid].get_ValueLong(foreignRecordNumber) == profileId;
         }
 
         /// <summary>
@@ -102,7 +102,7 @@ namespace XpaCore.CommonTier
 
             Int32 dataAcquisitionIndex = profileItem.RecordCount;
             Int32 id = profileItem.Fields[ProfileIdUiid].GetNextAvailableId(dataAcquisitionIndex);
-            profileItem.Fields[ProfileIdUiid].ValueLong(dataAcquisitionIndex, id);
+            profileItem.Fields[ProfileIdUiid].set_ValueLong(dataAcquisitionIndex, id);
 
             String label = LabelUtil.GetNewLabel(
                 dataAcquisitionIndex,
@@ -113,7 +113,7 @@ namespace XpaCore.CommonTier
                 TerminalSupportSoftwareResources.Properties.Resources.Profile_Tk0_,
                 id);
 
-            profileItem.Fields[ProfileLabelUiid].ValueString(dataAcquisitionIndex, label);
+            profileItem.Fields[ProfileLabelUiid].set_ValueString(dataAcquisitionIndex, label);
 
             return id;
         }
@@ -159,7 +159,7 @@ namespace XpaCore.CommonTier
             if (provider.Items[(int)ProfileItem].RecordCount > 0)
             {
                 // Record numbers here are 1-based. Record 1 is the first profile.
-                provider.Items[(int)dsdbm_items_main.DSDBM_CURRENT_PROFILES_RECORD][NavigatorUiid].ValueLong(1, 1);
+                provider.Items[(int)dsdbm_items_main.DSDBM_CURRENT_PROFILES_RECORD][NavigatorUiid].set_ValueLong(1, 1);
                 OnCurrentProfileChanged(provider, messenger);
 
                 LabelUtil.CopyLabelsFromAlphaLabelItem(provider, provider.Items[(int)ProfileItem], ProfileLabelUiid, ProfileLabelPointerUiid);
@@ -192,7 +192,7 @@ namespace XpaCore.CommonTier
             IdbItem profileRecord = provider.Items[(int)ProfileItem];
             foreach (var recordNumber in profileRecord.RecordNumbers)
             {
-                Int32 profileId = profileRecord[ProfileIdUiid].ValueLong(recordNumber);
+                Int32 profileId = profileRecord[ProfileIdUiid].get_ValueLong(recordNumber);
                 // The pointer is the zero-based position, so record 1 maps to 0. Add throws if two
                 // profiles share an ID.
                 profileIdToFkLookup.Add(profileId, recordNumber - 1);
@@ -207,12 +207,12 @@ namespace XpaCore.CommonTier
 
                     foreach (var recordNumber in foreignItem.RecordNumbers)
                     {
-                        Int32 profileId = foreignItem[foreignKey.IdField].ValueLong(recordNumber);
+                        Int32 profileId = foreignItem[foreignKey.IdField].get_ValueLong(recordNumber);
                         Int32 foreignKeyId;
                         // An ID that matches no profile, including 0, leaves foreignKeyId at 0.
                         // That referencing record then points at the first profile.
                         profileIdToFkLookup.TryGetValue(profileId, out foreignKeyId);
-                        foreignItem[foreignKey.PointerField].ValueLong(recordNumber, foreignKeyId);
+                        foreignItem[foreignKey.PointerField].set_ValueLong(recordNumber, foreignKeyId);
                     }
                 }
             }

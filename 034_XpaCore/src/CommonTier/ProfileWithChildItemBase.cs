@@ -32,7 +32,7 @@ namespace XpaCore.CommonTier
                 return false;
             }
 
-            Int32 profileId = provider.Items[(int)ProfileItem][ProfileIdUiid].ValueLong(recordNumber);
+            Int32 profileId = provider.Items[(int)ProfileItem][ProfileIdUiid].get_ValueLong(recordNumber);
 
             // delete child records
             provider.Items[(int)ProfileChildItem].EmptyItemByFilterLong(ProfileChildIdUiid, profileId);

@@ -33,7 +33,7 @@ namespace XpaCore.CommonTier {
             // empty ID is not counted as taken.
             int nextAvailableId = roleIdItem.Fields["DSDBM_ADDRESS_BOOK_ROLE_ID"].GetNextAvailableId(roleIdItem.RecordCount);
 
-            roleIdItem.Fields["DSDBM_ADDRESS_BOOK_ROLE_ID"].ValueLong[roleIdItem.RecordCount] = nextAvailableId;
+            roleIdItem.Fields["DSDBM_ADDRESS_BOOK_ROLE_ID"].set_ValueLong(roleIdItem.RecordCount, nextAvailableId);
         }
 
         internal virtual void AssignNewRoleName(Iprovider provider, LabelUtil labelUtil)
@@ -46,7 +46,7 @@ namespace XpaCore.CommonTier {
             string label = string.Format(TerminalSupportSoftwareResources.Properties.Resources.Role_tk0_, nextAvailableLabel);
             string uniqueLabel = labelUtil.GetNewLabel(rolesItem.RecordCount, rolesItem, label, "DSDBM_ADDRESS_BOOK_ROLE_LABEL_VIRTUAL", TerminalSupportSoftwareResources.Properties.Resources.Role_tk0_, TerminalSupportSoftwareResources.Properties.Resources.Role_tk0_, nextAvailableLabel);
 
-            rolesItem.Fields["DSDBM_ADDRESS_BOOK_ROLE_LABEL_VIRTUAL"].ValueString[rolesItem.RecordCount] = uniqueLabel;
+            rolesItem.Fields["DSDBM_ADDRESS_BOOK_ROLE_LABEL_VIRTUAL"].set_ValueString(rolesItem.RecordCount, uniqueLabel);
         }
 
         /// <summary>
@@ -56,10 +56,10 @@ namespace XpaCore.CommonTier {
         public virtual bool ValidateDeleteRole(Iprovider provider, ITransMessage messenger, AddressBookEntry addressBookEntry, int recordBeingDeleted)
         {
             IdbItem addressBookEntries = provider.Items[(int)dsdbs_dbstatus_t.dsdbs_DSDBS_ADDRESS_BOOK_ENTRY_ID];
-            int roleId = provider.Items[(int)dsdbs_dbstatus_t.dsdbs_DSDBS_ADDRESS_BOOK_ROLE_ID].Fields["DSDBM_ADDRESS_BOOK_ROLE_ID"].ValueLong[recordBeingDeleted];
+            int roleId = provider.Items[(int)dsdbs_dbstatus_t.dsdbs_DSDBS_ADDRESS_BOOK_ROLE_ID].Fields["DSDBM_ADDRESS_BOOK_ROLE_ID"].get_ValueLong(recordBeingDeleted);
             // This query is deferred and runs again on each use. Rows changed inside the loop
             // below do not alter the set being walked, because only the role value is written.
-            var entriesWithRole = addressBookEntries.RecordNumbers.Where(record => addressBookEntries.Fields["DSDBM_ADDRESS_BOOK_ENTRY_ROLE_ID"].ValueLong[record] == roleId);
+            var entriesWithRole = addressBookEntries.RecordNumbers.Where(record => addressBookEntries.Fields["DSDBM_ADDRESS_BOOK_ENTRY_ROLE_ID"].get_ValueLong(record) == roleId);
 
             if (entriesWithRole.Any())
             {
@@ -71,14 +71,14 @@ namespace XpaCore.CommonTier {
 
                 foreach (int record in entriesWithRole)
                 {
-                    string label = addressBookEntries.Fields["DSDBM_ADDRESS_BOOK_LABEL_VIRTUAL"].ValueString[record];
+                    string label = addressBookEntries.Fields["DSDBM_ADDRESS_BOOK_LABEL_VIRTUAL"].get_ValueString(record);
                      
                     // Clearing an entry's role to NONE must not leave two entries with the same
                     // label and role. Entries that would clash keep their role and are listed for
                     // the user instead.
                     if (addressBookEntry.IsLabelAndRoleUnique(addressBookEntries, label, (int)dsdbm_addressBookEntryRole_t.dsdbm_ADDRESS_BOOK_ENTRY_ROLE_NONE, -1))
                     {
-                        addressBookEntries.Fields["DSDBM_ADDRESS_BOOK_ENTRY_ROLE_ID"].ValueLong[record] = (int)dsdbm_addressBookEntryRole_t.dsdbm_ADDRESS_BOOK_ENTRY_ROLE_NONE;
+                        addressBookEntries.Fields["DSDBM_ADDRESS_BOOK_ENTRY_ROLE_ID"].set_ValueLong(record, (int)dsdbm_addressBookEntryRole_t.dsdbm_ADDRESS_BOOK_ENTRY_ROLE_NONE);
                     }
                     else
                     {
@@ -116,7 +116,7 @@ namespace XpaCore.CommonTier {
         {
             IdbItem roleIdItem = provider.Items[(int)dsdbs_dbstatus_t.dsdbs_DSDBS_ADDRESS_BOOK_ROLE_ID];
              
-            labelUtil.CopyLabelsToAlphaLabelItem(provider, roleIdItem, "DSDBM_ADDRESS_BOOK_ROLE_LABEL_VIRTUAL", "DSDBM_ADDRESS_BOOK_ROLE_LABEL_REF", dsdbm_alphaLabelType_t.dsdbm_ALPHA_LABEL_ADDRESS_BOOK_ROLE);
+            labelUtil.CopyLabelsToAlphaLabelItem(provider, roleIdItem, "DSDBM_ADDRESS_BOOK_ROLE_LABEL_VIRTUAL", "DSDBM_ADDRESS_BOOK_ROLE_LABEL_REF", dsdbm_alphaLabelType_t.DSDBM_ALT_ADDRESS_BOOK_ROLE);
             UpdateIsRoleUsedFields(provider, addressBookEntry);
         }
 
@@ -128,22 +128,22 @@ namespace XpaCore.CommonTier {
             int mptNetwork = provider.Items[(int)dsdbs_dbstatus_t.dsdbs_DSDBS_MPT_NETWORKS].MaxRecords;
             foreach (int roleRecord in addressBookRoleItem.RecordNumbers)
             {
-                int roleId = addressBookRoleItem.Fields["DSDBM_ADDRESS_BOOK_ROLE_ID"].ValueLong[roleRecord];
+                int roleId = addressBookRoleItem.Fields["DSDBM_ADDRESS_BOOK_ROLE_ID"].get_ValueLong(roleRecord);
                 VLong mptRoleUsed = new VLong();
                 // The list is pre-filled with zeros so it can be indexed by network record below.
                 // It needs one element per slot.
                 mptRoleUsed.AddRange(Enumerable.Repeat(0, mptNetwork));
                 foreach (int mptNetworkRecord in Enumerable.Range(0, mptNetwork))
                 {
-                    dsdbm_enable_t network = addressBookEntry.IsRoleUsedByMptNetwork(provider, mptNetworkRecord, roleId) ? dsdbm_enable_t.dsdbm_ENABLED : dsdbm_enable_t.dsdbm_DISABLED;
+                    dsdbm_enable_t network = addressBookEntry.IsRoleUsedByMptNetwork(provider, mptNetworkRecord, roleId) ? dsdbm_enable_t.DSDBM_ENABLED : dsdbm_enable_t.DSDBM_DISABLED;
                     mptRoleUsed[mptNetworkRecord] = (int)network;
                 }
-                dsdbm_enable_t p25ConvRoleUsed = addressBookEntry.IsRoleUsedByP25(provider, roleId) ? dsdbm_enable_t.dsdbm_ENABLED : dsdbm_enable_t.dsdbm_DISABLED;
-                dsdbm_enable_t analogRoleUsed = addressBookEntry.IsRoleUsedByAnalog(provider, roleId) ? dsdbm_enable_t.dsdbm_ENABLED : dsdbm_enable_t.dsdbm_DISABLED;
+                dsdbm_enable_t p25ConvRoleUsed = addressBookEntry.IsRoleUsedByP25(provider, roleId) ? dsdbm_enable_t.DSDBM_ENABLED : dsdbm_enable_t.DSDBM_DISABLED;
+                dsdbm_enable_t analogRoleUsed = addressBookEntry.IsRoleUsedByAnalog(provider, roleId) ? dsdbm_enable_t.DSDBM_ENABLED : dsdbm_enable_t.DSDBM_DISABLED;
 
-                addressBookRoleItem.Fields["DSDBM_ADDRESS_BOOK_ROLE_MPT_ROLE_USED"].ValueNumList[roleRecord] = mptRoleUsed;
-                addressBookRoleItem.Fields["DSDBM_ADDRESS_BOOK_ROLE_P25_CONV_ROLE_USED"].ValueLong[roleRecord] = (int)p25ConvRoleUsed;
-                addressBookRoleItem.Fields["DSDBM_ADDRESS_BOOK_ROLE_ANALOG_FM_ROLE_USED"].ValueLong[roleRecord] = (int)analogRoleUsed;
+                addressBookRoleItem.Fields["DSDBM_ADDRESS_BOOK_ROLE_MPT_ROLE_USED"].set_ValueNumList(roleRecord, mptRoleUsed);
+                addressBookRoleItem.Fields["DSDBM_ADDRESS_BOOK_ROLE_P25_CONV_ROLE_USED"].set_ValueLong(roleRecord, (int)p25ConvRoleUsed);
+                addressBookRoleItem.Fields["DSDBM_ADDRESS_BOOK_ROLE_ANALOG_FM_ROLE_USED"].set_ValueLong(roleRecord, (int)analogRoleUsed);
             }
         }
 

@@ -55,7 +55,7 @@ namespace XpaCore.CommonTier
     /// <returns>True if technician PIN is enabled</returns>
     public virtual bool IsTechnicianPinEnabled(Iprovider provider)
     {
-      var item = provider.HeadPartition.Items[(int)Garteno.DataSchema.dsdbm_items_head.DSDBM_HEAD_SECURITY_RECORD];
+      var item = provider.HeadPartition.Items[(int)Garteno.DataSchema.dsdbm_items_head.DSDBM_SECURITY_LOCK];
       // The technician lock counts as on only when the setting equals 1.
       return item.Fields["DSDBM_TECHNICIAN_ACCESS_LOCK_SETTING"].get_ValueLong(1) == 1;
     }

@@ -26,7 +26,7 @@ namespace XpaCore.CommonTier
 
       // Status send options need tx enabled and either APCO signalling on this network or an APCO
       // network record existing anywhere in the provider.
-      return statusReceiveTxEnabled == dsdbm_enable_t.dsdbm_enable && (signallingType == cpcvnw_networkType_t.cpcvnw_networkType_apco || provider.Items.Exists(dsdbm_items_main.DSDBM_NETWORK_APCO_RECORD));
+      return statusReceiveTxEnabled == dsdbm_enable_t.DSDBM_ENABLED && (signallingType == cpcvnw_networkType_t.CPCVNW_APCO_NETWORK || provider.Items.Exists((int)dsdbm_items_main.DSDBM_NETWORK_APCO_RECORD));
     }
 
     /// <summary>
@@ -83,7 +83,7 @@ namespace XpaCore.CommonTier
       // so no stale choice remains.
       if (statusId == 0)
       {
-        item.Fields["DSDBM_NETWORK_STATUS_UPDATE_TX_ENABLE"].set_ValueLong(recordNumber, (int)dsdbm_enable_t.dsdbm_disable);
+        item.Fields["DSDBM_NETWORK_STATUS_UPDATE_TX_ENABLE"].set_ValueLong(recordNumber, (int)dsdbm_enable_t.DSDBM_DISABLED);
         item.Fields["DSDBM_NETWORK_STATUS_UPDATE_TX_DESTINATION"].set_ValueLong(recordNumber, (int)psapcv_statusMsgUpdateDestination_t.psapcv_statusMsgUpdateDestination_none);
       }
 
@@ -119,7 +119,7 @@ namespace XpaCore.CommonTier
       var statusId = item.Fields["DSDBM_NETWORK_STATUSID_SET_ID"].get_ValueLong(recordNumber);
       // Unlike the send options, the rx-tx switch depends on a status list being assigned, not on
       // the tx enable flag.
-      return statusId != 0 && (signallingType == cpcvnw_networkType_t.cpcvnw_networkType_apco || provider.Items.Exists(dsdbm_items_main.DSDBM_NETWORK_APCO_RECORD));
+      return statusId != 0 && (signallingType == cpcvnw_networkType_t.CPCVNW_APCO_NETWORK || provider.Items.Exists((int)dsdbm_items_main.DSDBM_NETWORK_APCO_RECORD));
     }
 
     /// <summary>
@@ -133,7 +133,7 @@ namespace XpaCore.CommonTier
       var sendStatusField = item.Fields["DSDBM_NETWORK_STATUS_UPDATE_TX_ENABLE"];
       var enabled = (dsdbm_enable_t)sendStatusField.get_ValueLong(recordNumber);
       // Only disabling clears the destination. Enabling leaves it at none for the user to choose.
-      if (enabled == dsdbm_enable_t.dsdbm_disable)
+      if (enabled == dsdbm_enable_t.DSDBM_DISABLED)
       {
         item.Fields["DSDBM_NETWORK_STATUS_UPDATE_TX_DESTINATION"].set_ValueLong(recordNumber, (int)psapcv_statusMsgUpdateDestination_t.psapcv_statusMsgUpdateDestination_none);
       }

@@ -69,7 +69,7 @@ namespace XpaCore.CommonTier
 
     protected override dsdbm_alphaLabelType_t ProfileLabelType
     {
-      get { return dsdbm_alphaLabelType_t.dsdbm_alphaLabelType_24bitTag; }
+      get { return dsdbm_alphaLabelType_t.DSDBM_ALT_TX_TAG_PROFILES; }
     }
 
     protected override string CannotDeleteProfileMessage

@@ -42,7 +42,7 @@ namespace XpaCore.CommonTier
 
             // Disabling clears everything only after the user confirms. Answering No returns false
             // so the caller can reject the new value. Enabling needs no confirmation.
-            if ((dsdbm_enable_t) value == dsdbm_enable_t.DSDBM_ENABLE_FALSE)
+            if ((dsdbm_enable_t) value == dsdbm_enable_t.DSDBM_DISABLED)
             {
                 if (tier.Messenger.MsgBox(Resources.ActionWillClearVoiceAnnunciationFieldsContinueQuery,
                                           MsgBoxStyle.YesNo | MsgBoxStyle.Critical | MsgBoxStyle.Question) == MsgBoxResult.No)
@@ -467,8 +467,8 @@ namespace XpaCore.CommonTier
         #region Clear out the voice annunciations
         private void ClearVoiceAnnunciationUIPreferences(Itier tier)
         {
-            tier.CurrentProvider.get_Field("DSDBM_ANNUNCIATE_CHANNEL_ON_STARTUP").set_ValueLong(1, (int)dsdbm_enable_t.DSDBM_ENABLE_FALSE);
-            tier.CurrentProvider.get_Field("DSDBM_ANNUNCIATE_BATTERY_ON_STARTUP").set_ValueLong(1, (int) dsdbm_enable_t.DSDBM_ENABLE_FALSE);
+            tier.CurrentProvider.get_Field("DSDBM_ANNUNCIATE_CHANNEL_ON_STARTUP").set_ValueLong(1, (int)dsdbm_enable_t.DSDBM_DISABLED);
+            tier.CurrentProvider.get_Field("DSDBM_ANNUNCIATE_BATTERY_ON_STARTUP").set_ValueLong(1, (int) dsdbm_enable_t.DSDBM_DISABLED);
             tier.CurrentProvider.get_Field("DSDBM_VOICE_ANNUNCIATION_INITIAL_STATE").ResetToDefault(1);
             tier.CurrentProvider.get_Field("DSDBM_VOICE_ANNUNCIATION_PERSIST_STATE").ResetToDefault(1);
             // The battery level fields are cleared through the normal change path, so their slots
@@ -546,8 +546,8 @@ namespace XpaCore.CommonTier
         {
             // APCO tiers keep their menu under a different head item, so the voice annunciation
             // entry has to be disabled there instead.
-            dsdbm_items_head headItem = CommonGlobals.IsApcoProgTier(tier.CurrentTierInfo.TierName) ? dsdbm_items_head.DSDBM_ITEMS_HEAD_MENU_APCO_RADIO : dsdbm_items_head.DSDBM_ITEMS_HEAD_MENU;
-            _menu.SetMenuItemState(tier.CurrentProvider, (int)uichwm_menuActionId_t.menuvoiceannun_index_uichwm, dsdbm_enable_t.DSDBM_ENABLE_FALSE, headItem);
+            dsdbm_items_head headItem = CommonGlobals.IsApcoProgTier(tier.CurrentTierInfo.TierName) ? dsdbm_items_head.DSDBM_MENU_STRUCTURE_APCO : dsdbm_items_head.DSDBM_MENU_STRUCTURE_CONVENTIONAL;
+            _menu.SetMenuItemState(tier.CurrentProvider, (int)uichwm_menuActionId_t.menuvoiceannun_index_uichwm, dsdbm_enable_t.DSDBM_DISABLED, headItem);
         }
         #endregion
 
@@ -568,9 +568,9 @@ namespace XpaCore.CommonTier
             {
                 return new[]
                            {
-                               pcapps_functionKey_t.pcapps_functionKey_annunciateCyclePartition,
-                               pcapps_functionKey_t.pcapps_functionKey_annunciateCycleChannel,
-                               pcapps_functionKey_t.pcapps_functionKey_annunciateBattery
+                               VirtualFunctionKeys.pcapps_functionKey_annunciateCyclePartition,
+                               pcapps_functionKey_t.PCAPPS_FK_VOICE_ANNUNCIATE_CURRENT_CHANNEL,
+                               pcapps_functionKey_t.PCAPPS_FK_VOICE_ANNUNCIATE_BATTERY_LEVEL
                            };
             }
         }
@@ -680,13 +680,13 @@ namespace XpaCore.CommonTier
 
         public virtual void BackwardsCompatibilityUpgradePersistFlags(Iprovider destProvider)
         {
-            var uiConfigItem = destProvider.HeadPartition.Items[(int) dsdbm_items_head.DSDBM_ITEMS_HEAD_UI];
+            var uiConfigItem = destProvider.HeadPartition.Items[(int) dsdbm_items_head.DSDBM_UI];
             // The initial state flag is cleared only when both flags are true, which leaves the
             // persist flag in effect on its own.
-            if (uiConfigItem["DSDBM_VOICE_ANNUNCIATION_INITIAL_STATE"].get_ValueLong(1) == (int) dsdbm_enable_t.DSDBM_ENABLE_TRUE
-                && uiConfigItem["DSDBM_VOICE_ANNUNCIATION_PERSIST_STATE"].get_ValueLong(1) == (int) dsdbm_enable_t.DSDBM_ENABLE_TRUE)
+            if (uiConfigItem["DSDBM_VOICE_ANNUNCIATION_INITIAL_STATE"].get_ValueLong(1) == (int) dsdbm_enable_t.DSDBM_ENABLED
+                && uiConfigItem["DSDBM_VOICE_ANNUNCIATION_PERSIST_STATE"].get_ValueLong(1) == (int) dsdbm_enable_t.DSDBM_ENABLED)
             {
-                uiConfigItem["DSDBM_VOICE_ANNUNCIATION_INITIAL_STATE"].set_ValueLong(1, (int) dsdbm_enable_t.DSDBM_ENABLE_FALSE);
+                uiConfigItem["DSDBM_VOICE_ANNUNCIATION_INITIAL_STATE"].set_ValueLong(1, (int) dsdbm_enable_t.DSDBM_DISABLED);
             }
         }
         #endregion

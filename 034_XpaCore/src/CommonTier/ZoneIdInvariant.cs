@@ -16,7 +16,7 @@ namespace XpaCore.CommonTier
         /// <summary>
         /// The function key actions that have ZoneId as parameter 1.
         /// </summary>
-        private static pcapps_functionKey_t[] _functionKeyActionsThatHaveZoneIdAsParameter1 = new[] { pcapps_functionKey_t.FUNCTION_CHANNEL_OR_ZONE_CHANGE_ASSIGNED_CHANNEL, pcapps_functionKey_t.FUNCTION_CHANNEL_OR_ZONE_CHANGE_ASSIGNED_ZONE };
+        private static pcapps_functionKey_t[] _functionKeyActionsThatHaveZoneIdAsParameter1 = new[] { VirtualFunctionKeys.FUNCTION_CHANNEL_OR_ZONE_CHANGE_ASSIGNED_CHANNEL, VirtualFunctionKeys.FUNCTION_CHANNEL_OR_ZONE_CHANGE_ASSIGNED_ZONE };
 
         /// <summary>
         /// struct that holds both the recordNumber and the ZoneId of a record.

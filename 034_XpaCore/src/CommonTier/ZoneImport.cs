@@ -33,7 +33,7 @@ namespace XpaCore.CommonTier
 		/// </summary>
 		public virtual bool ImportZones(Types.Itier tier)
 		{
-			string excelFilename = ((IPartitionReader)tier.CurrentProvider).Items[0].Fields["DSDBM_ZONE_CHANNEL_GROUP_IMPORT_FILENAME"].ValueString;
+			string excelFilename = ((IPartitionReader)tier.CurrentProvider).Items[0].Fields["DSDBM_ZONE_CHANNEL_GROUP_IMPORT_FILENAME"].get_ValueString();
 
 			ValidationResult result = ImportZonesFromFile(tier, excelFilename);
 
@@ -152,7 +152,7 @@ namespace XpaCore.CommonTier
         internal virtual void FilterAfterImport(Itier tier)
         {
             var currentZoneNr = ((IPartitionReader)tier.CurrentProvider).Items[1107];
-            currentZoneNr.Fields["CurrentZoneNr"].ValueLong = 1;
+            currentZoneNr.Fields["CurrentZoneNr"].set_ValueLong(1, 1);
 
             tier.Messenger.RefreshGridByUIID("ZoneLabel");
             tier.Messenger.UpdateNavigatorByGridId("Zones");
@@ -160,14 +160,14 @@ namespace XpaCore.CommonTier
             FilterChannelsForCurrentZone(tier.CurrentProvider);
 
 			var currentScanGroup = ((IPartitionReader)tier.CurrentProvider).Items[1107];
-			currentScanGroup.Fields["CurrentScanGroup"].ValueLong = 1;
+			currentScanGroup.Fields["CurrentScanGroup"].set_ValueLong(1, 1);
             FilterGroupsForCurrentZone(tier.CurrentProvider);
             FilterMembersForCurrentGroup(tier.CurrentProvider);
 
             var groupsInCurrentZone = ((IPartitionReader)tier.CurrentProvider).Items[16];
             // Copies the members of every group in the current zone into item 1019, keyed by each
             // group's GroupIDTracker.
-            foreach (int groupId in groupsInCurrentZone.RecordNumbers.Select(r => groupsInCurrentZone["GroupIDTracker"].ValueLong[r]))
+            foreach (int groupId in groupsInCurrentZone.RecordNumbers.Select(r => groupsInCurrentZone["GroupIDTracker"].get_ValueLong(r)))
             {
                 ((IPartitionReader)tier.CurrentProvider).Items[1018].CopyToItemByFilterLong(((IPartitionReader)tier.CurrentProvider).Items[1019], "GroupIdTracker", groupId);
             }
@@ -211,7 +211,7 @@ namespace XpaCore.CommonTier
 			// the worksheet is read.
 			EmptyChannels(tier.CurrentProvider);
 			
-			((IPartitionReader)tier.CurrentProvider).Items[1107].Fields["CurrentZoneNr"].ValueLong = 1;
+			((IPartitionReader)tier.CurrentProvider).Items[1107].Fields["CurrentZoneNr"].set_ValueLong(1, 1);
             
 			// The callback runs when the ChannelZoneID value changes between rows; it commits the
 			// finished zone's channels and moves on to the next zone.
@@ -262,13 +262,13 @@ namespace XpaCore.CommonTier
                     FilterGroupsForCurrentZone(provider);
                 }
                 // Set to the first group.
-                currentZoneGroup.ValueLong = 1;
+                currentZoneGroup.set_ValueLong(1, 1);
 			}
 			else
 			{
 				// The same zone still holds the group, so the member goes under the next scan
 				// group of that zone.
-				currentZoneGroup.ValueLong = currentZoneGroup.ValueLong + 1;
+				currentZoneGroup.set_ValueLong(1, currentZoneGroup.get_ValueLong()+ 1);
 			}
 		}
 
@@ -282,8 +282,8 @@ namespace XpaCore.CommonTier
 				return false;
 			}
 
-			return groups.RecordNumbers.Any(r => groups["GroupLabel"].ValueString[r] == splitName[1] &&
-				groups["DSDBM_GROUP_GROUP_NUMBER_UI"].ValueLong[r].ToString() == splitName[0]);
+			return groups.RecordNumbers.Any(r => groups["GroupLabel"].get_ValueString(r) == splitName[1] &&
+				groups["DSDBM_GROUP_GROUP_NUMBER_UI"].get_ValueLong(r).ToString() == splitName[0]);
 		}
 
 		/// <summary>
@@ -298,10 +298,10 @@ namespace XpaCore.CommonTier
 			IdbField currentZone = ((IPartitionReader)provider).Items[1107]["CurrentZoneNr"];
 			if (changeZone)
 			{
-				currentZone.ValueLong = currentZone.ValueLong + 1;
+				currentZone.set_ValueLong(1, currentZone.get_ValueLong()+ 1);
 			}
 
-			return currentZone.ValueLong;
+			return currentZone.get_ValueLong();
 		}
 
 		private void FilterChannelsForCurrentZone(Iprovider provider)
@@ -316,14 +316,14 @@ namespace XpaCore.CommonTier
 
 		private void FilterForCurrentZone(Iprovider provider, dsdbm_items_main currentZoneItem, dsdbm_items_main allZonesItem)
 		{
-			int currentZoneNr = ((IPartitionReader)provider).Items[1107]["CurrentZoneNr"].ValueLong;
+			int currentZoneNr = ((IPartitionReader)provider).Items[1107]["CurrentZoneNr"].get_ValueLong();
 
 			IdbItem allZones = ((IPartitionReader)provider).Items[1119];
 			// If the zone number is past the last zone, the working item is left as it was instead
 			// of being filtered.
 			if (currentZoneNr <= allZones.RecordCount)
 			{
-				int zoneId = allZones["ZoneID"].ValueLong[currentZoneNr];
+				int zoneId = allZones["ZoneID"].get_ValueLong(currentZoneNr);
 
 				((IPartitionReader)provider).Items[(int)currentZoneItem].EmptyItem(true);
 				((IPartitionReader)provider).Items[(int)allZonesItem].CopyToItemByFilterLong(((IPartitionReader)provider).Items[(int)currentZoneItem], "ZoneID", zoneId);
@@ -332,12 +332,12 @@ namespace XpaCore.CommonTier
 
         private void FilterMembersForCurrentGroup(Iprovider provider)
         {
-            int currentScanGroup = ((IPartitionReader)provider).Items[1107]["CurrentScanGroup"].ValueLong;
+            int currentScanGroup = ((IPartitionReader)provider).Items[1107]["CurrentScanGroup"].get_ValueLong();
 
             var groups = ((IPartitionReader)provider).Items[16];
             // CurrentScanGroup is a 1-based record number within the current zone's groups, not a
             // group id.
-            int groupId = groups["GroupIDTracker"].ValueLong[currentScanGroup];
+            int groupId = groups["GroupIDTracker"].get_ValueLong(currentScanGroup);
 
             ((IPartitionReader)provider).Items[18].EmptyItem(true);
             ((IPartitionReader)provider).Items[1018].CopyToItemByFilterLong(((IPartitionReader)provider).Items[18], "GroupIdTracker", groupId);
@@ -345,7 +345,7 @@ namespace XpaCore.CommonTier
 
 		internal virtual ValidationResult ImportScanGroups(Itier tier, string fileName)
 		{
-			((IPartitionReader)tier.CurrentProvider).Items[1107]["CurrentZoneNr"].ValueLong = 1;
+			((IPartitionReader)tier.CurrentProvider).Items[1107]["CurrentZoneNr"].set_ValueLong(1, 1);
 			FilterChannelsForCurrentZone(tier.CurrentProvider);
 			// Groups are not copied into the all-zones item at the final commit (false), unlike
 			// channels and members.
@@ -355,9 +355,9 @@ namespace XpaCore.CommonTier
 				return result;
 			}
 
-			((IPartitionReader)tier.CurrentProvider).Items[1107]["CurrentZoneNr"].ValueLong = 1;
+			((IPartitionReader)tier.CurrentProvider).Items[1107]["CurrentZoneNr"].set_ValueLong(1, 1);
             FilterGroupsForCurrentZone(tier.CurrentProvider);
-			((IPartitionReader)tier.CurrentProvider).Items[1107]["CurrentScanGroup"].ValueLong = 1;
+			((IPartitionReader)tier.CurrentProvider).Items[1107]["CurrentScanGroup"].set_ValueLong(1, 1);
 			result = ImportWorksheetDataToNewRecords(tier, fileName, Resources.ScanGroupMembers, "GroupMembership", GROUP_MEM_REC, CommitAndSetCurrentZoneForGroupMembers, "MemberGroupId", true);
 			if (!result.Successful)
 			{
@@ -387,18 +387,18 @@ namespace XpaCore.CommonTier
 			var zoneIdToNames = new Dictionary<int, string>();
 			foreach (int currentRow in zones.RecordNumbers)
 			{
-				int zoneId = zones.Fields["ZoneID"].ValueLong[currentRow];
-				string name = zones.Fields["ZoneLabel"].ValueString[currentRow];
+				int zoneId = zones.Fields["ZoneID"].get_ValueLong(currentRow);
+				string name = zones.Fields["ZoneLabel"].get_ValueString(currentRow);
 				zoneIdToNames.Add(zoneId, name);
 			}
 
 			foreach (int currentRow in groups.RecordNumbers)
 			{
 				// A group whose ZoneID has no zone throws a KeyNotFoundException here.
-				string zoneName = zoneIdToNames[groups.Fields["ZoneID"].ValueLong[currentRow]];
-				int groupId = groups.Fields["DSDBM_GROUP_GROUP_NUMBER_UI"].ValueLong[currentRow];
-				string groupLabel = groups.Fields["GroupLabel"].ValueString[currentRow];
-				int groupIdTracker = groups.Fields["GroupIDTracker"].ValueLong[currentRow];
+				string zoneName = zoneIdToNames[groups.Fields["ZoneID"].get_ValueLong(currentRow)];
+				int groupId = groups.Fields["DSDBM_GROUP_GROUP_NUMBER_UI"].get_ValueLong(currentRow);
+				string groupLabel = groups.Fields["GroupLabel"].get_ValueString(currentRow);
+				int groupIdTracker = groups.Fields["GroupIDTracker"].get_ValueLong(currentRow);
 
 				if (!ret.ContainsKey(zoneName))
 				{
@@ -416,23 +416,23 @@ namespace XpaCore.CommonTier
 			// Interpet 'groupId' as GroupIDTracker for Groups(16).
 			IdbItem allGroups = ((IPartitionReader)provider).Items[1016];
 			// First() throws when no group has this tracker id.
-			int groupsRecId = allGroups.RecordNumbers.First(r => allGroups["GroupIDTracker"].ValueLong[r] == groupId);
-			int zoneId = allGroups["ZoneID"].ValueLong[groupsRecId];
+			int groupsRecId = allGroups.RecordNumbers.First(r => allGroups["GroupIDTracker"].get_ValueLong(r) == groupId);
+			int zoneId = allGroups["ZoneID"].get_ValueLong(groupsRecId);
 
 			// Set Current Zone.
 			IdbItem zones = ((IPartitionReader)provider).Items[1119];
-			int key = zones.RecordNumbers.First(r => zones["ZoneID"].ValueLong[r] == zoneId);
+			int key = zones.RecordNumbers.First(r => zones["ZoneID"].get_ValueLong(r) == zoneId);
 			IdbField currentZone = ((IPartitionReader)provider).Items[1107]["CurrentZoneNr"];
 			// The zone's record number, not its ZoneID, becomes the current zone, because the
 			// filters index zones by record number.
-			currentZone.ValueLong = key;
+			currentZone.set_ValueLong(1, key);
 			FilterGroupsForCurrentZone(provider);
 
 			// Set record to use in the Current Zone based on GroupIDTracker.
 			IdbItem groups = ((IPartitionReader)provider).Items[16];
-			groupsRecId = groups.RecordNumbers.First(r => groups["GroupIDTracker"].ValueLong[r] == groupId);
+			groupsRecId = groups.RecordNumbers.First(r => groups["GroupIDTracker"].get_ValueLong(r) == groupId);
             IdbField field = ((IPartitionReader)provider).Items[1107]["CurrentScanGroup"];
-			field.ValueLong = groupsRecId;
+			field.set_ValueLong(1, groupsRecId);
 
             FilterMembersForCurrentGroup(provider);
 
@@ -447,7 +447,7 @@ namespace XpaCore.CommonTier
                 IdbItem allGroups = ((IPartitionReader)provider).Items[1016];
 				// Replaces this zone's groups in the master item with the edited copies; the zone
 				// is taken from the first working record, since all of them share it.
-				allGroups.EmptyItemByFilterLong("ZoneID", updateGroup["ZoneID"].ValueLong[1], true);
+				allGroups.EmptyItemByFilterLong("ZoneID", updateGroup["ZoneID"].get_ValueLong(1), true);
 
 				updateGroup.CopyToItem(allGroups);
 			}
@@ -599,7 +599,7 @@ namespace XpaCore.CommonTier
 
 			// make a list of all the network names
 			var networks = ((IPartitionReader)tier.CurrentProvider).Items[21];
-		    var networkNames = networks.RecordNumbers.Select(recordNumber => networks["DSDBM_NETWORK_NAME_FOR_SERVICE_KIT"].ValueString[recordNumber]).ToList()
+		    var networkNames = networks.RecordNumbers.Select(recordNumber => networks["DSDBM_NETWORK_NAME_FOR_SERVICE_KIT"].get_ValueString(recordNumber)).ToList()
 				    ;
 
 			var profileRecordLookup = new Dictionary<int, int>();

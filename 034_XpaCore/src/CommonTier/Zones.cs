@@ -28,7 +28,7 @@ namespace XpaCore.CommonTier
 			IdbField currentZone = current.Fields["CurrentZoneNr"];
 
 			// when doing this the cursor should on the item being moved
-			int valueLong = currentZone.ValueLong;
+			int valueLong = currentZone.get_ValueLong();
 			// The current-zone cursor must be on the row being moved, or the cursor would end up
 			// on the wrong zone after the move.
 			if (valueLong != currentRow)
@@ -39,8 +39,8 @@ namespace XpaCore.CommonTier
 
 			IdbItem allZones = ((IPartitionReader)provider).Items[1119];
 			// Both ids are read before the move, because the move changes what each row holds.
-			int currentZoneId = allZones.Fields["ZoneID"].ValueLong[currentRow];
-			int newZoneId     = allZones.Fields["ZoneID"].ValueLong[newRow];
+			int currentZoneId = allZones.Fields["ZoneID"].get_ValueLong(currentRow);
+			int newZoneId     = allZones.Fields["ZoneID"].get_ValueLong(newRow);
 
 			bool isMoveSuccessful;
 			var isMovingUp = newRow < currentRow;
@@ -58,7 +58,7 @@ namespace XpaCore.CommonTier
 				// The swap and the new cursor position are applied only when the move succeeded,
 				// so a refused move (for example, at the first or last row) changes nothing.
 				_invariant.SwapZoneIds(provider, currentZoneId, newZoneId);
-				currentZone.ValueLong = newRow;
+				currentZone.set_ValueLong(1, newRow);
 				messenger.RefreshGridByUIID("ZoneLabel");
 			}
 		}

@@ -19,12 +19,12 @@ namespace XpaCore.CommonTier
     {
         public virtual bool IsEmergencyEnabled(Iprovider provider, int recordNumber)
         {
-            return provider.Items[(int)Xpadbm_t.XPADBM_CALLOUT].Fields["EmergencyEnabled"].ValueLong[recordNumber] == 1;
+            return provider.Items[(int)Xpadbm_t.XPADBM_CALLOUT].Fields["EmergencyEnabled"].get_ValueLong(recordNumber) == 1;
         }
 
         public virtual pscvem_calloutCyclingOption_t GetCyclingType(Iprovider provider, int recordNumber)
         {
-            return (pscvem_calloutCyclingOption_t)provider.Items[(int)Xpadbm_t.XPADBM_EMERGENCYCALLOUT].Fields["CyclingType"].ValueLong[recordNumber];
+            return (pscvem_calloutCyclingOption_t)provider.Items[(int)Xpadbm_t.XPADBM_EMERGENCYCALLOUT].Fields["CyclingType"].get_ValueLong(recordNumber);
         }
 
         public virtual bool IsCyclingEnabled(Iprovider provider, int recordNumber)
@@ -36,7 +36,7 @@ namespace XpaCore.CommonTier
 
         public virtual bool EmergencySendToCurrentWorkgroup(Iprovider provider, int recordNumber)
         {
-            return provider.Items[(int)Xpadbm_t.XPADBM_FLEET_IDENTITY].Fields["DSDBM_TRUNKED_EMERGENCY_SEND_TO_CURRENT_WORKGROUP"].ValueLong[recordNumber] == 1;
+            return provider.Items[(int)Xpadbm_t.XPADBM_FLEET_IDENTITY].Fields["DSDBM_TRUNKED_EMERGENCY_SEND_TO_CURRENT_WORKGROUP"].get_ValueLong(recordNumber) == 1;
         }
 
         /// <summary>
@@ -46,9 +46,9 @@ namespace XpaCore.CommonTier
         public virtual bool GetMptEmergencyDialStringEnabledState(Iprovider provider, int recordNumber)
         {
             var fleetIdentity = provider.Items[(int)Xpadbm_t.XPADBM_FLEET_IDENTITY];
-            return fleetIdentity.Fields["DSDBM_MPT_PRIME_EMERGENCY_ADDRESS_NUM"].ValueLong[recordNumber] == 0 &&
-                   fleetIdentity.Fields["DSDBM_MPT_PRIME_EMERGENCY_PREFIX"].ValueLong[recordNumber] == 0 &&
-                   fleetIdentity.Fields["DSDBM_MPT_PRIME_EMERGENCY_ADDRESS_IDENT"].ValueLong[recordNumber] == 0;
+            return fleetIdentity.Fields["DSDBM_MPT_PRIME_EMERGENCY_ADDRESS_NUM"].get_ValueLong(recordNumber) == 0 &&
+                   fleetIdentity.Fields["DSDBM_MPT_PRIME_EMERGENCY_PREFIX"].get_ValueLong(recordNumber) == 0 &&
+                   fleetIdentity.Fields["DSDBM_MPT_PRIME_EMERGENCY_ADDRESS_IDENT"].get_ValueLong(recordNumber) == 0;
         }
 
         /// <summary>
@@ -58,7 +58,7 @@ namespace XpaCore.CommonTier
         public virtual bool GetMptNumPrefixIdentEnabledState(Iprovider provider, int recordNumber)
         {
             var fleetIdentity = provider.Items[(int)Xpadbm_t.XPADBM_FLEET_IDENTITY];
-            return string.IsNullOrEmpty(fleetIdentity.Fields["DSDBM_MPT_EMERGENCY_DIAL_STRING"].ValueString[recordNumber]);
+            return string.IsNullOrEmpty(fleetIdentity.Fields["DSDBM_MPT_EMERGENCY_DIAL_STRING"].get_ValueString(recordNumber));
         }
 
         /// <summary>
@@ -68,7 +68,7 @@ namespace XpaCore.CommonTier
         public virtual bool ValidateMptEmergencyDuressKeyEmergencyTiming(Iprovider provider, ITransMessage messenger, int newValue)
         {
             var systemParams = provider.Items[(int)Xpadbm_t.XPADBM_SYSTEM_PARAMETERS];
-            if (newValue < systemParams.Fields["DSDBM_DURESS_KEY_HOLD_TIME"].ValueLong[1])
+            if (newValue < systemParams.Fields["DSDBM_DURESS_KEY_HOLD_TIME"].get_ValueLong(1))
             {
                 return true;
             }
@@ -83,7 +83,7 @@ namespace XpaCore.CommonTier
         public virtual bool ValidateMptEmergencyDuressKeyDuressTiming(Iprovider provider, ITransMessage messenger, int newValue)
         {
             var systemParams = provider.Items[(int)Xpadbm_t.XPADBM_SYSTEM_PARAMETERS];
-            if (newValue > systemParams.Fields["DSDBM_EMERGENCY_KEY_HOLD_TIME"].ValueLong[1] && newValue < systemParams.Fields["DSDBM_CANCEL_CALL_KEY_HOLD_TIME"].ValueLong[1])
+            if (newValue > systemParams.Fields["DSDBM_EMERGENCY_KEY_HOLD_TIME"].get_ValueLong(1) && newValue < systemParams.Fields["DSDBM_CANCEL_CALL_KEY_HOLD_TIME"].get_ValueLong(1))
             {
                 return true;
             }
@@ -94,7 +94,7 @@ namespace XpaCore.CommonTier
         public virtual bool ValidateMptEmergencyDuressKeyCancelTiming(Iprovider provider, ITransMessage messenger, int newValue)
         {
             var systemParams = provider.Items[(int)Xpadbm_t.XPADBM_SYSTEM_PARAMETERS];
-            if (newValue > systemParams.Fields["DSDBM_DURESS_KEY_HOLD_TIME"].ValueLong[1])
+            if (newValue > systemParams.Fields["DSDBM_DURESS_KEY_HOLD_TIME"].get_ValueLong(1))
             {
                 return true;
             }
@@ -120,11 +120,11 @@ namespace XpaCore.CommonTier
         {
             var fleetIdentity = provider.Items[(int)Xpadbm_t.XPADBM_FLEET_IDENTITY];
 
-            return fleetIdentity.Fields["DSDBM_MPT_PRIME_EMERGENCY_ADDRESS_NUM"].ValueLong[recordNumber] > 0 ||
-                fleetIdentity.Fields["DSDBM_MPT_PRIME_EMERGENCY_ADDRESS_IDENT"].ValueLong[recordNumber] > 0 ||
-                (fleetIdentity.Fields.Exists("DSDBM_MPT_EMERGENCY_DIAL_STRING") && !string.IsNullOrEmpty(fleetIdentity.Fields["DSDBM_MPT_EMERGENCY_DIAL_STRING"].ValueString[recordNumber])) ||
-                (fleetIdentity.Fields.Exists("DSDBM_TRUNKED_EMERGENCY_SEND_TO_CURRENT_WORKGROUP") && fleetIdentity.Fields["DSDBM_TRUNKED_EMERGENCY_SEND_TO_CURRENT_WORKGROUP"].ValueLong[recordNumber] == 1) ||
-                (fleetIdentity.Fields.Exists("DSDBM_EMERGENCY_WORKGROUP_NAME") && fleetIdentity.Fields["DSDBM_EMERGENCY_WORKGROUP_NAME"].ValueString[recordNumber] != provider.Items[(int)Xpadbm_t.XPADBM_VIRTUAL_WORKGROUP].Fields["DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME"].DefaultRecordValue[1]);
+            return fleetIdentity.Fields["DSDBM_MPT_PRIME_EMERGENCY_ADDRESS_NUM"].get_ValueLong(recordNumber) > 0 ||
+                fleetIdentity.Fields["DSDBM_MPT_PRIME_EMERGENCY_ADDRESS_IDENT"].get_ValueLong(recordNumber) > 0 ||
+                (fleetIdentity.Fields.Exists("DSDBM_MPT_EMERGENCY_DIAL_STRING") && !string.IsNullOrEmpty(fleetIdentity.Fields["DSDBM_MPT_EMERGENCY_DIAL_STRING"].get_ValueString(recordNumber))) ||
+                (fleetIdentity.Fields.Exists("DSDBM_TRUNKED_EMERGENCY_SEND_TO_CURRENT_WORKGROUP") && fleetIdentity.Fields["DSDBM_TRUNKED_EMERGENCY_SEND_TO_CURRENT_WORKGROUP"].get_ValueLong(recordNumber) == 1) ||
+                (fleetIdentity.Fields.Exists("DSDBM_EMERGENCY_WORKGROUP_NAME") && fleetIdentity.Fields["DSDBM_EMERGENCY_WORKGROUP_NAME"].get_ValueString(recordNumber) != provider.Items[(int)Xpadbm_t.XPADBM_VIRTUAL_WORKGROUP].Fields["DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME"].get_DefaultRecordValue(1));
         }
 
         /// <summary>
@@ -139,7 +139,7 @@ namespace XpaCore.CommonTier
             var enabledNetworks =
                 fleetIdentity.RecordNumbers.Select(
                     recordNumber =>
-                    new { record = recordNumber, duressDialString = fleetIdentity.Fields["DSDBM_MPT_DURESS_DIAL_STRING"].ValueString[recordNumber] })
+                    new { record = recordNumber, duressDialString = fleetIdentity.Fields["DSDBM_MPT_DURESS_DIAL_STRING"].get_ValueString(recordNumber) })
                             .Where(c =>
                             !IsMptDmrEmergencyEnabled(tier.CurrentProvider, c.record) || string.IsNullOrEmpty(c.duressDialString))
                             .Select(c => c.record);
@@ -165,7 +165,7 @@ namespace XpaCore.CommonTier
         {
             if (keySettings.IsFunctionAssignedToMptOrDmrTrunkedKey(
                 tier.CurrentProvider,
-                pcapps_functionKey_t.PCA_PS_EMERGENCY_MODE) &&
+                pcapps_functionKey_t.PCAPPS_FK_EMERG_MODE) &&
                 !ValidateEmergencyAndDuressAreEnabledOnAtLeastOneNetwork(tier))
             {
                 return false;
@@ -202,7 +202,7 @@ namespace XpaCore.CommonTier
 
             if (callout.Fields.Exists("DSDBM_FORCE_EMERGENCY_CALLS_TO_CLEAR_COMMS"))
             {
-                callout.Fields["DSDBM_FORCE_EMERGENCY_CALLS_TO_CLEAR_COMMS"].ValueLong[recordNumber] = 0;
+                callout.Fields["DSDBM_FORCE_EMERGENCY_CALLS_TO_CLEAR_COMMS"].set_ValueLong(recordNumber, 0);
             }
         }
 
@@ -215,9 +215,9 @@ namespace XpaCore.CommonTier
             if (EmergencySendToCurrentWorkgroup(provider, recordNumber))
             {
                 var fleetIdentity = provider.Items[(int)Xpadbm_t.XPADBM_FLEET_IDENTITY];
-                fleetIdentity.Fields["DSDBM_MPT_PRIME_EMERGENCY_ADDRESS_NUM"].ValueLong[recordNumber] = 0;
-                fleetIdentity.Fields["DSDBM_MPT_PRIME_EMERGENCY_PREFIX"].ValueLong[recordNumber] = 0;
-                fleetIdentity.Fields["DSDBM_MPT_PRIME_EMERGENCY_ADDRESS_IDENT"].ValueLong[recordNumber] = 0;
+                fleetIdentity.Fields["DSDBM_MPT_PRIME_EMERGENCY_ADDRESS_NUM"].set_ValueLong(recordNumber, 0);
+                fleetIdentity.Fields["DSDBM_MPT_PRIME_EMERGENCY_PREFIX"].set_ValueLong(recordNumber, 0);
+                fleetIdentity.Fields["DSDBM_MPT_PRIME_EMERGENCY_ADDRESS_IDENT"].set_ValueLong(recordNumber, 0);
             }
         }
 
@@ -243,7 +243,7 @@ namespace XpaCore.CommonTier
         
         public virtual bool IsEmergencyDialStringSet(Iprovider provider, int recordNumber)
         {
-            return !string.IsNullOrEmpty(provider.Items[(int)Xpadbm_t.XPADBM_PROFILE_PARAMETERS].Fields["DSDBM_EMERGENCY_DIAL_STRING"].ValueString[recordNumber]);
+            return !string.IsNullOrEmpty(provider.Items[(int)Xpadbm_t.XPADBM_PROFILE_PARAMETERS].Fields["DSDBM_EMERGENCY_DIAL_STRING"].get_ValueString(recordNumber));
         }
 
         public virtual bool IsAnyEmergencyDialStringSet(Iprovider provider)
@@ -253,7 +253,7 @@ namespace XpaCore.CommonTier
 
         public virtual bool IsDuressDialStringSet(Iprovider provider, int recordNumber)
         {
-            return !string.IsNullOrEmpty(provider.Items[(int)Xpadbm_t.XPADBM_PROFILE_PARAMETERS].Fields["DSDBM_DURESS_DIAL_STRING"].ValueString[recordNumber]);
+            return !string.IsNullOrEmpty(provider.Items[(int)Xpadbm_t.XPADBM_PROFILE_PARAMETERS].Fields["DSDBM_DURESS_DIAL_STRING"].get_ValueString(recordNumber));
         }
 
         public virtual bool IsAnyDuressDialStringSet(Iprovider provider)
@@ -263,7 +263,7 @@ namespace XpaCore.CommonTier
 
         public virtual bool IsLoneWorkerDialStringSet(Iprovider provider, int recordNumber)
         {
-            return !string.IsNullOrEmpty(provider.Items[(int)Xpadbm_t.XPADBM_PROFILE_PARAMETERS].Fields["DSDBM_LONEWORKER_DIAL_STRING"].ValueString[recordNumber]);
+            return !string.IsNullOrEmpty(provider.Items[(int)Xpadbm_t.XPADBM_PROFILE_PARAMETERS].Fields["DSDBM_LONEWORKER_DIAL_STRING"].get_ValueString(recordNumber));
         }
         
         /// <summary>
@@ -272,7 +272,7 @@ namespace XpaCore.CommonTier
         /// </summary>
         public virtual bool BackwardsCompatibilityCheckForEmergencyDuressMode(Iprovider provider, ITransMessage messenger, FunctionKeys functionKeys)
         {
-            if (IsAnyEmergencyDialStringSet(provider) || IsAnyDuressDialStringSet(provider) || functionKeys.IsFunctionAssignedToConventionalOrP25Key(provider, pcapps_functionKey_t.PCA_PS_EMERGENCY_MODE))
+            if (IsAnyEmergencyDialStringSet(provider) || IsAnyDuressDialStringSet(provider) || functionKeys.IsFunctionAssignedToConventionalOrP25Key(provider, pcapps_functionKey_t.PCAPPS_FK_EMERG_MODE))
             {
                 messenger.MsgBox(Resources.EmergencyDuressFunctionalityNotSupportedRemoveToContinue, MsgBoxStyle.Exclamation);
                 return false;
@@ -286,16 +286,16 @@ namespace XpaCore.CommonTier
         /// </summary>
         public virtual void ClearDialStringsIfRequired(Iprovider provider, ITransMessage messenger, cpapcv_networkModulationType_t oldType, int recordNumber)
         {
-            if (oldType == cpapcv_networkModulationType_t.PCA_AM)
+            if (oldType == cpapcv_networkModulationType_t.DSDBM_ANALOG_NETWORK)
             {
                 if (IsEmergencyDialStringSet(provider, recordNumber) ||
                     IsDuressDialStringSet(provider, recordNumber) ||
                     IsLoneWorkerDialStringSet(provider, recordNumber))
                 {
                     var profileParameters = provider.Items[(int)Xpadbm_t.XPADBM_PROFILE_PARAMETERS];
-                    profileParameters["DSDBM_EMERGENCY_DIAL_STRING"].ValueString[recordNumber] = string.Empty;
-                    profileParameters["DSDBM_DURESS_DIAL_STRING"].ValueString[recordNumber] = string.Empty;
-                    profileParameters["DSDBM_LONEWORKER_DIAL_STRING"].ValueString[recordNumber] = string.Empty;
+                    profileParameters["DSDBM_EMERGENCY_DIAL_STRING"].set_ValueString(recordNumber, string.Empty);
+                    profileParameters["DSDBM_DURESS_DIAL_STRING"].set_ValueString(recordNumber, string.Empty);
+                    profileParameters["DSDBM_LONEWORKER_DIAL_STRING"].set_ValueString(recordNumber, string.Empty);
                     messenger.MsgBox(Resources.EmergencyDialStringsCleared, MsgBoxStyle.Information);
                 }
             }
@@ -312,9 +312,9 @@ namespace XpaCore.CommonTier
                 return;
             }
 
-            if (functionKeys.IsFunctionAssignedToConventionalOrP25Key(provider, pcapps_functionKey_t.PCA_PS_EMERGENCY_MODE))
+            if (functionKeys.IsFunctionAssignedToConventionalOrP25Key(provider, pcapps_functionKey_t.PCAPPS_FK_EMERG_MODE))
             {
-                functionKeys.ResetConventionalOrP25FunctionKeysToNone(provider, pcapps_functionKey_t.PCA_PS_EMERGENCY_MODE);
+                functionKeys.ResetConventionalOrP25FunctionKeysToNone(provider, pcapps_functionKey_t.PCAPPS_FK_EMERG_MODE);
                 messenger.MsgBox(Resources.EmergencyDuressFunctionKeyCleared, MsgBoxStyle.Information);
             }
         }
@@ -346,12 +346,12 @@ namespace XpaCore.CommonTier
         /// </summary>
         internal virtual void ResetCyclingEnabledFieldsIfRequired(Iprovider provider, cpapcv_networkModulationType_t oldValue, int recordNumber)
         {
-            if (oldValue == cpapcv_networkModulationType_t.PCA_AM)
+            if (oldValue == cpapcv_networkModulationType_t.DSDBM_ANALOG_NETWORK)
             {
                 var emergencyCyclingParams = provider.Items[(int)Xpadbm_t.XPADBM_EMERGENCYCALLOUT];
-                emergencyCyclingParams["DSDBM_EMERGENCY_CYCLING_ENABLED"].ValueLong[recordNumber] = 1;
-                emergencyCyclingParams["DSDBM_DURESS_CYCLING_ENABLED"].ValueLong[recordNumber] = 0;
-                emergencyCyclingParams["DSDBM_LONEWORKER_CYCLING_ENABLED"].ValueLong[recordNumber] = 0;
+                emergencyCyclingParams["DSDBM_EMERGENCY_CYCLING_ENABLED"].set_ValueLong(recordNumber, 1);
+                emergencyCyclingParams["DSDBM_DURESS_CYCLING_ENABLED"].set_ValueLong(recordNumber, 0);
+                emergencyCyclingParams["DSDBM_LONEWORKER_CYCLING_ENABLED"].set_ValueLong(recordNumber, 0);
             }
         }
 
@@ -397,13 +397,13 @@ namespace XpaCore.CommonTier
                         var intValue = int.Parse(value);
 
                         int recordsWithIntValue = (from int record in (IEnumerable<int>)item.RecordNumbers
-                                                   where item[DbItemFieldUiid.ChannelChannelNumber].ValueLong[record] == intValue
+                                                   where item[DbItemFieldUiid.ChannelChannelNumber].get_ValueLong(record) == intValue
                                                    select record).Count();
 
                         // With across-zone dialling, the channel number must exist in at least one
                         // zone; otherwise it must appear once per zone. This compares counts, so
                         // duplicates within a zone could balance a zone where it is missing.
-                        if (provider.Items[38][DbItemFieldUiid.ParametersAcrossZoneChannelDialling].ValueLong[1] == 1)
+                        if (provider.Items[38][DbItemFieldUiid.ParametersAcrossZoneChannelDialling].get_ValueLong(1) == 1)
                         {
                             isValueValid = (recordsWithIntValue > 0);
                         }
@@ -437,7 +437,7 @@ namespace XpaCore.CommonTier
 
         public void CheckRepeatInterval(Iprovider provider)
         {
-            foreach (int record in provider.Field[DbItemFieldUiid.EmergencyCalloutRepeatIntervalUiid].RecordNumbers)
+            foreach (int record in provider.get_Field(DbItemFieldUiid.EmergencyCalloutRepeatIntervalUiid).RecordNumbers)
             {
                 CheckRepeatInterval(provider, record);
             }
@@ -448,10 +448,10 @@ namespace XpaCore.CommonTier
         /// </summary>
         public void CheckRepeatInterval(Iprovider provider, int recordNr)
         {
-            if (provider.Field[DbItemFieldUiid.EmergencyCalloutCalloutTypeUiid].ValueLong[recordNr] == (int)pscvc_calloutType_t.PCA_CALLOUT_SILENT &&
-                provider.Field[DbItemFieldUiid.EmergencyCalloutCalloutNumberUiid].ValueLong[recordNr] == 1)
+            if (provider.get_Field(DbItemFieldUiid.EmergencyCalloutCalloutTypeUiid).get_ValueLong(recordNr) == (int)pscvc_calloutType_t.PCA_CALLOUT_SILENT &&
+                provider.get_Field(DbItemFieldUiid.EmergencyCalloutCalloutNumberUiid).get_ValueLong(recordNr) == 1)
             {
-                provider.Field[DbItemFieldUiid.EmergencyCalloutRepeatIntervalUiid].ValueLong[recordNr] = 1000;
+                provider.get_Field(DbItemFieldUiid.EmergencyCalloutRepeatIntervalUiid).set_ValueLong(recordNr, 1000);
             }
         }
     }

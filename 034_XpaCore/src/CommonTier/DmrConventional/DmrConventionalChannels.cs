@@ -1,6 +1,5 @@
 using Microsoft.VisualBasic;
 using Garteno.DataSchema;
-using Garteno.FleetData.Reader.Extensions;
 using Garteno.Utilities;
 using Types;
 
@@ -18,10 +17,10 @@ namespace XpaCore.CommonTier.DmrConventional
         public virtual void OnChannelChangedToDmr(Iprovider provider, IdbItem item, int recordNumber, ChannelProfile channelProfile)
         {
             // Clear these analog only fields to keep things neat.
-            item.Fields["RxSignallingUI"].ValueLong(recordNumber, (int)rxsRxSignalling_t.RXS_NONE);
-            item.Fields["TxSignallingUI"].ValueLong(recordNumber, (int)txsTxSignalling_t.TXS_NONE);
-            item.Fields["ChannelBandwidth"].ValueLong(recordNumber, (int)cbwChannelBandwidth_t.CBW_12_5);
-            item.Fields["DSDBM_CHANNEL_PROG_SIGNALLING_ENABLED"].ValueLong(recordNumber, (int)scrSignalingEnable_t.SCR_SIGNALING_ENABLE_TRAFFIC);
+            item.Fields["RxSignallingUI"].set_ValueLong(recordNumber, (int)rxsRxSignalling_t.RXS_NONE);
+            item.Fields["TxSignallingUI"].set_ValueLong(recordNumber, (int)txsTxSignalling_t.TXS_NONE);
+            item.Fields["ChannelBandwidth"].set_ValueLong(recordNumber, (int)cbwChannelBandwidth_t.CBW_12_5);
+            item.Fields["DSDBM_CHANNEL_PROG_SIGNALLING_ENABLED"].set_ValueLong(recordNumber, (int)scrSignalingEnable_t.SCR_SIGNALING_ENABLE_TRAFFIC);
 
             // MUTE is not valid for DMR, so a stored MUTE inhibit is reset to its default.
             ResetTxInhibitIfInvalid(provider, item, recordNumber, channelProfile);
@@ -51,7 +50,7 @@ namespace XpaCore.CommonTier.DmrConventional
         /// </summary>
         internal virtual void ResetTxInhibitIfInvalid(Iprovider provider, IdbItem item, int recordNumber, ChannelProfile channelProfile, bool useRaw = false)
         {
-            var currentValue = (cpcmch_txInhibit_t)item["TxInhibit"].ValueLong(recordNumber);
+            var currentValue = (cpcmch_txInhibit_t)item["TxInhibit"].get_ValueLong(recordNumber);
             if (!ValidateTxInhibitSelection(provider, item, currentValue, recordNumber, channelProfile, useRaw).Successful)
             {
                 item.Fields["TxInhibit"].ResetToDefault(recordNumber);
@@ -61,7 +60,7 @@ namespace XpaCore.CommonTier.DmrConventional
         public virtual void OnChannelNetworkValidated(Iprovider provider, int oldValue, int recordNumber, ChannelProfile channelProfile)
         {
             var channels = provider.Items[(int)dsdbm_items_main.GSCM_CHANNELS];
-            var newValueIndex = channels.Fields["ChannelNetworkIdUI"].ValueLong(recordNumber);
+            var newValueIndex = channels.Fields["ChannelNetworkIdUI"].get_ValueLong(recordNumber);
             // Both the old and new ids are resolved to profile records so the direction of the
             // change can be found.
             var newValueRecordNr = channelProfile.GetProfileRecordNrByID(provider, newValueIndex);
@@ -87,9 +86,9 @@ namespace XpaCore.CommonTier.DmrConventional
             // a profile record number.
             bool isDmr = channelProfile.IsNetworkTypeDmrConventional(provider, recordNumber);
 
-            bool wasDmr = oldValue == cpcvnw_networkType_t.CPCVNW_DMR;
+            bool wasDmr = oldValue == cpcvnw_networkType_t.CPCVNW_DMR_NETWORK;
 
-            var id = nwInfo.Fields["NetworkIDTracker"].ValueLong(recordNumber);
+            var id = nwInfo.Fields["NetworkIDTracker"].get_ValueLong(recordNumber);
 
             // For each Channel this network ID is valid for
             foreach (var itemDsdbmMainT in new[] {dsdbm_items_main.GSCM_CHANNELS, dsdbm_items_main.PROG_TRANSMIT_CHANNELS})
@@ -100,7 +99,7 @@ namespace XpaCore.CommonTier.DmrConventional
                 {
                     // Only channels pointing at this network's tracker id are touched, in both
                     // channel tables.
-                    if (item.Fields["ChannelNetworkIdUI"].ValueLong(i) == id)
+                    if (item.Fields["ChannelNetworkIdUI"].get_ValueLong(i) == id)
                     {
                         // Change the transmit inhibit type (since it would be invalid for this network/channel type)
                         if (isDmr)
@@ -139,11 +138,11 @@ namespace XpaCore.CommonTier.DmrConventional
 
             // Mute is rejected on DMR and DIGITAL_GROUP is rejected off DMR; every other inhibit
             // value passes on either network type.
-            if (channelProfile.IsNetworkTypeDmrConventional(provider, networkRecord) && value == cpcmch_txInhibit_t.CPCMCH_MUTE)
+            if (channelProfile.IsNetworkTypeDmrConventional(provider, networkRecord) && value == cpcmch_txInhibit_t.CPCMCH_INHIBIT_ON_BUSY_AND_MUTE)
             {
                 return ValidationResult.Failure(TerminalSupportSoftwareResources.Properties.Resources.DmrChannelsCannotUseTheMuteInhibitType);
             }
-            if (!channelProfile.IsNetworkTypeDmrConventional(provider, networkRecord) && value == cpcmch_txInhibit_t.CPCMCH_DIGITAL_GROUP)
+            if (!channelProfile.IsNetworkTypeDmrConventional(provider, networkRecord) && value == cpcmch_txInhibit_t.CPCMCH_INHIBIT_ON_DMR_COLOUR_CODE)
             {
                 return ValidationResult.Failure(TerminalSupportSoftwareResources.Properties.Resources.YouCannotSetColorCodeForNonDmrChannels);
             }

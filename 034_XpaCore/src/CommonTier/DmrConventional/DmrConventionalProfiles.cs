@@ -7,7 +7,6 @@ using Types;
 using Garteno.DataSchema;
 using Garteno.DataSchema.Torso;
 using Garteno.FleetData.Reader;
-using XpaCore.CommonTier.Channels;
 using XpaCore.CommonTier.ForeignKeyRelationships;
 #endregion
 
@@ -31,7 +30,7 @@ namespace XpaCore.CommonTier.DmrConventional
                 string value = messenger.GetFieldLabel("SignallingType");
                 // The label shown is the enum's display string taken from the source schema, so it
                 // matches what the user saw in the form.
-                string displayName = ((IPartitionReader)sourceProvider).Items[21].Fields["SignallingType"].GetEnumString((int)cpcvnw_networkType_t.NETWORK_TYPE_DMR);
+                string displayName = ((IPartitionReader)sourceProvider).Items[21].Fields["SignallingType"].GetEnumString((int)cpcvnw_networkType_t.CPCVNW_DMR_NETWORK);
 
                 messenger.MsgBox(Resources._IsNotASupportedValueFor_InTheTargetDatabaseVersion_PleaseReviewEachConventionalNetwork,
                                 MsgBoxStyle.Exclamation, displayName, value);
@@ -199,7 +198,7 @@ namespace XpaCore.CommonTier.DmrConventional
         /// </summary>
         public virtual bool ValidateNetworkType(Iprovider provider, ITransMessage messenger, cpcvnw_networkType_t value, int recordNumber)
         {
-            if (value == cpcvnw_networkType_t.NETWORK_TYPE_DMR)
+            if (value == cpcvnw_networkType_t.CPCVNW_DMR_NETWORK)
             {
                 if (((IPartitionReader)provider).Items[85].RecordCount == 0)
                 {
@@ -220,7 +219,7 @@ namespace XpaCore.CommonTier.DmrConventional
                 // The stored value is still the old type at this point, because validation runs
                 // before the new value is written.
                 var oldValue = GetSignallingType(provider, recordNumber);
-                if (oldValue == cpcvnw_networkType_t.NETWORK_TYPE_DMR
+                if (oldValue == cpcvnw_networkType_t.CPCVNW_DMR_NETWORK
                     && messenger.MsgBox(Resources.ChangingThe_WillResetDmrSettingsToTheirDefaultsDoYouWishToContinue,
                                     MsgBoxStyle.YesNo | MsgBoxStyle.Information, messenger.GetFieldLabel("SignallingType")) != MsgBoxResult.Yes)
                 {
@@ -240,13 +239,13 @@ namespace XpaCore.CommonTier.DmrConventional
             IdbItem audibles = ((IPartitionReader)tier.CurrentProvider).Items[53];
             IdbItem hardware = ((IPartitionReader)tier.CurrentProvider).Items[75];
 
-            if (oldValue == cpcvnw_networkType_t.NETWORK_TYPE_DMR)
+            if (oldValue == cpcvnw_networkType_t.CPCVNW_DMR_NETWORK)
             {
                 // The Garteno DMR SDM reporting format is only valid on DMR networks, so it falls
                 // back to standard when the network stops being DMR.
-                if (networks.Fields["DSDBM_NETWORK_GPS_REPORTING_FORMAT"].get_ValueLong(recordNumber) == (int)locrep_gpsReportingFormat_t.GPS_FORMAT_GARTENO_DMR_SDM)
+                if (networks.Fields["DSDBM_NETWORK_GPS_REPORTING_FORMAT"].get_ValueLong(recordNumber) == (int)(locrep_gpsReportingFormat_t)4)
                 {
-                    networks.Fields["DSDBM_NETWORK_GPS_REPORTING_FORMAT"].set_ValueLong(recordNumber, (int)locrep_gpsReportingFormat_t.GPS_FORMAT_STANDARD);
+                    networks.Fields["DSDBM_NETWORK_GPS_REPORTING_FORMAT"].set_ValueLong(recordNumber, (int)(locrep_gpsReportingFormat_t)3);
                 }
             }
             if (!IsNetworkTypeDmrConventional(tier.CurrentProvider, recordNumber))
@@ -327,7 +326,7 @@ namespace XpaCore.CommonTier.DmrConventional
         /// </summary>
         public virtual bool ValidateReportingFormat(Itier tier, locrep_gpsReportingFormat_t reportingFormat, int recordNumber)
         {
-            if (reportingFormat == locrep_gpsReportingFormat_t.GPS_FORMAT_GARTENO_DMR_SDM && !IsNetworkTypeDmrConventional(tier.CurrentProvider, recordNumber))
+            if (reportingFormat == (locrep_gpsReportingFormat_t)4 && !IsNetworkTypeDmrConventional(tier.CurrentProvider, recordNumber))
             {
                 tier.Messenger.MsgBox(Resources.DmrConventionalNetworkTypeNotSelected, MsgBoxStyle.Exclamation);
                 return false;
@@ -345,7 +344,7 @@ namespace XpaCore.CommonTier.DmrConventional
             if (AnyProfileSetToGartenoDmrFormat(sourceProvider))
             {
 
-                string displayName = ((IPartitionReader)sourceProvider).get_Field("DSDBM_NETWORK_GPS_REPORTING_FORMAT").GetEnumString((int)locrep_gpsReportingFormat_t.GPS_FORMAT_GARTENO_DMR_SDM);
+                string displayName = ((IPartitionReader)sourceProvider).get_Field("DSDBM_NETWORK_GPS_REPORTING_FORMAT").GetEnumString((int)(locrep_gpsReportingFormat_t)4);
                 string fieldLabel = tier.Messenger.GetFieldLabel("DSDBM_NETWORK_GPS_REPORTING_FORMAT");
                 tier.Messenger.MsgBox(Resources._IsNotASupportedValueFor_InTheTargetDatabaseVersion_Multiple, MsgBoxStyle.Exclamation, displayName, fieldLabel);
                 return false;
@@ -360,7 +359,7 @@ namespace XpaCore.CommonTier.DmrConventional
             {
                 // Networks in the destination move to Garteno SDM only when GPS reporting is enabled
                 // in the source.
-                destProvider.Torso().DSDBM_NETWORKS.ForEach(r => r.DSDBM_NETWORK_GPS_REPORTING_FORMAT = locrep_gpsReportingFormat_t.GPS_FORMAT_GARTENO_SDM);
+                destProvider.Torso().DSDBM_NETWORKS.ForEach(r => r.DSDBM_NETWORK_GPS_REPORTING_FORMAT = locrep_gpsReportingFormat_t.LOCREP_FORMAT_GARTENO_SDM);
             }
         }
     }

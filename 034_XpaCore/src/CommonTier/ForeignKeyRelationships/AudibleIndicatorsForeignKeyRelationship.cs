@@ -33,7 +33,7 @@ namespace XpaCore.CommonTier.ForeignKeyRelationships
             string name = options.Fields["DSDBM_AUDIBLE_INDICATOR_OPTION_NAME"].get_ValueString(recordNumber);
             pcapps_mptToneSet_t toneSet = (pcapps_mptToneSet_t)options.Fields["DSDBM_AUDIBLE_INDICATOR_TONESET"].get_ValueLong(recordNumber);
 
-            return !string.IsNullOrEmpty(name) && (toneSet == pcapps_mptToneSet_t.TONE_SET_US || toneSet == pcapps_mptToneSet_t.TONE_SET_GENERIC);
+            return !string.IsNullOrEmpty(name) && (toneSet == pcapps_mptToneSet_t.PCAPPS_MPT_TONE_SET_MPT1343 || toneSet == pcapps_mptToneSet_t.PCAPPS_MPT_TONE_SET_ALL);
         }
 
 

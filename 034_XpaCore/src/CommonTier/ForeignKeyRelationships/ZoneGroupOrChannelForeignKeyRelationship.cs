@@ -35,7 +35,7 @@ namespace XpaCore.CommonTier.ForeignKeyRelationships
 
         public IForeignKeyRelationship GetZoneRelationship(Iprovider provider, int recordNumber)
         {
-            var type = provider.Items[_uiItemId].Fields[_uiTypeUiid].ValueLong[recordNumber];
+            var type = provider.Items[_uiItemId].Fields[_uiTypeUiid].get_ValueLong(recordNumber);
             return GetZoneRelationship(type);
         }
 
@@ -47,7 +47,7 @@ namespace XpaCore.CommonTier.ForeignKeyRelationships
         {
             Func<Iprovider, int, bool> selector = (p, r) =>
             {
-                int zoneId = p.Items[(int)XpaDbItem.XPADBM_VIRTUAL_ZONE].Fields[DbItemFieldUiid.ZoneZoneId].ValueLong[r];
+                int zoneId = p.Items[(int)XpaDbItem.XPADBM_VIRTUAL_ZONE].Fields[DbItemFieldUiid.ZoneZoneId].get_ValueLong(r);
                 return GetChannelOrGroupRelationship(zoneId, type).GetItems(p).Any();
             };
 
@@ -56,13 +56,13 @@ namespace XpaCore.CommonTier.ForeignKeyRelationships
 
         public IForeignKeyRelationship GetChannelOrGroupRelationship(Iprovider provider, int recordNumber)
         {
-            var zoneId = provider.Items[_uiItemId].Fields[_uiZoneIdUiid].ValueLong[recordNumber];
+            var zoneId = provider.Items[_uiItemId].Fields[_uiZoneIdUiid].get_ValueLong(recordNumber);
             return GetChannelOrGroupRelationship(zoneId, provider, recordNumber);
         }
 
         public IForeignKeyRelationship GetChannelOrGroupRelationship(int zoneId, Iprovider provider, int recordNumber)
         {
-            var type = provider.Items[_uiItemId].Fields[_uiTypeUiid].ValueLong[recordNumber];
+            var type = provider.Items[_uiItemId].Fields[_uiTypeUiid].get_ValueLong(recordNumber);
             return GetChannelOrGroupRelationship(zoneId, type);
         }
 

@@ -25,7 +25,7 @@ namespace XpaCore.CommonTier.ImportHelpers
             // An empty ID list rejects every value, as does text that does not parse as an int.
             if (_items.Count > 0 && int.TryParse(value, out id))
             {
-                if (_items.Find(id) == -1)
+                if (_items.Find(id, CVSearchDirection.searchForward) == -1)
                 {
                     return ValidationResult<string>.Failure(string.Empty);
                 }

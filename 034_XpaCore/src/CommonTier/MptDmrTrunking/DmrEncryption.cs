@@ -36,10 +36,10 @@ namespace XpaCore.CommonTier.MptDmrTrunking
             if (tier2 && tier2ItemsExist(provider))
             {
                 return provider.Items[184]["DSDBM_DMR_T2_CRYPTO_ENABLE"].get_ValueLong(recordNumber) ==
-                       (int)dsdbm_enable_t.dsdbm_enable_enabled;
+                       (int)dsdbm_enable_t.DSDBM_ENABLED;
             }
             return provider.Items[169]["DSDBM_DMR_CRYPTO_ENABLE"].get_ValueLong(recordNumber) ==
-                   (int)dsdbm_enable_t.dsdbm_enable_enabled;
+                   (int)dsdbm_enable_t.DSDBM_ENABLED;
         }
 
         public virtual bool ValidateEnableEncryption(Itier tier, dsdbm_enable_t newValue, bool tier2 = false)
@@ -48,7 +48,7 @@ namespace XpaCore.CommonTier.MptDmrTrunking
 
             if (tier2 && tier2ItemsExist(tier.CurrentProvider))
             {
-                if (newValue == dsdbm_enable_t.dsdbm_enable_disabled || KeyExists(tier.CurrentProvider))
+                if (newValue == dsdbm_enable_t.DSDBM_DISABLED || KeyExists(tier.CurrentProvider))
                 {
                     return true;
                 }
@@ -59,7 +59,7 @@ namespace XpaCore.CommonTier.MptDmrTrunking
             {
                 // Outside Tier 2, enabling needs at least one DES key, because
                 // OnEncryptionStateChanged assigns the first DES key.
-                if (newValue == dsdbm_enable_t.dsdbm_enable_disabled || firstDesRecord(tier.CurrentProvider) != -1)
+                if (newValue == dsdbm_enable_t.DSDBM_DISABLED || firstDesRecord(tier.CurrentProvider) != -1)
                 {
                     return true;
                 }
@@ -86,7 +86,7 @@ namespace XpaCore.CommonTier.MptDmrTrunking
 
             // Enabling encryption assigns the first DES key's ID; disabling it, or having no DES
             // key, writes 0 as the network key ID.
-            if (oldValue == dsdbm_enable_t.dsdbm_enable_disabled && firstDesKeyId != -1)
+            if (oldValue == dsdbm_enable_t.DSDBM_DISABLED && firstDesKeyId != -1)
             {
                 keyIdData.set_ValueLong(recordNumber,
                     provider.Items[179]["DSDBM_DMR_CRYPTO_KEY_ID"].get_ValueLong(firstDesKeyId));
@@ -114,7 +114,7 @@ namespace XpaCore.CommonTier.MptDmrTrunking
         {
             // Moving to Tier 2 while encryption is on needs a Yes from the user. Any other change
             // passes without a prompt.
-            return newType != dsdbm_dmrNetworkType_t.dsdbm_dmrNetworkType_tier2 ||
+            return newType != dsdbm_dmrNetworkType_t.DSDBM_DMR_TRUNKED ||
                    !IsEncryptionEnabled(provider, recordNumber) ||
                    messenger.MsgBox(Resources.EncryptionSettingsWillBeReset,
                        MsgBoxStyle.YesNo | MsgBoxStyle.Critical | MsgBoxStyle.Question) == MsgBoxResult.Yes;
@@ -175,7 +175,7 @@ namespace XpaCore.CommonTier.MptDmrTrunking
 
         public virtual bool ValidateNewKeyType(Itier tier, int recordNr, cpdmcr_cryptoKeyType_t value)
         {
-            if (value == cpdmcr_cryptoKeyType_t.cpdmcr_cryptoKeyType_ARC4)
+            if (value == (cpdmcr_cryptoKeyType_t)1)
             {
                 var keyId = tier.CurrentProvider.Items[179]["DSDBM_DMR_CRYPTO_KEY_ID"].get_ValueLong(recordNr);
                 var networks = tier.CurrentProvider.Items[169]["DSDBM_DMR_CRYPTO_NETWORK_KEY_ID"];
@@ -200,10 +200,10 @@ namespace XpaCore.CommonTier.MptDmrTrunking
             byte[] defaultBytes;
             switch (keyType)
             {
-                case cpdmcr_cryptoKeyType_t.cpdmcr_cryptoKeyType_ARC4:
+                case (cpdmcr_cryptoKeyType_t)1:
                     defaultBytes = new byte[Arc4NumBytes];
                     break;
-                case cpdmcr_cryptoKeyType_t.cpdmcr_cryptoKeyType_DES_OFB:
+                case cpdmcr_cryptoKeyType_t.CPDMCR_KEY_TYPE_DES:
                     // The DES default uses 0x01 bytes rather than zero so that every byte already
                     // has odd parity, and the parity message does not appear on a type change.
                     defaultBytes = new byte[8] { 1, 1, 1, 1, 1, 1, 1, 1 };
@@ -228,16 +228,16 @@ namespace XpaCore.CommonTier.MptDmrTrunking
 
             switch (keyType)
             {
-                case cpdmcr_cryptoKeyType_t.cpdmcr_cryptoKeyType_ARC4:
+                case (cpdmcr_cryptoKeyType_t)1:
                     numBytesRequired = Arc4NumBytes;
                     break;
-                case cpdmcr_cryptoKeyType_t.cpdmcr_cryptoKeyType_DES_OFB:
+                case cpdmcr_cryptoKeyType_t.CPDMCR_KEY_TYPE_DES:
                     numBytesRequired = DesNumBytes;
                     break;
-                case cpdmcr_cryptoKeyType_t.cpdmcr_cryptoKeyType_AES128_OFB:
+                case cpdmcr_cryptoKeyType_t.CPDMCR_KEY_TYPE_AES128:
                     numBytesRequired = Aes128NumBytes;
                     break;
-                case cpdmcr_cryptoKeyType_t.cpdmcr_cryptoKeyType_AES256_OFB:
+                case cpdmcr_cryptoKeyType_t.CPDMCR_KEY_TYPE_AES256:
                     numBytesRequired = Aes256NumBytes;
                     break;
             }
@@ -272,7 +272,7 @@ namespace XpaCore.CommonTier.MptDmrTrunking
 
             // correct parity if necessary
             var keyType = GetKeyType(provider, recordNumber);
-            if (keyType == cpdmcr_cryptoKeyType_t.cpdmcr_cryptoKeyType_DES_OFB)
+            if (keyType == cpdmcr_cryptoKeyType_t.CPDMCR_KEY_TYPE_DES)
             {
                 // The parity check runs on the regrouped string, so the formatter's parser has to
                 // accept the four-digit grouping. When the parity is corrected, the value is
@@ -289,7 +289,7 @@ namespace XpaCore.CommonTier.MptDmrTrunking
             encryptionKeyField.set_ValueString(recordNumber, trimmedValue);
             // Any stored key data marks the key as valid. This clears the missing-data state that
             // CheckForMissingKeysOnFinalValidation looks for.
-            keyItem["DSDBM_DMR_CRYPTO_STATE"].set_ValueLong(recordNumber, (int)cpdmcr_cryptoKeyState_t.cpdmcr_cryptoKeyState_valid);
+            keyItem["DSDBM_DMR_CRYPTO_STATE"].set_ValueLong(recordNumber, (int)cpdmcr_cryptoKeyState_t.CPDMCR_KEY_STATE_VALID);
         }
 
         public void GenerateDmrKeyData(Iprovider provider, ITransMessage messenger, int recordNumber)
@@ -302,19 +302,19 @@ namespace XpaCore.CommonTier.MptDmrTrunking
             var type = GetKeyType(provider, recordNumber);
             switch (type)
             {
-                case cpdmcr_cryptoKeyType_t.cpdmcr_cryptoKeyType_ARC4:
+                case (cpdmcr_cryptoKeyType_t)1:
                     // All types use PBKDF2 with an empty salt and 100000 iterations, so the same
                     // password always derives the same key. Only the output length differs by
                     // type.
                     keyBytes = Pbkdf2EncryptionAlgorithm.GetBytes(passwordBytes, new byte[0], 100000, Arc4NumBytes);
                     break;
-                case cpdmcr_cryptoKeyType_t.cpdmcr_cryptoKeyType_AES256_OFB:
+                case cpdmcr_cryptoKeyType_t.CPDMCR_KEY_TYPE_AES256:
                     keyBytes = Pbkdf2EncryptionAlgorithm.GetBytes(passwordBytes, new byte[0], 100000, Aes256NumBytes);
                     break;
-                case cpdmcr_cryptoKeyType_t.cpdmcr_cryptoKeyType_AES128_OFB:
+                case cpdmcr_cryptoKeyType_t.CPDMCR_KEY_TYPE_AES128:
                     keyBytes = Pbkdf2EncryptionAlgorithm.GetBytes(passwordBytes, new byte[0], 100000, Aes128NumBytes);
                     break;
-                case cpdmcr_cryptoKeyType_t.cpdmcr_cryptoKeyType_DES_OFB:
+                case cpdmcr_cryptoKeyType_t.CPDMCR_KEY_TYPE_DES:
                     keyBytes = Pbkdf2EncryptionAlgorithm.GetBytes(passwordBytes, new byte[0], 100000, 8);
                     // The corrected DES bytes are stored below. OnEncryptionKeyDataChanged then
                     // finds no parity to fix, so no parity message is shown for derived keys.
@@ -385,7 +385,7 @@ namespace XpaCore.CommonTier.MptDmrTrunking
         {
             var item = provider.Items[179];
             return item.RecordNumbers.Where(record => IsKeyAssigned(provider, record))
-                .Where(record => item["DSDBM_DMR_CRYPTO_KEY_TYPE"].get_ValueLong(record) == (int)cpdmcr_cryptoKeyType_t.cpdmcr_cryptoKeyType_ARC4)
+                .Where(record => item["DSDBM_DMR_CRYPTO_KEY_TYPE"].get_ValueLong(record) == (int)(cpdmcr_cryptoKeyType_t)1)
                 .Any();
         }
 
@@ -393,7 +393,7 @@ namespace XpaCore.CommonTier.MptDmrTrunking
         {
             var item = provider.Items[179];
             return item.RecordNumbers.Where(record => IsKeyAssigned(provider, record))
-                .Where(record => item["DSDBM_DMR_CRYPTO_KEY_TYPE"].get_ValueLong(record) == (int)cpdmcr_cryptoKeyType_t.cpdmcr_cryptoKeyType_DES_OFB)
+                .Where(record => item["DSDBM_DMR_CRYPTO_KEY_TYPE"].get_ValueLong(record) == (int)cpdmcr_cryptoKeyType_t.CPDMCR_KEY_TYPE_DES)
                 .Any();
         }
 
@@ -401,8 +401,8 @@ namespace XpaCore.CommonTier.MptDmrTrunking
         {
             var item = provider.Items[179];
             return item.RecordNumbers.Where(record => IsKeyAssigned(provider, record))
-                .Where(record => item["DSDBM_DMR_CRYPTO_KEY_TYPE"].get_ValueLong(record) == (int)cpdmcr_cryptoKeyType_t.cpdmcr_cryptoKeyType_AES128_OFB ||
-                                 item["DSDBM_DMR_CRYPTO_KEY_TYPE"].get_ValueLong(record) == (int)cpdmcr_cryptoKeyType_t.cpdmcr_cryptoKeyType_AES256_OFB)
+                .Where(record => item["DSDBM_DMR_CRYPTO_KEY_TYPE"].get_ValueLong(record) == (int)cpdmcr_cryptoKeyType_t.CPDMCR_KEY_TYPE_AES128 ||
+                                 item["DSDBM_DMR_CRYPTO_KEY_TYPE"].get_ValueLong(record) == (int)cpdmcr_cryptoKeyType_t.CPDMCR_KEY_TYPE_AES256)
                 .Any();
         }
 
@@ -483,7 +483,7 @@ namespace XpaCore.CommonTier.MptDmrTrunking
         {
             var item = provider.Items[179];
             var desRecords = item.RecordNumbers.Where(record => item["DSDBM_DMR_CRYPTO_KEY_TYPE"].get_ValueLong(record) ==
-                (int)cpdmcr_cryptoKeyType_t.cpdmcr_cryptoKeyType_DES_OFB);
+                (int)cpdmcr_cryptoKeyType_t.CPDMCR_KEY_TYPE_DES);
             // Returns the record number of the first DES key in record order, or -1 when there are
             // none.
             return desRecords.Any() ? desRecords.ElementAt(0) : -1;
@@ -518,7 +518,7 @@ namespace XpaCore.CommonTier.MptDmrTrunking
             bool encryptImplemented = menu.IsMenuItemEnabled(menuItem, uichwm_menuActionId_t.uichwm_menuActionId_secure_rx);
             bool frequencyEncryptionPossible = menu.IsMenuItemEnabled(menuItem, uichwm_menuActionId_t.uichwm_menuActionId_secure_tx_default_freq)
                                                || menu.IsMenuItemEnabled(menuItem, uichwm_menuActionId_t.uichwm_menuActionId_secure_tx);
-            bool fkeyFunctionEncryptionPossible = fKeys.IsFunctionAssignedToMptOrDmrTrunkedKey(provider, pcapps_functionKey_t.pcapps_functionKey_trunk_type_toggle_secure_fkey);
+            bool fkeyFunctionEncryptionPossible = fKeys.IsFunctionAssignedToMptOrDmrTrunkedKey(provider, pcapps_functionKey_t.PCAPPS_FK_SECURITY_ENCRYPTION);
 
             // Without encryption, any enabled secure menu action or secure toggle function key
             // fails the final validation.
@@ -538,7 +538,7 @@ namespace XpaCore.CommonTier.MptDmrTrunking
             // key data is zero.
             var encryptionKeysWithMissingData =
                 from DSDBM_DMR_ENCRYPTION_KEYSRow keyRow in torso.DSDBM_DMR_ENCRYPTION_KEYS
-                where (keyRow.DSDBM_DMR_CRYPTO_STATE == cpdmcr_cryptoKeyState_t.cpdmcr_cryptoKeyState_missingData &&
+                where (keyRow.DSDBM_DMR_CRYPTO_STATE == Garteno.DataSchema.cpdmcr_cryptoKeyState_t.CPDMCR_KEY_STATE_INVALID &&
                     keyRow.DSDBM_DMR_CRYPTO_KEY_DATA.All(character => character == 0))
                 select keyRow.DSDBM_DMR_CRYPTO_KEY_ID;
 
@@ -567,7 +567,7 @@ namespace XpaCore.CommonTier.MptDmrTrunking
 
             // If any of our keys are ARC4 we cannot support them because our target does not have those fields.
             if (sourceKeyData.RecordNumbers.Where(record => sourceKeyData["DSDBM_DMR_CRYPTO_KEY_TYPE"].get_ValueLong(record) ==
-                (int)cpdmcr_cryptoKeyType_t.cpdmcr_cryptoKeyType_ARC4).Any())
+                (int)(cpdmcr_cryptoKeyType_t)1).Any())
             {
                 if (!messageTotal.IsEmpty())
                 {

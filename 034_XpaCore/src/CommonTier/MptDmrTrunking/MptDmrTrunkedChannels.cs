@@ -53,9 +53,9 @@ namespace XpaCore.CommonTier.MptDmrTrunking
             var fromField = item.Fields[dsdbm_non_app_chan_fields.DSDBM_MPT_NON_APPLICABLE_CHANNEL_FROM_IDT];
             var toField = item.Fields[dsdbm_non_app_chan_fields.DSDBM_MPT_NON_APPLICABLE_CHANNEL_TO_IDT];
             var matches = from recordNumber in item.RecordNumbers
-                          where networkIdField.ValueLong(recordNumber) == networkId &&
-                                fromField.ValueLong(recordNumber) <= channelNumber &&
-                                toField.ValueLong(recordNumber) >= channelNumber
+                          where networkIdField.get_ValueLong(recordNumber) == networkId &&
+                                fromField.get_ValueLong(recordNumber) <= channelNumber &&
+                                toField.get_ValueLong(recordNumber) >= channelNumber
                           select recordNumber;
 
             // The query is lazy. Any() stops at the first record that covers the channel.
@@ -67,9 +67,9 @@ namespace XpaCore.CommonTier.MptDmrTrunking
         /// </summary>
         public virtual bool IsMptChannel(Iprovider provider, dsdbm_items_main item, int recordNumber, MptDmrTrunkedNetworks trunkedNetworks)
         {
-            var networkID = provider.Items[(int)item].Fields[dsdbm_mpt_trunking_fields.DSDBM_MPT_TRK_NETWORK_ID].ValueLong(recordNumber);
+            var networkID = provider.Items[(int)item].Fields[dsdbm_mpt_trunking_fields.DSDBM_MPT_TRK_NETWORK_ID].get_ValueLong(recordNumber);
             return !(trunkedNetworks.GetNetworkType(provider, networkID,
-                dsdbm_mpt_network_fields.DSDBM_MPT_NETWORK_IDTRACKER) == dsdbm_dmrNetworkType_t.DSDBM_DMR_NETWORK_TYPE_NONE);
+                dsdbm_mpt_network_fields.DSDBM_MPT_NETWORK_IDTRACKER) == (dsdbm_dmrNetworkType_t)(-1));
         }
 
         public virtual IEnumerable<int> ListMidAndWideBandChannelBlocks(Iprovider provider)
@@ -105,14 +105,14 @@ namespace XpaCore.CommonTier.MptDmrTrunking
                 // profile ID has bandwidth NONE. If no profile matches at all, the block is not
                 // narrow band.
                 var matchingProfileBandwidths = from profileRecord in profilesItem.RecordNumbers
-                                                where channelNetworkId.ValueLong(recordNumber) == profileNetworkField.ValueLong(profileRecord)
-                                                where channelProfileId.ValueLong(recordNumber) == profileIdField.ValueLong(profileRecord)
+                                                where channelNetworkId.get_ValueLong(recordNumber) == profileNetworkField.get_ValueLong(profileRecord)
+                                                where channelProfileId.get_ValueLong(recordNumber) == profileIdField.get_ValueLong(profileRecord)
                                                 select new
                                                 {
                                                     profileRecord,
-                                                    bandwidth = (cpcmch_channelBandwidth_t)profileBandwidthField.ValueLong(profileRecord)
+                                                    bandwidth = (cpcmch_channelBandwidth_t)profileBandwidthField.get_ValueLong(profileRecord)
                                                 } into c
-                                                where c.bandwidth == cpcmch_channelBandwidth_t.CPCMCH_BW_NONE
+                                                where c.bandwidth == (cpcmch_channelBandwidth_t)(-1)
                                                 select c.profileRecord;
 
                 return matchingProfileBandwidths.Any();
@@ -120,7 +120,7 @@ namespace XpaCore.CommonTier.MptDmrTrunking
             // This is the fallback when there are no profiles: a stored bandwidth of 0 means
             // narrow band.
             var bandwidthField = trunkedChannelBlocksItem.Fields[dsdbm_mpt_trunking_fields.DSDBM_MPT_TRK_BANDWIDTH];
-            return bandwidthField.ValueLong(recordNumber) == 0;
+            return bandwidthField.get_ValueLong(recordNumber) == 0;
         }
     }
 }

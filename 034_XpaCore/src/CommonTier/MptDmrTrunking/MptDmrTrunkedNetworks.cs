@@ -2,7 +2,6 @@ using System.Linq;
 
 using Garteno.DataSchema;
 using Garteno.DataSchema.Torso;
-using Garteno.Utilities.Collections;
 
 using TerminalSupportSoftwareResources.Properties;
 
@@ -76,7 +75,7 @@ namespace XpaCore.CommonTier.MptDmrTrunking
             if (networkRecordNumber == 0)
             {
                 // Not using a network, so return Invalid.
-                return dsdbm_dmrNetworkType_t.INVALID;
+                return (dsdbm_dmrNetworkType_t)(-1);
             }
 
             return GetNetworkType(provider, networkRecordNumber);
@@ -97,7 +96,7 @@ namespace XpaCore.CommonTier.MptDmrTrunking
             if (!networkItem.Fields.Exists(dsdbm_mpt_networks.DSDBM_TRUNKED_NETWORK_TYPE))
             {
                 //default to tier II if there is no trunked network type field
-                return dsdbm_dmrNetworkType_t.DSDBM_DMR_TIER_II_NETWORK_TYPE;
+                return dsdbm_dmrNetworkType_t.DSDBM_DMR_TRUNKED;
             }
             return (dsdbm_dmrNetworkType_t)networkItem.Fields[dsdbm_mpt_networks.DSDBM_TRUNKED_NETWORK_TYPE].get_ValueLong(networkRecord);
         }

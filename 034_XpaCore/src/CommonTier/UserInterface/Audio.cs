@@ -36,7 +36,7 @@ namespace XpaCore.CommonTier.UserInterface
 
       // The MPT base record is read only if it exists, so a provider without it gives false here
       // instead of indexing a missing item.
-      var isProgrammableTrunkedEnabled = provider.Items.Exists(dsdbm_items_main.DSDBM_MPT_BASE_RECORD) &&
+      var isProgrammableTrunkedEnabled = provider.Items.Exists((int)dsdbm_items_main.DSDBM_MPT_BASE_RECORD) &&
                                          (provider.Items[(int) dsdbm_items_main.DSDBM_MPT_BASE_RECORD].Fields["DSDBM_MPT_EXTENDED_ALC_ENABLED"].get_ValueLong(1) == 1);
 
       return isProgrammableChannelEnabled || isProgrammableTrunkedEnabled;

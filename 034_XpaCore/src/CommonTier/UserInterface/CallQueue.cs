@@ -16,10 +16,10 @@ namespace XpaCore.CommonTier.UserInterface
     {
       // The conventional/P25 idle entry is tied to the call queue menu item. The MPT/DMR trunked
       // idle entry is tied to the call disposition list menu item.
-      UpdateIdleDisplayCallQueueFlag(provider, functionKeys, menu, dsdbm_items_head.DSDBM_HEAD_IDLE_DISPLAY_CONTEXT_ITEM, "DSDBM_IDLE_DISPLAY_CALL_QUEUE", 
-        functionKeys.IsFunctionAssignedToConventionalOrP25Key(provider, pcapps_functionKey_t.gui_emulator_menu_item_call_queue), dsdbm_items_head.DSDBM_HEAD_MENU_ITEM_CALL_QUEUE);
-      UpdateIdleDisplayCallQueueFlag(provider, functionKeys, menu, dsdbm_items_head.DSDBM_HEAD_MPT_IDLE_DISPLAY_CONTEXT_ITEM, "DSDBM_MPT_IDLE_DISPLAY_CALL_QUEUE", 
-        functionKeys.IsFunctionAssignedToMptOrDmrTrunkedKey(provider, pcapps_functionKey_t.gui_emulator_menu_item_call_queue), dsdbm_items_head.DSDBM_HEAD_MENU_ITEM_CALL_DISPOSITION_LIST);
+      UpdateIdleDisplayCallQueueFlag(provider, functionKeys, menu, dsdbm_items_head.DSDBM_IDLE_DISPLAY_BEHAVIOUR, "DSDBM_IDLE_DISPLAY_CALL_QUEUE", 
+        functionKeys.IsFunctionAssignedToConventionalOrP25Key(provider, pcapps_functionKey_t.PCAPPS_FK_CALL_QUEUE), dsdbm_items_head.DSDBM_MENU_STRUCTURE_CONVENTIONAL);
+      UpdateIdleDisplayCallQueueFlag(provider, functionKeys, menu, dsdbm_items_head.DSDBM_MPT_IDLE_DISPLAY_BEHAVIOUR, "DSDBM_MPT_IDLE_DISPLAY_CALL_QUEUE", 
+        functionKeys.IsFunctionAssignedToMptOrDmrTrunkedKey(provider, pcapps_functionKey_t.PCAPPS_FK_CALL_QUEUE), dsdbm_items_head.DSDBM_MENU_STRUCTURE_TRUNKED);
     }
 
     private void UpdateIdleDisplayCallQueueFlag(Iprovider provider, FunctionKeys functionKeys, Menu menu, dsdbm_items_head idleItem, string idleUiid, bool isAssignedToFunctionKey, dsdbm_items_head menuItem)
@@ -27,7 +27,7 @@ namespace XpaCore.CommonTier.UserInterface
       // In 9.1.1.0 callqueue accessibility was split into the idle context item menu item and the menu item.  However 
       // the loading of the menu item didn't take place due to not downloading changes in PCTT.  This code remains to cope
       // with the situation that PCTT wasn't downloaded with the new code.
-      var idleContextItemEnabled = dsdbm_enable_t.dsdbm_enable;
+      var idleContextItemEnabled = dsdbm_enable_t.DSDBM_ENABLED;
       var headItem = provider.HeadPartition.Items[(int) idleItem];
 
       // The idle context entry is turned off when the call queue can be reached through a function
@@ -35,7 +35,7 @@ namespace XpaCore.CommonTier.UserInterface
       if (isAssignedToFunctionKey ||
           menu.IsMenuItemEnabled(provider, menuItem, uichwm_menuActionId_t.uichwm_actionId_noAssociatedAction))
       {
-        idleContextItemEnabled = dsdbm_enable_t.dsdbm_disable;
+        idleContextItemEnabled = dsdbm_enable_t.DSDBM_DISABLED;
       }
 
       // The flag is always written to record 1, so an earlier disabled value goes back to enabled

@@ -5,7 +5,6 @@ using Garteno.DataSchema.Head;
 using Garteno.DataSchema.Torso;
 using Garteno.Utilities;
 using TerminalSupportSoftwareResources.Properties;
-using XpaCore.Util;
 using dsdbm_items_head = Garteno.DataSchema.dsdbm_items_head;
 using IdbField = Types.IdbField;
 using IdbItem = Types.IdbItem;
@@ -54,9 +53,9 @@ namespace XpaCore.CommonTier.UserInterface
             IdbField rtcSync = provider.Items[(int)dsdbm_items_torso.DSDBM_GPS_TORSO].Fields["DSDBM_SYNC_CLOCK_FROM_GPS"];
             // Sync is only cleared on a change away from enabled, and the message only appears
             // when sync was actually on, so the user is not told twice.
-            if (oldValue == dsdbm_enable_t.DSDBM_ENABLE_TRUE && rtcSync.get_ValueLong(1) == (int)dsdbm_enable_t.DSDBM_ENABLE_TRUE)
+            if (oldValue == dsdbm_enable_t.DSDBM_ENABLED && rtcSync.get_ValueLong(1) == (int)dsdbm_enable_t.DSDBM_ENABLED)
             {
-                rtcSync.set_ValueLong(1, (int)dsdbm_enable_t.DSDBM_ENABLE_FALSE);
+                rtcSync.set_ValueLong(1, (int)dsdbm_enable_t.DSDBM_DISABLED);
                 string rtcSyncLabel = messenger.GetFieldLabel("DSDBM_SYNC_CLOCK_FROM_GPS");
                 messenger.MsgBox(Resources._Tk0_HasAlsoBeenDisabled, MsgBoxStyle.Exclamation, rtcSyncLabel);
             }
@@ -64,19 +63,19 @@ namespace XpaCore.CommonTier.UserInterface
 
         public virtual void OnFunctionKeyOrMenuItemEnabled(Types.Iprovider provider, ITransMessage messenger)
         {
-            IdbField clockEnabled = provider.HeadPartition.Items[(int)dsdbm_items_head.DSDBM_UI_HEAD].Fields["DSDBM_CLOCK_ENABLED"];
-            if (clockEnabled.get_ValueLong(1) == (int)dsdbm_enable_t.DSDBM_ENABLE_FALSE)
+            IdbField clockEnabled = provider.HeadPartition.Items[(int)dsdbm_items_head.DSDBM_UI].Fields["DSDBM_CLOCK_ENABLED"];
+            if (clockEnabled.get_ValueLong(1) == (int)dsdbm_enable_t.DSDBM_DISABLED)
             {
-                clockEnabled.set_ValueLong(1, (int)dsdbm_enable_t.DSDBM_ENABLE_TRUE);
+                clockEnabled.set_ValueLong(1, (int)dsdbm_enable_t.DSDBM_ENABLED);
                 // Passes FALSE as the old value so the handler skips clearing menus and function
                 // keys, which would undo the item that was just enabled.
-                OnEnableClockValidated(provider, messenger, dsdbm_enable_t.DSDBM_ENABLE_FALSE);                
+                OnEnableClockValidated(provider, messenger, dsdbm_enable_t.DSDBM_DISABLED);                
             }
         }
 
         public virtual bool ValidateEnableClock(ITransMessage messenger, dsdbm_enable_t newValue)
         {
-            if (newValue == dsdbm_enable_t.DSDBM_ENABLE_FALSE)
+            if (newValue == dsdbm_enable_t.DSDBM_DISABLED)
             {
                 MsgBoxResult result = messenger.MsgBox(Resources.DisablingTheClockWillDeactiveClockFunctionKeysAndMenus,
                                    MsgBoxStyle.YesNo | MsgBoxStyle.Critical | MsgBoxStyle.Question);
@@ -94,10 +93,10 @@ namespace XpaCore.CommonTier.UserInterface
             // Runs on every change; DisableRtcSync itself acts only when the old value was
             // enabled.
             DisableRtcSync(provider, messenger, oldValue);
-            if (oldValue == dsdbm_enable_t.DSDBM_ENABLE_TRUE)
+            if (oldValue == dsdbm_enable_t.DSDBM_ENABLED)
             {
                 ClearClockMenuItems(provider);
-                _functionKeys.ResetFunctionKeysToNone(provider, pcapps_functionKey_t.DSDBM_SK_UTIL_TIME_CLOCK_DISPLAY);
+                _functionKeys.ResetFunctionKeysToNone(provider, pcapps_functionKey_t.PCAPPS_FK_VIEW_TIME_AND_DATE);
             }
         }
 
@@ -111,16 +110,16 @@ namespace XpaCore.CommonTier.UserInterface
                                          };
 
             var clockMenus = new[] { 
-                provider.HeadPartition.Items[(int)dsdbm_items_head.DSDBM_UI_MENU_ITEM_CLOCK], 
-                provider.HeadPartition.Items[(int)dsdbm_items_head.DSDBM_UI_MENU_ITEM_TIME_DATE_SETTINGS],
-                provider.HeadPartition.Items[(int)dsdbm_items_head.DSDBM_UI_MENU_ITEM_TIME_DATE_SETTINGS_MANUAL]
+                provider.HeadPartition.Items[(int)dsdbm_items_head.DSDBM_MENU_STRUCTURE_CONVENTIONAL], 
+                provider.HeadPartition.Items[(int)dsdbm_items_head.DSDBM_MENU_STRUCTURE_TRUNKED],
+                provider.HeadPartition.Items[(int)dsdbm_items_head.DSDBM_MENU_STRUCTURE_APCO]
             };
 
             foreach (IdbItem clockMenu in clockMenus)
             {
                 foreach (uichwm_menuActionId_t menuItemToDisable in menuItemsToDisable)
                 {
-                    _menu.ChangeMenuItemState(clockMenu, menuItemToDisable, dsdbm_enable_t.DSDBM_ENABLE_FALSE);
+                    _menu.ChangeMenuItemState(clockMenu, menuItemToDisable, dsdbm_enable_t.DSDBM_DISABLED);
                 }
 
                 // Each clock menu item is checked on its own after its children are cleared,
@@ -135,7 +134,7 @@ namespace XpaCore.CommonTier.UserInterface
                 && !_menu.IsMenuItemEnabled(provider, (dsdbm_items_head)menuItem.ItemID, uichwm_menuActionId_t.DSDBM_HCMI_SOME_TIME_DATE_SETTINGS_MANUAL))
             {
                 // If any child nodes are visible, then don't disable the main menu item.
-                _menu.SetMenuItemState(provider, 161, dsdbm_enable_t.DSDBM_ENABLE_FALSE, (dsdbm_items_head)menuItem.ItemID);
+                _menu.SetMenuItemState(provider, 161, dsdbm_enable_t.DSDBM_DISABLED, (dsdbm_items_head)menuItem.ItemID);
             }
         }
 
@@ -151,15 +150,15 @@ namespace XpaCore.CommonTier.UserInterface
                 return true;
             }
 
-            if (_menu.IsMenuItemEnabled(provider, dsdbm_items_head.DSDBM_UI_MENU_ITEM_CLOCK, uichwm_menuActionId_t.DSDBM_HCMI_SOME_TIME_DATE_SETTINGS)
-                || _menu.IsMenuItemEnabled(provider, dsdbm_items_head.DSDBM_UI_MENU_ITEM_TIME_DATE_SETTINGS_MANUAL, uichwm_menuActionId_t.DSDBM_HCMI_SOME_TIME_DATE_SETTINGS))
+            if (_menu.IsMenuItemEnabled(provider, dsdbm_items_head.DSDBM_MENU_STRUCTURE_CONVENTIONAL, uichwm_menuActionId_t.DSDBM_HCMI_SOME_TIME_DATE_SETTINGS)
+                || _menu.IsMenuItemEnabled(provider, dsdbm_items_head.DSDBM_MENU_STRUCTURE_APCO, uichwm_menuActionId_t.DSDBM_HCMI_SOME_TIME_DATE_SETTINGS))
             {
                 messenger.MsgBox(Resources.LocalTimeConfigurationNotValid, MsgBoxStyle.Exclamation);
                 return false;
             }
 
             if (provider.Torso().DSDBM_GPS_DISPLAY_OPTIONS_VIRTUAL.Any(
-                r => r.DSDBM_GPS_DISPLAY_OPTION == uichwm_gpsScroll_t.DSDBM_HCMI_GPS_LOCAL_TIME))
+                r => r.DSDBM_GPS_DISPLAY_OPTION == uichwm_gpsScroll_t.GPS_SCROLL_LOCAL_TIME))
             {
                 messenger.MsgBox(Resources.LocalTimeGpsDisplayOptionNotValid, MsgBoxStyle.Exclamation);
                 return false;
@@ -211,7 +210,7 @@ namespace XpaCore.CommonTier.UserInterface
                 row.DSDBM_TIME_ZONE_UTC_OFFSET_VIRTUAL = FormatTimeSpan(TimeSpan.FromMinutes(utcOffsetInMinutes));
             }
 
-            _labelUtil.CopyLabelsFromAlphaLabelItem(provider, dsdbm_items_main.DSDBM_TIME_ZONE_DISPLAY, "DSDBM_TIME_ZONE_LABEL", "DSDBM_TIME_ZONE_LABEL_POINTER");
+            _labelUtil.CopyLabelsFromAlphaLabelItem(provider, (Garteno.DataSchema.dsdbm_items_main)dsdbm_items_main.DSDBM_TIME_ZONE_DISPLAY, "DSDBM_TIME_ZONE_LABEL", "DSDBM_TIME_ZONE_LABEL_POINTER");
         }
 
         /// <summary>
@@ -231,7 +230,7 @@ namespace XpaCore.CommonTier.UserInterface
                 row.DSDBM_TIME_ZONE_UTC_OFFSET = (int)timeSpan.TotalMinutes;
             }
 
-            _labelUtil.CopyLabelsToAlphaLabelItem(provider, dsdbm_items_main.DSDBM_TIME_ZONE_DISPLAY, "DSDBM_TIME_ZONE_LABEL", "DSDBM_TIME_ZONE_LABEL_POINTER", dsdbm_alphaLabelType_t.DSDBM_ALPHA_LABEL_TYPE_TIME_ZONE_DISPLAY);
+            _labelUtil.CopyLabelsToAlphaLabelItem(provider, (Garteno.DataSchema.dsdbm_items_main)dsdbm_items_main.DSDBM_TIME_ZONE_DISPLAY, "DSDBM_TIME_ZONE_LABEL", "DSDBM_TIME_ZONE_LABEL_POINTER", dsdbm_alphaLabelType_t.DSDBM_ALT_LOCAL_TIME_DISPLAY);
         }
 
         public virtual void ProcessNewTimeZoneEntry(Types.Iprovider provider)
@@ -254,16 +253,16 @@ namespace XpaCore.CommonTier.UserInterface
 
         public void CopyFromTimeFormatToClockFormat(Types.Iprovider sourceProvider, Types.Iprovider destinationProvider)
         {
-            var sourceClockItem = sourceProvider.HeadPartition.Items[(int)dsdbm_items_head.DSDBM_UI_HEAD];
-            var destinationClockItem = destinationProvider.HeadPartition.Items[(int)dsdbm_items_head.DSDBM_UI_HEAD];
+            var sourceClockItem = sourceProvider.HeadPartition.Items[(int)dsdbm_items_head.DSDBM_UI];
+            var destinationClockItem = destinationProvider.HeadPartition.Items[(int)dsdbm_items_head.DSDBM_UI];
             // Copies record 1 only; the head UI item holds a single record.
             destinationClockItem.Fields["DSDBM_CLOCK_FORMAT"].set_ValueLong(1, (int)sourceClockItem.Fields["DSDBM_TIME_FORMAT"].get_ValueLong(1));
         }
 
         public void CopyFromClockFormatToTimeFormat(Types.Iprovider sourceProvider, Types.Iprovider destinationProvider)
         {
-            var sourceClockItem = sourceProvider.HeadPartition.Items[(int)dsdbm_items_head.DSDBM_UI_HEAD];
-            var destinationClockItem = destinationProvider.HeadPartition.Items[(int)dsdbm_items_head.DSDBM_UI_HEAD];
+            var sourceClockItem = sourceProvider.HeadPartition.Items[(int)dsdbm_items_head.DSDBM_UI];
+            var destinationClockItem = destinationProvider.HeadPartition.Items[(int)dsdbm_items_head.DSDBM_UI];
             destinationClockItem.Fields["DSDBM_TIME_FORMAT"].set_ValueLong(1, (int)sourceClockItem.Fields["DSDBM_CLOCK_FORMAT"].get_ValueLong(1));
         }
 

@@ -18,7 +18,7 @@ namespace XpaCore.CommonTier.UserInterface
         /// </summary>
         public virtual void OnDisplayLastDialledCallValidated(Iprovider provider)
         {
-            if (DisplayLastDialledCallSetting(provider) == dsdbm_displayLastDialledCall_t.not_shown)
+            if (DisplayLastDialledCallSetting(provider) == dsdbm_displayLastDialledCall_t.DSDBM_DISPLAY_NEVER)
             {
                 var dsdbmLastDialledCallDisplayTime = (provider as IProviderReader<IdbPartition>).HeadPartition.Items[itemNumber.cpsys_dispRadioStatePreferences]["DSDBM_LAST_DIALLED_CALL_DISPLAY_TIME"];
                 dsdbmLastDialledCallDisplayTime.set_ValueLong(1, dsdbmLastDialledCallDisplayTime.DefaultValueLong);

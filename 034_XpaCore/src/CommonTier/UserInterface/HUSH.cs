@@ -1,3 +1,5 @@
+using Garteno.DataSchema;
+
 namespace XpaCore.CommonTier.UserInterface
 {
     /// <summary>

@@ -14,7 +14,7 @@ namespace XpaCore.CommonTier.UserInterface
         /// </summary>
         public virtual bool IsOnOffButtonEnabled(Iprovider provider)
         {
-            DSDBM_SPECS specs = provider.Head().DSDBM_SPECS;
+            Garteno.DataSchema.Head.DSDBM_SPECS specs = provider.Head().DSDBM_SPECS;
             return (specs.DbItem.Fields.Exists("DSDBM_DISABLE_ON_OFF_BUTTON") == false  || specs[1].DSDBM_DISABLE_ON_OFF_BUTTON.ToBool() == false);
         }
 
@@ -26,10 +26,10 @@ namespace XpaCore.CommonTier.UserInterface
         {
             if (provider.Head().DSDBM_SPECS[1].DSDBM_DISABLE_ON_OFF_BUTTON.ToBool() == true)
             {
-                DSDBM_SPECSRow specsTorso = provider.Torso().DSDBM_SPECS[1];
+                Garteno.DataSchema.Torso.DSDBM_SPECSRow specsTorso = provider.Torso().DSDBM_SPECS[1];
                 specsTorso.DSDBM_SPECS_POWER_ON_MODE = uicm_powerUpOption_t.power_on_to_operational;
                 specsTorso.DSDBM_SPECS_AUTO_POWER_DOWN_TIMER = 0;
-                specsTorso.DSDBM_SPECS_RESET_ON_ERROR = dsdbm_enable_t.enabled;
+                specsTorso.DSDBM_SPECS_RESET_ON_ERROR = dsdbm_enable_t.DSDBM_ENABLED;
             }
         }
     }

@@ -16,7 +16,7 @@ namespace XpaCore.CommonTier.UserInterface
         public virtual bool IsConfidenceTonesLevelSetToIndicatorLevel(Iprovider provider)
         {
             IdbField confidenceToneLevelField = ((IPartitionReader)provider).Items[itemNumber.cpsys_tons].Fields["ConfidenceTonesLevel"];
-            return confidenceToneLevelField.get_ValueLong() == (int)uicmin_confidenceToneLevel_t.indicator_level;
+            return confidenceToneLevelField.get_ValueLong() == (int)uicmin_confidenceToneLevel_t.UICMIN_CONFIDENCE_TONES_SAME_AS_INDICATOR_LEVEL;
         }
 
         /// <summary>
@@ -26,10 +26,10 @@ namespace XpaCore.CommonTier.UserInterface
         public virtual bool CheckForUnsupportedConfidenceToneLevel(Iprovider sourceProvider, ITransMessage messenger)
         {
             var confidenceToneLevel = sourceProvider.Items[itemNumber.cpsys_tons].Fields["ConfidenceTonesLevel"];
-            if (confidenceToneLevel.get_ValueLong() == (int)uicmin_confidenceToneLevel_t.indicator_level)
+            if (confidenceToneLevel.get_ValueLong() == (int)uicmin_confidenceToneLevel_t.UICMIN_CONFIDENCE_TONES_SAME_AS_INDICATOR_LEVEL)
             {
                 string fieldName = messenger.GetFieldLabel("ConfidenceTonesLevel");
-                string enumName = confidenceToneLevel.GetEnumString((int)uicmin_confidenceToneLevel_t.indicator_level);
+                string enumName = confidenceToneLevel.GetEnumString((int)uicmin_confidenceToneLevel_t.UICMIN_CONFIDENCE_TONES_SAME_AS_INDICATOR_LEVEL);
                 messenger.MsgBox(Properties.Resources._IsNotASupportedValueFor_InTheTargetDatabaseVersion, Microsoft.VisualBasic.MsgBoxStyle.Exclamation, enumName, fieldName);
                 return false;
             }
@@ -44,18 +44,18 @@ namespace XpaCore.CommonTier.UserInterface
         /// </summary>
         public virtual bool ValidateSetToSameAsIndicatorLevel(Iprovider provider, uicmin_confidenceToneLevel_t newValue, Menu menu, FunctionKeys functionKeys, ITransMessage messenger)
         {
-            if (newValue != uicmin_confidenceToneLevel_t.indicator_level)
+            if (newValue != uicmin_confidenceToneLevel_t.UICMIN_CONFIDENCE_TONES_SAME_AS_INDICATOR_LEVEL)
             {
                 return true;
             }
 
-            bool assignedToKeypressAccept = functionKeys.IsFunctionAssignedToKey(provider, pcapps_functionKey_t.keypress_tone_enable) || functionKeys.IsFunctionAssignedToKey(provider, pcapps_functionKey_t.keypress_tone_enable_accept);
-            bool isMenuEnabled = IsMenuItemEnabledIfPresent(provider, dsdbm_items_head.kpadMenuStructure, menu);
-            bool isMenuEnabledMpt = IsMenuItemEnabledIfPresent(provider, dsdbm_items_head.mptKeypadMenuStructure, menu);
+            bool assignedToKeypressAccept = functionKeys.IsFunctionAssignedToKey(provider, pcapps_functionKey_t.PCAPPS_FK_KEYPRESS_TONE_TOG) || functionKeys.IsFunctionAssignedToKey(provider, VirtualFunctionKeys.keypress_tone_enable_accept);
+            bool isMenuEnabled = IsMenuItemEnabledIfPresent(provider, dsdbm_items_head.DSDBM_MENU_STRUCTURE_CONVENTIONAL, menu);
+            bool isMenuEnabledMpt = IsMenuItemEnabledIfPresent(provider, dsdbm_items_head.DSDBM_MENU_STRUCTURE_TRUNKED, menu);
             // Counts as an MPT device only if the networks item exists and holds at least one
             // record.
             bool mptDeviceMenu = ((IPartitionReader)provider).Items.Exists(itemNumber.cpsys_mptNetworks) && ((IPartitionReader)provider).Items[itemNumber.cpsys_mptNetworks].RecordCount > 0;
-            bool keypressToneEnableMenuEnabled = IsMenuItemEnabledIfPresent(provider, dsdbm_items_head.menuKeypadToneEnable, menu);
+            bool keypressToneEnableMenuEnabled = IsMenuItemEnabledIfPresent(provider, dsdbm_items_head.DSDBM_MENU_STRUCTURE, menu);
 
             if (assignedToKeypressAccept || isMenuEnabled || isMenuEnabledMpt || (mptDeviceMenu && keypressToneEnableMenuEnabled))
             {
@@ -68,8 +68,8 @@ namespace XpaCore.CommonTier.UserInterface
             // It is switched to disabled instead, and true is returned.
             if (!mptDeviceMenu && keypressToneEnableMenuEnabled)
             {
-                IdbItem dsdbmMenuDsc = (provider as IProviderReader<IdbPartition>).HeadPartition.Items[(int)dsdbm_items_head.menuKeypadToneEnable];
-                menu.ChangeMenuItemState(dsdbmMenuDsc, uichwm_menuActionId_t.keypress_tones_enable, dsdbm_enable_t.disabled);
+                IdbItem dsdbmMenuDsc = (provider as IProviderReader<IdbPartition>).HeadPartition.Items[(int)dsdbm_items_head.DSDBM_MENU_STRUCTURE];
+                menu.ChangeMenuItemState(dsdbmMenuDsc, uichwm_menuActionId_t.keypress_tones_enable, dsdbm_enable_t.DSDBM_DISABLED);
             }
 
             return true;
@@ -116,13 +116,13 @@ namespace XpaCore.CommonTier.UserInterface
         private bool OnAssignKeypress(Iprovider provider, Func<string> getLabel, string message, ITransMessage messenger)
         {
             IdbField confidenceTonesLevel = ((IPartitionReader)provider).Items[itemNumber.cpsys_tons].Fields["ConfidenceTonesLevel"];
-            if (confidenceTonesLevel.get_ValueLong() != (int)uicmin_confidenceToneLevel_t.indicator_level)
+            if (confidenceTonesLevel.get_ValueLong() != (int)uicmin_confidenceToneLevel_t.UICMIN_CONFIDENCE_TONES_SAME_AS_INDICATOR_LEVEL)
             {
                 return true;
             }
 
             string fieldName = messenger.GetFieldLabel("ConfidenceTonesLevel");
-            string enumName = confidenceTonesLevel.GetEnumString((int)uicmin_confidenceToneLevel_t.indicator_level);
+            string enumName = confidenceTonesLevel.GetEnumString((int)uicmin_confidenceToneLevel_t.UICMIN_CONFIDENCE_TONES_SAME_AS_INDICATOR_LEVEL);
             messenger.MsgBox(message, Microsoft.VisualBasic.MsgBoxStyle.Exclamation, getLabel(), fieldName, enumName);
             return false;
         }

@@ -45,9 +45,9 @@ namespace XpaCore.CommonTier.PreProgramValidation.FccNarrowbanding
 
             var restrictedNetworkModulationTypes = new HashSet<cpapcv_networkModulationType_t>()
             {
-                cpapcv_networkModulationType_t.cpapcv_networkModulationType_digitalC4FM,
-                cpapcv_networkModulationType_t.cpapcv_networkModulationType_analogNbFm,
-                cpapcv_networkModulationType_t.cpapcv_networkModulationType_digitalCQPSK
+                cpapcv_networkModulationType_t.DSDBM_APCO_P25_CONV_NETWORK,
+                cpapcv_networkModulationType_t.DSDBM_ANALOG_NETWORK,
+                cpapcv_networkModulationType_t.DSDBM_APCO_P25_TRUNKED_NETWORK
             };
 
             // Without the displayed profile type item no network filtering is possible, so every

@@ -2,7 +2,6 @@ using System.Linq;
 
 using Garteno.DataSchema;
 using Garteno.Utilities;
-using Garteno.Utilities.Collections;
 
 using Types;
 
