@@ -313,4 +313,24 @@ ErrorHandler:
 
     End Function
 
+    ' Changes that the tier validators defer until validation has passed, run once in the order
+    ' they were added.
+    Private ReadOnly mcolSideEffects As New List(Of Action)
+
+    Public Sub AddSideEffect(ByVal sideEffect As Action) Implements Ivalidator.AddSideEffect
+        mcolSideEffects.Add(sideEffect)
+    End Sub
+
+    Public Sub ClearSideEffects() Implements Ivalidator.ClearSideEffects
+        mcolSideEffects.Clear()
+    End Sub
+
+    Public Sub RunSideEffects() Implements Ivalidator.RunSideEffects
+        Dim sideEffects As Action() = mcolSideEffects.ToArray()
+        mcolSideEffects.Clear()
+        For Each sideEffect As Action In sideEffects
+            sideEffect()
+        Next
+    End Sub
+
 End Class

@@ -36,7 +36,7 @@ namespace Types
         /// <summary>
         /// Checks value for currentUiid against the dependent field in the same record.
         /// </summary>
-        bool ValidateMutualExclusiveFields(string currentUiid, string dependentUiid, int value, int recordNumber);
+        bool ValidateMutualExclusiveFields(string currentUiid, string dependentUiid, int value, int recordNumber, [System.Runtime.InteropServices.Optional, System.Runtime.InteropServices.DefaultParameterValue(false)] ref bool depFieldUpdated);
 
         void AddSideEffect(Action sideEffect);
 

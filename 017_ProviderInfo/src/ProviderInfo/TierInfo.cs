@@ -479,6 +479,36 @@ namespace ProviderInfo
 
         #endregion
 
+        /// <summary>
+        /// This is an exact string match on the tier name. Unlisted tiers get an empty string.
+        /// </summary>
+        public string GetDefaultHardwareId()
+        {
+            switch (TierName)
+            {
+                case "TPA":
+                    return "TPAB1";
+                case "TMA STD":
+                    return "TMAB32";
+                case "TMA HP":
+                    return "TMAB34";
+                case "TMA TB":
+                    return "TMAB23";
+                case "TMA HP TB":
+                    return "TMAB25";
+                case "TMB":
+                    return "TMBB12";
+                case "TMB HP":
+                    return "TMBB14";
+                case "TMB TB":
+                    return "TMBB13";
+                case "TPD":
+                    return "TPDB";
+                default:
+                    return string.Empty;
+            }
+        }
+
         #region ItierInfo Implementation
         public ItierInfo Clone()
         {
