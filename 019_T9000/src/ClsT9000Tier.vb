@@ -134,7 +134,7 @@ Public Class clsT9000Tier
     End Property
 
 
-    Public Sub PreparePostTransferProcessing(sourceTierInfo As ItierInfo, destTierInfo As ItierInfo)
+    Public Sub PreparePostTransferProcessing(sourceTierInfo As ItierInfo, destTierInfo As ItierInfo) Implements Itier.PreparePostTransferProcessing
         ' This method is kept for backward compatibility
     End Sub
 
@@ -164,7 +164,7 @@ Public Class clsT9000Tier
     End Property
 
 
-    Public Function GenerateQuickRefCard(ByVal strPath As String, Optional ByVal lngTierDeviceID As Integer = 0) As Boolean
+    Public Function GenerateQuickRefCard(ByVal strPath As String, Optional ByVal lngTierDeviceID As Integer = 0) As Boolean Implements Itier.GenerateQuickRefCard
         Return False
     End Function
 

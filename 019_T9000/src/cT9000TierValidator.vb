@@ -12,7 +12,7 @@ Public Class cT9000TierValidator
     Private _validator As Ivalidator
     Private _primaryTier As Itier
 
-    Public Function AllowedToProgram(tier As Itier, providerFunc As Func(Of Iprovider), getRadioItemsByItemNumbers As Func(Of Iprovider, IEnumerable(Of Integer), Dictionary(Of Integer, IdbItem))) As Boolean
+    Public Function AllowedToProgram(tier As Itier, providerFunc As Func(Of Iprovider), getRadioItemsByItemNumbers As Func(Of Iprovider, IEnumerable(Of Integer), Dictionary(Of Integer, IdbItem))) As Boolean Implements ItierValidator.AllowedToProgram
         Return True
     End Function
 
@@ -105,7 +105,7 @@ Public Class cT9000TierValidator
         Return False
     End Function
 
-    Private Function ItierValidator_ExecuteByTriggerID(triggerID As String, recordNumber As Integer) As Boolean Implements ItierValidator.ExecuteByTriggerID
+    Private Function ItierValidator_ExecuteByTriggerID(triggerID As String, recordNumber As Integer, ParamArray arguments As Object()) As Boolean Implements ItierValidator.ExecuteByTriggerID
         Return False
     End Function
 
@@ -176,5 +176,13 @@ Public Class cT9000TierValidator
             _validator = value
         End Set
     End Property
+
+    Public Function HowManyRowsCanBeAddedToGrid(ByVal gridId As String) As Integer Implements ItierValidator.HowManyRowsCanBeAddedToGrid
+        Return -1
+    End Function
+
+    Public Sub AddSideEffect(ByVal sideEffect As Action) Implements ItierValidator.AddSideEffect
+        _validator.AddSideEffect(sideEffect)
+    End Sub
 
 End Class

@@ -18,7 +18,7 @@ Public Class clsT9000ProvOwn
                                                    ByVal DestKey As String, _
                                                    ByVal DestProvider As Iprovider, _
                                                    ByVal blnLastBackwardsCompatibilityCall As Boolean) _
-                                                    As Boolean Implements IproviderOwner.BackwardsCompatibility
+                                                    As Boolean Implements IproviderOwner.RunBackwardsCompatibility
         ' Always throws, so this owner never takes part in backwards compatibility conversion.
         Throw New NotSupportedException()
     End Function

@@ -135,7 +135,7 @@ Public Module mod9000BandLimits
 
         ReDim m_BandLimits(cNumBands - 1)
 
-        m_BandLimits(0).BandType = XpaCore.pcapps_radiobands_t.eRADIO_BAND_A4
+        m_BandLimits(0).BandType = XpaCore.pcapps_radiobands_t.PCAPPS_A4
         m_BandLimits(0).FreqMax = 88000000
         m_BandLimits(0).FreqMin = 66000000
         m_BandLimits(0).Display = cA4_DESC
@@ -161,7 +161,7 @@ Public Module mod9000BandLimits
         m_BandLimits(0).TxSubBands(0).SubBandMinTolerance = 5000000#
         m_BandLimits(0).TxSubBands(0).SubBandMaxTolerance = 5000000#
 
-        m_BandLimits(1).BandType = XpaCore.pcapps_radiobands_t.eRADIO_BAND_B1
+        m_BandLimits(1).BandType = XpaCore.pcapps_radiobands_t.PCAPPS_B1
         m_BandLimits(1).FreqMax = 174000000
         m_BandLimits(1).FreqMin = 136000000
         m_BandLimits(1).Display = cB1_DESC
@@ -187,7 +187,7 @@ Public Module mod9000BandLimits
         m_BandLimits(1).TxSubBands(0).SubBandMinTolerance = 10000000#
         m_BandLimits(1).TxSubBands(0).SubBandMaxTolerance = 10000000#
 
-        m_BandLimits(2).BandType = XpaCore.pcapps_radiobands_t.eRADIO_BAND_C0
+        m_BandLimits(2).BandType = XpaCore.pcapps_radiobands_t.PCAPPS_C0
         m_BandLimits(2).FreqMax = 225000000
         m_BandLimits(2).FreqMin = 174000000
         m_BandLimits(2).Display = cC0_DESC
@@ -211,7 +211,7 @@ Public Module mod9000BandLimits
         m_BandLimits(2).TxSubBands(0).SubBandMinTolerance = 10000000#
         m_BandLimits(2).TxSubBands(0).SubBandMaxTolerance = 10000000#
 
-        m_BandLimits(3).BandType = XpaCore.pcapps_radiobands_t.eRADIO_BAND_D1
+        m_BandLimits(3).BandType = XpaCore.pcapps_radiobands_t.PCAPPS_D1
         m_BandLimits(3).FreqMax = 266000000
         m_BandLimits(3).FreqMin = 216000000
         m_BandLimits(3).Display = cD1_DESC
@@ -235,7 +235,7 @@ Public Module mod9000BandLimits
         m_BandLimits(3).TxSubBands(0).SubBandMinTolerance = 10000000#
         m_BandLimits(3).TxSubBands(0).SubBandMaxTolerance = 10000000#
 
-        m_BandLimits(4).BandType = XpaCore.pcapps_radiobands_t.eRADIO_BAND_G2
+        m_BandLimits(4).BandType = XpaCore.pcapps_radiobands_t.PCAPPS_G2
         m_BandLimits(4).FreqMax = 400000000
         m_BandLimits(4).FreqMin = 350000000
         m_BandLimits(4).Display = cG2_DESC
@@ -259,7 +259,7 @@ Public Module mod9000BandLimits
         m_BandLimits(4).TxSubBands(0).SubBandMinTolerance = 10000000#
         m_BandLimits(4).TxSubBands(0).SubBandMaxTolerance = 10000000#
 
-        m_BandLimits(5).BandType = XpaCore.pcapps_radiobands_t.eRADIO_BAND_H5
+        m_BandLimits(5).BandType = XpaCore.pcapps_radiobands_t.PCAPPS_H5
         m_BandLimits(5).FreqMax = 470000000
         m_BandLimits(5).FreqMin = 400000000
         m_BandLimits(5).Display = cH5_DESC
@@ -283,7 +283,7 @@ Public Module mod9000BandLimits
         m_BandLimits(5).TxSubBands(0).SubBandMinTolerance = 10000000#
         m_BandLimits(5).TxSubBands(0).SubBandMaxTolerance = 10000000#
 
-        m_BandLimits(6).BandType = XpaCore.pcapps_radiobands_t.eRADIO_BAND_H6
+        m_BandLimits(6).BandType = XpaCore.pcapps_radiobands_t.PCAPPS_H6
         m_BandLimits(6).FreqMax = 530000000
         m_BandLimits(6).FreqMin = 450000000
         m_BandLimits(6).Display = cH6_DESC
@@ -308,7 +308,7 @@ Public Module mod9000BandLimits
         m_BandLimits(6).TxSubBands(0).SubBandMaxTolerance = 10000000#
 
 
-        m_BandLimits(7).BandType = XpaCore.pcapps_radiobands_t.eRADIO_BAND_H7
+        m_BandLimits(7).BandType = XpaCore.pcapps_radiobands_t.PCAPPS_H7
         m_BandLimits(7).FreqMax = 520000000
         m_BandLimits(7).FreqMin = 450000000
         m_BandLimits(7).Display = cH7_DESC
@@ -332,7 +332,7 @@ Public Module mod9000BandLimits
         m_BandLimits(7).TxSubBands(0).SubBandMinTolerance = 10000000#
         m_BandLimits(7).TxSubBands(0).SubBandMaxTolerance = 10000000#
 
-        m_BandLimits(8).BandType = XpaCore.pcapps_radiobands_t.eRADIO_BAND_K5
+        m_BandLimits(8).BandType = XpaCore.pcapps_radiobands_t.PCAPPS_K5
         m_BandLimits(8).FreqMax = 870000000
         m_BandLimits(8).FreqMin = 762000000
         m_BandLimits(8).Display = cK5_DESC
@@ -377,7 +377,7 @@ Public Module mod9000BandLimits
         m_BandLimits(8).TxSubBands(2).SubBandMaxTolerance = 10000000#
 
 
-        m_BandLimits(9).BandType = XpaCore.pcapps_radiobands_t.eRADIO_BAND_H4
+        m_BandLimits(9).BandType = XpaCore.pcapps_radiobands_t.PCAPPS_H4
         m_BandLimits(9).FreqMax = 420000000
         m_BandLimits(9).FreqMin = 380000000
         m_BandLimits(9).Display = cH4_DESC
@@ -402,7 +402,7 @@ Public Module mod9000BandLimits
         m_BandLimits(9).TxSubBands(0).SubBandMaxTolerance = 10000000#
 
 
-        m_BandLimits(10).BandType = XpaCore.pcapps_radiobands_t.eRADIO_BAND_L3
+        m_BandLimits(10).BandType = XpaCore.pcapps_radiobands_t.PCAPPS_L3
         m_BandLimits(10).FreqMax = 941000000
         m_BandLimits(10).FreqMin = 896000000
         m_BandLimits(10).Display = cL3_DESC
@@ -428,7 +428,7 @@ Public Module mod9000BandLimits
         m_BandLimits(10).TxSubBands(0).SubBandMinTolerance = 1000000#
         m_BandLimits(10).TxSubBands(0).SubBandMaxTolerance = 1000000#
 
-        m_BandLimits(11).BandType = XpaCore.pcapps_radiobands_t.eRADIO_BAND_C2
+        m_BandLimits(11).BandType = XpaCore.pcapps_radiobands_t.PCAPPS_C2
         m_BandLimits(11).FreqMax = 225000000
         m_BandLimits(11).FreqMin = 193000000
         m_BandLimits(11).Display = cC2_DESC
@@ -454,7 +454,7 @@ Public Module mod9000BandLimits
         m_BandLimits(11).TxSubBands(0).SubBandMinTolerance = 10000000#
         m_BandLimits(11).TxSubBands(0).SubBandMaxTolerance = 10000000#
 
-        m_BandLimits(12).BandType = XpaCore.pcapps_radiobands_t.eRADIO_BAND_HB
+        m_BandLimits(12).BandType = XpaCore.pcapps_radiobands_t.PCAPPS_HB
         m_BandLimits(12).FreqMax = 470000000
         m_BandLimits(12).FreqMin = 380000000
         m_BandLimits(12).Display = cHB_DESC

@@ -2,7 +2,6 @@ Imports XpaCore
 Imports Types
 Imports ComVectorLib1
 Imports DorteTia.VB6Library
-Imports TerminalSupportSoftwareResources.LanguageStrings
 
 Module modChannels
 
@@ -277,7 +276,7 @@ Module modChannels
                 ' zone and channel number. For item 5, the channel is the record itself.
                 With provider.Items(5)
                     Dim searchFields() As String = {"ZoneID", "DSDBM_CHANNEL_CHANNEL_NUMBER"}
-                    Dim searchValues() As Integer = {PresetCallZoneRef, PresetCallChannelRef}
+                    Dim searchValues() As Object = {PresetCallZoneRef, PresetCallChannelRef}
                     FieldIndex = .FindMatchBinary(searchFields, searchValues)
                 End With
             Case Else

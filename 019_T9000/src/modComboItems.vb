@@ -201,7 +201,7 @@ Module modComboItems
          ByVal xComboItems As List(Of String))
 
         Dim Tones As Integer
-        Dim Freqs() As String
+        Dim Freqs() As Integer
 
         'Get the toneset number
         Tones = objProvider.Field("48.BasedOnToneSet").ValueLong(RecordNr)
@@ -212,7 +212,7 @@ Module modComboItems
         ' Clear drops the placeholder, and AddRange throws ArgumentNullException if Freqs is
         ' Nothing. If the tone set yields no frequencies, the caller restores Undefined.
         xComboItems.Clear()
-        xComboItems.AddRange(Freqs)
+        xComboItems.AddRange(Freqs.Select(Function(f) CStr(f)))
 
 
     End Sub
@@ -870,7 +870,7 @@ Module modComboItems
         Next
 
         'Remove all actually used values from the combo
-        For row = 1 To objProvider.Items("1115").GetAField("ValueTracker").RecordCount
+        For row = 1 To objProvider.Items("1115").Fields("ValueTracker").RecordCount
             ' Every record's value is removed, the record being edited included. Values are
             ' matched as text.
             StatusValue = objProvider.Field("1115.ValueTracker").ValueLong(row)

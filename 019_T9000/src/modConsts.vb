@@ -11,6 +11,10 @@ Public Enum eNetworkSignallingTypes
     enstDtmf
     enstType99
     enstMDC1200
+    enstTwoTone = enstType99
+    enstAutoCall = enstNone
+    enstMFSK = 5
+    enstSelcallRspOnly = 6
 End Enum
 
 ''' <summary>

@@ -135,7 +135,7 @@ Module modFixedFormatBursts
             arrSort(2) = .Fields("DSDBM_SELCALL_FIXED_FORMAT_BURST_ID")
 
             ' Sort keys in priority order: signal system, then burst type, then burst id.
-            .SortValuesByField(arrSort)
+            .SortValuesByField(arrSort, 0)
 
         End With
 

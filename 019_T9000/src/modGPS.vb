@@ -1,6 +1,5 @@
 Imports Types
 Imports ComVectorLib1
-Imports Garteno.XpaPublicInterface.Utilities
 Imports XpaCore
 Imports System.Math
 

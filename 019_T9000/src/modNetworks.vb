@@ -17,8 +17,8 @@ Module modNetworks
     Sub GetAutoOverBeep(ByVal provider As Iprovider, ByVal derivedFieldID As String, ByVal recordNumber As Integer)
         Dim derivedField As Types.IdbField
         Dim autoOverBeepFrequencyField As Types.IdbField, networksItem As Types.IdbItem
-        derivedField = provider.Partitions.Reconfiguration.Fields(derivedFieldID)
-        networksItem = provider.Partitions.Reconfiguration.Items(21) ' items 21
+        derivedField = provider.Field(derivedFieldID)
+        networksItem = provider.Items(21) ' items 21
         autoOverBeepFrequencyField = networksItem.Fields("AutoOverBeepFrequency")
         ' The stored value is ten times the displayed Hz. "/" divides as floating point and CInt
         ' rounds halves to even, so a stored value that is not a multiple of 10 loses its last
@@ -36,8 +36,8 @@ Module modNetworks
     Sub SetAutoOverBeep(ByVal provider As Iprovider, ByVal derivedFieldID As String, ByVal recordNumber As Integer)
         Dim derivedField As Types.IdbField
         Dim autoOverBeepFrequencyField As Types.IdbField, networksItem As Types.IdbItem
-        derivedField = provider.Partitions.Reconfiguration.Fields(derivedFieldID)
-        networksItem = provider.Partitions.Reconfiguration.Items(21) ' items 21
+        derivedField = provider.Field(derivedFieldID)
+        networksItem = provider.Items(21) ' items 21
         autoOverBeepFrequencyField = networksItem.Fields("AutoOverBeepFrequency")
         ' This undoes the /10 in GetAutoOverBeep. It always produces a multiple of 10, so a stored
         ' value like 10005 comes back as 10000 after Get and Set.
@@ -57,11 +57,11 @@ Module modNetworks
         Dim txCyclingBeginField As Types.IdbField
         Dim repeatersItem As Types.IdbItem
         Dim txBegin As Integer
-        repeatersItem = provider.Partitions.Reconfiguration.Items(53)     ' I_REPEATERS = 53
+        repeatersItem = provider.Items(53)     ' I_REPEATERS = 53
         ' This uses the same rounding as GetAutoOverBeep. A stored value of 14255 shows as 1426,
         ' and SetTxCyclingBegin then writes 14260.
         txBegin = CInt(repeatersItem.Fields("TxBeginToneFreq").ValueLong(recordNumber) / 10) '10Hz resolution
-        txCyclingBeginField = provider.Partitions.Reconfiguration.Fields(derivedFieldID)
+        txCyclingBeginField = provider.Field(derivedFieldID)
         txCyclingBeginField.ValueLong(recordNumber) = txBegin
     End Sub
 
@@ -78,8 +78,8 @@ Module modNetworks
         Dim txCyclingBeginField As Types.IdbField
         Dim repeatersItem As Types.IdbItem
         Dim derivedFieldValue As Integer
-        derivedFieldValue = provider.Partitions.Reconfiguration.Fields(derivedFieldID).ValueLong(recordNumber)
-        repeatersItem = provider.Partitions.Reconfiguration.Items(53)     ' I_REPEATERS = 53
+        derivedFieldValue = provider.Field(derivedFieldID).ValueLong(recordNumber)
+        repeatersItem = provider.Items(53)     ' I_REPEATERS = 53
         txCyclingBeginField = repeatersItem.Fields("TxBeginToneFreq")
         ' This must stay the inverse of the /10 in GetTxCyclingBegin, or the value shown and the
         ' value programmed will drift apart.
@@ -99,10 +99,10 @@ Module modNetworks
         Dim txCyclingEndField As Types.IdbField
         Dim repeatersItem As Types.IdbItem
         Dim endTxToneFreq As Integer
-        repeatersItem = provider.Partitions.Reconfiguration.Items(53)     ' I_REPEATERS = 53
+        repeatersItem = provider.Items(53)     ' I_REPEATERS = 53
         ' This rounds the same way as GetTxCyclingBegin: stored halves go to the even Hz value.
         endTxToneFreq = CInt(repeatersItem.Fields("TxEndToneFreq").ValueLong(recordNumber) / 10) '10Hz resolution
-        txCyclingEndField = provider.Partitions.Reconfiguration.Fields(derivedFieldID)
+        txCyclingEndField = provider.Field(derivedFieldID)
         txCyclingEndField.ValueLong(recordNumber) = endTxToneFreq
     End Sub
 
@@ -119,8 +119,8 @@ Module modNetworks
         Dim txCyclingEndField As Types.IdbField
         Dim repeatersItem As Types.IdbItem
         Dim derivedFieldValue As Integer
-        derivedFieldValue = provider.Partitions.Reconfiguration.Fields(derivedFieldID).ValueLong(recordNumber)
-        repeatersItem = provider.Partitions.Reconfiguration.Items(53)     ' I_REPEATERS = 53
+        derivedFieldValue = provider.Field(derivedFieldID).ValueLong(recordNumber)
+        repeatersItem = provider.Items(53)     ' I_REPEATERS = 53
         txCyclingEndField = repeatersItem.Fields("TxEndToneFreq")
         txCyclingEndField.ValueLong(recordNumber) = derivedFieldValue * 10 'Scale to 0.1Hz when programming
     End Sub
@@ -136,8 +136,8 @@ Module modNetworks
     ''' </remarks>
     Sub SetSystemID(ByVal provider As Iprovider, ByVal derivedFieldID As String, ByVal recordNumber As Integer)
         Dim derivedValue As Integer, networkItem As Types.IdbItem
-        derivedValue = provider.Partitions.Reconfiguration.Fields(derivedFieldID).ValueLong(recordNumber)
-        networkItem = provider.Partitions.Reconfiguration.Items(21)    '21
+        derivedValue = provider.Field(derivedFieldID).ValueLong(recordNumber)
+        networkItem = provider.Items(21)    '21
         ' The derived System ID is stored unchanged as NetworkPointer, so GetSystemID shows the
         ' same number back.
         networkItem.Fields("NetworkPointer").ValueLong(recordNumber) = derivedValue
@@ -156,11 +156,11 @@ Module modNetworks
     Sub GetSystemID(ByVal provider As Iprovider, ByVal derivedFieldID As String, ByVal recordNumber As Integer)
         Dim networkId As Integer
         Dim networkItem As Types.IdbItem
-        networkItem = provider.Partitions.Reconfiguration.Items(21)    '21
+        networkItem = provider.Items(21)    '21
         networkId = networkItem.Fields("NetworkPointer").ValueLong(recordNumber)
-        provider.Partitions.Reconfiguration.Fields(derivedFieldID).ValueLong(recordNumber) = networkId
+        provider.Field(derivedFieldID).ValueLong(recordNumber) = networkId
         ' EmNetworkID is kept equal to the System ID every time the System ID is read.
-        provider.Partitions.Reconfiguration.Fields("EmNetworkID").ValueLong(recordNumber) = provider.Partitions.Reconfiguration.Fields(derivedFieldID).ValueLong(recordNumber)
+        provider.Field("EmNetworkID").ValueLong(recordNumber) = provider.Field(derivedFieldID).ValueLong(recordNumber)
     End Sub
 
     ''' <summary>
@@ -175,39 +175,39 @@ Module modNetworks
         Dim networkItem As Types.IdbItem
         Dim signallingFieldValue As Integer
         Dim signallingId As Integer
-        networkItem = provider.Partitions.Reconfiguration.Items(21)    '21
+        networkItem = provider.Items(21)    '21
         signallingFieldValue = networkItem.Fields("SignallingPointer").ValueLong(recordNumber)
         ' Signalling types with no Case below, including 0, leave the ID at 0.
         signallingId = 0
         Select Case networkItem.Fields("SignallingType").ValueLong(recordNumber)
             Case 1 ' Selcall
                 Dim selcallSystemItem As Types.IdbItem
-                selcallSystemItem = provider.Partitions.Reconfiguration.Items(29)
+                selcallSystemItem = provider.Items(29)
                 signallingId = ReadSignallingId(selcallSystemItem, "SelcallID", signallingFieldValue)
 
             Case 2 ' DTMF
                 Dim dtmfSignallingSystemItem As Types.IdbItem
-                dtmfSignallingSystemItem = provider.Partitions.Reconfiguration.Items(64)
+                dtmfSignallingSystemItem = provider.Items(64)
                 signallingId = ReadSignallingId(dtmfSignallingSystemItem, "DTMFNetworkSigSystemID", signallingFieldValue)
 
             Case 3 'T99
                 Dim T99SignallingSystemItem As Types.IdbItem
-                T99SignallingSystemItem = provider.Partitions.Reconfiguration.Items(37)
+                T99SignallingSystemItem = provider.Items(37)
                 signallingId = ReadSignallingId(T99SignallingSystemItem, "T99NetworkID", signallingFieldValue)
 
             Case 4 'MDC1200
                 Dim MDC1200SignallingSystemItem As Types.IdbItem
-                MDC1200SignallingSystemItem = provider.Partitions.Reconfiguration.Items(146)
+                MDC1200SignallingSystemItem = provider.Items(146)
                 signallingId = ReadSignallingId(MDC1200SignallingSystemItem, "DSDBM_MDC1200_NETWORK_SIG_SYSTEM_ID", signallingFieldValue)
 
             Case 6 ' DMR
                 Dim DMRSignallingSystemItem As Types.IdbItem
-                DMRSignallingSystemItem = provider.Partitions.Reconfiguration.Items(85)
+                DMRSignallingSystemItem = provider.Items(85)
                 signallingId = ReadSignallingId(DMRSignallingSystemItem, "DSDBM_NETWORK_DMR_T2_SYSTEM_ID", signallingFieldValue)
         End Select
         ' The derived field is always written, so a previous ID is cleared when the type has no
         ' matching system.
-        provider.Partitions.Reconfiguration.Fields(derivedFieldID).ValueLong(recordNumber) = signallingId
+        provider.Field(derivedFieldID).ValueLong(recordNumber) = signallingId
     End Sub
 
     Private Function ReadSignallingId(ByVal item As Types.IdbItem, ByVal idFieldName As String, ByVal pointerValue As Integer) As Integer
@@ -232,32 +232,32 @@ Module modNetworks
     Sub SetNetworkSignallingID(ByVal provider As Iprovider, ByVal derivedFieldID As String, ByVal recordNr As Integer)
         ' The pointer stays 0 when the signalling type matches no Case, including None.
         Dim id As Integer, networkItem As Types.IdbItem, pointer As Integer = 0
-        id = provider.Partitions.Reconfiguration.Fields(derivedFieldID).ValueLong(recordNr)
-        networkItem = provider.Partitions.Reconfiguration.Items(21)
+        id = provider.Field(derivedFieldID).ValueLong(recordNr)
+        networkItem = provider.Items(21)
         Select Case networkItem.Fields("SignallingType").ValueLong(recordNr)
             Case 0 'None
             Case 1 ' Selcall
                 Dim selcallSystemItem As Types.IdbItem
-                selcallSystemItem = provider.Partitions.Reconfiguration.Items(29)
+                selcallSystemItem = provider.Items(29)
                 pointer = FindSignallingSystemRecord(selcallSystemItem, "SignalSystemId", id)
 
             Case 2 ' DTMF
                 Dim dtmfSignallingSystemItem As Types.IdbItem
-                dtmfSignallingSystemItem = provider.Partitions.Reconfiguration.Items(64)
+                dtmfSignallingSystemItem = provider.Items(64)
                 pointer = FindSignallingSystemRecord(dtmfSignallingSystemItem, "DTMFNetworkSigSystemID", id)
             Case 3 'T99
                 Dim T99SignallingSystemItem As Types.IdbItem
-                T99SignallingSystemItem = provider.Partitions.Reconfiguration.Items(37)
+                T99SignallingSystemItem = provider.Items(37)
                 pointer = FindSignallingSystemRecord(T99SignallingSystemItem, "T99NetworkID", id)
 
             Case 4 'MDC1200
                 Dim MDC1200SignallingSystemItem As Types.IdbItem
-                MDC1200SignallingSystemItem = provider.Partitions.Reconfiguration.Items(146)
+                MDC1200SignallingSystemItem = provider.Items(146)
                 pointer = FindSignallingSystemRecord(MDC1200SignallingSystemItem, "DSDBM_MDC1200_NETWORK_SIG_SYSTEM_ID", id)
 
             Case 6 ' DMR
                 Dim DMRSignallingSystemItem As Types.IdbItem
-                DMRSignallingSystemItem = provider.Partitions.Reconfiguration.Items(85)
+                DMRSignallingSystemItem = provider.Items(85)
                 pointer = FindSignallingSystemRecord(DMRSignallingSystemItem, "DSDBM_NETWORK_DMR_T2_SYSTEM_ID", id)
         End Select
         ' EmergencyPointer is reset to this record's 0-based index on every signalling change.
@@ -295,15 +295,15 @@ Module modNetworks
     ''' </remarks>
     Sub GetSignallingOnPTTRelease(ByVal provider As Iprovider, ByVal derivedFieldID As String, ByVal recordNumber As Integer)
         Dim networkItem As Types.IdbItem
-        networkItem = provider.Partitions.Reconfiguration.Items(21)    '21
+        networkItem = provider.Items(21)    '21
         ' TrailingANI is checked first, so if both flags are 1 the derived value shows
         ' TRAILING_ANI.
         If networkItem.Fields("TrailingANI").ValueLong(recordNumber) = 1 Then
-            provider.Partitions.Reconfiguration.Fields(derivedFieldID).ValueLong(recordNumber) = pcapps_signallingOnPTTRelease_t.TRAILING_ANI
+            provider.Field(derivedFieldID).ValueLong(recordNumber) = pcapps_signallingOnPTTRelease_t.TRAILING_ANI
         ElseIf networkItem.Fields("AutoOverBeep").ValueLong(recordNumber) = 1 Then
-            provider.Partitions.Reconfiguration.Fields(derivedFieldID).ValueLong(recordNumber) = pcapps_signallingOnPTTRelease_t.AUTO_OVER_BEEP
+            provider.Field(derivedFieldID).ValueLong(recordNumber) = pcapps_signallingOnPTTRelease_t.AUTO_OVER_BEEP
         Else
-            provider.Partitions.Reconfiguration.Fields(derivedFieldID).ValueLong(recordNumber) = pcapps_signallingOnPTTRelease_t.NONE_SEL
+            provider.Field(derivedFieldID).ValueLong(recordNumber) = pcapps_signallingOnPTTRelease_t.NONE_SEL
         End If
     End Sub
 
@@ -321,10 +321,10 @@ Module modNetworks
         Dim networkItem As Types.IdbItem
         Dim trailingANIField, autoOverBeepField As Types.IdbField
         Dim signalingOnPTTRelease As pcapps_signallingOnPTTRelease_t
-        networkItem = provider.Partitions.Reconfiguration.Items(21)    '21
+        networkItem = provider.Items(21)    '21
         trailingANIField = networkItem.Fields("TrailingANI")
         autoOverBeepField = networkItem.Fields("AutoOverBeep")
-        signalingOnPTTRelease = provider.Partitions.Reconfiguration.Fields(derivedFieldID).ValueLong(recordNumber)
+        signalingOnPTTRelease = provider.Field(derivedFieldID).ValueLong(recordNumber)
         ' Both flags are cleared first so that at most one of them is left at 1. Any value other
         ' than the two handled below, NONE_SEL included, leaves both at 0.
         trailingANIField.ValueLong(recordNumber) = 0
@@ -347,7 +347,7 @@ Module modNetworks
     Sub SetNetworkIdNameFieldValue(ByVal provider As Iprovider, ByVal recordNumber As Integer)
         Dim networksItem As IdbItem
 
-        networksItem = provider.Partitions.Reconfiguration.Items(21)
+        networksItem = provider.Items(21)
         ' The navigator label is the tracker number alone when the name is null or empty,
         ' otherwise the number and name. Tracker 5 with name "North" gives "5 - North".
         If String.IsNullOrEmpty(networksItem.Fields("DSDBM_NETWORK_NAME_FOR_SERVICE_KIT").ValueString(recordNumber)) Then

@@ -18,7 +18,7 @@ Module modPersonalityOptions
         Dim personalitiesItem As IdbItem    'Item 44
         Dim maxAudioLevelList As VLong   'Two-element list containing the level of gain in db applied to this personality
 
-        personalitiesItem = provider.Partitions.Reconfiguration.Items(44)
+        personalitiesItem = provider.Items(44)
         ' The list must hold at least two elements, or the index 1 read below fails.
         maxAudioLevelList = personalitiesItem.Fields("MaxAudioLevel").ValueNumList(1)
         ' Element 0 goes to MaxAudio1 and element 1 to MaxAudio2. SetGenerateMicGain relies on
@@ -40,7 +40,7 @@ Module modPersonalityOptions
         Dim maxAudioLevelList As VLong = New VLong()
         Dim personalitiesItem As IdbItem    'Item 44
         maxAudioLevelList.Capacity = 2
-        personalitiesItem = provider.Partitions.Reconfiguration.Items(44)
+        personalitiesItem = provider.Items(44)
         ' The add order sets the list positions: MaxAudio1 must go first so that it lands back at
         ' index 0.
         maxAudioLevelList.Add(personalitiesItem.Fields("MaxAudio1").ValueLong(1))

@@ -224,7 +224,7 @@ Module modPostAddProcessing
 
         Dim strCustomToneName As String = String.Empty
         Dim strSuffix As String = String.Empty
-        Dim ToneSet() As String
+        Dim ToneSet() As Integer
 
 
         ' + select called tone set (defined in off line code - ?cptyp08.h

@@ -7,6 +7,17 @@ Imports Types
 ''' </summary>
 Friend Module modProgrammableIODefinitions
 
+    ''' <summary>
+    ''' The audio tap types, by the IDs that GetAudioIOTapTypeName names.
+    ''' </summary>
+    Public Enum eAudioIOTapType
+        eUnmuteGraph = 0
+        eMutingTap = 1
+        eNonMutingTap = 2
+        eLevelLoop = 3
+        eOutputTap = 4
+    End Enum
+
     Public Sub InitialiseProgIOCollections(ByVal objTier As Itier)
 
         'pin data

@@ -19,32 +19,33 @@ Module modSelcallToneSets
         Dim toneSetBandWidth As spsl_bandwidth_t = spsl_bandwidth_t.BANDWIDTH_WB
         Dim toneSetMixingFrequency As Integer
         Select Case toneSetType
-            Case cpcvsl_toneset_t.TONESET_ITA2
+            Case cpcvsl_toneset_t.CPCVSL_TONE_SET_CCIR
                 toneSetBandWidth = spsl_bandwidth_t.BANDWIDTH_NB
                 toneSetMixingFrequency = 1694
-            Case cpcvsl_toneset_t.TONESET_ARQ_TELEX
+            Case cpcvsl_toneset_t.CPCVSL_TONE_SET_EIA
                 toneSetMixingFrequency = 1516
-            Case cpcvsl_toneset_t.TONESET_TWINPLEX
+            Case cpcvsl_toneset_t.CPCVSL_TONE_SET_EEA
                 toneSetBandWidth = spsl_bandwidth_t.BANDWIDTH_NB
                 toneSetMixingFrequency = 1694
-            Case cpcvsl_toneset_t.TONESET_ROBUST_ARQ
+            Case cpcvsl_toneset_t.CPCVSL_TONE_SET_ZVEI_I
                 toneSetMixingFrequency = 1750
-            Case cpcvsl_toneset_t.TONESET_EBARQ
+            Case cpcvsl_toneset_t.CPCVSL_TONE_SET_ZVEI_II
                 toneSetMixingFrequency = 1600
-            Case cpcvsl_toneset_t.TONESET_ROBUST_ARQ_EXT_BW
+            Case cpcvsl_toneset_t.CPCVSL_TONE_SET_ZVEI_III
                 toneSetMixingFrequency = 1750
-            Case cpcvsl_toneset_t.TONESET_TWINPLEX_EXT_BW
+            Case cpcvsl_toneset_t.CPCVSL_TONE_SET_PZVEI
                 toneSetMixingFrequency = 1750
-            Case cpcvsl_toneset_t.TONESET_EBARQ_MINI_DUPLEX
+            Case cpcvsl_toneset_t.CPCVSL_TONE_SET_NATEL
                 toneSetMixingFrequency = 1720
-            Case cpcvsl_toneset_t.TONESET_EBARQ_HF
+            Case cpcvsl_toneset_t.CPCVSL_TONE_SET_DZVEI
                 toneSetMixingFrequency = 1600
-            Case cpcvsl_toneset_t.TONESET_CUSTOM
+            Case cpcvsl_toneset_t.CPCVSL_TONE_SET_CUSTOM
                 ' CUSTOM is never stored itself; its base set is stored instead. Bandwidth stays
                 ' WB and mixing 1600 whatever the base.
                 toneSetType = CType(provider.Items(itemNumber).Fields("BasedOnToneSet").ValueLong(recordNumber), cpcvsl_toneset_t)
                 toneSetMixingFrequency = 1600
-            ' Any other value, TONESET_UNDEFINED included, throws before any field is written.
+            ' Any other value, the undefined set (CPCVSL_NUMBER_OF_TONE_SETS) included, throws before
+            ' any field is written.
             Case Else
                 Throw New ArgumentException(TerminalSupportSoftwareResources.NotTranslated.cal_ToneSetIdNotHandled)
         End Select
@@ -135,6 +136,7 @@ Module modSelcallToneSets
         Dim lVar() As String
         Dim rVar() As String
         Dim lPtr() As String
+        Dim toneSetData(,) As Integer
 
         ' The last row lists comma-separated row indices giving the output order. Result has one
         ' row fewer than the data.
@@ -143,7 +145,7 @@ Module modSelcallToneSets
         ' get highest index,
         ' order by the frequencies in the last row
         uBnd = UBound6(lVar, 1)
-        arrGetToneSetDataFor = New Integer(uBnd - 1, 3) {}
+        toneSetData = New Integer(uBnd - 1, 3) {}
         lPtr = modCommonGlobals.SplitString(lVar(uBnd), ",", -1, CompareMethod.Binary)
 
         For i = 0 To uBnd - 1
@@ -151,12 +153,13 @@ Module modSelcallToneSets
             rVar = modCommonGlobals.SplitString(lVar(CInt(lPtr(i))), ",", -1, CompareMethod.Binary)
             ' Columns 0 to 2 are parsed as hex, e.g. "6A4" gives 1700, and throw FormatException
             ' on other text. Column 3 keeps the output position.
-            arrGetToneSetDataFor(i, 0) = Integer.Parse(rVar(0), Globalization.NumberStyles.HexNumber)
-            arrGetToneSetDataFor(i, 1) = Integer.Parse(rVar(1), Globalization.NumberStyles.HexNumber)
-            arrGetToneSetDataFor(i, 2) = Integer.Parse(rVar(2), Globalization.NumberStyles.HexNumber)
+            toneSetData(i, 0) = Integer.Parse(rVar(0), Globalization.NumberStyles.HexNumber)
+            toneSetData(i, 1) = Integer.Parse(rVar(1), Globalization.NumberStyles.HexNumber)
+            toneSetData(i, 2) = Integer.Parse(rVar(2), Globalization.NumberStyles.HexNumber)
 
-            arrGetToneSetDataFor(i, 3) = i
+            toneSetData(i, 3) = i
         Next i
+        Return toneSetData
     End Function
 
     Public Sub GetToneSet(provider As Iprovider, derivedFieldID As String, recordNumber As Integer)
@@ -175,7 +178,7 @@ Module modSelcallToneSets
         ' Copied first so a later SetCustomFrequencies uses the stored set as its base.
         prgItem.Fields("BasedOnToneSet").ValueLong(recordNumber) = stsToneSet
 
-        If stsToneSet <> cpcvsl_toneset_t.TONESET_UNDEFINED Then
+        If stsToneSet <> cpcvsl_toneset_t.CPCVSL_NUMBER_OF_TONE_SETS Then
             FieldModified = False
             CustomFreqs = prgItem.Fields("CustomFrequencies").ValueNumList(recordNumber)
             arrTones = arrGetToneSetDataFor(stsToneSet)
@@ -192,7 +195,7 @@ Module modSelcallToneSets
             ' If group or repeat tone changed then declare the toneset  custom 
             If prgItem31.Fields("GroupTone").ValueLong(recordNumber) <> 10 Then FieldModified = True
             If prgItem31.Fields("RepeatTone").ValueLong(recordNumber) <> 14 Then FieldModified = True
-            If FieldModified Then stsToneSet = cpcvsl_toneset_t.TONESET_CUSTOM
+            If FieldModified Then stsToneSet = cpcvsl_toneset_t.CPCVSL_TONE_SET_CUSTOM
         End If
         provider.Field(derivedFieldID).ValueLong(recordNumber) = stsToneSet
     End Sub

@@ -4,9 +4,7 @@ Imports System.Collections.Generic
 
 Imports T9000.modType99
 Imports ComVectorLib1
-Imports ComVectorLib1.LibraryMath
 Imports XpaCore.CommonGlobals
-Imports XpaCore.LocalizedRegionalSettings
 Imports DorteTia.VB6Library
 
 Module modType99

@@ -116,7 +116,7 @@ Module modvalChannels
 
         For lngCounter = 1 To Provider.Items(15).RecordCount
             strMemberChannel = "FunctionKey" & lngCounter
-            If Provider.Items.Exists(strMemberChannel) Then
+            If Provider.DoesFieldExist(strMemberChannel) Then
                 ' Only keys with action code 20 are examined. Their first parameter holds a
                 ' channel ID as text, and CInt needs it to be numeric.
                 If Provider.Field(strMemberChannel).ValueLong(1) = 20 Then
@@ -191,11 +191,11 @@ ExitFunction:
 
             ' Function key references are handled only when the provider has no
             ' DSDBM_CHANNEL_CHANNEL_NUMBER item.
-            If Not tier.CurrentProvider.Items.Exists("DSDBM_CHANNEL_CHANNEL_NUMBER") Then
+            If Not tier.CurrentProvider.DoesFieldExist("DSDBM_CHANNEL_CHANNEL_NUMBER") Then
                 strMessage = Resources.ThisChannelIsReferencedByAFunctionKeyIfYouProceedTheActionOfTheFunctionKeyWillBeSetToNoneDoYouWishTo
                 For lngCounter = 1 To tier.CurrentProvider.Items(15).RecordCount
                     strSGnFunctionKey = "FunctionKey" & lngCounter
-                    If ((.Items.Exists(strSGnFunctionKey)) AndAlso (.Field("FunctionKey" & lngCounter).ValueLong(1) = 20)) Then
+                    If ((.DoesFieldExist(strSGnFunctionKey)) AndAlso (.Field("FunctionKey" & lngCounter).ValueLong(1) = 20)) Then
                         strFkParameter = "FK" & lngCounter & "Parameter1"
                         fldFkRecordNr = .Field(strFkParameter)
                         If CInt(fldFkRecordNr.ValueString(1)) = lngNetworkId Then

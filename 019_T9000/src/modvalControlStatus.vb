@@ -1,6 +1,4 @@
 Imports System
-Imports Garteno.XpaPublicInterface.NetworkEditorFunctions.SharedNetworkFunctions
-Imports DorteTia.VBLibrary
 Imports DorteTia.VB6Library
 Imports Garteno.XpaPublicInterface
 

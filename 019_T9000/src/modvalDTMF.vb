@@ -1,8 +1,6 @@
 Imports System
-Imports Garteno.XpaPublicInterface.NetworkEditorFunctions.SharedNetworkFunctions
 
 Imports DorteTia.VB6Library
-Imports DorteTia.VBLibrary
 
 ''' <summary>
 ''' 65 is the DTMF Preset filtered grid, tagged per DTMF system by DTMFChannelPresetSeqSigSysID.

@@ -44,7 +44,7 @@ Module modvalFixedformatBursts
         ' An empty table gets the placeholder row: system id 1, no sequence, burst id 0.
         If itmFixedFormat.RecordCount = 0 Then
             'No records in the fixedFormatBurst table. Create an empty one
-            AddFixedFormRecord(itmFixedFormat, 1, cpcvsl_fixedFormatBurstType_t.effbtRepeater, Nothing, 0)
+            AddFixedFormRecord(itmFixedFormat, 1, cpcvsl_fixedFormatBurstType_t.CPCVSL_FIXED_FORMAT_REPEATER_BURST, Nothing, 0)
         Else
             ' Record 1 must always be the placeholder with system id 1. Loops skip it, and
             ' UpdateFilteredGrids and OnDeleteSelcallSystem exclude it. A new one is inserted when
@@ -153,17 +153,17 @@ Module modvalFixedformatBursts
         ' An item that is none of the six sequence items leaves the type at its default value.
         Select Case objItem.ItemID
             Case dsdbm_items_main.cpciSelcallRepeaterFormatUnFiltered
-                fixedFormatBurstType = cpcvsl_fixedFormatBurstType_t.effbtRepeater
+                fixedFormatBurstType = cpcvsl_fixedFormatBurstType_t.CPCVSL_FIXED_FORMAT_REPEATER_BURST
             Case dsdbm_items_main.cpciSelcallGroupSeqUnFiltered
-                fixedFormatBurstType = cpcvsl_fixedFormatBurstType_t.effbtCallerID
+                fixedFormatBurstType = cpcvsl_fixedFormatBurstType_t.CPCVSL_FIXED_FORMAT_CALLERID_BURST
             Case dsdbm_items_main.cpciSelcallTxCallFormatUnFiltered
-                fixedFormatBurstType = cpcvsl_fixedFormatBurstType_t.effbtTxCall
+                fixedFormatBurstType = cpcvsl_fixedFormatBurstType_t.CPCVSL_FIXED_FORMAT_TXCALLID_BURST
             Case dsdbm_items_main.cpciSelcallStatusSeqUnFiltered
-                fixedFormatBurstType = cpcvsl_fixedFormatBurstType_t.effbtStatus
+                fixedFormatBurstType = cpcvsl_fixedFormatBurstType_t.CPCVSL_FIXED_FORMAT_STATUS_BURST
             Case dsdbm_items_main.cpciSelcallInhibitToneSeqUnFiltered
-                fixedFormatBurstType = cpcvsl_fixedFormatBurstType_t.effbtRepeaterAccessTones
+                fixedFormatBurstType = cpcvsl_fixedFormatBurstType_t.CPCVSL_FIXED_FORMAT_REPEATER_ACCESS_TONE_BURST
             Case dsdbm_items_main.cpciSelcallLeadInToneSeqUnFiltered
-                fixedFormatBurstType = cpcvsl_fixedFormatBurstType_t.effbtLeadInTones
+                fixedFormatBurstType = cpcvsl_fixedFormatBurstType_t.CPCVSL_FIXED_FORMAT_LEAD_IN_TONE_BURST
         End Select
 
         With objItem.Fields("BurstSequence")
@@ -582,7 +582,7 @@ Module modvalFixedformatBursts
         itmFixedFormat.EmptyItemByFilterLong("FixedFormatSigSystemID", lngCurrentSignalSystemId, False)
         If itmFixedFormat.RecordCount = 0 Then
             'No records in the fixedFormatBurst table. Add an empty one
-            AddFixedFormRecord(itmFixedFormat, 1, cpcvsl_fixedFormatBurstType_t.effbtRepeater, Nothing, 0)
+            AddFixedFormRecord(itmFixedFormat, 1, cpcvsl_fixedFormatBurstType_t.CPCVSL_FIXED_FORMAT_REPEATER_BURST, Nothing, 0)
         Else
             ' Same placeholder rule as UpdateFilteredGrids: record 1 must carry system id 1.
             If itmFixedFormat.Fields("FixedFormatSigSystemID").ValueLong(1) <> 1 Then
@@ -616,12 +616,12 @@ Module modvalFixedformatBursts
         itmFixedFormat = items.Item(dsdbm_items_main.cpciSelcallFixedFormatBursts)
         fld = itmFixedFormat.Fields("UGBurstSeq")
         Dim arrItemBurstTypes As Tuple(Of dsdbm_items_main, cpcvsl_fixedFormatBurstType_t)() = New Tuple(Of dsdbm_items_main, cpcvsl_fixedFormatBurstType_t)(5) {}
-        arrItemBurstTypes(0) = New Tuple(Of dsdbm_items_main, cpcvsl_fixedFormatBurstType_t)(dsdbm_items_main.cpciSelcallRepeaterFormatUnFiltered, cpcvsl_fixedFormatBurstType_t.effbtRepeater)
-        arrItemBurstTypes(1) = New Tuple(Of dsdbm_items_main, cpcvsl_fixedFormatBurstType_t)(dsdbm_items_main.cpciSelcallGroupSeqUnFiltered, cpcvsl_fixedFormatBurstType_t.effbtCallerID)
-        arrItemBurstTypes(2) = New Tuple(Of dsdbm_items_main, cpcvsl_fixedFormatBurstType_t)(dsdbm_items_main.cpciSelcallTxCallFormatUnFiltered, cpcvsl_fixedFormatBurstType_t.effbtTxCall)
-        arrItemBurstTypes(3) = New Tuple(Of dsdbm_items_main, cpcvsl_fixedFormatBurstType_t)(dsdbm_items_main.cpciSelcallStatusSeqUnFiltered, cpcvsl_fixedFormatBurstType_t.effbtStatus)
-        arrItemBurstTypes(4) = New Tuple(Of dsdbm_items_main, cpcvsl_fixedFormatBurstType_t)(dsdbm_items_main.cpciSelcallInhibitToneSeqUnFiltered, cpcvsl_fixedFormatBurstType_t.effbtRepeaterAccessTones)
-        arrItemBurstTypes(5) = New Tuple(Of dsdbm_items_main, cpcvsl_fixedFormatBurstType_t)(dsdbm_items_main.cpciSelcallLeadInToneSeqUnFiltered, cpcvsl_fixedFormatBurstType_t.effbtLeadInTones)
+        arrItemBurstTypes(0) = New Tuple(Of dsdbm_items_main, cpcvsl_fixedFormatBurstType_t)(dsdbm_items_main.cpciSelcallRepeaterFormatUnFiltered, cpcvsl_fixedFormatBurstType_t.CPCVSL_FIXED_FORMAT_REPEATER_BURST)
+        arrItemBurstTypes(1) = New Tuple(Of dsdbm_items_main, cpcvsl_fixedFormatBurstType_t)(dsdbm_items_main.cpciSelcallGroupSeqUnFiltered, cpcvsl_fixedFormatBurstType_t.CPCVSL_FIXED_FORMAT_CALLERID_BURST)
+        arrItemBurstTypes(2) = New Tuple(Of dsdbm_items_main, cpcvsl_fixedFormatBurstType_t)(dsdbm_items_main.cpciSelcallTxCallFormatUnFiltered, cpcvsl_fixedFormatBurstType_t.CPCVSL_FIXED_FORMAT_TXCALLID_BURST)
+        arrItemBurstTypes(3) = New Tuple(Of dsdbm_items_main, cpcvsl_fixedFormatBurstType_t)(dsdbm_items_main.cpciSelcallStatusSeqUnFiltered, cpcvsl_fixedFormatBurstType_t.CPCVSL_FIXED_FORMAT_STATUS_BURST)
+        arrItemBurstTypes(4) = New Tuple(Of dsdbm_items_main, cpcvsl_fixedFormatBurstType_t)(dsdbm_items_main.cpciSelcallInhibitToneSeqUnFiltered, cpcvsl_fixedFormatBurstType_t.CPCVSL_FIXED_FORMAT_REPEATER_ACCESS_TONE_BURST)
+        arrItemBurstTypes(5) = New Tuple(Of dsdbm_items_main, cpcvsl_fixedFormatBurstType_t)(dsdbm_items_main.cpciSelcallLeadInToneSeqUnFiltered, cpcvsl_fixedFormatBurstType_t.CPCVSL_FIXED_FORMAT_LEAD_IN_TONE_BURST)
         Dim fixedFormatSigSysFld = itmFixedFormat.Fields("FixedFormatSigSystemID")
         Dim fixedFormatBurstTypeFld = itmFixedFormat.Fields("FixedFormatBurstType")
 

@@ -1,9 +1,7 @@
 Imports System.Windows.Forms
 Imports DorteTia.VB6Library
-Imports T9000.modSignalling
 Imports Types
 Imports XpaCore
-Imports XpaCore.modResMgr
 
 Module modvalNetworks
     Public Function ValidateAutoAckType(ByRef objTier As Itier, ByRef strUIID As String, ByRef vntValue As Object, ByRef lngRecordNr As Integer) As Boolean
@@ -338,21 +336,21 @@ Module modvalNetworks
 
             Sort(0) = .Field("NetworkID")
 
-            .Items("NetworkID").SortValuesByField(Sort)
+            .Items.GetItemByUiid("NetworkID").SortValuesByField(Sort, 0)
 
             Sort(0) = .Field("EmNetworkID")
 
-            .Items("EmNetworkID").SortValuesByField(Sort)
+            .Items.GetItemByUiid("EmNetworkID").SortValuesByField(Sort, 0)
             Sort(0) = .Field("SIBTNetworkID_t9k")
 
-            .Items("SIBTNetworkID_t9k").SortValuesByField(Sort)
+            .Items.GetItemByUiid("SIBTNetworkID_t9k").SortValuesByField(Sort, 0)
 
             Sort(0) = .Field("DTMFPatchNetworkID_t9k")
-            .Items("DTMFPatchNetworkID_t9k").SortValuesByField(Sort)
+            .Items.GetItemByUiid("DTMFPatchNetworkID_t9k").SortValuesByField(Sort, 0)
 
             Sort(0) = .Field("DTMFPatchTonesNetworkID_t9k")
 
-            .Items("DTMFPatchTonesNetworkID_t9k").SortValuesByField(Sort)
+            .Items.GetItemByUiid("DTMFPatchTonesNetworkID_t9k").SortValuesByField(Sort, 0)
 
         End With
 
@@ -585,13 +583,13 @@ Module modvalNetworks
 
                 Case 1 ''Selcall init selcall locals
                     strSubject = .Field("NetworkID").ValueLong(lngRecordNr)
-                    .Field("CallMute").ValueLong(lngRecordNr) = dsdbm_enable_t.dsdbm_false
-                    .Field("HookswitchMonitorOverrides_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.dsdbm_true
-                    .Field("MonitorOverrides_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.dsdbm_true
+                    .Field("CallMute").ValueLong(lngRecordNr) = dsdbm_enable_t.DSDBM_DISABLED
+                    .Field("HookswitchMonitorOverrides_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.DSDBM_ENABLED
+                    .Field("MonitorOverrides_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.DSDBM_ENABLED
 
-                    .Field("InhibitPTTWhenCallInactive_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.dsdbm_false
-                    .Field("InhibitEPTT1WhenCallInactive_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.dsdbm_false
-                    .Field("InhibitEPTT2WhenCallInactive_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.dsdbm_false
+                    .Field("InhibitPTTWhenCallInactive_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.DSDBM_DISABLED
+                    .Field("InhibitEPTT1WhenCallInactive_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.DSDBM_DISABLED
+                    .Field("InhibitEPTT2WhenCallInactive_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.DSDBM_DISABLED
 
                     .Field("ToneBlankingTimer").ValueLong(lngRecordNr) = cpcvnw_toneBlanktimer_t.beepOnDcd
 
@@ -620,7 +618,7 @@ Module modvalNetworks
                     .Field("ToneBlankingTimer").ValueLong(lngRecordNr) = cpcvnw_toneBlanktimer_t.beepOnDcd
 
 
-                    .Field("StealthtoggleCycling").ValueLong(lngRecordNr) = dsdbm_enable_t.dsdbm_false
+                    .Field("StealthtoggleCycling").ValueLong(lngRecordNr) = dsdbm_enable_t.DSDBM_DISABLED
 
                 Case 2 ''DTMF init dtmf
                     strSubject = .Field("NetworkID").ValueLong(lngRecordNr)
@@ -634,27 +632,27 @@ Module modvalNetworks
                         End If
                     Next
 
-                    .Field("CallMute").ValueLong(lngRecordNr) = dsdbm_enable_t.dsdbm_false
-                    .Field("HookswitchMonitorOverrides_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.dsdbm_true
-                    .Field("MonitorOverrides_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.dsdbm_true
+                    .Field("CallMute").ValueLong(lngRecordNr) = dsdbm_enable_t.DSDBM_DISABLED
+                    .Field("HookswitchMonitorOverrides_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.DSDBM_ENABLED
+                    .Field("MonitorOverrides_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.DSDBM_ENABLED
 
-                    .Field("InhibitPTTWhenCallInactive_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.dsdbm_false
-                    .Field("InhibitEPTT1WhenCallInactive_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.dsdbm_false
-                    .Field("InhibitEPTT2WhenCallInactive_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.dsdbm_false
+                    .Field("InhibitPTTWhenCallInactive_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.DSDBM_DISABLED
+                    .Field("InhibitEPTT1WhenCallInactive_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.DSDBM_DISABLED
+                    .Field("InhibitEPTT2WhenCallInactive_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.DSDBM_DISABLED
 
                 Case 3 ''Two tone
                     strSubject = .Field("NetworkID").ValueLong(lngRecordNr)
 
-                    .Field("CallMute").ValueLong(lngRecordNr) = dsdbm_enable_t.dsdbm_false
+                    .Field("CallMute").ValueLong(lngRecordNr) = dsdbm_enable_t.DSDBM_DISABLED
 
-                    .Field("InhibitPTTWhenCallInactive_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.dsdbm_false
-                    .Field("InhibitEPTT1WhenCallInactive_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.dsdbm_false
-                    .Field("InhibitEPTT2WhenCallInactive_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.dsdbm_false
+                    .Field("InhibitPTTWhenCallInactive_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.DSDBM_DISABLED
+                    .Field("InhibitEPTT1WhenCallInactive_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.DSDBM_DISABLED
+                    .Field("InhibitEPTT2WhenCallInactive_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.DSDBM_DISABLED
 
                 Case 4 ''MDC1200
-                    .Field("InhibitPTTWhenCallInactive_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.dsdbm_false
-                    .Field("InhibitEPTT1WhenCallInactive_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.dsdbm_false
-                    .Field("InhibitEPTT2WhenCallInactive_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.dsdbm_false
+                    .Field("InhibitPTTWhenCallInactive_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.DSDBM_DISABLED
+                    .Field("InhibitEPTT1WhenCallInactive_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.DSDBM_DISABLED
+                    .Field("InhibitEPTT2WhenCallInactive_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.DSDBM_DISABLED
 
             End Select
 
@@ -673,13 +671,13 @@ Module modvalNetworks
                         .Field("SignallingOnPTTRelease_t9k").ValueLong(lngRecordNr) = ePTTReleaseValues.ePTTReleaseNone
                     End If
 
-                    .Field("SuppressPTTPressWhenBusy_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.dsdbm_false
+                    .Field("SuppressPTTPressWhenBusy_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.DSDBM_DISABLED
 
-                    .Field("IncludePTTSignallingWithPTT_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.dsdbm_false
-                    .Field("IncludePTTSignallingWithEPTT1_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.dsdbm_false
-                    .Field("IncludePTTSignallingWithEPTT2_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.dsdbm_false
+                    .Field("IncludePTTSignallingWithPTT_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.DSDBM_DISABLED
+                    .Field("IncludePTTSignallingWithEPTT1_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.DSDBM_DISABLED
+                    .Field("IncludePTTSignallingWithEPTT2_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.DSDBM_DISABLED
 
-                    .Field("EMCYCLINGANI").ValueLong(lngRecordNr) = dsdbm_enable_t.dsdbm_false
+                    .Field("EMCYCLINGANI").ValueLong(lngRecordNr) = dsdbm_enable_t.DSDBM_DISABLED
 
                 Case eNetworkSignallingTypes.enstSelcall
 
@@ -701,7 +699,7 @@ Module modvalNetworks
                 ' remote-monitor settings are reset.
                 Case eNetworkSignallingTypes.enstDtmf
                     .Field("AutoAckType").ValueLong(lngRecordNr) = eAutoAckType.eAutoAckNone
-                    .Field("ExpectAck").ValueLong(lngRecordNr) = dsdbm_enable_t.dsdbm_false
+                    .Field("ExpectAck").ValueLong(lngRecordNr) = dsdbm_enable_t.DSDBM_DISABLED
 
                     .Field("SelcallRMRAcknowledge").ResetToDefault(lngRecordNr)
                     .Field("SelcallRMRAlert").ResetToDefault(lngRecordNr)
@@ -730,16 +728,16 @@ Module modvalNetworks
                         CInt(.GetDefaultValueByUIID("MonitorOnCallAck_t9k"))
                     .Field("MonitorCallReceived_t9k").ValueLong(lngRecordNr) = _
                         CInt(.GetDefaultValueByUIID("MonitorCallReceived_t9k"))
-                    .Field("SIBTEnabled_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.dsdbm_false
+                    .Field("SIBTEnabled_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.DSDBM_DISABLED
                     ' Running the SIBT validation straight after the write lets its dependent
                     ' settings follow the disabled state.
-                    modvalT9000FieldValidation.ValidatingByUIID("SIBTEnabled_t9k", dsdbm_enable_t.dsdbm_false, lngRecordNr, objTier)
-                    .Field("SIBTTxCyclingEnabled_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.dsdbm_false
+                    modvalT9000FieldValidation.ValidatingByUIID("SIBTEnabled_t9k", dsdbm_enable_t.DSDBM_DISABLED, lngRecordNr, objTier)
+                    .Field("SIBTTxCyclingEnabled_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.DSDBM_DISABLED
                     .Field("AutoAckType").ValueLong(lngRecordNr) = _
                         CInt(.GetDefaultValueByUIID("AutoAckType"))
-                    .Field("ExpectAck").ValueLong(lngRecordNr) = dsdbm_enable_t.dsdbm_false
+                    .Field("ExpectAck").ValueLong(lngRecordNr) = dsdbm_enable_t.DSDBM_DISABLED
                     .Field("ToneBlankingTimer").ValueLong(lngRecordNr) = 0
-                    .Field("DeferredCalling_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.dsdbm_false
+                    .Field("DeferredCalling_t9k").ValueLong(lngRecordNr) = dsdbm_enable_t.DSDBM_DISABLED
                     .Field("SignallingOnPTTPress_t9k").ValueLong(lngRecordNr) = _
                         CInt(.GetDefaultValueByUIID("SignallingOnPTTPress_t9k"))
                     ' An ANI choice on PTT release is kept even under two-tone. Anything else
@@ -753,9 +751,9 @@ Module modvalNetworks
                     .Field("EmCalloutType").ValueLong(lngRecordNr) = _
                         CInt(.GetDefaultValueByUIID("EmCalloutType"))
                     objTier.Validator.ValidatingByUIID("EmCalloutType", False, lngRecordNr)
-                    .Field("EMCYCLINGANI").ValueLong(lngRecordNr) = dsdbm_enable_t.dsdbm_false
+                    .Field("EMCYCLINGANI").ValueLong(lngRecordNr) = dsdbm_enable_t.DSDBM_DISABLED
                     .Field("SEQUENCE1ALERTTYPE").ValueLong(lngRecordNr) = 1
-                    .Field("RXSEQTWOMONITORON").ValueLong(lngRecordNr) = dsdbm_enable_t.dsdbm_false
+                    .Field("RXSEQTWOMONITORON").ValueLong(lngRecordNr) = dsdbm_enable_t.DSDBM_DISABLED
                     .Field("SEQUENCE2ALERTTYPE").ValueLong(lngRecordNr) = dsdbm_alert_t.dsdbm_alert_none
                     .Field("GROUPCALLALERTTYPE").ValueLong(lngRecordNr) = 1
                     .Field("ALLCALLALERTTYPE").ValueLong(lngRecordNr) = 1
@@ -771,7 +769,7 @@ Module modvalNetworks
                     End If
 
                     ' Moving to MDC1200 always turns off stealth false power-down.
-                    .Field("StealthFalsePowerdown").ValueLong(lngRecordNr) = dsdbm_enable_t.dsdbm_false
+                    .Field("StealthFalsePowerdown").ValueLong(lngRecordNr) = dsdbm_enable_t.DSDBM_DISABLED
 
             End Select
         End With
@@ -787,12 +785,12 @@ Module modvalNetworks
         Dim blnValue As Boolean
 
         blnValue = True
-        If Value = dsdbm_enable_t.dsdbm_false Then
+        If Value = dsdbm_enable_t.DSDBM_DISABLED Then
             With objTier.CurrentProvider
                 ' Turning call mute off needs both monitor overrides set to 1. If either is 0, the
                 ' user must agree to set both, and "No" rejects the change with nothing written.
-                If (.Field("HookswitchMonitorOverrides_t9k").ValueLong(RecordNr) = dsdbm_enable_t.dsdbm_false Or _
-                    .Field("MonitorOverrides_t9k").ValueLong(RecordNr) = dsdbm_enable_t.dsdbm_false) Then
+                If (.Field("HookswitchMonitorOverrides_t9k").ValueLong(RecordNr) = dsdbm_enable_t.DSDBM_DISABLED Or _
+                    .Field("MonitorOverrides_t9k").ValueLong(RecordNr) = dsdbm_enable_t.DSDBM_DISABLED) Then
 
                     strMessage = TerminalSupportSoftwareResources.Properties.Resources.HookswitchMonitorOverridesAndMonitorOverridesWillNowBeSetToAllMutesDoYouWishToProceed
 
@@ -943,7 +941,7 @@ Module modvalNetworks
         With objTier.CurrentProvider
             Select Case value
                 Case eSignallingOnPttPress.enspNone
-                    .Field("SuppressPTTPressWhenBusy_t9k").ValueLong(recordNr) = dsdbm_enable_t.dsdbm_false
+                    .Field("SuppressPTTPressWhenBusy_t9k").ValueLong(recordNr) = dsdbm_enable_t.DSDBM_DISABLED
                 ' Priority signalling on PTT press needs the network type to be selcall. Choosing
                 ' None also turns off suppress-when-busy, and other values are accepted unchanged.
                 Case eSignallingOnPttPress.enspPriority

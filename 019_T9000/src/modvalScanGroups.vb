@@ -118,11 +118,11 @@ Module modvalScanGroups
 
                                 ' StopScanOnPTT and DSDBM_PROG_GROUP_ENABLED are written below
                                 ' without running their own rules.
-                                .Field("ScanType_t9k").ValueLong(lngRecordNr) = XpaCore.pscvcs_scanType_t.rsbmi_zoneScanStandard
+                                .Field("ScanType_t9k").ValueLong(lngRecordNr) = pscvcs_scanType_t.PSCVCS_STANDARD_SCANNING
                                 .Field("PriorityScan_t9k").ValueLong( _
-                                    lngRecordNr) = XpaCore.cpcvgr_priorityChannelOption_t.cpcvgr_option_disabled
+                                    lngRecordNr) = XpaCore.cpcvgr_priorityChannelOption_t.CPCVGR_NO_PRIORITY_CHANNEL
                                 .Field("DualPriorityScan_t9k").ValueLong( _
-                                    lngRecordNr) = XpaCore.cpcvgr_priorityChannelOption_t.cpcvgr_option_disabled
+                                    lngRecordNr) = XpaCore.cpcvgr_priorityChannelOption_t.CPCVGR_NO_PRIORITY_CHANNEL
                                 .Field("StopScanOnPTT_t9k").ValueLong(lngRecordNr) = 0
                                 .Field("DSDBM_PROG_GROUP_ENABLED").ValueLong(lngRecordNr) = 0
                             Else
@@ -132,7 +132,7 @@ Module modvalScanGroups
 
                 Case "SCANTYPE_T9K"
                     Select Case Value
-                        Case XpaCore.pscvcs_scanType_t.rsbmi_zoneScanStandard
+                        Case pscvcs_scanType_t.PSCVCS_STANDARD_SCANNING
                             ' Priority value 2 is allowed only for non-standard scan types. On No
                             ' the scan type change is rejected and no field is touched.
                             If (.Field("PriorityScan_t9k").ValueLong(lngRecordNr) = 2) _
@@ -182,7 +182,7 @@ Module modvalScanGroups
                             ' This is a combo index, not a stored option code.
                             .Field("ScanGroupDisplayIndicator_t9k").ValueLong(lngRecordNr) = 1 'index starting from zero
 
-                        Case XpaCore.pscvcs_scanType_t.rsbmi_talkGroupScanStandard, XpaCore.pscvcs_scanType_t.rsbmi_talkGroupScanInZone, XpaCore.pscvcs_scanType_t.rsbmi_zoneScanBackground
+                        Case pscvcs_scanType_t.PSCVCS_TALKGROUP_SCANNING, pscvcs_scanType_t.PSCVCS_INZONE_SCANNING, pscvcs_scanType_t.PSCVCS_FLEXI_SCANNING
                             .Field("ScanInclCurrentChan_t9k").ValueLong(lngRecordNr) = 1
                             .Field("ScanTxChannelSelect_t9k").ValueLong(lngRecordNr) = 1
                             .Field("ScanDefaultTxChannel_t9k").ValueLong(lngRecordNr) = 3
@@ -199,7 +199,7 @@ Module modvalScanGroups
 
                             ' Only talkgroup-in-zone turns on user editing. The other two types
                             ' leave it as it is.
-                            If Value = XpaCore.pscvcs_scanType_t.rsbmi_talkGroupScanInZone Then
+                            If Value = pscvcs_scanType_t.PSCVCS_INZONE_SCANNING Then
                                 .Field("DSDBM_PROG_GROUP_ENABLED").ValueLong(lngRecordNr) = 1
                             End If
 
@@ -378,9 +378,9 @@ Module modvalScanGroups
 
                 Case "SCANDEFAULTTXCHANNEL_T9K"
                     Select Case Value
-                        Case XpaCore.uicm_groupDefaultTxChannel_t.uicm_selected 'Selected
+                        Case uicm_groupDefaultTxChannel_t.uicm_selected 'Selected
 
-                        Case XpaCore.uicm_groupDefaultTxChannel_t.uicm_lastCaptured 'Last Captured
+                        Case uicm_groupDefaultTxChannel_t.uicm_lastCaptured 'Last Captured
 
                             ' Last captured is refused while ScanTxChannelSelect is 1.
                             If .Field("ScanTxChannelSelect_t9k").ValueLong(lngRecordNr) = 1 Then
@@ -389,7 +389,7 @@ Module modvalScanGroups
                                 Return False
                             End If
 
-                        Case XpaCore.uicm_groupDefaultTxChannel_t.uicm_lastFree 'Last Free
+                        Case uicm_groupDefaultTxChannel_t.uicm_lastFree 'Last Free
 
                             ' This mirrors the display indicator rule at 423, so the pair cannot
                             ' be reached from either side.
@@ -409,7 +409,7 @@ Module modvalScanGroups
                                 Return False
                             End If
 
-                        Case XpaCore.uicm_groupDefaultTxChannel_t.uicm_lastUsed 'Last Used
+                        Case uicm_groupDefaultTxChannel_t.uicm_lastUsed 'Last Used
 
                             ' Last used is refused for scan type 0.
                             If .Field("ScanType_t9k").ValueLong(lngRecordNr) = 0 Then
@@ -424,7 +424,7 @@ Module modvalScanGroups
                                 Return False
                             End If
 
-                        Case XpaCore.uicm_groupDefaultTxChannel_t.uicm_priority_1_channel 'Priority 1 Channel
+                        Case uicm_groupDefaultTxChannel_t.uicm_priority_1_channel 'Priority 1 Channel
 
                             ' if valid the set the zone and channel combo box to the priority1 values
                             If objTier.CurrentProvider.Field("PriorityScan_t9k").ValueLong(lngRecordNr) = 0 Then
@@ -441,7 +441,7 @@ Module modvalScanGroups
                                     lngRecordNr) = objTier.CurrentProvider.Field("Priority1Channel_t9k").ValueLong(lngRecordNr)
                             End If
 
-                        Case XpaCore.uicm_groupDefaultTxChannel_t.uicm_priority_2_channel 'Priority 2 Channel
+                        Case uicm_groupDefaultTxChannel_t.uicm_priority_2_channel 'Priority 2 Channel
 
                             ' if valid the set the zone and channel combo box to the priority2 values
                             If objTier.CurrentProvider.Field("DualPriorityScan_t9k").ValueLong(lngRecordNr) = 0 Then
@@ -460,7 +460,7 @@ Module modvalScanGroups
 
                 Case "SCANTXCHANNELSELECT_T9K"
                     Select Case Value
-                        Case XpaCore.cpcvgr_txChannelSelectOption_t.cpcvgr_option_default_channel
+                        Case XpaCore.cpcvgr_txChannelSelectOption_t.CPCVGR_DEFAULT_TX_CHANNEL
                             If (.Field("ScanDefaultTxChannel_t9k").ValueLong(lngRecordNr) = 1) Or (.Field("ScanDefaultTxChannel_t9k").ValueLong(lngRecordNr) = 2) Then
                                 ' Initiate call values 1 and 2 are moved to 0 only if 0 passes its
                                 ' own rules. If that check fails, the old value stays.
@@ -473,7 +473,7 @@ Module modvalScanGroups
                 Case "SCANGROUPDISPLAYINDICATOR_T9K"
                     'Lookup the TX channel Priority scan setting
 
-                    If Value = CType(2, XpaCore.uifmch_groupDisplayOptions_t) _
+                    If Value = CType(2, uifmch_groupDisplayOptions_t) _
                         And .Field("ScanDefaultTxChannel_t9k").ValueLong(lngRecordNr) = 2 Then
 
                         strName = objTier.Messenger.GetFieldLabel("ScanDefaultTxChannel_t9k")
@@ -567,7 +567,7 @@ Module modvalScanGroups
             ' item are skipped.
             For lngObjNr = 1 To .Items(15).RecordCount
                 strFieldchar = "FunctionKey" & lngObjNr
-                If .Items.Exists(strFieldchar) Then
+                If .DoesFieldExist(strFieldchar) Then
                     lngTmpValue = .Field(strFieldchar).ValueLong(1)
                     ' Only key types 10 and 30 keep a group ID in their Parameter1 field, so only
                     ' those are rewritten.

@@ -468,7 +468,7 @@ Module modvalSelcallToneSets
     Public Function ValidateToneSets(ByRef objTier As Itier, ByRef UIID As String, ByRef Value As Object, ByRef RecordNr As Integer) As Boolean
 
         Dim objIdbItem As IdbItem
-        Dim astrCustomFrequencies() As String
+        Dim astrCustomFrequencies() As Integer
         Dim blnEqual As Boolean
         Dim strGroupTone, strOldRepeatTone As String
 
@@ -535,7 +535,7 @@ Module modvalSelcallToneSets
     ''' </summary>
     Public Function ValidateBasedOnToneSet(ByRef objTier As Itier, ByRef UIID As String, ByRef Value As Object, ByRef RecordNr As Integer) As Boolean
 
-        Dim astrCustomFrequencies() As String
+        Dim astrCustomFrequencies() As Integer
         Dim objIdbItem As IdbItem
 
         astrCustomFrequencies = XpaCore.CommonGlobals.FrequenciesOfToneset(Value, True)

@@ -1,4 +1,3 @@
-Imports Types.GartenoCorp.SiteConfig
 
 Imports TerminalSupportSoftwareResources.Properties
 Imports Types
@@ -62,9 +61,9 @@ Module modvalSpecifications
             ' Only the three 25 kHz band types keep the noise blanker. Every other band sets it to
             ' 0 on all records.
             Select Case thisChanBand.BandType
-                Case pcapps_radiobands_t.eBand_25KHz _
-                , pcapps_radiobands_t.eBand_25KHz12 _
-                , pcapps_radiobands_t.eBand_25KHz25
+                Case eBand25KHz.eBand_25KHz _
+                , eBand25KHz.eBand_25KHz12 _
+                , eBand25KHz.eBand_25KHz25
                     ' no need to disable noise blanker for these bands..
                 Case Else
                     ' noiseblanker needs to be disabled if it is not in one of the bands 

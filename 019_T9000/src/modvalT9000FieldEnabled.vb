@@ -1,8 +1,6 @@
 Imports DorteTia.VB6Library
 Imports XpaCore
-Imports XpaCore.Types
-Imports XpaCore.CommonDatabase
-Imports XpaCore.cpcvga_GPSActivation_t
+Imports T9000.cpcvga_GPSActivation_t
 Imports TerminalSupportSoftwareResources.Properties
 Imports XpaCore.CommonGlobals
 
@@ -173,8 +171,8 @@ Module modvalT9000FieldEnabled
                     ' The value is held as the enum so it can be compared with the named Tone and
                     ' Selcall members.
                     Dim lngSignallingType As cpcvnw_networkType_t = .Field("SignallingType").ValueLong(lngRecordNr)
-                    GetEnabledStateByUIID = lngSignallingType = cpcvnw_networkType_t.cpcvgs_Tone Or
-                                            lngSignallingType = cpcvnw_networkType_t.cpcvgs_Selcall
+                    GetEnabledStateByUIID = lngSignallingType = cpcvnw_networkType_t.CPCVNW_T99_NETWORK Or
+                                            lngSignallingType = cpcvnw_networkType_t.CPCVNW_SELCALL_NETWORK
 
                 Case "SELCALLRMRACKNOWLEDGE", "SELCALLRMRALERT", "SELCALLRMRCALLCLEAR"
                     GetEnabledStateByUIID = (.Field("SignallingType").ValueLong(lngRecordNr) = 1)
@@ -272,7 +270,7 @@ Module modvalT9000FieldEnabled
                     "CUSTOMFREQUENCIESF", "GROUPTONE", "REPEATTONE"
                     ' Tone set fields are indexed by the current selcall number, not lngRecordNr.
                     ' Only a frequency-definition tone set allows custom frequencies.
-                    GetEnabledStateByUIID = (.Field("TONESET").ValueLong(lngCSNr) = cpcvtx_Type_t.cpcvtx_Frequency_Definition)
+                    GetEnabledStateByUIID = (.Field("TONESET").ValueLong(lngCSNr) = cpcvsl_toneset_t.CPCVSL_TONE_SET_CUSTOM)
 
                 Case "DSDBM_NETWORK_MAX_CYCLING_TIME"
                     GetEnabledStateByUIID = False

@@ -211,11 +211,11 @@ Module modvalT9000FieldValidation
                         IsValid = False
 
                         ' The change is only advised against, never rejected. Function keys are
-                        ' searched for the value 14, and Items.Exists skips key numbers that have
+                        ' searched for the value 14, and DoesFieldExist skips key numbers that have
                         ' no field.
                         For tt = 1 To .Items.Item(15).RecordCount
                             TmpStr = "FunctionKey" & tt
-                            If .Items.Exists(TmpStr) AndAlso .Field(TmpStr).ValueLong(1) = 14 Then
+                            If .DoesFieldExist(TmpStr) AndAlso .Field(TmpStr).ValueLong(1) = 14 Then
                                 IsValid = True
                                 Exit For
                             End If
@@ -328,7 +328,7 @@ Module modvalT9000FieldValidation
                     End If
 
                 Case "CHANNELID_T9K"
-                    TestBln = ValidateChannelID(tier, uiid, value, recordNr)
+                    TestBln = modvalChannels.ValidateChannelID(tier, uiid, value, recordNr)
 
                 Case "CHANNELNETWORKID_T9K"
                     TestBln = ValidateChannelNetworkID(tier, uiid, value, recordNr)

@@ -1,5 +1,4 @@
 Option Explicit On
-Imports SolutionEventMessages
 Imports Types
 
 Friend Module modvalT9000FormValidation

@@ -670,5 +670,143 @@ namespace TerminalSupportSoftwareResources.Properties {
                 return ResourceManager.GetString("Zones", resourceCulture);
             }
         }
+        
+        public static string DataIdentityMustBeEightCharactersInLength {
+            get {
+                return ResourceManager.GetString("DataIdentityMustBeEightCharactersInLength", resourceCulture);
+            }
+        }
+        
+        public static string DispatcherAddressMustBeEightCharactersInLength {
+            get {
+                return ResourceManager.GetString("DispatcherAddressMustBeEightCharactersInLength", resourceCulture);
+            }
+        }
+        
+        public static string DisplaySubsequentErrorMessages {
+            get {
+                return ResourceManager.GetString("DisplaySubsequentErrorMessages", resourceCulture);
+            }
+        }
+        
+        public static string FunctionKeysCanNotBeAssignedToActivateScanningOrScanningnuisanceDeleteWhenAllOfTheChannelsAreInclude {
+            get {
+                return ResourceManager.GetString("FunctionKeysCanNotBeAssignedToActivateScanningOrScanningnuisanceDeleteWhenAllOfTheChannelsAreInclude", resourceCulture);
+            }
+        }
+        
+        public static string ScanningRequiresAtLeastTwoChannelsInTheChannelsFormYouMustAddAnotherChannelInTheChannelsFormToEnable {
+            get {
+                return ResourceManager.GetString("ScanningRequiresAtLeastTwoChannelsInTheChannelsFormYouMustAddAnotherChannelInTheChannelsFormToEnable", resourceCulture);
+            }
+        }
+        
+        public static string SubaudibleSignallingCannotBeUsedWhenSibtIsEnabledOnTheChannelYouMustClearTheSenddecodeSibtOnChannelC {
+            get {
+                return ResourceManager.GetString("SubaudibleSignallingCannotBeUsedWhenSibtIsEnabledOnTheChannelYouMustClearTheSenddecodeSibtOnChannelC", resourceCulture);
+            }
+        }
+        
+        public static string TheFollowingErrorOccurredWhileProgrammingTheRadio {
+            get {
+                return ResourceManager.GetString("TheFollowingErrorOccurredWhileProgrammingTheRadio", resourceCulture);
+            }
+        }
+        
+        public static string ThereMustBeAtLeastTwoChannelsInTheScanGroupMembersToActivateScanningYouMustAddAnotherChannelToTheGro {
+            get {
+                return ResourceManager.GetString("ThereMustBeAtLeastTwoChannelsInTheScanGroupMembersToActivateScanningYouMustAddAnotherChannelToTheGro", resourceCulture);
+            }
+        }
+        
+        public static string ThereMustBeAtLeastTwoScanGroupMembersToActivateScanningYouMustAddAnotherChannelToTheGroupMembershipL {
+            get {
+                return ResourceManager.GetString("ThereMustBeAtLeastTwoScanGroupMembersToActivateScanningYouMustAddAnotherChannelToTheGroupMembershipL", resourceCulture);
+            }
+        }
+        
+        public static string Tk0__Tk1_AGpsChannelIdOf_Tk2_IsNotValidForTheAttachedRadioGpsOperationMayNotWorkAtExpected_Tk3__Tk4_ {
+            get {
+                return ResourceManager.GetString("Tk0__Tk1_AGpsChannelIdOf_Tk2_IsNotValidForTheAttachedRadioGpsOperationMayNotWorkAtExpected_Tk3__Tk4_", resourceCulture);
+            }
+        }
+        
+        public static string Tk0__Tk1_AGroupIdOf_Tk2_IsNotValidForTheAttachedRadioGroupOperationMayNotWorkAsExpected_Tk3__Tk4_ {
+            get {
+                return ResourceManager.GetString("Tk0__Tk1_AGroupIdOf_Tk2_IsNotValidForTheAttachedRadioGroupOperationMayNotWorkAsExpected_Tk3__Tk4_", resourceCulture);
+            }
+        }
+        
+        public static string Tk0__Tk1_AGroupMemberWithAChannelId_Tk2_IsNotValidForTheAttachedRadioGroupOperationMayNotWorkAsExpec {
+            get {
+                return ResourceManager.GetString("Tk0__Tk1_AGroupMemberWithAChannelId_Tk2_IsNotValidForTheAttachedRadioGroupOperationMayNotWorkAsExpec", resourceCulture);
+            }
+        }
+        
+        public static string Tk0__Tk1_AGroupWithAPresetTxChannelId_Tk2_IsNotValidForTheAttachedRadioGroupOperationMayNotWorkAsExp {
+            get {
+                return ResourceManager.GetString("Tk0__Tk1_AGroupWithAPresetTxChannelId_Tk2_IsNotValidForTheAttachedRadioGroupOperationMayNotWorkAsExp", resourceCulture);
+            }
+        }
+        
+        public static string Tk0__Tk1_AProgrammableIoHomeChannelIdOf_Tk2_IsNotValidForTheAttachedRadioProgrammableIoChannelSelect {
+            get {
+                return ResourceManager.GetString("Tk0__Tk1_AProgrammableIoHomeChannelIdOf_Tk2_IsNotValidForTheAttachedRadioProgrammableIoChannelSelect", resourceCulture);
+            }
+        }
+        
+        public static string Tk0__Tk1_AProgrammableIoPresetChannelIdOf_Tk2_IsNotValidForTheAttachedRadioProgrammableIoChannelSele {
+            get {
+                return ResourceManager.GetString("Tk0__Tk1_AProgrammableIoPresetChannelIdOf_Tk2_IsNotValidForTheAttachedRadioProgrammableIoChannelSele", resourceCulture);
+            }
+        }
+        
+        public static string Tk0__Tk1_AnEmergencyChannelValueOf_Tk2_IsNotValidForTheAttachedRadioEmergencyModeMayNotWorkAsExpecte {
+            get {
+                return ResourceManager.GetString("Tk0__Tk1_AnEmergencyChannelValueOf_Tk2_IsNotValidForTheAttachedRadioEmergencyModeMayNotWorkAsExpecte", resourceCulture);
+            }
+        }
+        
+        public static string Tk0__Tk1_ChannelIdsInTheRange_Tk2_To_Tk3_AreNotValidForTheAttachedRadioChannelSelectionWillBeLimited {
+            get {
+                return ResourceManager.GetString("Tk0__Tk1_ChannelIdsInTheRange_Tk2_To_Tk3_AreNotValidForTheAttachedRadioChannelSelectionWillBeLimited", resourceCulture);
+            }
+        }
+        
+        public static string Tk0__Tk1_ChannelIdsInTheRange_Tk2_To_Tk3_AreNotValidViaProgrammableIoBcdLinesProgrammableIoChannelSe {
+            get {
+                return ResourceManager.GetString("Tk0__Tk1_ChannelIdsInTheRange_Tk2_To_Tk3_AreNotValidViaProgrammableIoBcdLinesProgrammableIoChannelSe", resourceCulture);
+            }
+        }
+        
+        public static string Tk0__Tk1_OnlyChannelsWithAnIdInTheRange0To_Tk2_AreValidForTheAttachedRadioAtLeastOneChannelMustBeInT {
+            get {
+                return ResourceManager.GetString("Tk0__Tk1_OnlyChannelsWithAnIdInTheRange0To_Tk2_AreValidForTheAttachedRadioAtLeastOneChannelMustBeInT", resourceCulture);
+            }
+        }
+        
+        public static string WhenAllOfTheChannelsAreIncludedAsScanGroupMembersAndHiddenChannelsIsEnabledYouMustActivateGroupActiv {
+            get {
+                return ResourceManager.GetString("WhenAllOfTheChannelsAreIncludedAsScanGroupMembersAndHiddenChannelsIsEnabledYouMustActivateGroupActiv", resourceCulture);
+            }
+        }
+        
+        public static string YouCanNotEnableEmergencyAniForThisDtmfNetworkBecauseAnAniSequenceHasNotBeenDefinedPleaseDefineAnAniS {
+            get {
+                return ResourceManager.GetString("YouCanNotEnableEmergencyAniForThisDtmfNetworkBecauseAnAniSequenceHasNotBeenDefinedPleaseDefineAnAniS", resourceCulture);
+            }
+        }
+        
+        public static string YouCanNotEnableEmergencyAniForThisSelcallNetworkBecauseAnAniSequenceHasNotBeenDefinedPleaseDefineAnA {
+            get {
+                return ResourceManager.GetString("YouCanNotEnableEmergencyAniForThisSelcallNetworkBecauseAnAniSequenceHasNotBeenDefinedPleaseDefineAnA", resourceCulture);
+            }
+        }
+        
+        public static string YouCanOnlySet_Tk0_ToBacklightingTimerOrBacklightTimertoggle_Tk1_WhenTheBacklightModeIsWithActivity {
+            get {
+                return ResourceManager.GetString("YouCanOnlySet_Tk0_ToBacklightingTimerOrBacklightTimertoggle_Tk1_WhenTheBacklightModeIsWithActivity", resourceCulture);
+            }
+        }
     }
 }

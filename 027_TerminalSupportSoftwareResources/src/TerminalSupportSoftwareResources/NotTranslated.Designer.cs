@@ -287,5 +287,11 @@ namespace TerminalSupportSoftwareResources {
                 return ((System.Drawing.Bitmap)(obj));
             }
         }
+        
+        public static string Exception_UnsupportedVariantType {
+            get {
+                return ResourceManager.GetString("Exception_UnsupportedVariantType", resourceCulture);
+            }
+        }
     }
 }
