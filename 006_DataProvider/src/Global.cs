@@ -4,10 +4,7 @@ using System.Collections.Generic;
 using System.Windows.Forms;
 using Microsoft.VisualBasic;
 using Types;
-using LabelUtilities = Garteno.Utilities.LabelUtilities;
 using Routines = TerminalSupportSoftwareResources.Properties.Resources;
-using Strings = TerminalSupportSoftwareResources.Properties.Strings;
-using Images = TerminalSupportSoftwareResources.Properties.Images;
 
 namespace DataProvider
 {

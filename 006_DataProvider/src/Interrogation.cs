@@ -4,7 +4,6 @@ using System.Threading;
 using System.Collections.Generic;
 using System.Linq;
 using Microsoft.VisualBasic;
-using Garteno.DataSchema.Data;
 using Garteno.XPASerial;
 using Types;
 using TerminalSupportSoftwareResources.Properties;
@@ -265,7 +264,7 @@ namespace DataProvider
                 // Looks up the item's record count in the table at Items[1] of the partition,
                 // using the item ID.
                 itemsIndex = partition.Items[1].Fields["ItemID"].FindLong(item.ItemID);
-                dataRecords = partition.Items[1].Fields["CurrentRecordCount"].ValueLong[itemsIndex];
+                dataRecords = partition.Items[1].Fields["CurrentRecordCount"].get_ValueLong(itemsIndex);
 
                 // Decodes at least MinRecords records even when the radio reports fewer.
                 dataRecords = Math.Max(dataRecords, item.MinRecords);

@@ -3816,12 +3816,12 @@ namespace DataProvider
 
                 //setup partition
                 lngDevTgtType = modRadioIdentification.DeviceTypeFromHIS(currentDevice.ProductCodeFull);
-                switch ((Types.DeviceTypes)lngDevTgtType)
+                switch ((DeviceType)lngDevTgtType)
                 {
-                    case Types.DeviceTypes.deviceTorso: //torso
+                    case DeviceType.Body: //torso
                         defaultDbDevType = 1;
                         break;
-                    case Types.DeviceTypes.deviceHead: //head
+                    case DeviceType.Head: //head
                         defaultDbDevType = 0;
                         break;
                 }
@@ -4311,7 +4311,7 @@ namespace DataProvider
 
             interrogator.ProgressBarStart(totalPacketCount, Properties.Resources.Info_ProgrammingRadioCaption);
             var result = ProgramPartition(interrogator, provider, providerForReading, partitionToProgram.DeviceType, true, worker,
-                new XpaCore.ProgrammingParameters(true, (IEnumerable<Garteno.DataSchema.dsdbm_items_main>)null));
+                new XpaCore.ProgrammingParameters(true, (IEnumerable<XpaCore.dsdbm_items_main>)null));
             provider.SetCurrentPartition(before.DeviceType, before.PartitionNumber);
             return result;
         }

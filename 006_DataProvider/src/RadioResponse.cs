@@ -1,6 +1,4 @@
 using Routines = TerminalSupportSoftwareResources.Properties.Resources;
-using Strings = TerminalSupportSoftwareResources.Properties.Strings;
-using Images = TerminalSupportSoftwareResources.Properties.Images;
 
 namespace DataProvider
 {

@@ -7,11 +7,9 @@ using System.Linq;
 using ComVectorLib1;
 using Microsoft.VisualBasic;
 using Microsoft.VisualBasic.CompilerServices;
-using Garteno.XPA;
 using Types;
 using XpaCore;
 using static XpaCore.CommonGlobals;
-using static XpaCore.StringCompareComparer;
 
 namespace DataProvider
 {

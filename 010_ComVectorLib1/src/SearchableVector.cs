@@ -102,7 +102,7 @@ namespace ComVectorLib1
         /// Returns an OptionBase-shifted position, or -1 when not found. When sorted, the direction
         /// is ignored and any matching duplicate may be returned.
         /// </summary>
-        public int Find(T value, CVSearchDirection searchDirection)
+        public int Find(T value, CVSearchDirection searchDirection = CVSearchDirection.searchForward)
         {
             if (!this.Sorted)
             {

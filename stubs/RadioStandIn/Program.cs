@@ -1,9 +1,10 @@
 // Stand-in for the radio terminal (a device; it is not rebuilt). It serves a pseudo-terminal in
 // place of the radio's serial port and answers there, from its own state, the login handshake of
 // Garteno.Terminals.LoginManager and the upgrade-application packets of
-// Garteno.Protocols.UpgradeApplication, keeping in its flash the images it is sent.
+// Garteno.Protocols.UpgradeApplication, keeping in its flash the images it is sent, and the
+// programming protocol of the data provider (006), keeping the configuration it is programmed with.
 //
-//   mono RadioStandIn.exe [--key HEX32] [--group HEX8] [--verbose]
+//   mono RadioStandIn.exe [--key HEX32] [--group HEX8] [--his TEXT] [--feature CODE=DATA]... [--verbose]
 //
 // The first line it prints is the path of the pseudo-terminal (for example /dev/pts/3). A program
 // that opens that path with System.IO.Ports.SerialPort under Mono needs the modem-line shim in
@@ -11,7 +12,13 @@
 //   --key HEX32   the radio's authorisation key (16 bytes); without it no key is accepted.
 //   --group HEX8  the read/write protection group the radio starts locked with (default 0: none);
 //                 a system configuration table written to the radio sets it anew (and the
-//                 network id that all its devices answer to).
+//                 network id that all its devices answer to). A locked radio's programming mode
+//                 asks for the key before the configuration is read or written.
+//   --his TEXT    the hardware identification string the programming mode reports, which tells
+//                 the model (default "TMAB12-H601 0000", a TM8100).
+//   --feature CODE=DATA
+//                 a licensed feature: its code (decimal) and licence data; without it the radio
+//                 has none.
 //   --verbose     tells on standard error what the radio does.
 // Lines on standard input control the device: "power" switches it off and on (a power cycle).
 using System;
@@ -35,13 +42,22 @@ namespace RadioStandIn
                 {
                     radio.ProtectionGroup = uint.Parse(args[++i], NumberStyles.HexNumber);
                 }
+                else if (args[i] == "--his" && i + 1 < args.Length)
+                {
+                    radio.IdentificationString = args[++i];
+                }
+                else if (args[i] == "--feature" && i + 1 < args.Length && args[i + 1].Contains("="))
+                {
+                    var feature = args[++i].Split(new[] { '=' }, 2);
+                    radio.Features[int.Parse(feature[0], CultureInfo.InvariantCulture)] = feature[1];
+                }
                 else if (args[i] == "--verbose")
                 {
                     radio.Verbose = true;
                 }
                 else
                 {
-                    Console.Error.WriteLine("usage: RadioStandIn.exe [--key HEX32] [--group HEX8] [--verbose]");
+                    Console.Error.WriteLine("usage: RadioStandIn.exe [--key HEX32] [--group HEX8] [--his TEXT] [--feature CODE=DATA]... [--verbose]");
                     return 2;
                 }
             }

@@ -1,5 +1,6 @@
 // Part of the radio stand-in (see Program.cs): the radio terminal itself, its login handshake,
-// resets, power cycles and line rate. In upgrade mode it hands the line to UpgradeApplication.
+// resets, power cycles and line rate. In upgrade mode it hands the line to UpgradeApplication, in
+// programming mode to ProgrammingMode.
 using System;
 using System.Collections.Generic;
 using System.Linq;
@@ -10,13 +11,16 @@ namespace RadioStandIn
 {
     /// <summary>
     /// A radio with its memory devices. In its normal (application) mode it answers '^' with a reset
-    /// and its login prompt 'v', and '!' (or '&amp;@*' for unprotected mode) with its hardware id and
-    /// '*', then '?' and Radio Ready as its upgrade application starts.
+    /// and its login prompt 'v', '!' (or '&amp;@*' for unprotected mode) with its hardware id and
+    /// '*', then '?' and Radio Ready as its upgrade application starts, and '#' with the prompt '&gt;'
+    /// of its programming mode.
     /// </summary>
     internal sealed class Radio
     {
         /// <summary>How long the radio takes to restart before it shows its login prompt.</summary>
         private const int RestartTime = 300;
+
+        private const uint SerialNumber = 12345678;
 
         private volatile bool _powerCycleRequested;
 
@@ -39,6 +43,10 @@ namespace RadioStandIn
             fpga.Load(0x000000, "QMA2F_1.0.0.0");
 
             Devices = new List<MemoryDevice> { main, fpga };
+
+            IdentificationString = "TMAB12-H601 0000";
+            Database = new ConfigurationDatabase(SerialNumber, 1);
+            Features = new Dictionary<int, string>();
         }
 
         public PseudoTerminal Line { get; set; }
@@ -59,8 +67,45 @@ namespace RadioStandIn
 
         public bool Verbose { get; set; }
 
+        /// <summary>
+        /// The hardware identification string the programming mode reports (product code, band,
+        /// option, revision); it tells the programming software the model.
+        /// </summary>
+        public string IdentificationString { get; set; }
+
+        /// <summary>The configuration the programming mode reads and writes.</summary>
+        public ConfigurationDatabase Database { get; private set; }
+
+        /// <summary>
+        /// The licensed features, their licence data by feature code; none unless the radio is
+        /// started with them.
+        /// </summary>
+        public IDictionary<int, string> Features { get; private set; }
+
         /// <summary>Set while the upgrade application runs; null in the radio's normal mode.</summary>
         private UpgradeApplication UpgradeApplication { get; set; }
+
+        /// <summary>Set while the radio is in programming mode.</summary>
+        private ProgrammingMode ProgrammingMode { get; set; }
+
+        /// <summary>
+        /// What the radio tells of itself in item 0 of its programming mode, a line each: the
+        /// hardware identification string, the software (a 9-character code and the version), the
+        /// programming and calibration database versions (4 digits each), the partition size
+        /// (4 bytes), the control head and the serial number.
+        /// </summary>
+        public IEnumerable<byte[]> Identity()
+        {
+            return new[]
+            {
+                Encoding.ASCII.GetBytes(IdentificationString),
+                Encoding.ASCII.GetBytes("QMA1B01001.00.00"),
+                Encoding.ASCII.GetBytes("00010001"),
+                new byte[] { 0, 0, 0x80, 0 },
+                Encoding.ASCII.GetBytes("TMAC5"),
+                Encoding.ASCII.GetBytes(SerialNumber.ToString("00000000")),
+            };
+        }
 
         public void Run()
         {
@@ -71,6 +116,10 @@ namespace RadioStandIn
                     if (UpgradeApplication != null)
                     {
                         UpgradeApplication.ServeCommand();
+                    }
+                    else if (ProgrammingMode != null)
+                    {
+                        ProgrammingMode.ServeCommand();
                     }
                     else
                     {
@@ -107,6 +156,11 @@ namespace RadioStandIn
                         StartUpgradeApplication(true);
                     }
                     break;
+                case '#':
+                    Log("programming mode");
+                    ProgrammingMode = new ProgrammingMode(this);
+                    Send(new[] { (byte) '>' });
+                    break;
             }
         }
 
@@ -127,6 +181,7 @@ namespace RadioStandIn
         {
             Log("restart");
             UpgradeApplication = null;
+            ProgrammingMode = null;
             BaudRate = 19200;
             Thread.Sleep(RestartTime);
             _powerCycleRequested = false;

@@ -514,7 +514,7 @@ namespace RadioStandIn
         /// The Tiny Encryption Algorithm over the 8-byte challenge, its two big-endian words taken in
         /// reverse order, with the 16-byte key as four big-endian words.
         /// </summary>
-        private static byte[] Encrypt(byte[] challenge, byte[] key)
+        internal static byte[] Encrypt(byte[] challenge, byte[] key)
         {
             var k = Enumerable.Range(0, 4).Select(i => Number(key, 4 * i, 4)).ToArray();
             uint v0 = Number(challenge, 4, 4), v1 = Number(challenge, 0, 4), sum = 0;

@@ -1,0 +1,85 @@
+using System;
+using System.IO;
+using System.Linq;
+using Types;
+using Xunit;
+
+namespace DataProvider.Tests
+{
+    public class ProviderTests : IDisposable
+    {
+        private readonly string _folder = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName());
+        private readonly Messenger _messenger = new Messenger();
+
+        public ProviderTests()
+        {
+            Directory.CreateDirectory(_folder);
+        }
+
+        public void Dispose()
+        {
+            Directory.Delete(_folder, true);
+        }
+
+        [Fact]
+        public void ReadsTheDataFileChangesAFieldSavesAndReadsTheValueBack()
+        {
+            var provider = TM8100.Provider(_messenger, TM8100.DataFile);
+            Assert.Equal("Channel 2", provider.get_Field("DSDBM_CHANNEL_LABEL").get_ValueString(2));
+            provider.get_Field("RxFreq_t9k").set_ValueLong(2, 451000000);
+            provider.AddRecordByUIID("DSDBM_CHANNEL_LABEL");
+            provider.get_Field("DSDBM_CHANNEL_LABEL").set_ValueString(3, "Depot");
+
+            var file = Path.Combine(_folder, "saved.m8p");
+            Assert.True(provider.SaveFile(file, "TM8100", "1", "", "", "H6", "Workshop", ""));
+
+            var read = TM8100.Provider(_messenger, file);
+            Assert.Equal(451000000, read.get_Field("RxFreq_t9k").get_ValueLong(2));
+            Assert.Equal(new[] { "Channel 1", "Channel 2", "Depot" }, Enumerable.Range(1, 3).Select(r => read.get_Field("DSDBM_CHANNEL_LABEL").get_ValueString(r)));
+            Assert.Equal(3, read.Items[5].RecordCount);
+            Assert.Empty(_messenger.Messages);
+        }
+
+        [Fact]
+        public void CopiesToAnotherProviderCommitsAndRollsBack()
+        {
+            var source = TM8100.Provider(_messenger, TM8100.DataFile);
+            var destination = TM8100.Provider(_messenger, string.Empty);
+            Assert.Empty(source.CopyToProvider(destination));
+            Assert.Equal("Channel 2", destination.get_Field("DSDBM_CHANNEL_LABEL").get_ValueString(2));
+
+            destination.get_Field("DSDBM_CHANNEL_LABEL").set_ValueString(2, "Depot");
+            destination.Commit();
+            Assert.Equal(DbState.DbStateReady, destination.DbState);
+            destination.get_Field("DSDBM_CHANNEL_LABEL").set_ValueString(2, "Yard");
+            destination.DeleteRecordsByUIID("DSDBM_CHANNEL_LABEL", new[] { 1 });
+            destination.Rollback();
+            Assert.Equal(2, destination.Items[5].RecordCount);
+            Assert.Equal("Depot", destination.get_Field("DSDBM_CHANNEL_LABEL").get_ValueString(2));
+            Assert.Equal("Channel 2", source.get_Field("DSDBM_CHANNEL_LABEL").get_ValueString(2));
+        }
+
+        [Fact]
+        public void RefusesAFileWithAnotherPasswordOrACorruptPacket()
+        {
+            var provider = TM8100.Provider(_messenger, TM8100.DataFile);
+            var file = Path.Combine(_folder, "locked.m8p");
+            Assert.True(provider.SaveFile(file, "TM8100", "1", "", "", "H6", "", "open sesame"));
+
+            var reader = new clsProvider { TierKey = "TM8100.1" };
+            reader.Initialise(_messenger.Object);
+            Assert.False(reader.ReadFile(TM8100.Version, file, "en", "wrong"));
+            Assert.Equal(TerminalSupportSoftwareResources.Properties.Resources.IncorrectPassword, _messenger.Messages.Single());
+            Assert.True(reader.ReadFile(TM8100.Version, file, "en", "open sesame"));
+
+            // One changed hex digit in the channels' data: the packet's checksum no longer fits.
+            var lines = File.ReadAllLines(file);
+            var channel = Array.FindIndex(lines, l => l.StartsWith("0500"));
+            lines[channel] = lines[channel].Substring(0, 10) + (lines[channel][10] == '0' ? '1' : '0') + lines[channel].Substring(11);
+            File.WriteAllLines(file, lines);
+            _messenger.Messages.Clear();
+            Assert.False(reader.ReadFile(TM8100.Version, file, "en", "open sesame"));
+            Assert.Contains(TerminalSupportSoftwareResources.Properties.Resources.Info_PacketCheckSumInvalidReadingItem, _messenger.Messages.Single());
+        }
+    }
+}
