@@ -402,7 +402,7 @@ namespace DataProvider
 		}
 
 		/// <summary>
-		/// Finds the record holding the values in records sorted by those fields; -1 when none does.
+		/// Finds the record holding the values in records sorted by those fields; 0 when none does.
 		/// </summary>
 		public int FindMatchBinary(string[] fields, object[] values)
 		{
@@ -429,7 +429,7 @@ namespace DataProvider
 					high = middle - 1;
 				}
 			}
-			return -1;
+			return 0;
 		}
 
 		public int FindMatchBinary(string field, object value, MatchType matchType)
@@ -513,11 +513,11 @@ namespace DataProvider
 			switch (matchType)
 			{
 				case MatchType.mtUnique:
-					return records.Count == 1 ? records[0] : -1;
+					return records.Count == 1 ? records[0] : 0;
 				case MatchType.mtLast:
-					return records.Count > 0 ? records.Last() : -1;
+					return records.Count > 0 ? records.Last() : 0;
 				default:
-					return records.Count > 0 ? records[0] : -1;
+					return records.Count > 0 ? records[0] : 0;
 			}
 		}
 

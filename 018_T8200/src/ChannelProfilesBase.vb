@@ -2,8 +2,6 @@ Option Strict On
 
 Imports TerminalSupportSoftwareResources.Properties
 Imports Types
-Imports Garteno.Utilities.VerboseTrace
-Imports DorteTia.VBLibrary
 Imports XpaCore
 Imports XpaCore.CommonGlobals
 
@@ -83,7 +81,7 @@ Public Class ChannelProfilesBase
         'Delete any channel presets for old sig-system from the soft pin pool
         Select Case oldSigType
 
-            Case cpcvnw_networkType_t.cpcvnw_networkTypeAnalog
+            Case cpcvnw_networkType_t.CPCVNW_SELCALL_NETWORK
 
                 gobjLocalTier.SelcallChannelPresets.DeletePresetsForNetwork(tier, recordNr)  'Bug #4293. Selcall presets must now be removed when signalling type is changed from analog to digital.
                 gobjLocalTier.SelcallNetworkPresets.DeletePresetsForNetwork(tier, recordNr, False, oldSigId)  'Mantis #4373. Selcall preset numbers must now be reset
@@ -99,13 +97,13 @@ Public Class ChannelProfilesBase
                 'ACC2 as the alert tones don't work.
                 gobjLocalTier.Networks.InitialiseChannelToneSettings(tier, recordNr)
 
-            Case cpcvnw_networkType_t.cpcvnw_networkTypeDigitalDTMF
+            Case cpcvnw_networkType_t.CPCVNW_DTMF_NETWORK
 
                 'Delete all DTMF presets for the channel
                 gobjLocalTier.DTMF.ClearChannelPresets(tier, recordNr)
                 gobjLocalTier.GlobalPresets.DeleteOrClearPresetsForNetwork(tier, recordNr)   'Handling of global presets always must be done; NOT ignoring MAI even in the Global Presets Menu
 
-            Case cpcvnw_networkType_t.cpcvnw_networkTypeDigitalMDC
+            Case cpcvnw_networkType_t.CPCVNW_MDC1200_NETWORK
 
                 gobjLocalTier.MDC1200.DeletePresetsForNetwork(tier, recordNr)
 
@@ -115,7 +113,7 @@ Public Class ChannelProfilesBase
         gobjLocalTier.Networks.UpdateChannelPresetsForNetworkSigTypeChange(tier, newSigId, newSigType, recordNr)
 
         'Reset the PTT signalling if not a phase 2 tier, or if the new signalling type is analog
-        If (Not IsApcoPhase2Tier(tier.CurrentTierInfo.TierName)) OrElse (newSigType = cpcvnw_networkType_t.cpcvnw_networkTypeAnalog) Then
+        If (Not IsApcoPhase2Tier(tier.CurrentTierInfo.TierName)) OrElse (newSigType = cpcvnw_networkType_t.CPCVNW_SELCALL_NETWORK) Then
             gobjLocalTier.Networks.ResetPTTSignalling(tier, newSigId, newSigType, recordNr)
         End If
 
@@ -139,8 +137,8 @@ Public Class ChannelProfilesBase
             For recordNumber = 1 To networkTab.RecordCount
                 sigType = GetSignallingType(tier.CurrentProvider, recordNumber)
                 If networkTab.Fields("DSDBM_NETWORK_AUDIBLE_SIDETONES").ValueLong(recordNumber) <> 1 Then
-                    If sigType = cpcvnw_networkType_t.cpcvnw_networkTypeAnalog OrElse
-                       sigType = cpcvnw_networkType_t.cpcvnw_networkTypeDigitalDTMF Then
+                    If sigType = cpcvnw_networkType_t.CPCVNW_SELCALL_NETWORK OrElse
+                       sigType = cpcvnw_networkType_t.CPCVNW_DTMF_NETWORK Then
                         'The user will be informed once only
                         'irrespective of the number of audible alerts
                         'on offer for analog/ digital DTMF channels.

@@ -330,17 +330,17 @@ Public MustInherit Class ListBase
 
         For Each memberRecord As Integer In members.RecordNumbers
 
-            Dim memberLabelPtr = members.GetAField(Me.MemberLabelPointerField).ValueLong(memberRecord)
+            Dim memberLabelPtr = members.Fields(Me.MemberLabelPointerField).ValueLong(memberRecord)
             ' The pointer is zero-based, so adding 1 gives the alpha label record. This relies on
             ' the pointers having been filled by SetListAndMemberLabels.
-            listMemberLabel = alphaLabels.GetAField("DSDBM_ALPHA_LABEL_LABEL").ValueString(memberLabelPtr + 1)
+            listMemberLabel = alphaLabels.Fields("DSDBM_ALPHA_LABEL_LABEL").ValueString(memberLabelPtr + 1)
 
             ' Labels exactly maxLength long are accepted. One message is added for each member
             ' over the limit.
             If listMemberLabel.Length > maxLength Then
 
-                Dim listId = members.GetAField(Me.MemberListIdField).ValueLong(memberRecord)
-                Dim memberId = members.GetAField(Me.MemberIdField).ValueLong(memberRecord)
+                Dim listId = members.Fields(Me.MemberListIdField).ValueLong(memberRecord)
+                Dim memberId = members.Fields(Me.MemberIdField).ValueLong(memberRecord)
                 result.Add(String.Format(TerminalSupportSoftwareResources.Properties.Resources.BackwardsCompatibilityListMemberLabelTooLong, listId, memberId, listMemberLabel))
             End If
         Next

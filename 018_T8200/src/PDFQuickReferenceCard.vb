@@ -1,4 +1,3 @@
-Imports Garteno.Utilities.FileUtilities
 Imports Garteno.XpaPublicInterface
 Imports Types
 Imports XpaCore
@@ -41,9 +40,9 @@ Public Class PDFQuickReferenceCard
         Select Case tierDeviceID
             Case DeviceId.Portable
                 Return GeneratePortableQRC(tier, path, portableType, page)
-            Case DeviceId.MobileStandard
+            Case DeviceId.StandardHead
                 Return GenerateTmbStandardQRC(tier, path, page)
-            Case DeviceId.MobileHandHeld
+            Case DeviceId.HandHeldControlHead
                 Return GenerateTmbHandHeldQRC(tier, path, page)
             Case Else
                 Return False
@@ -123,9 +122,9 @@ Public Class PDFQuickReferenceCard
 
         ' Only talk-group and zone assignments have per-position names to list as A, B and C.
         Select Case GetThreeWaySelectorAssignmentType(tier)
-            Case iohp_portable3WayAssignment_t.iohp_portable3Way_AutoTalkGroup,
-                 iohp_portable3WayAssignment_t.iohp_portable3Way_ManualTalkGroup,
-                 iohp_portable3WayAssignment_t.iohp_portable3Way_Zones
+            Case iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_WORKGROUPS,
+                 iohp_portable3Way_ManualTalkGroup,
+                 iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_ZONES
 
                 autoTalkGroupTable.AddBodyRow(CreateTextTableRow(String.Format(
                     Position_Tk0_ & ": " &
@@ -194,7 +193,7 @@ Public Class PDFQuickReferenceCard
         mainSelectorTable.AddBodyRow(CreateEmptyTableRow(13))
         mainSelectorTable.AddBodyRow(CreateTextTableRow(String.Format(Key_Tk0_ & ": ", 2) & ResolveFunctionKeyDisplayName(tier, 2), True))
         mainSelectorTable.AddBodyRow(CreateEmptyTableRow(25))
-        mainSelectorTable.AddBodyRow(CreateTextTableRow(Ptt, True))
+        mainSelectorTable.AddBodyRow(CreateTextTableRow(TerminalSupportSoftwareResources.Properties.Resources.Ptt, True))
         mainSelectorTable.AddBodyRow(CreateEmptyTableRow(21))
         mainSelectorTable.AddBodyRow(CreateTextTableRow(String.Format(Key_Tk0_ & ": ", 3) & ResolveFunctionKeyDisplayName(tier, 3), True))
         mainSelectorTable.AddBodyRow(CreateEmptyTableRow(6))
@@ -246,7 +245,7 @@ Public Class PDFQuickReferenceCard
         mainSelectorTable.AddBodyRow(CreateEmptyTableRow(6))
         mainSelectorTable.AddBodyRow(CreateTextTableRow(String.Format(Key_Tk0_ & ": ", 3) & ResolveFunctionKeyDisplayName(tier, 3), True))
         mainSelectorTable.AddBodyRow(CreateEmptyTableRow(22))
-        mainSelectorTable.AddBodyRow(CreateTextTableRow(Ptt, True))
+        mainSelectorTable.AddBodyRow(CreateTextTableRow(TerminalSupportSoftwareResources.Properties.Resources.Ptt, True))
         mainSelectorTable.AddBodyRow(CreateEmptyTableRow(9))
         mainSelectorTable.AddBodyRow(CreateTextTableRow(Right_Selection_Key & ": " & ResolveSoftKeyDisplayName(tier, qrc_softKey_t.RightSelectionKey), True))
         mainSelectorTable.AddBodyRow(CreateEmptyTableRow(11))

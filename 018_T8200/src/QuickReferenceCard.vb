@@ -97,7 +97,7 @@ Public MustInherit Class QuickReferenceCard
                 ' With keypad lock on the right key, the label is a fixed entry of an access-menu
                 ' enum rather than a configured value. Otherwise it comes from soft key string
                 ' record 20.
-                If keyPadLock = dsdbm_enable_t.DSDBM_ENABLE_ON Then
+                If keyPadLock = dsdbm_enable_t.DSDBM_ENABLED Then
                     Dim uiidName As String
                     If bTrunked Then
                         uiidName = "DSDBM_CONV_LSK_ACCESS_MENU"
@@ -213,7 +213,7 @@ Public MustInherit Class QuickReferenceCard
             'labels with the custom label
             Return customLabel
         Else
-            Dim modeLabel As String = gobjLocalTier.KeySettings.GetFunctionKeyLabel(tier.CurrentProvider, value, mode)
+            Dim modeLabel As String = gobjLocalTier.KeySettings.GetFunctionKeyLabel(tier.CurrentProvider, value)
             If String.IsNullOrEmpty(modeLabel) Then
                 Return TerminalSupportSoftwareResources.Properties.Resources.None
             Else
@@ -244,7 +244,7 @@ Public MustInherit Class QuickReferenceCard
         End If
 
         Select Case GetThreeWaySelectorAssignmentType(tier)
-            Case iohp_portable3WayAssignment_t.IOHP_PORTABLE_3_WAY_ASSIGNMENT_VIRTUAL
+            Case iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_ZONES
 
                 ' In trunked virtual mode the position field holds the label itself. In
                 ' conventional mode it holds a zone ID that must be resolved through item 1119.
@@ -264,10 +264,10 @@ Public MustInherit Class QuickReferenceCard
                     value = tier.CurrentProvider.Items(1119).Fields("ZoneLabel").ValueString(zoneRecord)
                 End If
 
-            Case iohp_portable3WayAssignment_t.IOHP_PORTABLE_3_WAY_ASSIGNMENT_VIRTUAL_ZONE_NAME
+            Case IOHP_PORTABLE_3_WAY_ASSIGNMENT_VIRTUAL_ZONE_NAME
                 value = threeWsField.Fields(threeWsUiid).ValueString(1)
 
-            Case iohp_portable3WayAssignment_t.IOHP_PORTABLE_3_WAY_ASSIGNMENT_VIRTUAL_MPT_TRUNKED
+            Case iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_NETWORKS
                 Dim trunkedNetworkId = GetTrunkedNetworkRecordId(tier)
 
                 ' The query is lazy and only runs at First() below. Integer.Parse throws if a
@@ -313,8 +313,8 @@ Public MustInherit Class QuickReferenceCard
     Protected Function IsThreeWaySelectorUsingZonesOrWorkgroups(tier As Itier) As Boolean
         Select Case GetThreeWaySelectorAssignmentType(tier)
             ' MPT trunked assignment does not count as zones or workgroups.
-            Case iohp_portable3WayAssignment_t.IOHP_PORTABLE_3_WAY_ASSIGNMENT_VIRTUAL,
-                 iohp_portable3WayAssignment_t.IOHP_PORTABLE_3_WAY_ASSIGNMENT_VIRTUAL_ZONE_NAME
+            Case iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_ZONES,
+                 IOHP_PORTABLE_3_WAY_ASSIGNMENT_VIRTUAL_ZONE_NAME
 
                 Return True
             Case Else

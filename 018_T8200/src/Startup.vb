@@ -279,7 +279,7 @@ Public Class Startup
             Case pscvcs_startupOnChannelOrGroup_t.pscvcs_startupGroup
                 ' Matches on the zone ID and the group number text. FindMatch gives a 1-based
                 ' record, and 0 or less leaves the stored group unchanged.
-                value = groupRec.FindMatch(New String() {"ZoneID", "DSDBM_GROUP_GROUP_NUMBER_UI"}, New Object() {UIValue, group}, MatchType.FirstMatch)
+                value = groupRec.FindMatch(New String() {"ZoneID", "DSDBM_GROUP_GROUP_NUMBER_UI"}, New Object() {UIValue, group}, MatchType.mtFirst)
                 If value > 0 Then
                     startupRec.Fields("DSDBM_STARTUP_GROUP").ValueLong(1) = CType(value - 1, Integer)
                 End If

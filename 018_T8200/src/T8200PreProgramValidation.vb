@@ -199,17 +199,17 @@ Public Class T8200PreProgramValidation
 
                 ' A communication failure aborts at once with no message, and the remaining
                 ' features are not checked.
-                Case IsLicensedResult.Unknown
+                Case IsLicensedResult.ActionFailed
                     Return False
 
                 ' Unlicensed features are collected so that every hint is shown together after the
                 ' loop.
-                Case IsLicensedResult.No
+                Case IsLicensedResult.NotLicensed
                     invalidFeatures.Add(feature)
 
                 ' Any read status other than success, unknown code or communication failure ends
                 ' up here.
-                Case IsLicensedResult.ReadError
+                Case IsLicensedResult.ActionCancelled
                     Dim errorMessage As String = TerminalSupportSoftwareResources.Properties.Resources.UnableToReadTheLicensingInformationFromTheRadio
                     tier.Messenger.MsgBox(errorMessage, MsgBoxStyle.Exclamation)
                     Return False
@@ -236,28 +236,28 @@ Public Class T8200PreProgramValidation
 
             Case ReadFLCStatus.rflc_read_success
                 If FeatureIsEnabled(featureCode, flcData.ResponseCode) Then
-                    Return IsLicensedResult.Yes
+                    Return IsLicensedResult.Licensed
                 Else
                     ' The last decoded config is cleared only for a successfully read, unlicensed
                     ' feature.
                     If clearLastDecodedIfNotLicensed Then
                         messenger.ClearLastDecodedConfig()
                     End If
-                    Return IsLicensedResult.No
+                    Return IsLicensedResult.NotLicensed
                 End If
 
             Case ReadFLCStatus.rflc_unknownCode
                 If treatUnknownAsUnlicensed Then
-                    Return IsLicensedResult.No
+                    Return IsLicensedResult.NotLicensed
                 Else
-                    Return IsLicensedResult.Yes
+                    Return IsLicensedResult.Licensed
                 End If
 
             Case ReadFLCStatus.rflc_commFailure
-                Return IsLicensedResult.Unknown
+                Return IsLicensedResult.ActionFailed
 
             Case Else
-                Return IsLicensedResult.ReadError
+                Return IsLicensedResult.ActionCancelled
 
         End Select
     End Function

@@ -139,7 +139,7 @@ Public MustInherit Class Type99Base
 	''' when there are no two-tone networks. The user message comes from ValidToneSet.
 	''' </summary>
 	Public Function ValidateType99NetworksTonesets(ByVal tier As Types.Itier) As Boolean
-		Dim format As XpaCore.pcapps_t99tableformat_t
+		Dim format As eType99Format
 		Dim record As Integer
 		Dim customSet As Boolean
 
@@ -148,7 +148,7 @@ Public MustInherit Class Type99Base
 			For record = 1 To .Field("SignallingType").RecordCount
 				If (.Field("SignallingType").ValueLong(record) = tpSignallingType.tpSignallingTypeTwoTone) Then
 					customSet = (tier.CurrentProvider.Field("37.T99CustomSet").ValueLong(record) = 1)
-					format = CType(.Field("37.T99TableFormat").ValueLong(record), XpaCore.pcapps_t99tableformat_t)
+					format = CType(.Field("37.T99TableFormat").ValueLong(record), eType99Format)
 
 					If (Not ValidToneSet(tier, record, customSet, format)) Then
 						Return False
@@ -163,7 +163,7 @@ Public MustInherit Class Type99Base
 	''' among the first four tones for the table format, and otherwise shows a message and returns
 	''' False.
 	''' </summary>
-	Private Function ValidToneSet(ByRef tier As Types.Itier, ByVal networkRecord As Integer, ByVal customTones As Boolean, ByVal format As XpaCore.pcapps_t99tableformat_t) As Boolean
+	Private Function ValidToneSet(ByRef tier As Types.Itier, ByVal networkRecord As Integer, ByVal customTones As Boolean, ByVal format As eType99Format) As Boolean
 
 		Dim toneFrequencyFields() As String
 		' An upper bound of 15 gives 16 slots, one for each field in either field list.
@@ -203,7 +203,7 @@ Public MustInherit Class Type99Base
 		' enough on its own, and for CNE any listed pair is enough. Any other format leaves the
 		' set unassigned, so it is rejected.
 		Select Case format
-			Case XpaCore.pcapps_t99tableformat_t.ptft_Motorola
+			Case eType99Format.eMotorola
 				Select Case True
 					Case frequency(1) <> 0
 						twoToneSetAssigned = True
@@ -212,7 +212,7 @@ Public MustInherit Class Type99Base
 					Case (frequency(1) <> 0 And frequency(2) <> 0)
 						twoToneSetAssigned = True
 				End Select
-			Case XpaCore.pcapps_t99tableformat_t.ptft_Cnent
+			Case eType99Format.eCNE
 				Select Case True
 					Case (frequency(0) <> 0 And frequency(1) <> 0)
 						twoToneSetAssigned = True

@@ -320,13 +320,13 @@ Public Class cls16WaySelector
 
             If channelExists Then
                 For i = 0 To hiddenChannelRecs.Length - 1
-                    comboItems.Add(channelItem.GetAField("DSDBM_CHANNEL_CHANNEL_NUMBER").ValueLong(hiddenChannelRecs(i)))
+                    comboItems.Add(channelItem.Fields("DSDBM_CHANNEL_CHANNEL_NUMBER").ValueLong(hiddenChannelRecs(i)))
                 Next i
             End If
 
             If groupExists Then
                 For j = 0 To scanGroupRecs.Length - 1
-                    comboItems.Add(groupItem.GetAField("DSDBM_GROUP_GROUP_NUMBER_UI").ValueLong(scanGroupRecs(j)))
+                    comboItems.Add(groupItem.Fields("DSDBM_GROUP_GROUP_NUMBER_UI").ValueLong(scanGroupRecs(j)))
                 Next j
             End If
 
@@ -611,7 +611,7 @@ Public Class cls16WaySelector
                 selectorItem = .Items(218)
                 ' Pointer records are ordered by zone and then position before anything is
                 ' written.
-                .SortByFieldID("218.DSDBM_16_WAY_ZONE_ID|218.DSDBM_16_WAY_POSITION", -1)
+                .Items(218).SortValuesByField("DSDBM_16_WAY_ZONE_ID", "DSDBM_16_WAY_POSITION")
                 For recordCounter = 1 To selectorItem.RecordCount
                     If selectorItem.Fields("DSDBM_16_WAY_RECORD_TYPE").ValueLong(recordCounter) = 0 Then
                         ' The zone ID of each pointer record is replaced by that zone's record
@@ -723,7 +723,7 @@ Public Class cls16WaySelector
                             End If
                         Next i
 
-                        .SortByFieldID("1205.DSDBM_16_WAY_POINTER_1", -1)
+                        .Items(1205).SortValuesByField("DSDBM_16_WAY_POINTER_1")
 
                         ' The sort puts entries in ascending channel or group number, so trimming
                         ' from the end keeps the 16 lowest numbers. Example: 20 candidates lose
@@ -954,7 +954,7 @@ Public Class cls16WaySelector
         If updateRaw Then
             With selectorPtrItem
                 Dim fieldIds(1) As String
-                Dim fieldValues(1) As Integer
+                Dim fieldValues(1) As Object
 
                 fieldIds(0) = "DSDBM_16_WAY_ZONE_ID"
                 fieldIds(1) = "DSDBM_16_WAY_POSITION"
@@ -1130,7 +1130,7 @@ Public Class cls16WaySelector
                 With tier.CurrentProvider.Items(1123)
                     If .FindMatches(New String() {"ZoneId", _
                                      "DSDBM_CHANNEL_CHANNEL_NUMBER", _
-                                     "HiddenChannel"}, New Integer() {selectorZone, selectorChannel, 1}, matchingRecords) Then
+                                     "HiddenChannel"}, New Object() {selectorZone, selectorChannel, 1}, matchingRecords) Then
                         message = TerminalSupportSoftwareResources.Properties.Resources.s16WaySelectorForZone_HasAHiddenChannelChannelNumber_HiddenChannelsCannotBeSelectedFromSelec
                         label = tier.CurrentProvider.Items(1123).Fields("ChannelLabel").ValueString(matchingRecords.First)
                         tier.Messenger.MsgBox(message, MsgBoxStyle.Exclamation _
@@ -1155,8 +1155,8 @@ Public Class cls16WaySelector
         'Has encryption function key been set?
         'Is the encryption menu action hidden on front panel?
 
-        If gobjLocalTier.KeySettings.IsFunctionAssignedToConventionalKey(tier.CurrentProvider, _
-           CType(53, pcapps_functionKey_t), "") OrElse gobjLocalTier.MenuEdit.IsMenuActionEnabled(tier.CurrentProvider, _
+        If gobjLocalTier.KeySettings.IsFunctionAssignedToConventionalOrP25Key(tier.CurrentProvider, _
+           CType(53, pcapps_functionKey_t)) OrElse gobjLocalTier.MenuEdit.IsMenuActionEnabled(tier.CurrentProvider, _
            CType(1004, dsdbm_items_head), 1, _
            CType(107, uichwm_menuActionId_t), _
            CType(93, uichwm_menuActionId_t)) Then

@@ -128,7 +128,7 @@ Public Class cls3WaySelector
             ' This reverses the post-read split: the zone id and group number pair is matched back
             ' to a group record.
             Dim scanningGroupRecordNum As Integer = provider.Items(PCApps_Define.DSDBM_GROUP_MI).FindMatch( _
-                    {"ZoneID", "DSDBM_GROUP_GROUP_NUMBER_UI"}, New Integer() {zoneId, Group})
+                    {"ZoneID", "DSDBM_GROUP_GROUP_NUMBER_UI"}, New Object() {zoneId, Group}, MatchType.mtFirst)
 
 
             ' When no group matches, the previously stored record number is kept.
@@ -179,7 +179,7 @@ Public Class cls3WaySelector
 
         ' Only on portable tiers under all-zones are positions whose zone id no longer exists
         ' moved to the id of the first zone record.
-        If IsPortableTier(tier.CurrentTierInfo.TierName) AndAlso assignment = iohp_portable3WayZoneAssignment_t.IOHP_PORT3WADDR_ALLZONES Then
+        If IsPortableTier(tier.CurrentTierInfo.TierName) AndAlso assignment = iohp_portable3WayZoneAssignment_t.DSDBM_3WAY_ASSIGN_LINEAR Then
             Dim firstZoneId As Integer = provider.Items(PCApps_Define.DSDBM_ZONE_INFO_MI).Fields("ZoneID").ValueLong(1)
             Dim fieldName As String
 
@@ -204,15 +204,15 @@ Public Class cls3WaySelector
 
         Select Case value
 
-            Case iohp_portable3WayAssignment_t.IOHP_PORT3WADDR_ENCRYPSTAT
-                If gobjLocalTier.KeySettings.IsFunctionAssignedToConventionalKey(tier.CurrentProvider, iohp_functionKey_t.IOHP_FUNKEY_ENCRYP_TOGGLE) Then
+            Case iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_ENCRYPTION
+                If gobjLocalTier.KeySettings.IsFunctionAssignedToConventionalOrP25Key(tier.CurrentProvider, iohp_functionKey_t.IOHP_FUNKEY_ENCRYP_TOGGLE) Then
                     message = TerminalSupportSoftwareResources.Properties.Resources.CannotAssign3WaySelectorToEncryptionAsAFunctionKeyOrMenuHasAlreadyBeenAssigned
                     tier.Messenger.MsgBox(message, MsgBoxStyle.Exclamation, {})
                     validated = False
                 End If
 
                 If validated Then
-                    If (gobjLocalTier.MenuEdit.IsMenuActionEnabled(tier.CurrentProvider, dsdbm_items_head.DSDBM_ITHD_ONSCRREQ_MI, 1, uichwm_menuActionId_t.UICHWM_ACTION_Enc_AS, uichwm_menuActionId_t.UICHWM_ACTION_Enc_MUTE)) Then
+                    If (gobjLocalTier.MenuEdit.IsMenuActionEnabled(tier.CurrentProvider, DSDBM_ITHD_ONSCRREQ_MI, 1, uichwm_menuActionId_t.UICHWM_ACTION_Enc_AS, uichwm_menuActionId_t.UICHWM_ACTION_Enc_MUTE)) Then
                         message = TerminalSupportSoftwareResources.Properties.Resources.CannotAssign3WaySelectorToEncryptionAsAFunctionKeyOrMenuHasAlreadyBeenAssigned
                         tier.Messenger.MsgBox(message, MsgBoxStyle.Exclamation, {})
                         validated = False
@@ -269,7 +269,7 @@ Public Class cls3WaySelector
                     End If
                 End If
 
-            Case iohp_portable3WayAssignment_t.IOHP_PORT3WADDR_TALKAROUND
+            Case iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_RTA_AND_KEYPAD_LOCK
 
                 Dim index As Integer = 1
                 ' Every function key slot up to the FUNCTION_MI record count is checked. One
@@ -294,21 +294,21 @@ Public Class cls3WaySelector
                     End If
                 End If
 
-            Case iohp_portable3WayAssignment_t.IOHP_PORT3WADDR_ZONEASGN
+            Case iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_ZONES
 
                 If provider.Field("DSDBM_STARTUP_ON_CHANNEL_OR_GROUP").ValueLong(1) = 3 Then
                     provider.Field("DSDBM_3WAY_SELECTOR_OPERATION").ValueLong(1) = 0 ' none
                 End If
 
-            Case iohp_portable3WayAssignment_t.IOHP_PORT3WADDR_KPDLOCK, iohp_portable3WayAssignment_t.IOHP_PORT3WADDR_NETWORK_REPEATER
+            Case iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_KEYPAD_LOCK, iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_NETWORK_REPEATER_MODE_LOCK
                 'TDP-160 assign default
                 If Not IsThreeWayAssignmentSetToLock(tier) Then
                     If gobjLocalTier.KeySettings.IsKeyLockOn(tier) Then
                         ' The key-lock rule is the same for both values; only the message differs.
                         Select Case value
-                            Case iohp_portable3WayAssignment_t.IOHP_PORT3WADDR_KPDLOCK
+                            Case iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_KEYPAD_LOCK
                                 message = TerminalSupportSoftwareResources.Properties.Resources.CannotAssignThe3WaySelectorToKeypadLockAsTheLeftSelectionKeyIsSetToLockunlockKeypadOrKeypadLockViaRs
-                            Case iohp_portable3WayAssignment_t.IOHP_PORT3WADDR_NETWORK_REPEATER
+                            Case iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_NETWORK_REPEATER_MODE_LOCK
                                 message = TerminalSupportSoftwareResources.Properties.Resources.CannotAssignThe3WaySelectorToNetworkRepeaterModeLock
                         End Select
                         tier.Messenger.MsgBox(message, MsgBoxStyle.Exclamation, {})
@@ -318,18 +318,18 @@ Public Class cls3WaySelector
                     End If
                 End If
 
-            Case iohp_portable3WayAssignment_t.IOHP_PORT3WADDR_SCAN
+            Case iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_SCANNING
                 ' Scan toggle or emergency alarm toggle on any key, or the scan toggle menu
                 ' action, blocks this assignment.
                 If gobjLocalTier.KeySettings.IsFunctionAssignedToKey(tier.CurrentProvider, iohp_functionKey_t.IOHP_FUNKEY_SCAN_TOG) OrElse _
                         gobjLocalTier.KeySettings.IsFunctionAssignedToKey(tier.CurrentProvider, iohp_functionKey_t.IOHP_FUNKEY_EMER_ALARM_TOG) OrElse _
-                        gobjLocalTier.MenuEdit.IsMenuActionEnabled(tier.CurrentProvider, dsdbm_items_head.DSDBM_ITHD_ONSCRREQ_MI, 1, uichwm_menuActionId_t.UICHWM_ACTION_ScanToggle) Then
+                        gobjLocalTier.MenuEdit.IsMenuActionEnabled(tier.CurrentProvider, DSDBM_ITHD_ONSCRREQ_MI, 1, uichwm_menuActionId_t.UICHWM_ACTION_ScanToggle) Then
                     message = TerminalSupportSoftwareResources.Properties.Resources.CannotAssign3WaySelectorToScanningAsAFunctionKeyOrMenuHasAlreadyBeenAssigned
                     tier.Messenger.MsgBox(message, MsgBoxStyle.Exclamation, {})
                     validated = False
                 End If
 
-                If validated AndAlso gobjLocalTier.MenuEdit.IsMenuActionEnabled(tier.CurrentProvider, dsdbm_items_head.DSDBM_ITHD_ONSCRREQ_MI, 1, uichwm_menuActionId_t.UICHWM_ACTION_ScanToggle) Then
+                If validated AndAlso gobjLocalTier.MenuEdit.IsMenuActionEnabled(tier.CurrentProvider, DSDBM_ITHD_ONSCRREQ_MI, 1, uichwm_menuActionId_t.UICHWM_ACTION_ScanToggle) Then
                     message = TerminalSupportSoftwareResources.Properties.Resources.CannotAssign3WaySelectorToScanningAsAFunctionKeyOrMenuHasAlreadyBeenAssigned
                     tier.Messenger.MsgBox(message, MsgBoxStyle.Exclamation, {})
                     validated = False
@@ -341,8 +341,8 @@ Public Class cls3WaySelector
                     Dim scanResult As ScanGroupResult = gobjLocalTier.KeySettings.ValidateScanGroupAvailabilityForFunctionKey(tier, "", False)
 
                     If scanResult.Success Then
-                        provider.Items("DSDBM_PORTABLE_SELECTOR_CONFIG_MI").Fields("DSDBM_3WAY_SCANNING_ZONEID").ValueLong(RecordNumber:=1) = scanResult.ZoneId
-                        provider.Items("DSDBM_PORTABLE_SELECTOR_CONFIG_MI").Fields("DSDBM_3WAY_SCANNING_GROUP_NUMBER").ValueLong(RecordNumber:=1) = scanResult.GroupNumber
+                        provider.Items(PCApps_Define.DSDBM_PORTABLE_SELECTOR_CONFIG_MI).Fields("DSDBM_3WAY_SCANNING_ZONEID").ValueLong(1) = scanResult.ZoneId
+                        provider.Items(PCApps_Define.DSDBM_PORTABLE_SELECTOR_CONFIG_MI).Fields("DSDBM_3WAY_SCANNING_GROUP_NUMBER").ValueLong(1) = scanResult.GroupNumber
                     Else
                         validated = False
                     End If
@@ -352,23 +352,23 @@ Public Class cls3WaySelector
         If validated Then
             ' Zone positions are recomputed when either the new or the currently stored assignment
             ' is zone assignment.
-            Dim shouldValidateZoneAssignmentAsWell As Boolean = value = iohp_portable3WayAssignment_t.IOHP_PORT3WADDR_ZONEASGN
+            Dim shouldValidateZoneAssignmentAsWell As Boolean = value = iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_ZONES
 
             Dim selectorAssignment As iohp_portable3WayAssignment_t = Get3WaySelectorAssignment(tier.CurrentProvider)
 
-            If shouldValidateZoneAssignmentAsWell OrElse selectorAssignment = iohp_portable3WayAssignment_t.IOHP_PORT3WADDR_ZONEASGN Then
+            If shouldValidateZoneAssignmentAsWell OrElse selectorAssignment = iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_ZONES Then
                 validated = ValidateZoneAssignment(tier, uiid, recordNumber, value)
             End If
 
             If validated Then
                 ' Only scanning uses position enabled states. Every other assignment disables all
                 ' three.
-                If (value = iohp_portable3WayAssignment_t.IOHP_PORT3WADDR_SCAN) Then
+                If (value = iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_SCANNING) Then
                     SetEnabledOnPositionCheckboxes(provider.Items(PCApps_Define.DSDBM_PORTABLE_SELECTOR_CONFIG_MI), _
-                                                   dsdbm_enable_t.DSDBM_ENABLE)
+                                                   dsdbm_enable_t.DSDBM_ENABLED)
                 Else
                     SetEnabledOnPositionCheckboxes(provider.Items(PCApps_Define.DSDBM_PORTABLE_SELECTOR_CONFIG_MI), _
-                                                   dsdbm_enable_t.DSDBM_DISABLE)
+                                                   dsdbm_enable_t.DSDBM_DISABLED)
                 End If
             End If
         End If
@@ -380,8 +380,8 @@ Public Class cls3WaySelector
     Public Function Validate3WayOperation(tier As Itier, value As iohp_portableSelectorOperation_t) As Boolean
         ' This is informational only; the result comes solely from ValidateSelectorOperation
         ' below.
-        If value = iohp_portableSelectorOperation_t.IOHP_PORTSELOP_LIMITED AndAlso
-        Get3WaySelectorAssignment(tier.CurrentProvider) = iohp_portable3WayAssignment_t.IOHP_PORT3WADDR_ZONEASGN Then
+        If value = iohp_portableSelectorOperation_t.DSDBM_SELECTOR_OPERATION_LIMITED AndAlso
+        Get3WaySelectorAssignment(tier.CurrentProvider) = iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_ZONES Then
 
             'TDP-490 warn user
             If tier.CurrentProvider.Items(PCApps_Define.DSDBM_ZONE_INFO_MI).RecordCount > 3 Then
@@ -408,9 +408,9 @@ Public Class cls3WaySelector
         'Enable position A
         portableItem.Fields("DSDBM_3WAY_SWITCH_ENABLED_STATE_A").ValueLong(1) = CInt(firstValue)
         'Disable B and C as they need to be controlled individually
-        If firstValue = dsdbm_enable_t.DSDBM_DISABLE Then
-            portableItem.Fields("DSDBM_3WAY_SWITCH_ENABLED_STATE_B").ValueLong(1) = dsdbm_enable_t.DSDBM_DISABLE
-            portableItem.Fields("DSDBM_3WAY_SWITCH_ENABLED_STATE_C").ValueLong(1) = dsdbm_enable_t.DSDBM_DISABLE
+        If firstValue = dsdbm_enable_t.DSDBM_DISABLED Then
+            portableItem.Fields("DSDBM_3WAY_SWITCH_ENABLED_STATE_B").ValueLong(1) = dsdbm_enable_t.DSDBM_DISABLED
+            portableItem.Fields("DSDBM_3WAY_SWITCH_ENABLED_STATE_C").ValueLong(1) = dsdbm_enable_t.DSDBM_DISABLED
         End If
 
         'The array is read-only so this is the easiest way to set the values.
@@ -425,7 +425,7 @@ Public Class cls3WaySelector
     ''' <returns></returns>
     Private Function IsThreeWayAssignmentSetToLock(tier As Itier) As Boolean
         Select Case Get3WaySelectorAssignment(tier.CurrentProvider)
-            Case iohp_portable3WayAssignment_t.IOHP_PORT3WADDR_KPDLOCK, iohp_portable3WayAssignment_t.IOHP_PORT3WADDR_NETWORK_REPEATER, iohp_portable3WayAssignment_t.IOHP_PORT3WADDR_TALKAROUND
+            Case iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_KEYPAD_LOCK, iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_NETWORK_REPEATER_MODE_LOCK, iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_RTA_AND_KEYPAD_LOCK
                 Return True
             Case Else
                 Return False
@@ -458,7 +458,7 @@ Public Class cls3WaySelector
     ''' <summary>
     ''' Perform the assignment of the zones to the 3 way selector in the manner requested.
     ''' Note: The 3 way selector is entirely controlled by the iohp_portable3WayAssignment_t value. This 
-    ''' includes what zones are selectable by the 3 way selector-switch. If this value is iohp_portable3WayAssignment_t.IOHP_PORT3WADDR_ZONEASGN then
+    ''' includes what zones are selectable by the 3 way selector-switch. If this value is iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_ZONES then
     ''' we need to check: a) the number of active zones in the configuration.
     ''' </summary>
     ''' <param name="tier">The provider that we are reading our value from.</param>
@@ -491,7 +491,7 @@ Public Class cls3WaySelector
         concreteZoneIdList.Capacity = 3
 
         Select Case assignment
-            Case iohp_portable3WayZoneAssignment_t.IOHP_PORT3WADDR_DEF_3ZONES
+            Case iohp_portable3WayZoneAssignment_t.DSDBM_3WAY_ASSIGN_FIRST_3_ZONES
                 Dim numberOfZones As Integer = configuredZoneIdList.Count
                 ' Zone ids 1, 2 and 3 are looked up by value. A missing id repeats the last id
                 ' placed, starting from the smallest configured id. Example: configured {1, 3, 8}
@@ -509,7 +509,7 @@ Public Class cls3WaySelector
                         concreteZoneIdList.Add(nextConfiguredZoneId)
                     End If
                 Next
-            Case iohp_portable3WayZoneAssignment_t.IOHP_PORT3WADDR_LIM_SELECT
+            Case iohp_portable3WayZoneAssignment_t.DSDBM_3WAY_ASSIGN_MANUAL_ASSIGNMENT
                 Dim numberOfZones As Integer = configuredZoneIdList.Count
 
                 ' The three positions take the three smallest configured ids, and the largest id
@@ -522,12 +522,12 @@ Public Class cls3WaySelector
                         concreteZoneIdList.Add(configuredZoneIdList(numberOfTimesZonesHaveBeenAdded))
                     End If
                 Next
-            Case iohp_portable3WayZoneAssignment_t.IOHP_PORT3WADDR_ALLZONES
+            Case iohp_portable3WayZoneAssignment_t.DSDBM_3WAY_ASSIGN_LINEAR
 
         End Select
         ' We need to perform the switch on the 3 way selector-switches.
 
-        If assignment <> iohp_portable3WayZoneAssignment_t.IOHP_PORT3WADDR_ALLZONES Then
+        If assignment <> iohp_portable3WayZoneAssignment_t.DSDBM_3WAY_ASSIGN_LINEAR Then
 
             Dim index1 As Integer
             For index1 = 0 To _var3WayFields.Length - 1
@@ -546,13 +546,13 @@ Public Class cls3WaySelector
     Public Function ValidateScanningViaThreeWaySelectorPositionAssignments(tier As Itier, uiid As String, pendingChangeValue As dsdbm_enable_t) As Boolean
 
         Dim enabledStates As VLong = tier.CurrentProvider.Items(PCApps_Define.DSDBM_PORTABLE_SELECTOR_CONFIG_MI).Fields("DSDBM_3WAY_SWITCH_ENABLED_STATE").ValueNumList(1)
-        Dim enabledCount As Integer = (From state In enabledStates Where state = dsdbm_enable_t.DSDBM_ENABLE).Count()
+        Dim enabledCount As Integer = (From state In enabledStates Where state = dsdbm_enable_t.DSDBM_ENABLED).Count()
 
         ' At least one and at most two positions may be enabled. The check assumes the position
         ' being changed currently holds the opposite state. Example: two enabled plus one more
         ' enable would make three, and one enabled plus a disable would make none.
-        If (enabledCount = 2 AndAlso pendingChangeValue = dsdbm_enable_t.DSDBM_ENABLE) OrElse _
-            (enabledCount = 1 AndAlso pendingChangeValue = dsdbm_enable_t.DSDBM_DISABLE) Then
+        If (enabledCount = 2 AndAlso pendingChangeValue = dsdbm_enable_t.DSDBM_ENABLED) OrElse _
+            (enabledCount = 1 AndAlso pendingChangeValue = dsdbm_enable_t.DSDBM_DISABLED) Then
             tier.Messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.CannotHaveAllPositionsSetToEnableViaThreeWaySelector, MsgBoxStyle.Exclamation, {})
             Return False
         End If
@@ -569,11 +569,11 @@ Public Class cls3WaySelector
     End Function
 
     Public Sub OnChange3WayScanningZone(provider As Iprovider, recordNumber As Integer)
-        Dim zoneId As Integer = provider.Items(PCApps_Define.DSDBM_PORTABLE_SELECTOR_CONFIG_MI).Fields("DSDBM_3WAY_SCANNING_ZONEID").ValueLong(RecordNumber:=1)
+        Dim zoneId As Integer = provider.Items(PCApps_Define.DSDBM_PORTABLE_SELECTOR_CONFIG_MI).Fields("DSDBM_3WAY_SCANNING_ZONEID").ValueLong(1)
 
         ' The group number is reset to the group GetFirstNonInZoneGroupInZone returns for the new
         ' scanning zone. Record 1 is always used.
-        provider.Field("DSDBM_3WAY_SCANNING_GROUP_NUMBER").ValueLong(RecordNumber:=1) = gobjLocalTier.ScanGroups.GetFirstNonInZoneGroupInZone(provider, zoneId)
+        provider.Field("DSDBM_3WAY_SCANNING_GROUP_NUMBER").ValueLong(1) = gobjLocalTier.ScanGroups.GetFirstNonInZoneGroupInZone(provider, zoneId)
     End Sub
 
 End Class

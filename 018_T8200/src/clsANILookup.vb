@@ -212,7 +212,7 @@ Public Class clsANILookup
         Dim lngNetIdTracker As Integer
 
         ' Entries are kept when ChannelProfiles resolves the record to conventional private.
-        If gobjLocalTier.ChannelProfiles.GetSignallingType(provider, recordNumber) = cpcvnw_networkType_t.cpcvnw_network_conventionalPrivate Then Exit Sub
+        If gobjLocalTier.ChannelProfiles.GetSignallingType(provider, recordNumber) = cpcvnw_network_conventionalPrivate Then Exit Sub
 
         If provider.Items.Exists(1143) Then
             lngCurrentNetworkId = provider.Field("CurrentNetworkNr").ValueLong(1)

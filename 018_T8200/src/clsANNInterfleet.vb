@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On
 
-Imports TS_Utilities.Utilities
 Imports Types
 Imports System.Windows.Forms
 Friend Class clsANNInterfleet
@@ -13,8 +12,8 @@ Friend Class clsANNInterfleet
         Dim lngInterfleetANNPrefix As Integer
 
         ' A blank or non-numeric entry makes CInt raise an exception.
-        lngInterfleetANNPrefix = CInt(provider(derivedFieldID, recordNr).ValueString)
-        provider("DSDBM_MPT_ANN_PREFIX", recordNr).ValueLong = lngInterfleetANNPrefix
+        lngInterfleetANNPrefix = CInt(provider.Field(derivedFieldID).ValueString(recordNr))
+        provider.Field("DSDBM_MPT_ANN_PREFIX").ValueLong(recordNr) = lngInterfleetANNPrefix
     End Sub
 
     Public Sub GetIFANNPrefix(provider As Iprovider, derivedFieldID As String, recordNr As Integer)
@@ -32,10 +31,10 @@ Friend Class clsANNInterfleet
 
         ' A numbering model of 0 shows a blank prefix instead of the stored value.
         If lngANNNumberingModel <> 0 Then
-            lngANNPrefix = provider("DSDBM_MPT_ANN_PREFIX", recordNr).ValueLong
-            provider(derivedFieldID, recordNr).ValueString = CStr(lngANNPrefix)
+            lngANNPrefix = provider.Field("DSDBM_MPT_ANN_PREFIX").ValueLong(recordNr)
+            provider.Field(derivedFieldID).ValueString(recordNr) = CStr(lngANNPrefix)
         Else
-            provider(derivedFieldID, recordNr).ValueString = vbNullString
+            provider.Field(derivedFieldID).ValueString(recordNr) = vbNullString
         End If
     End Sub
 
@@ -50,13 +49,13 @@ Friend Class clsANNInterfleet
 
         ' Starts empty, so a single digit is padded unless the size comes back as LARGE.
         strFleetSize = String.Empty
-        lngNetworkID = objTier.CurrentProvider(cITEM_IF_ANN).Fields("DSDBM_MPT_ANN_INTERFLEET_NETWORK_ID").ValueLong(recordNr)
-        lngNetworkRecordNr = objTier.CurrentProvider(cITEM_NETWORK).Fields("DSDBM_MPT_NETWORK_IDTRACKER").FindLong(lngNetworkID)
+        lngNetworkID = objTier.CurrentProvider.Items(cITEM_IF_ANN).Fields("DSDBM_MPT_ANN_INTERFLEET_NETWORK_ID").ValueLong(recordNr)
+        lngNetworkRecordNr = objTier.CurrentProvider.Items(cITEM_NETWORK).Fields("DSDBM_MPT_NETWORK_IDTRACKER").FindLong(lngNetworkID)
 
         With objTier.CurrentProvider
-            lngANNPrefix = .Item(cITEM_IF_ANN).Fields("DSDBM_MPT_ANN_PREFIX").ValueLong(recordNr)
-            lngFleetNumber = .Item(cITEM_IF_ANN).Fields("DSDBM_MPT_ANN_FLEET").ValueLong(recordNr)
-            gobjLocalTier.ANN.ReturnFleetSizeByFleet(objTier, strFleetSize, objTier.CurrentProvider(cITEM_ANN_NUMBERING_PLAN), lngNetworkRecordNr, lngFleetNumber, lngANNPrefix)
+            lngANNPrefix = .Items(cITEM_IF_ANN).Fields("DSDBM_MPT_ANN_PREFIX").ValueLong(recordNr)
+            lngFleetNumber = .Items(cITEM_IF_ANN).Fields("DSDBM_MPT_ANN_FLEET").ValueLong(recordNr)
+            gobjLocalTier.ANN.ReturnFleetSizeByFleet(objTier, strFleetSize, objTier.CurrentProvider.Items(cITEM_ANN_NUMBERING_PLAN), lngNetworkRecordNr, lngFleetNumber, lngANNPrefix)
             strFleetNumber = lngFleetNumber.ToString()
             'Only de-normalized fleet number with zero if fleet size is not large
             If strFleetSize <> cFLEET_SIZE_LARGE Then
@@ -66,15 +65,15 @@ Friend Class clsANNInterfleet
                     strFleetNumber = "0" & strFleetNumber
                 End If
             End If
-            .Item(cITEM_IF_ANN).Fields("DSDBM_MPT_ANN_FLEET_UI").ValueString(recordNr) = strFleetNumber
+            .Items(cITEM_IF_ANN).Fields("DSDBM_MPT_ANN_FLEET_UI").ValueString(recordNr) = strFleetNumber
         End With
     End Sub
 
     Public Sub SetIFANNFleet(provider As Iprovider, derivedFieldID As String, recordNr As Integer)
         Dim lngInterfleetANNFleet As Integer
 
-        lngInterfleetANNFleet = Convert.ToInt32(provider(derivedFieldID, recordNr).ValueString)
-        provider("DSDBM_MPT_ANN_FLEET", recordNr).ValueLong = lngInterfleetANNFleet
+        lngInterfleetANNFleet = Convert.ToInt32(provider.Field(derivedFieldID).ValueString(recordNr))
+        provider.Field("DSDBM_MPT_ANN_FLEET").ValueLong(recordNr) = lngInterfleetANNFleet
     End Sub
 
     ''' <summary>
@@ -95,10 +94,10 @@ Friend Class clsANNInterfleet
         End If
 
         With objTier.CurrentProvider
-            objItemANN = .Item(cITEM_IF_ANN)
-            objItemTempANN = .Item(cITEM_TEMP_ANN)
+            objItemANN = .Items(cITEM_IF_ANN)
+            objItemTempANN = .Items(cITEM_TEMP_ANN)
             ' The first network record's id picks the records that are listed initially.
-            lngNewMPTNetworkID = .Item(cITEM_NETWORK).Fields("DSDBM_MPT_NETWORK_IDTRACKER").ValueLong(1)
+            lngNewMPTNetworkID = .Items(cITEM_NETWORK).Fields("DSDBM_MPT_NETWORK_IDTRACKER").ValueLong(1)
 
             objFldMPTNetworkID = objItemANN.Fields("DSDBM_MPT_ANN_INTERFLEET_NETWORK_ID")
             For lngRecord = 1 To objFldMPTNetworkID.RecordCount
@@ -120,7 +119,7 @@ Friend Class clsANNInterfleet
         With objTier.CurrentProvider
             'Revert network ID
             If .Items.Exists(cITEM_IF_ANN) = True Then
-                objItemANN = .Item(cITEM_IF_ANN)
+                objItemANN = .Items(cITEM_IF_ANN)
                 With objItemANN.Fields("DSDBM_MPT_ANN_INTERFLEET_NETWORK_ID")
                     For lngRecord = 1 To .RecordCount
                         .ValueLong(lngRecord) = .ValueLong(lngRecord) - 1
@@ -143,8 +142,8 @@ Friend Class clsANNInterfleet
 
 
         'Now copy network fleet records to TempItemANN.
-        objItemANN = objTier.CurrentProvider.Item(cITEM_IF_ANN)
-        objItemTempANN = objTier.CurrentProvider.Item(cITEM_TEMP_ANN)
+        objItemANN = objTier.CurrentProvider.Items(cITEM_IF_ANN)
+        objItemTempANN = objTier.CurrentProvider.Items(cITEM_TEMP_ANN)
         ' Cleared before the copy, as in OnPostRead, so records of the previous network do not
         ' remain.
         objItemTempANN.EmptyItem(True)

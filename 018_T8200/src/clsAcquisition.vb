@@ -1,9 +1,7 @@
 Imports System.Math
-Imports DorteTia.VBLibrary
 Imports Garteno.Utilities
 Imports TerminalSupportSoftwareResources
 Imports Types
-Imports Types.itemTableEnum
 Imports XpaCore
 
 
@@ -83,14 +81,14 @@ Friend Class clsAcquisition
         ' by the LA and or LZ 
         Select Case CType(value, dsdbm_acquisitionAuthorisationType_t)
             ' With LA = 0, the limit this method would give is 2^0 - 1 = 0.
-            Case dsdbm_acquisitionAuthorisationType_t.DSDBM_AAT_PERSONAL_LIST_OF_LA
+            Case dsdbm_acquisitionAuthorisationType_t.DSDBM_ACQUISITION_AUTHORISATION_AREA
                 ' item LA hasn't been declared or contains a 0 line address then this option can't be chosen
                 If lMPTrunkedLA = 0 Then
                     tier.Messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.YouCantChooseThisTypeBecauseThe_Tk0_Is0, MsgBoxStyle.Exclamation, tier.Messenger.GetFieldLabel("DSDBM_MPT_LA"))
                     Return False
                 End If
             ' With LZ = 0, the limit this method would give is 2^0 - 1 = 0.
-            Case dsdbm_acquisitionAuthorisationType_t.DSDBM_AT_PERSONAL_LIST_OF_LZ
+            Case dsdbm_acquisitionAuthorisationType_t.DSDBM_ACQUISITION_AUTHORISATION_ZONE
                 '  item LZ hasn't been declared or contains a 0 zone address then this option can't be chosen
                 If lMPTrunkedLZ = 0 Then
                     tier.Messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.YouCantChooseThisTypeBecauseThe_Tk0_Is0, MsgBoxStyle.Exclamation, tier.Messenger.GetFieldLabel("DSDBM_MPT_LZ"))
@@ -411,7 +409,7 @@ Friend Class clsAcquisition
 
                     Select Case lAcquisitionMethod
 
-                        Case dsdbm_acquisitionAuthorisationType_t.DSDBM_AAT_NON_TRUNKED
+                        Case dsdbm_acquisitionAuthorisationType_t.DSDBM_ACQUISITION_AUTHORISATION_FULL
                             ' The network type is the pending value when newUiid is
                             ' DSDBM_MPT_NETWORK_TYPE, and otherwise the type stored for the
                             ' current network.
@@ -425,11 +423,11 @@ Friend Class clsAcquisition
 
                         ' With LA = 3 the limit is 2^3 - 1 = 7. With LA = 0 the limit is 0, and
                         ' ValidateAcqAuthType refuses this method in that case.
-                        Case dsdbm_acquisitionAuthorisationType_t.DSDBM_AAT_PERSONAL_LIST_OF_LA
+                        Case dsdbm_acquisitionAuthorisationType_t.DSDBM_ACQUISITION_AUTHORISATION_AREA
                             ' n < 2LA x 2040 where n = 0 to 8
                             Return CInt(Pow(2, lMPTrunkedLA) - 1)
                         ' With LZ = 4 the limit is 2^4 - 1 = 15.
-                        Case dsdbm_acquisitionAuthorisationType_t.DSDBM_AT_PERSONAL_LIST_OF_LZ
+                        Case dsdbm_acquisitionAuthorisationType_t.DSDBM_ACQUISITION_AUTHORISATION_ZONE
                             ' n < 2LZ x 2040 where n = 0 to 8 'ignore 2 multiplier
                             Return CInt(Pow(2, lMPTrunkedLZ) - 1)
                     End Select

@@ -5,8 +5,7 @@ Imports Garteno.XpaPublicInterface
 Imports Types
 Imports XpaCore
 Imports XpaCore.CommonTier
-Imports XpaCore.dsdbm_alphaLabelType_t
-Imports XpaCore.dsdbm_itemTypes_t
+Imports Garteno.DataSchema.dsdbm_alphaLabelType_t
 
 Public Class clsAlphaLabelUtil
     Inherits LabelUtil

@@ -1,8 +1,6 @@
-Imports Garteno.Utilities.Types
 Imports Types
 Imports TerminalSupportSoftwareResources
 Imports TerminalSupportSoftwareResources.NotTranslated
-Imports TerminalSupportSoftwareResources.NotInSpreadsheet
 Imports XpaCore
 
 Partial Friend Class clsAudibleIndicators
@@ -44,7 +42,7 @@ Partial Friend Class clsAudibleIndicators
          indDB.EmptyItem(True)
 
 
-         Dim eToneSet As pcapps_mptToneSet_t = pcapps_mptToneSet_t.pcapps_mptToneSet_7800
+         Dim eToneSet As pcapps_mptToneSet_t = pcapps_mptToneSet_t.PCAPPS_MPT_TONE_SET_GARTENO
          If .Items.Exists(uimch_mpt_progdata_id) Then
             eToneSet = .Items(uimch_mpt_progdata_id).Fields("DSDBM_AUDIBLE_INDICATOR_TONESET").ValueLong(1)
          End If
@@ -59,7 +57,7 @@ Partial Friend Class clsAudibleIndicators
                ' this indicator.
                If progDataRecNr = 0 Then
                   ' See if there is is a generic tone
-                  progDataRecNr = .FindMatchBinary({"DSDBM_AUDIBLE_INDICATORS_TONESET", "DSDBM_AUDIBLE_INDICATORS_ID"}, {CInt(pcapps_mptToneSet_t.pcapps_mptToneSet_unknown), CInt(eAudibleIndicator)})
+                  progDataRecNr = .FindMatchBinary({"DSDBM_AUDIBLE_INDICATORS_TONESET", "DSDBM_AUDIBLE_INDICATORS_ID"}, {CInt(pcapps_mptToneSet_t.PCAPPS_MPT_TONE_SET_ALL), CInt(eAudibleIndicator)})
                End If
                If progDataRecNr Then
                   ' True when any of the tier's flag fields equals 1, and only then is the
@@ -105,7 +103,7 @@ Partial Friend Class clsAudibleIndicators
    Public Sub OnPreWrite(provider As Iprovider)
       ' Writes EnabledFlag back for every listed indicator. When options are supported, it also
       ' writes ProgIndex and the cadence count.
-      Dim toneset As pcapps_mptToneSet_t = pcapps_mptToneSet_t.pcapps_mptToneSet_7800
+      Dim toneset As pcapps_mptToneSet_t = pcapps_mptToneSet_t.PCAPPS_MPT_TONE_SET_GARTENO
       If provider.Items.Exists(uimch_mpt_progdata_id) Then
          toneset = provider.Items(uimch_mpt_progdata_id).Fields("DSDBM_AUDIBLE_INDICATOR_TONESET").ValueLong(1)
       End If

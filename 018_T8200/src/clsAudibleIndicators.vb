@@ -1,7 +1,5 @@
-Imports Garteno.Utilities.Types
 Imports Types
 Imports TerminalSupportSoftwareResources.NotTranslated
-Imports TerminalSupportSoftwareResources.NotInSpreadsheet
 Imports XpaCore
 Imports XpaCore.CommonTier
 Imports DorteTia.VB6Library.VB6Methods
@@ -43,7 +41,7 @@ Partial Friend Class clsAudibleIndicators
    ''' </summary>
    Public Function CanSelectIndicatorOption(Provider as IProvider, recordNumber as Integer) as Boolean
       Dim fkRelationship As New ForeignKeyRelationships.AudibleIndicatorsForeignKeyRelationship
-      If ( Not fkRelationship.HasMoreThanOneOption(Provider, recordNumber) ) OrElse (Provider.Items(ItemNumber.mpt_audible_indicators).Fields("EnabledFlag").ValueLong(recordNumber) <> 1 ) Then
+      If ( Not fkRelationship.HasMoreThanOneOption(Provider, recordNumber) ) OrElse (Provider.Items(mpt_audible_indicators).Fields("EnabledFlag").ValueLong(recordNumber) <> 1 ) Then
          Return False
       End If
       Return True
@@ -230,7 +228,7 @@ Partial Friend Class clsAudibleIndicators
       Dim eAudibleIndicator As uicmau_audibleIndicatorIdList_t
       ' Toneset 7800 applies when the item holding the chosen toneset is absent. Only record 1 of
       ' that item is read.
-      Dim eToneSet As pcapps_mptToneSet_t = pcapps_mptToneSet_t.pcapps_mptToneSet_7800
+      Dim eToneSet As pcapps_mptToneSet_t = pcapps_mptToneSet_t.PCAPPS_MPT_TONE_SET_GARTENO
       With objTier.CurrentProvider
          eAudibleIndicator = indicatorIdForDerivedField(strDerivedFieldID)
          If .Items.Exists(uimch_mpt_progdata_id) Then
@@ -241,7 +239,7 @@ Partial Friend Class clsAudibleIndicators
             lngProgDataRecord = .FindMatchBinary({"DSDBM_AUDIBLE_INDICATORS_TONESET", "DSDBM_AUDIBLE_INDICATORS_ID"}, {eToneSet, eAudibleIndicator})
             If lngProgDataRecord = 0 Then
                ' See if there is is a generic tone
-               lngProgDataRecord = .FindMatchBinary({"DSDBM_AUDIBLE_INDICATORS_TONESET", "DSDBM_AUDIBLE_INDICATORS_ID"}, {pcapps_mptToneSet_t.pcapps_mptToneSet_unknown, eAudibleIndicator})
+               lngProgDataRecord = .FindMatchBinary({"DSDBM_AUDIBLE_INDICATORS_TONESET", "DSDBM_AUDIBLE_INDICATORS_ID"}, {pcapps_mptToneSet_t.PCAPPS_MPT_TONE_SET_ALL, eAudibleIndicator})
             End If
             ' Any nonzero record number counts as a match.
             If lngProgDataRecord Then
@@ -258,17 +256,17 @@ Partial Friend Class clsAudibleIndicators
    Private Function indicatorIdForDerivedField(ByVal strDerivedField As String) As uicmau_audibleIndicatorIdList_t
       Select Case strDerivedField
       Case "1118.SelcallIndivCallRxCadence1"
-         Return uicmau_audibleIndicatorIdList_t.uicmau_AudibleIndicatorInboundIndividualCall1
+         Return uicmau_audibleIndicatorIdList_t.UICMAU_INDV1_CALL_RECEIVED_RINGING_TONE
       Case "1118.SelcallIndivCallRxCadence2"
-         Return uicmau_audibleIndicatorIdList_t.uicmau_AudibleIndicatorInboundIndividualCall2
+         Return uicmau_audibleIndicatorIdList_t.UICMAU_INDV2_CALL_RECEIVED_RINGING_TONE
       Case "1118.SelcallGroupCallRxCadence"
-         Return uicmau_audibleIndicatorIdList_t.uicmau_AudibleIndicatorInboundGroupCall
+         Return uicmau_audibleIndicatorIdList_t.UICMAU_GROUP_CALL_RECEIVED_RINGING_TONE
       Case "1118.T99AllCallRxCadence"
-         Return uicmau_audibleIndicatorIdList_t.uicmau_AudibleIndicatorDemandAllCall
+         Return uicmau_AudibleIndicatorDemandAllCall
       Case "1118.SelcallPriorityCallRxCadence"
-         Return uicmau_audibleIndicatorIdList_t.uicmau_AudibleIndicatorInboundPriorityCall
+         Return uicmau_audibleIndicatorIdList_t.UICMAU_PRIORITY_CALL_RECEIVED_RINGING_TONE
       Case "1118.SelcallEmergencyCallRxCadence"
-         Return uicmau_audibleIndicatorIdList_t.uicmau_AudibleIndicatorEmergencyCall
+         Return uicmau_audibleIndicatorIdList_t.UICMAU_EMERGENCY_CALL_RECEIVED_RINGING_TONE
       End Select
    End Function
 End Class

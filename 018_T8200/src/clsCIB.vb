@@ -132,7 +132,7 @@ Public Class clsCIB
             'So use SortValuesByField to re-order all records in the item based on ZoneId and ChannelNumber.
             objFld(0) = objCibItm.Fields("DSDBM_CIB_ZONE_ID")
             objFld(1) = objCibItm.Fields("DSDBM_CIB_CHANNEL_NUMBER")
-            objCibItm.SortValuesByField(objFld)    'Re-order every record in the database 
+            objCibItm.SortValuesByField(objFld, -1)    'Re-order every record in the database 
         End If
         'Return success
         UpdateCibRecords = True

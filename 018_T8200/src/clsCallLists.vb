@@ -53,7 +53,7 @@ Public Class clsCallLists
 
     Protected Overrides ReadOnly Property ListLabelType As dsdbm_alphaLabelType_t
         Get
-            ListLabelType = dsdbm_alphaLabelType_t.CALL_LIST_LABEL
+            ListLabelType = dsdbm_alphaLabelType_t.DSDBM_ALT_CALLLIST_SET
         End Get
     End Property
 
@@ -103,7 +103,7 @@ Public Class clsCallLists
 
     Protected Overrides ReadOnly Property MemberLabelType As dsdbm_alphaLabelType_t
         Get
-            MemberLabelType = dsdbm_alphaLabelType_t.CALL_ID_LABEL
+            MemberLabelType = dsdbm_alphaLabelType_t.DSDBM_ALT_CALLID
         End Get
     End Property
 #End Region
@@ -546,7 +546,7 @@ Public Class clsCallLists
                         ' Sort the call ids.
                         dbmSortField(0) = .Field("204.DSDBM_CALLID_MEMBER_SET_ID")
                         dbmSortField(1) = .Field("204.DSDBM_CALL_ID")
-                        .Items(dsdbm_items_main.DSDBM_CALL_IDS).SortValuesByField(dbmSortField)
+                        .Items(dsdbm_items_main.DSDBM_CALL_IDS).SortValuesByField(dbmSortField, -1)
                     End If
 
                     'Clear the recent view to allow new set to be read
@@ -715,7 +715,7 @@ Public Class clsCallLists
             'Sort the call ids.
             dbmSortField(0) = .Field("204.DSDBM_CALLID_MEMBER_SET_ID")
             dbmSortField(1) = .Field("204.DSDBM_CALL_ID")
-            .Items(dsdbm_items_main.DSDBM_CALL_IDS).SortValuesByField(dbmSortField)
+            .Items(dsdbm_items_main.DSDBM_CALL_IDS).SortValuesByField(dbmSortField, -1)
             returnValue = True
         End With
         Return returnValue
@@ -913,7 +913,7 @@ Public Class clsCallLists
                 'Sort the call ids.
                 dbmSortField(0) = .Field("204.DSDBM_CALLID_MEMBER_SET_ID")
                 dbmSortField(1) = .Field("204.DSDBM_CALL_ID")
-                .Items(dsdbm_items_main.DSDBM_CALL_IDS).SortValuesByField(dbmSortField)
+                .Items(dsdbm_items_main.DSDBM_CALL_IDS).SortValuesByField(dbmSortField, -1)
                 ProcessNewCallID = True
             End If
         End With
@@ -931,7 +931,7 @@ Public Class clsCallLists
 
         Dim previousCallId As Integer
         Dim inx As Integer
-        Dim callIdList As VLong = New VLong()
+        Dim callIdList As ComVectorLib1.VLong = New ComVectorLib1.VLong()
         callIdList.Sorted = True
         Dim setIdField As IdbField
 

@@ -1,7 +1,7 @@
 Imports Types
 Imports XpaCore
 Imports XpaCore.CommonTier
-Imports XpaCore.pscmgp_globalPresetsChannelType_t
+Imports Garteno.DataSchema.pscmgp_globalPresetsChannelType_t
 
 ''' <summary>
 ''' Channel, zone and group lookups. The methods here that return a record number or an ID use
@@ -240,7 +240,7 @@ Public Class clsChannelUtils
 
         'set chan rec.
         'did we find it?.
-        If X <> -1 Then
+        If X > 0 Then
             'we found it! so;
 
             'get the ANI Sequence.
@@ -498,7 +498,7 @@ Public Class clsChannelUtils
 
         'set chan rec.
         'did we find it?.
-        If X <> -1 Then
+        If X > 0 Then
             'we found it! so;
 
             'get the ANI Sequence.

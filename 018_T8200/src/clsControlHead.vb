@@ -678,7 +678,7 @@ Friend Class clsControlHead
 		'UPGRADE_NOTE: Object objItemTorso may not be destroyed until it is garbage collected. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6E35BFF6-CD74-4B09-9689-3E1A43DF8969"'
 		Dim objItemTorso As IdbItem = torsoPartition.Items(22)
 		
-		strInvalidKey = modCommonGlobals.SplitString(strInvalidKeys, "|", -1, CompareMethod.Binary)
+		strInvalidKey = XpaCore.CommonGlobals.SplitString(strInvalidKeys, "|", -1, CompareMethod.Binary)
 		
 		'* Security pin number on Pin code UI *
 		blnSecurityLock = objItemTorso.Fields("DSDBM_SECURITY_LOCK_SETTING").ValueLong(1) = 1
@@ -783,7 +783,7 @@ Friend Class clsControlHead
 		If newChannel = 1 AndAlso newScan = 1 Then
 			' When both displays are on, this warns and accepts the change if the
 			' toggle-scan-indication menu item is enabled; otherwise it rejects the change.
-			If modTierSupport.gobjLocalTier.MenuEdit.IsMenuItemEnabled(headPartition.Items(1002), XpaCore.uichwm_menuActionId_t.uichwm_Action_ToggleScanIndication) Then
+			If modTierSupport.gobjLocalTier.MenuEdit.IsMenuItemEnabled(headPartition.Items(1002), uichwm_menuActionId_t.uichwm_Action_ToggleScanIndication) Then
 				tier.Messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.TheChannelDisplayWillOverrideTheScanningIcon, MsgBoxStyle.Exclamation)
 				Return True
 			Else

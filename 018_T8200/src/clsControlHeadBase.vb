@@ -14,7 +14,7 @@ Public Class clsControlHeadBase
     ''' <param name="headPartition">The control head untruncated device as IdbPartition</param>
     Public Sub ResetBacklightWithIncomingCalls(ByVal headPartition As IdbPartition)
 
-        headPartition.Items(dsdbm_items_head.DSDBM_GUI_PREFERENCES).Fields("DSDBM_BACKLIGHT_WITH_INCOMING_CALLS").ResetToDefault(1)
+        headPartition.Items(DSDBM_GUI_PREFERENCES).Fields("DSDBM_BACKLIGHT_WITH_INCOMING_CALLS").ResetToDefault(1)
     End Sub
 
     ''' <summary>
@@ -30,7 +30,7 @@ Public Class clsControlHeadBase
     ''' </summary>
     Public Sub MapUIPrefsFromControlHead(ByVal provider As Iprovider)
 
-        MapItemFromControlHead(provider, dsdbm_items_head.DSDBM_GUI_PREFERENCES)
+        MapItemFromControlHead(provider, DSDBM_GUI_PREFERENCES)
     End Sub
 
     Public Overridable Sub MapItemFromControlHead(ByVal provider As Iprovider, ByVal headItemNumber As Integer, Optional ByVal torsoItemNumber As Integer = 0, Optional ByVal emptyItem As Boolean = False)

@@ -653,14 +653,14 @@ Friend Class clsDTMF
 
         Select Case lngItemId
             Case 1126
-                cpcMin = XpaCore.cpcvnw_callSequenceType_t.cpc_DTMF_NETWORK_PRESET_SEQ_CALL
-                cpcMax = XpaCore.cpcvnw_callSequenceType_t.cpc_DTMF_NETWORK_PRESET_SEQ_CALL_END
+                cpcMin = XpaCore.cpcvnw_callSequenceType_t.CPCVNW_MIN_PRESET_CALL
+                cpcMax = XpaCore.cpcvnw_callSequenceType_t.CPCVNW_MAX_PRESET_CALL
             Case 1127
-                cpcMin = XpaCore.cpcvnw_callSequenceType_t.cpc_DTMF_ANI_SEQ
-                cpcMax = XpaCore.cpcvnw_callSequenceType_t.cpc_DTMF_ANI_SEQ_END
+                cpcMin = XpaCore.cpcvnw_callSequenceType_t.CPCVNW_MIN_ANI_SEQUENCE
+                cpcMax = XpaCore.cpcvnw_callSequenceType_t.CPCVNW_MAX_ANI_SEQUENCE
             Case 1128
-                cpcMin = XpaCore.cpcvnw_callSequenceType_t.cpc_DTMF_EMERGENCY_SEQ
-                cpcMax = XpaCore.cpcvnw_callSequenceType_t.cpc_DTMF_EMERGENCY_SEQ_END
+                cpcMin = XpaCore.cpcvnw_callSequenceType_t.CPCVNW_MIN_EMERGENCY_SEQUENCE
+                cpcMax = XpaCore.cpcvnw_callSequenceType_t.CPCVNW_MAX_EMERGENCY_SEQUENCE
         End Select
 
     End Sub
@@ -968,7 +968,7 @@ Friend Class clsDTMF
         'Get the dtmf networks.
         If objProvider.Items(21).FindMatchesLong("SignallingType", 2, alngNetworksSig) Then
 
-            varVals = objProvider.Items(21).GetValuesAtRecNums(alngNetworksSig, New String() {"NetworkIDTracker"})
+            varVals = objProvider.Items(21).GetValuesAtRecNums(alngNetworksSig, "NetworkIDTracker")
 
             ReDim alngNetworks(VB6ArrayMethods.UBound6(alngNetworksSig))
             For lngCount = VB6ArrayMethods.LBound6(alngNetworksSig) To VB6ArrayMethods.UBound6(alngNetworksSig)
@@ -1069,7 +1069,7 @@ Friend Class clsDTMF
             End With
 
             lngChan = 5
-            lngNewChanRec = objProvider.Items(lngChan).FindMatchBinary(strItems, New Integer() {lngZoneId, lngChannel})
+            lngNewChanRec = objProvider.Items(lngChan).FindMatchBinary(strItems, New Object() {lngZoneId, lngChannel})
 
             lngCurrentAzureRec = objProvider.Items(73).AddRecord()
 

@@ -12,7 +12,7 @@ Public Class clsData
         ' And does not short-circuit, so both fields are read every time. The mute is forced off
         ' only when CCDI is off and data options are zero; otherwise it is left as is.
         If Not blnCCDIEnabled And objTier.CurrentProvider.Field("DataOptionsEnabled").ValueLong(1) = 0 Then
-            objTier.CurrentProvider.Field("MuteOnFFSKReceiving").ValueLong(1) = dsdbm_enable_t.DISABLED
+            objTier.CurrentProvider.Field("MuteOnFFSKReceiving").ValueLong(1) = dsdbm_enable_t.DSDBM_DISABLED
         End If
     End Sub
 
@@ -23,7 +23,7 @@ Public Class clsData
     Public Function ValidateGPSPollResponseChannelType(ByVal objTier As Itier, ByVal value As Integer, ByVal lngRec As Integer) As Boolean
 
         If value = 0 Then
-            objTier.CurrentProvider.Field("GPSPollResponseChannel").ValueLong(lngRec) = dsdbm_enable_t.DISABLED
+            objTier.CurrentProvider.Field("GPSPollResponseChannel").ValueLong(lngRec) = dsdbm_enable_t.DSDBM_DISABLED
         Else
             objTier.CurrentProvider.Field("GPSPollResponseChannelType").ValueLong(lngRec) = dsdbm_iop_direction_t.DSDBM_IOP_DIRECTION_RX
             Dim torsoItem As IdbItem = objTier.CurrentProvider.Items(dsdbm_items_main.DSDBM_GPS_POLL)
@@ -42,7 +42,7 @@ Public Class clsData
     ''' </summary>
     Public Function ValidateFFSKModeEnabled(ByVal objTier As Itier, ByVal lngValue As Integer, Optional ByVal blnMsgDisplay As Boolean = True) As Boolean
 
-        If lngValue = dsdbm_enable_t.DISABLED Then
+        If lngValue = dsdbm_enable_t.DSDBM_DISABLED Then
             Dim objStatus As MsgBoxResult
             If blnMsgDisplay Then
                 objStatus = objTier.Messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.ThisWillSetBaudRateControlFlowAndUartWriteDelayBackToTheirDefaultValuesDoYouStillWantToContinue, vbYesNo + vbInformation)
@@ -65,20 +65,20 @@ Public Class clsData
     ''' </summary>
     Public Sub TransferConvDataParamsTM8200ToTx9300(ByVal sourceProvider As Iprovider, ByVal destTier As Itier)
 
-        destTier.CurrentProvider.Items(dsdbm_items_main.DSDBM_DATA).Fields("DataTHSDModemEnabled").ValueLong(1) = dsdbm_enable_t.DISABLED      'Disable THSD Modem
+        destTier.CurrentProvider.Items(dsdbm_items_main.DSDBM_DATA).Fields("DataTHSDModemEnabled").ValueLong(1) = dsdbm_enable_t.DSDBM_DISABLED      'Disable THSD Modem
         ' A source in Ready state makes the destination fall back to its default power-up state,
         ' not copy Ready.
         If sourceProvider.Items(dsdbm_items_main.DSDBM_DATA).Fields("DataPowerupState").ValueLong(1) = dsdbm_data_powerup_state_t.DSDBM_READY_STATE Then
             destTier.CurrentProvider.Items(dsdbm_items_main.DSDBM_DATA).Fields("DataPowerupState").ResetToDefault(1)                                             'Releave Ready State And Use Default Params
         End If
-        ValidateTHSDModemEnabled(destTier, dsdbm_enable_t.DISABLED, False)
+        ValidateTHSDModemEnabled(destTier, dsdbm_enable_t.DSDBM_DISABLED, False)
     End Sub
 
     ''' <summary>
     ''' Same contract as ValidateFFSKModeEnabled, but for the HSD baud rate and flow-control fields.
     ''' </summary>
     Public Function ValidateTHSDModemEnabled(ByVal objTier As Itier, ByVal lngValue As dsdbm_enable_t, Optional ByVal blnDisplayMessage As Boolean = True) As Boolean
-        If lngValue = dsdbm_enable_t.DISABLED Then
+        If lngValue = dsdbm_enable_t.DSDBM_DISABLED Then
             Dim objStatus As MsgBoxResult
             If blnDisplayMessage Then
                 objStatus = objTier.Messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.ThisWillSetBaudRateAndControlFlowBackToTheirDefaultValuesDoYouStillWantToContinue, vbYesNo + vbInformation)
@@ -109,10 +109,10 @@ Public Class clsData
         With objTier.CurrentProvider
 
             'check CTS and RTS
-            Dim iopsItem As IdbItem = .Items(dsdbm_items_head.DSDBM_IO_PC_SETTINGS)
+            Dim iopsItem As IdbItem = .Items(DSDBM_IO_PC_SETTINGS)
             With iopsItem
                 ' The flag is set when either line is disabled; Or evaluates both fields.
-                If .Fields("IOPCTS").ValueLong(1) = dsdbm_enable_t.DISABLED Or .Fields("IOPRTS").ValueLong(1) = dsdbm_enable_t.DISABLED Then
+                If .Fields("IOPCTS").ValueLong(1) = dsdbm_enable_t.DSDBM_DISABLED Or .Fields("IOPRTS").ValueLong(1) = dsdbm_enable_t.DSDBM_DISABLED Then
                     ctsRtsConfigured = True
                 End If
             End With
@@ -129,12 +129,12 @@ Public Class clsData
 
                     ' TM flow control counts only when data options are enabled. HSD flow control
                     ' also needs the THSD modem enabled.
-                    If .Fields("DataOptionsEnabled").ValueLong(1) = dsdbm_enable_t.ENABLED Then
+                    If .Fields("DataOptionsEnabled").ValueLong(1) = dsdbm_enable_t.DSDBM_ENABLED Then
                         If .Fields("DataTMFlowControl").ValueLong(1) = dsdbm_uart_flow_control_t.DSDBM_UART_FLOW_CONTROL_HARDWARE Then
                             hardwareFlowControlSet = True
                         End If
 
-                        If .Fields("DataTHSDModemEnabled").ValueLong(1) = dsdbm_enable_t.ENABLED Then
+                        If .Fields("DataTHSDModemEnabled").ValueLong(1) = dsdbm_enable_t.DSDBM_ENABLED Then
                             If .Fields("DataHSDFlowControl").ValueLong(1) = dsdbm_uart_flow_control_t.DSDBM_UART_FLOW_CONTROL_HARDWARE Then
                                 hardwareFlowControlSet = True
                             End If
@@ -145,7 +145,7 @@ Public Class clsData
                 'can't have CTS and RTS disable with hardware flow control set on any of the UARTs
                 If .Items.Exists(dsdbm_items_main.DSDBM_RS232_ADDITIONAL_SERIAL_PORT_SETTINGS) Then
                     With .Items(dsdbm_items_main.DSDBM_RS232_ADDITIONAL_SERIAL_PORT_SETTINGS)
-                        If .Fields("DSDBM_PPP_SERIAL_PORT_ENABLED").ValueLong(1) = dsdbm_enable_t.ENABLED And .Fields("DSDBM_PPP_SERIAL_PORT_FLOW_CONTROL").ValueLong(1) = dsdbm_uart_flow_control_t.DSDBM_UART_FLOW_CONTROL_HARDWARE Then hardwareFlowControlSet = True
+                        If .Fields("DSDBM_PPP_SERIAL_PORT_ENABLED").ValueLong(1) = dsdbm_enable_t.DSDBM_ENABLED And .Fields("DSDBM_PPP_SERIAL_PORT_FLOW_CONTROL").ValueLong(1) = dsdbm_uart_flow_control_t.DSDBM_UART_FLOW_CONTROL_HARDWARE Then hardwareFlowControlSet = True
                     End With
                 End If
 
@@ -190,7 +190,7 @@ Public Class clsData
         strMap27PortEnFldName = gobjLocalTier.SerialPortSettings.RapOrMap27EnabledFieldName(objTier.CurrentProvider)
 
         'check it doesn't clobber MIC port settings
-        If eSerialPortEnabled = dsdbm_enable_t.ENABLED Then
+        If eSerialPortEnabled = dsdbm_enable_t.DSDBM_ENABLED Then
             With objTier.CurrentProvider.Items(dsdbm_items_main.DSDBM_DATA)
                 strMicPortLabel = objTier.Messenger.GetFieldLabel("DataCCDIPort")
                 strMap27PortLabel = objTier.Messenger.GetFieldLabel(strMap27PortSerialFldName)
@@ -198,7 +198,7 @@ Public Class clsData
                 ' APCO programming tiers check only the CCDI port. Other tiers also check the
                 ' RAP/MAP27 port.
                 If IsApcoProgTier(objTier.CurrentTierInfo.TierName) Then
-                    If .Fields("DSDBM_DATA_CCDI_ENABLED").ValueLong(lngRecordNr) = dsdbm_enable_t.ENABLED And .Fields("DataCCDIPort").ValueLong(lngRecordNr) = dsdbm_data_port_source_t.DSDBM_DATA_DATA_SOURCE_AUX Then
+                    If .Fields("DSDBM_DATA_CCDI_ENABLED").ValueLong(lngRecordNr) = dsdbm_enable_t.DSDBM_ENABLED And .Fields("DataCCDIPort").ValueLong(lngRecordNr) = dsdbm_data_port_source_t.DSDBM_DATA_DATA_SOURCE_AUX Then
                         'If MIC is GPS Port clobbering and not allowed by all radio 8000 variants earlier than v8 in same talkgroup
                         If objTier.CurrentProvider.Items(dsdbm_items_main.DSDBM_GPS).Fields("GPSSerialPort").ValueLong(lngRecordNr) = dsdbm_gps_serial_port_source_t.DSDBM_SERIAL_PORT_SOURCE_AUX Then
                             'warn user that the MIC would be rewritten to MIC port when GPS port is enabled
@@ -206,7 +206,7 @@ Public Class clsData
                             objStatus = objTier.Messenger.MsgBox(strEnablesClobbered, vbYesNo + vbInformation, strMicPortLabel)
                             If objStatus = vbYes Then
                                 'MIC is on AUX/GPS port and User has allowed the MIC port to be set to default
-                                If .Fields("DSDBM_DATA_CCDI_ENABLED").ValueLong(lngRecordNr) = dsdbm_enable_t.ENABLED Then .Fields("DataCCDIPort").ValueLong(lngRecordNr) = dsdbm_data_port_source_t.DSDBM_DATA_DATA_SOURCE_SER
+                                If .Fields("DSDBM_DATA_CCDI_ENABLED").ValueLong(lngRecordNr) = dsdbm_enable_t.DSDBM_ENABLED Then .Fields("DataCCDIPort").ValueLong(lngRecordNr) = dsdbm_data_port_source_t.DSDBM_DATA_DATA_SOURCE_SER
                             Else
                                 blnProceed = False
                             End If
@@ -216,16 +216,16 @@ Public Class clsData
                 Else 'Ap GP
                     ' Either port on AUX triggers the prompt. The whole condition is evaluated,
                     ' because Or does not short-circuit.
-                    If (.Fields("DSDBM_DATA_CCDI_ENABLED").ValueLong(lngRecordNr) = dsdbm_enable_t.ENABLED And .Fields("DataCCDIPort").ValueLong(lngRecordNr) = dsdbm_data_port_source_t.DSDBM_DATA_DATA_SOURCE_AUX) _
-                        Or (.Fields(strMap27PortEnFldName).ValueLong(lngRecordNr) = dsdbm_enable_t.ENABLED And .Fields(strMap27PortSerialFldName).ValueLong(lngRecordNr) = dsdbm_rs232_map27_serial_port_source_t.DSDBM_MAP27_SERIAL_PORT_SOURCE_AUX) Then
+                    If (.Fields("DSDBM_DATA_CCDI_ENABLED").ValueLong(lngRecordNr) = dsdbm_enable_t.DSDBM_ENABLED And .Fields("DataCCDIPort").ValueLong(lngRecordNr) = dsdbm_data_port_source_t.DSDBM_DATA_DATA_SOURCE_AUX) _
+                        Or (.Fields(strMap27PortEnFldName).ValueLong(lngRecordNr) = dsdbm_enable_t.DSDBM_ENABLED And .Fields(strMap27PortSerialFldName).ValueLong(lngRecordNr) = dsdbm_rs232_map27_serial_port_source_t.DSDBM_MAP27_SERIAL_PORT_SOURCE_AUX) Then
                         If objTier.CurrentProvider.Items(dsdbm_items_main.DSDBM_GPS).Fields("GPSSerialPort").ValueLong(lngRecordNr) = dsdbm_gps_serial_port_source_t.DSDBM_SERIAL_PORT_SOURCE_AUX Then
                             strEnablesClobbered = TerminalSupportSoftwareResources.Properties.Resources.The_Tk0_Andor_Tk1_IsCurrentlySetToAuxWhichIsTheGpsPortDefaultIfYouContinueThe_Tk0_Andor_Tk1_WillBeSe
                             objStatus = objTier.Messenger.MsgBox(strEnablesClobbered, vbYesNo + vbInformation, strMicPortLabel, strMap27PortLabel)
                             If objStatus = vbYes Then                                                           'Disable the clobbering ports and Apply the changed value
                                 ' Each port moves to SER only if its own enable is set, since only
                                 ' one of them may have caused the prompt.
-                                If .Fields("DSDBM_DATA_CCDI_ENABLED").ValueLong(lngRecordNr) = dsdbm_enable_t.ENABLED Then .Fields("DataCCDIPort").ValueLong(lngRecordNr) = dsdbm_data_port_source_t.DSDBM_DATA_DATA_SOURCE_SER
-                                If .Fields(strMap27PortEnFldName).ValueLong(lngRecordNr) = dsdbm_enable_t.ENABLED Then .Fields(strMap27PortSerialFldName).ValueLong(lngRecordNr) = dsdbm_rs232_map27_serial_port_source_t.DSDBM_MAP27_SERIAL_PORT_SOURCE_SER
+                                If .Fields("DSDBM_DATA_CCDI_ENABLED").ValueLong(lngRecordNr) = dsdbm_enable_t.DSDBM_ENABLED Then .Fields("DataCCDIPort").ValueLong(lngRecordNr) = dsdbm_data_port_source_t.DSDBM_DATA_DATA_SOURCE_SER
+                                If .Fields(strMap27PortEnFldName).ValueLong(lngRecordNr) = dsdbm_enable_t.DSDBM_ENABLED Then .Fields(strMap27PortSerialFldName).ValueLong(lngRecordNr) = dsdbm_rs232_map27_serial_port_source_t.DSDBM_MAP27_SERIAL_PORT_SOURCE_SER
                             Else
                                 blnProceed = False
                             End If
@@ -236,7 +236,7 @@ Public Class clsData
         End If
 
         If blnProceed Then
-            If eSerialPortEnabled = dsdbm_enable_t.DISABLED Then
+            If eSerialPortEnabled = dsdbm_enable_t.DSDBM_DISABLED Then
                 ' The reset targets record 1 regardless of lngRecordNr.
                 objTier.CurrentProvider.Field("GPSSerialPort").ResetToDefault(1)
             Else

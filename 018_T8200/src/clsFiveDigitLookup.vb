@@ -2,8 +2,6 @@ Option Strict On
 Option Explicit On
 
 Imports Garteno.Utilities
-Imports Types.Enumerations
-Imports Garteno.Component.PartitionDatabaseModelReference
 Imports TerminalSupportSoftwareResources
 Imports DorteTia.VB6Library
 Imports ComVectorLib1
@@ -102,7 +100,7 @@ Friend Class clsFiveDigitLookup
                     ' Sorting by network, fleet type and access string puts entries in ascending
                     ' target-row order, so padding only ever has to be inserted before the current
                     ' row.
-                    .SortValuesByField(astrItems)
+                    .SortValuesByField(astrItems, -1)
                     astrItems(2) = Nothing
                     astrItems(1) = Nothing
                     astrItems(0) = Nothing
@@ -187,7 +185,7 @@ Friend Class clsFiveDigitLookup
 
             ReDim astrItems(0)
             astrItems(0) = objNetworksField
-            objFiveDigItem.SortValuesByField(astrItems)
+            objFiveDigItem.SortValuesByField(astrItems, -1)
 
         End With
 
@@ -354,7 +352,7 @@ Friend Class clsFiveDigitLookup
         ' Defaults are 79 under DS_PHILLIPS_MODE for either type, otherwise 89 for individual and
         ' 99 for group.
         Select Case diallingScheme
-            Case dsdbm_diallingScheme_t.DS_PHILLIPS_MODE
+            Case DS_PHILLIPS_MODE
                 lngHighestNumber = 79
             Case Else
                 If lngFleetType = 0 Then
@@ -437,7 +435,7 @@ Friend Class clsFiveDigitLookup
         ' A fleet type other than 0 or 1 matches no case and leaves every bound at 0, so only a
         ' value of 0 passes.
         Select Case True
-            Case (lngDiallingScheme = dsdbm_diallingScheme_t.DS_PHILLIPS_MODE And lngFleetType = 0)
+            Case (lngDiallingScheme = DS_PHILLIPS_MODE And lngFleetType = 0)
                 lngMinRange = 20
                 lngMinRangeExt = 200
                 lngMaxRange = lngRemainingIDs + 20
@@ -447,7 +445,7 @@ Friend Class clsFiveDigitLookup
                 strStandard = "ZVEI"
                 strFleetType = "Individual"
 
-            Case (lngDiallingScheme <> dsdbm_diallingScheme_t.DS_PHILLIPS_MODE And lngFleetType = 0)
+            Case (lngDiallingScheme <> DS_PHILLIPS_MODE And lngFleetType = 0)
                 lngMinRange = 20
                 lngMinRangeExt = 200
                 lngMaxRange = lngRemainingIDs + 20
@@ -457,7 +455,7 @@ Friend Class clsFiveDigitLookup
                 strStandard = "not ZVEI"
                 strFleetType = "Individual"
 
-            Case (lngDiallingScheme = dsdbm_diallingScheme_t.DS_PHILLIPS_MODE And lngFleetType = 1)
+            Case (lngDiallingScheme = DS_PHILLIPS_MODE And lngFleetType = 1)
                 lngMinRange = 90
                 lngMinRangeExt = 900
                 lngMaxRange = lngRemainingIDs + 90
@@ -466,7 +464,7 @@ Friend Class clsFiveDigitLookup
                 If lngMaxRangeExt > 999 Then lngMaxRangeExt = 999 'Note bespoke standard calls for 999 in this case
                 strStandard = "ZVEI"
                 strFleetType = "Group"
-            Case (lngDiallingScheme <> dsdbm_diallingScheme_t.DS_PHILLIPS_MODE And lngFleetType = 1)
+            Case (lngDiallingScheme <> DS_PHILLIPS_MODE And lngFleetType = 1)
                 lngMinRange = 90
                 lngMinRangeExt = 900
                 lngMaxRange = lngRemainingIDs + 90

@@ -175,7 +175,7 @@ Public Class clsFleetIdentity : Inherits XpaCore.CommonTier.FleetIdentity
     End Sub
 
     Public Function ValidateFleetHighIndividualNum(ByVal tier As Types.Itier, ByVal value As Integer, ByVal recordNumber As Integer, _
-                                                   ByVal diallingScheme As XpaCore.dsdbm_diallingScheme_t) As Boolean
+                                                   ByVal diallingScheme As dsdbm_diallingScheme_t) As Boolean
         Dim highNum As Integer
         Dim upperStandardRangeStart As Integer
         Dim lowerStandardRangeStart As Integer
@@ -732,19 +732,19 @@ Public Class clsFleetIdentity : Inherits XpaCore.CommonTier.FleetIdentity
                                              Function(num As Integer) num > individualHighNumber, _
                                              individualHighNumber, _
                                              String.Format(TerminalSupportSoftwareResources.Properties.Resources.IndividualAssignmentsAutomaticallyUpdatedToNewHighIndividualNum, individualHighNumber), _
-                                             XpaCore.uimpdm_matrixElementType_t.uimpdm_matrixElementType_IndividualAddress)
+                                             uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_INDIVIDUAL)
         ElseIf individualHighNumber >= 200 Then
             CheckAndFixupGroupNumAssignments(tier, _
                                              Function(num As Integer) num < 200 And num <> 0, _
                                              200, _
                                              TerminalSupportSoftwareResources.Properties.Resources.TwoDigitAssignmentIndividualNumsSetToThree, _
-                                             XpaCore.uimpdm_matrixElementType_t.uimpdm_matrixElementType_IndividualAddress)
+                                             uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_INDIVIDUAL)
         ElseIf individualHighNumber < 200 Then
             CheckAndFixupGroupNumAssignments(tier, _
                                             Function(num As Integer) num >= 200, _
                                             20, _
                                             TerminalSupportSoftwareResources.Properties.Resources.ThreeDigitAssignmentIndividualNumsSetToTwo, _
-                                            XpaCore.uimpdm_matrixElementType_t.uimpdm_matrixElementType_IndividualAddress)
+                                            uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_INDIVIDUAL)
         End If
     End Sub
 
@@ -760,7 +760,7 @@ Public Class clsFleetIdentity : Inherits XpaCore.CommonTier.FleetIdentity
                                              Function(groupNum As Integer) groupNum <> 0, _
                                              0, _
                                              TerminalSupportSoftwareResources.Properties.Resources.AssignmentGroupNumSetToZero, _
-                                             XpaCore.uimpdm_matrixElementType_t.uimpdm_matrixElementType_GroupAddress_MS)
+                                             uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_GROUP)
             Return
         End If
 
@@ -773,24 +773,24 @@ Public Class clsFleetIdentity : Inherits XpaCore.CommonTier.FleetIdentity
                                              Function(num As Integer) num > fleetGroupHighNumber, _
                                              fleetGroupHighNumber, _
                                              String.Format(TerminalSupportSoftwareResources.Properties.Resources.GroupAssignmentsAutomaticallyUpdatedToNewHighGroupNum, fleetGroupHighNumber), _
-                                             XpaCore.uimpdm_matrixElementType_t.uimpdm_matrixElementType_GroupAddress_MS)
+                                             uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_GROUP)
         ElseIf fleetGroupHighNumber >= 900 Then
             CheckAndFixupGroupNumAssignments(tier, _
                                              Function(groupNum As Integer) groupNum < 900 And groupNum <> 0, _
                                              900, _
                                              TerminalSupportSoftwareResources.Properties.Resources.TwoDigitAssignmentGroupNumsSetToThree, _
-                                             XpaCore.uimpdm_matrixElementType_t.uimpdm_matrixElementType_GroupAddress_MS)
+                                             uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_GROUP)
         ElseIf fleetGroupHighNumber < 900 Then
             CheckAndFixupGroupNumAssignments(tier, _
                                              Function(groupNum As Integer) groupNum >= 900, _
                                              90, _
                                              TerminalSupportSoftwareResources.Properties.Resources.ThreeDigitAssignmentGroupNumsSetToTwo, _
-                                             XpaCore.uimpdm_matrixElementType_t.uimpdm_matrixElementType_GroupAddress_MS)
+                                             uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_GROUP)
         End If
     End Sub
 
     Private Sub CheckAndFixupGroupNumAssignments(ByVal tier As Types.Itier, ByVal checkToPerformOnGroupNum As System.Predicate(Of Integer), _
-                                                 ByVal valueToSetTo As Integer, ByVal message As String, ByVal assignmentType As XpaCore.uimpdm_matrixElementType_t)
+                                                 ByVal valueToSetTo As Integer, ByVal message As String, ByVal assignmentType As uimpdm_matrixElementType_t)
         Dim matrixItem As Types.IdbItem = tier.CurrentProvider.Items(2005)
         Dim matrixElementTypeField As Types.IdbField = matrixItem.Fields("DSDBM_MATRIX_ELEMENT_TYPE")
         Dim virtualMatrixMPT1343NumberField As Types.IdbField = matrixItem.Fields("DSDBM_VIRTUAL_MATRIX_MPT1343_NUMBER")

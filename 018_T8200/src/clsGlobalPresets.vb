@@ -220,7 +220,7 @@ Public Class clsGlobalPresets
                     pscmgp_globalPresetsChannelType_t.pscm_globalpresetschan_type_channels_Only
 
                 ' A result of 0 is treated as no match.
-                lngChanRec = objItem.FindMatch(New String() {cFIELD_ZONE_ID, "DSDBM_CHANNEL_CHANNEL_NUMBER"}, (New Object() {lngZoneId, lngChanGroupNum}), MatchType.eFullMatch)
+                lngChanRec = objItem.FindMatch(New String() {cFIELD_ZONE_ID, "DSDBM_CHANNEL_CHANNEL_NUMBER"}, (New Object() {lngZoneId, lngChanGroupNum}), MatchType.mtFirst)
 
                 If lngChanRec = 0 Then
                     Return False
@@ -813,7 +813,7 @@ Public Class clsGlobalPresets
                     lngTempRec = ChannelIDOfRecord(objItemGlobalPresets, lngRecordNumber, objTier)
 
                     If CType(SignallingTypeOfChannelID(lngTempRec, objTier), cpcvnw_networkType_t) _
-                      <> cpcvnw_networkType_t.cpcvnw_type_selcall Then
+                      <> cpcvnw_networkType_t.CPCVNW_SELCALL_NETWORK Then
                         Exit Sub
                     End If
                     Dim lngSigSys As Integer = SigSysOfRecord(objItemGlobalPresets, lngRecordNumber, objTier)
@@ -1234,7 +1234,7 @@ Public Class clsGlobalPresets
                 Case pscmgp_globalPresetsChannelType_t.pscm_globalpresetschan_type_groups
                     lngGlobalChannelID = ChannelIDForGroup(objTier, lngGroupNum, lngZone)
                     lngTempRec2 = Provider.Items(dsdbm_items_main.ditm_groups).FindMatch(New String() {cFIELD_ZONE_ID, "DSDBM_GROUP_GROUP_NUMBER_UI"}, _
-                      New Integer() {lngZone, lngGroupNum}, MatchType.eFullMatch)
+                      New Object() {lngZone, lngGroupNum}, MatchType.mtFirst)
                     ' A group entry's default channel is stored as the zero-based row of the
                     ' groups item matched on zone and group number.
                     objItemGlobalPresets.Fields(cFIELD_DEFAULT_CHANNEL).ValueLong(lngTempRec) = lngTempRec2 - 1
@@ -1443,7 +1443,7 @@ Public Class clsGlobalPresets
 
             If .Items(dsdbm_items_main.ditm_dtmf_channel_presets).FindMatchesLong("DTMFChannelPresetSeqSigSysID", lngSigSys, lngMatches) Then
                 Dim strFields As String() = New String() {"DTMFChannelPresetSequenceUI"}
-                vntValues = CType(.Items(dsdbm_items_main.ditm_dtmf_channel_presets).GetValuesAtRecNums(lngMatches, strFields), Object())
+                vntValues = CType(.Items(dsdbm_items_main.ditm_dtmf_channel_presets).GetValuesAtRecNums(lngMatches, strFields(0)), Object())
                 For intI = LBound(lngMatches) To UBound(lngMatches)
                     strSequence = CStr(vntValues(intI))
                     ' Presets with an empty sequence are not offered.
@@ -1778,7 +1778,7 @@ Public Class clsGlobalPresets
         If StrComp(strBurst, "", 0) = 0 Then
             lngBurstIndex = 0
         Else
-            lngBurstIndex = GetBurstindexOf(strBurst, cpcvsl_fixedFormatBurstType_t.cpcvsl_fb_type_cc_chan_preroll, lngChannelId, objTier)
+            lngBurstIndex = GetBurstindexOf(strBurst, cpcvsl_fixedFormatBurstType_t.CPCVSL_FIXED_FORMAT_REPEATER_BURST, lngChannelId, objTier)
         End If
         objItem.Fields(cFIELD_PRESET_RPT_INDEX).ValueLong(lngTempRec) = lngBurstIndex
 
@@ -1787,7 +1787,7 @@ Public Class clsGlobalPresets
         If StrComp(strBurst, "", 0) = 0 Then
             lngBurstIndex = 0
         Else
-            lngBurstIndex = GetBurstindexOf(strBurst, cpcvsl_fixedFormatBurstType_t.cpcvsl_fb_type_cc_txcall_group, lngChannelId, objTier)
+            lngBurstIndex = GetBurstindexOf(strBurst, cpcvsl_fixedFormatBurstType_t.CPCVSL_FIXED_FORMAT_TXCALLID_BURST, lngChannelId, objTier)
         End If
         objItem.Fields(cFIELD_PRESET_TXCALL_INDEX).ValueLong(lngTempRec) = lngBurstIndex
 
@@ -1796,7 +1796,7 @@ Public Class clsGlobalPresets
         If StrComp(strBurst, "", 0) = 0 Then
             lngBurstIndex = 0
         Else
-            lngBurstIndex = GetBurstindexOf(strBurst, cpcvsl_fixedFormatBurstType_t.cpcvsl_fb_type_cc_callerid, lngChannelId, objTier)
+            lngBurstIndex = GetBurstindexOf(strBurst, cpcvsl_fixedFormatBurstType_t.CPCVSL_FIXED_FORMAT_CALLERID_BURST, lngChannelId, objTier)
         End If
         objItem.Fields(cFIELD_PRESET_CALLER_ID_INDEX).ValueLong(lngTempRec) = lngBurstIndex
 
@@ -1805,7 +1805,7 @@ Public Class clsGlobalPresets
         If StrComp(strBurst, "", 0) = 0 Then
             lngBurstIndex = 0
         Else
-            lngBurstIndex = GetBurstindexOf(strBurst, cpcvsl_fixedFormatBurstType_t.cpcvsl_fb_type_status, lngChannelId, objTier)
+            lngBurstIndex = GetBurstindexOf(strBurst, cpcvsl_fixedFormatBurstType_t.CPCVSL_FIXED_FORMAT_STATUS_BURST, lngChannelId, objTier)
         End If
 
         objItem.Fields(cFIELD_PRESET_STATUS_INDEX).ValueLong(lngTempRec) = lngBurstIndex
@@ -1832,7 +1832,7 @@ Public Class clsGlobalPresets
         ' burst type.
         lngRtx = objItem.FindMatch(New String() {"FixedFormatSigSystemID", "FixedFormatBurstType", _
             "UGBurstSeq"}, _
-           New Object() {lngSigSysID, burstType, strBurst}, MatchType.eFullMatch)
+           New Object() {lngSigSysID, burstType, strBurst}, MatchType.mtFirst)
         ' A burst that is not found returns 0, the same value as no burst and as row 1.
         If lngRtx <= 0 Then
             Return 0
@@ -2148,15 +2148,15 @@ Public Class clsGlobalPresets
         ' network to have that same type. Any other value fails, showing the message as built so
         ' far.
         Select Case eSignallingType
-            Case cpcvnw_networkType_t.cpcvnw_type_notAccessible
+            Case cpcvnw_networkType_t.CPCVNW_NO_SIGNALLING_SCHEME_SPECIFIED
                 bSuccess = True
-            Case cpcvnw_networkType_t.cpcvnw_type_selcall
+            Case cpcvnw_networkType_t.CPCVNW_SELCALL_NETWORK
                 bSuccess = (eChannelSigType = eSignallingType)
                 strMsg = strMsg & TssResources.Selcall
-            Case cpcvnw_networkType_t.cpcvnw_type_dtmf
+            Case cpcvnw_networkType_t.CPCVNW_DTMF_NETWORK
                 bSuccess = (eChannelSigType = eSignallingType)
                 strMsg = strMsg & TssResources.Dtmf
-            Case cpcvnw_networkType_t.cpcvnw_type_line
+            Case cpcvnw_type_line
                 bSuccess = True
         End Select
         If Not bSuccess Then
@@ -2725,7 +2725,7 @@ Public Class clsGlobalPresets
         Dim lngNetId As Integer
         Dim blnResult As Boolean
         Dim strSearchFields As String()
-        Dim lngfound As Integer()
+        Dim lngfound As Object()
         Dim lngMatches As Integer() = Nothing
 
         strMsg = TssResources.ThisChannelUsesTheSignallingSystemOfNetwork_Tk0_ForAtLeastOnePresetOrAddressBookEntryChangingThisCha
@@ -2775,7 +2775,7 @@ Public Class clsGlobalPresets
         ' For selcall and DTMF networks, preset calls on this channel are found by the zone and
         ' channel pair in lngfound. Any hit asks the same question but deletes nothing here.
         Select Case eChanSignal
-            Case cpcvnw_networkType_t.cpcvnw_type_selcall
+            Case cpcvnw_networkType_t.CPCVNW_SELCALL_NETWORK
                 ' network has been changed and signalling type is selcall
                 '    also check against fixed format in case of an existing Fixed Format sigsys
                 If objProvider.Items(dsdbm_items_main.ditm_selcall_call_format_sigsys).FindMatches(strSearchFields, lngfound, lngMatches) = True _
@@ -2787,7 +2787,7 @@ Public Class clsGlobalPresets
                     blnResult = True
                 End If
 
-            Case cpcvnw_networkType_t.cpcvnw_type_dtmf
+            Case cpcvnw_networkType_t.CPCVNW_DTMF_NETWORK
                 If objProvider.Items(dsdbm_items_main.ditm_dtmf_onet_channel_sequences).FindMatches(strSearchFields, lngfound, lngMatches) = True _
                        Or objProvider.Items(dsdbm_items_main.ditm_dtmf_stag_channel_sequences).FindMatches(strSearchFields, lngfound, lngMatches) = True _
                        Or gobjLocalTier.ChannelUtils.CheckChannelHasSignallingPreset(objTier, lngZoneId, lngChanNr) Then
@@ -3688,7 +3688,7 @@ Public Class clsGlobalPresets
             If .FindMatches(New String() {cFIELD_CHANNEL_TYPE, _
                          cFIELD_GP_ZONE, cFIELD_GP_CHAN_GROUP, _
                          cFIELD_SIGNALLING_TYPE}, _
-                       New Integer() {pscmgp_globalPresetsChannelType_t. _
+                       New Object() {pscmgp_globalPresetsChannelType_t. _
                                        pscm_globalpresetschan_type_groups, _
                                        lngZone, lngGroupNr, eSignallingType}, lngReturnValue) Then
                 For i = LBound(lngReturnValue) To UBound(lngReturnValue)

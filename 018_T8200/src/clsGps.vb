@@ -10,6 +10,10 @@ Imports DorteTia.VB6Library.VB6Methods
 Public Class clsGps
     Inherits XpaCore.CommonTier.LocationServices
 
+    Public Sub New(ByVal labelUtil As XpaCore.CommonTier.LabelUtil)
+        MyBase.New(labelUtil)
+    End Sub
+
     ''' <summary>
     ''' Fills the screen's channel ID, zone and hardware channel from the stored response channel
     ''' index.
@@ -235,7 +239,7 @@ Public Class clsGps
 
         provider = tier.CurrentProvider
 
-        If value = dsdbm_enable_t.dsdbm_enable_t_enabled Then
+        If value = dsdbm_enable_t.DSDBM_ENABLED Then
             ' data sdms must be enabled
             If (provider.Items(9).Fields("DataSDMOptionsEnabled").ValueLong(recordNumber) = 0) Then
                 ' Display the enabling of data sdms message
@@ -244,7 +248,7 @@ Public Class clsGps
                     Return False
                 End If
                 ' user has confirmed that they want to enable Sdms
-                If Not tier.Validator.ValidatingByUIID("DataSDMOptionsEnabled", CObj(dsdbm_enable_t.dsdbm_enable_t_enabled), recordNumber) Then
+                If Not tier.Validator.ValidatingByUIID("DataSDMOptionsEnabled", CObj(dsdbm_enable_t.DSDBM_ENABLED), recordNumber) Then
                     Return False
                 End If
                 ' Data SDMs are switched on here, before the compatibility check below. If that
@@ -266,7 +270,7 @@ Public Class clsGps
 
         Dim blnEnabled As Boolean
 
-        blnEnabled = (value = dsdbm_enable_t.dsdbm_enable_t_enabled)
+        blnEnabled = (value = dsdbm_enable_t.DSDBM_ENABLED)
 
         ' If Disabled, reset on PTT to Ignore
         If Not blnEnabled Then
@@ -419,7 +423,7 @@ Public Class clsGps
     ''' </summary>
     Public Function FinalValidateSendOnPttMode(tier As Types.Itier) As Boolean
         Dim allIgnore As Boolean = AreAllSendOnPttBehaviorSetToIgnore(tier)
-        If gobjLocalTier.MenuEdit.IsMenuActionEnabled(tier.CurrentProvider, dsdbm_items_head.dsdbm_items_gps_profile, 1,
+        If gobjLocalTier.MenuEdit.IsMenuActionEnabled(tier.CurrentProvider, dsdbm_items_head.DSDBM_GPS_DISPLAY_OPTIONS, 1,
                                                       uichwm_menuActionId_t.uichwm_menuAction_gpsSendOnPtt, uichwm_menuActionId_t.uichwm_menuAction_gpsDontSendOnCarrier) Then
             If allIgnore Then
                 ' Send On Ptt menu is action is enabled and mode set to ignore is invalid
@@ -448,7 +452,7 @@ Public Class clsGps
 
         Dim networkType As dsdbm_dmrNetworkType_t = gobjLocalTier.MPT.GetNetworkType(tier.CurrentProvider, recordNumber)
         ' MPT1327 networks never use these fields, even when the serial port or simulation is on.
-        If networkType = dsdbm_dmrNetworkType_t.dsdbm_dmrNetworkType_mpt1327 Then
+        If networkType = dsdbm_dmrNetworkType_t.DSDBM_MPT Then
             Return False
         End If
 
@@ -463,7 +467,7 @@ Public Class clsGps
         Dim networkType As Integer = gobjLocalTier.MPT.GetNetworkType(tier.CurrentProvider, recordNumber)
         ' TMS networks get both these fields and the supplementary data fields. MPT1327 networks
         ' get only these.
-        If networkType = dsdbm_dmrNetworkType_t.dsdbm_dmrNetworkType_tms Or networkType = dsdbm_dmrNetworkType_t.dsdbm_dmrNetworkType_mpt1327 Then
+        If networkType = dsdbm_dmrNetworkType_t.DSDBM_DMR_TRUNKED Or networkType = dsdbm_dmrNetworkType_t.DSDBM_MPT Then
             Return True
         Else
             Return False

@@ -151,9 +151,9 @@ Public Class clsKeySettings
       lngResult = GetFunctionKeyNumberByUiid(uiid)
       lngRec = GetFunctionKeyIndexByUiid(uiid)
 
-      Dim objFnParam1Field As IdbField = tier.CurrentProvider.Field(FunctionKeys.FunctionParam1Uiids(lngRec))
+      Dim objFnParam1Field As IdbField = tier.CurrentProvider.Field(FunctionParam1Uiids(lngRec))
       Dim strFnPram1 As String
-      Dim objFnParam2Field As IdbField = tier.CurrentProvider.Field(FunctionKeys.FunctionParam2Uiids(lngRec))
+      Dim objFnParam2Field As IdbField = tier.CurrentProvider.Field(FunctionParam2Uiids(lngRec))
       strFnPram1 = objFnParam1Field.ValueString(recordNr)
 
       ' S+8230
@@ -273,7 +273,7 @@ Public Class clsKeySettings
                   ' The lone worker record is chosen by the key's mode.
                   lngLoneWorkerRecNum = .GetTrunkedRecordNumber(tier.CurrentProvider)
                Else
-                  lngLoneWorkerRecNum = .GetConventionalRecordNumber(tier.CurrentProvider)
+                  lngLoneWorkerRecNum = .GetConventionalOrP25RecordNumber(tier.CurrentProvider)
                End If
 
                Return .ValidateLoneWorkerIsSelectable(tier, lngLoneWorkerRecNum)
@@ -303,8 +303,8 @@ Public Class clsKeySettings
       Dim lngRec As Integer = GetFunctionKeyIndexByUiid(uiid)
       Dim lngFnKeyValue As Integer
 
-      Dim objParameter1Field As IdbField = provider.Field(FunctionKeys.FunctionParam1Uiids(lngRec))
-      Dim objParameter2Field As IdbField = provider.Field(FunctionKeys.FunctionParam2Uiids(lngRec))
+      Dim objParameter1Field As IdbField = provider.Field(FunctionParam1Uiids(lngRec))
+      Dim objParameter2Field As IdbField = provider.Field(FunctionParam2Uiids(lngRec))
       lngFnKeyValue = provider.Field(uiid).ValueLong(recordNumber)
       Dim lngChannelId As Integer
       Dim lngZoneId As Integer
@@ -337,7 +337,7 @@ Public Class clsKeySettings
                objParameter2Field.ValueLong(recordNumber) = 0
 
             Case 78 'S+8936
-               gobjLocalTier.Clock.OnFunctionKeyOrMenuItemEnabled(provider, messenger, gobjLocalTier.MenuEdit, gobjLocalTier.KeySettings)
+               gobjLocalTier.Clock.OnFunctionKeyOrMenuItemEnabled(provider, messenger)
                objParameter1Field.ValueString(recordNumber) = "0"
                objParameter2Field.ValueLong(recordNumber) = 0
 
@@ -360,7 +360,7 @@ Public Class clsKeySettings
       Dim tblFuncKeyPress As IdbItem = provider.Items(1099) ' "FunctionKeyPressProcessing"
 
       ' keyNum is one-based and FunctionParam1Uiids is zero-based, so key 1 reads entry 0.
-      Dim strFnPram1 As String = tblFuncKeyPress.Fields(FunctionKeys.FunctionParam1Uiids(keyNum - 1)).ValueString(1)
+      Dim strFnPram1 As String = tblFuncKeyPress.Fields(FunctionParam1Uiids(keyNum - 1)).ValueString(1)
       Return (strFnPram1 = TerminalSupportSoftwareResources.Properties.Resources.InZone)
 
    End Function
@@ -967,7 +967,7 @@ Public Class clsKeySettings
                '** Zone Scan Group *******************************************************************
                lngRetVal = .Items(16).FindMatch(New String() {"ZoneID", "DSDBM_GROUP_GROUP_NUMBER_UI"}, _
                                       New Object() {intZoneId, intGroup}, _
-                                      MatchType.EQ)
+                                      MatchType.mtFirst)
                ' FindMatch gives a positive record number on a match.
                If lngRetVal > 0 Then
                   Return (.Items(16).Fields("ScanType").ValueLong(lngRetVal) <> 0)
@@ -976,7 +976,7 @@ Public Class clsKeySettings
                '** Background Scan Group **************************************************************
                lngRetVal = .Items(1016).FindMatch(New String() {"ZoneID", "DSDBM_GROUP_GROUP_NUMBER_UI"}, _
                                       New Object() {intZoneId, intGroup}, _
-                                      MatchType.EQ)
+                                      MatchType.mtFirst)
                If lngRetVal > 0 Then
                   Return (.Items(1016).Fields("ScanType").ValueLong(lngRetVal) <> 0)
                End If
@@ -1057,28 +1057,28 @@ Public Class clsKeySettings
       secondAction = GetHeadActionFromPointer(tblHeadFnProxy, tblHeadProgAction, lngLongPress, lngMode)
 
       Select Case topAction.headAction
-         Case uicmpa_uiProgrammableActionType_t.uicmpa_uiNoAction
+         Case uicmpa_uiProgrammableActionType_t.UICMPA_NULL_ACTION
             ' Clock configuration on the long press with no short press gives 79.
-            If (secondAction.headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiClockConfiguration) Then
+            If (secondAction.headAction = uicmpa_uiClockConfiguration) Then
                GetHeadFnKeyCombo.fkcFunctionKeyCombo = 79
             End If
 
-         Case uicmpa_uiProgrammableActionType_t.uicmpa_uiBackLightTimerStartCancel
+         Case uicmpa_uiProgrammableActionType_t.UICMPA_ACTIVATE_BACKLIGHTING
             Select Case secondAction.headAction
                ' Backlight timer alone gives 3; with the toggle on the long press it gives 5.
-               Case uicmpa_uiProgrammableActionType_t.uicmpa_uiNoAction
+               Case uicmpa_uiProgrammableActionType_t.UICMPA_NULL_ACTION
                   GetHeadFnKeyCombo.fkcFunctionKeyCombo = 3
-               Case uicmpa_uiProgrammableActionType_t.uicmpa_uiBacklightToggle
+               Case uicmpa_uiProgrammableActionType_t.UICMPA_TOGGLE_CONTINUOUS_BACKLIGHTING
                   GetHeadFnKeyCombo.fkcFunctionKeyCombo = 5
-               Case uicmpa_uiProgrammableActionType_t.uicmpa_uiSilentOperation, _
-                  uicmpa_uiProgrammableActionType_t.uicmpa_uiQuietOperation, _
-                  uicmpa_uiProgrammableActionType_t.uicmpa_uiAudibleIndicatorsVolume
+               Case uicmpa_uiProgrammableActionType_t.UICMPA_TOGGLE_SILENT_MODE, _
+                  uicmpa_uiProgrammableActionType_t.UICMPA_TOGGLE_QUIET_MODE, _
+                  uicmpa_uiProgrammableActionType_t.UICMPA_TOGGLE_AUDIBLE_INDICATOR_LEVEL
                   'no combination for these actions
                Case Else
 
             End Select
 
-         Case uicmpa_uiProgrammableActionType_t.uicmpa_uiLoneWorkerActivation
+         Case uicmpa_uiProgrammableActionType_t.UICMPA_PORTABLE_LONEWORKER_TOGGLE
             ' Lone worker activation gives 62 on keys 1 to 6 and 63 on keys 7 and up.
             If lngRec <= 6 Then
                GetHeadFnKeyCombo.fkcFunctionKeyCombo = 62
@@ -1086,84 +1086,84 @@ Public Class clsKeySettings
                GetHeadFnKeyCombo.fkcFunctionKeyCombo = 63
             End If
 
-         Case uicmpa_uiProgrammableActionType_t.uicmpa_uiAudioPause
+         Case uicmpa_uiAudioPause
             GetHeadFnKeyCombo.fkcFunctionKeyCombo = 46
 
-         Case uicmpa_uiProgrammableActionType_t.uicmpa_uiKeylockControl
+         Case uicmpa_uiProgrammableActionType_t.UICMPA_LOCK_UI
             GetHeadFnKeyCombo.fkcFunctionKeyCombo = 34
 
-         Case uicmpa_uiProgrammableActionType_t.uicmpa_uiDigitalIOControl
+         Case uicmpa_uiDigitalIOControl
             GetHeadFnKeyCombo.fkcFunctionKeyCombo = 40
 
-         Case uicmpa_uiProgrammableActionType_t.uicmpa_uiAudibleIndicatorsVolume
+         Case uicmpa_uiProgrammableActionType_t.UICMPA_TOGGLE_AUDIBLE_INDICATOR_LEVEL
             GetHeadFnKeyCombo.fkcFunctionKeyCombo = 1
 
-         Case uicmpa_uiProgrammableActionType_t.uicmpa_uiKeypressTonesVolume
+         Case uicmpa_uiProgrammableActionType_t.UICMPA_TOGGLE_CONFIDENCE_TONE_LEVEL
             GetHeadFnKeyCombo.fkcFunctionKeyCombo = 13
 
-         Case uicmpa_uiProgrammableActionType_t.uicmpa_uiKeypressTonesOn
+         Case uicmpa_uiProgrammableActionType_t.UICMPA_TOGGLE_CONFIDENCE_TONES
             GetHeadFnKeyCombo.fkcFunctionKeyCombo = 12
 
-         Case uicmpa_uiProgrammableActionType_t.uicmpa_uiBacklightToggle
+         Case uicmpa_uiProgrammableActionType_t.UICMPA_TOGGLE_CONTINUOUS_BACKLIGHTING
             GetHeadFnKeyCombo.fkcFunctionKeyCombo = 4
 
-         Case uicmpa_uiProgrammableActionType_t.uicmpa_uiMessagingLogs
+         Case uicmpa_uiMessagingLogs
             GetHeadFnKeyCombo.fkcFunctionKeyCombo = 51
 
-         Case uicmpa_uiProgrammableActionType_t.uicmpa_uiAudioPlayback
+         Case uicmpa_uiAudioPlayback
             Select Case secondAction.headAction
-               Case uicmpa_uiProgrammableActionType_t.uicmpa_uiNoAction
+               Case uicmpa_uiProgrammableActionType_t.UICMPA_NULL_ACTION
                   GetHeadFnKeyCombo.fkcFunctionKeyCombo = 45
-               Case uicmpa_uiProgrammableActionType_t.uicmpa_uiAudioPause
+               Case uicmpa_uiAudioPause
                   GetHeadFnKeyCombo.fkcFunctionKeyCombo = 48
             End Select
 
-         Case uicmpa_uiProgrammableActionType_t.uicmpa_uiQuietOperation
+         Case uicmpa_uiProgrammableActionType_t.UICMPA_TOGGLE_QUIET_MODE
             GetHeadFnKeyCombo.fkcFunctionKeyCombo = 22
 
-         Case uicmpa_uiProgrammableActionType_t.uicmpa_uiSilentOperation
+         Case uicmpa_uiProgrammableActionType_t.UICMPA_TOGGLE_SILENT_MODE
             GetHeadFnKeyCombo.fkcFunctionKeyCombo = 27
 
-         Case uicmpa_uiProgrammableActionType_t.uicmpa_uiDTMFToneList
+         Case uicmpa_uiDTMFToneList
             GetHeadFnKeyCombo.fkcFunctionKeyCombo = 50
 
-         Case uicmpa_uiProgrammableActionType_t.uicmpa_uiLeaveALM
+         Case uicmpa_uiLeaveALM
             GetHeadFnKeyCombo.fkcFunctionKeyCombo = 39
 
-         Case uicmpa_uiProgrammableActionType_t.uicmpa_uiRecordGreeting
+         Case uicmpa_uiRecordGreeting
             GetHeadFnKeyCombo.fkcFunctionKeyCombo = 38
 
-         Case uicmpa_uiProgrammableActionType_t.uicmpa_uiToggleConncode
+         Case uicmpa_uiToggleConncode
             GetHeadFnKeyCombo.fkcFunctionKeyCombo = 42
 
-         Case uicmpa_uiProgrammableActionType_t.uicmpa_uiControlStationAudioMode
+         Case uicmpa_uiControlStationAudioMode
             GetHeadFnKeyCombo.fkcFunctionKeyCombo = 49
 
-         Case uicmpa_uiProgrammableActionType_t.uicmpa_uiCallRouting
+         Case uicmpa_uiCallRouting
             GetHeadFnKeyCombo.fkcFunctionKeyCombo = 57
 
-         Case uicmpa_uiProgrammableActionType_t.uicmpa_uiMptAddressBookCall
+         Case uicmpa_uiProgrammableActionType_t.UICMPA_ADDRESS_BOOK
             GetHeadFnKeyCombo.fkcFunctionKeyCombo = 58
 
-         Case uicmpa_uiProgrammableActionType_t.uicmpa_uiGPSCall
+         Case uicmpa_uiGPSCall
             GetHeadFnKeyCombo.fkcFunctionKeyCombo = 59
 
-         Case uicmpa_uiProgrammableActionType_t.uicmpa_uiGPSEcho
+         Case uicmpa_uiGPSEcho
             GetHeadFnKeyCombo.fkcFunctionKeyCombo = 65
 
-         Case uicmpa_uiProgrammableActionType_t.uicmpa_uiRecorderMode
+         Case uicmpa_uiRecorderMode
             GetHeadFnKeyCombo.fkcFunctionKeyCombo = 66
 
-         Case uicmpa_uiProgrammableActionType_t.uicmpa_uiVoicemailDeposit
+         Case uicmpa_uiVoicemailDeposit
             GetHeadFnKeyCombo.fkcFunctionKeyCombo = 67
 
-         Case uicmpa_uiProgrammableActionType_t.uicmpa_uiCallSetupMode
+         Case uicmpa_uiCallSetupMode
             GetHeadFnKeyCombo.fkcFunctionKeyCombo = 71
 
-         Case uicmpa_uiProgrammableActionType_t.uicmpa_uiCallDiversion
+         Case uicmpa_uiCallDiversion
             GetHeadFnKeyCombo.fkcFunctionKeyCombo = 85
 
-         Case uicmpa_uiProgrammableActionType_t.uicmpa_uiClock
+         Case uicmpa_uiProgrammableActionType_t.UICMPA_VIEW_TIME_AND_DATE
             GetHeadFnKeyCombo.fkcFunctionKeyCombo = 78
       End Select
    End Function
@@ -1188,7 +1188,7 @@ Public Class clsKeySettings
       upAction = GetTorsoActionFromPointer(tblHeadFnProxy, tblTorsoFnProxy, lngUp, lngMode)
 
       Select Case topAction.torsoAction
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioEnterEmergencyMode
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_ACTIVATE_EMERGENCY_MODE
             ' Value 8 is only produced on the APCO tier outside mode 2. Everywhere else a
             ' short-press emergency gives 61.
             If IsApcoProgTier(objTier.CurrentTierInfo.TierName) AndAlso lngMode <> 2 Then
@@ -1209,50 +1209,50 @@ Public Class clsKeySettings
             GetTorsoFnKeyCombo.lngParam2 = lngRec - 1
 
          'S+8267 Presets
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioPresetCall
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_CHANNEL_PRESET_CALL
             GetTorsoFnKeyCombo.fkcFunctionKeyCombo = 7
             ' A stored index of 0 shows as "Preset 1".
             GetTorsoFnKeyCombo.strParam1 = "Preset " & (topAction.param1 + 1)
             GetTorsoFnKeyCombo.lngParam2 = lngRec - 1
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioCallCleardownReq
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_CLEARDOWN_CALL
             GetTorsoFnKeyCombo.fkcFunctionKeyCombo = 6
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioGlobalPresetCall
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_GLOBAL_PRESET_ACTIVATION
             GetTorsoFnKeyCombo.fkcFunctionKeyCombo = 32
             ' The global preset index is zero-based and records are one-based, so index 0 reads
             ' the first name.
             GetTorsoFnKeyCombo.strParam1 = objTorsoPart.Items(80).Fields("DSDBM_GLOBAL_PRESET_NAME").ValueString(topAction.param1 + 1)
 
          ' S+7961 MPT Sequence Address Book Entry
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioMptSeqCall
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_INITATE_DTMF_PATCH_CALL_REQUEST
             GetTorsoFnKeyCombo.fkcFunctionKeyCombo = 19
             ' There is no + 1 here, unlike the presets; GetFKActionsFromVirtual parses this text
             ' with base 1.
             GetTorsoFnKeyCombo.strParam1 = "Sequence " & topAction.param1
          ' END MPT Sequence Address Book Entry
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioMptPresetCall
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_MPT_PRESET_CALL
             GetTorsoFnKeyCombo.fkcFunctionKeyCombo = 36
             GetTorsoFnKeyCombo.strParam1 = "Preset " & (topAction.param1 + 1)       ' S+9232
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioProgrammableTone
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_NETWORK_FREE_FORM_PRESET_CALL
             GetTorsoFnKeyCombo.fkcFunctionKeyCombo = 17
             GetTorsoFnKeyCombo.strParam1 = "Preset " & (topAction.param1 + 1)
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioNuisanceChannelDelete
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_NUISANCE_DELETE
             GetTorsoFnKeyCombo.fkcFunctionKeyCombo = 18
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioNoAssignedAction
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_NULL_TORSO_ACTION
             ' With no short-press action, an up-press hardware pin action gives 2, and a
             ' long-press emergency gives 8 or 60. The emergency check runs second, so it wins when
             ' both are present.
             Select Case upAction.torsoAction
-               Case uicmpa_radioProgrammableActionType_t.uicmpa_radioHardwarePinAction
+               Case uicmpa_radioProgrammableActionType_t.UICMPA_ACTION_DIGITAL_OUTPUT_LINE
                   GetTorsoFnKeyCombo.fkcFunctionKeyCombo = 2
             End Select
             Select Case secondAction.torsoAction
-               Case uicmpa_radioProgrammableActionType_t.uicmpa_radioEnterEmergencyMode   'Long Press second Function is Emergency
+               Case uicmpa_radioProgrammableActionType_t.UICMPA_ACTIVATE_EMERGENCY_MODE   'Long Press second Function is Emergency
                   If IsApcoProgTier(objTier.CurrentTierInfo.TierName) AndAlso lngMode <> 2 Then
                      GetTorsoFnKeyCombo.fkcFunctionKeyCombo = 8
                   Else
@@ -1270,42 +1270,42 @@ Public Class clsKeySettings
                   GetTorsoFnKeyCombo.lngParam2 = lngRec - 1
             End Select
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioHwChannelSelect
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_PRESET_CHANNEL
             GetTorsoFnKeyCombo.fkcFunctionKeyCombo = 20
             ' Channel block record param1 + 1 supplies both the zone reference and the channel
             ' number.
             GetTorsoFnKeyCombo.strParam1 = CStr(objTorsoPart.Items(7).Fields("CibChannelBlockRec").ValueLong(topAction.param1 + 1))
             GetTorsoFnKeyCombo.lngParam2 = objTorsoPart.Items(7).Fields("DSDBM_CIB_CHANNEL_NUMBER").ValueLong(topAction.param1 + 1)
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioResetMonitorMode
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_RESET_MONITOR
             Select Case secondAction.torsoAction
-               Case uicmpa_radioProgrammableActionType_t.uicmpa_radioNoAssignedAction
+               Case uicmpa_radioProgrammableActionType_t.UICMPA_NULL_TORSO_ACTION
                   GetTorsoFnKeyCombo.fkcFunctionKeyCombo = 25
-               Case uicmpa_radioProgrammableActionType_t.uicmpa_radioCallCleardownReq
+               Case uicmpa_radioProgrammableActionType_t.UICMPA_CLEARDOWN_CALL
                   GetTorsoFnKeyCombo.fkcFunctionKeyCombo = 26
             End Select
 
             ' S+8919
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioLocationUpdate
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_SEND_UNSOLICITED_GPS_POSITION
             GetTorsoFnKeyCombo.fkcFunctionKeyCombo = 43
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioInBandSignaling
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_SINGLE_INBAND_TONE
             GetTorsoFnKeyCombo.fkcFunctionKeyCombo = 28
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioCallQueingTgl
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_CALL_QUEUING
             GetTorsoFnKeyCombo.fkcFunctionKeyCombo = 35
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioCallWaitingTgl
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_DO_NOT_DISTURB
             GetTorsoFnKeyCombo.fkcFunctionKeyCombo = 37
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioListenExtDevAudioTgl
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_EXTERNAL_ALERT
             GetTorsoFnKeyCombo.fkcFunctionKeyCombo = 33
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioGroupScan
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_GROUP_ACTIVITY
             Select Case secondAction.torsoAction
-               Case uicmpa_radioProgrammableActionType_t.uicmpa_radioNoAssignedAction
+               Case uicmpa_radioProgrammableActionType_t.UICMPA_NULL_TORSO_ACTION
                   GetTorsoFnKeyCombo.fkcFunctionKeyCombo = 10
-               Case uicmpa_radioProgrammableActionType_t.uicmpa_radioNuisanceChannelDelete
+               Case uicmpa_radioProgrammableActionType_t.UICMPA_NUISANCE_DELETE
                   GetTorsoFnKeyCombo.fkcFunctionKeyCombo = 30
             End Select
             ' Zone and group number come from zone scan group record param1 + 1. This reverses the
@@ -1319,66 +1319,66 @@ Public Class clsKeySettings
                GetTorsoFnKeyCombo.lngParam2 = 0
             End If
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioLowPowerTransmit
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_LOW_POWER_TRANSMIT_MODE
             GetTorsoFnKeyCombo.fkcFunctionKeyCombo = 14
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioSquelchBypass
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_MONITOR
             ' 15 is set before the inner check, so a long press other than none or squelch
             ' override still yields 15.
             GetTorsoFnKeyCombo.fkcFunctionKeyCombo = 15
             Select Case secondAction.torsoAction
-               Case uicmpa_radioProgrammableActionType_t.uicmpa_radioNoAssignedAction
+               Case uicmpa_radioProgrammableActionType_t.UICMPA_NULL_TORSO_ACTION
                   GetTorsoFnKeyCombo.fkcFunctionKeyCombo = 15
-               Case uicmpa_radioProgrammableActionType_t.uicmpa_radioSquelchOverride
+               Case uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_SQUELCH_OVERRIDE
                   GetTorsoFnKeyCombo.fkcFunctionKeyCombo = 16
             End Select
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioPublicAddress
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_PUBLIC_ADDRESS
             GetTorsoFnKeyCombo.fkcFunctionKeyCombo = 21
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioTalkAround
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_REPEATER_TALK_AROUND
             GetTorsoFnKeyCombo.fkcFunctionKeyCombo = 24
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioScrambleModeTgl
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_SCRAMBLER_STATUS
             GetTorsoFnKeyCombo.fkcFunctionKeyCombo = 9
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioSquelchOverride
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_SQUELCH_OVERRIDE
             GetTorsoFnKeyCombo.fkcFunctionKeyCombo = 29
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioIgnoreTwoTone
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_T99_DECODEING
             GetTorsoFnKeyCombo.fkcFunctionKeyCombo = 11
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioVoxControl
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_VOX_ACTIVATION
             GetTorsoFnKeyCombo.fkcFunctionKeyCombo = 31
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioRepeaterAccessTone
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_TX_REPEATER_ACCESS_TONE
             GetTorsoFnKeyCombo.fkcFunctionKeyCombo = 23
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioSetMode
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_CONVENTIONAL_MPT_MODE
             GetTorsoFnKeyCombo.fkcFunctionKeyCombo = 47
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioBackgroundRxToggle
+         Case uicmpa_radioBackgroundRxToggle
             GetTorsoFnKeyCombo.fkcFunctionKeyCombo = 44
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioTestAndSightHost
+         Case uicmpa_radioTestAndSightHost
             GetTorsoFnKeyCombo.fkcFunctionKeyCombo = 54
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioReadyToRxAudio
+         Case uicmpa_radioReadyToRxAudio
             GetTorsoFnKeyCombo.fkcFunctionKeyCombo = 53
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioSystemSiteSelect
+         Case uicmpa_radioSystemSiteSelect
             GetTorsoFnKeyCombo.fkcFunctionKeyCombo = 55
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioSetModeWithoutCall
+         Case uicmpa_radioSetModeWithoutCall
             GetTorsoFnKeyCombo.fkcFunctionKeyCombo = 56
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioLoneWorkerConfirm
+         Case uicmpa_radioLoneWorkerConfirm
             GetTorsoFnKeyCombo.fkcFunctionKeyCombo = 63
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioSetIndependentTxRxFreqs
+         Case uicmpa_radioSetIndependentTxRxFreqs
             GetTorsoFnKeyCombo.fkcFunctionKeyCombo = 68
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioMptNoResponseCall
+         Case uicmpa_radioMptNoResponseCall
             GetTorsoFnKeyCombo.fkcFunctionKeyCombo = 70
 
       End Select
@@ -1421,87 +1421,87 @@ Public Class clsKeySettings
 
          Case 2
             ' Digital output line fills the down and up slots, both with hardware pin actions.
-            myKeyList(FnKeyActions.ZERO).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.ZERO).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioHardwarePinAction
-            myKeyList(FnKeyActions.ZERO).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actDown).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actDown).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_ACTION_DIGITAL_OUTPUT_LINE
+            myKeyList(FnKeyActions.actDown).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
-            myKeyList(FnKeyActions.FIRST).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.FIRST).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioHardwarePinAction
-            myKeyList(FnKeyActions.FIRST).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actUp).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actUp).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_ACTION_DIGITAL_OUTPUT_LINE
+            myKeyList(FnKeyActions.actUp).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 1
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myKeyList(FnKeyActions.SECOND).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiAudibleIndicatorsVolume
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myKeyList(FnKeyActions.actShort).headAction = uicmpa_uiProgrammableActionType_t.UICMPA_TOGGLE_AUDIBLE_INDICATOR_LEVEL
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 62
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myKeyList(FnKeyActions.SECOND).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiLoneWorkerActivation
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myKeyList(FnKeyActions.actShort).headAction = uicmpa_uiProgrammableActionType_t.UICMPA_PORTABLE_LONEWORKER_TOGGLE
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 3
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myKeyList(FnKeyActions.SECOND).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiBackLightTimerStartCancel
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myKeyList(FnKeyActions.actShort).headAction = uicmpa_uiProgrammableActionType_t.UICMPA_ACTIVATE_BACKLIGHTING
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 5
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myKeyList(FnKeyActions.SECOND).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiBackLightTimerStartCancel
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
-            myKeyList(FnKeyActions.THIRTD).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myKeyList(FnKeyActions.THIRTD).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiBacklightToggle
-            myKeyList(FnKeyActions.THIRTD).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myKeyList(FnKeyActions.actShort).headAction = uicmpa_uiProgrammableActionType_t.UICMPA_ACTIVATE_BACKLIGHTING
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actLong).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myKeyList(FnKeyActions.actLong).headAction = uicmpa_uiProgrammableActionType_t.UICMPA_TOGGLE_CONTINUOUS_BACKLIGHTING
+            myKeyList(FnKeyActions.actLong).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 4
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myKeyList(FnKeyActions.SECOND).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiBacklightToggle
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myKeyList(FnKeyActions.actShort).headAction = uicmpa_uiProgrammableActionType_t.UICMPA_TOGGLE_CONTINUOUS_BACKLIGHTING
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 6
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioCallCleardownReq
-            myKeyList(FnKeyActions.SECOND).param2 = intParam2
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_CLEARDOWN_CALL
+            myKeyList(FnKeyActions.actShort).param2 = intParam2
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 35
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioCallQueingTgl
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_CALL_QUEUING
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 7
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioPresetCall
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_CHANNEL_PRESET_CALL
             ' Parameter 1 text such as "Preset 1" is turned back into a zero-based index. This
             ' reverses the "Preset " & (param1 + 1) written by GetTorsoFnKeyCombo.
-            myKeyList(FnKeyActions.SECOND).param1 = GetParamIdFromString(strParam1, CVOptBase.cVOptBase0)
-            myKeyList(FnKeyActions.SECOND).param2 = intParam2
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).param1 = GetParamIdFromString(strParam1, CVOptBase.cVOptBase0)
+            myKeyList(FnKeyActions.actShort).param2 = intParam2
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 37
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioCallWaitingTgl
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_DO_NOT_DISTURB
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
             ' S+7961
          Case 19
             ' Sequence parameter 1 is parsed with base 1, unlike the presets, because
             ' GetTorsoFnKeyCombo writes "Sequence " & param1 without adding 1.
             intParam1 = GetParamIdFromString(strParam1, CVOptBase.cVOptBase1)
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioMptSeqCall
-            myKeyList(FnKeyActions.SECOND).param1 = intParam1
-            myKeyList(FnKeyActions.SECOND).param2 = intParam2
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
-            myKeyList(FnKeyActions.THIRTD).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.THIRTD).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioMoveThruSequence
-            myKeyList(FnKeyActions.THIRTD).param1 = intParam1
-            myKeyList(FnKeyActions.THIRTD).param2 = intParam2
-            myKeyList(FnKeyActions.THIRTD).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_INITATE_DTMF_PATCH_CALL_REQUEST
+            myKeyList(FnKeyActions.actShort).param1 = intParam1
+            myKeyList(FnKeyActions.actShort).param2 = intParam2
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actLong).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actLong).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_INITATE_DTMF_PATCH_CALL_RELEASE
+            myKeyList(FnKeyActions.actLong).param1 = intParam1
+            myKeyList(FnKeyActions.actLong).param2 = intParam2
+            myKeyList(FnKeyActions.actLong).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 45
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myKeyList(FnKeyActions.SECOND).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiAudioPlayback
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myKeyList(FnKeyActions.actShort).headAction = uicmpa_uiAudioPlayback
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 8, 60, 61
             ' The emergency slot depends on the combination. Value 60, and 8 on the APCO tier, use
@@ -1511,21 +1511,21 @@ Public Class clsKeySettings
                ' S+8078
                ' modified for APCO and 8200 trunked mode to 
                ' use same index for Stealth
-               intKeyArray = FnKeyActions.THIRTD
+               intKeyArray = FnKeyActions.actLong
             Else
                Select Case lngFnKeyValue
                   Case 60 ' S+8141
-                     intKeyArray = FnKeyActions.THIRTD
+                     intKeyArray = FnKeyActions.actLong
                   Case Else
                      ' S+8117
-                     intKeyArray = FnKeyActions.SECOND
+                     intKeyArray = FnKeyActions.actShort
                      ' END S+8117
                End Select
             End If
 
             myKeyList(intKeyArray).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
 
-            myKeyList(intKeyArray).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioEnterEmergencyMode
+            myKeyList(intKeyArray).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_ACTIVATE_EMERGENCY_MODE
             myKeyList(intKeyArray).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
             ' These literals must match the ones GetTorsoFnKeyCombo writes: "Non Stealth" is 0,
             ' "Stealth" is 1 and "Deactivate" is 2. Any other text leaves param1 as nullRawAction
@@ -1542,31 +1542,31 @@ Public Class clsKeySettings
             ' END S+7972
 
          Case 9
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioScrambleModeTgl
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_SCRAMBLER_STATUS
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 33
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioListenExtDevAudioTgl
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_EXTERNAL_ALERT
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 32
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioGlobalPresetCall
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_GLOBAL_PRESET_ACTIVATION
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
             ' FindString gives a record number or -1. A match is made zero-based; no match leaves
             ' param1 as nullRawAction set it.
             lngSrchrecord = objProvider.Items(80).Fields("DSDBM_GLOBAL_PRESET_NAME").FindString(strParam1, CVSearchDirection.cVSrchBelow)
             If lngSrchrecord <> -1 Then
                lngSrchrecord = lngSrchrecord - 1
-               myKeyList(FnKeyActions.SECOND).param1 = lngSrchrecord
+               myKeyList(FnKeyActions.actShort).param1 = lngSrchrecord
             End If
 
          Case 10
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioGroupScan
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_GROUP_ACTIVITY
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
             'check if the group is inzone(scanning) in the current zone
             If strParam1 = TerminalSupportSoftwareResources.Properties.Resources.InZone Then
                gobjLocalTier.ScanGroups.GetInZoneScanGroup(objTier, intZone, intChan)
@@ -1577,120 +1577,120 @@ Public Class clsKeySettings
             '*** Zone Scan Group *******************************************************************
             lngSrchrecord = objProvider.Items(16).FindMatch(New String() {"ZoneID", "DSDBM_GROUP_GROUP_NUMBER_UI"}, _
                                    New Object() {intZone, intChan}, _
-                                   MatchType.EQ)
+                                   MatchType.mtFirst)
             If lngSrchrecord <> -1 Then
                lngSrchrecord = lngSrchrecord - 1
             End If
-            myKeyList(FnKeyActions.SECOND).param1 = lngSrchrecord
+            myKeyList(FnKeyActions.actShort).param1 = lngSrchrecord
             ' param2 marks a flexiscan key: 1 when KeyIsFlexiscan holds, else 0.
             If gobjLocalTier.KeySettings.KeyIsFlexiscan(objTier, lngRec) Then
-               myKeyList(FnKeyActions.SECOND).param2 = 1
+               myKeyList(FnKeyActions.actShort).param2 = 1
             Else
-               myKeyList(FnKeyActions.SECOND).param2 = 0
+               myKeyList(FnKeyActions.actShort).param2 = 0
             End If
 
          Case 12
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myKeyList(FnKeyActions.SECOND).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiKeypressTonesOn
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myKeyList(FnKeyActions.actShort).headAction = uicmpa_uiProgrammableActionType_t.UICMPA_TOGGLE_CONFIDENCE_TONES
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 13
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myKeyList(FnKeyActions.SECOND).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiKeypressTonesVolume
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myKeyList(FnKeyActions.actShort).headAction = uicmpa_uiProgrammableActionType_t.UICMPA_TOGGLE_CONFIDENCE_TONE_LEVEL
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 14
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioLowPowerTransmit
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_LOW_POWER_TRANSMIT_MODE
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 15
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioSquelchBypass
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_MONITOR
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 16
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioSquelchBypass
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
-            myKeyList(FnKeyActions.THIRTD).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.THIRTD).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioSquelchOverride
-            myKeyList(FnKeyActions.THIRTD).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_MONITOR
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actLong).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actLong).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_SQUELCH_OVERRIDE
+            myKeyList(FnKeyActions.actLong).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 36
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioMptPresetCall
-            myKeyList(FnKeyActions.SECOND).param1 = GetParamIdFromString(strParam1, CVOptBase.cVOptBase0)
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_MPT_PRESET_CALL
+            myKeyList(FnKeyActions.actShort).param1 = GetParamIdFromString(strParam1, CVOptBase.cVOptBase0)
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 17
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioProgrammableTone
-            myKeyList(FnKeyActions.SECOND).param1 = GetParamIdFromString(strParam1, CVOptBase.cVOptBase0)
-            myKeyList(FnKeyActions.SECOND).param2 = intParam2
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_NETWORK_FREE_FORM_PRESET_CALL
+            myKeyList(FnKeyActions.actShort).param1 = GetParamIdFromString(strParam1, CVOptBase.cVOptBase0)
+            myKeyList(FnKeyActions.actShort).param2 = intParam2
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 18
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioNuisanceChannelDelete
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_NUISANCE_DELETE
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 20
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioHwChannelSelect
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_PRESET_CHANNEL
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
             ' Parameter 1 must be numeric here; InZone or empty text makes CInt throw.
             intZone = CInt(strParam1)
             intChan = fldParam2.ValueLong(1)
             ' The channel is stored as the zero-based channel block record for the zone and
             ' channel pair.
-            myKeyList(FnKeyActions.SECOND).param1 = gobjLocalTier.CibTable.FindCibRec(objTier, intZone, intChan, CVOptBase.cVOptBase0)
-            myKeyList(FnKeyActions.SECOND).param2 = intParam2
+            myKeyList(FnKeyActions.actShort).param1 = gobjLocalTier.CibTable.FindCibRec(objTier, intZone, intChan, CVOptBase.cVOptBase0)
+            myKeyList(FnKeyActions.actShort).param2 = intParam2
 
          Case 21
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioPublicAddress
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_PUBLIC_ADDRESS
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 22
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myKeyList(FnKeyActions.SECOND).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiQuietOperation
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myKeyList(FnKeyActions.actShort).headAction = uicmpa_uiProgrammableActionType_t.UICMPA_TOGGLE_QUIET_MODE
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 34
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myKeyList(FnKeyActions.SECOND).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiKeylockControl
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myKeyList(FnKeyActions.actShort).headAction = uicmpa_uiProgrammableActionType_t.UICMPA_LOCK_UI
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 23
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioRepeaterAccessTone
-            myKeyList(FnKeyActions.SECOND).param2 = intParam2
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_TX_REPEATER_ACCESS_TONE
+            myKeyList(FnKeyActions.actShort).param2 = intParam2
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 24
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioTalkAround
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_REPEATER_TALK_AROUND
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 25
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioResetMonitorMode
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_RESET_MONITOR
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 26
             'a call clear down has to follow the reset monitor
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioResetMonitorMode
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_RESET_MONITOR
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
-            myKeyList(FnKeyActions.THIRTD).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.THIRTD).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioCallCleardownReq
-            myKeyList(FnKeyActions.THIRTD).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actLong).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actLong).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_CLEARDOWN_CALL
+            myKeyList(FnKeyActions.actLong).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 30      'S+8036
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioGroupScan
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_GROUP_ACTIVITY
 
             'check if the group is inzone(scanning) in the current zone
             If strParam1 = TerminalSupportSoftwareResources.Properties.Resources.InZone Then
@@ -1702,205 +1702,205 @@ Public Class clsKeySettings
             '*** Zone Scan Group *******************************************************************
             lngSrchrecord = objProvider.Items(16).FindMatch(New String() {"ZoneID", "DSDBM_GROUP_GROUP_NUMBER_UI"}, _
                                    New Object() {intZone, intChan}, _
-                                   MatchType.EQ)
+                                   MatchType.mtFirst)
             If lngSrchrecord <> -1 Then
                lngSrchrecord = lngSrchrecord - 1
             End If
-            myKeyList(FnKeyActions.SECOND).param1 = lngSrchrecord
+            myKeyList(FnKeyActions.actShort).param1 = lngSrchrecord
             If gobjLocalTier.KeySettings.KeyIsFlexiscan(objTier, lngRec) Then
-               myKeyList(FnKeyActions.SECOND).param2 = 1
+               myKeyList(FnKeyActions.actShort).param2 = 1
             Else
-               myKeyList(FnKeyActions.SECOND).param2 = 0
+               myKeyList(FnKeyActions.actShort).param2 = 0
             End If
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
-            myKeyList(FnKeyActions.THIRTD).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.THIRTD).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioNuisanceChannelDelete
-            myKeyList(FnKeyActions.THIRTD).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actLong).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actLong).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_NUISANCE_DELETE
+            myKeyList(FnKeyActions.actLong).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
             'End S+8036
 
          Case 43
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioLocationUpdate
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_SEND_UNSOLICITED_GPS_POSITION
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 28
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioInBandSignaling
-            myKeyList(FnKeyActions.SECOND).param2 = intParam2
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_SINGLE_INBAND_TONE
+            myKeyList(FnKeyActions.actShort).param2 = intParam2
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 27
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myKeyList(FnKeyActions.SECOND).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiSilentOperation
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myKeyList(FnKeyActions.actShort).headAction = uicmpa_uiProgrammableActionType_t.UICMPA_TOGGLE_SILENT_MODE
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 46
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myKeyList(FnKeyActions.SECOND).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiAudioPause
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myKeyList(FnKeyActions.actShort).headAction = uicmpa_uiAudioPause
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 29
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioSquelchOverride
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_SQUELCH_OVERRIDE
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 40
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myKeyList(FnKeyActions.SECOND).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiDigitalIOControl
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myKeyList(FnKeyActions.actShort).headAction = uicmpa_uiDigitalIOControl
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 47
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioSetMode
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_CONVENTIONAL_MPT_MODE
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 51
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myKeyList(FnKeyActions.SECOND).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiMessagingLogs
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myKeyList(FnKeyActions.actShort).headAction = uicmpa_uiMessagingLogs
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 66
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myKeyList(FnKeyActions.SECOND).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiRecorderMode
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
-            myKeyList(FnKeyActions.THIRTD).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myKeyList(FnKeyActions.THIRTD).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiVoicemailDeposit
-            myKeyList(FnKeyActions.THIRTD).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myKeyList(FnKeyActions.actShort).headAction = uicmpa_uiRecorderMode
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actLong).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myKeyList(FnKeyActions.actLong).headAction = uicmpa_uiVoicemailDeposit
+            myKeyList(FnKeyActions.actLong).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 67
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myKeyList(FnKeyActions.SECOND).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiVoicemailDeposit
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myKeyList(FnKeyActions.actShort).headAction = uicmpa_uiVoicemailDeposit
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 79
             ' Clock configuration sits alone in the long-press slot with the short press empty.
             ' GetHeadFnKeyCombo reads that pattern back as 79.
-            myKeyList(FnKeyActions.THIRTD).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myKeyList(FnKeyActions.THIRTD).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiClockConfiguration
-            myKeyList(FnKeyActions.THIRTD).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actLong).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myKeyList(FnKeyActions.actLong).headAction = uicmpa_uiClockConfiguration
+            myKeyList(FnKeyActions.actLong).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 44
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioBackgroundRxToggle
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actShort).torsoAction = uicmpa_radioBackgroundRxToggle
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 11
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioIgnoreTwoTone
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_T99_DECODEING
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 31
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioVoxControl
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_VOX_ACTIVATION
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 48
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myKeyList(FnKeyActions.SECOND).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiAudioPlayback
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
-            myKeyList(FnKeyActions.THIRTD).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myKeyList(FnKeyActions.THIRTD).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiAudioPause
-            myKeyList(FnKeyActions.THIRTD).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myKeyList(FnKeyActions.actShort).headAction = uicmpa_uiAudioPlayback
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actLong).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myKeyList(FnKeyActions.actLong).headAction = uicmpa_uiAudioPause
+            myKeyList(FnKeyActions.actLong).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 38
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myKeyList(FnKeyActions.SECOND).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiRecordGreeting
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myKeyList(FnKeyActions.actShort).headAction = uicmpa_uiRecordGreeting
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 42
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myKeyList(FnKeyActions.SECOND).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiToggleConncode
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myKeyList(FnKeyActions.actShort).headAction = uicmpa_uiToggleConncode
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 54
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioTestAndSightHost
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actShort).torsoAction = uicmpa_radioTestAndSightHost
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 53
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioReadyToRxAudio
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actShort).torsoAction = uicmpa_radioReadyToRxAudio
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 49
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myKeyList(FnKeyActions.SECOND).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiControlStationAudioMode
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myKeyList(FnKeyActions.actShort).headAction = uicmpa_uiControlStationAudioMode
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 50
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myKeyList(FnKeyActions.SECOND).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiDTMFToneList
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myKeyList(FnKeyActions.actShort).headAction = uicmpa_uiDTMFToneList
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 39
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myKeyList(FnKeyActions.SECOND).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiLeaveALM
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myKeyList(FnKeyActions.actShort).headAction = uicmpa_uiLeaveALM
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 55
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioSystemSiteSelect
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actShort).torsoAction = uicmpa_radioSystemSiteSelect
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 56
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioSetModeWithoutCall
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actShort).torsoAction = uicmpa_radioSetModeWithoutCall
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 57
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myKeyList(FnKeyActions.SECOND).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiCallRouting       ' S+9022
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myKeyList(FnKeyActions.actShort).headAction = uicmpa_uiCallRouting       ' S+9022
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 58
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myKeyList(FnKeyActions.SECOND).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiMptAddressBookCall
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myKeyList(FnKeyActions.actShort).headAction = uicmpa_uiProgrammableActionType_t.UICMPA_ADDRESS_BOOK
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 59
             ' S+9314
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myKeyList(FnKeyActions.SECOND).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiGPSCall
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myKeyList(FnKeyActions.actShort).headAction = uicmpa_uiGPSCall
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 65
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myKeyList(FnKeyActions.SECOND).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiGPSEcho
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myKeyList(FnKeyActions.actShort).headAction = uicmpa_uiGPSEcho
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 63
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioLoneWorkerConfirm
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actShort).torsoAction = uicmpa_radioLoneWorkerConfirm
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 68
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioSetIndependentTxRxFreqs
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
-            myKeyList(FnKeyActions.THIRTD).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.THIRTD).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioSetTxRxScanFrequencies
-            myKeyList(FnKeyActions.THIRTD).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actShort).torsoAction = uicmpa_radioSetIndependentTxRxFreqs
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actLong).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actLong).torsoAction = uicmpa_radioSetTxRxScanFrequencies
+            myKeyList(FnKeyActions.actLong).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 70
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myKeyList(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioMptNoResponseCall
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myKeyList(FnKeyActions.actShort).torsoAction = uicmpa_radioMptNoResponseCall
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 71
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myKeyList(FnKeyActions.SECOND).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiCallSetupMode
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myKeyList(FnKeyActions.actShort).headAction = uicmpa_uiCallSetupMode
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 85
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myKeyList(FnKeyActions.SECOND).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiCallDiversion
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myKeyList(FnKeyActions.actShort).headAction = uicmpa_uiCallDiversion
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 78
-            myKeyList(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myKeyList(FnKeyActions.SECOND).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiClock
-            myKeyList(FnKeyActions.SECOND).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
+            myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myKeyList(FnKeyActions.actShort).headAction = uicmpa_uiProgrammableActionType_t.UICMPA_VIEW_TIME_AND_DATE
+            myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
       End Select
 
       Return myKeyList
@@ -2087,9 +2087,9 @@ Public Class clsKeySettings
    Private Sub SetFunctionKeyToDb25(ByRef arrActions() As FunctionKeyRawData, tblDestFK As IdbItem, tblDestProgActions As IdbItem, lngIdx As Integer)
 
       ' Separated to methods by action type.
-      Select Case arrActions(FnKeyActions.SECOND).actionType
+      Select Case arrActions(FnKeyActions.actShort).actionType
          Case rdclcm_proxyActionType_t.rdclcm_NoActionDefined
-            Select Case arrActions(FnKeyActions.ZERO).actionType
+            Select Case arrActions(FnKeyActions.actDown).actionType
                Case rdclcm_proxyActionType_t.rdclcm_NoActionDefined
                   tblDestFK.Fields("FnKeyDownActionID").ValueLong(lngIdx) = 0
                   tblDestFK.Fields("FnKeyUpActionID").ValueLong(lngIdx) = 0
@@ -2120,242 +2120,242 @@ Public Class clsKeySettings
       tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngIdx) = 0
       tblDestFK.Fields("FnKeyLongPressActionID").ValueLong(lngIdx) = 0
 
-      Select Case arrActions(FnKeyActions.SECOND).torsoAction
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioEnterEmergencyMode
+      Select Case arrActions(FnKeyActions.actShort).torsoAction
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_ACTIVATE_EMERGENCY_MODE
             ' Each action gets a new record, and the record number AddRecord returns is the ID
             ' stored on the key. Type numbers are the Db25FunctionKeyMapping member minus 1, e.g.
             ' 17 for emergency because eFKEmergencyCall is 18.
             lngNewRef = tblDestProgActions.AddRecord
             tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngIdx) = lngNewRef
             tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 17
-            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param1
-            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param2
+            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param1
+            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param2
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioPresetCall
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_CHANNEL_PRESET_CALL
             lngNewRef = tblDestProgActions.AddRecord
             tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngIdx) = lngNewRef
             tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 15
-            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param1
-            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param2
+            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param1
+            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param2
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioCallCleardownReq
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_CLEARDOWN_CALL
             lngNewRef = tblDestProgActions.AddRecord
             tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngIdx) = lngNewRef
             tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 24
-            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param1
-            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param2
+            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param1
+            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param2
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioGlobalPresetCall
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_GLOBAL_PRESET_ACTIVATION
             lngNewRef = tblDestProgActions.AddRecord
             tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngIdx) = lngNewRef
             tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 31
-            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param1
-            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param2
+            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param1
+            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param2
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioMptSeqCall
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_INITATE_DTMF_PATCH_CALL_REQUEST
             lngNewRef = tblDestProgActions.AddRecord
             tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngIdx) = lngNewRef
             tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 27
-            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param1
-            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param2
+            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param1
+            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param2
             ' The sequence call goes on the short press and the step-through action (type 28) on
             ' the long press, each in its own record.
             lngNewRef = tblDestProgActions.AddRecord
             tblDestFK.Fields("FnKeyLongPressActionID").ValueLong(lngIdx) = lngNewRef
             tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 28
-            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.THIRTD).param1
-            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.THIRTD).param2
+            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actLong).param1
+            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actLong).param2
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioMptPresetCall
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_MPT_PRESET_CALL
             lngNewRef = tblDestProgActions.AddRecord
             tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngIdx) = lngNewRef
             tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 40
-            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param1
-            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param2
+            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param1
+            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param2
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioProgrammableTone
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_NETWORK_FREE_FORM_PRESET_CALL
             lngNewRef = tblDestProgActions.AddRecord
             tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngIdx) = lngNewRef
             tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 14
-            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param1
-            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param2
+            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param1
+            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param2
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioNuisanceChannelDelete
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_NUISANCE_DELETE
             lngNewRef = tblDestProgActions.AddRecord
             tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngIdx) = lngNewRef
             tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 13
-            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param1
-            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param2
+            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param1
+            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param2
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioNoAssignedAction
-            Select Case arrActions(FnKeyActions.ZERO).torsoAction
-               Case uicmpa_radioProgrammableActionType_t.uicmpa_radioHardwarePinAction
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_NULL_TORSO_ACTION
+            Select Case arrActions(FnKeyActions.actDown).torsoAction
+               Case uicmpa_radioProgrammableActionType_t.UICMPA_ACTION_DIGITAL_OUTPUT_LINE
                   ' A digital output line is stored on the down and up presses rather than on the
                   ' short press, both with type 20 and each with its own parameters.
                   lngNewRef = tblDestProgActions.AddRecord
                   tblDestFK.Fields("FnKeyDownActionID").ValueLong(lngIdx) = lngNewRef
                   tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 20
-                  tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.ZERO).param1
-                  tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.ZERO).param2
+                  tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actDown).param1
+                  tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actDown).param2
                   lngNewRef = tblDestProgActions.AddRecord
                   tblDestFK.Fields("FnKeyUpActionID").ValueLong(lngIdx) = lngNewRef
                   tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 20
-                  tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.FIRST).param1
-                  tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.FIRST).param2
+                  tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actUp).param1
+                  tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actUp).param2
             End Select
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioHwChannelSelect
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_PRESET_CHANNEL
             lngNewRef = tblDestProgActions.AddRecord
             tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngIdx) = lngNewRef
             tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 9
-            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param1
-            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param2
+            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param1
+            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param2
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioSquelchBypass
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_MONITOR
             lngNewRef = tblDestProgActions.AddRecord
             tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngIdx) = lngNewRef
             tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 8
-            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param1
-            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param2
+            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param1
+            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param2
             ' Squelch override is only added as a long press when the next slot holds it; monitor
             ' alone writes just the short press.
-            Select Case arrActions(FnKeyActions.THIRTD).torsoAction
-               Case uicmpa_radioProgrammableActionType_t.uicmpa_radioSquelchOverride
+            Select Case arrActions(FnKeyActions.actLong).torsoAction
+               Case uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_SQUELCH_OVERRIDE
                   lngNewRef = tblDestProgActions.AddRecord
                   tblDestFK.Fields("FnKeyLongPressActionID").ValueLong(lngIdx) = lngNewRef
                   tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 16
-                  tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.THIRTD).param1
-                  tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.THIRTD).param2
+                  tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actLong).param1
+                  tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actLong).param2
             End Select
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioInBandSignaling
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_SINGLE_INBAND_TONE
             lngNewRef = tblDestProgActions.AddRecord
             tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngIdx) = lngNewRef
             tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 29
-            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param1
-            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param2
+            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param1
+            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param2
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioCallQueingTgl
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_CALL_QUEUING
             lngNewRef = tblDestProgActions.AddRecord
             tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngIdx) = lngNewRef
             tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 33
-            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param1
-            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param2
+            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param1
+            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param2
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioCallWaitingTgl
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_DO_NOT_DISTURB
             lngNewRef = tblDestProgActions.AddRecord
             tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngIdx) = lngNewRef
             tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 34
-            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param1
-            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param2
+            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param1
+            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param2
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioListenExtDevAudioTgl
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_EXTERNAL_ALERT
             lngNewRef = tblDestProgActions.AddRecord
             tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngIdx) = lngNewRef
             tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 21
-            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param1
-            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param2
+            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param1
+            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param2
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioGroupScan
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_GROUP_ACTIVITY
             lngNewRef = tblDestProgActions.AddRecord
             tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngIdx) = lngNewRef
             tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 12
-            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param1
-            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param2
+            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param1
+            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param2
 
-            Select Case arrActions(FnKeyActions.THIRTD).torsoAction
-               Case uicmpa_radioProgrammableActionType_t.uicmpa_radioNuisanceChannelDelete
+            Select Case arrActions(FnKeyActions.actLong).torsoAction
+               Case uicmpa_radioProgrammableActionType_t.UICMPA_NUISANCE_DELETE
                   lngNewRef = tblDestProgActions.AddRecord
                   tblDestFK.Fields("FnKeyLongPressActionID").ValueLong(lngIdx) = lngNewRef
                   tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 13
-                  tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.THIRTD).param1
-                  tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.THIRTD).param2
+                  tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actLong).param1
+                  tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actLong).param2
             End Select
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioLowPowerTransmit
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_LOW_POWER_TRANSMIT_MODE
             lngNewRef = tblDestProgActions.AddRecord
             tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngIdx) = lngNewRef
             tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 7
-            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param1
-            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param2
+            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param1
+            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param2
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioResetMonitorMode
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_RESET_MONITOR
             lngNewRef = tblDestProgActions.AddRecord
             tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngIdx) = lngNewRef
             tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 19
-            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param1
-            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param2
-            Select Case arrActions(FnKeyActions.THIRTD).torsoAction
-               Case uicmpa_radioProgrammableActionType_t.uicmpa_radioCallCleardownReq
+            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param1
+            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param2
+            Select Case arrActions(FnKeyActions.actLong).torsoAction
+               Case uicmpa_radioProgrammableActionType_t.UICMPA_CLEARDOWN_CALL
                   lngNewRef = tblDestProgActions.AddRecord
                   tblDestFK.Fields("FnKeyLongPressActionID").ValueLong(lngIdx) = lngNewRef
                   tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 24
-                  tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.THIRTD).param1
-                  tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.THIRTD).param2
+                  tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actLong).param1
+                  tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actLong).param2
             End Select
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioPublicAddress
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_PUBLIC_ADDRESS
             lngNewRef = tblDestProgActions.AddRecord
             tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngIdx) = lngNewRef
             tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 10
-            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param1
-            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param2
+            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param1
+            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param2
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioTalkAround
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_REPEATER_TALK_AROUND
             lngNewRef = tblDestProgActions.AddRecord
             tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngIdx) = lngNewRef
             tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 11
-            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param1
-            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param2
+            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param1
+            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param2
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioScrambleModeTgl
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_SCRAMBLER_STATUS
             lngNewRef = tblDestProgActions.AddRecord
             tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngIdx) = lngNewRef
             tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 4
-            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param1
-            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param2
+            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param1
+            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param2
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioSquelchOverride
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_SQUELCH_OVERRIDE
             lngNewRef = tblDestProgActions.AddRecord
             tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngIdx) = lngNewRef
             tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 16
-            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param1
-            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param2
+            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param1
+            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param2
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioIgnoreTwoTone
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_T99_DECODEING
             lngNewRef = tblDestProgActions.AddRecord
             tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngIdx) = lngNewRef
             tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 26
-            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param1
-            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param2
+            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param1
+            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param2
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioVoxControl
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_VOX_ACTIVATION
             lngNewRef = tblDestProgActions.AddRecord
             tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngIdx) = lngNewRef
             tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 30
-            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param1
-            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param2
+            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param1
+            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param2
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioRepeaterAccessTone
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_TX_REPEATER_ACCESS_TONE
             lngNewRef = tblDestProgActions.AddRecord
             tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngIdx) = lngNewRef
             tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 23
-            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param1
-            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param2
+            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param1
+            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param2
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioSetMode
+         Case uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_CONVENTIONAL_MPT_MODE
             lngNewRef = tblDestProgActions.AddRecord
             tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngIdx) = lngNewRef
             tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 32
-            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param1
-            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param2
+            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param1
+            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param2
 
-         Case uicmpa_radioProgrammableActionType_t.uicmpa_radioBackgroundRxToggle
+         Case uicmpa_radioBackgroundRxToggle
             lngNewRef = tblDestProgActions.AddRecord
             tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngIdx) = lngNewRef
             tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 43
-            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param1
-            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param2
+            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param1
+            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param2
 
       End Select
 
@@ -2370,72 +2370,72 @@ Public Class clsKeySettings
       tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngIdx) = 0
       tblDestFK.Fields("FnKeyLongPressActionID").ValueLong(lngIdx) = 0
 
-      Select Case arrActions(FnKeyActions.SECOND).headAction
-         Case uicmpa_uiProgrammableActionType_t.uicmpa_uiBackLightTimerStartCancel
+      Select Case arrActions(FnKeyActions.actShort).headAction
+         Case uicmpa_uiProgrammableActionType_t.UICMPA_ACTIVATE_BACKLIGHTING
             lngNewRef = tblDestProgActions.AddRecord
             tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngIdx) = lngNewRef
             tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 18
-            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param1
-            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param2
+            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param1
+            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param2
             ' Backlight timer with a toggle is stored as two records, type 18 on the short press
             ' and type 3 on the long press.
-            Select Case arrActions(FnKeyActions.THIRTD).headAction
-               Case uicmpa_uiProgrammableActionType_t.uicmpa_uiBacklightToggle
+            Select Case arrActions(FnKeyActions.actLong).headAction
+               Case uicmpa_uiProgrammableActionType_t.UICMPA_TOGGLE_CONTINUOUS_BACKLIGHTING
                   lngNewRef = tblDestProgActions.AddRecord
                   tblDestFK.Fields("FnKeyLongPressActionID").ValueLong(lngIdx) = lngNewRef
                   tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 3
-                  tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.THIRTD).param1
-                  tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.THIRTD).param2
+                  tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actLong).param1
+                  tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actLong).param2
             End Select
 
-         Case uicmpa_uiProgrammableActionType_t.uicmpa_uiKeylockControl
+         Case uicmpa_uiProgrammableActionType_t.UICMPA_LOCK_UI
             lngNewRef = tblDestProgActions.AddRecord
             tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngIdx) = lngNewRef
             tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 22
-            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param1
-            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param2
+            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param1
+            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param2
 
-         Case uicmpa_uiProgrammableActionType_t.uicmpa_uiAudibleIndicatorsVolume
+         Case uicmpa_uiProgrammableActionType_t.UICMPA_TOGGLE_AUDIBLE_INDICATOR_LEVEL
             lngNewRef = tblDestProgActions.AddRecord
             tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngIdx) = lngNewRef
             tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 2
-            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param1
-            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param2
+            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param1
+            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param2
 
-         Case uicmpa_uiProgrammableActionType_t.uicmpa_uiKeypressTonesVolume
+         Case uicmpa_uiProgrammableActionType_t.UICMPA_TOGGLE_CONFIDENCE_TONE_LEVEL
             lngNewRef = tblDestProgActions.AddRecord
             tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngIdx) = lngNewRef
             tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 6
-            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param1
-            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param2
+            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param1
+            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param2
 
-         Case uicmpa_uiProgrammableActionType_t.uicmpa_uiKeypressTonesOn
+         Case uicmpa_uiProgrammableActionType_t.UICMPA_TOGGLE_CONFIDENCE_TONES
             lngNewRef = tblDestProgActions.AddRecord
             tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngIdx) = lngNewRef
             tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 5
-            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param1
-            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param2
+            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param1
+            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param2
 
-         Case uicmpa_uiProgrammableActionType_t.uicmpa_uiBacklightToggle
+         Case uicmpa_uiProgrammableActionType_t.UICMPA_TOGGLE_CONTINUOUS_BACKLIGHTING
             lngNewRef = tblDestProgActions.AddRecord
             tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngIdx) = lngNewRef
             tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 3
-            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param1
-            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param2
+            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param1
+            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param2
 
-         Case uicmpa_uiProgrammableActionType_t.uicmpa_uiQuietOperation
+         Case uicmpa_uiProgrammableActionType_t.UICMPA_TOGGLE_QUIET_MODE
             lngNewRef = tblDestProgActions.AddRecord
             tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngIdx) = lngNewRef
             tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 1
-            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param1
-            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param2
+            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param1
+            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param2
 
-         Case uicmpa_uiProgrammableActionType_t.uicmpa_uiSilentOperation
+         Case uicmpa_uiProgrammableActionType_t.UICMPA_TOGGLE_SILENT_MODE
             lngNewRef = tblDestProgActions.AddRecord
             tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngIdx) = lngNewRef
             tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRef) = 0
-            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param1
-            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.SECOND).param2
+            tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param1
+            tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRef) = arrActions(FnKeyActions.actShort).param2
 
       End Select
    End Sub
@@ -2485,254 +2485,254 @@ Public Class clsKeySettings
       Select Case lngProgAction
 
          Case Db25FunctionKeyMapping.eFKAudibleIndicatorsVolume
-            myProgActions(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myProgActions(FnKeyActions.SECOND).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiAudibleIndicatorsVolume
-            myProgActions(FnKeyActions.SECOND).Label = "Audible Indicators Volume"
+            myProgActions(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myProgActions(FnKeyActions.actShort).headAction = uicmpa_uiProgrammableActionType_t.UICMPA_TOGGLE_AUDIBLE_INDICATOR_LEVEL
+            myProgActions(FnKeyActions.actShort).Label = "Audible Indicators Volume"
 
          Case Db25FunctionKeyMapping.eFKBacklightOnOff
-            myProgActions(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myProgActions(FnKeyActions.SECOND).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiBacklightToggle
-            myProgActions(FnKeyActions.SECOND).Label = "Backlighting Toggle"
+            myProgActions(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myProgActions(FnKeyActions.actShort).headAction = uicmpa_uiProgrammableActionType_t.UICMPA_TOGGLE_CONTINUOUS_BACKLIGHTING
+            myProgActions(FnKeyActions.actShort).Label = "Backlighting Toggle"
 
          Case Db25FunctionKeyMapping.eFKBacklightTimer
-            myProgActions(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myProgActions(FnKeyActions.SECOND).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiBackLightTimerStartCancel
-            myProgActions(FnKeyActions.SECOND).Label = "Backlighting Timer"
+            myProgActions(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myProgActions(FnKeyActions.actShort).headAction = uicmpa_uiProgrammableActionType_t.UICMPA_ACTIVATE_BACKLIGHTING
+            myProgActions(FnKeyActions.actShort).Label = "Backlighting Timer"
             ' The long press only changes the result when it holds the backlight toggle. Any other
             ' long-press action is not carried into the slots.
             If lngLongPressID <> 0 Then
                'This could have a Long Press Action
                'BACKLIGHTING ON LONG PRESS -> BACKLIGHT TOGGLING
                If fldProgAction.ValueLong(lngLongPressID) + 1 = Db25FunctionKeyMapping.eFKBacklightOnOff Then
-                  myProgActions(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-                  myProgActions(FnKeyActions.SECOND).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiBackLightTimerStartCancel
-                  myProgActions(FnKeyActions.SECOND).Label = "Backlighting Timer"
+                  myProgActions(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+                  myProgActions(FnKeyActions.actShort).headAction = uicmpa_uiProgrammableActionType_t.UICMPA_ACTIVATE_BACKLIGHTING
+                  myProgActions(FnKeyActions.actShort).Label = "Backlighting Timer"
 
-                  myProgActions(FnKeyActions.THIRTD).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-                  myProgActions(FnKeyActions.THIRTD).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiBacklightToggle
-                  myProgActions(FnKeyActions.THIRTD).Label = "Backlighting Toggle"
+                  myProgActions(FnKeyActions.actLong).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+                  myProgActions(FnKeyActions.actLong).headAction = uicmpa_uiProgrammableActionType_t.UICMPA_TOGGLE_CONTINUOUS_BACKLIGHTING
+                  myProgActions(FnKeyActions.actLong).Label = "Backlighting Toggle"
                End If
             End If
 
          Case Db25FunctionKeyMapping.eFKCallCleardown
-            myProgActions(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myProgActions(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioCallCleardownReq
-            myProgActions(FnKeyActions.SECOND).param2 = fldParam2.ValueLong(lngShortPressID)
-            myProgActions(FnKeyActions.SECOND).Label = "Call Cleardown"
+            myProgActions(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myProgActions(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_CLEARDOWN_CALL
+            myProgActions(FnKeyActions.actShort).param2 = fldParam2.ValueLong(lngShortPressID)
+            myProgActions(FnKeyActions.actShort).Label = "Call Cleardown"
 
          Case Db25FunctionKeyMapping.eFKCallQueuing
-            myProgActions(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myProgActions(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioCallQueingTgl
-            myProgActions(FnKeyActions.SECOND).Label = "Call Queuing"
+            myProgActions(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myProgActions(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_CALL_QUEUING
+            myProgActions(FnKeyActions.actShort).Label = "Call Queuing"
 
          Case Db25FunctionKeyMapping.eFKChannelPresetCall
-            myProgActions(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myProgActions(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioPresetCall
-            myProgActions(FnKeyActions.SECOND).param1 = fldParam1.ValueLong(lngShortPressID)
-            myProgActions(FnKeyActions.SECOND).param2 = fldParam2.ValueLong(lngShortPressID)
-            myProgActions(FnKeyActions.SECOND).Label = "Channel Preset Call"
+            myProgActions(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myProgActions(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_CHANNEL_PRESET_CALL
+            myProgActions(FnKeyActions.actShort).param1 = fldParam1.ValueLong(lngShortPressID)
+            myProgActions(FnKeyActions.actShort).param2 = fldParam2.ValueLong(lngShortPressID)
+            myProgActions(FnKeyActions.actShort).Label = "Channel Preset Call"
 
          Case Db25FunctionKeyMapping.eFKDoNotDisturb
-            myProgActions(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myProgActions(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioCallWaitingTgl
-            myProgActions(FnKeyActions.SECOND).Label = "Do Not Disturb"
+            myProgActions(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myProgActions(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_DO_NOT_DISTURB
+            myProgActions(FnKeyActions.actShort).Label = "Do Not Disturb"
 
          Case Db25FunctionKeyMapping.eFKDTMFPatchCallRequest
-            myProgActions(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myProgActions(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioMptSeqCall
-            myProgActions(FnKeyActions.SECOND).param1 = fldParam1.ValueLong(lngShortPressID)
-            myProgActions(FnKeyActions.SECOND).param2 = fldParam2.ValueLong(lngShortPressID)
-            myProgActions(FnKeyActions.SECOND).Label = "Patch Call Request/Release"
+            myProgActions(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myProgActions(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_INITATE_DTMF_PATCH_CALL_REQUEST
+            myProgActions(FnKeyActions.actShort).param1 = fldParam1.ValueLong(lngShortPressID)
+            myProgActions(FnKeyActions.actShort).param2 = fldParam2.ValueLong(lngShortPressID)
+            myProgActions(FnKeyActions.actShort).Label = "Patch Call Request/Release"
             ' Request and release become one sequence call, with the step-through action in the
             ' slot that is later written as the long press.
-            myProgActions(FnKeyActions.THIRTD).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myProgActions(FnKeyActions.THIRTD).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioMoveThruSequence
-            myProgActions(FnKeyActions.THIRTD).param1 = fldParam1.ValueLong(lngLongPressID)
-            myProgActions(FnKeyActions.THIRTD).param2 = fldParam2.ValueLong(lngLongPressID)
-            myProgActions(FnKeyActions.THIRTD).Label = "Patch Call Request/Release"
+            myProgActions(FnKeyActions.actLong).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myProgActions(FnKeyActions.actLong).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_INITATE_DTMF_PATCH_CALL_RELEASE
+            myProgActions(FnKeyActions.actLong).param1 = fldParam1.ValueLong(lngLongPressID)
+            myProgActions(FnKeyActions.actLong).param2 = fldParam2.ValueLong(lngLongPressID)
+            myProgActions(FnKeyActions.actLong).Label = "Patch Call Request/Release"
 
          Case Db25FunctionKeyMapping.eFKEmergencyCall
-            myProgActions(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myProgActions(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioEnterEmergencyMode
-            myProgActions(FnKeyActions.SECOND).Label = "Emergency Mode"
-            myProgActions(FnKeyActions.SECOND).param1 = fldParam1.ValueLong(lngShortPressID)
-            myProgActions(FnKeyActions.SECOND).param2 = fldParam2.ValueLong(lngShortPressID)
+            myProgActions(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myProgActions(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_ACTIVATE_EMERGENCY_MODE
+            myProgActions(FnKeyActions.actShort).Label = "Emergency Mode"
+            myProgActions(FnKeyActions.actShort).param1 = fldParam1.ValueLong(lngShortPressID)
+            myProgActions(FnKeyActions.actShort).param2 = fldParam2.ValueLong(lngShortPressID)
 
          Case Db25FunctionKeyMapping.eFKEncryption
-            myProgActions(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myProgActions(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioScrambleModeTgl
-            myProgActions(FnKeyActions.SECOND).Label = "Encryption"
+            myProgActions(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myProgActions(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_SCRAMBLER_STATUS
+            myProgActions(FnKeyActions.actShort).Label = "Encryption"
 
          Case Db25FunctionKeyMapping.eFKExternalAlert
-            myProgActions(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myProgActions(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioListenExtDevAudioTgl
-            myProgActions(FnKeyActions.SECOND).Label = "External Alert"
+            myProgActions(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myProgActions(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_EXTERNAL_ALERT
+            myProgActions(FnKeyActions.actShort).Label = "External Alert"
 
          Case Db25FunctionKeyMapping.eFKGlobalPreset
-            myProgActions(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myProgActions(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioGlobalPresetCall
-            myProgActions(FnKeyActions.SECOND).Label = "Address Book Call"
-            myProgActions(FnKeyActions.SECOND).param1 = fldParam1.ValueLong(lngShortPressID)
+            myProgActions(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myProgActions(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_GLOBAL_PRESET_ACTIVATION
+            myProgActions(FnKeyActions.actShort).Label = "Address Book Call"
+            myProgActions(FnKeyActions.actShort).param1 = fldParam1.ValueLong(lngShortPressID)
 
          Case Db25FunctionKeyMapping.eFKGroupActivity
-            myProgActions(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myProgActions(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioGroupScan
-            myProgActions(FnKeyActions.SECOND).Label = "Group Scanning Activity"
-            myProgActions(FnKeyActions.SECOND).param1 = fldParam1.ValueLong(lngShortPressID)
-            myProgActions(FnKeyActions.SECOND).param2 = fldParam2.ValueLong(lngShortPressID)
+            myProgActions(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myProgActions(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_GROUP_ACTIVITY
+            myProgActions(FnKeyActions.actShort).Label = "Group Scanning Activity"
+            myProgActions(FnKeyActions.actShort).param1 = fldParam1.ValueLong(lngShortPressID)
+            myProgActions(FnKeyActions.actShort).param2 = fldParam2.ValueLong(lngShortPressID)
             'check for long presses for nuisance delete (it is incorporated into single key press scan)
             If lngLongPressID <> 0 Then
                If fldProgAction.ValueLong(lngLongPressID) + 1 = Db25FunctionKeyMapping.eFKNuisanceDelete Then
-                  myProgActions(FnKeyActions.SECOND).Label = "Scanning / Nuisance Delete"
+                  myProgActions(FnKeyActions.actShort).Label = "Scanning / Nuisance Delete"
 
-                  myProgActions(FnKeyActions.THIRTD).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-                  myProgActions(FnKeyActions.THIRTD).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioNuisanceChannelDelete
-                  myProgActions(FnKeyActions.THIRTD).Label = "Scanning / Nuisance Delete"
+                  myProgActions(FnKeyActions.actLong).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+                  myProgActions(FnKeyActions.actLong).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_NUISANCE_DELETE
+                  myProgActions(FnKeyActions.actLong).Label = "Scanning / Nuisance Delete"
                End If
             End If
 
          Case Db25FunctionKeyMapping.eFKKeypressTonesOnOff
-            myProgActions(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myProgActions(FnKeyActions.SECOND).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiKeypressTonesOn
-            myProgActions(FnKeyActions.SECOND).Label = "Keypress Tones Toggle"
+            myProgActions(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myProgActions(FnKeyActions.actShort).headAction = uicmpa_uiProgrammableActionType_t.UICMPA_TOGGLE_CONFIDENCE_TONES
+            myProgActions(FnKeyActions.actShort).Label = "Keypress Tones Toggle"
 
          Case Db25FunctionKeyMapping.eFKKeypressTonesVolume
-            myProgActions(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myProgActions(FnKeyActions.SECOND).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiKeypressTonesVolume
-            myProgActions(FnKeyActions.SECOND).Label = "Keypress Tones Volume"
+            myProgActions(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myProgActions(FnKeyActions.actShort).headAction = uicmpa_uiProgrammableActionType_t.UICMPA_TOGGLE_CONFIDENCE_TONE_LEVEL
+            myProgActions(FnKeyActions.actShort).Label = "Keypress Tones Volume"
 
          Case Db25FunctionKeyMapping.eFKLowPowerTransmit
-            myProgActions(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myProgActions(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioLowPowerTransmit
-            myProgActions(FnKeyActions.SECOND).Label = "Low Power Transmit"
+            myProgActions(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myProgActions(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_LOW_POWER_TRANSMIT_MODE
+            myProgActions(FnKeyActions.actShort).Label = "Low Power Transmit"
 
          Case Db25FunctionKeyMapping.eFKMonitor
-            myProgActions(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myProgActions(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioSquelchBypass
+            myProgActions(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myProgActions(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_MONITOR
             If lngLongPressID <> 0 Then
                'This could have a Long Press Action
                'MONITOR PRESS ON LONG PRESS -> MONITOR/SQUELCH OVERRIDE
                If fldProgAction.ValueLong(lngLongPressID) + 1 = Db25FunctionKeyMapping.eFKSquelchOverride Then
-                  myProgActions(FnKeyActions.SECOND).Label = "Monitor / Squelch Override"
-                  myProgActions(FnKeyActions.THIRTD).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-                  myProgActions(FnKeyActions.THIRTD).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioSquelchOverride
-                  myProgActions(FnKeyActions.THIRTD).Label = "Monitor / Squelch Override"
+                  myProgActions(FnKeyActions.actShort).Label = "Monitor / Squelch Override"
+                  myProgActions(FnKeyActions.actLong).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+                  myProgActions(FnKeyActions.actLong).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_SQUELCH_OVERRIDE
+                  myProgActions(FnKeyActions.actLong).Label = "Monitor / Squelch Override"
                End If
             End If
 
          Case Db25FunctionKeyMapping.eFKMptPresetCall
-            myProgActions(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myProgActions(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioMptPresetCall
-            myProgActions(FnKeyActions.SECOND).param1 = fldParam1.ValueLong(lngShortPressID)
-            myProgActions(FnKeyActions.SECOND).Label = "Preset Call"
+            myProgActions(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myProgActions(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_MPT_PRESET_CALL
+            myProgActions(FnKeyActions.actShort).param1 = fldParam1.ValueLong(lngShortPressID)
+            myProgActions(FnKeyActions.actShort).Label = "Preset Call"
 
          Case Db25FunctionKeyMapping.eFKNetworkFreeFormPresetCalls
-            myProgActions(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myProgActions(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioProgrammableTone
-            myProgActions(FnKeyActions.SECOND).param1 = fldParam1.ValueLong(lngShortPressID)
-            myProgActions(FnKeyActions.SECOND).param2 = fldParam2.ValueLong(lngShortPressID)
-            myProgActions(FnKeyActions.SECOND).Label = "Network Preset Calls"
+            myProgActions(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myProgActions(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_NETWORK_FREE_FORM_PRESET_CALL
+            myProgActions(FnKeyActions.actShort).param1 = fldParam1.ValueLong(lngShortPressID)
+            myProgActions(FnKeyActions.actShort).param2 = fldParam2.ValueLong(lngShortPressID)
+            myProgActions(FnKeyActions.actShort).Label = "Network Preset Calls"
 
          Case Db25FunctionKeyMapping.eFKNone
             ' If up field is actually an action reference
             If lngUpID <> 0 Then
                Select Case fldProgAction.ValueLong(lngUpID) + 1
                   Case Db25FunctionKeyMapping.eFKActionDigitalOutputLine
-                     myProgActions(FnKeyActions.ZERO).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-                     myProgActions(FnKeyActions.ZERO).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioHardwarePinAction
-                     myProgActions(FnKeyActions.ZERO).Label = "Action Digital Output Line"
-                     myProgActions(FnKeyActions.FIRST).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-                     myProgActions(FnKeyActions.FIRST).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioHardwarePinAction
-                     myProgActions(FnKeyActions.FIRST).Label = "Action Digital Output Line"
+                     myProgActions(FnKeyActions.actDown).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+                     myProgActions(FnKeyActions.actDown).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_ACTION_DIGITAL_OUTPUT_LINE
+                     myProgActions(FnKeyActions.actDown).Label = "Action Digital Output Line"
+                     myProgActions(FnKeyActions.actUp).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+                     myProgActions(FnKeyActions.actUp).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_ACTION_DIGITAL_OUTPUT_LINE
+                     myProgActions(FnKeyActions.actUp).Label = "Action Digital Output Line"
                End Select
             End If
 
          Case Db25FunctionKeyMapping.eFKNuisanceDelete
-            myProgActions(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myProgActions(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioNuisanceChannelDelete
-            myProgActions(FnKeyActions.SECOND).Label = "Nuisance Delete"
+            myProgActions(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myProgActions(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_NUISANCE_DELETE
+            myProgActions(FnKeyActions.actShort).Label = "Nuisance Delete"
 
          Case Db25FunctionKeyMapping.eFKPinEntry
-            myProgActions(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myProgActions(FnKeyActions.SECOND).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiKeylockControl
-            myProgActions(FnKeyActions.SECOND).Label = "Lock Radio"
+            myProgActions(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myProgActions(FnKeyActions.actShort).headAction = uicmpa_uiProgrammableActionType_t.UICMPA_LOCK_UI
+            myProgActions(FnKeyActions.actShort).Label = "Lock Radio"
 
          Case Db25FunctionKeyMapping.eFKPresetChannel
-            myProgActions(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myProgActions(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioHwChannelSelect
-            myProgActions(FnKeyActions.SECOND).Label = "Preset Channel"
-            myProgActions(FnKeyActions.SECOND).param1 = fldParam1.ValueLong(lngShortPressID)
-            myProgActions(FnKeyActions.SECOND).param2 = fldParam2.ValueLong(lngShortPressID)
+            myProgActions(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myProgActions(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_PRESET_CHANNEL
+            myProgActions(FnKeyActions.actShort).Label = "Preset Channel"
+            myProgActions(FnKeyActions.actShort).param1 = fldParam1.ValueLong(lngShortPressID)
+            myProgActions(FnKeyActions.actShort).param2 = fldParam2.ValueLong(lngShortPressID)
 
          Case Db25FunctionKeyMapping.eFKPublicAddress
-            myProgActions(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myProgActions(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioPublicAddress
-            myProgActions(FnKeyActions.SECOND).Label = "Public Address"
+            myProgActions(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myProgActions(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_PUBLIC_ADDRESS
+            myProgActions(FnKeyActions.actShort).Label = "Public Address"
 
          Case Db25FunctionKeyMapping.eFKQuietOperation
-            myProgActions(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myProgActions(FnKeyActions.SECOND).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiQuietOperation
-            myProgActions(FnKeyActions.SECOND).Label = "Quiet Operation"
+            myProgActions(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myProgActions(FnKeyActions.actShort).headAction = uicmpa_uiProgrammableActionType_t.UICMPA_TOGGLE_QUIET_MODE
+            myProgActions(FnKeyActions.actShort).Label = "Quiet Operation"
 
          Case Db25FunctionKeyMapping.eFKRepeaterAccessToneTx
-            myProgActions(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myProgActions(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioRepeaterAccessTone
-            myProgActions(FnKeyActions.SECOND).param2 = fldParam2.ValueLong(lngShortPressID)
-            myProgActions(FnKeyActions.SECOND).Label = "Repeater Access Tone Tx"
+            myProgActions(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myProgActions(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_TX_REPEATER_ACCESS_TONE
+            myProgActions(FnKeyActions.actShort).param2 = fldParam2.ValueLong(lngShortPressID)
+            myProgActions(FnKeyActions.actShort).Label = "Repeater Access Tone Tx"
 
          Case Db25FunctionKeyMapping.eFKRepeaterTalkAround
-            myProgActions(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myProgActions(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioTalkAround
-            myProgActions(FnKeyActions.SECOND).Label = "Repeater Talkaround"
+            myProgActions(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myProgActions(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_REPEATER_TALK_AROUND
+            myProgActions(FnKeyActions.actShort).Label = "Repeater Talkaround"
 
          Case Db25FunctionKeyMapping.eFKResetMonitor
-            myProgActions(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myProgActions(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioResetMonitorMode
-            myProgActions(FnKeyActions.SECOND).Label = "Reset Monitor"
+            myProgActions(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myProgActions(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_RESET_MONITOR
+            myProgActions(FnKeyActions.actShort).Label = "Reset Monitor"
             If lngLongPressID <> 0 Then
                If fldProgAction.ValueLong(lngLongPressID) + 1 = Db25FunctionKeyMapping.eFKCallCleardown Then
-                  myProgActions(FnKeyActions.SECOND).Label = "Reset Monitor/Call Cleardown"
-                  myProgActions(FnKeyActions.THIRTD).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-                  myProgActions(FnKeyActions.THIRTD).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioCallCleardownReq
-                  myProgActions(FnKeyActions.THIRTD).Label = "Reset Monitor/Call Cleardown"
+                  myProgActions(FnKeyActions.actShort).Label = "Reset Monitor/Call Cleardown"
+                  myProgActions(FnKeyActions.actLong).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+                  myProgActions(FnKeyActions.actLong).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_CLEARDOWN_CALL
+                  myProgActions(FnKeyActions.actLong).Label = "Reset Monitor/Call Cleardown"
                End If
             End If
 
          Case Db25FunctionKeyMapping.eFKSendGPSPos
-            myProgActions(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myProgActions(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioLocationUpdate
-            myProgActions(FnKeyActions.SECOND).Label = "Send GPS Position"
+            myProgActions(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myProgActions(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_SEND_UNSOLICITED_GPS_POSITION
+            myProgActions(FnKeyActions.actShort).Label = "Send GPS Position"
 
          Case Db25FunctionKeyMapping.eFKSIBT
-            myProgActions(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myProgActions(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioInBandSignaling
-            myProgActions(FnKeyActions.SECOND).param2 = fldParam2.ValueLong(lngShortPressID)
-            myProgActions(FnKeyActions.SECOND).Label = "Single In-Band Tone"
+            myProgActions(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myProgActions(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_SINGLE_INBAND_TONE
+            myProgActions(FnKeyActions.actShort).param2 = fldParam2.ValueLong(lngShortPressID)
+            myProgActions(FnKeyActions.actShort).Label = "Single In-Band Tone"
 
          Case Db25FunctionKeyMapping.eFKSilentOperation
-            myProgActions(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
-            myProgActions(FnKeyActions.SECOND).headAction = uicmpa_uiProgrammableActionType_t.uicmpa_uiSilentOperation
-            myProgActions(FnKeyActions.SECOND).Label = "Silent Operation"
+            myProgActions(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_headAction
+            myProgActions(FnKeyActions.actShort).headAction = uicmpa_uiProgrammableActionType_t.UICMPA_TOGGLE_SILENT_MODE
+            myProgActions(FnKeyActions.actShort).Label = "Silent Operation"
 
          Case Db25FunctionKeyMapping.eFKSquelchOverride
-            myProgActions(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myProgActions(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioSquelchOverride
-            myProgActions(FnKeyActions.SECOND).Label = "Squelch Override"
+            myProgActions(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myProgActions(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_SQUELCH_OVERRIDE
+            myProgActions(FnKeyActions.actShort).Label = "Squelch Override"
 
          Case Db25FunctionKeyMapping.eFKToggleConvMptMode
-            myProgActions(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myProgActions(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioSetMode
-            myProgActions(FnKeyActions.SECOND).Label = "Switch Mode"
+            myProgActions(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myProgActions(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_CONVENTIONAL_MPT_MODE
+            myProgActions(FnKeyActions.actShort).Label = "Switch Mode"
 
          Case Db25FunctionKeyMapping.eFKType99Decoding
-            myProgActions(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myProgActions(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioIgnoreTwoTone
-            myProgActions(FnKeyActions.SECOND).Label = "Ignore Two-Tone"
+            myProgActions(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myProgActions(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_T99_DECODEING
+            myProgActions(FnKeyActions.actShort).Label = "Ignore Two-Tone"
 
          Case Db25FunctionKeyMapping.eFKVOXActivation
-            myProgActions(FnKeyActions.SECOND).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
-            myProgActions(FnKeyActions.SECOND).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_radioVoxControl
-            myProgActions(FnKeyActions.SECOND).Label = "VOX Activation"
+            myProgActions(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
+            myProgActions(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_TOGGLE_VOX_ACTIVATION
+            myProgActions(FnKeyActions.actShort).Label = "VOX Activation"
 
       End Select
 

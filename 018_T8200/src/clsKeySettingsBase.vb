@@ -1,6 +1,4 @@
 Imports System.Text.RegularExpressions
-Imports Garteno.Utilities.TransMessenger
-Imports Garteno.Utilities.CheckData
 Imports DorteTia.VB6Library
 
 Imports XpaCore
@@ -20,9 +18,46 @@ Public MustInherit Class clsKeySettingsBase
     ''' </summary>
     Private ReadOnly Property DefaultFunctionKeyAction As pcapps_functionKey_t
         Get
-            Return pcapps_functionKey_t.pcapps_functionKey_none
+            Return pcapps_functionKey_t.PCAPPS_FK_NONE
         End Get
     End Property
+
+    ''' <summary>
+    ''' The UIIDs of the twelve function keys and of their two parameters, by key index (0 to 11).
+    ''' </summary>
+    Public Shared ReadOnly FunctionKeyUiids As String() = Enumerable.Range(1, 12).Select(Function(n) "FunctionKey" & n).ToArray()
+    Public Shared ReadOnly FunctionParam1Uiids As String() = Enumerable.Range(1, 12).Select(Function(n) "FK" & n & "Parameter1").ToArray()
+    Public Shared ReadOnly FunctionParam2Uiids As String() = Enumerable.Range(1, 12).Select(Function(n) "FK" & n & "Parameter2").ToArray()
+
+    ''' <summary>
+    ''' The number (1 to 12) of the key that a key or key parameter UIID names: "FunctionKey7" and
+    ''' "FK7Parameter2" give 7.
+    ''' </summary>
+    Public Function GetFunctionKeyNumberByUiid(ByVal uiid As String) As Integer
+        Return CInt(Regex.Match(uiid, "^(?:FunctionKey|FK)(\d+)", RegexOptions.IgnoreCase).Groups(1).Value)
+    End Function
+
+    Public Function GetFunctionKeyIndexByUiid(ByVal uiid As String) As Integer
+        Return GetFunctionKeyNumberByUiid(uiid) - 1
+    End Function
+
+    ''' <summary>
+    ''' Keys 1 to 6 are the conventional (or P25) keys, keys 7 to 12 the trunked ones.
+    ''' </summary>
+    Public Overloads Function IsConventionalOrP25FunctionKey(ByVal uiid As String) As Boolean
+        Return GetFunctionKeyIndexByUiid(uiid) < 6
+    End Function
+
+    ''' <summary>
+    ''' The custom label field of each function key action that has one.
+    ''' </summary>
+    Public Function DmrCustomLabelPairsVirtual(ByVal provider As Types.Iprovider) As IEnumerable(Of CustomLabelCombination)
+        Return CustomLabelPairs.Select(Function(p) New CustomLabelCombination With {.Field = provider.Field(p.Value), .EnumValue = p.Key}).ToArray()
+    End Function
+
+    Friend Shadows Function FunctionKeyComboLabels(ByVal functionKeyField As Types.IdbField, ByVal opMode As rdclcm_uiOpMode_t) As IDictionary(Of Integer, String)
+        Return MyBase.FunctionKeyComboLabels(functionKeyField, opMode)
+    End Function
     Public MustOverride Function GetHeadFnKeyCombo(ByVal tblHeadFnProxy As Types.IdbItem, _
                                                    ByVal tblHeadProgAction As Types.IdbItem, ByVal lngShortPress As Integer, _
                                                    ByVal lngLongPress As Integer, ByVal lngUp As Integer, _
@@ -178,14 +213,14 @@ Public MustInherit Class clsKeySettingsBase
         ' Head programmable actions are looked up by binary search on op mode then proxy id in
         ' GetHeadActionFromPointer. The table must be in this order after new records were
         ' appended at the end.
-        tblHeadProgAction.SortValuesByField(arrFnKeys)
+        tblHeadProgAction.SortValuesByField(arrFnKeys, -1)
 
         'sort torso partition
         arrFnKeys(0) = tblTorsoFnProxy.Fields("DSDBM_TORSO_FN_PROXY_OP_MODE")
         arrFnKeys(1) = tblTorsoFnProxy.Fields("DSDBM_TORSO_FN_PROXY_ID")
         ' Same ordering requirement for the torso proxy table, which GetTorsoActionFromPointer
         ' searches by op mode then proxy id.
-        tblTorsoFnProxy.SortValuesByField(arrFnKeys)
+        tblTorsoFnProxy.SortValuesByField(arrFnKeys, -1)
 
         ' The head key tables are mirrored into the torso only when the provider has a torso
         ' function proxy item.
@@ -258,8 +293,8 @@ Public MustInherit Class clsKeySettingsBase
     Protected Function nullRawAction() As FunctionKeyRawData
         Dim result As FunctionKeyRawData
         result.actionType = rdclcm_proxyActionType_t.pactype_none
-        result.torsoAction = uicmpa_radioProgrammableActionType_t.pacrd_noAction
-        result.headAction = uicmpa_uiProgrammableActionType_t.pacui_noAction
+        result.torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_NULL_TORSO_ACTION
+        result.headAction = uicmpa_uiProgrammableActionType_t.UICMPA_NULL_ACTION
         result.param1 = 0
         result.param2 = 0
         result.Label = String.Empty
@@ -485,16 +520,16 @@ Public MustInherit Class clsKeySettingsBase
 
                     ' For the listed transfers, keys set to any of these actions are put back to
                     ' the field default.
-                    If intPosition = pcapps_functionKey_t.pcapps_functionKey_served_ss _
-                    Or intPosition = pcapps_functionKey_t.pcapps_functionKey_flashcodePlus5 _
-                    Or intPosition = pcapps_functionKey_t.pcapps_functionKey_xf2_reset _
-                    Or intPosition = pcapps_functionKey_t.pcapps_functionKey_listenProScreen _
-                    Or intPosition = pcapps_functionKey_t.pcapps_functionKey_disableSoundAndLight _
-                    Or intPosition = pcapps_functionKey_t.pcapps_functionKey_fullPowerTransmitted _
-                    Or intPosition = pcapps_functionKey_t.pcapps_functionKey_homeChannelEnable _
-                    Or intPosition = pcapps_functionKey_t.pcapps_functionKey_csqAllScanEnable _
-                    Or intPosition = pcapps_functionKey_t.pcapps_functionKey_queryCurrentRadioID _
-                    Or intPosition = pcapps_functionKey_t.pcapps_functionKey_toggle_GPS_NMEA_for_ASTRO_mobiles Then
+                    If intPosition = pcapps_functionKey_served_ss _
+                    Or intPosition = pcapps_functionKey_flashcodePlus5 _
+                    Or intPosition = pcapps_functionKey_xf2_reset _
+                    Or intPosition = pcapps_functionKey_listenProScreen _
+                    Or intPosition = pcapps_functionKey_disableSoundAndLight _
+                    Or intPosition = pcapps_functionKey_fullPowerTransmitted _
+                    Or intPosition = pcapps_functionKey_homeChannelEnable _
+                    Or intPosition = pcapps_functionKey_csqAllScanEnable _
+                    Or intPosition = pcapps_functionKey_queryCurrentRadioID _
+                    Or intPosition = pcapps_functionKey_toggle_GPS_NMEA_for_ASTRO_mobiles Then
                         objField.ValueLong(1) = objField.DefaultValueLong
 
                         Continue For
@@ -649,7 +684,7 @@ Public MustInherit Class clsKeySettingsBase
     ''' <remarks></remarks>
     Private Function CheckSelectorOperation(startupItem As Types.IdbItem, selectorOperationValue As iohp_portableSelectorOperation_t) As Boolean
         ' Only the frame mute selector operation is restricted. Every other value passes.
-        If selectorOperationValue = iohp_portableSelectorOperation_t.iohp_portableSelectorOperation_frameMute Then
+        If selectorOperationValue = iohp_portableSelectorOperation_frameMute Then
             Dim startupOperationValue As Integer = startupItem.Fields(FD_STARTUP_ON_CHANNEL_OR_GROUP).ValueLong(1)
             If startupOperationValue = 1 Or startupOperationValue = 2 Or startupOperationValue = 3 Then 'if power-on startup operates zone, trunked channel or talkroup
                 Return False
@@ -853,17 +888,17 @@ Public MustInherit Class clsKeySettingsBase
         End If
 
         ' See if we have a problem with conv & value selected
-        If mode = rdclcm_uiOpMode_t.opm_conv AndAlso Not IsFunctionAssignedToConventionalKey(provider, CType(newValue, pcapps_functionKey_t), "") Then
+        If mode = rdclcm_uiOpMode_t.opm_conv AndAlso Not IsFunctionAssignedToConventionalOrP25Key(provider, CType(newValue, pcapps_functionKey_t)) Then
             Return True
         End If
 
         ' See if we have a problem with mpt & value selected
-        If mode = rdclcm_uiOpMode_t.opm_mpt AndAlso Not IsFunctionAssignedToTrunkedKey(provider, CType(newValue, pcapps_mptFunctionKey_t), "") Then
+        If mode = rdclcm_uiOpMode_t.opm_mpt AndAlso Not IsFunctionAssignedToMptOrDmrTrunkedKey(provider, CType(newValue, pcapps_functionKey_t)) Then
             Return True
         End If
 
         ' The warning names the action using the label for the mode the key belongs to.
-        Dim description As String = GetFunctionKeyLabel(provider, newValue, mode)
+        Dim description As String = GetFunctionKeyLabel(provider, newValue)
         strMessage = TerminalSupportSoftwareResources.Properties.Resources.YouCannotAssign_ToMoreThanOneFunctionKey
         messenger.MsgBox(strMessage, vbExclamation, description)
         Return False
@@ -888,7 +923,7 @@ Public MustInherit Class clsKeySettingsBase
                 Return -1
             End If
         End If
-        Return loneWorker.GetConventionalRecordNumber(tier.CurrentProvider)
+        Return loneWorker.GetConventionalOrP25RecordNumber(tier.CurrentProvider)
 
     End Function
 
@@ -935,7 +970,7 @@ Public MustInherit Class clsKeySettingsBase
             Dim labelIsCustomised As Boolean = pair.Field.ValueString(1) <> pair.Field.DefaultValueString
 
             ' Is this function assigned somewhere?
-            If Not IsFunctionAssignedToKey(tier.CurrentProvider, pair.EnumValue, "") _
+            If Not IsFunctionAssignedToKey(tier.CurrentProvider, pair.EnumValue) _
             And labelIsCustomised Then
                 Dim message As String = TerminalSupportSoftwareResources.Properties.Resources.YouHaveCustomisedFunctionKeyLabelsButHaveNotAssignedTheseFunctionKeyActionsToAnyFunctionKeyTheseCust
                 tier.Messenger.MsgBox(message, vbInformation)

@@ -89,14 +89,13 @@ Friend Class clsLocalTierSupport
     Private _audio As New XpaCore.CommonTier.UserInterface.Audio
     Private mobjChanUtils As New clsChannelUtils
     Private _channelProfiles As New ChannelProfilesBase
-    Private _clock As New XpaCore.CommonTier.UserInterface.Clock
     Private _convP25IdleDisplay As New XpaCore.CommonTier.UserInterface.ConvP25IdleDisplay
     Private mobjDtmf As New clsDTMF
     Private mobjMDC1200 As New clsMDC1200
     Private mobjTDMA As New clsTDMA
     Private mobjFleetId As New clsFleetIdentity
     Private mobjFleetParameters As New clsFleetParameters
-    Private mobjGps As New clsGps
+    Private mobjGps As New clsGps(mobjAlphaLabels)
     Private mobjKeySettings As New clsKeySettings
     Private mobjMpt As New clsMPT
     Private mobjANN As New clsANN
@@ -132,6 +131,7 @@ Friend Class clsLocalTierSupport
     Private mobjAniLookup As New clsANILookup
     Private mobjFiveDigit As New clsFiveDigitLookup
     Private mobjMenu As New clsMenu
+    Private _clock As New XpaCore.CommonTier.UserInterface.Clock(mobjKeySettings, mobjMenu, mobjAlphaLabels)
     Private mobjMPTGroups As New clsMPTGroups
     ''' <summary>
     ''' The field name and the property name differ here. Compliance is the read-only accessor that

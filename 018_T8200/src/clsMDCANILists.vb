@@ -232,7 +232,7 @@ Friend Class clsMDCANILists
         lngRecIdx = Provider.Field("DSDBM_CURRENT_MDC_ANILIST_SET_ID").ValueLong(1)
         lngAniSetID = Provider.Items(26).Fields("DSDBM_MDC_ANI_LIST_SET_ID").ValueLong(lngRecIdx)
 
-        If modCommonGlobals.IsDMRTier(objTier.CurrentTierInfo.TierName) Then
+        If XpaCore.CommonGlobals.IsDMRTier(objTier.CurrentTierInfo.TierName) Then
             lngRecIdx = Provider.Field("DSDBM_CURRENT_MDC1200_NR").ValueLong(1)
             lngAniSetID = Provider.Items(146).Fields("DSDBM_MDC1200_NETWORK_SIG_SYSTEM_ID").ValueLong(lngRecIdx)
         End If
@@ -818,7 +818,7 @@ Friend Class clsMDCANILists
 
             ' A match on both list ID and numeric ID means another member of this list already
             ' uses the value.
-            If (objItemANIID.FindMatches(New String() {"DSDBM_MDC_ANI_MEMBER_LIST_SET_ID", "DSDBM_MDC_ANI_DECODE_UNIT_ID"}, New Integer() {lngListANIID, numericANIID}, lngArray)) Then
+            If (objItemANIID.FindMatches(New String() {"DSDBM_MDC_ANI_MEMBER_LIST_SET_ID", "DSDBM_MDC_ANI_DECODE_UNIT_ID"}, New Object() {lngListANIID, numericANIID}, lngArray)) Then
                 blnFound = True
             End If
 

@@ -555,8 +555,8 @@ Friend Class clsMPTConvChannels
         Dim provider As Iprovider = tier.CurrentProvider
         If provider.Items.Exists(135) And provider.Items.Exists(1135) Then
             With provider.Items.Item(135)
-                If .FindMatches(New String() {"DSDBM_MPT_CONV_CHAN_ZONE_ID", "DSDBM_MPT_CONV_CHAN_CHANNEL_OR_GROUP_ID"}, New Integer() {lngZoneId, lngChannelNr}, lngRecs) Then
-                    aValueTypes = .GetValuesAtRecNums(lngRecs, New String() {"DSDBM_MPT_CONVENTIONAL_CHANNEL_TYPE"})
+                If .FindMatches(New String() {"DSDBM_MPT_CONV_CHAN_ZONE_ID", "DSDBM_MPT_CONV_CHAN_CHANNEL_OR_GROUP_ID"}, New Object() {lngZoneId, lngChannelNr}, lngRecs) Then
+                    aValueTypes = .GetValuesAtRecNums(lngRecs, "DSDBM_MPT_CONVENTIONAL_CHANNEL_TYPE")
                     ' A single Yes covers both tables. If the user confirms here, the matching
                     ' master records below are deleted without asking again.
                     blnDeleteMPTModeRecord = False
@@ -583,8 +583,8 @@ Friend Class clsMPTConvChannels
             End With
 
             With provider.Items.Item(1135)
-                If .FindMatches(New String() {"DSDBM_MPT_CONV_CHAN_ZONE_ID", "DSDBM_MPT_CONV_CHAN_CHANNEL_OR_GROUP_ID"}, New Integer() {lngZoneId, lngChannelNr}, lngRecs) Then
-                    aValueTypes = .GetValuesAtRecNums(lngRecs, New String() {"DSDBM_MPT_CONVENTIONAL_CHANNEL_TYPE"})
+                If .FindMatches(New String() {"DSDBM_MPT_CONV_CHAN_ZONE_ID", "DSDBM_MPT_CONV_CHAN_CHANNEL_OR_GROUP_ID"}, New Object() {lngZoneId, lngChannelNr}, lngRecs) Then
+                    aValueTypes = .GetValuesAtRecNums(lngRecs, "DSDBM_MPT_CONVENTIONAL_CHANNEL_TYPE")
                     For intRow = UBound6(lngRecs, 1) To 0 Step -1
                         If CInt(aValueTypes(intRow)) = pscmgp_globalPresetsChannelType_t.pscmgp_gpct_channel Then
                             ' The master table asks only when the map book had no matching channel
@@ -640,8 +640,8 @@ Friend Class clsMPTConvChannels
 
             'for the MAP BOOK
             With objProvider.Items.Item(135)
-                If .FindMatches(New String() {"DSDBM_MPT_CONV_CHAN_ZONE_ID", "DSDBM_MPT_CONV_CHAN_CHANNEL_OR_GROUP_ID"}, New Integer() {lngZoneID, lngAccNo}, lngRecs) Then
-                    aValueTypes = .GetValuesAtRecNums(lngRecs, New String() {"DSDBM_MPT_CONVENTIONAL_CHANNEL_TYPE"})
+                If .FindMatches(New String() {"DSDBM_MPT_CONV_CHAN_ZONE_ID", "DSDBM_MPT_CONV_CHAN_CHANNEL_OR_GROUP_ID"}, New Object() {lngZoneID, lngAccNo}, lngRecs) Then
+                    aValueTypes = .GetValuesAtRecNums(lngRecs, "DSDBM_MPT_CONVENTIONAL_CHANNEL_TYPE")
                     blnDeleteMPTModeRecord = False
                     For intRow = UBound6(lngRecs, 1) To 0 Step -1
                         ' Only group presets are removed. A channel preset with the same zone and
@@ -663,8 +663,8 @@ Friend Class clsMPTConvChannels
 
             'for the MASTER TABLE
             With objProvider.Items.Item(1135)
-                If .FindMatches(New String() {"DSDBM_MPT_CONV_CHAN_ZONE_ID", "DSDBM_MPT_CONV_CHAN_CHANNEL_OR_GROUP_ID"}, New Integer() {lngZoneID, lngAccNo}, lngRecs) Then
-                    aValueTypes = .GetValuesAtRecNums(lngRecs, New String() {"DSDBM_MPT_CONVENTIONAL_CHANNEL_TYPE"})
+                If .FindMatches(New String() {"DSDBM_MPT_CONV_CHAN_ZONE_ID", "DSDBM_MPT_CONV_CHAN_CHANNEL_OR_GROUP_ID"}, New Object() {lngZoneID, lngAccNo}, lngRecs) Then
+                    aValueTypes = .GetValuesAtRecNums(lngRecs, "DSDBM_MPT_CONVENTIONAL_CHANNEL_TYPE")
                     For intRow = UBound6(lngRecs, 1) To 0 Step -1
                         If CInt(aValueTypes(intRow)) = pscmgp_globalPresetsChannelType_t.pscmgp_gpct_groupCall Then
                             ' The master table asks only when the map book had no matching group
@@ -705,7 +705,7 @@ Friend Class clsMPTConvChannels
                 ' The channel type is part of the match, so a group preset with the same number in
                 ' the zone keeps its id.
                 If .FindMatches(New String() _
-       {"DSDBM_MPT_CONV_CHAN_ZONE_ID", "DSDBM_MPT_CONV_CHAN_CHANNEL_OR_GROUP_ID", "DSDBM_MPT_CONVENTIONAL_CHANNEL_TYPE"}, New Integer() {zoneId, oldChannelNum, CInt(pscmgp_globalPresetsChannelType_t.pscmgp_gpct_channel)}, Records) Then
+       {"DSDBM_MPT_CONV_CHAN_ZONE_ID", "DSDBM_MPT_CONV_CHAN_CHANNEL_OR_GROUP_ID", "DSDBM_MPT_CONVENTIONAL_CHANNEL_TYPE"}, New Object() {zoneId, oldChannelNum, CInt(pscmgp_globalPresetsChannelType_t.pscmgp_gpct_channel)}, Records) Then
                     .UpdateRecordsLong("DSDBM_MPT_CONV_CHAN_CHANNEL_OR_GROUP_ID", Records, newChannelNum)
                 End If
             End With
@@ -713,7 +713,7 @@ Friend Class clsMPTConvChannels
             CDBItem = provider.Items.Item(1135)
             With CDBItem
                 If .FindMatches(New String() _
-       {"DSDBM_MPT_CONV_CHAN_ZONE_ID", "DSDBM_MPT_CONV_CHAN_CHANNEL_OR_GROUP_ID", "DSDBM_MPT_CONVENTIONAL_CHANNEL_TYPE"}, New Integer() {zoneId, oldChannelNum, CInt(pscmgp_globalPresetsChannelType_t.pscmgp_gpct_channel)}, Records) Then
+       {"DSDBM_MPT_CONV_CHAN_ZONE_ID", "DSDBM_MPT_CONV_CHAN_CHANNEL_OR_GROUP_ID", "DSDBM_MPT_CONVENTIONAL_CHANNEL_TYPE"}, New Object() {zoneId, oldChannelNum, CInt(pscmgp_globalPresetsChannelType_t.pscmgp_gpct_channel)}, Records) Then
                     ' The master table is renumbered as well, so the form and the all-networks
                     ' table stay consistent until the next validate.
                     .UpdateRecordsLong("DSDBM_MPT_CONV_CHAN_CHANNEL_OR_GROUP_ID", Records, newChannelNum)
@@ -739,7 +739,7 @@ Friend Class clsMPTConvChannels
                 ' The group type is part of the match, so a channel preset with the same number in
                 ' the zone keeps its id.
                 If .FindMatches(New String() _
-       {"DSDBM_MPT_CONV_CHAN_ZONE_ID", "DSDBM_MPT_CONV_CHAN_CHANNEL_OR_GROUP_ID", "DSDBM_MPT_CONVENTIONAL_CHANNEL_TYPE"}, New Integer() {zoneId, oldGroupNum, CInt(pscmgp_globalPresetsChannelType_t.pscmgp_gpct_groupCall)}, Records) Then
+       {"DSDBM_MPT_CONV_CHAN_ZONE_ID", "DSDBM_MPT_CONV_CHAN_CHANNEL_OR_GROUP_ID", "DSDBM_MPT_CONVENTIONAL_CHANNEL_TYPE"}, New Object() {zoneId, oldGroupNum, CInt(pscmgp_globalPresetsChannelType_t.pscmgp_gpct_groupCall)}, Records) Then
                     .UpdateRecordsLong("DSDBM_MPT_CONV_CHAN_CHANNEL_OR_GROUP_ID", Records, newGroupNum)
                 End If
             End With
@@ -747,7 +747,7 @@ Friend Class clsMPTConvChannels
             CDBItem = provider.Items.Item(1135)
             With CDBItem
                 If .FindMatches(New String() _
-       {"DSDBM_MPT_CONV_CHAN_ZONE_ID", "DSDBM_MPT_CONV_CHAN_CHANNEL_OR_GROUP_ID", "DSDBM_MPT_CONVENTIONAL_CHANNEL_TYPE"}, New Integer() {zoneId, oldGroupNum, CInt(pscmgp_globalPresetsChannelType_t.pscmgp_gpct_groupCall)}, Records) Then
+       {"DSDBM_MPT_CONV_CHAN_ZONE_ID", "DSDBM_MPT_CONV_CHAN_CHANNEL_OR_GROUP_ID", "DSDBM_MPT_CONVENTIONAL_CHANNEL_TYPE"}, New Object() {zoneId, oldGroupNum, CInt(pscmgp_globalPresetsChannelType_t.pscmgp_gpct_groupCall)}, Records) Then
                     ' The master table is renumbered as well, so the form and the all-networks
                     ' table stay consistent until the next validate.
                     .UpdateRecordsLong("DSDBM_MPT_CONV_CHAN_CHANNEL_OR_GROUP_ID", Records, newGroupNum)

@@ -3,7 +3,6 @@ Option Explicit On
 
 Imports Types
 Imports Garteno.XpaPublicInterface
-Imports Garteno.Utility
 Imports XpaCore.CommonTier
 Imports TerminalSupportSoftwareResources
 ''' <summary>

@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On
 Imports Types
-Imports Garteno.Utility
 Imports TerminalSupportSoftwareResources
 
 ''' <summary>

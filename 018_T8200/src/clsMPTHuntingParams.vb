@@ -202,7 +202,7 @@ Friend Class clsMPTHuntingParams
                                                      normalHuntChanCount, lstAvailableChannels) Then
             'If the DSDBM_MPT_HUNT_CHANNEL_IDT comboItem is <Undefined>, then it is an unprogrammed index and there are other Normal Channels.
             'Although DSDBM_MPT_HUNT_CHANNEL_IDT can have a channel of 0; do not clear the GSC list if <Undefined, as it will break terminal
-            If Not modCommonGlobals.IsDMRTier(objTier.CurrentTierInfo.TierName) AndAlso _
+            If Not XpaCore.CommonGlobals.IsDMRTier(objTier.CurrentTierInfo.TierName) AndAlso _
                lstAvailableChannels(0) <> "Undefined" Then
                 Dim i As Integer
                 Dim itemIndex As Integer

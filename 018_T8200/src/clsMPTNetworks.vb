@@ -106,7 +106,7 @@ Friend Class clsMPTNetworks
                 fldSelectedFields(INIT_INDEX) = itmNetworkLabel.Fields("DSDBM_MPT_NIC_NETWORK_ID")
                 ' Sorting by network id keeps each network's identity codes together in the
                 ' written table.
-                .SortValuesByField(fldSelectedFields)
+                .SortValuesByField(fldSelectedFields, -1)
             End With
         End With
 

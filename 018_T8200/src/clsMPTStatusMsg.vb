@@ -13,11 +13,11 @@ Public Class clsMPTStatusMsg
     Public Function GetMaxStatusMessageId(ByVal objProvider As Types.Iprovider) As Short
 
         Dim sMaxStatusId As Short = 31
-        Dim eMPTNetworkType As XpaCore.dsdbm_dmrNetworkType_t
+        Dim eMPTNetworkType As dsdbm_dmrNetworkType_t
 
         eMPTNetworkType = gobjLocalTier.MPT.GetCurrentNetworkType(objProvider)
 
-        If (eMPTNetworkType = XpaCore.dsdbm_dmrNetworkType_t.DSDBM_MPT_NW_TYPE_CUSTOM_MAP) Or (eMPTNetworkType = XpaCore.dsdbm_dmrNetworkType_t.DSDBM_MPT_PPCH) Then
+        If (eMPTNetworkType = DSDBM_MPT_NW_TYPE_CUSTOM_MAP) Or (eMPTNetworkType = DSDBM_MPT_PPCH) Then
             Return 127
         End If
 
@@ -46,7 +46,7 @@ Public Class clsMPTStatusMsg
     ''' Returns False only when the user declines to delete status messages above the new limit.
     ''' Otherwise it returns True, even after deleting them.
     ''' </summary>
-    Public Function NetworkTypeChange(ByVal objTier As Types.Itier, ByVal newValue As XpaCore.dsdbm_dmrNetworkType_t, ByVal lngRecordNr As Integer) As Boolean
+    Public Function NetworkTypeChange(ByVal objTier As Types.Itier, ByVal newValue As dsdbm_dmrNetworkType_t, ByVal lngRecordNr As Integer) As Boolean
 
         Dim uniqueField(0) As Types.IdbField
 
@@ -60,7 +60,7 @@ Public Class clsMPTStatusMsg
 
             ' E-paging allows 31 statuses when dispatcher queue requests count as status, and 30
             ' when they do not.
-            If newValue = XpaCore.dsdbm_dmrNetworkType_t.DSDBM_MPT_CONV_EPAGING Then
+            If newValue = DSDBM_MPT_CONV_EPAGING Then
 
                 If .Items(130).Fields("DSDBM_MPT_DESP_QUEUE_REQUESTS_TREATED_AS_STATUS").ValueLong(lngRecordNr) = 1 Then
 
@@ -77,7 +77,7 @@ Public Class clsMPTStatusMsg
                     uniqueField(0) = .Fields("DSDBM_MPT_STATUS_IDTRACKER")
                     ' Sorting on the tracker puts the highest status number in the last record.
                     ' The check below and the backward delete both rely on that order.
-                    .SortValuesByField(uniqueField)
+                    .SortValuesByField(uniqueField, -1)
 
                     If .Fields("DSDBM_MPT_STATUS_IDTRACKER").ValueLong(.RecordCount) > newMaxStatusMsg Then
 
@@ -271,7 +271,7 @@ Public Class clsMPTStatusMsg
                 unique(1) = .Fields("DSDBM_MPT_STATUS_IDTRACKER")
                 ' Sorting by network id, then tracker, keeps each network's messages together. The
                 ' network-boundary test and the ring linking below depend on that.
-                .SortValuesByField(unique)
+                .SortValuesByField(unique, -1)
             End With
 
 
@@ -438,7 +438,7 @@ Public Class clsMPTStatusMsg
 
         networkItem = provider.Items(106)
         ' The record number found in item 106 is also used as the record number in item 130 below.
-        Dim index As Integer = networkItem.FindMatch("DSDBM_MPT_NETWORK_IDTRACKER", networkId, Types.MatchType.dbEqual)
+        Dim index As Integer = networkItem.FindMatch("DSDBM_MPT_NETWORK_IDTRACKER", networkId, Types.MatchType.mtFirst)
 
         Dim trackerField As Types.IdbField = provider.Items(1226).Fields("DSDBM_MPT_STATUS_IDTRACKER")
         Dim unusedIDs As ComVectorLib1.VLong = trackerField.UnusedIDs

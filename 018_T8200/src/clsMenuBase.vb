@@ -99,7 +99,7 @@ Public MustInherit Class clsMenuBase
 
       ' The source here is a view, so its field names go through MapFieldName while the raw
       ' destination uses plain names.
-      Case DSDBM_ITEMS_HEAD.dsdbm_items_menu_rawdata
+      Case DSDBM_ITEMS_HEAD.DSDBM_MENU_STRUCTURE
         lngSrc = objSrc.ItemID
 
         objDest.Fields("DSDBM_MENU_WINDOW_ID").ValueLong(lngDestRec) = objSrc.Fields(MapFieldName("DSDBM_MENU_WINDOW_ID", lngSrc)).ValueLong(lngSrcRec)
@@ -190,7 +190,7 @@ Public MustInherit Class clsMenuBase
   Public Sub SetZonesMenuStringCustomField(objTier As Itier)
 
     Dim provider As Iprovider = objTier.CurrentProvider
-    Dim objMenuItem5 As IdbItem = DirectCast(provider, IProviderReader(Of IdbPartition)).HeadPartition.Items(DSDBM_ITEMS_HEAD.dsdbm_items_menu_rawdata)
+    Dim objMenuItem5 As IdbItem = DirectCast(provider, IProviderReader(Of IdbPartition)).HeadPartition.Items(DSDBM_ITEMS_HEAD.DSDBM_MENU_STRUCTURE)
     Dim menuLabelIdField As IdbField = objMenuItem5.Fields("DSDBM_MENU_LABEL_ID")
     Dim menuStringField As IdbField = objMenuItem5.Fields("DSDBM_MENU_STRING")
     Dim customMenuDefinedField As IdbField = objMenuItem5.Fields("DSDBM_CUSTOM_MENU_LABEL_DEFINED")
@@ -198,8 +198,8 @@ Public MustInherit Class clsMenuBase
     'Determine zone workgroup mode once outside the loop
     Dim blnUseWorkgroupLabels As Boolean = False
     Dim switchesFromMainItem As IdbItem
-    If DirectCast(provider, IPartitionReader).Items.Exists(DSDBM_ITEMS_HEAD.dsdbm_items_switches_from_main) Then
-      switchesFromMainItem = DirectCast(provider, IPartitionReader).Items(DSDBM_ITEMS_HEAD.dsdbm_items_switches_from_main)
+    If DirectCast(provider, IPartitionReader).Items.Exists(dsdbm_items_switches_from_main) Then
+      switchesFromMainItem = DirectCast(provider, IPartitionReader).Items(dsdbm_items_switches_from_main)
       If switchesFromMainItem.Fields.Exists("DSDBM_MPT_USE_ZONE_WORKGROUP_UI") Then
         Dim useZoneWorkgroupField As IdbField = switchesFromMainItem.Fields("DSDBM_MPT_USE_ZONE_WORKGROUP_UI")
         ' The workgroup labels are only synchronised when the MPT zone workgroup switch is 1;
@@ -247,7 +247,7 @@ Public MustInherit Class clsMenuBase
   ''' </summary>
   Private Sub SetCustomMenuString(provider As Iprovider, menuStringField As IdbField, customMenuDefinedField As IdbField, currentMenuRecord As Integer, labelId As uichwm_menuLabelId_t, customStringFieldUiid As String)
 
-    Dim customLabelStringItem As IdbItem = DirectCast(provider, IProviderReader(Of IdbPartition)).HeadPartition.Items(DSDBM_ITEMS_HEAD.dsdbm_items_custom_label_strings)
+    Dim customLabelStringItem As IdbItem = DirectCast(provider, IProviderReader(Of IdbPartition)).HeadPartition.Items(dsdbm_items_custom_label_strings)
 
     If Not customLabelStringItem.Fields.Exists(customStringFieldUiid) Then Exit Sub
 
@@ -288,7 +288,7 @@ Public MustInherit Class clsMenuBase
       objConvMenu = .Items(1001)
       objMPTMenu = .Items(1002)
       objPopupMenu = .Items(1003)
-      objMenu5 = .Items(DSDBM_ITEMS_HEAD.dsdbm_items_menu_rawdata)
+      objMenu5 = .Items(DSDBM_ITEMS_HEAD.DSDBM_MENU_STRUCTURE)
       If .Items.Exists(1004) Then
         objApcoMenu = .Items(1004)
         ' objApcoMenu stays Nothing when the partition has no item 1004.
@@ -306,7 +306,7 @@ Public MustInherit Class clsMenuBase
       lngEnabledStates(0) = -1
 
       'Determine whether initial Conv/MPT/Popup in the menu5 raw data shall be enabled
-      With objPartition.Items(DSDBM_ITEMS_HEAD.dsdbm_items_menu_entry_points)
+      With objPartition.Items(DSDBM_ITEMS_HEAD.DSDBM_MENU_ENTRY_POINTS)
         For lngMenuCounter = 1 To .RecordCount
           lngIndex = -1
           lngMPTMenuItemTypeFromIndex = CType(.Fields("DSDBM_MENU_ENTRY_POINT_ID").ValueLong(lngMenuCounter), uichwm_menuActionId_t)
@@ -327,7 +327,7 @@ Public MustInherit Class clsMenuBase
               objDestination = objPopupMenu
           End Select
           If lngVirtualIndex <> -1 Then
-            lngIndex = .FindMatch(New String() {"DSDBM_MENU_ENTRY_POINT_MODE", "DSDBM_MENU_ENTRY_POINT_ID"}, New Object() {lngVirtualIndex, lngMPTMenuItemTypeFromIndex})
+            lngIndex = .FindMatch(New String() {"DSDBM_MENU_ENTRY_POINT_MODE", "DSDBM_MENU_ENTRY_POINT_ID"}, New Object() {lngVirtualIndex, lngMPTMenuItemTypeFromIndex}, MatchType.mtFirst)
           End If
           If lngIndex > 0 Then
             ' Remembers the view record where this entry point's branch will start, the number
@@ -377,7 +377,7 @@ Public MustInherit Class clsMenuBase
 
       ' AddHiddenMenuItems treats records 1 to entry point count + 1 as branch roots; with 4
       ' entry points that is records 1 to 5.
-      AddHiddenMenuItems(objMenu5, objConvMenu, objMPTMenu, objPopupMenu, objApcoMenu, lngEnabledStates, objPartition.Items(DSDBM_ITEMS_HEAD.dsdbm_items_menu_entry_points).RecordCount + 1)
+      AddHiddenMenuItems(objMenu5, objConvMenu, objMPTMenu, objPopupMenu, objApcoMenu, lngEnabledStates, objPartition.Items(DSDBM_ITEMS_HEAD.DSDBM_MENU_ENTRY_POINTS).RecordCount + 1)
 
     End If
   End Function
@@ -623,7 +623,7 @@ Public MustInherit Class clsMenuBase
       Exit Function
     End If
 
-    objMenuItem5 = src.Items(DSDBM_ITEMS_HEAD.dsdbm_items_menu_rawdata)
+    objMenuItem5 = src.Items(DSDBM_ITEMS_HEAD.DSDBM_MENU_STRUCTURE)
 
     'Find parent menu item
     lngTemp = objMenuItem5.Fields("DSDBM_MENU_PARENT").ValueLong(current)
@@ -668,7 +668,7 @@ Public MustInherit Class clsMenuBase
       Exit Function
     End If
 
-    objMenu5 = src.Items(DSDBM_ITEMS_HEAD.dsdbm_items_menu_rawdata)
+    objMenu5 = src.Items(DSDBM_ITEMS_HEAD.DSDBM_MENU_STRUCTURE)
 
     'Find parent menu item
     lngTemp = objMenu5.Fields("DSDBM_MENU_PARENT").ValueLong(current)
@@ -730,7 +730,7 @@ Public MustInherit Class clsMenuBase
     Select Case windowId
       Case uichwm_menuActionId_t.UICHWM_SELECT_LW_MENU_START_LW1_0, uichwm_menuActionId_t.UICHWM_SELECT_LW_MENU_START_LW2_0, uichwm_menuActionId_t.UICHWM_SET_ROAM_LW_MODE, _
            uichwm_menuActionId_t.UICHWM_SELECT_ROAM_LW_1_0_, uichwm_menuActionId_t.UICHWM_SELECT_ROAM_LW_2_0_
-        gobjLocalTier.Clock.OnFunctionKeyOrMenuItemEnabled(tier.CurrentProvider, tier.Messenger, gobjLocalTier.MenuEdit, gobjLocalTier.KeySettings)
+        gobjLocalTier.Clock.OnFunctionKeyOrMenuItemEnabled(tier.CurrentProvider, tier.Messenger)
     End Select
   End Sub
 
@@ -1181,7 +1181,7 @@ Public MustInherit Class clsMenuBase
 
     With tblEntryPoints
       ' Find the entry point.
-      lngEntryPoint = .FindMatch(New String() {"DSDBM_MENU_ENTRY_POINT_MODE", "DSDBM_MENU_ENTRY_POINT_ID"}, New Object() {2, uichwm_menuActionId_t.UICHWM_DIRECT_PCMODE_PAGE_GROUP_ID})
+      lngEntryPoint = .FindMatch(New String() {"DSDBM_MENU_ENTRY_POINT_MODE", "DSDBM_MENU_ENTRY_POINT_ID"}, New Object() {2, uichwm_menuActionId_t.UICHWM_DIRECT_PCMODE_PAGE_GROUP_ID}, MatchType.mtFirst)
 
       ReDim lngItems(2)
 
@@ -1861,10 +1861,10 @@ Public MustInherit Class clsMenuBase
 
     Dim lngRec As Integer
     Dim objSettings As IdbPartition = DirectCast(provider, IProviderReader(Of IdbPartition)).HeadPartition
-    With objSettings.Items(DSDBM_ITEMS_HEAD.dsdbm_items_menu_rawdata)
+    With objSettings.Items(DSDBM_ITEMS_HEAD.DSDBM_MENU_STRUCTURE)
       For lngRec = 1 To .RecordCount
         If .Fields("DSDBM_MENU_LABEL_ID").ValueLong(lngRec) = enmMenuLabelId Then
-          objSettings.Items(DSDBM_ITEMS_HEAD.dsdbm_items_custom_menu_item_titles).Fields("DSDBM_MENU_TITLE_STRINGS_STRING").ValueString(enmMenuTitleString + 1) = .Fields("DSDBM_MENU_STRING").ValueString(lngRec)
+          objSettings.Items(DSDBM_ITEMS_HEAD.DSDBM_MENU_TITLE_STRINGS).Fields("DSDBM_MENU_TITLE_STRINGS_STRING").ValueString(enmMenuTitleString + 1) = .Fields("DSDBM_MENU_STRING").ValueString(lngRec)
           Exit For
         End If
       Next
@@ -1942,7 +1942,7 @@ Public MustInherit Class clsMenuBase
   ''' </summary>
   Private Overloads Function IsMenuItemEnabledInRaw(provider As Iprovider, uiid As String, id As Integer) As Boolean
 
-    Dim menuStructure As IdbItem = CType(provider, IProviderReader(Of IdbPartition)).HeadPartition.Items(DSDBM_ITEMS_HEAD.dsdbm_items_menu_rawdata)
+    Dim menuStructure As IdbItem = CType(provider, IProviderReader(Of IdbPartition)).HeadPartition.Items(DSDBM_ITEMS_HEAD.DSDBM_MENU_STRUCTURE)
 
     Dim windowIds As Integer() = menuStructure.Fields(uiid).FindMatchesLong(id)
 
@@ -2058,7 +2058,7 @@ Public MustInherit Class clsMenuBase
   ''' filled that field. Returns False when that entry point does not exist, or when the action is
   ''' not found or not enabled.
   ''' </summary>
-  Public Overridable Function IsMenuActionEnabled(provider As Iprovider, eMenuActionItem As DSDBM_ITEMS_HEAD, intMode As Short, eRootMenuAction As uichwm_menuActionId_t, eMenuAction As uichwm_menuActionId_t) As Boolean
+  Public Overridable Function IsMenuActionEnabled(provider As Iprovider, eMenuActionItem As DSDBM_ITEMS_HEAD, intMode As Short, eRootMenuAction As uichwm_menuActionId_t, Optional eMenuAction As uichwm_menuActionId_t = uichwm_menuActionId_t.uichwm_menuActionDisplay) As Boolean
 
     Dim menuEntryPoints As IdbItem
     Dim menuStructureItem As IdbItem
@@ -2069,15 +2069,15 @@ Public MustInherit Class clsMenuBase
     objPartition = CType(provider, IProviderReader(Of IdbPartition)).HeadPartition
 
     With objPartition
-      menuEntryPoints = .Items(DSDBM_ITEMS_HEAD.dsdbm_items_menu_entry_points)
+      menuEntryPoints = .Items(DSDBM_ITEMS_HEAD.DSDBM_MENU_ENTRY_POINTS)
       menuStructureItem = .Items(eMenuActionItem)
     End With
 
     With menuEntryPoints
       'action only allowed if popup menu entry point enabled in the RAW
-      lngVirtualRecordNr = .FindMatch(New String() {"DSDBM_MENU_ENTRY_POINT_MODE", "DSDBM_MENU_ENTRY_POINT_ID"}, New Object() {intMode, eRootMenuAction})
+      lngVirtualRecordNr = .FindMatch(New String() {"DSDBM_MENU_ENTRY_POINT_MODE", "DSDBM_MENU_ENTRY_POINT_ID"}, New Object() {intMode, eRootMenuAction}, MatchType.mtFirst)
 
-      If lngVirtualRecordNr = 0 Then Return False
+      If lngVirtualRecordNr <= 0 Then Return False
       lngVirtualRecordNr = .Fields("DSDBM_MENU_ENTRY_POINT_VIRTUAL").ValueLong(lngVirtualRecordNr)
 
       lngRec = FindMenuAction(menuStructureItem, eMenuAction, lngVirtualRecordNr)
@@ -2135,7 +2135,7 @@ Public MustInherit Class clsMenuBase
     Dim menuStringField As IdbField, menuLabelIdField As IdbField
     Dim labelIds As uichwm_menuLabelId_t(), menuLabelStrings As String()
 
-    Dim menuStructureItem As IdbItem = CType(provider, IProviderReader(Of IdbPartition)).HeadPartition.Items(DSDBM_ITEMS_HEAD.dsdbm_items_menu_rawdata)
+    Dim menuStructureItem As IdbItem = CType(provider, IProviderReader(Of IdbPartition)).HeadPartition.Items(DSDBM_ITEMS_HEAD.DSDBM_MENU_STRUCTURE)
 
     menuStringField = menuStructureItem.Fields("DSDBM_MENU_STRING")
     menuLabelStrings = menuStringField.RecordDefaults.Split("|"c)
@@ -2169,7 +2169,7 @@ Public MustInherit Class clsMenuBase
   ''' </summary>
   Friend Function GetRootRecord(destProvider As Iprovider, rootAction As uichwm_menuActionId_t) As Integer
 
-    Dim menuStructureItem As IdbItem = DirectCast(destProvider, IProviderReader(Of IdbPartition)).HeadPartition.Items(DSDBM_ITEMS_HEAD.dsdbm_items_menu_rawdata)
+    Dim menuStructureItem As IdbItem = DirectCast(destProvider, IProviderReader(Of IdbPartition)).HeadPartition.Items(DSDBM_ITEMS_HEAD.DSDBM_MENU_STRUCTURE)
     Return menuStructureItem.RecordNumbers _
       .Where(Function(recordNumber) menuStructureItem.Fields("DSDBM_MENU_WINDOW_ID").ValueLong(recordNumber) = rootAction) _
       .Select(Function(recordNumber) recordNumber).FirstOrDefault()
@@ -2184,7 +2184,7 @@ Public MustInherit Class clsMenuBase
   Friend Sub SwapMenuIdsOnBackwardsCompatibility(destProvider As Iprovider, rootRecord As Integer, upgrade As Boolean, oldId As uichwm_menuActionId_t, _
                                                   newId As uichwm_menuActionId_t, oldLabelId As uichwm_menuLabelId_t, newLabelId As uichwm_menuLabelId_t)
 
-    Dim menuStructureItem As IdbItem = DirectCast(destProvider, IProviderReader(Of IdbPartition)).HeadPartition.Items(DSDBM_ITEMS_HEAD.dsdbm_items_menu_rawdata)
+    Dim menuStructureItem As IdbItem = DirectCast(destProvider, IProviderReader(Of IdbPartition)).HeadPartition.Items(DSDBM_ITEMS_HEAD.DSDBM_MENU_STRUCTURE)
     Dim srcId As uichwm_menuActionId_t, destId As uichwm_menuActionId_t
 
     srcId = If(upgrade, oldId, newId)
@@ -2229,8 +2229,8 @@ Public MustInherit Class clsMenuBase
     ' rootMenuId adds the child directly under the root. Does nothing when the root or the
     ' parent cannot be found.
     Dim partition As IdbPartition = DirectCast(provider, IProviderReader(Of IdbPartition)).HeadPartition
-    Dim menuRawDataItem As IdbItem = partition.Items(DSDBM_ITEMS_HEAD.dsdbm_items_menu_rawdata)
-    Dim menuEntryPointsItem As IdbItem = partition.Items(DSDBM_ITEMS_HEAD.dsdbm_items_menu_entry_points)
+    Dim menuRawDataItem As IdbItem = partition.Items(DSDBM_ITEMS_HEAD.DSDBM_MENU_STRUCTURE)
+    Dim menuEntryPointsItem As IdbItem = partition.Items(DSDBM_ITEMS_HEAD.DSDBM_MENU_ENTRY_POINTS)
 
     Dim lngRootRecheck As Integer
     lngRootRecheck = menuRawDataItem.RecordNumbers.Where(Function(recordNumber) menuRawDataItem.Fields("DSDBM_MENU_WINDOW_ID").ValueLong(recordNumber) = rootMenuId) _

@@ -53,7 +53,7 @@ Partial Public Class clsMessageLists
 
     Protected Overrides ReadOnly Property ListLabelType() As dsdbm_alphaLabelType_t
         Get
-            Return dsdbm_alphaLabelType_t.MessageListName
+            Return dsdbm_alphaLabelType_t.DSDBM_ALT_APCO_MESSAGELIST_SET
         End Get
     End Property
 
@@ -95,7 +95,7 @@ Partial Public Class clsMessageLists
 
     Protected Overrides ReadOnly Property MemberLabelType() As dsdbm_alphaLabelType_t
         Get
-            Return dsdbm_alphaLabelType_t.MessageLabel
+            Return dsdbm_alphaLabelType_t.DSDBM_ALT_APCO_MESSAGEID
         End Get
     End Property
 
@@ -426,7 +426,7 @@ Partial Public Class clsMessageLists
         With objTier.CurrentProvider
             strFields(0) = .Items(dsdbm_items_main.MessageLists).Fields("DSDBM_APCO_MESSAGEID_MEMBER_SET_ID")
             strFields(1) = .Items(dsdbm_items_main.MessageLists).Fields("DSDBM_APCO_MESSAGE_ID")
-            .Items(dsdbm_items_main.MessageLists).SortValuesByField(strFields)
+            .Items(dsdbm_items_main.MessageLists).SortValuesByField(strFields, -1)
 
             lngCurrentMessageListRecordNr = .Field("1107.DSDBM_APCO_CURRENT_MESSAGELIST_SET_RECORD").ValueLong(1)
             lngListID = .Items(dsdbm_items_main.MessageListSets).Fields("DSDBM_APCO_MESSAGELIST_SET_ID").ValueLong(lngCurrentMessageListRecordNr)
@@ -497,7 +497,7 @@ Partial Public Class clsMessageLists
                     KeyFields(0) = .Field("206.DSDBM_APCO_MESSAGEID_MEMBER_SET_ID")
                     KeyFields(1) = .Field("206.DSDBM_APCO_MESSAGE_ID")
 
-                    .Items(dsdbm_items_main.MessageLists).SortValuesByField(KeyFields)
+                    .Items(dsdbm_items_main.MessageLists).SortValuesByField(KeyFields, -1)
                 End If
                 ' The virtual list is cleared even when the current list ID is not found.
                 .ClearItemValues(dsdbm_items_main.VirtualMessageList, True)
@@ -640,7 +640,7 @@ Partial Public Class clsMessageLists
 
                 ' Changing an ID breaks the sort order that GetVirtualMessageIDView relies on, so
                 ' members are re-sorted.
-                .Items(dsdbm_items_main.MessageLists).SortValuesByField(KeyFields)
+                .Items(dsdbm_items_main.MessageLists).SortValuesByField(KeyFields, -1)
             End If
         End With
 
@@ -767,7 +767,7 @@ Partial Public Class clsMessageLists
                 strKeyFields(0) = .Field("206.DSDBM_APCO_MESSAGEID_MEMBER_SET_ID")
                 strKeyFields(1) = .Field("206.DSDBM_APCO_MESSAGE_ID")
 
-                .Items(dsdbm_items_main.MessageLists).SortValuesByField(strKeyFields)
+                .Items(dsdbm_items_main.MessageLists).SortValuesByField(strKeyFields, -1)
 
                 ProcessNewMessageID = True
             End If

@@ -1309,7 +1309,7 @@ Public Class clsMPT
             Return False
         End If
 
-        blnRetVal = gobjLocalTier.DataParams.OnChangeMPTNetwork(objTier, lngMptNetworkID)
+        gobjLocalTier.DataParams.OnChangeMPTNetwork(objTier, lngMptNetworkID)
 
         ' This assignment replaces the DataParams result, so only FleetIdentity decides whether to
         ' stop at this point.

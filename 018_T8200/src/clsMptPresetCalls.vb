@@ -149,7 +149,7 @@ Friend Class clsMptPresetCalls
                     oldPresetsLookupByRecordNumberDictionary.Add(lookupEntry.Key, lookupEntry.Value)
                 Next
 
-                .SortValuesByField(aPresetCallSortKey)
+                .SortValuesByField(aPresetCallSortKey, -1)
                 ' Item 220 may be absent from the provider. In that case the 16-way references are
                 ' not touched.
                 If objTier.CurrentProvider.Items.Exists(220) Then
@@ -235,7 +235,7 @@ Friend Class clsMptPresetCalls
             iconsrtKey(1) = .Fields("DSDBM_MPT_PRESET_CALL_STRING")
             iconsrtKey(2) = .Fields("DSDBM_MPT_PRESET_CALL_ID")
             ' Record order changes here. The keys in stringList were taken before this sort.
-            .SortValuesByField(iconsrtKey)
+            .SortValuesByField(iconsrtKey, -1)
         End With
 
         ' items used to set up Preset call records 
@@ -265,7 +265,7 @@ Friend Class clsMptPresetCalls
                 ' record where each network-ID pair now sits.
                 strLabel = stringList.Item(lngX - 1)
                 strKeyParts = SplitString(strLabel, "-")
-                lngOldRec = presetItem.FindMatch(New String() {"DSDBM_MPT_PRESET_CALL_NETWORK_ID", "DSDBM_MPT_PRESET_CALL_ID"}, New Object() {strKeyParts(0), strKeyParts(1)})
+                lngOldRec = presetItem.FindMatch(New String() {"DSDBM_MPT_PRESET_CALL_NETWORK_ID", "DSDBM_MPT_PRESET_CALL_ID"}, New Object() {strKeyParts(0), strKeyParts(1)}, Types.MatchType.mtFirst)
                 ' This undoes the +1 applied in OnPostRead, so the stored network ID is the file
                 ' value again.
                 lngNetId = presetNetworkField.ValueLong(lngOldRec) - 1
@@ -371,7 +371,7 @@ Friend Class clsMptPresetCalls
 
                 ' Sorting by network and ID fixes the record order that the dispatch records and
                 ' label back references below are written against.
-                .SortValuesByField(aDb38PresetItemsSortKey)
+                .SortValuesByField(aDb38PresetItemsSortKey, -1)
             End With
 
             With db38AlphaLabelItem
@@ -439,7 +439,7 @@ Friend Class clsMptPresetCalls
         If db38DispatchItem.RecordCount > 0 Then ' do this only if there is at least one preset call set up in Dispatch table
             aDb38PresetItemsSortKey(0) = objDb38MptPresetCallsLookupNetworkField
             aDb38PresetItemsSortKey(1) = objDb40Field
-            db38DispatchItem.SortValuesByField(aDb38PresetItemsSortKey)
+            db38DispatchItem.SortValuesByField(aDb38PresetItemsSortKey, -1)
 
         End If
 

@@ -18,8 +18,8 @@ Public Class clsNetworkAddressTranslation
         Dim addingDataUI As Boolean
         Try
             With objProvider
-                dbiNATEntry = .Items(DsdbmItems.NAT_LIST_MEMBER_VSET)
-                dbiNATList = .Items(DsdbmItems.NAT_LIST_SET)
+                dbiNATEntry = .Items(XpaCore.DsdbmItems.NAT_LIST_MEMBER_VSET)
+                dbiNATList = .Items(XpaCore.DsdbmItems.NAT_LIST_SET)
 
                 updateOnFieldChange = .UpdateUIOnFieldChange
                 addingDataUI = True
@@ -36,7 +36,7 @@ Public Class clsNetworkAddressTranslation
                 OnChangeNATList(objTier, lngLastRecord)
 
                 'Set as the record
-                .Items(DsdbmItems.CURRENT_NAT_LIST).Fields("DSDBM_CURRENT_NAT_LIST_ID").ValueLong(1) = lngLastRecord
+                .Items(XpaCore.DsdbmItems.CURRENT_NAT_LIST).Fields("DSDBM_CURRENT_NAT_LIST_ID").ValueLong(1) = lngLastRecord
 
                 'Get a suitable label
                 DefaultNATListName = TerminalSupportSoftwareResources.Properties.Resources.NatList_Tk0_
@@ -97,7 +97,7 @@ Public Class clsNetworkAddressTranslation
         Dim dbfList As IdbField
 
         lngTestRecord = 1
-        dbfList = objProvider.Items(DsdbmItems.NAT_LIST_SET).Fields("DSDBM_NAT_LIST_SET_ID")
+        dbfList = objProvider.Items(XpaCore.DsdbmItems.NAT_LIST_SET).Fields("DSDBM_NAT_LIST_SET_ID")
         Do
             lngReplyRecord = dbfList.FindLong(lngTestRecord)
             ' -1 means no record holds this ID. An ID held only by the record being assigned still
@@ -127,7 +127,7 @@ Public Class clsNetworkAddressTranslation
 
         Dim lngCurrentNATListId As Integer
 
-        objProvider.Items(DsdbmItems.NAT_LIST_SET).SortValuesByField(New IdbField() {objProvider.Items(DsdbmItems.NAT_LIST_SET).Fields("DSDBM_NAT_LIST_SET_VFIELD_LABEL")})
+        objProvider.Items(XpaCore.DsdbmItems.NAT_LIST_SET).SortValuesByField(New IdbField() {objProvider.Items(XpaCore.DsdbmItems.NAT_LIST_SET).Fields("DSDBM_NAT_LIST_SET_VFIELD_LABEL")}, -1)
 
         lngCurrentNATListId = GetCurrentNATListId(objProvider)
         ' Sorting reorders list records, so entries are reloaded for the ID now at the current
@@ -142,7 +142,7 @@ Public Class clsNetworkAddressTranslation
         Dim lngNATListID As Integer
 
         ' Takes a record number, not a list ID, and always returns True.
-        lngNATListID = objTier.CurrentProvider.Items(DsdbmItems.NAT_LIST_SET).Fields("DSDBM_NAT_LIST_SET_ID").ValueLong(lngNewNATListRecord)
+        lngNATListID = objTier.CurrentProvider.Items(XpaCore.DsdbmItems.NAT_LIST_SET).Fields("DSDBM_NAT_LIST_SET_ID").ValueLong(lngNewNATListRecord)
         CopyNATEntriesToVirtual(objTier.CurrentProvider, lngNATListID)
         objTier.Messenger.RefreshGridByUIID("DSDBM_NAT_ENTRY_TYPE")
         Return True
@@ -153,7 +153,7 @@ Public Class clsNetworkAddressTranslation
         Dim blnOK As Boolean
 
         With objTier.CurrentProvider
-            blnOK = gobjLocalTier.AlphaLabelUtil.IsLabelUnique(.Items(DsdbmItems.NAT_LIST_SET), "DSDBM_NAT_LIST_SET_VFIELD_LABEL", strValue, lngRec)
+            blnOK = gobjLocalTier.AlphaLabelUtil.IsLabelUnique(.Items(XpaCore.DsdbmItems.NAT_LIST_SET), "DSDBM_NAT_LIST_SET_VFIELD_LABEL", strValue, lngRec)
             ' Returns False to reject a label that another list already uses.
             If blnOK = False Then
                 objTier.Messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.TheNatListLabelMustBeUniquePleaseEnterADifferentLabel, MsgBoxStyle.Exclamation)
@@ -173,9 +173,9 @@ Public Class clsNetworkAddressTranslation
         Dim lngAlphaRecord As Integer   'Record in the referenced data
 
         With objProvider
-            dbfAlphaLabels = .Items(DsdbmItems.ALPHA_LABELS).Fields("DSDBM_ALPHA_LABEL_LABEL")
+            dbfAlphaLabels = .Items(XpaCore.DsdbmItems.ALPHA_LABELS).Fields("DSDBM_ALPHA_LABEL_LABEL")
 
-            dbiNATListSet = .Items(DsdbmItems.NAT_LIST_SET)
+            dbiNATListSet = .Items(XpaCore.DsdbmItems.NAT_LIST_SET)
             'Fix for defect 6439
             If dbiNATListSet.RecordCount = 1 And dbiNATListSet.Fields("DSDBM_NAT_LIST_SET_ID").ValueLong(1) = 0 Then
                 dbiNATListSet.Fields("DSDBM_NAT_LIST_SET_ID").ValueLong(1) = 1
@@ -192,7 +192,7 @@ Public Class clsNetworkAddressTranslation
             Next
             dbiNATListSet = Nothing
 
-            dbiNATall = .Items(DsdbmItems.NAT_LIST_MEMBER_SET)
+            dbiNATall = .Items(XpaCore.DsdbmItems.NAT_LIST_MEMBER_SET)
             'Fix for defect 6439
             If dbiNATall.RecordCount = 1 And dbiNATall.Fields("DSDBM_NAT_LIST_MEMBER_SET_ID").ValueLong(1) = 0 Then
                 dbiNATall.Fields("DSDBM_NAT_LIST_MEMBER_SET_ID").ValueLong(1) = 1
@@ -221,14 +221,14 @@ Public Class clsNetworkAddressTranslation
 
 
         With objTier.CurrentProvider
-            dbiLabels = .Items(DsdbmItems.ALPHA_LABELS)
-            dbiNATList = .Items(DsdbmItems.NAT_LIST_SET)
+            dbiLabels = .Items(XpaCore.DsdbmItems.ALPHA_LABELS)
+            dbiNATList = .Items(XpaCore.DsdbmItems.NAT_LIST_SET)
             dbfLabels = dbiNATList.Fields("DSDBM_NAT_LIST_SET_VFIELD_LABEL")
             dbfLabelPointer = dbiNATList.Fields("DSDBM_NAT_LIST_SET_LABEL_POINTER")
             dbiNATList = Nothing
 
             'Add labels
-            For lngLabelRecord = 1 To .Items(DsdbmItems.NAT_LIST_SET).RecordCount
+            For lngLabelRecord = 1 To .Items(XpaCore.DsdbmItems.NAT_LIST_SET).RecordCount
                 lngPointer = dbiLabels.AddRecord
                 If lngCurrentRaw = -1 Then
                     lngCurrentRaw = lngPointer
@@ -237,7 +237,7 @@ Public Class clsNetworkAddressTranslation
                 If lngLabelRecord = 1 Then
                     ' The global list pointer holds the zero-based position of the first list's
                     ' label.
-                    .Items(DsdbmItems.GLOBAL_LIST_DEFAULTS).Fields("DSDBM_GLOBAL_LIST_POINTER").ValueLong(28) = lngPointer - 1
+                    .Items(XpaCore.DsdbmItems.GLOBAL_LIST_DEFAULTS).Fields("DSDBM_GLOBAL_LIST_POINTER").ValueLong(28) = lngPointer - 1
                 End If
 
                 ' Alpha label pointers are stored zero-based while records are one-based. Example:
@@ -257,7 +257,7 @@ Public Class clsNetworkAddressTranslation
                 End If
 
                 'Closing of the ring
-                If lngLabelRecord = .Items(DsdbmItems.NAT_LIST_SET).RecordCount Then
+                If lngLabelRecord = .Items(XpaCore.DsdbmItems.NAT_LIST_SET).RecordCount Then
                     dbiLabels.Fields("DSDBM_ALPHA_LABEL_PREV_ITEM").ValueLong(lngCurrentRaw) = lngPointer - 1
                     dbiLabels.Fields("DSDBM_ALPHA_LABEL_NEXT_ITEM").ValueLong(lngPointer) = lngCurrentRaw - 1
                 End If
@@ -267,10 +267,10 @@ Public Class clsNetworkAddressTranslation
         End With
 
         'Sort NAT entries as well
-        dbiNATEntry = objTier.CurrentProvider.Items(DsdbmItems.NAT_LIST_MEMBER_SET)
+        dbiNATEntry = objTier.CurrentProvider.Items(XpaCore.DsdbmItems.NAT_LIST_MEMBER_SET)
         pSortFields(0) = dbiNATEntry.Fields("DSDBM_NAT_LIST_MEMBER_SET_ID")
         ' Groups raw entries by list ID before writing.
-        dbiNATEntry.SortValuesByField(pSortFields)
+        dbiNATEntry.SortValuesByField(pSortFields, -1)
 
         ' Runs after sorting, giving every entry of every list the same LAN address.
         UpdateLANIPAddresses(objTier.CurrentProvider)
@@ -282,8 +282,8 @@ Public Class clsNetworkAddressTranslation
         With objProvider
             ' Raw entries of this list are removed before copying, so saving twice does not
             ' duplicate them.
-            .Items(DsdbmItems.NAT_LIST_MEMBER_SET).EmptyItemByFilterLong("DSDBM_NAT_LIST_MEMBER_SET_ID", lngNATListId, True)
-            .Items(DsdbmItems.NAT_LIST_MEMBER_VSET).CopyToItemByFilterLong(.Items(DsdbmItems.NAT_LIST_MEMBER_SET), "DSDBM_NAT_LIST_MEMBER_SET_ID", lngNATListId)
+            .Items(XpaCore.DsdbmItems.NAT_LIST_MEMBER_SET).EmptyItemByFilterLong("DSDBM_NAT_LIST_MEMBER_SET_ID", lngNATListId, True)
+            .Items(XpaCore.DsdbmItems.NAT_LIST_MEMBER_VSET).CopyToItemByFilterLong(.Items(XpaCore.DsdbmItems.NAT_LIST_MEMBER_SET), "DSDBM_NAT_LIST_MEMBER_SET_ID", lngNATListId)
 
         End With
 
@@ -294,8 +294,8 @@ Public Class clsNetworkAddressTranslation
         With objProvider
             ' Empties the whole virtual set, then loads only this list's entries. Unsaved virtual
             ' edits are lost unless persisted first.
-            .Items(DsdbmItems.NAT_LIST_MEMBER_VSET).EmptyItem(True)
-            .Items(DsdbmItems.NAT_LIST_MEMBER_SET).CopyToItemByFilterLong(.Items(DsdbmItems.NAT_LIST_MEMBER_VSET), "DSDBM_NAT_LIST_MEMBER_SET_ID", lngNATListId)
+            .Items(XpaCore.DsdbmItems.NAT_LIST_MEMBER_VSET).EmptyItem(True)
+            .Items(XpaCore.DsdbmItems.NAT_LIST_MEMBER_SET).CopyToItemByFilterLong(.Items(XpaCore.DsdbmItems.NAT_LIST_MEMBER_VSET), "DSDBM_NAT_LIST_MEMBER_SET_ID", lngNATListId)
 
         End With
 
@@ -303,7 +303,7 @@ Public Class clsNetworkAddressTranslation
 
     Public Function OnChangeWANPort(objProvider As Iprovider, lngValue As Integer, lngRecordNr As Integer) As Boolean
 
-        With objProvider.Items(DsdbmItems.NAT_LIST_MEMBER_VSET)
+        With objProvider.Items(XpaCore.DsdbmItems.NAT_LIST_MEMBER_VSET)
             ' Nothing compared with an Integer is 0, so a LAN port of 0 counts as unset and takes
             ' the WAN port value.
             If .Fields("DSDBM_NAT_LAN_PORT").ValueLong(lngRecordNr) = Nothing Then
@@ -331,7 +331,7 @@ Public Class clsNetworkAddressTranslation
             End If
 
             vctAddress = New VLong
-            With .Items(DsdbmItems.IP_FILTER_SET)
+            With .Items(XpaCore.DsdbmItems.IP_FILTER_SET)
                 If .Fields.Exists("DSDBM_VIRTUAL_NETWORK_MDT_IP_ADDRESS_NUM1") Then
                     ' Address parts come from record 1. If the field is missing, an empty vector
                     ' is written to all entries.
@@ -342,7 +342,7 @@ Public Class clsNetworkAddressTranslation
                 End If
             End With
 
-            dbiNATList = .Items(DsdbmItems.NAT_LIST_MEMBER_SET)
+            dbiNATList = .Items(XpaCore.DsdbmItems.NAT_LIST_MEMBER_SET)
             For lngEntry = 1 To dbiNATList.RecordCount
                 dbiNATList.Fields("DSDBM_NAT_LAN_IP_ADDRESS").ValueNumList(lngEntry) = vctAddress
             Next
@@ -361,10 +361,10 @@ Public Class clsNetworkAddressTranslation
         Dim dbiNetParams As IdbItem
 
         With objTier.CurrentProvider
-            lngNATListId = .Items(DsdbmItems.NAT_LIST_SET).Fields("DSDBM_NAT_LIST_SET_ID").ValueLong(lngRecordNr)
+            lngNATListId = .Items(XpaCore.DsdbmItems.NAT_LIST_SET).Fields("DSDBM_NAT_LIST_SET_ID").ValueLong(lngRecordNr)
 
-            If .Items.Exists(DsdbmItems.NETWORK_PARAMETERS) Then
-                dbiNetParams = .Items(DsdbmItems.NETWORK_PARAMETERS)
+            If .Items.Exists(XpaCore.DsdbmItems.NETWORK_PARAMETERS) Then
+                dbiNetParams = .Items(XpaCore.DsdbmItems.NETWORK_PARAMETERS)
                 strMsg = TerminalSupportSoftwareResources.Properties.Resources.ThisNatListIsInUseByAtLeastOneChannelProfileDoYouWishToContinueAndResetTheseReferencesToNone
 
                 For lngNetParamsRecord = 0 To dbiNetParams.RecordCount
@@ -386,13 +386,13 @@ Public Class clsNetworkAddressTranslation
                 dbiNetParams = Nothing
             End If
             ' Removes this list's entries from the raw set.
-            .Items(DsdbmItems.NAT_LIST_MEMBER_SET).EmptyItemByFilterLong("DSDBM_NAT_LIST_MEMBER_SET_ID", lngNATListId, True)
+            .Items(XpaCore.DsdbmItems.NAT_LIST_MEMBER_SET).EmptyItemByFilterLong("DSDBM_NAT_LIST_MEMBER_SET_ID", lngNATListId, True)
 
             'Set a new current record
             Dim lngCurrentRecord As Integer
-            lngCurrentRecord = .Items(DsdbmItems.CURRENT_NAT_LIST).Fields("DSDBM_CURRENT_NAT_LIST_ID").ValueLong(1)
+            lngCurrentRecord = .Items(XpaCore.DsdbmItems.CURRENT_NAT_LIST).Fields("DSDBM_CURRENT_NAT_LIST_ID").ValueLong(1)
             'If this is the last record it is necessary to let the controllers accept the changed record
-            If lngCurrentRecord = .Items(DsdbmItems.NAT_LIST_SET).RecordCount Then
+            If lngCurrentRecord = .Items(XpaCore.DsdbmItems.NAT_LIST_SET).RecordCount Then
                 lngCurrentRecord -= 1
             Else
                 lngCurrentRecord += 1
@@ -404,7 +404,7 @@ Public Class clsNetworkAddressTranslation
     End Function
     Public Sub OnAddNATEntryRecord(objProvider As Iprovider)
         'This is needed as the NAT entries belongs to DSDBM_NAT_LIST_SET_ID
-        With objProvider.Items(DsdbmItems.NAT_LIST_MEMBER_VSET).Fields("DSDBM_NAT_LIST_MEMBER_SET_ID")
+        With objProvider.Items(XpaCore.DsdbmItems.NAT_LIST_MEMBER_VSET).Fields("DSDBM_NAT_LIST_MEMBER_SET_ID")
             ' A new entry is the last virtual record and is linked to the current list's ID.
             .ValueLong(.RecordCount) = GetCurrentNATListId(objProvider)
         End With
@@ -417,8 +417,8 @@ Public Class clsNetworkAddressTranslation
         Dim lngNATListId As Integer
 
         With objProvider
-            lngNATListRecord = .Items(DsdbmItems.CURRENT_NAT_LIST).Fields("DSDBM_CURRENT_NAT_LIST_ID").ValueLong(1)
-            lngNATListId = .Items(DsdbmItems.NAT_LIST_SET).Fields("DSDBM_NAT_LIST_SET_ID").ValueLong(lngNATListRecord)
+            lngNATListRecord = .Items(XpaCore.DsdbmItems.CURRENT_NAT_LIST).Fields("DSDBM_CURRENT_NAT_LIST_ID").ValueLong(1)
+            lngNATListId = .Items(XpaCore.DsdbmItems.NAT_LIST_SET).Fields("DSDBM_NAT_LIST_SET_ID").ValueLong(lngNATListRecord)
 
         End With
 
@@ -429,14 +429,14 @@ Public Class clsNetworkAddressTranslation
     Public Sub CopyMDPToMDT(sourceProvider As Iprovider, destProvider As Iprovider) 'Called by cloning
         With destProvider
             ' Copies the source's MDP address into the destination's MDT address field.
-            .Items(DsdbmItems.IP_FILTER_SET).Fields("DSDBM_NETWORK_MDT_IP_ADDRESS").ValueNumList(1) = sourceProvider.Items(DsdbmItems.IP_FILTER_SET).Fields("DSDBM_NETWORK_MDP_IP_ADDRESS").ValueNumList(1)
+            .Items(XpaCore.DsdbmItems.IP_FILTER_SET).Fields("DSDBM_NETWORK_MDT_IP_ADDRESS").ValueNumList(1) = sourceProvider.Items(XpaCore.DsdbmItems.IP_FILTER_SET).Fields("DSDBM_NETWORK_MDP_IP_ADDRESS").ValueNumList(1)
         End With
     End Sub
 
     Public Sub CopyMDTToMDP(sourceProvider As Iprovider, destProvider As Iprovider) 'Called by copy&paste
         With destProvider
             ' Copies the source's MDT address into the destination's MDP address field.
-            .Items(DsdbmItems.IP_FILTER_SET).Fields("DSDBM_NETWORK_MDP_IP_ADDRESS").ValueNumList(1) = sourceProvider.Items(DsdbmItems.IP_FILTER_SET).Fields("DSDBM_NETWORK_MDT_IP_ADDRESS").ValueNumList(1)
+            .Items(XpaCore.DsdbmItems.IP_FILTER_SET).Fields("DSDBM_NETWORK_MDP_IP_ADDRESS").ValueNumList(1) = sourceProvider.Items(XpaCore.DsdbmItems.IP_FILTER_SET).Fields("DSDBM_NETWORK_MDT_IP_ADDRESS").ValueNumList(1)
         End With
     End Sub
 

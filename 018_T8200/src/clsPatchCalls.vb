@@ -71,7 +71,7 @@ Public Class clsPatchCalls
             lngNetRef = objDtmfPatchSeq.Fields("DTMFPatchSeqNetworkID").ValueLong(lngLoop)
 
             ' add new record
-            If enuSequenceType <= cpcvnw_callSequenceType_t.cpcvnw_maxPatchCallId And lngNetRef <> 0 Then
+            If enuSequenceType <= cpcvnw_callSequenceType_t.CPCVNW_MAX_PRESET_CALL And lngNetRef <> 0 Then
                 lngNewRec = objPatchCall.AddRecord()
 
                 objPatchCall.Fields("DSDBM_DTMF_PATCH_SEQ_NETWORK_ID").ValueLong(lngNewRec) = objDtmfPatchSeq.Fields("DTMFPatchSeqNetworkID").ValueLong(lngLoop)
@@ -93,7 +93,7 @@ Public Class clsPatchCalls
                 ' reads label record 1 of item 73.
                 objPatchCall.Fields("DSDBM_PATCH_CALL_LABEL").ValueString(lngNewRec) = objSeq.Fields("DSDBM_ALPHA_LABEL_LABEL").ValueString(objDtmfPatchSeq.Fields("DSDBM_DTMF_PATCH_SEQ_LABEL_REF").ValueLong(lngLoop) + 1)
 
-            ElseIf enuSequenceType = cpcvnw_callSequenceType_t.cpcvnw_maxNormalLinePhoneDiallingId And lngNetRef <> 0 Then
+            ElseIf enuSequenceType = cpcvnw_callSequenceType_t.CPCVNW_DIALLING_SEQUENCE And lngNetRef <> 0 Then
                 ' This row carries one network's capture and release sequences for the
                 ' dialling table (item 67), whose records line up one-to-one with the network
                 ' records in item 21. An unknown network ID gives -1 and the row is dropped.
@@ -176,7 +176,7 @@ Public Class clsPatchCalls
             ' calls on one network get min, min+1 and min+2. This relies on item 1002 keeping
             ' each network's rows together, as the sort in SaveCurrentPatchCalls does. A
             ' network split into two runs would restart its numbering.
-            enuSequenceType = cpcvnw_callSequenceType_t.cpcvnw_minPatchCallId
+            enuSequenceType = cpcvnw_callSequenceType_t.CPCVNW_MIN_PRESET_CALL
             lngTypeLoop = CType(enuSequenceType, Integer)
 
             For lngLoop = 1 To objEditPatchCall.RecordCount
@@ -210,7 +210,7 @@ Public Class clsPatchCalls
 
                 lngPrevNetRec = objNetwork.Fields("NetworkIdTracker").ValueLong(lngLoop)
                 objDtmfPatchSeq.Fields("DTMFPatchSeqNetworkID").ValueLong(lngNewRec) = lngPrevNetRec
-                objDtmfPatchSeq.Fields("DTMFPatchSeqSequenceType").ValueLong(lngNewRec) = cpcvnw_callSequenceType_t.cpcvnw_maxNormalLinePhoneDiallingId
+                objDtmfPatchSeq.Fields("DTMFPatchSeqSequenceType").ValueLong(lngNewRec) = cpcvnw_callSequenceType_t.CPCVNW_DIALLING_SEQUENCE
                 objDtmfPatchSeq.Fields("DTMFPatchSeqLineCapturedSeq").ValueNumList(lngNewRec) = gobjLocalTier.DTMF.SequenceToTones(objPatchCallDiallingType.Fields("DSDBM_PATCH_DIAL_LINE_CAPTURE_SEQUENCE").ValueString(lngLoop))
                 objDtmfPatchSeq.Fields("DTMFPatchSeqLineReleaseSeq").ValueNumList(lngNewRec) = gobjLocalTier.DTMF.SequenceToTones(objPatchCallDiallingType.Fields("DSDBM_PATCH_DIAL_LINE_RELEASE_SEQUENCE").ValueString(lngLoop))
             End If
@@ -225,7 +225,7 @@ Public Class clsPatchCalls
         objSort(1) = objDtmfPatchSeq.Fields("DTMFPatchSeqSequenceType")
         ' Sorting by network then type groups each network's rows. WritePatchCallLabels closes
         ' a label ring where the network changes, so it needs this order.
-        objDtmfPatchSeq.SortValuesByField(objSort)
+        objDtmfPatchSeq.SortValuesByField(objSort, -1)
 
         Return True
 
@@ -289,7 +289,7 @@ Public Class clsPatchCalls
                 enuSequenceType = CType(objPatchCall.Fields("DTMFPatchSeqSequenceType").ValueLong(lngLoop), cpcvnw_callSequenceType_t)
 
                 ' check if current rec is user seq call
-                If enuSequenceType >= cpcvnw_callSequenceType_t.cpcvnw_minPatchCallId And enuSequenceType <= cpcvnw_callSequenceType_t.cpcvnw_maxPatchCallId Then
+                If enuSequenceType >= cpcvnw_callSequenceType_t.CPCVNW_MIN_PRESET_CALL And enuSequenceType <= cpcvnw_callSequenceType_t.CPCVNW_MAX_PRESET_CALL Then
 
                     ' add new record
                     lngNewRec = objAlphaLabel.AddRecord()
@@ -334,7 +334,7 @@ Public Class clsPatchCalls
                         ' a patch call. The last label's NEXT then points back to the head and
                         ' the head's PREV to the last label, closing the ring. A single label
                         ' points to itself both ways.
-                        If objPatchCall.Fields("DTMFPatchSeqNetworkID").ValueLong(lngLoop + 1) <> lngNet Or Not (enuPrevSequenceType >= cpcvnw_callSequenceType_t.cpcvnw_minPatchCallId And enuPrevSequenceType <= cpcvnw_callSequenceType_t.cpcvnw_maxPatchCallId) Then
+                        If objPatchCall.Fields("DTMFPatchSeqNetworkID").ValueLong(lngLoop + 1) <> lngNet Or Not (enuPrevSequenceType >= cpcvnw_callSequenceType_t.CPCVNW_MIN_PRESET_CALL And enuPrevSequenceType <= cpcvnw_callSequenceType_t.CPCVNW_MAX_PRESET_CALL) Then
                             ' not the same network so this is the last record
                             objAlphaLabel.Fields("DSDBM_ALPHA_LABEL_NEXT_ITEM").ValueLong(lngNewRec) = lngDiallingRec - 1
                             objAlphaLabel.Fields("DSDBM_ALPHA_LABEL_PREV_ITEM").ValueLong(lngDiallingRec) = lngNewRec - 1
@@ -439,14 +439,14 @@ Public Class clsPatchCalls
 
         objKeepOnSortKey(0) = objPatchCall.Fields("DSDBM_PATCH_CALL_ID")
         ' The view itself is also reordered by call ID before the copy.
-        objPatchCall.SortValuesByField(objKeepOnSortKey)
+        objPatchCall.SortValuesByField(objKeepOnSortKey, -1)
         objPatchCall.CopyToItem(objEditPatchCall)
 
         objSort(0) = objEditPatchCall.Fields("DSDBM_DTMF_PATCH_SEQ_NETWORK_ID")
         objSort(1) = objEditPatchCall.Fields("DSDBM_PATCH_CALL_ID")
         ' Sorting by network then ID keeps each network's rows together, which SetPatchCalls
         ' needs to number sequence types per network.
-        objEditPatchCall.SortValuesByField(objSort)
+        objEditPatchCall.SortValuesByField(objSort, -1)
 
         objTier.Messenger.RefreshGridByUIID("DSDBM_PATCH_CALL_ID")
 
@@ -477,7 +477,7 @@ Public Class clsPatchCalls
 
         objPatchCall.CopyToItemByFilterLong(objEditPatchCall, "DSDBM_DTMF_PATCH_SEQ_NETWORK_ID", lngNetId)
         objSortKey(0) = objEditPatchCall.Fields("DSDBM_PATCH_CALL_ID")
-        objEditPatchCall.SortValuesByField(objSortKey)
+        objEditPatchCall.SortValuesByField(objSortKey, -1)
 
         objTier.Messenger.RefreshGridByUIID("DSDBM_PATCH_CALL_LABEL")
 

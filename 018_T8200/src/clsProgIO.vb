@@ -434,7 +434,7 @@ Friend Class clsProgIO
         Dim strLabel As String                          'DTS164
 
         With objTier.CurrentProvider.Items(70)
-            If .FindMatches(New String() {"DSDBM_BCD_ZONE", "DSDBM_BCD_CHANNEL"}, New Integer() {lngZoneId, lngChannelNr}, intBcdRecList) Then
+            If .FindMatches(New String() {"DSDBM_BCD_ZONE", "DSDBM_BCD_CHANNEL"}, New Object() {lngZoneId, lngChannelNr}, intBcdRecList) Then
                 ' Walks the matches from last to first. The prompt comes before any reset, so
                 ' refusing leaves every entry untouched. Once confirmed, by the caller or by the
                 ' user, no further prompt is shown.
@@ -468,7 +468,7 @@ Friend Class clsProgIO
             ' alone.
             If .FindMatches( _
                 New String() {"DSDBM_BCD_ZONE", "DSDBM_BCD_CHANNEL", "DSDBM_BCD_INDEX_TYPE"}, _
-                New Integer() {lngZoneId, lngOldChannelNum, 1}, _
+                New Object() {lngZoneId, lngOldChannelNum, 1}, _
                 lnglist) Then
                 .UpdateRecordsString("DSDBM_BCD_CHANNEL", lnglist, lngNewChannelNum.ToString())
             End If

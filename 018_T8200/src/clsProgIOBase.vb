@@ -154,7 +154,7 @@ Public MustInherit Class clsProgIOBase
 
         ' Sorting by the index stamped in GenerateBCDEvents puts records back in their original
         ' order before they are converted back.
-        r.SortValuesByField(New IdbField() {r.Fields("DSDBM_BCD_INDEX")})
+        r.SortValuesByField(New IdbField() {r.Fields("DSDBM_BCD_INDEX")}, -1)
 
         For iRec = 1 To r.RecordCount
 

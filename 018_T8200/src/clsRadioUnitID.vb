@@ -27,7 +27,7 @@ Friend Class clsRadioUnitID
             ' network.
             lngValue = .Fields("DSDBM_MPT_DIALLING_SCHEME").ValueLong(.Fields("DSDBM_MPT_FLEET_ID_NETWORK_ID").FindLong(Provider.Items(121).Fields("DSDBM_MPT_GROUPS_NETWORK_ID").ValueLong(RecordNr), 0))
         End With
-        If lngValue <> dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_ANN Then
+        If lngValue <> dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_NOKIA_ANN Then
 
             If Provider.Items(121).Fields("DSDBM_MPT_GROUP_USES_PREFIX_IDENT").ValueLong(RecordNr) = 0 Then
                 ' Without prefix/ident addressing the group number is shown, and the prefix and
@@ -49,7 +49,7 @@ Friend Class clsRadioUnitID
             lngValue = .Fields("DSDBM_MPT_DIALLING_SCHEME").ValueLong(.Fields("DSDBM_MPT_FLEET_ID_NETWORK_ID").FindLong(Provider.Items(121).Fields("DSDBM_MPT_GROUPS_NETWORK_ID").ValueLong(RecordNr), 0))
         End With
 
-        If lngValue <> dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_ANN Then
+        If lngValue <> dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_NOKIA_ANN Then
             lngGroupPrefixIdent = Provider.Field(DerivedFieldID).ValueLong(RecordNr)
 
             ' A zero group number is ignored, so clearing the number does not change the
@@ -68,7 +68,7 @@ Friend Class clsRadioUnitID
         With Provider.Items(115)
             lngValue = .Fields("DSDBM_MPT_DIALLING_SCHEME").ValueLong(.Fields("DSDBM_MPT_FLEET_ID_NETWORK_ID").FindLong(Provider.Items(121).Fields("DSDBM_MPT_GROUPS_NETWORK_ID").ValueLong(RecordNr), 0))
         End With
-        If lngValue <> dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_ANN Then
+        If lngValue <> dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_NOKIA_ANN Then
             ' If the prefix is being used, get the prefix
             If Provider.Items(121).Fields("DSDBM_MPT_GROUP_USES_PREFIX_IDENT").ValueLong(RecordNr) = 1 Then
                 Provider.Field(DerivedFieldID).ValueLong(RecordNr) = Provider.Items(121).Fields("DSDBM_MPT_GROUP_PREFIX").ValueLong(RecordNr)
@@ -98,7 +98,7 @@ Friend Class clsRadioUnitID
         'Only when using group prefix idents will we need to set the prefix
         mptNumberAndPrefixID = mptNumberAndPrefix.Fields("DSDBM_MPT_FLEET_ID_NETWORK_ID").FindLong(fleetID)
         fleetDialingScheme = mptNumberAndPrefix.Fields("DSDBM_MPT_DIALLING_SCHEME").ValueLong(mptNumberAndPrefixID)
-        If fleetDialingScheme <> dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_ANN Then
+        If fleetDialingScheme <> dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_NOKIA_ANN Then
             ' If no group number, use the entered group prefix, else derive it from the fleet prefix.
             groupNumber = mptGroup.Fields("DSDBM_MPT_GROUP_NUMBER").ValueLong(RecordNr)
             ' With no group number, the entered prefix is stored as it stands, including zero, and
@@ -119,7 +119,7 @@ Friend Class clsRadioUnitID
         With Provider.Items(115)
             lngValue = .Fields("DSDBM_MPT_DIALLING_SCHEME").ValueLong(.Fields("DSDBM_MPT_FLEET_ID_NETWORK_ID").FindLong(Provider.Items(121).Fields("DSDBM_MPT_GROUPS_NETWORK_ID").ValueLong(RecordNr), 0))
         End With
-        If lngValue <> dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_ANN Then
+        If lngValue <> dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_NOKIA_ANN Then
             Dim MPTGroup As IdbItem
             MPTGroup = Provider.Items(121)
             If MPTGroup.Fields("DSDBM_MPT_GROUP_USES_PREFIX_IDENT").ValueLong(RecordNr) = 1 Then
@@ -138,7 +138,7 @@ Friend Class clsRadioUnitID
         With Provider.Items(115)
             lngValue = .Fields("DSDBM_MPT_DIALLING_SCHEME").ValueLong(.Fields("DSDBM_MPT_FLEET_ID_NETWORK_ID").FindLong(Provider.Items(121).Fields("DSDBM_MPT_GROUPS_NETWORK_ID").ValueLong(RecordNr), 0))
         End With
-        If lngValue <> dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_ANN Then
+        If lngValue <> dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_NOKIA_ANN Then
             lngGroupPrefixIdent = Provider.Field(DerivedFieldID).ValueLong(RecordNr)
             ' A nonzero ident switches the group to prefix/ident addressing. Zero leaves both the
             ' flag and the stored ident as they were.
@@ -161,7 +161,7 @@ Friend Class clsRadioUnitID
         ' 115.
         lngResentActiveNetworkId = objTier.CurrentProvider.Items(1107).Fields("DSDBM_CURRENT_MPT_NETWORK_ID").ValueLong(1)
         Country = objTier.CurrentProvider.Items(115).Fields("DSDBM_MPT_DIALLING_SCHEME").ValueLong(lngResentActiveNetworkId)
-        If Country = dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_CHINA Then
+        If Country = DSDBM_DIALLING_SCHEME_CHINA Then
             ' The China scheme accepts 1 to 8100 inclusive: 8100 passes, while 0 and 8101 fail.
             ' Other schemes defer to the MPT1343 check against the fleet's high individual number.
             If lngValue > 8100 OrElse lngValue < 1 Then
@@ -193,11 +193,11 @@ Friend Class clsRadioUnitID
         ' recordNr is used directly as the item 115 record. Schemes other than ANN and 1327 skip
         ' the scheme check and go straight to ValidateMin.
         Country = tier.CurrentProvider.Items(115).Fields("DSDBM_MPT_DIALLING_SCHEME").ValueLong(recordNr)
-        If Country = dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_ANN Then
+        If Country = dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_NOKIA_ANN Then
 
             rc = gobjLocalTier.ANN.ValidateANNCallMinMax(tier, domDSDBM, "DSDBM_MPT_INDIVIDUAL_CALL_MIN_UI", value, recordNr)
 
-        ElseIf Country = dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_1327 Then
+        ElseIf Country = dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_MPT1327 Then
 
             rc = gobjLocalTier.MPT.ValidateMPT1343Number(tier, value, "DSDBM_MPT_FLEET_HIGH_INDIVIDUAL_NUM", True)
 
@@ -228,11 +228,11 @@ Friend Class clsRadioUnitID
         End If
 
         Country = tier.CurrentProvider.Items(115).Fields("DSDBM_MPT_DIALLING_SCHEME").ValueLong(recordNr)
-        If Country = dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_ANN Then
+        If Country = dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_NOKIA_ANN Then
 
             rc = gobjLocalTier.ANN.ValidateANNCallMinMax(tier, domDSDBM, "DSDBM_MPT_INDIVIDUAL_CALL_MAX_UI", value, recordNr)
 
-        ElseIf Country = dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_1327 Then
+        ElseIf Country = dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_MPT1327 Then
 
             rc = gobjLocalTier.MPT.ValidateMPT1343Number(tier, value, "DSDBM_MPT_FLEET_HIGH_INDIVIDUAL_NUM", True)
 
@@ -262,11 +262,11 @@ Friend Class clsRadioUnitID
         End If
 
         Country = tier.CurrentProvider.Items(115).Fields("DSDBM_MPT_DIALLING_SCHEME").ValueLong(lngRecordNr)
-        If Country = dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_ANN Then
+        If Country = dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_NOKIA_ANN Then
 
             rc = gobjLocalTier.ANN.ValidateANNCallMinMax(tier, domDSDBM, "DSDBM_MPT_GROUP_CALL_MIN_UI", value, lngRecordNr)
 
-        ElseIf Country = dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_1327 Then
+        ElseIf Country = dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_MPT1327 Then
 
             ' Group limits are checked against the fleet's high group number rather than the
             ' individual number.
@@ -296,11 +296,11 @@ Friend Class clsRadioUnitID
         End If
 
         Country = tier.CurrentProvider.Items(115).Fields("DSDBM_MPT_DIALLING_SCHEME").ValueLong(recordNr)
-        If Country = dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_ANN Then
+        If Country = dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_NOKIA_ANN Then
 
             rc = gobjLocalTier.ANN.ValidateANNCallMinMax(tier, domDSDBM, "DSDBM_MPT_GROUP_CALL_MAX_UI", value, recordNr)
 
-        ElseIf Country = dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_1327 Then
+        ElseIf Country = dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_MPT1327 Then
 
             rc = gobjLocalTier.MPT.ValidateMPT1343Number(tier, value, "DSDBM_MPT_FLEET_HIGH_GROUP_NUMBER", True)
 
@@ -356,7 +356,7 @@ Friend Class clsRadioUnitID
             blnResult = gobjLocalTier.MPT.BothZeroCheck(tier, "DSDBM_MPT_GROUP_CALL_MIN_UI", "DSDBM_MPT_GROUP_CALL_MAX_UI")
         End If
 
-        If provider.Items(115).Fields("DSDBM_MPT_DIALLING_SCHEME").ValueLong(lngActiveNetworkID) = dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_ANN Then
+        If provider.Items(115).Fields("DSDBM_MPT_DIALLING_SCHEME").ValueLong(lngActiveNetworkID) = dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_NOKIA_ANN Then
             'Validate every item in group address individual numbers
             If blnResult Then blnResult = gobjLocalTier.ANN.ValidateLEADOnRadioUnitID(tier, lngActiveNetworkID)
 
@@ -561,7 +561,7 @@ Friend Class clsRadioUnitID
 
         ' Only ANN group addresses are converted here. The individual field and non-ANN schemes
         ' leave the group record untouched.
-        If currentCountry <> dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_ANN OrElse DerivedFieldID = cANN_INDIVIDUAL Then Exit Sub
+        If currentCountry <> dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_NOKIA_ANN OrElse DerivedFieldID = cANN_INDIVIDUAL Then Exit Sub
 
         indCalledGroupANN = False
         individualNumber = CType(provider.Field(DerivedFieldID), IdbField).ValueLong(RecordNr)
@@ -615,7 +615,7 @@ Friend Class clsRadioUnitID
         currentCountry = provider.Field("DSDBM_MPT_DIALLING_SCHEME").ValueLong(recordNumber)
         numberingModel = provider.Field("DSDBM_MPT_ANN_NUMBERING_MODEL").ValueLong(recordNumber)
 
-        If currentCountry = dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_ANN Then
+        If currentCountry = dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_NOKIA_ANN Then
             ' The individual number lives on the network record, so both reads and writes use
             ' recordNumber rather than RecordNr.
             If DerivedFieldID = cANN_INDIVIDUAL Then
@@ -707,7 +707,7 @@ Friend Class clsRadioUnitID
 
         tempCountry = Provider.Field("DSDBM_MPT_DIALLING_SCHEME").ValueLong(lngresentActiveNetwordID)
 
-        If tempCountry = dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_ANN Then
+        If tempCountry = dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_NOKIA_ANN Then
             'Set up the ANN group address fields
             ANNNumberingModel = Provider.Field("DSDBM_MPT_ANN_NUMBERING_MODEL").ValueLong(lngresentActiveNetwordID)
             ' Model 0 leaves the prefix empty, model 1 uses "0", and models 2 and 3 use "00". Any

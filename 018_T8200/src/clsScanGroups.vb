@@ -3,7 +3,6 @@ Option Explicit On
 
 Imports ComVectorLib1
 Imports T8200.modTierSupport
-Imports T8200.modCommonGlobals
 Imports XpaCore
 Imports Types
 Imports XpaCore.CommonTier
@@ -983,7 +982,7 @@ Public Class clsScanGroups
             For lngLoop = 1 To objTier.CurrentProvider.Items.Item(15).RecordCount
                 ' FunctionKeyUiids and the parameter arrays are zero-based and need at least as
                 ' many entries as item 15 has records.
-                strFunctionUIID = FunctionKeys.FunctionKeyUiids(lngLoop - 1)
+                strFunctionUIID = clsKeySettingsBase.FunctionKeyUiids(lngLoop - 1)
                 lngFunctionKeyValue = .Fields.Item(strFunctionUIID).ValueLong(1)
                 If lngFunctionKeyValue = 10 OrElse lngFunctionKeyValue = 30 Then
                     If gobjLocalTier.KeySettings.IsParameter1InZone(objTier.CurrentProvider, lngLoop) Then
@@ -992,8 +991,8 @@ Public Class clsScanGroups
                             Call objTier.Messenger.MsgBox(strMessage, vbExclamation)
                             Return True
                         End If
-                    ElseIf (Convert.ToInt32(.Fields(FunctionKeys.FunctionParam1Uiids(lngLoop - 1)).ValueString(1)) = lngZoneId) AndAlso
-                    (.Fields(FunctionKeys.FunctionParam2Uiids(lngLoop - 1)).ValueLong(1) = lngGroupNum) Then
+                    ElseIf (Convert.ToInt32(.Fields(clsKeySettingsBase.FunctionParam1Uiids(lngLoop - 1)).ValueString(1)) = lngZoneId) AndAlso
+                    (.Fields(clsKeySettingsBase.FunctionParam2Uiids(lngLoop - 1)).ValueLong(1) = lngGroupNum) Then
                         If Not blnChangingScanType Then
                             Dim sLabel As String = gobjLocalTier.ScanGroups.GetScanGroupLabelForMessage(objTier.CurrentProvider, lngZoneId, lngGroupNum)
                             If IsApcoProgTier(objTier.CurrentTierInfo.TierName) Then
@@ -1818,7 +1817,7 @@ Public Class clsScanGroups
 
         If newScanType <> 0 Then
             ' There must be a visible channel to scan
-            If rsChannels.FindMatch(New String() {"HiddenChannel"}, New Object() {dsdbm_enable_t.dsdbm_enable_disabled_c}, 1) = 0 Then
+            If rsChannels.FindMatch(New String() {"HiddenChannel"}, New Object() {dsdbm_enable_t.DSDBM_DISABLED}, 1) = 0 Then
                 strMsg = Resources.YouCannotSelectBackgroundScanningOrInzoneScanningForThisScanGroupBecauseAllChannelsInTheCurrentZoneA
                 tier.Messenger.MsgBox(strMsg, MsgBoxStyle.Exclamation)
                 Return False
@@ -2169,7 +2168,7 @@ Private Sub CopyToListOrder(ByVal objGroups As Types.IdbItem, ByVal objMembers A
         Dim intInZoneProgCountStart As Integer
 
         lngScanType = (objTier.CurrentProvider.Items.Item(16).Fields("ScanType").ValueLong(lngRec) = 2)
-        If Value = dsdbm_enable_t.dsdbm_enable_enabled_c Then ' Enabled
+        If Value = dsdbm_enable_t.DSDBM_ENABLED Then ' Enabled
             lngGroupIDTracker = objTier.CurrentProvider.Items.Item(16).Fields("GroupIDTracker").ValueLong(lngRec)
             intInZoneProgCountStart = CountProgrammableGroups(objTier)
             If lngScanType Then
@@ -2204,7 +2203,7 @@ Private Sub CopyToListOrder(ByVal objGroups As Types.IdbItem, ByVal objMembers A
                 Return False
             End If
             If lngScanType Then
-                UpdateInZoneScanParameters(objTier, "DSDBM_PROG_GROUP_ENABLED", dsdbm_enable_t.dsdbm_enable_disabled_c)
+                UpdateInZoneScanParameters(objTier, "DSDBM_PROG_GROUP_ENABLED", dsdbm_enable_t.DSDBM_DISABLED)
             End If
             blnUpdated = True
         End If
@@ -2212,10 +2211,10 @@ Private Sub CopyToListOrder(ByVal objGroups As Types.IdbItem, ByVal objMembers A
         ' When the change is refused for an in-zone group, the flag is switched off again on every
         ' in-zone group.
         If blnUpdated = False And lngScanType Then
-            UpdateInZoneScanParameters(objTier, "DSDBM_PROG_GROUP_ENABLED", dsdbm_enable_t.dsdbm_enable_disabled_c)
-        ElseIf blnUpdated And lngScanType And Value = dsdbm_enable_t.dsdbm_enable_enabled_c Then
+            UpdateInZoneScanParameters(objTier, "DSDBM_PROG_GROUP_ENABLED", dsdbm_enable_t.DSDBM_DISABLED)
+        ElseIf blnUpdated And lngScanType And Value = dsdbm_enable_t.DSDBM_ENABLED Then
             'Changing the scangroup to programmable updates members also
-            UpdateInZoneScanMemberParameters(objTier, "DSDBM_GROUP_MEMBER_IS_EDITABLE", dsdbm_enable_t.dsdbm_enable_enabled_c)
+            UpdateInZoneScanMemberParameters(objTier, "DSDBM_GROUP_MEMBER_IS_EDITABLE", dsdbm_enable_t.DSDBM_ENABLED)
         End If
 
         Return blnUpdated
@@ -2439,9 +2438,9 @@ Private Sub CopyToListOrder(ByVal objGroups As Types.IdbItem, ByVal objMembers A
 		rsGroups = objTier.CurrentProvider.Items.Item(1016)
 		
         For lngChannelNum = 1 To rsZones.MaxRecords ' Make sure channel number is unique for channel members of all scan group also.
-            If rsZones.FindMatches(New String() {"ZoneId", "DSDBM_CHANNEL_CHANNEL_NUMBER"}, New Integer() {lngZoneId, lngChannelNum}, aintGroupNumbers) = False Then
-                If rsGroups.FindMatches(New String() {"ZoneId", "DSDBM_GROUP_GROUP_NUMBER_UI"}, New Integer() {lngZoneId, lngChannelNum}, aintGroupNumbers) = False Then
-                    If objTier.CurrentProvider.Items.Item(5).FindMatches(New String() {"ZoneId", "DSDBM_CHANNEL_CHANNEL_NUMBER"}, New Integer() {lngZoneId, lngChannelNum}, aintGroupNumbers) = False Then
+            If rsZones.FindMatches(New String() {"ZoneId", "DSDBM_CHANNEL_CHANNEL_NUMBER"}, New Object() {lngZoneId, lngChannelNum}, aintGroupNumbers) = False Then
+                If rsGroups.FindMatches(New String() {"ZoneId", "DSDBM_GROUP_GROUP_NUMBER_UI"}, New Object() {lngZoneId, lngChannelNum}, aintGroupNumbers) = False Then
+                    If objTier.CurrentProvider.Items.Item(5).FindMatches(New String() {"ZoneId", "DSDBM_CHANNEL_CHANNEL_NUMBER"}, New Object() {lngZoneId, lngChannelNum}, aintGroupNumbers) = False Then
                         Return lngChannelNum
                     End If
                 End If
@@ -2614,7 +2613,7 @@ Private Sub CopyToListOrder(ByVal objGroups As Types.IdbItem, ByVal objMembers A
         Dim rsGrpMem As Types.IdbItem
 		
 		'find each inzonescanChannel member and add to group member.
-        If rsChannelsUI.FindMatches(New String() {"ZoneId", "DSDBM_CHANNEL_IS_INZONE_SCAN_MEMBER"}, New Integer() {lngZoneId, 1}, alngChannelNrs) Then
+        If rsChannelsUI.FindMatches(New String() {"ZoneId", "DSDBM_CHANNEL_IS_INZONE_SCAN_MEMBER"}, New Object() {lngZoneId, 1}, alngChannelNrs) Then
             If blnCurrentScanGroup Then
                 rsGrpMem = objTier.CurrentProvider.Items.Item(18)
             Else

@@ -357,7 +357,7 @@ Friend Class clsSelcallChanPreset
 
         ' Sort by call ID first. The loop below gives each call the sequence type 1, 2, 3... in
         ' call-ID order, and PopulateFixedFormatLabels orders a channel's labels by that type.
-        objItem1074.SortValuesByField(aryColumns)
+        objItem1074.SortValuesByField(aryColumns, -1)
 
         For iChannel = 1 To objItem1074.RecordCount
             objItem1074.Fields("DSDBM_SELCALL_FIXED_FORMAT_SEQ_TYPE").ValueLong(iChannel) = iChannel
@@ -496,7 +496,7 @@ Friend Class clsSelcallChanPreset
             If FormValidation Then
                 aryColumn(0) = objItem1074.Fields("DSDBM_SELCALL_CHANNEL_CALL_ID")
 
-                objItem1074.SortValuesByField(aryColumn)
+                objItem1074.SortValuesByField(aryColumn, -1)
 
                 objTier.Messenger.RefreshGridByUIID("DSDBM_SELCALL_CHANNEL_CALL_ID")
             End If
@@ -1645,7 +1645,7 @@ Friend Class clsSelcallChanPreset
                         End If
                     End If
 
-                    strBurst = objFF.GetAField("TXCallBurstSeq").ValueString(lngRecNr)
+                    strBurst = objFF.Fields("TXCallBurstSeq").ValueString(lngRecNr)
 
                     If bTXCalldefined = True Then
                         If strBurst = vbNullString Then
@@ -1658,7 +1658,7 @@ Friend Class clsSelcallChanPreset
                         End If
                     End If
 
-                    strBurst = objFF.GetAField("CallerIDBurstSeq").ValueString(lngRecNr)
+                    strBurst = objFF.Fields("CallerIDBurstSeq").ValueString(lngRecNr)
 
                     If bCallerIDdefined = True Then
                         If Not strBurst = vbNullString Then
@@ -1682,7 +1682,7 @@ Friend Class clsSelcallChanPreset
                         End If
                     End If
 
-                    strBurst = objFF.GetAField("StatusBurstSeq").ValueString(lngRecNr)
+                    strBurst = objFF.Fields("StatusBurstSeq").ValueString(lngRecNr)
 
                     ' Don't care if it has a NULL TxStatus defined
 
@@ -2244,7 +2244,7 @@ Friend Class clsSelcallChanPreset
         Dim lngRecNr As Integer = 0
 
         With objFixedBursts
-            If .FindMatches(New String() {"FixedFormatSigSystemId", "FixedFormatBurstType"}, New Integer() {lngSigSysId, effbtType}, alngMatches) Then
+            If .FindMatches(New String() {"FixedFormatSigSystemId", "FixedFormatBurstType"}, New Object() {lngSigSysId, effbtType}, alngMatches) Then
                 Return alngMatches(UBound6(alngMatches))
             End If
         End With
@@ -2257,7 +2257,7 @@ Friend Class clsSelcallChanPreset
     ''' </summary>
     Private Function FindChannelToneSettingsFixedFormRecord(objFixedBursts As IdbItem, effbtType As eFixedFormatBurstType, lngSigSysId As Integer, strSequence As String) As Integer
         With objFixedBursts
-            Return .FindMatch(New String() {"FixedFormatSigSystemId", "FixedFormatBurstType", "UGBurstSeq"}, New Object() {lngSigSysId, effbtType, strSequence})
+            Return .FindMatch(New String() {"FixedFormatSigSystemId", "FixedFormatBurstType", "UGBurstSeq"}, New Object() {lngSigSysId, effbtType, strSequence}, MatchType.mtFirst)
         End With
     End Function
 

@@ -217,7 +217,7 @@ Friend Class clsSelcallNetworkPreset
             eSeqId = objSelcallFree.Fields("FreeFormSeqID").ValueLong(lngRec)
             lngSigSysType = objSelcallFree.Fields("FreeFormSigSysID").ValueLong(lngRec)
 
-            If eSeqId >= cpcvnw_callSequenceType_t.PRESET_CALL_STRATEGY_FIRST And eSeqId <= cpcvnw_callSequenceType_t.PRESET_CALL_STRATEGY_LAST Then
+            If eSeqId >= cpcvnw_callSequenceType_t.CPCVNW_MIN_PRESET_CALL And eSeqId <= cpcvnw_callSequenceType_t.CPCVNW_MAX_PRESET_CALL Then
                 ' Add a record and populate it as both pre-set and standard
                 ' label
                 lngLabelRecNum = objLabel.AddRecord()
@@ -268,7 +268,7 @@ Friend Class clsSelcallNetworkPreset
                     booResult = True
                 End If
 
-                If objSelcallFree.Fields("FreeFormSeqID").ValueLong(lngRec + 1) > cpcvnw_callSequenceType_t.PRESET_CALL_STRATEGY_LAST Then
+                If objSelcallFree.Fields("FreeFormSeqID").ValueLong(lngRec + 1) > cpcvnw_callSequenceType_t.CPCVNW_MAX_PRESET_CALL Then
                     booResult = True
                 End If
 
@@ -656,13 +656,13 @@ Friend Class clsSelcallNetworkPreset
                             lngFindRow = gobjLocalTier.SelcallUtils.FindRecrdNrOfSequence(objTier,
                                                                                           objChannel.Fields("DSDBM_CHANNEL_ANI_SEQUENCE").ValueString(lngRec),
                                                                                           lngSigSysId,
-                                                                                          cpcvnw_callSequenceType_t.ANI_FREE_FORM_BEGIN)
+                                                                                          cpcvnw_callSequenceType_t.CPCVNW_MIN_ANI_SEQUENCE)
                         Case 2
-                            lngFindRow = gobjLocalTier.DTMF.FindDTMFNetworkSequence(objTier, objChannel.Fields("DSDBM_CHANNEL_ANI_SEQUENCE").ValueString(lngRec), lngSigSysId, cpcvnw_callSequenceType_t.ANI_FREE_FORM_BEGIN)
+                            lngFindRow = gobjLocalTier.DTMF.FindDTMFNetworkSequence(objTier, objChannel.Fields("DSDBM_CHANNEL_ANI_SEQUENCE").ValueString(lngRec), lngSigSysId, cpcvnw_callSequenceType_t.CPCVNW_MIN_ANI_SEQUENCE)
                         Case 4
                             ' For MDC1200, the text searched for is the network's hex sequence
                             ' field at lngSigSysId, not the channel's own text.
-                            lngFindRow = gobjLocalTier.MDC1200.FindMDC1200NetworkSequence(objTier, CType(objTier.CurrentProvider.Field("DSDBM_MDC1200_ANI_SEQUENCE_HEX").ValueString(lngSigSysId), String), lngSigSysId, cpcvnw_callSequenceType_t.ANI_FREE_FORM_BEGIN)
+                            lngFindRow = gobjLocalTier.MDC1200.FindMDC1200NetworkSequence(objTier, CType(objTier.CurrentProvider.Field("DSDBM_MDC1200_ANI_SEQUENCE_HEX").ValueString(lngSigSysId), String), lngSigSysId, cpcvnw_callSequenceType_t.CPCVNW_MIN_ANI_SEQUENCE)
                     End Select
                     If lngFindRow <> -1 Then
                         objChannel.Fields("DSDBM_CHANNEL_ANI_CALL_POINTER").ValueLong(lngRec) = lngFindRow
@@ -672,7 +672,7 @@ Friend Class clsSelcallNetworkPreset
                 Case "DSDBM_CHANNEL_AUTO_ACK_SEQUENCE"
                     ' Only type 1 has auto-acknowledge sequences; any other type stores 0.
                     If lngSigSysType = 1 Then
-                        lngFindRow = gobjLocalTier.SelcallUtils.FindRecrdNrOfSequence(objTier, objChannel.Fields("DSDBM_CHANNEL_AUTO_ACK_SEQUENCE").ValueString(lngRec), lngSigSysId, cpcvnw_callSequenceType_t.AUTO_ACK_FREE_FORM_BEGIN)
+                        lngFindRow = gobjLocalTier.SelcallUtils.FindRecrdNrOfSequence(objTier, objChannel.Fields("DSDBM_CHANNEL_AUTO_ACK_SEQUENCE").ValueString(lngRec), lngSigSysId, cpcvnw_callSequenceType_t.CPCVNW_MIN_ACK_SEQUENCE)
                     End If
                     If lngFindRow <> -1 Then
                         objChannel.Fields("DSDBM_CHANNEL_AUTO_ACK_CALL_POINTER").ValueLong(lngRec) = lngFindRow
@@ -682,11 +682,11 @@ Friend Class clsSelcallNetworkPreset
                 Case "DSDBM_CHANNEL_EMERGENCY_SEQUENCE"
                     Select Case lngSigSysType
                         Case 1
-                            lngFindRow = gobjLocalTier.SelcallUtils.FindRecrdNrOfSequence(objTier, objChannel.Fields("DSDBM_CHANNEL_EMERGENCY_SEQUENCE").ValueString(lngRec), lngSigSysId, cpcvnw_callSequenceType_t.EMERGENCY_FREE_FORM_BEGIN)
+                            lngFindRow = gobjLocalTier.SelcallUtils.FindRecrdNrOfSequence(objTier, objChannel.Fields("DSDBM_CHANNEL_EMERGENCY_SEQUENCE").ValueString(lngRec), lngSigSysId, cpcvnw_callSequenceType_t.CPCVNW_MIN_EMERGENCY_SEQUENCE)
                         Case 2
-                            lngFindRow = gobjLocalTier.DTMF.FindDTMFNetworkSequence(objTier, objChannel.Fields("DSDBM_CHANNEL_EMERGENCY_SEQUENCE").ValueString(lngRec), lngSigSysId, cpcvnw_callSequenceType_t.EMERGENCY_FREE_FORM_BEGIN)
+                            lngFindRow = gobjLocalTier.DTMF.FindDTMFNetworkSequence(objTier, objChannel.Fields("DSDBM_CHANNEL_EMERGENCY_SEQUENCE").ValueString(lngRec), lngSigSysId, cpcvnw_callSequenceType_t.CPCVNW_MIN_EMERGENCY_SEQUENCE)
                         Case 4
-                            lngFindRow = gobjLocalTier.MDC1200.FindMDC1200NetworkSequence(objTier, CType(objTier.CurrentProvider.Field("DSDBM_MDC1200_EMERGENCY_SEQUENCE_HEX").ValueString(lngSigSysId), String), lngSigSysId, cpcvnw_callSequenceType_t.EMERGENCY_FREE_FORM_BEGIN)
+                            lngFindRow = gobjLocalTier.MDC1200.FindMDC1200NetworkSequence(objTier, CType(objTier.CurrentProvider.Field("DSDBM_MDC1200_EMERGENCY_SEQUENCE_HEX").ValueString(lngSigSysId), String), lngSigSysId, cpcvnw_callSequenceType_t.CPCVNW_MIN_EMERGENCY_SEQUENCE)
                     End Select
                     If lngFindRow <> -1 Then
                         objChannel.Fields("DSDBM_CHANNEL_EMERGENCY_CALL_POINTER").ValueLong(lngRec) = lngFindRow
@@ -729,14 +729,14 @@ Friend Class clsSelcallNetworkPreset
         ' set up start and end sequence limits based on the channel preset type combo
         Select Case UIID
             Case "DSDBM_CHANNEL_ANI_SEQUENCE"
-                lngEnumStart = cpcvnw_callSequenceType_t.ANI_FREE_FORM_BEGIN
-                lngEnum = cpcvnw_callSequenceType_t.ANI_FREE_FORM_END
+                lngEnumStart = cpcvnw_callSequenceType_t.CPCVNW_MIN_ANI_SEQUENCE
+                lngEnum = cpcvnw_callSequenceType_t.CPCVNW_MAX_ANI_SEQUENCE
             Case "DSDBM_CHANNEL_AUTO_ACK_SEQUENCE"
-                lngEnumStart = cpcvnw_callSequenceType_t.AUTO_ACK_FREE_FORM_BEGIN
-                lngEnum = cpcvnw_callSequenceType_t.AUTO_ACK_FREE_FORM_END
+                lngEnumStart = cpcvnw_callSequenceType_t.CPCVNW_MIN_ACK_SEQUENCE
+                lngEnum = cpcvnw_callSequenceType_t.CPCVNW_MAX_ACK_SEQUENCE
             Case "DSDBM_CHANNEL_EMERGENCY_SEQUENCE"
-                lngEnumStart = cpcvnw_callSequenceType_t.EMERGENCY_FREE_FORM_BEGIN
-                lngEnum = cpcvnw_callSequenceType_t.EMERGENCY_FREE_FORM_END
+                lngEnumStart = cpcvnw_callSequenceType_t.CPCVNW_MIN_EMERGENCY_SEQUENCE
+                lngEnum = cpcvnw_callSequenceType_t.CPCVNW_MAX_EMERGENCY_SEQUENCE
         End Select
 
         objFreeForm = Provider.Items(49)
@@ -1498,18 +1498,18 @@ Friend Class clsSelcallNetworkPreset
 
             Case 1075
                 'dbITEM_SELCALL_NETWORK_PRESET
-                Return cpcvnw_callSequenceType_t.PRESET_CALL_STRATEGY_FIRST
+                Return cpcvnw_callSequenceType_t.CPCVNW_MIN_PRESET_CALL
 
             Case 1077
                 ' dbITEM_SELCALL_ANI
-                Return cpcvnw_callSequenceType_t.ANI_FREE_FORM_BEGIN
+                Return cpcvnw_callSequenceType_t.CPCVNW_MIN_ANI_SEQUENCE
 
             Case 1079
                 ' dbITEM_SELCALL_AUTOACK
-                Return cpcvnw_callSequenceType_t.AUTO_ACK_FREE_FORM_BEGIN
+                Return cpcvnw_callSequenceType_t.CPCVNW_MIN_ACK_SEQUENCE
             Case 1081
                 ' dbITEM_SELCALL_EMERGENCY
-                Return cpcvnw_callSequenceType_t.EMERGENCY_FREE_FORM_BEGIN
+                Return cpcvnw_callSequenceType_t.CPCVNW_MIN_EMERGENCY_SEQUENCE
 
             Case Else
                 ' should not get here
@@ -1791,19 +1791,19 @@ Friend Class clsSelcallNetworkPreset
 
         Select Case eSequenceId
 
-            Case cpcvnw_callSequenceType_t.ANI_FREE_FORM_BEGIN To cpcvnw_callSequenceType_t.ANI_FREE_FORM_END
+            Case cpcvnw_callSequenceType_t.CPCVNW_MIN_ANI_SEQUENCE To cpcvnw_callSequenceType_t.CPCVNW_MAX_ANI_SEQUENCE
                 ItemNumberForSequenceId = 1077
                 blnIsPreset = False
 
-            Case cpcvnw_callSequenceType_t.AUTO_ACK_FREE_FORM_BEGIN To cpcvnw_callSequenceType_t.AUTO_ACK_FREE_FORM_END
+            Case cpcvnw_callSequenceType_t.CPCVNW_MIN_ACK_SEQUENCE To cpcvnw_callSequenceType_t.CPCVNW_MAX_ACK_SEQUENCE
                 ItemNumberForSequenceId = 1079
                 blnIsPreset = False
 
-            Case cpcvnw_callSequenceType_t.EMERGENCY_FREE_FORM_BEGIN To cpcvnw_callSequenceType_t.EMERGENCY_FREE_FORM_END
+            Case cpcvnw_callSequenceType_t.CPCVNW_MIN_EMERGENCY_SEQUENCE To cpcvnw_callSequenceType_t.CPCVNW_MAX_EMERGENCY_SEQUENCE
                 ItemNumberForSequenceId = 1081
                 blnIsPreset = False
 
-            Case cpcvnw_callSequenceType_t.PRESET_CALL_STRATEGY_FIRST To cpcvnw_callSequenceType_t.PRESET_CALL_STRATEGY_LAST
+            Case cpcvnw_callSequenceType_t.CPCVNW_MIN_PRESET_CALL To cpcvnw_callSequenceType_t.CPCVNW_MAX_PRESET_CALL
                 ItemNumberForSequenceId = 1075
                 blnIsPreset = True
 

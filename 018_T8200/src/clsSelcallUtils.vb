@@ -734,7 +734,7 @@ Class clsSelcallUtils
             ' never checked and returns False with no message.
             If intNetworkSigSysID <> Nothing Then
                 ' Work out signalling system record number using ID.
-                intSigsysrec = objTier.CurrentProvider.Items(29).FindRecNumOfId("SignalSystemId", intNetworkSigSysID)
+                intSigsysrec = objTier.CurrentProvider.Items(29).FindRecNumOfId("SignalSystemId", intNetworkSigSysID, CVOptBase.optBaseOne)
                 ' Check that we have a Record Number
                 If intSigsysrec = -1 Then
                     strMsg = Resources.SelcallRecordNumberNotSet

@@ -175,11 +175,11 @@ Public Class clsSerialPortSettings
     ''' it.
     ''' </summary>
     Private Sub EnableDisableSerialPorts(ByVal destProvider As Types.Iprovider,
-        Optional ByVal enableGps As XpaCore.dsdbm_enable_t = 0,
-        Optional ByVal enableCcdi As XpaCore.dsdbm_enable_t = 0,
-        Optional ByVal enableMap27 As XpaCore.dsdbm_enable_t = 0,
-        Optional ByVal enablePpp As XpaCore.dsdbm_enable_t = 0,
-        Optional ByVal enablePai As XpaCore.dsdbm_enable_t = 0)
+        Optional ByVal enableGps As dsdbm_enable_t = 0,
+        Optional ByVal enableCcdi As dsdbm_enable_t = 0,
+        Optional ByVal enableMap27 As dsdbm_enable_t = 0,
+        Optional ByVal enablePpp As dsdbm_enable_t = 0,
+        Optional ByVal enablePai As dsdbm_enable_t = 0)
 
         Dim gpsItem As Types.IdbItem = destProvider.Items(69)
         ' While GPS sits on port 2 its enable field is left untouched, whatever enableGps says.
@@ -209,7 +209,7 @@ Public Class clsSerialPortSettings
     ''' </summary>
     Public Sub TransferToPortable(ByVal sourceProvider As Types.Iprovider, ByVal destProvider As Types.Iprovider)
         Dim lblnGpsEnabled, lblnCcdiEnabled, lblnMap27Enabled, lblnPppEnabled, lblnPaiEnabled As Boolean
-        Dim lenumCcdiValue, lenumMap27Value As XpaCore.dsdbm_enable_t
+        Dim lenumCcdiValue, lenumMap27Value As dsdbm_enable_t
 
         Dim gpsItem As Types.IdbItem = sourceProvider.Items(69)
         lblnGpsEnabled = (gpsItem.Fields("DSDBM_GPS_SERIAL_PORT_ENABLED").ValueLong = 1) AndAlso (gpsItem.Fields("GPSSerialPort").ValueLong <> 2)
@@ -228,15 +228,15 @@ Public Class clsSerialPortSettings
         End If
 
         If lblnGpsEnabled Then
-            EnableDisableSerialPorts(destProvider, enableGps:=XpaCore.dsdbm_enable_t.DSDBM_ENABLE_ENABLE)
+            EnableDisableSerialPorts(destProvider, enableGps:=dsdbm_enable_t.DSDBM_ENABLED)
         ElseIf lblnCcdiEnabled Or lblnMap27Enabled Then
-            lenumCcdiValue = If(lblnCcdiEnabled, XpaCore.dsdbm_enable_t.DSDBM_ENABLE_ENABLE, XpaCore.dsdbm_enable_t.DSDBM_ENABLE_DISABLE)
-            lenumMap27Value = If(lblnMap27Enabled, XpaCore.dsdbm_enable_t.DSDBM_ENABLE_ENABLE, XpaCore.dsdbm_enable_t.DSDBM_ENABLE_DISABLE)
+            lenumCcdiValue = If(lblnCcdiEnabled, dsdbm_enable_t.DSDBM_ENABLED, dsdbm_enable_t.DSDBM_DISABLED)
+            lenumMap27Value = If(lblnMap27Enabled, dsdbm_enable_t.DSDBM_ENABLED, dsdbm_enable_t.DSDBM_DISABLED)
             EnableDisableSerialPorts(destProvider, enableCcdi:=lenumCcdiValue, enableMap27:=lenumMap27Value)
         ElseIf lblnPppEnabled Then
-            EnableDisableSerialPorts(destProvider, enablePpp:=XpaCore.dsdbm_enable_t.DSDBM_ENABLE_ENABLE)
+            EnableDisableSerialPorts(destProvider, enablePpp:=dsdbm_enable_t.DSDBM_ENABLED)
         ElseIf lblnPaiEnabled Then
-            EnableDisableSerialPorts(destProvider, enablePai:=XpaCore.dsdbm_enable_t.DSDBM_ENABLE_ENABLE)
+            EnableDisableSerialPorts(destProvider, enablePai:=dsdbm_enable_t.DSDBM_ENABLED)
         End If
 
         EnsureBaudRateValidForPortableGps(destProvider)
@@ -853,7 +853,7 @@ Public Class clsSerialPortSettings
     ''' can apply a different rule.
     ''' </summary>
     Overridable Sub EnsureBaudRateValidForPortableGps(ByVal provider As Types.Iprovider)
-        Dim gpsSerialPort As XpaCore.siscm_dbPortId_t = CType(provider.Items(69).Fields("GPSSerialPort").ValueLong, XpaCore.siscm_dbPortId_t)
+        Dim gpsSerialPort As dsdbm_portId_t = CType(provider.Items(69).Fields("GPSSerialPort").ValueLong, dsdbm_portId_t)
         If XpaCore.CommonGlobals.IsPortable(provider) AndAlso gpsSerialPort = 2 Then
             provider.Items(69).Fields("GPSBaudRate").ValueLong = 3
         End If
@@ -870,7 +870,7 @@ Public Class clsSerialPortSettings
                 tier.Messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.PppNotSupportedInOlderDatabaseVersions, vbExclamation)
                 Return False
             Else
-                destinationProvider.Items(9).Fields("DataCCDIPort").ResetToDefault()
+                destinationProvider.Items(9).Fields("DataCCDIPort").ResetToDefault(1)
             End If
         End If
         Return True

@@ -44,9 +44,9 @@ Public Class clsStatusLists
         End Get
     End Property
 
-    Protected Overrides ReadOnly Property ListLabelType() As XpaCore.dsdbm_alphaLabelType_t
+    Protected Overrides ReadOnly Property ListLabelType() As dsdbm_alphaLabelType_t
         Get
-            Return XpaCore.dsdbm_alphaLabelType_t.dsdbm_statuslist_label
+            Return dsdbm_alphaLabelType_t.DSDBM_ALT_STATUSLIST_SET
         End Get
     End Property
 
@@ -86,9 +86,9 @@ Public Class clsStatusLists
         End Get
     End Property
 
-    Protected Overrides ReadOnly Property MemberLabelType() As XpaCore.dsdbm_alphaLabelType_t
+    Protected Overrides ReadOnly Property MemberLabelType() As dsdbm_alphaLabelType_t
         Get
-            Return XpaCore.dsdbm_alphaLabelType_t.dsdbm_status_label
+            Return dsdbm_alphaLabelType_t.DSDBM_ALT_STATUSID
         End Get
     End Property
 
@@ -644,7 +644,7 @@ Public Class clsStatusLists
             'Order the status list member set by status list id
             objSort(0) = .Items(XpaCore.dsdbm_items_main.DSDBM_STATUSID_MEMBER_SET).Fields("DSDBM_STATUSID_MEMBER_SET_ID")
             objSort(1) = .Items(XpaCore.dsdbm_items_main.DSDBM_STATUSID_MEMBER_SET).Fields("DSDBM_STATUS_ID")
-            .Items(XpaCore.dsdbm_items_main.DSDBM_STATUSID_MEMBER_SET).SortValuesByField(objSort)
+            .Items(XpaCore.dsdbm_items_main.DSDBM_STATUSID_MEMBER_SET).SortValuesByField(objSort, -1)
 
             'Get current status list record (from dsdbm_current_statuslist_set_record)
             lngListSetRecNr = .Field("1107.DSDBM_CURRENT_STATUSLIST_SET_RECORD").ValueLong(1)
@@ -741,7 +741,7 @@ Public Class clsStatusLists
         Dim lngRecordNr As Integer
 
         lngRecordNr = objItem208.FindMatch({"DSDBM_STATUS_ID", "DSDBM_STATUSID_MEMBER_SET_ID"}, _
-                                             New Integer() {lngListMemberId, listId}, Types.MatchType.MatchAll)
+                                             New Object() {lngListMemberId, listId}, Types.MatchType.mtFirst)
 
         ' Each entry is the upper-cased label followed by the member record number, right-aligned
         ' in 10 characters. Equal labels therefore stay distinct, and sorting ignores case.
@@ -820,7 +820,7 @@ Public Class clsStatusLists
                     'Order the status list member set.
                     objSort(0) = .Field("208.DSDBM_STATUSID_MEMBER_SET_ID")
                     objSort(1) = .Field("208.DSDBM_STATUS_ID")
-                    .Items(XpaCore.dsdbm_items_main.DSDBM_STATUSID_MEMBER_SET).SortValuesByField(objSort)
+                    .Items(XpaCore.dsdbm_items_main.DSDBM_STATUSID_MEMBER_SET).SortValuesByField(objSort, -1)
 
                 End If
 
@@ -1023,7 +1023,7 @@ Public Class clsStatusLists
                     'Order the status member set by status list id and status id, also resort in memory.
                     objSort(0) = .Field("208.DSDBM_STATUSID_MEMBER_SET_ID")
                     objSort(1) = .Field("208.DSDBM_STATUS_ID")
-                    .Items(XpaCore.dsdbm_items_main.DSDBM_STATUSID_MEMBER_SET).SortValuesByField(objSort)
+                    .Items(XpaCore.dsdbm_items_main.DSDBM_STATUSID_MEMBER_SET).SortValuesByField(objSort, -1)
 
                     'If the lone worker status field exists
                     If .DoesFieldExist("DSDBM_NETWORK_APCO_LONEWORKER_STATUS") Then
@@ -1227,7 +1227,7 @@ Public Class clsStatusLists
                 'Order the status member set by status list id and status id
                 objSort(0) = .Field("208.DSDBM_STATUSID_MEMBER_SET_ID")
                 objSort(1) = .Field("208.DSDBM_STATUS_ID")
-                .Items(XpaCore.dsdbm_items_main.DSDBM_STATUSID_MEMBER_SET).SortValuesByField(objSort)
+                .Items(XpaCore.dsdbm_items_main.DSDBM_STATUSID_MEMBER_SET).SortValuesByField(objSort, -1)
 
                 blnProcessOK = True
 

@@ -132,7 +132,7 @@ Friend Class clsStatuses
     ' ring holds 101 records including the header. Values without a label get an empty label.
     For lngStatusVal = 0 To 99
       lngRec = xItemAutoAckLabelAlpha.AddRecord
-      lngPrevLabel = xItemStatusLabelsHome.FindRecNumOfId("DSDBM_HOME_STATUS_LABELS_VALUE", lngStatusVal)
+      lngPrevLabel = xItemStatusLabelsHome.FindRecNumOfId("DSDBM_HOME_STATUS_LABELS_VALUE", lngStatusVal, CVOptBase.optBaseOne)
       If lngPrevLabel <> -1 Then
         xItemAutoAckLabelAlpha.Fields("DSDBM_ALPHA_LABEL_LABEL").ValueString(lngRec) = xItemStatusLabelsHome.Fields("DSDBM_HOME_STATUS_LABELS_LABEL").ValueString(lngPrevLabel)
         ' The home label keeps the zero-based index of its item 73 record. ConstructHomeStatuses
@@ -178,7 +178,7 @@ Friend Class clsStatuses
           stateA = lowItems3.Fields("DSDBM_HOME_STATUS_LABELS_VALUE").ValueLong(statusRecord)
           ' A home label whose value is already a control status value in item 1115 is left out of
           ' the filtered list.
-          If prov.Items(1115).FindRecNumOfId("ValueTracker", stateA) = -1 Then
+          If prov.Items(1115).FindRecNumOfId("ValueTracker", stateA, CVOptBase.optBaseOne) = -1 Then
             newRecord = lowItems.AddRecord
             lowItems.Fields("DSDBM_HOME_STATUS_VALUE").ValueLong(newRecord) = stateA
             lowItems.Fields("DSDBM_HOME_STATUS_LABEL").ValueString(newRecord) = lowItems3.Fields("DSDBM_HOME_STATUS_LABELS_LABEL").ValueString(statusRecord)
@@ -261,7 +261,7 @@ Friend Class clsStatuses
     lngTotCtrlStat = xItemTempHomeStatus.RecordCount
     If lngTotCtrlStat <> 0 Then
       For lngTritiumSelcallStatNum = 1 To lngTotCtrlStat
-        lngRealNewRec = xItemHomeStatus.FindRecNumOfId("DSDBM_HOME_STATUS_LABELS_VALUE", xItemTempHomeStatus.Fields("DSDBM_HOME_PROGIO_STATUS_VALUE").ValueLong(lngTritiumSelcallStatNum))
+        lngRealNewRec = xItemHomeStatus.FindRecNumOfId("DSDBM_HOME_STATUS_LABELS_VALUE", xItemTempHomeStatus.Fields("DSDBM_HOME_PROGIO_STATUS_VALUE").ValueLong(lngTritiumSelcallStatNum), CVOptBase.optBaseOne)
         If lngRealNewRec = -1 Then
           lngRealNewRec = xItemHomeStatus.AddRecord
         End If
@@ -341,7 +341,7 @@ Friend Class clsStatuses
           ' A digital output status takes over the home label with the same value. The label moves
           ' into item 1132 with its control type and is deleted from item 77, so each value sits
           ' in only one of the two tables.
-          nextAval = xItemHomeStatControlHome.FindRecNumOfId("DSDBM_HOME_STATUS_LABELS_VALUE", lngProgIOStatusVal)
+          nextAval = xItemHomeStatControlHome.FindRecNumOfId("DSDBM_HOME_STATUS_LABELS_VALUE", lngProgIOStatusVal, CVOptBase.optBaseOne)
           If nextAval <> -1 Then
             collectProgIOAndStatHome = xItemHomeStatControlHome.Fields("DSDBM_HOME_STATUS_LABELS_ALPHA_REF").ValueLong(nextAval)
             collectProgIOAndStatHome = collectProgIOAndStatHome + 1 'Due to base 0
@@ -1106,7 +1106,7 @@ Friend Class clsStatuses
     sValPad = String.Empty
 
     ' A disabled control status needs no Tx processing, so it always passes.
-    If value = pcapps_controlStatus_t.PCAPPS_CTRL_STAT_DISABLED Then Return True
+    If value = pcapps_controlStatus_t.PCAPPS_CONTROL_STATUS_NO Then Return True
 
     With objTier.CurrentProvider
       val = .Items(1115).Fields("ValueTracker").ValueLong(lngRec)

@@ -1,8 +1,5 @@
-Imports UI.XpaUtils.Utils
 Imports ComVectorLib1
 Imports Types
-Imports UI.HelpContextIDs
-Imports UI.SharedUI
 
 ''' <summary>
 ''' Keeps sub-audible codes in step between the channel/trunk mode tables and the Subaudible

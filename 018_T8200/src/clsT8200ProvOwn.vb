@@ -52,7 +52,7 @@ Public Class clsT8200ProvOwn
     ''' did not match a case in the function..which shouldn't ever happen because the entry wouldn't exist in the mapping file
     ''' unless a case in this function was taking care of the value.</returns>
     ''' <remarks></remarks>    
-    Public Function BackwardsCompatibility(objTier As Types.Itier, SourceKey As String, SourceProvider As Types.Iprovider, DestKey As String, destProvider As Types.Iprovider, blnLastBackwardsCompatibilityCall As Boolean) As Boolean Implements Types.IproviderOwner.BackwardsCompatibility
+    Public Function BackwardsCompatibility(objTier As Types.Itier, SourceKey As String, SourceProvider As Types.Iprovider, DestKey As String, destProvider As Types.Iprovider, blnLastBackwardsCompatibilityCall As Boolean) As Boolean Implements Types.IproviderOwner.RunBackwardsCompatibility
         ' There is no model-specific branching here. The module decides both the translation and
         ' the return value.
         Return modBackwardsCompatibility.BackwardsCompatibility(objTier, SourceKey, SourceProvider, DestKey, destProvider, blnLastBackwardsCompatibilityCall)
@@ -140,7 +140,7 @@ Public Class clsT8200ProvOwn
         ' case or it will never match.
         Select Case foreignKeyUiid.ToUpper
             Case "CHANNELZONEID", "GROUPZONEID"
-                Return New Types.ForeignKeyRelationship(mintReferenceItemNumber:=1119, mstrReferenceField:="ZoneId", mstrDisplayField:="ZoneLabel")
+                Return New Types.ForeignKeyRelationship(1119, "ZoneId", "ZoneLabel", True)
             Case "MEMBERGROUPID"
                 Return New Types.ForeignKeyRelationship(1016,
                                                         "GroupIDTracker",
@@ -151,9 +151,7 @@ Public Class clsT8200ProvOwn
             Case "CHANNELNETWORKID_T9K"
                 ' The network relationship is marked as not included on APCO programming tiers.
                 isIncluded = (Not CommonGlobals.IsApcoProgTier(Me._primaryTier.CurrentTierInfo.TierName))
-                Return New Types.ForeignKeyRelationship(mintReferenceItemNumber:=21,
-                                   mstrReferenceField:="NetworkIDTracker",
-                                   mstrDisplayField:="DSDBM_NETWORK_NAME_FOR_SERVICE_KIT", blninculded:=isIncluded)
+                Return New Types.ForeignKeyRelationship(21, "NetworkIDTracker", "DSDBM_NETWORK_NAME_FOR_SERVICE_KIT", isIncluded)
             Case "NETWORKSIGNALLINGID"
                 'Return the generic relationship from the channelProfiles Utility
                 Return gobjLocalTier.ChannelProfiles.GetSignallingTypeRelationship(provider, foreignKeyRecordNumber)
@@ -164,9 +162,7 @@ Public Class clsT8200ProvOwn
                 Dim calForeignKeyRelaitonship As New CommonTier.ForeignKeyRelationships.CallListForeignKeyRelationship()
                 Return calForeignKeyRelaitonship.GetParentRelationship()
             Case "DSDBM_NETWORK_STATUSID_SET_ID"
-                Return New Types.ForeignKeyRelationship(mintReferenceItemNumber:=207,
-                                                        mstrReferenceField:="DSDBM_STATUSLIST_SET_ID",
-                                                        mstrDisplayField:="DSDBM_STATUS_LIST_VFIELD_LABEL")
+                Return New Types.ForeignKeyRelationship(207, "DSDBM_STATUSLIST_SET_ID", "DSDBM_STATUS_LIST_VFIELD_LABEL", True)
 
             Case "DSDBM_CHANNEL_TALKGROUP_ID"
                 Return gobjLocalTier.Talkgroups.GetChannelTalkgroupRelationship(provider, foreignKeyRecordNumber)
@@ -176,9 +172,7 @@ Public Class clsT8200ProvOwn
                 Return audibleRelationship.GetChildRelationship(provider, foreignKeyRecordNumber)
 
             Case "DSDBM_NETWORK_REPORT_TRIGGER_PROFILE_ID", "DSDBM_MPT_REPORT_TRIGGER_PROFILE_ID"
-                Return New Types.ForeignKeyRelationship(mintReferenceItemNumber:=45,
-                                                                                      mstrReferenceField:="DSDBM_GPS_REPORT_TRIGGERS_PROFILE_ID",
-                                                                                      mstrDisplayField:="DSDBM_GPS_REPORT_TRIGGERS_PROFILE_LABEL")
+                Return New Types.ForeignKeyRelationship(45, "DSDBM_GPS_REPORT_TRIGGERS_PROFILE_ID", "DSDBM_GPS_REPORT_TRIGGERS_PROFILE_LABEL", True)
 
             ' The delegate is called without a Nothing check.
             Case Else
@@ -228,7 +222,7 @@ Public Class clsT8200ProvOwn
     ''' <remarks></remarks>
     Sub GetFrequencyRanges(ByRef Band As Integer, ByRef RxMin As Integer, ByRef RxMax As Integer, ByRef TxMin As Integer, ByRef TxMax As Integer, ByRef Divisor As String) Implements Types.IproviderOwner.GetFrequencyRanges
 
-        Dim lclBandLimits As ChanBandLimits
+        Dim lclBandLimits As T9000.ChanBandLimits
         'Lookup the minimum and maximum frequency, as well as the divisor for a band.
         lclBandLimits = GetBandLimitsByBandEnum(Band).Clone
         ' Transmit and receive ranges come from the same band limits, so TxMin and TxMax always
@@ -424,7 +418,7 @@ Public Class clsT8200ProvOwn
             gobjLocalTier.StatusLists.OnPostReadProcessing(Me._primaryTier)
 
             'Generate GPS Reports data table from raw items on the provider.
-            gobjLocalTier.GPS.PostReadProcessing(Me._primaryTier.CurrentProvider, Me._primaryTier.Messenger, gobjLocalTier.AlphaLabelUtil)
+            gobjLocalTier.GPS.PostReadProcessing(Me._primaryTier.CurrentProvider, Me._primaryTier.Messenger)
 
 
         End If
@@ -620,7 +614,7 @@ Public Class clsT8200ProvOwn
             gobjLocalTier.StatusLists.OnPrewriteProcessing(Me._primaryTier)
 
             'Create Aphavar strings for GPS Reports
-            gobjLocalTier.GPS.PreWriteProcessing(Me._primaryTier.CurrentProvider, gobjLocalTier.AlphaLabelUtil)
+            gobjLocalTier.GPS.PreWriteProcessing(Me._primaryTier.CurrentProvider)
 
         End If
 
@@ -682,22 +676,22 @@ Public Class clsT8200ProvOwn
                 ' Only item 148 is checked here, so item 100 must exist whenever 148 does. The
                 ' direction is the reverse of MapFromControlHead: 148 is the source and 100 the
                 ' target, record 1 only.
-                gobjLocalTier.UI.MapFieldToControlHead(Me._primaryTier, objProvider, "148.DSDBM_MPT_CALL_QUEUED_ALERT_TIME", strFieldName:="100.DSDBM_MPT_CALL_QUEUED_ALERT_TIME", lngRecordNumber:=1)
-                gobjLocalTier.UI.MapFieldToControlHead(Me._primaryTier, objProvider, "148.DSDBM_MPT_OUT_OF_SERVICE_HOLD_TIME", strFieldName:="100.DSDBM_MPT_OUT_OF_SERVICE_HOLD_TIME", lngRecordNumber:=1)
-                gobjLocalTier.UI.MapFieldToControlHead(Me._primaryTier, objProvider, "148.DSDBM_MPT_DISPLAY_LAST_INCOMING_CALL", strFieldName:="100.DSDBM_MPT_DISPLAY_LAST_INCOMING_CALL", lngRecordNumber:=1)
-                gobjLocalTier.UI.MapFieldToControlHead(Me._primaryTier, objProvider, "148.DSDBM_MPT_IDLE_DISPLAY", strFieldName:="100.DSDBM_MPT_IDLE_DISPLAY", lngRecordNumber:=1)
+                gobjLocalTier.UI.MapFieldToControlHead(Me._primaryTier, objProvider, "148.DSDBM_MPT_CALL_QUEUED_ALERT_TIME", strHeadFieldName:="100.DSDBM_MPT_CALL_QUEUED_ALERT_TIME", lngRecordNr:=1)
+                gobjLocalTier.UI.MapFieldToControlHead(Me._primaryTier, objProvider, "148.DSDBM_MPT_OUT_OF_SERVICE_HOLD_TIME", strHeadFieldName:="100.DSDBM_MPT_OUT_OF_SERVICE_HOLD_TIME", lngRecordNr:=1)
+                gobjLocalTier.UI.MapFieldToControlHead(Me._primaryTier, objProvider, "148.DSDBM_MPT_DISPLAY_LAST_INCOMING_CALL", strHeadFieldName:="100.DSDBM_MPT_DISPLAY_LAST_INCOMING_CALL", lngRecordNr:=1)
+                gobjLocalTier.UI.MapFieldToControlHead(Me._primaryTier, objProvider, "148.DSDBM_MPT_IDLE_DISPLAY", strHeadFieldName:="100.DSDBM_MPT_IDLE_DISPLAY", lngRecordNr:=1)
             End If
 
             'Map Back to Idle Timer Appropriately
             If objProvider.Items(38).Fields.Exists("DSDBM_BACK_TO_IDLE_TIMEOUT") Then
                 ' Item 38 is indexed without an Exists check, so it must exist on every provider
                 ' with more than one partition. Only the field's presence is tested.
-                gobjLocalTier.UI.MapFieldToControlHead(Me._primaryTier, objProvider, "38.DSDBM_BACK_TO_IDLE_TIMEOUT", strFieldName:="38.DSDBM_BACK_TO_IDLE_TIMEOUT", lngRecordNumber:=1)
+                gobjLocalTier.UI.MapFieldToControlHead(Me._primaryTier, objProvider, "38.DSDBM_BACK_TO_IDLE_TIMEOUT", strHeadFieldName:="38.DSDBM_BACK_TO_IDLE_TIMEOUT", lngRecordNr:=1)
             End If
 
             'Map Dynamic Volume controls appropriately
             If objProvider.Items(38).Fields.Exists("DSDBM_UI_DYNAMIC_VOLUME_LEVEL") Then
-                gobjLocalTier.UI.MapFieldToControlHead(Me._primaryTier, objProvider, "38.DSDBM_UI_DYNAMIC_VOLUME_LEVEL", strFieldName:="38.DSDBM_UI_DYNAMIC_VOLUME_LEVEL", lngRecordNumber:=1)
+                gobjLocalTier.UI.MapFieldToControlHead(Me._primaryTier, objProvider, "38.DSDBM_UI_DYNAMIC_VOLUME_LEVEL", strHeadFieldName:="38.DSDBM_UI_DYNAMIC_VOLUME_LEVEL", lngRecordNr:=1)
             End If
 
             If Me._primaryTier.TierName <> "TM8200" Then
@@ -770,14 +764,14 @@ Public Class clsT8200ProvOwn
                 If objProvider.Items.Exists(148) AndAlso objProvider.Items.Exists(100) Then
                     ' Both the head item 100 and the torso item 148 must exist before any MPT
                     ' field is copied back.
-                    gobjLocalTier.UI.MapFieldFromControlHead(Me._primaryTier, objProvider, "100.DSDBM_MPT_CALL_QUEUED_ALERT_TIME", strFieldName:="148.DSDBM_MPT_CALL_QUEUED_ALERT_TIME", lngRecordNumber:=1)
-                    gobjLocalTier.UI.MapFieldFromControlHead(Me._primaryTier, objProvider, "100.DSDBM_MPT_OUT_OF_SERVICE_HOLD_TIME", strFieldName:="148.DSDBM_MPT_OUT_OF_SERVICE_HOLD_TIME", lngRecordNumber:=1)
-                    gobjLocalTier.UI.MapFieldFromControlHead(Me._primaryTier, objProvider, "100.DSDBM_MPT_DISPLAY_LAST_INCOMING_CALL", strFieldName:="148.DSDBM_MPT_DISPLAY_LAST_INCOMING_CALL", lngRecordNumber:=1)
-                    gobjLocalTier.UI.MapFieldFromControlHead(Me._primaryTier, objProvider, "100.DSDBM_MPT_IDLE_DISPLAY", strFieldName:="148.DSDBM_MPT_IDLE_DISPLAY", lngRecordNumber:=1)
+                    gobjLocalTier.UI.MapFieldFromControlHead(Me._primaryTier, objProvider, "100.DSDBM_MPT_CALL_QUEUED_ALERT_TIME", strTorsoFieldName:="148.DSDBM_MPT_CALL_QUEUED_ALERT_TIME", lngRecordNr:=1)
+                    gobjLocalTier.UI.MapFieldFromControlHead(Me._primaryTier, objProvider, "100.DSDBM_MPT_OUT_OF_SERVICE_HOLD_TIME", strTorsoFieldName:="148.DSDBM_MPT_OUT_OF_SERVICE_HOLD_TIME", lngRecordNr:=1)
+                    gobjLocalTier.UI.MapFieldFromControlHead(Me._primaryTier, objProvider, "100.DSDBM_MPT_DISPLAY_LAST_INCOMING_CALL", strTorsoFieldName:="148.DSDBM_MPT_DISPLAY_LAST_INCOMING_CALL", lngRecordNr:=1)
+                    gobjLocalTier.UI.MapFieldFromControlHead(Me._primaryTier, objProvider, "100.DSDBM_MPT_IDLE_DISPLAY", strTorsoFieldName:="148.DSDBM_MPT_IDLE_DISPLAY", lngRecordNr:=1)
                 End If
 
                 'Map Back to Idle Timer Appropriately
-                gobjLocalTier.UI.MapFieldFromControlHead(Me._primaryTier, objProvider, "38.DSDBM_BACK_TO_IDLE_TIMEOUT", strFieldName:="38.DSDBM_BACK_TO_IDLE_TIMEOUT", lngRecordNumber:=1)
+                gobjLocalTier.UI.MapFieldFromControlHead(Me._primaryTier, objProvider, "38.DSDBM_BACK_TO_IDLE_TIMEOUT", strTorsoFieldName:="38.DSDBM_BACK_TO_IDLE_TIMEOUT", lngRecordNr:=1)
 
             End If
 
@@ -857,7 +851,7 @@ Public Class clsT8200ProvOwn
 
             arrCols(0) = .Fields("FreeFormSigSysID")
             arrCols(1) = .Fields("FreeFormSeqID")
-            .SortValuesByField(arrCols)
+            .SortValuesByField(arrCols, -1)
 
         End With
 
@@ -878,7 +872,7 @@ Public Class clsT8200ProvOwn
             End If
 
             arrCols(0) = .Fields("DSDBM_SELCALL_FIXED_FORMAT_SEQ_TYPE")
-            .SortValuesByField(arrCols)
+            .SortValuesByField(arrCols, -1)
 
         End With
 
@@ -897,7 +891,7 @@ Public Class clsT8200ProvOwn
 
             arrCols(0) = .Fields("DTMFNetworkPresetSeqSigSysID")
             arrCols(1) = .Fields("DTMFNetworkPresetSeqType")
-            .SortValuesByField(arrCols)
+            .SortValuesByField(arrCols, -1)
 
         End With
 
@@ -909,7 +903,7 @@ Public Class clsT8200ProvOwn
             arrCols(0) = .Fields("DSDBM_PRESET_CALL_ZONE_REF")
             arrCols(1) = .Fields("DSDBM_PRESET_CALL_CHANNEL_REF")
             arrCols(2) = .Fields("DSDBM_DTMF_CHANNEL_PRESET_CALL_ID")
-            .SortValuesByField(arrCols)
+            .SortValuesByField(arrCols, -1)
 
         End With
 
@@ -924,7 +918,7 @@ Public Class clsT8200ProvOwn
 
             arrCols(0) = .Fields("DTMFChannelPresetSeqSigSysID")
             arrCols(1) = .Fields("DTMFChannelPresetSeqType")
-            .SortValuesByField(arrCols)
+            .SortValuesByField(arrCols, -1)
 
         End With
 
@@ -933,7 +927,7 @@ Public Class clsT8200ProvOwn
 
             arrCols(0) = .Fields("DTMFPatchSeqNetworkID")
             arrCols(1) = .Fields("DTMFPatchSeqSequenceType")
-            .SortValuesByField(arrCols)
+            .SortValuesByField(arrCols, -1)
 
         End With
 
@@ -945,7 +939,7 @@ Public Class clsT8200ProvOwn
 
                 arrCols(0) = .Fields("DSDBM_CONV_ANI_DECODE_NETWORK_ID")
                 arrCols(1) = .Fields("DSDBM_CONV_ANI_DECODE_SEQUENCE_UI")
-                .SortValuesByField(arrCols)
+                .SortValuesByField(arrCols, -1)
 
             End With
 

@@ -1,7 +1,5 @@
-Imports Garteno.Utilities.Math
 Imports Types
 Imports XpaCore
-Imports ComInterfaceLib
 Imports Garteno.XpaPublicInterface
 
 ''' <summary>
@@ -38,7 +36,7 @@ Public Class clsT8200Tier
     ''' then told that this tier is the primary. CurrentTierInfo must already be set, otherwise the
     ''' first line throws.
     ''' </summary>
-    Public Function Activate() As Boolean
+    Public Function Activate() As Boolean Implements Itier.Activate
         UpdateBandLimits(mobjTierInfo.TierName)
         mobjProvOwner.Initialize(Me, _delegateTier)
         mobjTierValidator.Initialize(Me, _delegateTier, mobjValidator)
@@ -323,10 +321,10 @@ Public Class clsT8200TierValidator
     End Function
 
     ' Trigger functionality for the T8200
-    Public Function ExecuteByTriggerID(triggerID As String, recordNumber As Integer) As Boolean Implements ItierValidator.ExecuteByTriggerID
+    Public Function ExecuteByTriggerID(triggerID As String, recordNumber As Integer, ParamArray arguments As Object()) As Boolean Implements ItierValidator.ExecuteByTriggerID
         ' Because of OrElse, the T8200 trigger runs only when the delegate's validator returns
         ' False for this trigger.
-        Return _delegateTier.Validator.ExecuteByTriggerID(triggerID, recordNumber) OrElse modvalT8200Trigger.ExecuteByTriggerID(_primaryTier, triggerID)
+        Return _delegateTier.Validator.ExecuteByTriggerID(triggerID, recordNumber, arguments) OrElse modvalT8200Trigger.ExecuteByTriggerID(_primaryTier, triggerID)
     End Function
 
     Public Function ExitFocusByUIID(uiid As String, value As Object, recordNumber As Integer) As Boolean Implements ItierValidator.ExitFocusByUIID
@@ -426,7 +424,7 @@ Public Class clsT8200TierValidator
                 gobjLocalTier.ChannelProfiles.OnSignallingIdOrTypeChanged(_primaryTier, CType(oldValue, Integer), currentSignallingType, recordNumber)
             Case "DSDBM_CLOCK_ENABLED"
                 ' For this UIID, oldValue holds the previous enable state of the clock.
-                gobjLocalTier.Clock.OnEnableClockValidated(_primaryTier.CurrentProvider, _primaryTier.Messenger, gobjLocalTier.MenuEdit, gobjLocalTier.KeySettings, CType(oldValue, dsdbm_enable_t))
+                gobjLocalTier.Clock.OnEnableClockValidated(_primaryTier.CurrentProvider, _primaryTier.Messenger, CType(oldValue, dsdbm_enable_t))
             Case "DSDBM_APCO_MENU_ENABLED", "DSDBM_TRUNKED_MENU_ENABLED", "DSDBM_CONV_MENU_ENABLED"
                 gobjLocalTier.MenuEdit.MenuItemValidated(_primaryTier, uiid, recordNumber)
             Case "DSDBM_ANN_PREFIX"
@@ -467,7 +465,7 @@ Public Class clsT8200TierValidator
             Case "DSDBM_DISPLAY_LAST_DIALLED_CALL"
                 gobjLocalTier.ConvP25IdleDisplay.OnDisplayLastDialledCallValidated(_primaryTier.CurrentProvider)
             Case "DSDBM_CURRENT_REPORT_TRIGGER_PROFILE_RECORD"
-                gobjLocalTier.GPS.OnCurrentReportTriggerProfileChanged(_primaryTier.CurrentProvider, _primaryTier.Messenger)
+                gobjLocalTier.GPS.OnCurrentProfileChanged(_primaryTier.CurrentProvider, _primaryTier.Messenger)
             Case "DSDBM_SPECS_ALLOW_PROG_MODE_WHEN_INHIBITED"
                 gobjLocalTier.RadioSpecifications.ResetUninhibitViaProgramIfRequired(_primaryTier.CurrentProvider)
             Case Else
@@ -483,6 +481,19 @@ Public Class clsT8200TierValidator
             _validator = objNewValidator
         End Set
     End Property
+
+    Public Function HowManyRowsCanBeAddedToGrid(gridId As String) As Integer Implements ItierValidator.HowManyRowsCanBeAddedToGrid
+        Select Case gridId
+            Case "Channels9000"
+                Return _primaryTier.CurrentProvider.Items(5).MaxRecords - modvalT8200AddRecord.ChannelCount8200(_primaryTier)
+            Case Else
+                Return _delegateTier.Validator.HowManyRowsCanBeAddedToGrid(gridId)
+        End Select
+    End Function
+
+    Public Sub AddSideEffect(sideEffect As Action) Implements ItierValidator.AddSideEffect
+        _validator.AddSideEffect(sideEffect)
+    End Sub
 #End Region
 
 End Class

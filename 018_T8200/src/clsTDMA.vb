@@ -131,7 +131,7 @@ Friend Class clsTDMA
         Dim objProvider As Iprovider
 
         With objTier.CurrentProvider
-            objProvider = .self
+            objProvider = objTier.CurrentProvider
             With objProvider
                 blnUpdateUIOnFieldChange = .UpdateUIOnFieldChange
                 Try
@@ -139,8 +139,8 @@ Friend Class clsTDMA
                     ' restores the caller's setting even if sorting throws.
                     .UpdateUIOnFieldChange = True
                     ReDim arrSortFields(0)
-                    arrSortFields(0) = .self.Field("DSDBM_TDMA_CHANNEL_ID")
-                    .self.Items("DSDBM_TDMA_CHANNEL_ID").SortValuesByField(arrSortFields, -1)
+                    arrSortFields(0) = .Field("DSDBM_TDMA_CHANNEL_ID")
+                    .Items(81).SortValuesByField(arrSortFields, -1)
                     objTier.Messenger.RefreshGridByUIID("DSDBM_TDMA_CHANNEL_ID")
                 Finally
                     .UpdateUIOnFieldChange = blnUpdateUIOnFieldChange
@@ -238,8 +238,8 @@ Friend Class clsTDMA
         Dim objProvider As Iprovider
         Dim strDecimalSymbol As String
         Dim strRxErrMessage As String
-        Dim udtBandLimits As ChanBandLimits
-        Dim udtModuleBandLimits As ChanBandLimits
+        Dim udtBandLimits As T9000.ChanBandLimits
+        Dim udtModuleBandLimits As T9000.ChanBandLimits
         Dim blnIsRxValid As Boolean
         Dim blnChanSpacingIsStandard As Boolean
         Dim msgResult As MsgBoxResult
@@ -472,8 +472,8 @@ _Exit:
         Dim blnValsOutOfRange As Boolean
         Dim strErrMessage As String = String.Empty
 
-        Dim udtBandLimits As ChanBandLimits
-        Dim udtModuleBandLimits As ChanBandLimits
+        Dim udtBandLimits As T9000.ChanBandLimits
+        Dim udtModuleBandLimits As T9000.ChanBandLimits
         blnValsOutOfRange = False
         
         OnChangeBand = True
@@ -526,7 +526,7 @@ _Exit:
                     End If
                     ' For the VHF marine and military bands the noise blanker setting is kept. For
                     ' every other band it is forced off on each record.
-                    If udtBandLimits.BandType = XpaCore.pcapps_radiobands_t.rfbandVHFMarine_t Or udtBandLimits.BandType = XpaCore.pcapps_radiobands_t.rfbandVHFMilitary_t Or udtBandLimits.BandType = XpaCore.pcapps_radiobands_t.rfbandVHFMilitary30kHz_t Then Continue For
+                    If udtBandLimits.BandType = rfbandVHFMarine_t Or udtBandLimits.BandType = rfbandVHFMilitary_t Or udtBandLimits.BandType = rfbandVHFMilitary30kHz_t Then Continue For
                     .Fields.Item("DSDBM_TDMA_CHANNEL_NOISE_BLANKER_ENABLED").ValueLong(i) = 0
                 Next
             End With

@@ -6,7 +6,6 @@ Imports Types
 Imports XpaCore
 Imports XpaCore.CommonTier
 Imports XpaCore.CommonTier.ForeignKeyRelationships
-Imports XpaCore.modTierSupport
 Imports XpaCore.CommonGlobals
 Imports ComVectorLib1
 Imports TerminalSupportSoftwareResources.Properties
@@ -51,7 +50,7 @@ Public Class clsTalkgroups
 
     Protected Overrides ReadOnly Property ListLabelType() As dsdbm_alphaLabelType_t
         Get
-            Return dsdbm_alphaLabelType_t.Talk_Group_Sets
+            Return dsdbm_alphaLabelType_t.DSDBM_ALT_TALKGROUP_SET
         End Get
     End Property
 
@@ -97,7 +96,7 @@ Public Class clsTalkgroups
 
     Protected Overrides ReadOnly Property MemberLabelType() As dsdbm_alphaLabelType_t
         Get
-            Return dsdbm_alphaLabelType_t.Talk_Groups
+            Return dsdbm_alphaLabelType_t.DSDBM_ALT_TALKGROUP
         End Get
     End Property
 
@@ -147,7 +146,6 @@ Public Class clsTalkgroups
         selectedListId = CInt(value)
 
         talkgroupSetItem = tier.CurrentProvider.Items(dsdbm_items_main.TalkGroupSets)
-        talkgroupSetItem.RecordNumber = selectedListId
         Dim newListId = talkgroupSetItem.Fields(ListIdField).ValueLong(selectedListId)
 
         If Not GetVirtualTalkgroupsView(tier, newListId) Then

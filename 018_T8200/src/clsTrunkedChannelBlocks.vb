@@ -2,7 +2,6 @@ Option Strict Off
 Option Explicit On
 
 Imports Garteno.Utilities
-Imports ComVectorLib1.VectorExtensions
 Imports Types
 Imports XpaCore
 Imports Garteno.XpaPublicInterface
@@ -825,7 +824,7 @@ Friend Class clsTrunkedChannelBlocks
     Public Function OnChangeBand(objTier As Itier, lngValue As Integer, lngRec As Integer, ByRef blnConfirmed As Boolean) As Boolean
 
         Dim strMsg As String = String.Empty
-        Dim rxFreq As Integer, txFreq As Integer, bandLimits As ChanBandLimits
+        Dim rxFreq As Integer, txFreq As Integer, bandLimits As T9000.ChanBandLimits
         Dim noisy As Integer
         Dim trunkItemsNr() As Integer = {dsdbm_items_main.DSDBM_ITEM_MPT_TRUNKED_CHANNEL_BLOCK, dsdbm_items_main.DSDBM_ITEM_MPT_TEMP_TRUNKED_CHANNEL_BLOCK}, i As Integer
         Dim chanItem As IdbItem, blankerItem As IdbItem, recNum As Integer
@@ -1102,7 +1101,7 @@ Friend Class clsTrunkedChannelBlocks
                     dblFrequency = dblRxFreq + dblRxSpacing * (intChannel - intBlockStart)
 
                     ' Only need to check for 9000 dsdbmBand. 
-                    If Not modCommonGlobals.IsDMRTier(objTier.CurrentTierInfo.TierName) AndAlso mod9000BandLimits.IsBirdieChannel9000(dblFrequency, intBand) Then
+                    If Not XpaCore.CommonGlobals.IsDMRTier(objTier.CurrentTierInfo.TierName) AndAlso mod9000BandLimits.IsBirdieChannel9000(dblFrequency, intBand) Then
                         ' Channel 1 maps to element 0 bit 1 and channel 31 to element 0 bit 31.
                         ' Channel 32 maps to element 0 bit 0, and channel 33 to element 1 bit 1.
                         ' The 32 elements cover channels 1 to 1024.

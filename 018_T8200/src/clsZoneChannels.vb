@@ -63,7 +63,7 @@ Public Class clsZoneChannels
           For iLoop = 1 To objItem73.RecordCount                                          'loop through all labels
             eAlpType = fldAlphaType.ValueLong(iLoop)
             Select Case eAlpType
-              Case dsdbm_alphaLabelType_t.etDsdbmZone
+              Case dsdbm_alphaLabelType_t.DSDBM_ALT_ZONE
                 If (AddZoneToRaw(objItem73, objProvider, iLoop, lngZoneId) = False) Then
                   bRtn = False
                   Exit For
@@ -72,20 +72,20 @@ Public Class clsZoneChannels
                 ' group labels find their zone from it. All zone labels must therefore precede
                 ' group labels in item 73, which is how WriteZonesRecords writes them.
                 vlSort.Add(fldAlphaRef.ValueLong(iLoop))
-              Case dsdbm_alphaLabelType_t.etDsdbmChannel
+              Case dsdbm_alphaLabelType_t.DSDBM_ALT_CHANNEL
                 If (AddChannelLabelToRaw(objItem73, objProvider, iLoop, strAbbrev) = False) Then
                   bRtn = False
                   Exit For
                 End If
-              Case dsdbm_alphaLabelType_t.etDsdbmNameLabel
+              Case dsdbm_alphaLabelType_t.DSDBM_ALT_GLOBAL_PRESET
                 If (gobjLocalTier.GlobalPresets.AddNameLabelToRaw(objItem73, objProvider, iLoop) = False) Then
                   bRtn = False
                   Exit For
                 End If
-              Case dsdbm_alphaLabelType_t.etDsdbmScanListStepGroup, _
-                dsdbm_alphaLabelType_t.etDsdbmGroup, _
-                dsdbm_alphaLabelType_t.etDsdbmGroupEU, _
-                dsdbm_alphaLabelType_t.etDsdbmFixedGroup
+              Case dsdbm_alphaLabelType_t.DSDBM_ALT_SCAN_GROUP, _
+                dsdbm_alphaLabelType_t.DSDBM_ALT_FLEXI_SCAN_GROUP, _
+                dsdbm_alphaLabelType_t.DSDBM_ALT_INZONE_SCAN_GROUP, _
+                dsdbm_alphaLabelType_t.DSDBM_ALT_TALKGROUP_SCAN_GROUP
                 If (AddScanGroupLabelToRaw(objItem73, objProvider, iLoop, vlSort, strAbbrev) = False) Then
                   bRtn = False
                   Exit For
@@ -756,7 +756,7 @@ Public Class clsZoneChannels
 
           fldLabelID.ValueLong(lngDestRecord) = lngDestRecord - 1     'assign label record ID value equal to record number
           fldLabel.ValueString(lngDestRecord) = objZoneRaw.Fields("ZoneLabel").ValueString(lngSourceRecord)
-          fldAlpType.ValueLong(lngDestRecord) = dsdbm_alphaLabelType_t.etDsdbmZone  'assign zone label
+          fldAlpType.ValueLong(lngDestRecord) = dsdbm_alphaLabelType_t.DSDBM_ALT_ZONE  'assign zone label
 
           If lngSourceRecord <> 1 Then
             ' Links are ids (record minus one). Example: three zones at records 2, 3 and 4 get
@@ -1356,12 +1356,12 @@ Public Class clsZoneChannels
     Dim lngTxFreq As Int32
     Dim lngZone As Integer
     Dim strMsg As String = String.Empty
-    Dim BandLimits As ChanBandLimits
+    Dim BandLimits As T9000.ChanBandLimits
     Dim objItem As IdbItem
 
     OnChangeBand = True
 
-    Dim BandLimitsSource As ChanBandLimits = GetBandLimitsByBandEnum(lngBand)
+    Dim BandLimitsSource As T9000.ChanBandLimits = GetBandLimitsByBandEnum(lngBand)
     BandLimits = BandLimitsSource.Clone
 
     aryRecs(0) = 5
@@ -1417,9 +1417,9 @@ Public Class clsZoneChannels
             ' The noise blanker is cleared on every checked record unless the band type is one of
             ' these three.
             Select Case BandLimits.BandType
-              Case pcapps_radiobands_t.pscBand_vhf1A, _
-                pcapps_radiobands_t.pscBand_uhf1A, _
-                pcapps_radiobands_t.pscBand_uhf1B
+              Case pscBand_vhf1A, _
+                pscBand_uhf1A, _
+                pscBand_uhf1B
               Case Else
                 objItem.Fields("NoiseBlanker").ValueLong(iRecordNumber) = 0
             End Select
@@ -1598,7 +1598,7 @@ Public Class clsZoneChannels
       blnHidden = False
       strEntry = vGroupId(lngChanCount)
       'strings format zz-cccc-t-rrrr where t is the label type and rrrr the record number
-      strings = modCommonGlobals.SplitString(strEntry, "-", -1, CompareMethod.Binary)
+      strings = XpaCore.CommonGlobals.SplitString(strEntry, "-", -1, CompareMethod.Binary)
       ' Keys are sorted, so all entries of one zone are consecutive. A new zone prefix resets the
       ' per-zone markers to -1.
       If lngPrevZoneId <> CInt(strings(0)) Then 'we are on the next zone record
@@ -1616,14 +1616,14 @@ Public Class clsZoneChannels
 
       'generate the channel/group labels
       Select Case CInt(strings(2))
-        Case dsdbm_alphaLabelType_t.etDsdbmChannel
+        Case dsdbm_alphaLabelType_t.DSDBM_ALT_CHANNEL
           lngCibRec = CInt(strings(3))
           lngChanRec = fldChanRec.ValueLong(lngCibRec) + 1
           AddChannelEntry(objCibItem, fld73ChRef, fld73Lbl, fldCibLabel, fld71Label, lngChanRec, lngCibRec, lng73Rec, lng73Ref, strAbbrev)
-          lblStep = dsdbm_alphaLabelType_t.etDsdbmChannel
+          lblStep = dsdbm_alphaLabelType_t.DSDBM_ALT_CHANNEL
           blnHidden = (fld71Hidden.ValueLong(lngChanRec) = 1)
 
-        Case dsdbm_alphaLabelType_t.etDsdbmScanListStepGroup
+        Case dsdbm_alphaLabelType_t.DSDBM_ALT_SCAN_GROUP
           blnHidden = False
           lngGroupRec = CInt(strings(3))
           AddScanGroupEntry(fld16Ref, fldGroup, fld73ChRef, fld73Lbl, lngGroupRec, lng73Rec, strAbbrev)
@@ -1631,21 +1631,21 @@ Public Class clsZoneChannels
           ' ScanType 1, 2 and 3 become group label types, which stay outside the ring. Any other
           ' scan type keeps the step group type and is chained like a channel.
           If fld16Type.ValueLong(lngGroupRec) = 1 Then
-            lblStep = dsdbm_alphaLabelType_t.etDsdbmGroup
+            lblStep = dsdbm_alphaLabelType_t.DSDBM_ALT_FLEXI_SCAN_GROUP
           ElseIf fld16Type.ValueLong(lngGroupRec) = 2 Then
-            lblStep = dsdbm_alphaLabelType_t.etDsdbmGroupEU
+            lblStep = dsdbm_alphaLabelType_t.DSDBM_ALT_INZONE_SCAN_GROUP
           ElseIf fld16Type.ValueLong(lngGroupRec) = 3 Then
-            lblStep = dsdbm_alphaLabelType_t.etDsdbmFixedGroup
+            lblStep = dsdbm_alphaLabelType_t.DSDBM_ALT_TALKGROUP_SCAN_GROUP
           Else
-            lblStep = dsdbm_alphaLabelType_t.etDsdbmScanListStepGroup
+            lblStep = dsdbm_alphaLabelType_t.DSDBM_ALT_SCAN_GROUP
           End If
       End Select
       fld73Type.ValueLong(lng73Rec) = CInt(lblStep)
 
       'group labels are not linked in the chain
-      If Not (lblStep = dsdbm_alphaLabelType_t.etDsdbmGroup) And _
-         Not (lblStep = dsdbm_alphaLabelType_t.etDsdbmGroupEU) And _
-         Not (lblStep = dsdbm_alphaLabelType_t.etDsdbmFixedGroup) Then
+      If Not (lblStep = dsdbm_alphaLabelType_t.DSDBM_ALT_FLEXI_SCAN_GROUP) And _
+         Not (lblStep = dsdbm_alphaLabelType_t.DSDBM_ALT_INZONE_SCAN_GROUP) And _
+         Not (lblStep = dsdbm_alphaLabelType_t.DSDBM_ALT_TALKGROUP_SCAN_GROUP) Then
         If lngFirstChIn = -1 Then lngFirstChIn = lng73Rec 'first label record of the zone
         If lng73PrevRec <> -1 Then
           fld73Prev.ValueLong(lng73Rec) = lng73PrevRec - 1 'assign previous value as 0 based record value
@@ -1759,7 +1759,7 @@ Public Class clsZoneChannels
     For lngLoop = 1 To fldChanId.RecordCount
       strNew = fldZoneId.ValueLong(lngLoop).ToString("00") & "-" & _
                fldChanId.ValueLong(lngLoop).ToString("0000") & "-" & _
-               CStr(dsdbm_alphaLabelType_t.etDsdbmChannel) & "-" & _
+               CStr(dsdbm_alphaLabelType_t.DSDBM_ALT_CHANNEL) & "-" & _
                lngLoop.ToString("0000")
       vRtn.Add(strNew)
     Next lngLoop
@@ -1770,7 +1770,7 @@ Public Class clsZoneChannels
     For lngLoop = 1 To fldChanId.RecordCount
       strNew = fldZoneId.ValueLong(lngLoop).ToString("00") & "-" & _
                fldChanId.ValueLong(lngLoop).ToString("0000") & "-" & _
-               CStr(dsdbm_alphaLabelType_t.etDsdbmScanListStepGroup) & "-" & _
+               CStr(dsdbm_alphaLabelType_t.DSDBM_ALT_SCAN_GROUP) & "-" & _
                lngLoop.ToString("0000")
       vRtn.Add(strNew)
     Next lngLoop
@@ -1940,7 +1940,7 @@ Public Class clsZoneChannels
     Dim objGlobalPresets As IdbItem
     Dim fldFkey As IcolDbFields
 
-    If value = dsdbm_enable_t.etDsdbmEnableOn Then    'User want to hide a channel
+    If value = dsdbm_enable_t.DSDBM_ENABLED Then    'User want to hide a channel
 
       objProvider = objTier.CurrentProvider
       bFound = True    'Preset as true
@@ -2173,7 +2173,7 @@ Public Class clsZoneChannels
   Public Function AllChannelsHidden(ByVal tblChannels As IdbItem) As Boolean
     ' FindMatch returns 0 when no record is visible, so an empty table also counts as all hidden.
     ' OnFormValidateHiddenChannels checks for the empty case first.
-    Return tblChannels.FindMatch("HiddenChannel", dsdbm_enable_t.etDsdbmEnableOff, MatchType.Exact) = 0
+    Return tblChannels.FindMatch("HiddenChannel", dsdbm_enable_t.DSDBM_DISABLED, MatchType.mtFirst) = 0
   End Function
 
   '===========================================================================================================================
@@ -2194,7 +2194,7 @@ Public Class clsZoneChannels
     For lngLoop = 1 To objCib.RecordCount
       lngZone = objCib.Fields("DSDBM_CIB_ZONE_ID").ValueLong(lngLoop)
       lngChannelNumber = objCib.Fields("DSDBM_CIB_CHANNEL_NUMBER").ValueLong(lngLoop)
-      lngRec = objChannelRaw.FindMatch(New String() {"ZoneId", "DSDBM_CHANNEL_CHANNEL_NUMBER"}, New Object() {lngZone, lngChannelNumber}, MatchType.Exact)
+      lngRec = objChannelRaw.FindMatch(New String() {"ZoneId", "DSDBM_CHANNEL_CHANNEL_NUMBER"}, New Object() {lngZone, lngChannelNumber}, MatchType.mtFirst)
       If lngRec <> 0 AndAlso objChannelRaw.Fields("HiddenChannel").ValueLong(lngRec) = 0 Then
         Return True
       End If

@@ -699,8 +699,8 @@ Module modBackwardsCompatibility
 
         tblSignallingSettings = objDestProvider.Items(21)
         ' With no matching records there is nothing to convert.
-        If Not tblSignallingSettings.FindMatches(New String() {"SignallingType", "ToneBlankingTimer"}, New Integer() {1, 1}, alngNetworkSigSysID) Then Exit Sub
-        avarNetworkSigSystemId = tblSignallingSettings.GetValuesAtRecNums(alngNetworkSigSysID, New String() {"NetworkPointer"})
+        If Not tblSignallingSettings.FindMatches(New String() {"SignallingType", "ToneBlankingTimer"}, New Object() {1, 1}, alngNetworkSigSysID) Then Exit Sub
+        avarNetworkSigSystemId = tblSignallingSettings.GetValuesAtRecNums(alngNetworkSigSysID, "NetworkPointer")
         If Not VB6Methods.IsArray6(avarNetworkSigSystemId) Then Exit Sub
         tblAlertTones = objDestProvider.Items(31)
         For Count = VB6ArrayMethods.LBound6(alngNetworkSigSysID) To VB6ArrayMethods.UBound6(alngNetworkSigSysID)
@@ -2212,7 +2212,7 @@ L1:
         Dim destItem As Types.IdbItem
         For Each srcPart In srcProvider.colPartitions
             srcItem = srcPart.Items(15)
-            destItem = destProvider.colPartitions(srcPart.DeviceType, srcPart.Partition).Items(15)
+            destItem = destProvider.colPartitions(srcPart.DeviceType, srcPart.PartitionNumber).Items(15)
             srcItem.CopyRecordToItem(7, destItem, 5)
             srcItem.CopyRecordToItem(8, destItem, 6)
             srcItem.CopyRecordToItem(9, destItem, 7)
@@ -2233,7 +2233,7 @@ L1:
 
         For Each srcPart In srcProvider.colPartitions
             srcItem = srcPart.Items(15)
-            destItem = destProvider.colPartitions(srcPart.DeviceType, srcPart.Partition).Items(15)
+            destItem = destProvider.colPartitions(srcPart.DeviceType, srcPart.PartitionNumber).Items(15)
             ' Padding to MinRecords first makes sure records 5 to 10 exist before they are
             ' written.
             While destItem.RecordCount < destItem.MinRecords

@@ -260,7 +260,7 @@ Module modComboItems
 
             Case 698
                 If xComboItems IsNot Nothing Then
-                    gobjLocalTier.Networks.GetAvailableEmZone(objTier, Provider, UIID, RecordNr, xComboItems, False)
+                    gobjLocalTier.Networks.GetAvailableEmZone(objTier, Provider, UIID, RecordNr, xComboItems)
                 End If
 
             Case 699
@@ -812,7 +812,7 @@ Module modComboItems
                     If .Items(65).FindMatchesLong("DTMFChannelPresetSeqSigSysID", lngDTMFDefSigSysID, alngRecNums) = True Then
                         ' The returned values line up with alngRecNums by index, which is why the
                         ' loop runs over the bounds of alngRecNums.
-                        astrValues = CType(.Items(65).GetValuesAtRecNums(alngRecNums, New String() {"DTMFChannelPresetSequenceUI"}), Object())
+                        astrValues = CType(.Items(65).GetValuesAtRecNums(alngRecNums, "DTMFChannelPresetSequenceUI"), Object())
 
                         For lngSubItem = 0 To VB6ArrayMethods.UBound6(alngRecNums, 1)
                             strPresetSeq = CStr(astrValues(lngSubItem))

@@ -18,7 +18,7 @@ Friend Module modCommonBackwardsCompatiblity
     ''' <param name="destProvider">The destination provider to set the new display indicator data in.</param>
     ''' <remarks></remarks>
     Friend Sub RegenDisplayIndicators(ByVal sourceProvider As Iprovider, ByVal destProvider As Iprovider)
-        Const mode As MatchType = MatchType.mtExact
+        Const mode As MatchType = MatchType.mtFirst
         Dim matchedRecord As Integer
         Dim dsi As IdbItem = sourceProvider.Items(4)
         Dim dsiDest As IdbItem
@@ -49,7 +49,7 @@ Friend Module modCommonBackwardsCompatiblity
 
         For i As Integer = 1 To dsiDest.RecordCount
             Dim audOutPut As Integer = dsiDest.Fields("DSDBM_AUDIBLE_INDICATORS_ID").ValueLong(i)
-            Dim matchValues() As Integer = {dsiDest.Fields("DSDBM_AUDIBLE_INDICATORS_TONESET").ValueLong(i), audOutPut}
+            Dim matchValues() As Object = {dsiDest.Fields("DSDBM_AUDIBLE_INDICATORS_TONESET").ValueLong(i), audOutPut}
 
             ' A record matches only when toneset and indicator ID are both exactly equal. A result
             ' of 0 is treated as no match, so that record is skipped.
@@ -75,7 +75,7 @@ Friend Module modCommonBackwardsCompatiblity
     ''' </summary>
     ''' <param name="destProvider">The provider to fix the string tables in.</param>
     ''' <remarks></remarks>
-    Friend Sub RegenStringTables(ByVal destProvider As Iprovider, ByVal itemNumbes() As Integer)
+    Friend Sub RegenStringTables(ByVal destProvider As Iprovider, ByVal ParamArray itemNumbes() As Integer)
         Dim newPart As IdbPartition
 
         Dim strTableItem As IdbItem

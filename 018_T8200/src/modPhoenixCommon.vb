@@ -79,7 +79,7 @@ Module modPhoenixCommon
         Dim lngSeqId As Integer
         Dim objFreeFormatSequencesTbl As IdbItem
 
-        objFreeFormatSequencesTbl = objTier.CurrentProvider.Items("49")
+        objFreeFormatSequencesTbl = objTier.CurrentProvider.Items(49)
         ' The ID range depends on the tier: TM8100 allows 0 to 3 and TM8200 allows 1 to 100. For
         ' any other tier both bounds stay 0, so only ID 0 counts.
         Select Case objTier.TierName

@@ -279,7 +279,7 @@ Module modPostAddProcessing
 
                 Case "ReportTriggers"
 
-                    retVal = gobjLocalTier.GPS.PostAddReportTriggerProfile(objTier.CurrentProvider, gobjLocalTier.AlphaLabelUtil)
+                    retVal = gobjLocalTier.GPS.PostAddProfile(objTier.CurrentProvider)
 
                 Case "AutoDistanceSpeedThresholds"
 
@@ -549,14 +549,14 @@ Module modPostAddProcessing
             chanIds(1) = groupChanItem.Fields.Item("DSDBM_CHANNEL_CHANNEL_NUMBER")
 
             ' This keeps group channel records ordered by zone, then by channel number.
-            groupChanItem.SortValuesByField(chanIds)
+            groupChanItem.SortValuesByField(chanIds, -1)
 
             objCibTable = Nothing
 
             'Do not search for Scan Type if current network it is not a Conventional network
             'Does a Scan Type exist. If so create a default scanning Group
 
-            intNetworkRec = objProvider.Items.Item(16).FindMatch(New String() {"ScanType", "ZoneId"}, New Object() {pscvcs_scanType_t.pscvcs_scanType_conventionalChannels, intSelectedZoneRec})
+            intNetworkRec = objProvider.Items.Item(16).FindMatch(New String() {"ScanType", "ZoneId"}, New Object() {pscvcs_scanType_t.pscvcs_scanType_conventionalChannels, intSelectedZoneRec}, Types.MatchType.mtFirst)
             ' A match exists only when the selected zone has a conventional-channel scan group.
             If intNetworkRec > 0 Then
 

@@ -41,7 +41,7 @@ Module modPostDeleteProcessing
                 Result = gobjLocalTier.Talkgroups.OnPostDeleteProcessing(objTier)
                 Return Result
             Case "ReportTriggers"
-                Return gobjLocalTier.GPS.PostDeleteReportTriggerProfile(objTier.CurrentProvider, objTier.Messenger)
+                Return gobjLocalTier.GPS.PostDeleteProfile(objTier.CurrentProvider, objTier.Messenger)
             Case Else
                 Handled = False
         End Select

@@ -298,7 +298,7 @@ Module modvalT8200AddRecord
     ''' <param name="objTier">Tier</param>
     ''' <returns>Returns the total number of records added for channel (0 to 400)</returns>
     ''' <remarks></remarks>
-    Private Function ChannelCount8200(ByVal objTier As Types.Itier) As Integer
+    Friend Function ChannelCount8200(ByVal objTier As Types.Itier) As Integer
         Dim lngChannelTotal As Integer
         Dim lngConvChanAddedTotal As Integer
         Dim lngArrayCounter As Integer

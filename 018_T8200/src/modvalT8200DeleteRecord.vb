@@ -153,7 +153,7 @@ Module modvalT8200DeleteRecord
             Case 1203 ' Status IDs
                 Return gobjLocalTier.StatusLists.OnValidateDeleteStatusID(lngItemNr, recordNumbers.Single, objTier)
             Case 45 ' Report Trigger Profiles        
-                Return gobjLocalTier.GPS.ValidateDeleteReportTriggerProfile(objTier.CurrentProvider, objTier.Messenger, recordNumbers.Single)
+                Return gobjLocalTier.GPS.ValidateDeleteProfile(objTier.CurrentProvider, objTier.Messenger, recordNumbers.Single)
             Case Else
                 ' This is the only branch that receives the full set of record numbers.
                 Return delegateTier.Validator.DeleteRecords(lngItemNr, recordNumbers)

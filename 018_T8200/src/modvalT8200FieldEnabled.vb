@@ -54,7 +54,7 @@ Module modvalT8200FieldEnabled
                     Return False
                 End If
             Case "DSDBM_LAST_DIALLED_CALL_DISPLAY_TIME", "DSDBM_LAST_DIALLED_CALL_PTT_TAP_TIME"
-                If gobjLocalTier.ConvP25IdleDisplay.DisplayLastDialledCallSetting(objTier.CurrentProvider) <> dsdbm_displayLastDialledCall_t.NO_SETTING Then
+                If gobjLocalTier.ConvP25IdleDisplay.DisplayLastDialledCallSetting(objTier.CurrentProvider) <> dsdbm_displayLastDialledCall_t.DSDBM_DISPLAY_NEVER Then
                     Return True
                 Else
                     Return False
@@ -352,7 +352,7 @@ Module modvalT8200FieldEnabled
             Case "DSDBM_MPT_REPORT_TRIGGER_PROFILE_ID", "DSDBM_MPT_AVL_PREFIX", "DSDBM_MPT_AVL_IDENT", "DSDBM_MPT_AVL_SDM_POLL"
                 Return gobjLocalTier.GPS.GpsSerialPortOrGpsSimulationEnabled(objTier.CurrentProvider)
             Case "DSDBM_MPT_GPS_ERROR_RETRY_PERIOD", "DSDBM_MPT_GPS_RETRY_ATTEMPTS", "DSDBM_MPT_AVL_SRC_PREFIX", "DSDBM_MPT_AVL_SRC_IDENT", "DSDBM_MPT_AVL_STARTUP_MESSAGE_PREFIX", "DSDBM_MPT_AVL_STARTUP_MESSAGE_IDENT"
-                Return (gobjLocalTier.GPS.GpsSerialPortOrGpsSimulationEnabled(objTier.CurrentProvider) AndAlso gobjLocalTier.DataParams.IsMptReportTriggerProfileAssigned(objTier.CurrentProvider, lngRecordNr))
+                Return (gobjLocalTier.GPS.GpsSerialPortOrGpsSimulationEnabled(objTier.CurrentProvider) AndAlso gobjLocalTier.GPS.IsAnyMptDmrProfileAssigned(objTier.CurrentProvider, lngRecordNr))
             Case "GPSSERIALPORT"
                 Return objTier.CurrentProvider.Items(69).Fields("DSDBM_GPS_SERIAL_PORT_ENABLED").ValueLong(1) = 1
             Case "GPSBAUDRATE"
@@ -558,7 +558,7 @@ Module modvalT8200FieldEnabled
             Case "DSDBM_GPS_AUTO_REPORT_PERIODIC_INTERVAL_RANDOMISATION"
                 Return gobjLocalTier.GPS.IsGpsAvailable(objTier.CurrentProvider) AndAlso gobjLocalTier.GPS.IsPeriodicReportingEnabled(objTier.CurrentProvider, lngRecordNr)
             Case "AUTODISTANCESPEEDTHRESHOLDS"
-                Return gobjLocalTier.GPS.IsGpsAvailable(objTier.CurrentProvider) AndAlso gobjLocalTier.GPS.GpsReportTriggerProfileExists(objTier.CurrentProvider)
+                Return gobjLocalTier.GPS.IsGpsAvailable(objTier.CurrentProvider) AndAlso gobjLocalTier.GPS.ProfileExists(objTier.CurrentProvider)
             Case "DSDBM_NETWORK_REPORT_TRIGGER_PROFILE_ID"
                 Return gobjLocalTier.ChannelProfiles.IsGpsReportingEnabledForProfile(objTier.CurrentProvider, lngRecordNr, gobjLocalTier.GPS)
             Case "DSDBM_CLOCK_FORMAT", "DSDBM_DATE_FORMAT"

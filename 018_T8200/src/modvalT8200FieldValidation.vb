@@ -765,9 +765,9 @@ Module modvalT8200FieldValidation
                 End If
                 If blnValidChange Then
                     If CInt(value) = 0 Then
-                        blnValidChange = delegateTier.Validator.ValidatingByUIID("DATATHSDMODEMENABLED", dsdbm_enable_t.xpaDisable, recordNr)
+                        blnValidChange = delegateTier.Validator.ValidatingByUIID("DATATHSDMODEMENABLED", dsdbm_enable_t.DSDBM_DISABLED, recordNr)
                         If blnValidChange Then
-                            Return gobjLocalTier.Data.ValidateTHSDModemEnabled(tier, dsdbm_enable_t.xpaDisable, False)
+                            Return gobjLocalTier.Data.ValidateTHSDModemEnabled(tier, dsdbm_enable_t.DSDBM_DISABLED, False)
                         End If
                     End If
                 End If

@@ -10,12 +10,12 @@ Imports XpaCore
 Public Class Ptt
 
     Public Overridable Sub NotifyBlueToothPttNotAvailable(tier As Itier, sourceProvider As Iprovider, destinationProvider As Iprovider)
-        ResetMicSourceOnTierTransfer(tier, sourceProvider, destinationProvider, cpcmac_micIdentity_t.cpcmac_idBluetooth, TerminalSupportSoftwareResources.Properties.Resources.BlueToothPttSettingsWillBeDefaulted)
+        ResetMicSourceOnTierTransfer(tier, sourceProvider, destinationProvider, cpcmac_micIdentity_t.CPCMAC_BT_MIC, TerminalSupportSoftwareResources.Properties.Resources.BlueToothPttSettingsWillBeDefaulted)
     End Sub
 
     Public Overridable Sub NotifyInternalOptionPttNotAvailable(tier As Itier, sourceProvider As Iprovider, destinationProvider As Iprovider)
-        ResetMicSourceOnTierTransfer(tier, sourceProvider, destinationProvider, cpcmac_micIdentity_t.cpcmac_idInternalOption, TerminalSupportSoftwareResources.Properties.Resources.InternalOptionsPttSettingsWillBeDefaulted)
-        ResetEmergencyMicSourceOnTierTransfer(tier, sourceProvider, destinationProvider, uicmem_emergencyAudioSrc_t.uicmem_emergencyAudio_internalOptions, TerminalSupportSoftwareResources.Properties.Resources.EmergencyMicWillBeDefaulted)
+        ResetMicSourceOnTierTransfer(tier, sourceProvider, destinationProvider, cpcmac_micIdentity_t.CPCMAC_INTERNAL_OPTIONS_MIC, TerminalSupportSoftwareResources.Properties.Resources.InternalOptionsPttSettingsWillBeDefaulted)
+        ResetEmergencyMicSourceOnTierTransfer(tier, sourceProvider, destinationProvider, uicmem_emergencyAudioSrc_t.UICMEM_INTERNAL_OPTIONS_MIC, TerminalSupportSoftwareResources.Properties.Resources.EmergencyMicWillBeDefaulted)
     End Sub
 
     Private Sub ResetEmergencyMicSourceOnTierTransfer(tier As Itier, sourceProvider As Iprovider, destinationProvider As Iprovider, value As uicmem_emergencyAudioSrc_t, message As String)
@@ -24,8 +24,8 @@ Public Class Ptt
         ' partitions do not disagree.
         If sourceEmergencyMic.ValueLong() = value Then
             tier.Messenger.MsgBox(message, MsgBoxStyle.Information)
-            destinationProvider.headPartition.Items(PmId.pmUicmem).Fields("CovertMicFitted").ResetToDefault()
-            destinationProvider.torsoPartition.Items(PmId.pmUicmem).Fields("CovertMicFitted").ResetToDefault()
+            destinationProvider.headPartition.Items(PmId.pmUicmem).Fields("CovertMicFitted").ResetToDefault(1)
+            destinationProvider.torsoPartition.Items(PmId.pmUicmem).Fields("CovertMicFitted").ResetToDefault(1)
         End If
     End Sub
 
@@ -70,12 +70,12 @@ Public Class Ptt
     ''' selects used on tier transfer.
     ''' </summary>
     Public Sub BackwardsCompatibilityRemoveBluetoothAudioSource(tier As Itier, sourceProvider As Iprovider, destinationProvider As Iprovider)
-        BackwardsCompatibilitySetAudioSourceToDefault(tier, sourceProvider, destinationProvider, cpcmac_micIdentity_t.cpcmac_idBluetooth, TerminalSupportSoftwareResources.Properties.Resources.BlueToothPttSettingsWillBeDefaulted)
+        BackwardsCompatibilitySetAudioSourceToDefault(tier, sourceProvider, destinationProvider, cpcmac_micIdentity_t.CPCMAC_BT_MIC, TerminalSupportSoftwareResources.Properties.Resources.BlueToothPttSettingsWillBeDefaulted)
     End Sub
 
     Public Sub BackwardsCompatibilityRemoveInternalOptionsAudioSource(tier As Itier, sourceProvider As Iprovider, destinationProvider As Iprovider)
-        BackwardsCompatibilitySetAudioSourceToDefault(tier, sourceProvider, destinationProvider, cpcmac_micIdentity_t.cpcmac_idInternalOption, TerminalSupportSoftwareResources.Properties.Resources.InternalOptionsPttSettingsWillBeDefaulted)
-        BackwardsCompatibilitySetEmergencyAudioSourceToDefault(tier, sourceProvider, destinationProvider, uicmem_emergencyAudioSrc_t.uicmem_emergencyAudio_internalOptions, TerminalSupportSoftwareResources.Properties.Resources.EmergencyMicWillBeDefaulted)
+        BackwardsCompatibilitySetAudioSourceToDefault(tier, sourceProvider, destinationProvider, cpcmac_micIdentity_t.CPCMAC_INTERNAL_OPTIONS_MIC, TerminalSupportSoftwareResources.Properties.Resources.InternalOptionsPttSettingsWillBeDefaulted)
+        BackwardsCompatibilitySetEmergencyAudioSourceToDefault(tier, sourceProvider, destinationProvider, uicmem_emergencyAudioSrc_t.UICMEM_INTERNAL_OPTIONS_MIC, TerminalSupportSoftwareResources.Properties.Resources.EmergencyMicWillBeDefaulted)
     End Sub
 
     Private Sub BackwardsCompatibilitySetEmergencyAudioSourceToDefault(tier As Itier, sourceProvider As Iprovider, destinationProvider As Iprovider, value As uicmem_emergencyAudioSrc_t, message As String)
@@ -84,8 +84,8 @@ Public Class Ptt
         Dim sourceEmergencyMic As IdbField = destinationProvider.torsoPartition.Items(PmId.pmUicmem).Fields("CovertMicFitted")
         If sourceEmergencyMic.ValueLong() = value Then
             tier.Messenger.MsgBox(message, MsgBoxStyle.Information)
-            destinationProvider.headPartition.Items(PmId.pmUicmem).Fields("CovertMicFitted").ResetToDefault()
-            destinationProvider.torsoPartition.Items(PmId.pmUicmem).Fields("CovertMicFitted").ResetToDefault()
+            destinationProvider.headPartition.Items(PmId.pmUicmem).Fields("CovertMicFitted").ResetToDefault(1)
+            destinationProvider.torsoPartition.Items(PmId.pmUicmem).Fields("CovertMicFitted").ResetToDefault(1)
         End If
     End Sub
 
@@ -160,16 +160,16 @@ Public Class Ptt
     ''' Add MCP PTT as a function key
     ''' </summary>
     Friend Overridable Sub GetRawFunctionKeyActionForExternalPTT1(functionKeyField As IdbField, opMode As rdclcm_uiOpMode_t, uiAction As Integer,
-                                               functionKeyData() As CommonTier.FunctionKeyRawData, functionKey As CommonTier.FunctionKeys)
+                                               functionKeyData() As CommonTier.FunctionKeyRawData, functionKey As clsKeySettingsBase)
 
         ' Entry 1 holds the plain PTT1 action and entry 0 the MCP variant; both take the same
         ' label, and the array needs at least two entries.
         functionKeyData(1).actionType = rdclcm_proxyActionType_t.ACTION_TYPE_TORSO
-        functionKeyData(1).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_torsoPushToTalk1
+        functionKeyData(1).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_EXTERNAL_PTT_1_UP
         functionKeyData(1).Label = functionKey.FunctionKeyComboLabels(functionKeyField, opMode)(uiAction)
 
         functionKeyData(0).actionType = rdclcm_proxyActionType_t.ACTION_TYPE_TORSO
-        functionKeyData(0).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_torsoPushToTalk1_MCP
+        functionKeyData(0).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_EXTERNAL_PTT_1_DOWN
         functionKeyData(0).Label = functionKey.FunctionKeyComboLabels(functionKeyField, opMode)(uiAction)
     End Sub
 
@@ -177,15 +177,15 @@ Public Class Ptt
     ''' Get the raw function key actions for programmable PTT
     ''' </summary>
     Friend Overridable Sub GetRawFunctionKeyActionForProgrammablePtt(functionKeyField As IdbField, opMode As rdclcm_uiOpMode_t, uiAction As Integer,
-                                               functionKeyData() As CommonTier.FunctionKeyRawData, functionKey As CommonTier.FunctionKeys)
+                                               functionKeyData() As CommonTier.FunctionKeyRawData, functionKey As clsKeySettingsBase)
 
         ' Entry 1 holds the PTT action and entry 0 the non-PTT action, both with the same label.
         functionKeyData(1).actionType = rdclcm_proxyActionType_t.ACTION_TYPE_TORSO
-        functionKeyData(1).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_programmabelPtt_ptt
+        functionKeyData(1).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_PROGRAMMABLE_PTT_UP
         functionKeyData(1).Label = functionKey.FunctionKeyComboLabels(functionKeyField, opMode)(uiAction)
 
         functionKeyData(0).actionType = rdclcm_proxyActionType_t.ACTION_TYPE_TORSO
-        functionKeyData(0).torsoAction = uicmpa_radioProgrammableActionType_t.uicmpa_programmabelPtt_nonPtt
+        functionKeyData(0).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_PROGRAMMABLE_PTT_DOWN
         functionKeyData(0).Label = functionKey.FunctionKeyComboLabels(functionKeyField, opMode)(uiAction)
     End Sub
 

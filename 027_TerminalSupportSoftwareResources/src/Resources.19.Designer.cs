@@ -808,5 +808,47 @@ namespace TerminalSupportSoftwareResources.Properties {
                 return ResourceManager.GetString("YouCanOnlySet_Tk0_ToBacklightingTimerOrBacklightTimertoggle_Tk1_WhenTheBacklightModeIsWithActivity", resourceCulture);
             }
         }
+        
+        public static string BluetoothMicNotSupportedInThisDatabaseVersion {
+            get {
+                return ResourceManager.GetString("BluetoothMicNotSupportedInThisDatabaseVersion", resourceCulture);
+            }
+        }
+        
+        public static string Group_IsInUseForScanningNuisanceDeleteAndEditOrGroupScanningActivityAssignedToAFunctionKeyAndCan {
+            get {
+                return ResourceManager.GetString("Group_IsInUseForScanningNuisanceDeleteAndEditOrGroupScanningActivityAssignedToAFunctionKeyAndCan", resourceCulture);
+            }
+        }
+        
+        public static string NatList_Tk0__Tk1_ {
+            get {
+                return ResourceManager.GetString("NatList_Tk0__Tk1_", resourceCulture);
+            }
+        }
+        
+        public static string TheValueMustBeLessThanOrEqualToThe_Tk0_ {
+            get {
+                return ResourceManager.GetString("TheValueMustBeLessThanOrEqualToThe_Tk0_", resourceCulture);
+            }
+        }
+        
+        public static string The__PartOfAnAnnDialledSequenceMustBeInTheRange__WhenTheFleetSizeIs_ {
+            get {
+                return ResourceManager.GetString("The__PartOfAnAnnDialledSequenceMustBeInTheRange__WhenTheFleetSizeIs_", resourceCulture);
+            }
+        }
+        
+        public static string Tk0_And_Tk1_CanNotBeUsedTogetherPleaseChangeOneOfTheseSettings {
+            get {
+                return ResourceManager.GetString("Tk0_And_Tk1_CanNotBeUsedTogetherPleaseChangeOneOfTheseSettings", resourceCulture);
+            }
+        }
+        
+        public static string YouHaveAssigned_Tk0_ToMoreThanOneFunctionKeyThisActionCanOnlyBeUsedOnASingleKey {
+            get {
+                return ResourceManager.GetString("YouHaveAssigned_Tk0_ToMoreThanOneFunctionKeyThisActionCanOnlyBeUsedOnASingleKey", resourceCulture);
+            }
+        }
     }
 }

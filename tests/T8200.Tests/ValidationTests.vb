@@ -1,0 +1,59 @@
+Imports TerminalSupportSoftwareResources.Properties
+Imports Types
+Imports Xunit
+
+''' <summary>
+''' Field and form validation through the tier's validator, as the screens call it.
+''' </summary>
+Public Class ValidationTests
+
+    <Fact>
+    Public Sub FieldValidation_RefusesAnFfskPacketOverItsLimitAndAcceptsOneWithin()
+        Dim host As New Host()
+        Dim provider = New TM8200Data().Item(81, "DSDBM_TDMA_CHANNELS").Field("DSDBM_TDMA_MOD_SCHEME", 1).Field("DSDBM_TDMA_CHANNEL_PACKET_SIZE", 20).Provider(host)
+        Dim tier = TM8200.Tier(provider, host)
+
+        Dim tooLarge As Object = 47
+        Assert.False(tier.Validator.ValidatingByUIID("DSDBM_TDMA_CHANNEL_PACKET_SIZE", tooLarge, 1))
+        Assert.Equal(String.Format(Resources.PacketSizeCannotBeMoreThan_Tk0_IfModulationSchemeIsFfsk, 46), host.Prompts.Single())
+
+        Dim largest As Object = 46
+        Assert.True(tier.Validator.ValidatingByUIID("DSDBM_TDMA_CHANNEL_PACKET_SIZE", largest, 1))
+        Assert.Single(host.Prompts)
+    End Sub
+
+    <Theory>
+    <InlineData(0, True)>
+    <InlineData(5, False)>
+    <InlineData(254, True)>
+    <InlineData(270, False)>
+    <InlineData(330, False)>
+    <InlineData(360, True)>
+    Public Sub FieldValidation_MptCallTimeLimitsTakeTheirRangesAndSteps(limit As Integer, valid As Boolean)
+        Dim host As New Host()
+        Dim tier = TM8200.Tier(New TM8200Data().Item(3, "DSDBM_RADIO_SPECIFICATIONS").Field("Band_t9k").Provider(host), host)
+
+        Dim value As Object = limit
+        Assert.Equal(valid, tier.Validator.ValidatingByUIID("DSDBM_MPT_DEFAULT_CALL_TIME_LIMIT", value, 1))
+        Assert.Equal(If(valid, 0, 1), host.Prompts.Count)
+    End Sub
+
+    <Fact>
+    Public Sub FormValidation_FleetParametersNeedAnIdentWithAnEmergencyPrefix()
+        Dim host As New Host()
+        Dim provider = New TM8200Data().
+            Item(1107, "DSDBM_INDEX").Field("DSDBM_CURRENT_MPT_NETWORK_ID", 1).
+            Item(115, "DSDBM_MPT_FLEET_IDENTITY").Field("DSDBM_MPT_PRIME_EMERGENCY_PREFIX", 5).Field("DSDBM_MPT_PRIME_EMERGENCY_ADDRESS_IDENT").
+            Item(1099, "DSDBM_FUNCTION_KEYS").Field("FunctionKey7").Field("FunctionKey8").Field("FunctionKey9").Field("FunctionKey10").Field("FunctionKey11").Field("FunctionKey12").
+            Provider(host)
+        Dim tier = TM8200.Tier(provider, host)
+
+        Assert.False(tier.Validator.FormValidationByFormName("usrctlMPTFleetParameters"))
+        Assert.Single(host.Prompts)
+
+        provider.Field("DSDBM_MPT_PRIME_EMERGENCY_ADDRESS_IDENT").ValueLong(1) = 3
+        Assert.True(tier.Validator.FormValidationByFormName("usrctlMPTFleetParameters"))
+        Assert.Single(host.Prompts)
+    End Sub
+
+End Class
