@@ -850,5 +850,131 @@ namespace TerminalSupportSoftwareResources.Properties {
                 return ResourceManager.GetString("YouHaveAssigned_Tk0_ToMoreThanOneFunctionKeyThisActionCanOnlyBeUsedOnASingleKey", resourceCulture);
             }
         }
+        
+        public static string AllRepeaterProfileChannelsBelongingToAProfileMustHaveTheSameTxSig {
+            get {
+                return ResourceManager.GetString("AllRepeaterProfileChannelsBelongingToAProfileMustHaveTheSameTxSig", resourceCulture);
+            }
+        }
+        
+        public static string CannotChangeChannelProfileToTerminalRepeaterSinceTxNACValueForRepeaterProfileCannotBeSame {
+            get {
+                return ResourceManager.GetString("CannotChangeChannelProfileToTerminalRepeaterSinceTxNACValueForRepeaterProfileCannotBeSame", resourceCulture);
+            }
+        }
+        
+        public static string CannotUse0AsItIsAReservedWacnId {
+            get {
+                return ResourceManager.GetString("CannotUse0AsItIsAReservedWacnId", resourceCulture);
+            }
+        }
+        
+        public static string ChangingThisValueWillSetFunction_Tk0_BackToNone_Tk1_DoYouStillWantToContinue {
+            get {
+                return ResourceManager.GetString("ChangingThisValueWillSetFunction_Tk0_BackToNone_Tk1_DoYouStillWantToContinue", resourceCulture);
+            }
+        }
+        
+        public static string CrossbandHuntToggleOnFunctionKeyIsNotSupportedInThisDatabaseVersionRecheckTheFunctionKeysBeforeConti {
+            get {
+                return ResourceManager.GetString("CrossbandHuntToggleOnFunctionKeyIsNotSupportedInThisDatabaseVersionRecheckTheFunctionKeysBeforeConti", resourceCulture);
+            }
+        }
+        
+        public static string DisableGpsLoggingByClearingTheGpsServicesradiosAndEmergencylastStoredMenuOptionsAndProgramTheRadioWi {
+            get {
+                return ResourceManager.GetString("DisableGpsLoggingByClearingTheGpsServicesradiosAndEmergencylastStoredMenuOptionsAndProgramTheRadioWi", resourceCulture);
+            }
+        }
+        
+        public static string DisableP25UserIpDataByUncheckingThePppSerialPortOptionOnTheTcpipFormAndSettingAllNetworksNatListAssi {
+            get {
+                return ResourceManager.GetString("DisableP25UserIpDataByUncheckingThePppSerialPortOptionOnTheTcpipFormAndSettingAllNetworksNatListAssi", resourceCulture);
+            }
+        }
+        
+        public static string FunctionKeysCanNotBeAssignedToActivateScanningOrScanningnuisanceDeleteAndEditWhenAllOfTheChannelsAre {
+            get {
+                return ResourceManager.GetString("FunctionKeysCanNotBeAssignedToActivateScanningOrScanningnuisanceDeleteAndEditWhenAllOfTheChannelsAre", resourceCulture);
+            }
+        }
+        
+        public static string RepeaterBroadcastChannelsMustHaveSameRxFreqAndTxFreq {
+            get {
+                return ResourceManager.GetString("RepeaterBroadcastChannelsMustHaveSameRxFreqAndTxFreq", resourceCulture);
+            }
+        }
+        
+        public static string Speaker {
+            get {
+                return ResourceManager.GetString("Speaker", resourceCulture);
+            }
+        }
+        
+        public static string ThereMustBeAtLeastOneTrunkedChannelInATalkgroupScanGroup {
+            get {
+                return ResourceManager.GetString("ThereMustBeAtLeastOneTrunkedChannelInATalkgroupScanGroup", resourceCulture);
+            }
+        }
+        
+        public static string Tk0_Tk1 {
+            get {
+                return ResourceManager.GetString("Tk0_Tk1", resourceCulture);
+            }
+        }
+        
+        public static string TxNacValueForRepeaterProfileChannelCannotBeSameAsRepeatOnNacOfTheRepeaterProfile {
+            get {
+                return ResourceManager.GetString("TxNacValueForRepeaterProfileChannelCannotBeSameAsRepeatOnNacOfTheRepeaterProfile", resourceCulture);
+            }
+        }
+        
+        public static string YouCanNotAssignBacklightingTimerIfBacklightingToggleOrBacklightTimerToggleIsAlreadyAssignedToAFuncti {
+            get {
+                return ResourceManager.GetString("YouCanNotAssignBacklightingTimerIfBacklightingToggleOrBacklightTimerToggleIsAlreadyAssignedToAFuncti", resourceCulture);
+            }
+        }
+        
+        public static string YouCanNotAssignBacklightingToggleIfBacklightingTimerOrBacklightTimerToggleIsAlreadyAssignedToAFuncti {
+            get {
+                return ResourceManager.GetString("YouCanNotAssignBacklightingToggleIfBacklightingTimerOrBacklightTimerToggleIsAlreadyAssignedToAFuncti", resourceCulture);
+            }
+        }
+        
+        public static string YouCanNotAssignGroupScanningActivityIfScanningnuisanceDeleteAndEditIsAlreadyAssignedToAFunctionKey {
+            get {
+                return ResourceManager.GetString("YouCanNotAssignGroupScanningActivityIfScanningnuisanceDeleteAndEditIsAlreadyAssignedToAFunctionKey", resourceCulture);
+            }
+        }
+        
+        public static string YouCanNotAssignMonitorIfMonitorsquelchOverrideOrSquelchOverrideIsAlreadyAssignedToAFunctionKey {
+            get {
+                return ResourceManager.GetString("YouCanNotAssignMonitorIfMonitorsquelchOverrideOrSquelchOverrideIsAlreadyAssignedToAFunctionKey", resourceCulture);
+            }
+        }
+        
+        public static string YouCanNotAssignMonitorsquelchOverrideIfMonitorOrSquelchOverrideIsAlreadyAssignedToAFunctionKey {
+            get {
+                return ResourceManager.GetString("YouCanNotAssignMonitorsquelchOverrideIfMonitorOrSquelchOverrideIsAlreadyAssignedToAFunctionKey", resourceCulture);
+            }
+        }
+        
+        public static string YouCanNotAssignNuisanceDeleteAndEditScanIfScanningnuisanceDeleteAndEditIsAlreadyAssignedToAFunctionK {
+            get {
+                return ResourceManager.GetString("YouCanNotAssignNuisanceDeleteAndEditScanIfScanningnuisanceDeleteAndEditIsAlreadyAssignedToAFunctionK", resourceCulture);
+            }
+        }
+        
+        public static string YouCanNotAssignScanningnuisanceDeleteAndEditIfNuisanceDeleteAndEditScanOrGroupScanningActivity {
+            get {
+                return ResourceManager.GetString("YouCanNotAssignScanningnuisanceDeleteAndEditIfNuisanceDeleteAndEditScanOrGroupScanningActivity", resourceCulture);
+            }
+        }
+        
+        public static string YouCanNotAssignSquelchOverrideIfMonitorsquelchOverrideOrMonitorIsAlreadyAssignedToAFunctionKey {
+            get {
+                return ResourceManager.GetString("YouCanNotAssignSquelchOverrideIfMonitorsquelchOverrideOrMonitorIsAlreadyAssignedToAFunctionKey", resourceCulture);
+            }
+        }
     }
 }

@@ -37,7 +37,7 @@ Public Class ControlChannelLists
 
 	Protected Overrides ReadOnly Property ListLabelType() As dsdbm_alphaLabelType_t
 		Get
-			Return dsdbm_alphaLabelType_t.LIST_LABEL
+			Return dsdbm_alphaLabelType_t.DSDBM_ALT_APCO_TRUNKED_CONTROL_CHANNEL_LIST
 		End Get
 	End Property
 
@@ -81,7 +81,7 @@ Public Class ControlChannelLists
 
 	Protected Overrides ReadOnly Property MemberLabelType() As dsdbm_alphaLabelType_t
 		Get
-			Return dsdbm_alphaLabelType_t.CROSSBAND_CC_LABEL
+			Return dsdbm_alphaLabelType_t.DSDBM_ALT_APCO_TRUNKED_CONTROL_CHANNEL
 		End Get
 	End Property
 
@@ -308,7 +308,7 @@ Public Class ControlChannelLists
         ' When no crossband channels exist there is nothing to check, and the labels pass.
         If item.FindMatches(
             New String() {"DSDBM_APCO_CC_CHANNEL_TYPE_UI"},
-            New pscvcc_controlChannelType_t() {pscvcc_controlChannelType_t.CONTROL_CHANNEL_TYPE__CROSSBAND},
+            New Object() {pscvcc_controlChannelType_t.CONTROL_CHANNEL_TYPE__CROSSBAND},
             matches) Then
 
             Return ValidateLabelUniqueness(tier, dsdbm_items_main.dsdbm_APCO_TRUNKED_VIRTUAL_CONTROL_CHANNEL_1332, matches)
@@ -342,7 +342,7 @@ Public Class ControlChannelLists
         Dim labelPointerField As IdbField = provider.Items(dsdbm_items_main.dsdbm_APCO_TRUNKED_CONTROL_CHANNEL_232).Fields("DSDBM_APCO_TRUNKED_CC_LABEL_POINTER")
 
         ' First copy list labels
-        CType(gobjLocalTier.AlphaLabelUtil, XpaCore.CommonTier.LabelUtil).CopyLabelsToAlphaLabelItem(provider, provider.Items(dsdbm_items_main.dsdbm_APCO_CONTROL_CHANNEL_LIST_228), "DSDBM_CONTROL_CHANNEL_LIST_VFIELD_LABEL", "DSDBM_APCO_CONTROL_CHANNEL_LIST_LABEL_POINTER", dsdbm_alphaLabelType_t.LIST_LABEL)
+        CType(gobjLocalTier.AlphaLabelUtil, XpaCore.CommonTier.LabelUtil).CopyLabelsToAlphaLabelItem(provider, provider.Items(dsdbm_items_main.dsdbm_APCO_CONTROL_CHANNEL_LIST_228), "DSDBM_CONTROL_CHANNEL_LIST_VFIELD_LABEL", "DSDBM_APCO_CONTROL_CHANNEL_LIST_LABEL_POINTER", dsdbm_alphaLabelType_t.DSDBM_ALT_APCO_TRUNKED_CONTROL_CHANNEL_LIST)
 
         ' Must label crossband control channels per list
         For Each listRecord As Integer In labelsItem.RecordNumbers
@@ -399,7 +399,7 @@ Public Class ControlChannelLists
                 ' Points back at the channel's zero-based position in the sorted control channel
                 ' item.
                 alphaItem.Fields("DSDBM_ALPHA_LABEL_REF_ITEM_ID").ValueLong(alphaRecord) = channelRecord - 1
-                alphaItem.Fields("DSDBM_ALPHA_LABEL_TYPE").ValueLong(alphaRecord) = dsdbm_alphaLabelType_t.CROSSBAND_CC_LABEL
+                alphaItem.Fields("DSDBM_ALPHA_LABEL_TYPE").ValueLong(alphaRecord) = dsdbm_alphaLabelType_t.DSDBM_ALT_APCO_TRUNKED_CONTROL_CHANNEL
                 If prevAlphaRecord <> -1 Then
                     ' Links are stored zero-based, one less than the record number, like every
                     ' pointer written here.
@@ -480,7 +480,7 @@ Public Class ControlChannelLists
 					Dim alphaRecord As Integer = alphaItem.AddRecord()
 
 					alphaItem.Fields("DSDBM_ALPHA_LABEL_LABEL").ValueString(alphaRecord) = String.Format(TerminalSupportSoftwareResources.Properties.Resources.List_, listId)
-					alphaItem.Fields("DSDBM_ALPHA_LABEL_TYPE").ValueLong(alphaRecord) = dsdbm_alphaLabelType_t.LIST_LABEL
+					alphaItem.Fields("DSDBM_ALPHA_LABEL_TYPE").ValueLong(alphaRecord) = dsdbm_alphaLabelType_t.DSDBM_ALT_APCO_TRUNKED_CONTROL_CHANNEL_LIST
 
 					' The label pointer is zero-based, so alpha record 3 is stored as 2.
 					.Fields("DSDBM_APCO_CONTROL_CHANNEL_LIST_LABEL_POINTER").ValueLong(controlChannelListNewRecord) = alphaRecord - 1

@@ -24,8 +24,8 @@ Public Class P25TrunkedBase
     ''' </summary>
     Public Function AppendKeyTypeToAntiTamperField(ByVal provider As Iprovider, ByVal messenger As ITransMessage) As Boolean
         Dim record As Integer
-        For record = 1 To provider.Items(dsdbm_items_head.DB200_CHANNEL_TRUNKING).RecordCount
-            If (provider.Items(dsdbm_items_head.DB200_CHANNEL_TRUNKING).Fields("DSDBM_NETWORK_MODULATION_TYPE").ValueLong(record) = cpapcv_networkModulationType_t.cpapcv_NETWORK_TYPE_P25_TRUNKED) Then
+        For record = 1 To provider.Items(DB200_CHANNEL_TRUNKING).RecordCount
+            If (provider.Items(DB200_CHANNEL_TRUNKING).Fields("DSDBM_NETWORK_MODULATION_TYPE").ValueLong(record) = cpapcv_networkModulationType_t.DSDBM_APCO_P25_TRUNKED_NETWORK) Then
 
                 ' The anti-tamper field can be modified by whoever knows the EncodingKey because
                 ' the encoding key is stored in the user code. As such, it is encrypted in a way
@@ -33,7 +33,7 @@ Public Class P25TrunkedBase
                 ' in the word and use only character 1 to 9. 
                 Dim decodedToken As String
 
-                Dim conventionalItem As IdbItem = provider.Items(dsdbm_items_head.DB230_CHANNEL_CONVENTIONAL)
+                Dim conventionalItem As IdbItem = provider.Items(DB230_CHANNEL_CONVENTIONAL)
                 Try
                     ' Only IndexOutOfRangeException is caught here, so any other decryption
                     ' exception reaches the caller.
@@ -64,10 +64,10 @@ Public Class P25TrunkedBase
     ''' </summary>
     Public Sub RemoveKeyTypeFromAntiTamperField(ByVal provider As Iprovider, ByVal messenger As ITransMessage)
         Dim record As Integer
-        For record = 1 To provider.Items(dsdbm_items_head.DB200_CHANNEL_TRUNKING).RecordCount
-            If (provider.Items(dsdbm_items_head.DB200_CHANNEL_TRUNKING).Fields("DSDBM_NETWORK_MODULATION_TYPE").ValueLong(record) = cpapcv_networkModulationType_t.cpapcv_NETWORK_TYPE_P25_TRUNKED) Then
+        For record = 1 To provider.Items(DB200_CHANNEL_TRUNKING).RecordCount
+            If (provider.Items(DB200_CHANNEL_TRUNKING).Fields("DSDBM_NETWORK_MODULATION_TYPE").ValueLong(record) = cpapcv_networkModulationType_t.DSDBM_APCO_P25_TRUNKED_NETWORK) Then
 
-                Dim conventionalItem As IdbItem = provider.Items(dsdbm_items_head.DB230_CHANNEL_CONVENTIONAL)
+                Dim conventionalItem As IdbItem = provider.Items(DB230_CHANNEL_CONVENTIONAL)
                 Dim decodedToken As String = messenger.TEADecryptString(conventionalItem.Fields("DSDBM_DATA_TAMPER_CHECK").ValueString(record), "", True)
                 If decodedToken.Length = 10 Then
                     ' Drops the last character, for example "1234567890" becomes "123456789".
@@ -91,9 +91,9 @@ Public Class P25TrunkedBase
     Public Sub FixDynamicRegroupingChannelsForTrunkingNetwork(messenger As ITransMessage, srcProvider As Iprovider, destProvider As Iprovider)
         ' Reads the current values from srcProvider and writes to destProvider. The change
         ' list depends on srcProvider still holding the values from before the fix.
-        Dim trunkedProfileItem As IdbItem = srcProvider.Items(dsdbm_items_head.DB230_CHANNEL_CONVENTIONAL)
+        Dim trunkedProfileItem As IdbItem = srcProvider.Items(DB230_CHANNEL_CONVENTIONAL)
 
-        Dim trunkedRecords As Integer() = srcProvider.Items(dsdbm_items_head.DB200_CHANNEL_TRUNKING).Fields("DSDBM_NETWORK_MODULATION_TYPE").FindMatchesLong(cpapcv_networkModulationType_t.cpapcv_NETWORK_TYPE_P25_TRUNKED)
+        Dim trunkedRecords As Integer() = srcProvider.Items(DB200_CHANNEL_TRUNKING).Fields("DSDBM_NETWORK_MODULATION_TYPE").FindMatchesLong(cpapcv_networkModulationType_t.DSDBM_APCO_P25_TRUNKED_NETWORK)
         If trunkedRecords.Length > 0 Then
 
             Dim trunkedZonesData = From record In trunkedRecords
@@ -139,7 +139,7 @@ Public Class P25TrunkedBase
                     Dim correctChannelIndexId = (networkId + 1)
                     ' The first candidate whose channel belongs to this system wins, and the
                     ' other candidates are ignored.
-                    If allChannelRecords.Contains(srcProvider.Items(dsdbm_items_head.DB005_CHANNEL).Fields("ChannelNetworkId").ValueLong(correctChannelIndexId) + 1) Then
+                    If allChannelRecords.Contains(srcProvider.Items(DB005_CHANNEL).Fields("ChannelNetworkId").ValueLong(correctChannelIndexId) + 1) Then
                         'if true set the corrected index of the regroup id
                         correctChannelIndex = networkId
                         Exit For
@@ -153,15 +153,15 @@ Public Class P25TrunkedBase
                     ' Set it to the same channel for all network records
 
                     If correctChannelIndex <> -1 Then
-                        destProvider.Items(dsdbm_items_head.DB230_CHANNEL_CONVENTIONAL).Fields("DSDBM_APCO_TRUNKED_DYN_REGROUPING_CHANNEL").ValueLong(trunkedZoneForSystem.RecordNumber) = correctChannelIndex
-                        destProvider.Items(dsdbm_items_head.DB230_CHANNEL_CONVENTIONAL).Fields("DSDBM_APCO_TRUNKED_DYNAMIC_REGROUPING_ENABLE").ValueLong(trunkedZoneForSystem.RecordNumber) = 1
+                        destProvider.Items(DB230_CHANNEL_CONVENTIONAL).Fields("DSDBM_APCO_TRUNKED_DYN_REGROUPING_CHANNEL").ValueLong(trunkedZoneForSystem.RecordNumber) = correctChannelIndex
+                        destProvider.Items(DB230_CHANNEL_CONVENTIONAL).Fields("DSDBM_APCO_TRUNKED_DYNAMIC_REGROUPING_ENABLE").ValueLong(trunkedZoneForSystem.RecordNumber) = 1
                     Else
-                        destProvider.Items(dsdbm_items_head.DB230_CHANNEL_CONVENTIONAL).Fields("DSDBM_APCO_TRUNKED_DYN_REGROUPING_CHANNEL").ValueLong(trunkedZoneForSystem.RecordNumber) = 0
-                        destProvider.Items(dsdbm_items_head.DB230_CHANNEL_CONVENTIONAL).Fields("DSDBM_APCO_TRUNKED_DYNAMIC_REGROUPING_ENABLE").ValueLong(trunkedZoneForSystem.RecordNumber) = 0
+                        destProvider.Items(DB230_CHANNEL_CONVENTIONAL).Fields("DSDBM_APCO_TRUNKED_DYN_REGROUPING_CHANNEL").ValueLong(trunkedZoneForSystem.RecordNumber) = 0
+                        destProvider.Items(DB230_CHANNEL_CONVENTIONAL).Fields("DSDBM_APCO_TRUNKED_DYNAMIC_REGROUPING_ENABLE").ValueLong(trunkedZoneForSystem.RecordNumber) = 0
                     End If
 
                     If FieldsHaveChanged(srcProvider, destProvider, trunkedZoneForSystem.RecordNumber) Then
-                        Dim networkItem As IdbItem = srcProvider.Items(dsdbm_items_head.DB021_NETWORK)
+                        Dim networkItem As IdbItem = srcProvider.Items(DB021_NETWORK)
                         ' One name is added for each changed record, looked up by the same
                         ' record number in DB021.
                         changedNetworks.Add(networkItem.Fields("DSDBM_NETWORK_NAME_FOR_SERVICE_KIT").ValueString(trunkedZoneForSystem.RecordNumber))
@@ -185,8 +185,8 @@ Public Class P25TrunkedBase
     ''' two providers for this record.
     ''' </summary>
     Private Function FieldsHaveChanged(sourceProvider As Iprovider, destProvider As Iprovider, recordNumber As Integer) As Boolean
-        Dim trunkedProfileItem As IdbItem = sourceProvider.Items(dsdbm_items_head.DB230_CHANNEL_CONVENTIONAL)
-        Dim trunkedProfileItemDest = destProvider.Items(dsdbm_items_head.DB230_CHANNEL_CONVENTIONAL)
+        Dim trunkedProfileItem As IdbItem = sourceProvider.Items(DB230_CHANNEL_CONVENTIONAL)
+        Dim trunkedProfileItemDest = destProvider.Items(DB230_CHANNEL_CONVENTIONAL)
         If (trunkedProfileItem.Fields("DSDBM_APCO_TRUNKED_DYN_REGROUPING_CHANNEL").ValueLong(recordNumber) = trunkedProfileItemDest.Fields("DSDBM_APCO_TRUNKED_DYN_REGROUPING_CHANNEL").ValueLong(recordNumber)) AndAlso (trunkedProfileItem.Fields("DSDBM_APCO_TRUNKED_DYNAMIC_REGROUPING_ENABLE").ValueLong(recordNumber) = trunkedProfileItemDest.Fields("DSDBM_APCO_TRUNKED_DYNAMIC_REGROUPING_ENABLE").ValueLong(recordNumber)) Then
 
             Return False
@@ -203,9 +203,9 @@ Public Class P25TrunkedBase
     ''' </summary>
     Public Function DisableDynamicPowerControl(provider As Iprovider) As Boolean
         ' Not supporting this feature yet
-        Dim DB230RecordCount As Integer = provider.Items(dsdbm_items_head.DB230_CHANNEL_CONVENTIONAL).RecordCount
+        Dim DB230RecordCount As Integer = provider.Items(DB230_CHANNEL_CONVENTIONAL).RecordCount
         For record As Integer = 1 To DB230RecordCount
-            provider.Items(dsdbm_items_head.DB230_CHANNEL_CONVENTIONAL).Fields("DSDBM_APCO_TRUNKED_DYNAMIC_POWER_CONTROL_ENABLED").ValueLong(record) = 0
+            provider.Items(DB230_CHANNEL_CONVENTIONAL).Fields("DSDBM_APCO_TRUNKED_DYNAMIC_POWER_CONTROL_ENABLED").ValueLong(record) = 0
         Next
         Return True
     End Function
@@ -215,15 +215,15 @@ Public Class P25TrunkedBase
     ''' </summary>
     ''' <returns>True if range is valid, False otherwise</returns>
     Public Overridable Function CheckHuntThresholdRangeForDb452(provider As Iprovider, messenger As ITransMessage) As Boolean
-        Dim p25TrunkingZonesDb = provider.Items(dsdbm_items_head.DB230_CHANNEL_CONVENTIONAL)
-        Dim channelTrunkingDb = provider.Items(dsdbm_items_head.DB200_CHANNEL_TRUNKING)
+        Dim p25TrunkingZonesDb = provider.Items(DB230_CHANNEL_CONVENTIONAL)
+        Dim channelTrunkingDb = provider.Items(DB200_CHANNEL_TRUNKING)
 
         ' Only P25 trunked records are checked. The valid values are 5, 10, 15 and 20, so 12,
         ' 0 or 25 fail.
         Dim invalidHuntThresholdRecords = From record In channelTrunkingDb.RecordNumbers
                                           Let networkType = CType(channelTrunkingDb.Fields("DSDBM_NETWORK_MODULATION_TYPE").ValueLong(record), cpapcv_networkModulationType_t)
                                           Let huntThresholdValue = p25TrunkingZonesDb.Fields("DSDBM_APCO_TRUNKED_HUNT_THRESHOLD").ValueLong(record)
-                                          Where networkType = cpapcv_networkModulationType_t.cpapcv_NETWORK_TYPE_P25_TRUNKED
+                                          Where networkType = cpapcv_networkModulationType_t.DSDBM_APCO_P25_TRUNKED_NETWORK
                                           Where huntThresholdValue > 20 OrElse huntThresholdValue < 5 OrElse huntThresholdValue Mod 5 <> 0
                                           Select [record]
 

@@ -12,7 +12,7 @@ Imports XpaCore
 Public Class PASpeaker
 
     Public Overridable Function IsPASpeakerApcoMenuEnabled(provider As Iprovider) As Boolean
-        Return gobjLocalTier.MenuEdit.IsMenuItemEnabled(provider, dsdbm_items_head.DB1004_PA_PROGRAMMING, uichwm_menuActionId_t.HWYMGR_MACID_PASPEAKER)
+        Return gobjLocalTier.MenuEdit.IsMenuItemEnabled(provider, DB1004_PA_PROGRAMMING, uichwm_menuActionId_t.HWYMGR_MACID_PASPEAKER)
     End Function
 
     Public Overridable Function IsPASpeakerMenuEnabled(provider As Iprovider) As Boolean
@@ -20,7 +20,7 @@ Public Class PASpeaker
     End Function
 
     Public Overridable Function IsPASpeakerFunctionKeyAssigned(provider As Iprovider) As Boolean
-        Return gobjLocalTier.KeySettings.IsFunctionAssignedToKey(provider, pcapps_functionKey_t.pcapps_functionKey_PASpeaker, "")
+        Return gobjLocalTier.KeySettings.IsFunctionAssignedToKey(provider, pcapps_functionKey_t.PCAPPS_FK_PA_SPEAKER_TOGGLE)
     End Function
 
     Public Overridable Function IsPASpeakerEnabled(provider As Iprovider) As Boolean
@@ -32,7 +32,7 @@ Public Class PASpeaker
         ' nothing is run.
         If Not IsPASpeakerFunctionKeyAssigned(provider) Then
 
-            If newState = dsdbm_enable_t.DSDBM_ENABLE Then
+            If newState = dsdbm_enable_t.DSDBM_ENABLED Then
                 OnPASpeakerEnabled(provider)
             Else
                 OnPASpeakerDisabled(provider)

@@ -34,8 +34,8 @@ Public Class PatchKeys
         End If
 
         'If there is a value in DB230 and that value is a link to a channel in DB1123, then enable patch keys.
-        Dim channelPatchTable As IdbItem = tier.CurrentProvider.Items(dsdbm_items_head.DB230_CHANNEL_CONVENTIONAL)
-        Dim trunkChannelTable As IdbItem = tier.CurrentProvider.Items(dsdbm_items_head.DB1123_TRUNKED_CHANNEL_LIST)
+        Dim channelPatchTable As IdbItem = tier.CurrentProvider.Items(DB230_CHANNEL_CONVENTIONAL)
+        Dim trunkChannelTable As IdbItem = tier.CurrentProvider.Items(DB1123_TRUNKED_CHANNEL_LIST)
 
         Dim configuredRegroupingZone As String
         Dim configuredRegroupingChannel As String
@@ -60,8 +60,7 @@ Public Class PatchKeys
         ' network record.
         If trunkChannelTable.FindMatches( _
                   {"ZoneID", "DSDBM_CHANNEL_CHANNEL_NUMBER", "ChannelNetworkIdUI"}, _
-                  regroupingZoneAsInt, regroupingChannelAsInt, _
-                  recordNumber).Any Then
+                  New Object() {regroupingZoneAsInt, regroupingChannelAsInt, recordNumber}).Any Then
 
             Return True
         End If
@@ -83,13 +82,13 @@ Public Class PatchKeys
             tier As Itier, recordNumber As Integer,
             ignoreTrunkingKeyRequirement As Boolean) As Boolean
 
-        Dim networkDB200 As IdbItem = tier.CurrentProvider.Items(dsdbm_items_head.DB200_CHANNEL_TRUNKING)
+        Dim networkDB200 As IdbItem = tier.CurrentProvider.Items(DB200_CHANNEL_TRUNKING)
 
         ' AndAlso binds tighter than OrElse. So the trunking key is skipped when
         ' ignoreTrunkingKeyRequirement is True, but talk-group encryption must be enabled in
         ' every case.
         If Not ignoreTrunkingKeyRequirement AndAlso Not gobjLocalTier.TrunkedNetwork.ValidateForTrunkingKey(tier, False, 0) OrElse _
-           networkDB200.Fields("DSDBM_NETWORK_APCO_USE_TG_ENCRYPTION").ValueLong(recordNumber) <> dsdbm_enable_t.DSDBM_ENABLE Then
+           networkDB200.Fields("DSDBM_NETWORK_APCO_USE_TG_ENCRYPTION").ValueLong(recordNumber) <> dsdbm_enable_t.DSDBM_ENABLED Then
             Return False
         End If
 
@@ -99,7 +98,7 @@ Public Class PatchKeys
     Friend Function GetDynamicPatchKeyLabelEnabledState(tier As Itier, recordNumber As Integer,
                                                         ignoreTrunkingKeyRequirement As Boolean) As Boolean
 
-        Dim channelTable As IdbItem = tier.CurrentProvider.Items(dsdbm_items_head.DB230_CHANNEL_CONVENTIONAL)
+        Dim channelTable As IdbItem = tier.CurrentProvider.Items(DB230_CHANNEL_CONVENTIONAL)
         ' The label also needs a non-zero dynamic encrypt mode on top of dynamic patch keys
         ' being enabled.
         If Not GetDynamicPatchKeysEnabledState(tier, recordNumber, ignoreTrunkingKeyRequirement) OrElse
@@ -112,7 +111,7 @@ Public Class PatchKeys
 
     Friend Function GetSuperGroupPatchKeyLabelEnabledState(tier As Itier, recordNumber As Integer,
                                                            ignoreTrunkingKeyRequirement As Boolean) As Boolean
-        Dim channelTable As IdbItem = tier.CurrentProvider.Items(dsdbm_items_head.DB230_CHANNEL_CONVENTIONAL)
+        Dim channelTable As IdbItem = tier.CurrentProvider.Items(DB230_CHANNEL_CONVENTIONAL)
         ' The label also needs a non-zero super group encrypt mode on top of super group patch
         ' keys being enabled.
         If Not GetSuperGroupPatchKeysEnabledState(tier, recordNumber, ignoreTrunkingKeyRequirement) OrElse
@@ -129,7 +128,7 @@ Public Class PatchKeys
     Public Sub ReassessPatchKeySettings(tier As Itier)
         'For every row in the channel table where patch keys are disabled, apply
         'the default to DB230.
-        Dim channelTable As IdbItem = tier.CurrentProvider.Items(dsdbm_items_head.DB230_CHANNEL_CONVENTIONAL)
+        Dim channelTable As IdbItem = tier.CurrentProvider.Items(DB230_CHANNEL_CONVENTIONAL)
         For recordNumber As Integer = 1 To channelTable.RecordCount
 
             If Not GetDynamicPatchKeysEnabledState(tier, recordNumber, True) Then

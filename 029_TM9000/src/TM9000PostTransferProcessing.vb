@@ -1,5 +1,4 @@
 Imports Types
-Imports Garteno.Utilities.SharedUtils
 Imports XpaCore.CommonTier
 Imports XpaCore.CommonGlobals
 

@@ -56,7 +56,7 @@ Public Class TM9000PreProgramValidation
                 ' Only an explicit 0 counts as unchecking the booster; any other value apart from
                 ' 1 passes. A radio that has no booster field is not checked.
                 Dim setting As Integer = desiredProvider.Field("DSDBM_ENABLE_110W_BOOSTER").ValueLong(1)
-                Dim radioSetting As IdbField = radioProvider.Field("DSDBM_ENABLE_110W_BOOSTER")
+                Dim radioSetting As IdbField = radioProvider.TorsoPartition.Field("DSDBM_ENABLE_110W_BOOSTER")
                 If radioSetting IsNot Nothing AndAlso radioSetting.ValueLong(1) = 1 AndAlso setting = 0 Then
                     Return ValidationResult.Failure(Resources.WarningThisRadioIsConfiguredAsA110WMobileAndCanNotBeUnconfiguredByUncheckingTheConfigureAs110WRadioF)
                 End If
@@ -200,7 +200,7 @@ Public Class TM9000PreProgramValidation
                     If _
                         gobjLocalTier.MenuEdit.IsMenuActionEnabled(provider, 1004, 1, 107,
                                                                    23) _
-                        Or gobjLocalTier.KeySettings.IsFunctionAssignedToKey(provider, 44, "") _
+                        Or gobjLocalTier.KeySettings.IsFunctionAssignedToKey(provider, 44) _
                         Or provider.HeadPartition.Items(102).Fields("DSDBM_UTM_ENABLED").ValueLong(1) = 1 Then
 
                         errorMessage = Resources.DisableGpsDisplayByClearingTheGpsInfoItemOnTheMenuFormClearingAnyFunctionKeysAssignedToGpsDisplayAnd
@@ -252,11 +252,11 @@ Public Class TM9000PreProgramValidation
                     If _
                         gobjLocalTier.MenuEdit.IsMenuActionEnabled(provider, 1004, 1, 107,
                                                                    75) Or
-                        (gobjLocalTier.KeySettings.IsFunctionAssignedToKey(provider, 45, "")) Or
-                        (gobjLocalTier.KeySettings.IsFunctionAssignedToKey(provider, 48, "")) Or
-                        (gobjLocalTier.KeySettings.IsFunctionAssignedToKey(provider, 46, "")) Or
-                        (gobjLocalTier.KeySettings.IsFunctionAssignedToKey(provider, 40, "")) Or
-                        (gobjLocalTier.KeySettings.IsFunctionAssignedToKey(provider, 51, "")) Or
+                        (gobjLocalTier.KeySettings.IsFunctionAssignedToKey(provider, 45)) Or
+                        (gobjLocalTier.KeySettings.IsFunctionAssignedToKey(provider, 48)) Or
+                        (gobjLocalTier.KeySettings.IsFunctionAssignedToKey(provider, 46)) Or
+                        (gobjLocalTier.KeySettings.IsFunctionAssignedToKey(provider, 40)) Or
+                        (gobjLocalTier.KeySettings.IsFunctionAssignedToKey(provider, 51)) Or
                         (provider.Items(55).Fields(
                             "DigitalIOInputActivationAction").FindMatchesLong(40, matchingRecords)) Or
                         (provider.Items(55).Fields(

@@ -14,6 +14,6 @@ Public Class TM9000QuickReferenceCard
     End Sub
 
     Protected Overrides Function GetCustomLabelCombinations(provider As Types.Iprovider) As IEnumerable(Of CustomLabelCombination)
-        Return gobjLocalTier.KeySettings.ApcoCustomLabelPairsVirtual(provider)
+        Return gobjLocalTier.KeySettings.DmrCustomLabelPairsVirtual(provider)
     End Function
 End Class

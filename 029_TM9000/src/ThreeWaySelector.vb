@@ -16,7 +16,7 @@ Public Class ThreeWaySelector
     End Function
 
     Private Shared Function IsZoneWithScanGroups(providerParam As Iprovider, zoneRecordNumber As Integer) As Boolean
-        Dim zoneId As Integer = providerParam.Items(dsdbm_items_head.DB1119_ZONE_TX_PROFILES).Fields("ZoneId").ValueLong(zoneRecordNumber)
+        Dim zoneId As Integer = providerParam.Items(DB1119_ZONE_TX_PROFILES).Fields("ZoneId").ValueLong(zoneRecordNumber)
 
         Return gobjLocalTier.Zones.DoesZoneHaveScanGroups(providerParam, zoneId, True)
     End Function
@@ -32,9 +32,9 @@ Public Class ThreeWaySelector
 
         ' The selected zone is always read from record 1, so the groups offered follow whichever
         ' zone is stored there.
-        Dim selectedZone As Integer = providerParam.Items(dsdbm_items_head.DB220_3WAY_SCANNING).Fields("DSDBM_3WAY_SCANNING_ZONEID").ValueLong(1)
+        Dim selectedZone As Integer = providerParam.Items(DB220_3WAY_SCANNING).Fields("DSDBM_3WAY_SCANNING_ZONEID").ValueLong(1)
 
-        Dim scanGroup As IdbItem = providerParam.Items(dsdbm_items_head.DB1016_SCAN_LIST)
+        Dim scanGroup As IdbItem = providerParam.Items(DB1016_SCAN_LIST)
         Dim scanGroupZoneId As Integer = scanGroup.Fields("ZoneId").ValueLong(recordNumber)
         Dim scanType As Integer = scanGroup.Fields("ScanType").ValueLong(recordNumber)
         ' Groups from other zones are excluded, and so are dynamic scan groups even in the

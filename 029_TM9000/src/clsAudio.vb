@@ -32,8 +32,8 @@ Friend Class clsAudio
 
         head = DirectCast(tier.CurrentProvider, Types.IProviderReader(Of Types.IdbPartition)).HeadPartition
 
-        If DirectCast(modTierSupport.gobjLocalTier.KeySettings, XpaCore.CommonTier.FunctionKeys).IsFunctionAssignedToKey(tier.CurrentProvider, XpaCore.pcapps_functionKey_t.Speaker, "") = False _
-            AndAlso DirectCast(modTierSupport.gobjLocalTier.MenuEdit, XpaCore.CommonTier.Menu).IsMenuItemEnabled(DirectCast(head, Types.IPartitionReader).Items(1004), XpaCore.uichwm_menuActionId_t.SpeakerDefault) = False Then
+        If DirectCast(modTierSupport.gobjLocalTier.KeySettings, XpaCore.CommonTier.FunctionKeys).IsFunctionAssignedToKey(tier.CurrentProvider, Speaker) = False _
+            AndAlso DirectCast(modTierSupport.gobjLocalTier.MenuEdit, XpaCore.CommonTier.Menu).IsMenuItemEnabled(DirectCast(head, Types.IPartitionReader).Items(1004), uichwm_menuActionId_t.SpeakerDefault) = False Then
             Return False
         End If
 
@@ -45,8 +45,8 @@ Friend Class clsAudio
     Public Sub EnableInternalOptionsAudioOnBackwardsCompatibility(objDestProvider As Types.Iprovider)
         'A tier that doesn't use DB Manager will not check the constant DSDBM_PROG_SPEAKER_TYPE_OPTIONS_MENU.
         'So nothing can be assigned to the GP key hence the conditional.
-        If (modTierSupport.gobjLocalTier.KeySettings.IsFunctionSetInRaw(objDestProvider, XpaCore.uicmpa_radioProgrammableActionType_t.Speaker) = True OrElse _
-            modTierSupport.gobjLocalTier.MenuEdit.IsMenuItemEnabledInRaw(objDestProvider, XpaCore.uichwm_menuActionId_t.SpeakerDefault)) Then
+        If (modTierSupport.gobjLocalTier.KeySettings.IsFunctionSetInRaw(objDestProvider, uicmpa_radioSpeaker) = True OrElse _
+            modTierSupport.gobjLocalTier.MenuEdit.IsMenuItemEnabledInRaw(objDestProvider, uichwm_menuActionId_t.SpeakerDefault)) Then
 
             ' Only record 1 is set, and only to 1. This method never clears the value.
             DirectCast(objDestProvider, Types.IPartitionReader).Items(44).Fields("DSDBM_FORCE_INTERNAL_OPTIONS_AUDIO_TO_VARIABLE_LEVEL").ValueLong(1) = 1

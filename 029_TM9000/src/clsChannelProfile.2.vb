@@ -37,7 +37,7 @@ Partial Public Class clsChannelProfile
         strNewData = String.Empty
         Dim lngNetworkId As Integer = objTier.CurrentProvider.Field("NetworkId").ValueLong(intNetworkRecordNumber)
 
-        If (newValue = cpapcv_networkModulationType_t.cpcvnw_terminalRepeater) Then 'If its a repeater channel
+        If (newValue = cpapcv_networkModulationType_t.DSDBM_APCO_REPEATER_NETWORK) Then 'If its a repeater channel
 
             ' Repeater profiles require the site-wide permit flag, stored in site record 1, to be
             ' exactly 1.
@@ -70,7 +70,7 @@ Partial Public Class clsChannelProfile
             ' A repeater profile is always switched to dual TX mode 1.
             apcoItem.Fields(DSDBM_NETWORKS_APCO_FieldNames.DSDBM_APCO_DUAL_TX_MODE).ValueLong(lngRecordNr) = 1
 
-        ElseIf (newValue = cpapcv_networkModulationType_t.cpcvnw_apcoTrunked) Then 'If its a trunked profile
+        ElseIf (newValue = cpapcv_networkModulationType_t.DSDBM_APCO_P25_TRUNKED_NETWORK) Then 'If its a trunked profile
             Dim objSiteListIdItem As IdbItem = objTier.CurrentProvider.Items(ItemNumbers.TRUNKED_SITELIST)
             ' Converting to trunked takes another trunked site list entry. When the list already
             ' holds MaxRecords entries, the change is refused before anything is written.
@@ -147,7 +147,7 @@ Partial Public Class clsChannelProfile
             ' When leaving trunked, suspend scanning goes back to its default first. The change is
             ' then refused if the trunking key check fails or if any group member still refers to
             ' this profile.
-            If intCurrentSignalling = cpapcv_networkModulationType_t.cpcvnw_apcoTrunked Then
+            If intCurrentSignalling = cpapcv_networkModulationType_t.DSDBM_APCO_P25_TRUNKED_NETWORK Then
                 objTier.CurrentProvider.Items(ItemNumbers.CHANNELPROFILES).Fields(DSDBM_NETWORKS_APCO_FieldNames.DSDBM_NETWORK_SUSPEND_SCANNING).ResetToDefault(lngRecordNr)
                 'SIR 3595 & 3581
                 If Not gobjLocalTier.TrunkedNetwork.ValidateForTrunkingKey(objTier, False, lngRecordNr) Then
@@ -184,7 +184,7 @@ Partial Public Class clsChannelProfile
 
         ' Trunked and repeater profiles take no in-zone scan members. Every channel of this
         ' profile flagged as an in-zone scan member in either list is unflagged.
-        If (newValue = cpapcv_networkModulationType_t.cpcvnw_apcoTrunked) OrElse (newValue = cpapcv_networkModulationType_t.cpcvnw_terminalRepeater) Then
+        If (newValue = cpapcv_networkModulationType_t.DSDBM_APCO_P25_TRUNKED_NETWORK) OrElse (newValue = cpapcv_networkModulationType_t.DSDBM_APCO_REPEATER_NETWORK) Then
 
             Dim intRecordArray As Integer()
 
@@ -206,28 +206,28 @@ Partial Public Class clsChannelProfile
 
         ' The GPS data identity is zeroed only on a switch into phase 1 conventional. Re-selecting
         ' phase 1 conventional leaves it alone, and any other type copies the unit ID hex into it.
-        If (intCurrentSignalling <> cpapcv_networkModulationType_t.cpcvnw_phase1Conventional) And (newValue = cpapcv_networkModulationType_t.cpcvnw_phase1Conventional) Then
+        If (intCurrentSignalling <> cpapcv_networkModulationType_t.DSDBM_APCO_P25_CONV_NETWORK) And (newValue = cpapcv_networkModulationType_t.DSDBM_APCO_P25_CONV_NETWORK) Then
             objTier.CurrentProvider.Field(eChannelProfilesFieldNames.DSDBM_NETWORK_APCO_GPS_DATA_IDENTITY).ValueString(lngRecordNr) = "00000000"
-        ElseIf (newValue <> cpapcv_networkModulationType_t.cpcvnw_phase1Conventional) Then
+        ElseIf (newValue <> cpapcv_networkModulationType_t.DSDBM_APCO_P25_CONV_NETWORK) Then
             objTier.CurrentProvider.Field(eChannelProfilesFieldNames.DSDBM_NETWORK_APCO_GPS_DATA_IDENTITY).ValueString(lngRecordNr) = objTier.CurrentProvider.Field(eChannelProfilesFieldNames.DSDBM_NETWORK_APCO_UNIT_ID_HEX).ValueString(lngRecordNr)
         End If
 
         ValidateVotingScanGroupOnModulationChange(objTier, newValue, lngRecordNr)
 
-        If newValue = cpapcv_networkModulationType_t.cpcvnw_terminalRepeater Then
+        If newValue = cpapcv_networkModulationType_t.DSDBM_APCO_REPEATER_NETWORK Then
             objTier.CurrentProvider.Items(ItemNumbers.CHANNELPROFILES).Fields(DSDBM_NETWORKS_APCO_FieldNames.DSDBM_NETWORK_SUSPEND_SCANNING).ValueLong(lngRecordNr) = 0
             ' The repeat-on NAC record with the same record number is tied to this profile through
             ' its network ID.
             objTier.CurrentProvider.Items(ItemNumbers.DSDBM_NETWORK_REPEAT_ON_NAC).Fields(DSDBM_NETWORK_REPEAT_ON_FieldNames.DSDBM_APCO_REPEATER_PROFILE_ID).ValueLong(lngRecordNr) = lngNetworkId
-        ElseIf newValue = cpapcv_networkModulationType_t.cpcvnw_apcoTrunked Then
+        ElseIf newValue = cpapcv_networkModulationType_t.DSDBM_APCO_P25_TRUNKED_NETWORK Then
             objTier.CurrentProvider.Items(ItemNumbers.CHANNELPROFILES).Fields(DSDBM_NETWORKS_APCO_FieldNames.DSDBM_NETWORK_SUSPEND_SCANNING).ValueLong(lngRecordNr) = 1
         End If
 
         ' Emergency impolite is cleared for phase 1 conventional, and for phase 2 conventional
         ' without dual TX. The new type is already stored by now, so a False from
         ' DisableManualResponse does not undo it.
-        If (newValue = cpapcv_networkModulationType_t.cpcvnw_phase1Conventional) OrElse _
-           (newValue = cpapcv_networkModulationType_t.cpcvnw_phase2Conventional AndAlso apcoItem.Fields(DSDBM_NETWORKS_APCO_FieldNames.DSDBM_APCO_DUAL_TX_MODE).ValueLong(lngRecordNr) = 0) Then
+        If (newValue = cpapcv_networkModulationType_t.DSDBM_APCO_P25_CONV_NETWORK) OrElse _
+           (newValue = cpcvnw_phase2Conventional AndAlso apcoItem.Fields(DSDBM_NETWORKS_APCO_FieldNames.DSDBM_APCO_DUAL_TX_MODE).ValueLong(lngRecordNr) = 0) Then
 
             objTier.CurrentProvider.Field("DSDBM_APCO_EMERG_IMPOLITE").ValueLong(lngRecordNr) = 0
             If (gobjLocalTier.Emergency.DisableManualResponse(objTier, lngRecordNr) = False) Then
@@ -269,7 +269,7 @@ Partial Public Class clsChannelProfile
         If gobjLocalTier.TrunkedNetwork.ValueInUseByAntiCloningProfile(apcoTrunked, networks, DSDBM_NETWORKS_APCO_FieldNames.DSDBM_NETWORK_CALLID_SET_ID, recordNumber) Then
             warnings.Add(SupportResources.CallList)
         End If
-        If modulationType = cpapcv_networkModulationType_t.cpcvnw_apcoTrunked Then
+        If modulationType = cpapcv_networkModulationType_t.DSDBM_APCO_P25_TRUNKED_NETWORK Then
             ' The site list ID is a field of the trunked item, so that item is passed for both
             ' tables.
             If gobjLocalTier.TrunkedNetwork.ValueInUseByAntiCloningProfile(apcoTrunked, apcoTrunked, DSDBM_NETWORKS_APCO_TRUNKED_FieldNames.DSDBM_APCO_TRUNKED_SITE_LIST_ID, recordNumber) Then
@@ -398,7 +398,7 @@ Partial Public Class clsChannelProfile
 
             ' Sorting by profile ID keeps the raw rows of each profile together after the new rows
             ' are appended at the end.
-            .SortValuesByField({.Fields(DSDBM_NETWORKS_APCO_INHIBITS_FieldNames.DSDBM_APCO_INHIBIT_PROFILE_ID)})
+            .SortValuesByField({.Fields(DSDBM_NETWORKS_APCO_INHIBITS_FieldNames.DSDBM_APCO_INHIBIT_PROFILE_ID)}, -1)
         End With
 
         objTier.CurrentProvider.UpdateUIOnFieldChange = blnOldUpdateFlag
@@ -522,7 +522,7 @@ Partial Public Class clsChannelProfile
             'Find the records in the Em record list that have 'not selected' as the callout type e.g. MPT etc
             If networksItem.FindMatchesLong("ChannelType", 1, channelsArray) Then
                 'Get the Em Channel ID from the Em record list
-                sigType = networksItem.GetValuesAtRecNums(channelsArray, New String() {DSDBM_NETWORK_EMERG_FieldNames.ChannelIDTracker})
+                sigType = networksItem.GetValuesAtRecNums(channelsArray, DSDBM_NETWORK_EMERG_FieldNames.ChannelIDTracker)
 
                 If VB6Methods.IsArray6(Of Object)(sigType) Then
                     'Find the profile and the associated inzone record from the channelIDtracker from the Em record
@@ -532,7 +532,7 @@ Partial Public Class clsChannelProfile
                         intNetworkID = .Items(ItemNumbers.CHANNELPROFILES).Fields(DSDBM_GROUP_MEMBERS_FieldNames.NetworkIdTracker).ValueLong(channelsArray(i))
                         'Look for the shared channel first
                         channelItemNum = ItemNumbers.DSDBM_NETWORKS_CHANNEL
-                        intChannelRecord = .Items(channelItemNum).FindRecNumOfId(DSDBM_NETWORKS_CHANNEL_FieldNames.ChannelIDTracker, CInt(sigType(i)))
+                        intChannelRecord = .Items(channelItemNum).FindRecNumOfId(DSDBM_NETWORKS_CHANNEL_FieldNames.ChannelIDTracker, CInt(sigType(i)), ComVectorLib1.CVOptBase.cvOptBase1)
                         'If it's not shared then it's an in-zone channel
                         If intChannelRecord = -1 Then
                             channelItemNum = ItemNumbers.DSDBM_SCAN_CHANNEL_LIST
@@ -563,8 +563,8 @@ Partial Public Class clsChannelProfile
                         ' phase 1 trunked cases mean no sequence check for those types; they do
                         ' not run the DTMF or MDC check below them.
                         Select Case intCalloutType
-                            Case cpcvnw_networkType_t.cpcvnw_phase1Conventional
-                            Case cpcvnw_networkType_t.cpcvnw_dtmf
+                            Case cpcvnw_networkType_t.CPCVNW_APCO_NETWORK
+                            Case cpcvnw_networkType_t.CPCVNW_DTMF_NETWORK
                                 ' A DTMF profile whose emergency record has callout type 0 needs
                                 ' no sequence, so checking moves on to the next emergency record.
                                 If networksItem.Fields(DSDBM_NETWORK_EMERG_FieldNames.CalloutType).ValueLong(intSignalingSystemRecord) = 0 Then
@@ -580,8 +580,8 @@ Partial Public Class clsChannelProfile
                                     objTier.Messenger.MsgBox(warningOnSave, MsgBoxStyle.Exclamation, lngChannelNum.ToString, strNewData, vbNewLine)
                                     validResult = False
                                 End If
-                            Case cpcvnw_networkType_t.cpcvnw_phase1Trunked
-                            Case cpcvnw_networkType_t.cpcvnw_mdcSignaling
+                            Case cpcvnw_phase1Trunked
+                            Case cpcvnw_networkType_t.CPCVNW_MDC1200_NETWORK
                                 'Ensure that the MDC1200 unknown sequence is currently in the sequence window
                                 'weed out any profile that is not Conventional MPT or Conventional 5/6 or MDC
                                 Dim activeString As String = gobjLocalTier.MDC.GetEmergencySequence(objTier, intSignalingSystemRecord)
@@ -641,7 +641,7 @@ Partial Public Class clsChannelProfile
 
         With objTier.CurrentProvider
 
-            If newValue <> dsdbm_enable_t.dsdbm_enable Then
+            If newValue <> dsdbm_enable_t.DSDBM_ENABLED Then
 
                 'Prompt the user to change the Admin service fields on all channel profiles
                 strNewData = SupportResources.IndividualAdminServicesOnAllChannelProfilesWillBeDisabled
@@ -650,11 +650,11 @@ Partial Public Class clsChannelProfile
                     ' The loop counts DSDBM_NETWORKS_APCO records but also writes CHANNELPROFILES
                     ' fields, so both items are addressed by the same record number.
                     For lngItemNr = 1 To .Items(ItemNumbers.DSDBM_NETWORKS_APCO).RecordCount
-                        objTier.CurrentProvider.Items(ItemNumbers.CHANNELPROFILES).Fields(eChannelProfilesFieldNames.DSDBM_NETWORK_RADIO_CHECK_TX_ENABLE).ValueLong(lngItemNr) = dsdbm_enable_t.dsdbm_disable
-                        objTier.CurrentProvider.Items(ItemNumbers.CHANNELPROFILES).Fields(eChannelProfilesFieldNames.DSDBM_NETWORK_RADIO_UNIT_MONITOR_TX_ENABLE).ValueLong(lngItemNr) = dsdbm_enable_t.dsdbm_disable
-                        objTier.CurrentProvider.Items(ItemNumbers.DSDBM_NETWORKS_APCO).Fields(eChannelProfilesFieldNames.DSDBM_NETWORK_APCO_STATUS_REQUEST_TX_ENABLE).ValueLong(lngItemNr) = dsdbm_enable_t.dsdbm_disable
-                        objTier.CurrentProvider.Items(ItemNumbers.CHANNELPROFILES).Fields(eChannelProfilesFieldNames.DSDBM_NETWORK_INHIBIT_UNINHIBIT_TX_ENABLE).ValueLong(lngItemNr) = dsdbm_enable_t.dsdbm_disable
-                        objTier.CurrentProvider.Items(ItemNumbers.DSDBM_NETWORKS_APCO).Fields(eChannelProfilesFieldNames.DSDBM_NETWORK_APCO_ACK_GROUP_TSBKS).ValueLong(lngItemNr) = dsdbm_enable_t.dsdbm_disable
+                        objTier.CurrentProvider.Items(ItemNumbers.CHANNELPROFILES).Fields(eChannelProfilesFieldNames.DSDBM_NETWORK_RADIO_CHECK_TX_ENABLE).ValueLong(lngItemNr) = dsdbm_enable_t.DSDBM_DISABLED
+                        objTier.CurrentProvider.Items(ItemNumbers.CHANNELPROFILES).Fields(eChannelProfilesFieldNames.DSDBM_NETWORK_RADIO_UNIT_MONITOR_TX_ENABLE).ValueLong(lngItemNr) = dsdbm_enable_t.DSDBM_DISABLED
+                        objTier.CurrentProvider.Items(ItemNumbers.DSDBM_NETWORKS_APCO).Fields(eChannelProfilesFieldNames.DSDBM_NETWORK_APCO_STATUS_REQUEST_TX_ENABLE).ValueLong(lngItemNr) = dsdbm_enable_t.DSDBM_DISABLED
+                        objTier.CurrentProvider.Items(ItemNumbers.CHANNELPROFILES).Fields(eChannelProfilesFieldNames.DSDBM_NETWORK_INHIBIT_UNINHIBIT_TX_ENABLE).ValueLong(lngItemNr) = dsdbm_enable_t.DSDBM_DISABLED
+                        objTier.CurrentProvider.Items(ItemNumbers.DSDBM_NETWORKS_APCO).Fields(eChannelProfilesFieldNames.DSDBM_NETWORK_APCO_ACK_GROUP_TSBKS).ValueLong(lngItemNr) = dsdbm_enable_t.DSDBM_DISABLED
 
                         blnValid = True
                     Next lngItemNr
@@ -677,7 +677,7 @@ Partial Public Class clsChannelProfile
     ''' </summary>
     Public Function ValidateUseTalkGroupEncryptionSettings(ByVal objTier As Itier, ByVal lngValue As Integer, ByVal lngRecordNr As Integer) As Boolean
 
-        If lngValue = dsdbm_enable_t.dsdbm_enable Then
+        If lngValue = dsdbm_enable_t.DSDBM_ENABLED Then
             ' Set the encrypt mode to none for talk infinity
             Dim apcoItem As IdbItem = objTier.CurrentProvider.Items(ItemNumbers.DSDBM_NETWORKS_APCO)
             apcoItem.Fields(DSDBM_NETWORKS_APCO_FieldNames.DSDBM_NETWORK_APCO_ENCRYPT_MODE).ValueLong(lngRecordNr) = 0

@@ -135,13 +135,13 @@ Partial Public Class clsChannelProfile
 
         ' The modulation tested here was read before the signalling fields were updated and reset
         ' above.
-        If (lngNetworkModulationType = 2) And (newValue = dsdbm_apcoTalkback_t.Talkback_Disable) Then
+        If (lngNetworkModulationType = 2) And (newValue = Talkback_Disable) Then
             objTier.CurrentProvider.Field("DSDBM_APCO_EMERG_IMPOLITE").ValueLong(lngRecordNr) = 0
         End If
 
         ' OrElse calls DisableManualResponse only when talkback is disabled. Any other value
         ' returns True without it.
-        Return (newValue <> dsdbm_apcoTalkback_t.Talkback_Disable) OrElse (gobjLocalTier.Emergency.DisableManualResponse(objTier, lngRecordNr))
+        Return (newValue <> Talkback_Disable) OrElse (gobjLocalTier.Emergency.DisableManualResponse(objTier, lngRecordNr))
 
     End Function
 
@@ -248,7 +248,7 @@ Partial Public Class clsChannelProfile
             Dim itmChannelProfile As IdbItem = .Items(1123)
             Dim itmNetwork As IdbItem = .Items(21)
 
-            lngChannelRec = itmChannelProfile.FindMatch({"ZoneID", "DSDBM_CHANNEL_CHANNEL_NUMBER"}, New Object() {lngZoneId, lngChanNr}, MatchType.Exact)
+            lngChannelRec = itmChannelProfile.FindMatch({"ZoneID", "DSDBM_CHANNEL_CHANNEL_NUMBER"}, New Object() {lngZoneId, lngChanNr}, MatchType.mtFirst)
             ' For an Integer, Nothing is 0. A FindMatch result of 0 therefore skips every check
             ' below, and the channel is accepted with True.
             If Not lngChannelRec = Nothing Then
@@ -305,7 +305,7 @@ Partial Public Class clsChannelProfile
         ' CyclingANI or TxOnHighPower before the result is known.
         Dim lngNetworkRec As Integer
         Dim lngChannelRec As Integer
-        Dim alngRec(1) As Integer
+        Dim alngRec(1) As Object
         Dim astrFindFields(1) As String
         Dim strMessages As String = String.Empty
         Dim strDTMFEmergencySeq As String = String.Empty
@@ -335,7 +335,7 @@ Partial Public Class clsChannelProfile
             astrFindFields(1) = "DSDBM_CHANNEL_CHANNEL_NUMBER"
             alngRec(0) = lngZoneId
             alngRec(1) = lngChanNr
-            lngChannelRec = .Items(1123).FindMatch(astrFindFields, alngRec, MatchType.Exact)
+            lngChannelRec = .Items(1123).FindMatch(astrFindFields, alngRec, MatchType.mtFirst)
 
             '==========component========
             'step1 : get the signalling type from the channel's network
@@ -475,7 +475,7 @@ Partial Public Class clsChannelProfile
                                     ' without a message and leaves CyclingANI as it is.
                                     If .Items(66).GetMatchingRecordsRangeLong("DTMFNetworkPresetSeqType", 101, 105, alngRecords) Then
                                         If .Items(66).GetValuesAtRecNumsByFilterLong("DTMFNetworkPresetSeqSigSysID", lngSigSystemId _
-                                                                , False, alngRecords, aValue, {"DSDBM_DTMF_NETWORK_PRESET_SEQ_SEQUENCE_UI"}) Then
+                                                                , False, alngRecords, aValue, "DSDBM_DTMF_NETWORK_PRESET_SEQ_SEQUENCE_UI") Then
                                             CheckANISetting = True
                                         Else
                                             CheckANISetting = False
@@ -598,7 +598,7 @@ Partial Public Class clsChannelProfile
                             ' message is shown and the result stays True.
                             If .Items(66).GetMatchingRecordsRangeLong("DTMFNetworkPresetSeqType", 106, 110, alngMatchrecords) Then
                                 If .Items(66).GetValuesAtRecNumsByFilterLong("DTMFNetworkPresetSeqSigSysID", lngNetworkRec _
-                                                        , False, alngMatchrecords, aValue, {"DSDBM_DTMF_NETWORK_PRESET_SEQ_SEQUENCE_UI"}) Then
+                                                        , False, alngMatchrecords, aValue, "DSDBM_DTMF_NETWORK_PRESET_SEQ_SEQUENCE_UI") Then
                                     'condition true
                                     'do nothing
                                 Else

@@ -379,7 +379,7 @@ Partial Public Class clsChannelProfile
         ' trunked networks of modulation type 3 that are not keyed are kept.
         Return trunkingProtocolsItem.Fields("DSDBM_NETWORK_MODULATION_TYPE").FindMatchesLong(3) _
                 .Where(Function(recordNumber) gobjLocalTier.TrunkedNetwork.IsMasterTrunkedNetwork(tier.CurrentProvider, recordNumber)) _
-                .Where(Function(trunkedRecord) Not ((New ChannelProfile).IsKeyedTrunkingNetwork(tier.CurrentProvider, trunkedRecord, True))) _
+                .Where(Function(trunkedRecord) Not IsTrunkingKeyConnectedForProfile(tier, trunkedRecord).Successful) _
                 .Select(Function(trunkedRecord) networkItem.Fields(dsdbm_fields.Network_NetworkIDTracker).FindLong(trunkedRecord))
     End Function
     ''' <summary>

@@ -4,9 +4,7 @@ Option Explicit On
 Imports T8200
 Imports Types
 Imports XpaCore
-Imports XpaCore.CustomFieldValidationCallbacks
 Imports TerminalSupportSoftwareResources
-Imports XpaCore.HelpTools
 Imports Garteno.Utilities
 
 Partial Public Class clsChannelProfile
@@ -29,7 +27,7 @@ Partial Public Class clsChannelProfile
             ' Or, not OrElse, so both clears always run and a True from the menu change does not
             ' skip resetting the function key; the message shows only if either call reports a
             ' change.
-            If gobjLocalTier.MenuEdit.DisableLocationServices(provider) Or gobjLocalTier.KeySettings.ResetFunctionKeyActionToNone(provider, pcapps_functionKey_t.gpsLogs) Then
+            If gobjLocalTier.MenuEdit.DisableLocationServices(provider) Or gobjLocalTier.KeySettings.ResetFunctionKeyActionToNone(provider, pcapps_functionKey_t.PCAPPS_FK_SEND_GPS_LOGS) Then
                 Call messenger.MsgBox(Properties.Resources.GpsLogsMenuItemsAndFunctionKeyHaveBeenClearedAsNoValidProfileRemains, vbInformation)
             End If
         End If
@@ -202,13 +200,13 @@ Partial Public Class clsChannelProfile
                 Dim talkgroupRecordNumbers() As Integer
                 ' The channel's talkgroup must be a member of the profile's own talkgroup set. A
                 ' match in another set does not count.
-                talkgroupRecordNumbers = talkgroupSetMembersItem.FindMatches(New String() {"DSDBM_TALKGROUP_ID", "DSDBM_TALKGROUP_MEMBER_SET_ID"}, New Integer() {talkgroupId, talkswitchSetId})
+                talkgroupRecordNumbers = talkgroupSetMembersItem.FindMatches(New String() {"DSDBM_TALKGROUP_ID", "DSDBM_TALKGROUP_MEMBER_SET_ID"}, New Object() {talkgroupId, talkswitchSetId})
                 If talkgroupRecordNumbers.IsEmpty Then
                     Dim firstTalkgroupRecordNumberInList As Integer
                     ' The replacement is the first member of the profile's set. The record number
                     ' found here is also stored as the talkgroup pointer, so both channel fields
                     ' refer to the same member record.
-                    firstTalkgroupRecordNumberInList = talkgroupSetMembersItem.FindMatch("DSDBM_TALKGROUP_MEMBER_SET_ID", talkswitchSetId, MatchType.Exact)
+                    firstTalkgroupRecordNumberInList = talkgroupSetMembersItem.FindMatch("DSDBM_TALKGROUP_MEMBER_SET_ID", talkswitchSetId, MatchType.mtFirst)
                     Dim firstTalkgroupIdInList As Integer
                     firstTalkgroupIdInList = talkgroupSetMembersItem.Fields("DSDBM_TALKGROUP_ID").ValueLong(firstTalkgroupRecordNumberInList)
                     Dim firstTalkgroupLabelInList As String
@@ -316,7 +314,7 @@ Partial Public Class clsChannelProfile
         ' Only trunked profile records are refreshed. Key types on other records are left as they
         ' are.
         For Each iRecord In networkIdItem.Fields("DSDBM_NETWORK_MODULATION_TYPE").FindMatchesLong(ProfileType.Trunked)
-            Call RefreshProfileKeyType(tier, iRecord, cpapcv_networkModulationType_t.apcoTrunked)
+            Call RefreshProfileKeyType(tier, iRecord, cpapcv_networkModulationType_t.DSDBM_APCO_P25_TRUNKED_NETWORK)
         Next
     End Sub
 
@@ -324,7 +322,7 @@ Partial Public Class clsChannelProfile
         Dim newProfileKeyType As dsdbm_trunkingKey_t
         Dim trunkedNetworkItem As Idbitem = CType(tier.CurrentProvider, IPartitionReader).Items(230)
 
-        If profileType = cpapcv_networkModulationType_t.apcoTrunked Then
+        If profileType = cpapcv_networkModulationType_t.DSDBM_APCO_P25_TRUNKED_NETWORK Then
             Dim trunkingKeyType = CType(trunkedNetworkItem.Fields("DSDBM_APCO_TRUNKED_PROFILE_KEY_TYPE").ValueLong(recordNumber), dsdbm_trunkingKey_t)
             ' A profile key is never downgraded by a refresh, even if no matching key is connected
             ' now.
@@ -421,21 +419,21 @@ Partial Public Class clsChannelProfile
         ' An unchecked GPS reporting checkbox sets every profile to none before any other rule is
         ' considered.
         If gobjLocalTier.GPS.IsGpsReportingCheckboxChecked(provider) = False Then
-            Return locrep_gpsReportingFormat_t.none
+            Return locrep_gpsReportingFormat_t.LOCREP_FORMAT_NONE
         End If
         Dim productFeaturesItem = CType(provider, IPartitionReader).Items(69)
         ' This flag is read from record 1 of item 69 and applies to all profiles, so every profile
         ' gets P25 NMEA Rev C when it is set.
         If productFeaturesItem.Fields("DSDBM_GPS_LOCATION_SERVICES_ENABLED").ValueLong(1) = 1 Then
-            Return locrep_gpsReportingFormat_t.p25nmeaRevC
+            Return locrep_gpsReportingFormat_t.LOCREP_FORMAT_P25_NMEA
         Else
             ' Analog profiles, dual profiles with analog TX, and trunked profiles get no format.
             ' All remaining profiles get MAIDTKS.
             If IsProfileAnalogOrDualWithAnalogTx(provider, recordNumber) OrElse
                gobjLocalTier.TrunkedNetwork.IsProfileTrunked(provider, recordNumber) Then
-                Return locrep_gpsReportingFormat_t.none
+                Return locrep_gpsReportingFormat_t.LOCREP_FORMAT_NONE
             Else
-                Return locrep_gpsReportingFormat_t.maidtks
+                Return locrep_gpsReportingFormat_t.LOCREP_FORMAT_GARTENO_SDM
             End If
         End If
     End Function

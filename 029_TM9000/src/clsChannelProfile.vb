@@ -18,15 +18,15 @@ Partial Public Class clsChannelProfile
     End Function
 
     Public Overloads Function GetConventionalChannelProfileIds(ByVal provider As Iprovider, ByVal includeRepeater As Boolean) As IEnumerable(Of Integer)
-        Dim terminalPartition As IdbItem = provider.Items(200)
-        ' Keeps analog and DMR profiles, and MPT1327 profiles unless their trunking protocol is
-        ' terminal-only. The generalRepeater profile is dropped unless includeRepeater is set.
-        Dim profileIds = From rec In terminalPartition.RecordNumbers
-                        Let modulationType = GetProfileModulationTypeById(provider, terminalPartition.Fields(DSDBM_NETWORK_ID).ValueLong(rec))
-                        Where (modulationType = cpapcv_networkModulationType_t.analog Or modulationType = cpapcv_networkModulationType_t.DMR Or
-                              (modulationType = cpapcv_networkModulationType_t.MPT1327 AndAlso TrunkedNetwork.GetProfileTrunkingProtocol(provider, terminalPartition.Fields(DSDBM_NETWORK_ID).ValueLong(rec)) <> cpapcv_trunkingProtocol_TM.PROTOCOL_TM_MPT_TERMINAL_ONLY_ID)) AndAlso
-                              DSDBM_NETWORK_ID <> NullProfileId AndAlso (includeRepeater Or generalRepeater <> terminalPartition.Fields(DSDBM_NETWORK_ID).ValueLong(rec))
-                        Select terminalPartition.Fields(DSDBM_NETWORK_ID).ValueLong(rec)
+        Dim networkItem As IdbItem = provider.Items(21)
+        ' Keeps the profiles that are not trunked (analog, P25 conventional and dual mode). The
+        ' terminal repeater profiles are dropped unless includeRepeater is set.
+        Dim profileIds = From rec In networkItem.RecordNumbers
+                        Let profileId = networkItem.Fields("NetworkIDTracker").ValueLong(rec)
+                        Let modulationType = GetProfileModulationTypeById(provider, profileId)
+                        Where modulationType <> cpapcv_networkModulationType_t.DSDBM_APCO_P25_TRUNKED_NETWORK AndAlso
+                              (includeRepeater Or modulationType <> cpapcv_networkModulationType_t.DSDBM_APCO_REPEATER_NETWORK)
+                        Select profileId
 
         ' ToArray runs the query once, now. Callers get IDs matching the data at call time, and
         ' the per-record lookups are not repeated on each enumeration.
@@ -273,21 +273,21 @@ Partial Public Class clsChannelProfile
         ' Disable also clears the suppress-when-busy option. Enable needs an ANI sequence. Any
         ' other value passes unchecked.
         Select Case value
-            Case pcapps_signalOnPttPress_t.cpapss_infDisable_c
+            Case pcapps_signalOnPttPress_t.PCAPPS_SIGNAL_ON_PTT_PRESS_NONE
                 terminal.Field("SuppressPTTPressWhenBusy_t9k").ValueLong(lngRecordNr) = 0
-            Case pcapps_signalOnPttPress_t.cpapss_infEnable_c ' Enable.
+            Case pcapps_signalOnPttPress_t.PCAPPS_SIGNAL_ON_PTT_PRESS_ANI ' Enable.
                 Dim networkId As Integer
                 networkId = terminal.Field("NetworkId").ValueLong(lngRecordNr)
                 Select Case terminal.Field("SignallingType").ValueLong(lngRecordNr)
-                    Case cpcvnw_networkType_t.cpapvnw_networkType_2Tone
+                    Case cpcvnw_networkType_t.CPCVNW_T99_NETWORK
                         msg = TerminalSupportSoftwareResources.Properties.Resources.SignallingOnPttPressCannotBeSetToAniSequenceOnNetworksWithASignallingTypeOf2ToneType99
                         objTier.Messenger.MsgBox(msg, MsgBoxStyle.Exclamation)
                         Return False
 
-                    Case cpcvnw_networkType_t.cpapvnw_networkType_DTMF
+                    Case cpcvnw_networkType_t.CPCVNW_DTMF_NETWORK
                         profileName = "DTMF"
                         hasAnAniSequence = terminal.Field("DTMFAniSequence8200").ValueString(lngRecordNr) <> String.Empty
-                    Case cpcvnw_networkType_t.cpapvnw_networkType_MDC1200
+                    Case cpcvnw_networkType_t.CPCVNW_MDC1200_NETWORK
                         profileName = "MDC1200"
                         hasAnAniSequence = terminal.Items(146).Fields("DSDBM_MDC1200_ANI_SEQUENCE_HEX").ValueString(lngRecordNr) <> String.Empty
                 End Select
@@ -316,7 +316,7 @@ Partial Public Class clsChannelProfile
         If value = pcapps_signallingOnPTTRelease_t.cpapss_onPTTRelease_c Then
             ' An undefined signalling type is rejected first, with its own message, before the ANI
             ' check.
-            If terminal.Field("SignallingType").ValueLong(lngRecordNr) = cpcvnw_networkType_t.cpapvnw_networkTypeUndefined Then
+            If terminal.Field("SignallingType").ValueLong(lngRecordNr) = cpcvnw_networkType_t.CPCVNW_NO_SIGNALLING_SCHEME_SPECIFIED Then
                 msg = TerminalSupportSoftwareResources.Properties.Resources.ThisOptionRequiresThatASignallingTypeIsSelected
                 objTier.Messenger.MsgBox(msg, MsgBoxStyle.Exclamation)
                 Return False
@@ -326,15 +326,15 @@ Partial Public Class clsChannelProfile
             networkId = terminal.Field("NetworkId").ValueLong(lngRecordNr)
             Select Case terminal.Field("SignallingType").ValueLong(lngRecordNr)
 
-                Case cpcvnw_networkType_t.cpapvnw_networkType_2Tone
+                Case cpcvnw_networkType_t.CPCVNW_T99_NETWORK
                     msg = TerminalSupportSoftwareResources.Properties.Resources.SignallingOnPttReleaseCannotBeSetToAniSequenceOnNetworksWithASignallingTypeOf2ToneType99
                     objTier.Messenger.MsgBox(msg, MsgBoxStyle.Exclamation)
                     Return False
 
-                Case cpcvnw_networkType_t.cpapvnw_networkType_DTMF
+                Case cpcvnw_networkType_t.CPCVNW_DTMF_NETWORK
                     profileName = "DTMF"
                     hasAnAniSequence = terminal.Field("DTMFAniSequence8200").ValueString(lngRecordNr) <> String.Empty
-                Case cpcvnw_networkType_t.cpapvnw_networkType_MDC1200
+                Case cpcvnw_networkType_t.CPCVNW_MDC1200_NETWORK
                     profileName = "MDC1200"
                     hasAnAniSequence = terminal.Items(146).Fields("DSDBM_MDC1200_ANI_SEQUENCE_HEX").ValueString(lngRecordNr) <> String.Empty
             End Select
@@ -359,9 +359,9 @@ Partial Public Class clsChannelProfile
                 Return False
             End If
         Else
-            If newValue = cpcvnw_networkType_t.cpapvnw_networkType_DTMF OrElse newValue = cpcvnw_networkType_t.cpapvnw_networkType_Selcall Then
+            If newValue = cpcvnw_networkType_t.CPCVNW_DTMF_NETWORK OrElse newValue = cpcvnw_networkType_t.CPCVNW_SELCALL_NETWORK Then
                 ' DTMF or Selcall cannot be chosen on a 4FSK profile with dual TX mode on.
-                If tier.CurrentProvider.Field("DSDBM_NETWORK_MODULATION_TYPE").ValueLong(recordNumber) = cpapcv_networkModulationType_t.c4FSK AndAlso
+                If tier.CurrentProvider.Field("DSDBM_NETWORK_MODULATION_TYPE").ValueLong(recordNumber) = cpapcv_networkModulationType_t.DSDBM_APCO_P25_CONV_NETWORK AndAlso
                  tier.CurrentProvider.Field("DSDBM_APCO_DUAL_TX_MODE").ValueLong(recordNumber) = YesNo.Yes Then
                     tier.Messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.ChooseADifferentTxModeOrSignallingTypeAndTryAgain, MsgBoxStyle.Exclamation)
                     Return False
@@ -376,13 +376,13 @@ Partial Public Class clsChannelProfile
         With objTier.CurrentProvider
             ' Each type resets the fields it cannot use. Only 2-tone suspends scanning.
             Select Case signallingType
-                Case cpcvnw_networkType_t.cpapvnw_networkTypeUndefined
+                Case cpcvnw_networkType_t.CPCVNW_NO_SIGNALLING_SCHEME_SPECIFIED
                     objTier.CurrentProvider.Items(21).Fields("DSDBM_NETWORK_SUSPEND_SCANNING").ValueLong(lngRecordNr) = 0
                     .Field("SignallingOnPTTPress_t9k").ValueLong(lngRecordNr) = Signallingonpttpress_t9k_values.cpapss_infDisable_c
                     .Field("SignallingOnPTTRelease_t9k").ValueLong(lngRecordNr) =
                                                     Signallingonpttrelease_t9k_values.cpapss_onPTTReleaseDisable_c
                     objTier.CurrentProvider.Field("DSDBM_NETWORK_AUDIBLE_SIDETONES").ValueLong(lngRecordNr) = YesNo.No
-                Case cpcvnw_networkType_t.cpapvnw_networkType_DTMF
+                Case cpcvnw_networkType_t.CPCVNW_DTMF_NETWORK
 
                     objTier.CurrentProvider.Items(21).Fields("DSDBM_NETWORK_SUSPEND_SCANNING").ValueLong(lngRecordNr) = 0
                     If String.IsNullOrEmpty(.Field("DTMFAniSequence8200").ValueString(lngRecordNr)) Then
@@ -395,7 +395,7 @@ Partial Public Class clsChannelProfile
                             .Field("SignallingOnPTTRelease_t9k").ValueLong(lngRecordNr) = Signallingonpttrelease_t9k_values.cpapss_onPTTReleaseDisable_c
                         End If
                     End If
-                Case cpcvnw_networkType_t.cpapvnw_networkType_2Tone
+                Case cpcvnw_networkType_t.CPCVNW_T99_NETWORK
                     objTier.CurrentProvider.Items(21).Fields("DSDBM_NETWORK_SUSPEND_SCANNING").ValueLong(lngRecordNr) = 1
                     .Field("DSDBM_NETWORK_AUDIBLE_SIDETONES").ValueLong(lngRecordNr) = 0
                     .Field("SubaudValidate_t9k").ValueLong(lngRecordNr) = 1
@@ -424,13 +424,13 @@ Partial Public Class clsChannelProfile
                     .Field("SEQUENCE2ALERTTYPE").ValueLong(lngRecordNr) = 0
                     .Field("GROUPCALLALERTTYPE").ValueLong(lngRecordNr) = 1
                     .Field("ALLCALLALERTTYPE").ValueLong(lngRecordNr) = 1
-                Case cpcvnw_networkType_t.cpapvnw_networkType_MDC1200
+                Case cpcvnw_networkType_t.CPCVNW_MDC1200_NETWORK
                     objTier.CurrentProvider.Items(21).Fields("DSDBM_NETWORK_SUSPEND_SCANNING").ValueLong(lngRecordNr) = 0
             End Select
         End With
 
         ' CallMute and the inhibit-when-inactive options are cleared for every type except 2-tone.
-        If signallingType <> cpcvnw_networkType_t.cpapvnw_networkType_2Tone Then
+        If signallingType <> cpcvnw_networkType_t.CPCVNW_T99_NETWORK Then
             objTier.CurrentProvider.Field("CallMute").ValueLong(lngRecordNr) = 0
             objTier.CurrentProvider.Field("InhibitPTTWhenCallInactive_t9k").ValueLong(lngRecordNr) = Disable_enable.Disable
             objTier.CurrentProvider.Field("InhibitEPTT1WhenCallInactive_t9k").ValueLong(lngRecordNr) = Disable_enable.Disable
@@ -461,7 +461,7 @@ Partial Public Class clsChannelProfile
 
         ' Resets the PTT signalling fields only when the stored type is Undefined. Other types are
         ' left as they are.
-        If terminal.Items(21).Fields("SIGNALLINGTYPE").ValueLong(recordNr) = cpcvnw_networkType_t.cpapvnw_networkTypeUndefined Then
+        If terminal.Items(21).Fields("SIGNALLINGTYPE").ValueLong(recordNr) = cpcvnw_networkType_t.CPCVNW_NO_SIGNALLING_SCHEME_SPECIFIED Then
             With terminal
                 .Field("SignallingOnPTTPress_t9k").ValueLong(recordNr) = Signallingonpttpress_t9k_values.cpapss_infDisable_c
                 .Field("SignallingOnPTTRelease_t9k").ValueLong(recordNr) =
@@ -511,7 +511,7 @@ Partial Public Class clsChannelProfile
             ' signalling type is stored.
             ActiveSignallingType = CType(SignallingType, cpcvnw_networkType_t)
         Else
-            ActiveSignallingType = cpcvnw_networkType_t.cpapvnw_networkTypeUndefined
+            ActiveSignallingType = cpcvnw_networkType_t.CPCVNW_NO_SIGNALLING_SCHEME_SPECIFIED
         End If
     End Function
 

@@ -52,7 +52,7 @@ Partial Public Class clsChannels
         Dim blnFailSoftFound As Boolean
         Dim blnCancel As Boolean
         Dim strMsg As String
-        Dim lngCriteriaList() As Integer
+        Dim lngCriteriaList() As Object
         Dim strUIIDList() As String
         Dim objItem As Types.IdbItem
         Dim lngTak As Integer
@@ -273,7 +273,7 @@ Exit_DeleteRecord:
 
         ' Channels on the APCO_P25_Alt_Proj25_Trunking modulation never keep the in-zone scan
         ' flag.
-        If channelProfileModulationType = XpaCore.cpapcv_networkModulationType_t.cpapcv_networkModulationType_APCO_P25_Alt_Proj25_Trunking Then
+        If channelProfileModulationType = XpaCore.cpapcv_networkModulationType_t.DSDBM_APCO_REPEATER_NETWORK Then
             channelItem.Fields("DSDBM_CHANNEL_IS_INZONE_SCAN_MEMBER").ValueLong(newChannelRecord) = 0
             Exit Sub
         End If
@@ -376,11 +376,11 @@ Exit_DeleteRecord:
     ''' <summary>
     ''' The default of 5 is cast to dsdbm_items_main and passed on to the provider overload.
     ''' </summary>
-    Public Function GetChannelProfileRecord(tier As Itier, channelRecordNumber As Integer, Optional itemNumber As Integer = 5) As Integer
+    Public Overloads Function GetChannelProfileRecord(tier As Itier, channelRecordNumber As Integer, Optional itemNumber As Integer = 5) As Integer
         Return GetChannelProfileRecord(tier.CurrentProvider, channelRecordNumber, CType(itemNumber, dsdbm_items_main))
     End Function
 
-    Public Function GetChannelProfileRecord(ByVal provider As Iprovider, channelRecordNumber As Integer, Optional itemNumber As dsdbm_items_main = dsdbm_items_main.dsdbm_item_channel) As Integer
+    Public Overloads Function GetChannelProfileRecord(ByVal provider As Iprovider, channelRecordNumber As Integer, Optional itemNumber As dsdbm_items_main = dsdbm_items_main.dsdbm_item_channel) As Integer
         Dim objChannelProvider As Iprovider = provider
 
         ' Record numbers are 1-based; anything outside 1 to RecordCount returns -1 instead of
@@ -413,7 +413,7 @@ Exit_DeleteRecord:
         Dim channelItem = provider.Items(itemNumber)
         ' Matches zone and channel number together, since the same number may appear in more
         ' than one zone.
-        Return channelItem.FindMatch({"ZoneID", "DSDBM_CHANNEL_CHANNEL_NUMBER"}, New Object() {zoneId, channelNumber})
+        Return channelItem.FindMatch({"ZoneID", "DSDBM_CHANNEL_CHANNEL_NUMBER"}, New Object() {zoneId, channelNumber}, MatchType.mtFirst)
     End Function
 
     Public Function GetChannelId(tier As Itier, zoneId As Integer, channelNumber As Integer) As Integer
@@ -435,7 +435,7 @@ Exit_DeleteRecord:
         '**************************
         lngRecord = objChannelItem.FindMatchBinary({"ZoneID", "DSDBM_CHANNEL_CHANNEL_NUMBER"}, New Object() {lngZone, lngChannel})
 
-        If lngRecord <> -1 Then
+        If lngRecord > 0 Then
             strAniSeqNumbers = objChannelItem.Fields("DSDBM_CHANNEL_ANI_SEQUENCE").ValueString(lngRecord)
 
             ' VB string equality treats Nothing as empty, so both an empty and a Nothing
@@ -469,7 +469,7 @@ Exit_DeleteRecord:
         With objTier.CurrentProvider
             'Get the modulation type for the network to determine if this parameter should be changeable
             lngNacTracker = .Field("5.ChannelNetworkIdUI").ValueLong(lngRecordNr)
-            With .Items(dsdbm_items_main.dsdbm_item_network).Fields("NetworkIDTracker")
+            With .Items(dsdbm_items_main.DSDBM_Items_Networks).Fields("NetworkIDTracker")
                 ' Finds the network record whose tracker equals the channel's
                 ' ChannelNetworkIdUI. If none matches, the For loop leaves lngNetworkNr at
                 ' RecordCount + 1.
@@ -480,13 +480,13 @@ Exit_DeleteRecord:
                 Next lngNetworkNr
             End With
 
-            If .Field("DSDBM_NETWORK_MODULATION_TYPE").ValueLong(lngNetworkNr) = XpaCore.cpapcv_networkModulationType_t.cpapcv_networkModulationType_FM Then
+            If .Field("DSDBM_NETWORK_MODULATION_TYPE").ValueLong(lngNetworkNr) = XpaCore.cpapcv_networkModulationType_t.DSDBM_ANALOG_NETWORK Then
                 'Trap invalid entry
                 strMessage = TerminalSupportSoftwareResources.Properties.Resources.YouCantChangeTheTxNacForThisChannelRxAndTxNacCannotBeModifiedForAnalogueChannels
                 objTier.Messenger.MsgBox(strMessage, MsgBoxStyle.Exclamation)
             Else
                 'Check the profile modulation, if Repeater can not set to the repeater modulation nac value
-                If .Field("DSDBM_NETWORK_MODULATION_TYPE").ValueLong(lngNetworkNr) = XpaCore.cpapcv_networkModulationType_t.cpapcv_networkModulationType_APCO_P25_Alt_Proj25_Trunking Then
+                If .Field("DSDBM_NETWORK_MODULATION_TYPE").ValueLong(lngNetworkNr) = XpaCore.cpapcv_networkModulationType_t.DSDBM_APCO_REPEATER_NETWORK Then
                     ' FindLong returns -1 when no repeater profile uses this tracker, and the
                     ' repeat-on check is then skipped.
                     lngRepeaterProfileRecord = .Items(dsdbm_items_main.dsdbm_item_apco_repeater).Fields("DSDBM_APCO_REPEATER_PROFILE_ID").FindLong(lngNacTracker)
@@ -536,7 +536,7 @@ Exit_DeleteRecord:
         With tier.CurrentProvider
             'Get the modulation type for the network to determine if this parameter should be changeable
             lngNacTracker = .Field("5.ChannelNetworkIdUI").ValueLong(recordNr)
-            With .Items(dsdbm_items_main.dsdbm_item_network).Fields("NetworkIDTracker")
+            With .Items(dsdbm_items_main.DSDBM_Items_Networks).Fields("NetworkIDTracker")
                 For lngNetworkNr = 1 To .RecordCount
                     If lngNacTracker = .ValueLong(lngNetworkNr) Then
                         Exit For
@@ -544,7 +544,7 @@ Exit_DeleteRecord:
                 Next lngNetworkNr
             End With
 
-            If .Field("DSDBM_NETWORK_MODULATION_TYPE").ValueLong(lngNetworkNr) = XpaCore.cpapcv_networkModulationType_t.cpapcv_networkModulationType_FM Then
+            If .Field("DSDBM_NETWORK_MODULATION_TYPE").ValueLong(lngNetworkNr) = XpaCore.cpapcv_networkModulationType_t.DSDBM_ANALOG_NETWORK Then
                 'Trap invalid entry
                 strMessage = TerminalSupportSoftwareResources.Properties.Resources.YouCantChangeTheRxNacForThisChannelRxAndTxNacCannotBeModifiedForAnalogueChannels
                 tier.Messenger.MsgBox(strMessage, MsgBoxStyle.Exclamation)
@@ -661,7 +661,7 @@ Exit_DeleteRecord:
                         For Each profileId In scanGroupMemberProfileRecords.Distinct
                             profileRecord = CType(gobjLocalTier.ChannelProfile, ChannelProfile).GetProfileRecordNrByID(tier.CurrentProvider, profileId)
                             profileType = channelNetworkItem.Fields("DSDBM_NETWORK_MODULATION_TYPE").ValueLong(profileRecord)
-                            If profileType <> cpapcv_networkModulationType_t.cpapcv_networkModulationType_APCO_P25_Proj25 Then
+                            If profileType <> cpapcv_networkModulationType_t.DSDBM_APCO_P25_CONV_NETWORK Then
                                 voteScanGroupRecord = False
                                 Exit For
                             End If
@@ -700,7 +700,7 @@ Exit_DeleteRecord:
 
         With tier
             lngRecord = .CurrentProvider.Field("5.ChannelNetworkIdUI").ValueLong(channelRecordNr)
-            With .CurrentProvider.Items(dsdbm_items_main.dsdbm_item_network).Fields("NetworkIDTracker")
+            With .CurrentProvider.Items(dsdbm_items_main.DSDBM_Items_Networks).Fields("NetworkIDTracker")
                 For lngNetworkNr = 1 To .RecordCount
                     If lngRecord = .ValueLong(lngNetworkNr) Then
                         Exit For
@@ -806,10 +806,10 @@ Exit_DeleteRecord:
 
                 'check Modulation type from underlying network
                 Select Case .Items(dsdbm_items_main.dsdbm_item_network_apco_proj25).Fields("DSDBM_NETWORK_MODULATION_TYPE").ValueLong(lngNr)
-                    Case cpapcv_networkModulationType_t.cpapcv_networkModulationType_APCO_P25_Proj25
-                    Case cpapcv_networkModulationType_t.cpapcv_networkModulationType_SCV
-                    Case cpapcv_networkModulationType_t.cpapcv_networkModulationType_P25_Trunking_to_240x
-                    Case cpapcv_networkModulationType_t.cpapcv_networkModulationType_APCO_P25_Alt_Proj25_Trunking
+                    Case cpapcv_networkModulationType_t.DSDBM_APCO_P25_CONV_NETWORK
+                    Case cpapcv_networkModulationType_t.DSDBM_DUALMODE_NETWORK
+                    Case cpapcv_networkModulationType_t.DSDBM_APCO_P25_TRUNKED_NETWORK
+                    Case cpapcv_networkModulationType_t.DSDBM_APCO_REPEATER_NETWORK
                     Case Else
                         GoTo CheckNextChannel
                 End Select
@@ -832,15 +832,15 @@ CheckNextChannel:
         Dim networkId As Integer
         Dim networkRecord As Integer
         Dim signallingPointer As Integer
-        Dim networkItem As Types.IdbItem = tier.CurrentProvider.Items(dsdbm_items_main.dsdbm_item_network)
+        Dim networkItem As Types.IdbItem = tier.CurrentProvider.Items(dsdbm_items_main.DSDBM_Items_Networks)
 
         networkId = channelItem.Fields("ChannelNetworkIdUI").ValueLong(channelRecordNr)
         ' Takes the first network record whose NetworkPointer is greater than or equal to the
         ' channel's network ID.
-        networkRecord = networkItem.FindMatch("NetworkPointer", networkId, Types.MatchType.TI_MATCHTYPE_GREATERTHANOREQUAL)
+        networkRecord = networkItem.RecordNumbers.FirstOrDefault(Function(record) networkItem.Fields("NetworkPointer").ValueLong(record) >= networkId)
 
         'If the signalling type is not DTMF then there is nothing to do, just exit
-        If gobjLocalTier.ChannelProfile.ActiveSignallingType(tier, "Undefined", "Undefined", networkRecord) <> cpcvnw_networkType_t.cpcvnw_networkTypeDTMF Then Exit Sub
+        If gobjLocalTier.ChannelProfile.ActiveSignallingType(tier, "Undefined", "Undefined", networkRecord) <> cpcvnw_networkType_t.CPCVNW_DTMF_NETWORK Then Exit Sub
 
         'Get signalling pointer - for call sequence lookups - update  call sequences
         signallingPointer = networkItem.Fields("SignallingPointer").ValueLong(networkRecord) + 1
@@ -1256,10 +1256,10 @@ NextZoneChannel:
         Dim blnChannelIsBirdie As Boolean
         Dim intBandType As Integer
 
-        intBandType = CInt(mod9000BandLimits.GetBandLimitsByBandEnum(Provider.Field("34.Band").ValueLong(1)).BandType)
+        intBandType = CInt(T9000.mod9000BandLimits.GetBandLimitsByBandEnum(Provider.Field("34.Band").ValueLong(1)).BandType)
 
         ' Double.Parse uses the current culture's decimal separator.
-        blnChannelIsBirdie = mod9000BandLimits.IsBirdieChannel9000(Double.Parse(Provider.Field("5.ChannelRxFreqUI").ValueString(RecordNr)), intBandType)
+        blnChannelIsBirdie = T9000.mod9000BandLimits.IsBirdieChannel9000(Double.Parse(Provider.Field("5.ChannelRxFreqUI").ValueString(RecordNr)), intBandType)
 
         blnBirdieToggle = (Provider.Field("DSDBM_CHANNEL_TOGGLE_BIRDIE_CHANNEL").ValueLong(RecordNr) = 1)
 
@@ -1284,7 +1284,7 @@ NextZoneChannel:
         Try
             With objTier.CurrentProvider
                 'Get initial band
-                If .Field("BAND_T9K").ValueLong(1) <> pcapps_radiobands_t.pcapps_radiobands_UNDEFINED_BAND Then
+                If .Field("BAND_T9K").ValueLong(1) <> pcapps_radiobands_UNDEFINED_BAND Then
                     lngRadioBand = CType(.Field("BAND_T9K").ValueLong(1), pcapps_radiobands_t)
                 End If
                 'Now check if band is being changed
@@ -1293,7 +1293,7 @@ NextZoneChannel:
                         lngRadioBand = CType(varValue, pcapps_radiobands_t)
                 End Select
                 '
-                blnResult = (objTier.CurrentTierInfo.TierName = "TM9000") And (lngRadioBand = pcapps_radiobands_t.pcapps_radiobands_EUROPEAN)
+                blnResult = (objTier.CurrentTierInfo.TierName = "TM9000") And (lngRadioBand = pcapps_radiobands_EUROPEAN)
                 'enable/disable the control
                 If blnResult = False Then
                     .Field("DSDBM_ENABLE_110W_BOOSTER").ValueLong(lngRecordNr) = 0
@@ -1587,32 +1587,32 @@ NextZoneChannel:
 
         modulationType = tier.CurrentProvider.Items(dsdbm_items_main.dsdbm_item_network_apco_proj25).Fields("DSDBM_NETWORK_MODULATION_TYPE").ValueLong(profileRecord)
 
-        Dim p25NetworkType As Integer = tier.CurrentProvider.Items(dsdbm_items_main.dsdbm_item_network).Fields("SignallingType").ValueLong(profileRecord)
+        Dim p25NetworkType As Integer = tier.CurrentProvider.Items(dsdbm_items_main.DSDBM_Items_Networks).Fields("SignallingType").ValueLong(profileRecord)
 
         Select Case uiid.ToUpper()
             Case "DSDBM_CHANNEL_TALKGROUP_ID"
-                Return Not (modulationType = cpapcv_networkModulationType_t.cpapcv_networkModulationType_FM)
+                Return Not (modulationType = cpapcv_networkModulationType_t.DSDBM_ANALOG_NETWORK)
             Case "RXFREQ_T9K", "TXFREQ_T9K", "RXBUSYDETECT_T9K", "HIDDENCHANNEL", "CHANNELRTAPERMIT",
                  "DSDBM_CHANNEL_TOGGLE_BIRDIE_CHANNEL", "CHANNELBANDWIDTH_T9K"
-                Return Not (modulationType = cpapcv_networkModulationType_t.cpapcv_networkModulationType_P25_Trunking_to_240x)
+                Return Not (modulationType = cpapcv_networkModulationType_t.DSDBM_APCO_P25_TRUNKED_NETWORK)
             Case "DSDBM_CHANNEL_SUBAUD_DCS_TX_POLARITY", "DSDBM_CHANNEL_SUBAUD_DCS_RX_POLARITY"
-                Return (modulationType = cpapcv_networkModulationType_t.cpapcv_networkModulationType_SCV Or
-                        modulationType = cpapcv_networkModulationType_t.cpapcv_networkModulationType_FM Or
-                        modulationType = cpapcv_networkModulationType_t.cpapcv_networkModulationType_APCO_P25_Alt_Proj25_Trunking)
+                Return (modulationType = cpapcv_networkModulationType_t.DSDBM_DUALMODE_NETWORK Or
+                        modulationType = cpapcv_networkModulationType_t.DSDBM_ANALOG_NETWORK Or
+                        modulationType = cpapcv_networkModulationType_t.DSDBM_APCO_REPEATER_NETWORK)
             Case "TXSIGNALLING_T9K", "RXSIGNALLING_T9K", "DCSTXPOLARITY", "DCSRXPOLARITY"
                 'MCR_00260 if profile is Analogue then DCS/CTCSS applies, else DCS only applies
-                Return (Not (modulationType = cpapcv_networkModulationType_t.cpapcv_networkModulationType_P25_Trunking_to_240x) And
-                        Not (modulationType = cpapcv_networkModulationType_t.cpapcv_networkModulationType_APCO_P25_Proj25))
+                Return (Not (modulationType = cpapcv_networkModulationType_t.DSDBM_APCO_P25_TRUNKED_NETWORK) And
+                        Not (modulationType = cpapcv_networkModulationType_t.DSDBM_APCO_P25_CONV_NETWORK))
             ' These receive options need a modulation other than P25_Trunking_to_240x and
             ' APCO_P25_Proj25, plus CAI signalling on the network record.
             Case "T99ALLCALLRECEIVE_T9K", "T99GROUPCALLRECEIVE_T9K", "T99INDIVIDUALCALLRECEIVE_T9K"
-                Return (Not (modulationType = cpapcv_networkModulationType_t.cpapcv_networkModulationType_P25_Trunking_to_240x) And
-                       Not (modulationType = cpapcv_networkModulationType_t.cpapcv_networkModulationType_APCO_P25_Proj25) And
+                Return (Not (modulationType = cpapcv_networkModulationType_t.DSDBM_APCO_P25_TRUNKED_NETWORK) And
+                       Not (modulationType = cpapcv_networkModulationType_t.DSDBM_APCO_P25_CONV_NETWORK) And
                         p25NetworkType = cpapcv_p25_network_signallingType_t.cpapcv_p25_network_signallingType_CAI)
 
             Case "DSDBM_CHANNEL_APCO_RX_NAC_HEX", "DSDBM_CHANNEL_APCO_TX_NAC_HEX", "DSDBM_CHANNEL_APCO_MODULATOR_TYPE"
-                Return Not (modulationType = cpapcv_networkModulationType_t.cpapcv_networkModulationType_P25_Trunking_to_240x) And
-                    Not (modulationType = cpapcv_networkModulationType_t.cpapcv_networkModulationType_FM)
+                Return Not (modulationType = cpapcv_networkModulationType_t.DSDBM_APCO_P25_TRUNKED_NETWORK) And
+                    Not (modulationType = cpapcv_networkModulationType_t.DSDBM_ANALOG_NETWORK)
             Case Else
                 Return True
         End Select
@@ -1636,7 +1636,7 @@ NextZoneChannel:
             lngModulationType = .Items(dsdbm_items_main.dsdbm_item_network_apco_proj25).Fields("DSDBM_NETWORK_MODULATION_TYPE").ValueLong(lngProfileRecordNumber)
             lngCompanderStatus = .Items(dsdbm_items_main.dsdbm_item_channel).Fields("ChannelANR").ValueLong(lngRecordNr)
 
-            If (lngModulationType = cpapcv_networkModulationType_t.cpapcv_networkModulationType_FM Or lngModulationType = cpapcv_networkModulationType_t.cpapcv_networkModulationType_SCV) And lngCompanderStatus = 0 Then
+            If (lngModulationType = cpapcv_networkModulationType_t.DSDBM_ANALOG_NETWORK Or lngModulationType = cpapcv_networkModulationType_t.DSDBM_DUALMODE_NETWORK) And lngCompanderStatus = 0 Then
                 GetCompandingEnabledState = True
             Else
                 GetCompandingEnabledState = False
@@ -1658,7 +1658,7 @@ NextZoneChannel:
             lngModulationType = .Items(dsdbm_items_main.dsdbm_item_network_apco_proj25).Fields("DSDBM_NETWORK_MODULATION_TYPE").ValueLong(lngProfileRecordNumber)
             lngCompanderStatus = .Items(dsdbm_items_main.dsdbm_item_channel).Fields("ChannelCompanding").ValueLong(lngRecordNr)
 
-            If (lngModulationType = cpapcv_networkModulationType_t.cpapcv_networkModulationType_FM Or lngModulationType = cpapcv_networkModulationType_t.cpapcv_networkModulationType_SCV) And lngCompanderStatus = 0 Then
+            If (lngModulationType = cpapcv_networkModulationType_t.DSDBM_ANALOG_NETWORK Or lngModulationType = cpapcv_networkModulationType_t.DSDBM_DUALMODE_NETWORK) And lngCompanderStatus = 0 Then
                 GetANREnabledState = True
             Else
                 GetANREnabledState = False
@@ -1681,7 +1681,7 @@ NextZoneChannel:
 
             ' "000.000000" marks an unset Tx frequency. This is a text comparison, so it
             ' depends on that exact format, which is the one OnChangeBand writes.
-            If (lngModulationType <> cpapcv_networkModulationType_t.cpapcv_networkModulationType_P25_Trunking_to_240x) And strTxFreq <> "000.000000" Then
+            If (lngModulationType <> cpapcv_networkModulationType_t.DSDBM_APCO_P25_TRUNKED_NETWORK) And strTxFreq <> "000.000000" Then
                 GetTxPowerEnabledState = True
             Else
                 GetTxPowerEnabledState = False
@@ -1710,7 +1710,7 @@ NextZoneChannel:
 
             ' Tx inhibit additionally needs both Rx and Tx set, that is, neither equal to
             ' "000.000000".
-            If (lngModulationType <> cpapcv_networkModulationType_t.cpapcv_networkModulationType_P25_Trunking_to_240x) And strRxFreq <> "000.000000" And strTxFreq <> "000.000000" Then
+            If (lngModulationType <> cpapcv_networkModulationType_t.DSDBM_APCO_P25_TRUNKED_NETWORK) And strRxFreq <> "000.000000" And strTxFreq <> "000.000000" Then
                 GetTxInhibitEnabledState = True
             Else
                 GetTxInhibitEnabledState = False
@@ -1731,7 +1731,7 @@ NextZoneChannel:
         With provider
             modulationType = .Items(dsdbm_items_main.dsdbm_item_network_apco_proj25).Fields("DSDBM_NETWORK_MODULATION_TYPE").ValueLong(profileRecordNumber)
 
-            If (modulationType = cpapcv_networkModulationType_t.cpapcv_networkModulationType_P25_Trunking_to_240x) Then
+            If (modulationType = cpapcv_networkModulationType_t.DSDBM_APCO_P25_TRUNKED_NETWORK) Then
                 Return False
             End If
 
@@ -1769,8 +1769,8 @@ NextZoneChannel:
         strMessage = String.Empty
 
 
-        Dim objTemp As ChanBandLimits = mod9000BandLimits.GetBandLimitsByBandEnum(lngBand)
-        Dim bandLimits As ChanBandLimits = objTemp.Clone()
+        Dim objTemp As T9000.ChanBandLimits = T9000.mod9000BandLimits.GetBandLimitsByBandEnum(lngBand)
+        Dim bandLimits As T9000.ChanBandLimits = objTemp.Clone()
 
         '****************************************
         'Validate change of frequency band
@@ -1888,7 +1888,7 @@ NextZoneChannel:
                     ' 851.00625 MHz for the PSB band, otherwise to the band minimum plus 30
                     ' MHz. For example, a FreqMin of 136000000 gives "166".
                     If ((lngOldChTxFreq <> 0) And ((lngOldChTxFreq > bandLimits.FreqMax) Or (lngOldChTxFreq < bandLimits.FreqMin))) Then
-                        If bandLimits.BandType = pcapps_radiobands_t.pcapps_radiobands_PSB Then
+                        If bandLimits.BandType = pcapps_radiobands_t.PCAPPS_K5 Then
 
                             .Fields("DSDBM_APCO_TRUNKED_CHANNEL_BASE_FREQ_UI").ValueString(lngItemCounter) = (851006250 / 1000000).ToString()
                         Else
@@ -2027,7 +2027,7 @@ NextZoneChannel:
 
             If lngProfileID <> -1 Then
                 'Step 2: check the modulation type of the assigned profile
-                blnRepeaterBroadcastOption = .Items(dsdbm_items_main.dsdbm_item_network_apco_proj25).Fields("DSDBM_NETWORK_MODULATION_TYPE").ValueLong(lngProfileID) = cpapcv_networkModulationType_t.cpapcv_networkModulationType_APCO_P25_Alt_Proj25_Trunking
+                blnRepeaterBroadcastOption = .Items(dsdbm_items_main.dsdbm_item_network_apco_proj25).Fields("DSDBM_NETWORK_MODULATION_TYPE").ValueLong(lngProfileID) = cpapcv_networkModulationType_t.DSDBM_APCO_REPEATER_NETWORK
             End If
 
         End With

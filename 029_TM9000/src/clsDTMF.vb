@@ -28,8 +28,8 @@ Public Class clsDTMF
     ''' back into item 66. Always returns True, even when nothing is copied.
     ''' </summary>
     Public Function SetFilteredSequences(objTier As Itier) As Boolean
-        Dim SequenceTypes() As tPresetSequence = {PresetSequence(1127, "DSDBM_DTMF_ANI_ID", cpcvnw_callSequenceType_t.cpcvnw_callSequence_cyclingAniIdSequence), _
-                                                    PresetSequence(1128, "DSDBM_DTMF_EMERGENCY_ID", cpcvnw_callSequenceType_t.cpcvnw_callSequence_emergencySequence)
+        Dim SequenceTypes() As tPresetSequence = {PresetSequence(1127, "DSDBM_DTMF_ANI_ID", cpcvnw_callSequenceType_t.CPCVNW_MIN_ANI_SEQUENCE), _
+                                                    PresetSequence(1128, "DSDBM_DTMF_EMERGENCY_ID", cpcvnw_callSequenceType_t.CPCVNW_MIN_EMERGENCY_SEQUENCE)
                                                 }
         Dim provider = objTier.CurrentProvider
         ' The current network is read from record 1.
@@ -43,13 +43,13 @@ Public Class clsDTMF
             ' An empty view item is skipped and leaves its item 66 slot unchanged.
             If source.RecordCount = 0 Then Continue For
             Select Case SequenceType.MinSeqType
-                Case cpcvnw_callSequenceType_t.cpcvnw_callSequence_cyclingAniIdSequence
+                Case cpcvnw_callSequenceType_t.CPCVNW_MIN_ANI_SEQUENCE
                     ' Item 66 keeps each network's pair at record 2n (ANI) and 2n+1 (emergency),
                     ' matching GetANISequenceRecord. For example, network 3 writes records 6 and
                     ' 7. The view is read at record n, so view records must line up with DTMF
                     ' record numbers.
                     destination.Fields("DSDBM_DTMF_NETWORK_PRESET_SEQ_SEQUENCE_UI").ValueString(lngCurrentNetworkNr * 2) = source.Fields("DSDBM_DTMF_NETWORK_PRESET_SEQ_SEQUENCE_UI").ValueString(lngCurrentNetworkNr)
-                Case cpcvnw_callSequenceType_t.cpcvnw_callSequence_emergencySequence
+                Case cpcvnw_callSequenceType_t.CPCVNW_MIN_EMERGENCY_SEQUENCE
                     destination.Fields("DSDBM_DTMF_NETWORK_PRESET_SEQ_SEQUENCE_UI").ValueString(lngCurrentNetworkNr * 2 + 1) = source.Fields("DSDBM_DTMF_NETWORK_PRESET_SEQ_SEQUENCE_UI").ValueString(lngCurrentNetworkNr)
             End Select
         Next
@@ -117,13 +117,13 @@ Public Class clsDTMF
         'For each new signalling system we need a record in dtmfNetworkPresetSeq for ANI and one for Emergency.
         lngNewRecord2Nr = objPresetSeqItem.AddRecord()
         objPresetSeqItem.Fields("DTMFNetworkPresetSeqSigSysID").ValueLong(lngNewRecord2Nr) = lngProfileId
-        objPresetSeqItem.Fields("DTMFNetworkPresetSeqType").ValueLong(lngNewRecord2Nr) = cpcvnw_callSequenceType_t.cpcvnw_callSequence_cyclingAniIdSequence
+        objPresetSeqItem.Fields("DTMFNetworkPresetSeqType").ValueLong(lngNewRecord2Nr) = cpcvnw_callSequenceType_t.CPCVNW_MIN_ANI_SEQUENCE
 
         ' The ANI record must be added before the emergency record. This keeps the 2n/2n+1 pair
         ' order in item 66.
         lngNewRecord2Nr = objPresetSeqItem.AddRecord()
         objPresetSeqItem.Fields("DTMFNetworkPresetSeqSigSysID").ValueLong(lngNewRecord2Nr) = lngProfileId
-        objPresetSeqItem.Fields("DTMFNetworkPresetSeqType").ValueLong(lngNewRecord2Nr) = cpcvnw_callSequenceType_t.cpcvnw_callSequence_emergencySequence
+        objPresetSeqItem.Fields("DTMFNetworkPresetSeqType").ValueLong(lngNewRecord2Nr) = cpcvnw_callSequenceType_t.CPCVNW_MIN_EMERGENCY_SEQUENCE
         currentProvider = Nothing
     End Sub
 
@@ -145,13 +145,13 @@ Public Class clsDTMF
         ' View records start with an empty sequence. The ANI and emergency views get one record
         ' each, so their record numbers stay in step.
         objPresetSeqANI.Fields("DTMFNetworkPresetSeqSigSysID").ValueLong(lngNextRecordNr) = lngProfileId
-        objPresetSeqANI.Fields("DTMFNetworkPresetSeqType").ValueLong(lngNextRecordNr) = cpcvnw_callSequenceType_t.cpcvnw_callSequence_cyclingAniIdSequence
+        objPresetSeqANI.Fields("DTMFNetworkPresetSeqType").ValueLong(lngNextRecordNr) = cpcvnw_callSequenceType_t.CPCVNW_MIN_ANI_SEQUENCE
         objPresetSeqANI.Fields("DSDBM_DTMF_NETWORK_PRESET_SEQ_SEQUENCE_UI").ValueString(lngNextRecordNr) = String.Empty
 
         'add record to preset sequence Emergency
         lngNextRecordNr = objPresetSeqEmer.AddRecord
         objPresetSeqEmer.Fields("DTMFNetworkPresetSeqSigSysID").ValueLong(lngNextRecordNr) = lngProfileId
-        objPresetSeqEmer.Fields("DTMFNetworkPresetSeqType").ValueLong(lngNextRecordNr) = cpcvnw_callSequenceType_t.cpcvnw_callSequence_emergencySequence
+        objPresetSeqEmer.Fields("DTMFNetworkPresetSeqType").ValueLong(lngNextRecordNr) = cpcvnw_callSequenceType_t.CPCVNW_MIN_EMERGENCY_SEQUENCE
         objPresetSeqEmer.Fields("DSDBM_DTMF_NETWORK_PRESET_SEQ_SEQUENCE_UI").ValueString(lngNextRecordNr) = String.Empty
 
         currentProvider = Nothing
@@ -196,18 +196,18 @@ Public Class clsDTMF
                         Select Case sequenceType
                         ' Every ANI variant goes to the ANI view and every emergency variant to
                         ' the emergency view. Any other type is left out of both.
-                        Case cpcvnw_callSequenceType_t.cpcvnw_callSequence_cyclingAniIdSequence, _
-                            cpcvnw_callSequenceType_t.cpcvnw_callSequence_varSpeedCyclingAniIdSequence, _
-                            cpcvnw_callSequenceType_t.cpcvnw_callSequence_cyclingAniAndTxIdSequence, _
-                            cpcvnw_callSequenceType_t.cpcvnw_callSequence_constantSpeedCyclingAniIdSequence, _
-                            cpcvnw_callSequenceType_t.cpcvnw_callSequence_fixedAniIdSequence
+                        Case cpcvnw_callSequenceType_t.CPCVNW_MIN_ANI_SEQUENCE, _
+                            cpcvnw_callSequence_varSpeedCyclingAniIdSequence, _
+                            cpcvnw_callSequence_cyclingAniAndTxIdSequence, _
+                            cpcvnw_callSequence_constantSpeedCyclingAniIdSequence, _
+                            cpcvnw_callSequenceType_t.CPCVNW_MAX_ANI_SEQUENCE
                             destination = itemANI
                             keyUIID = "DSDBM_DTMF_ANI_ID"
-                        Case cpcvnw_callSequenceType_t.cpcvnw_callSequence_emergencySequence, _
-                            cpcvnw_callSequenceType_t.cpcvnw_callSequence_varSpeedEmergencySequence, _
-                            cpcvnw_callSequenceType_t.cpcvnw_callSequence_cyclingEmergencyAndCallCancelSequence, _
-                            cpcvnw_callSequenceType_t.cpcvnw_callSequence_constantSpeedEmergencySequence, _
-                            cpcvnw_callSequenceType_t.cpcvnw_callSequence_fixedEmergencySequence
+                        Case cpcvnw_callSequenceType_t.CPCVNW_MIN_EMERGENCY_SEQUENCE, _
+                            cpcvnw_callSequence_varSpeedEmergencySequence, _
+                            cpcvnw_callSequence_cyclingEmergencyAndCallCancelSequence, _
+                            cpcvnw_callSequence_constantSpeedEmergencySequence, _
+                            cpcvnw_callSequenceType_t.CPCVNW_MAX_EMERGENCY_SEQUENCE
                             destination = itemEmergency
                             keyUIID = "DSDBM_DTMF_EMERGENCY_ID"
                         Case Else
@@ -342,8 +342,8 @@ Public Class clsDTMF
         ' Only ids referenced from item 21 are carried over. Sequences for other signalling
         ' systems are dropped.
         For Each profileId In dtmfNetworkIdsInUse
-            Dim requiredSequenceTypes As cpcvnw_callSequenceType_t() = {cpcvnw_callSequenceType_t.cpcvnw_callSequence_cyclingAniIdSequence,
-                                                                        cpcvnw_callSequenceType_t.cpcvnw_callSequence_emergencySequence}
+            Dim requiredSequenceTypes As cpcvnw_callSequenceType_t() = {cpcvnw_callSequenceType_t.CPCVNW_MIN_ANI_SEQUENCE,
+                                                                        cpcvnw_callSequenceType_t.CPCVNW_MIN_EMERGENCY_SEQUENCE}
             ' Each id gets an ANI record followed by an emergency record, in that order.
             For Each reqType In requiredSequenceTypes
                 index = destination.AddRecord()

@@ -42,7 +42,7 @@ Public Class clsEmergency
         ' User has selected or de-selected the Emergency button
         blnValidationOk = True
         With objTier.CurrentProvider
-            If newValue = dsdbm_enable_t.dsdbm_enable_enabled Then
+            If newValue = dsdbm_enable_t.DSDBM_ENABLED Then
 
                 lngNetworkID = .Items(21).Fields("NetworkIDTracker").ValueLong(lngRecordNr)
                 ' FCC type has been selected (any emergency enabled option), now check that the
@@ -161,7 +161,7 @@ Public Class clsEmergency
         If itemNetworkInfo.Fields("ChannelType").ValueLong(recordNumber) = 0 Then
 
             comboItems.Clear()
-            intTempInt = CInt(itemNetworkInfo.GetAField(uiid).ValueLong(recordNumber))
+            intTempInt = CInt(itemNetworkInfo.Fields(uiid).ValueLong(recordNumber))
             strTempString = itemNetworkInfo.Fields("ChannelType").GetEnumString(0)
             comboItems.Add(intTempInt, strTempString)
         End If
@@ -296,9 +296,9 @@ Public Class clsEmergency
             Case pscvem_calloutCyclingOption_t.pscvem_calloutcyclingOptionOnce, _
                  pscvem_calloutCyclingOption_t.pscvem_calloutcyclingOptionRepeated '1, 2
                 Select Case CType(objTier.CurrentProvider.Field("SignallingType").ValueLong(lngRecordNr), cpcvnw_networkType_t)
-                    Case cpcvnw_networkType_t.cpcvnw_networkType_pstn
+                    Case cpcvnw_networkType_pstn
                         ' FFSK with PSTN - call to PSTN
-                    Case cpcvnw_networkType_t.cpcvnw_networkType_dtmf
+                    Case cpcvnw_networkType_t.CPCVNW_DTMF_NETWORK
                         ' If there is no emergency squence, do not enable emergency ani
                         If gobjLocalTier.DTMF.GetEmergencySequence(objTier, lngRecordNr) = "" And _
                             (lngCurrentCyclingType <> pscvem_callInAddress_t.pscvem_callInAddress_Telephone) And (lngCurrentCyclingType <> pscvem_callInAddress_t.pscvem_callInAddress_Uni_PstnReroute) Then
@@ -306,7 +306,7 @@ Public Class clsEmergency
                             objTier.Messenger.MsgBox(strMessage, MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly)
                             blnSuccess = False
                         End If
-                    Case cpcvnw_networkType_t.cpcvnw_networkType_mdc
+                    Case cpcvnw_networkType_t.CPCVNW_MDC1200_NETWORK
                         ' If there is no emergency squence, do not enable emergency ani
                         If gobjLocalTier.MDC.GetEmergencySequence(objTier, lngRecordNr) = "" And _
                             (lngCurrentCyclingType <> pscvem_callInAddress_t.pscvem_callInAddress_Telephone) And (lngCurrentCyclingType <> pscvem_callInAddress_t.pscvem_callInAddress_Uni_PstnReroute) Then
@@ -363,14 +363,14 @@ Public Class clsEmergency
                 ' Checking for emergency ani sequences
                 ' Does the current records signalling system have an ani sequence ?
                 Select Case CType(.Field("SignallingType").ValueLong(lngRecordNr), cpcvnw_networkType_t)
-                    Case cpcvnw_networkType_t.cpcvnw_networkType_dtmf
+                    Case cpcvnw_networkType_t.CPCVNW_DTMF_NETWORK
                         If (String.IsNullOrEmpty(.Field("DTMFAniSequence8200").ValueString(lngRecordNr))) Then
                             strMessage = TheDtmfSignallingSystemForThisChannelProfileDoesNotHaveAnAniSequencePleaseEnterAnAniSequenceBeforeAc
 
                             objTier.Messenger.MsgBox(strMessage, MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly)
                             blnValidateOK = False
                         End If
-                    Case cpcvnw_networkType_t.cpcvnw_networkType_mdc
+                    Case cpcvnw_networkType_t.CPCVNW_MDC1200_NETWORK
                         ' A missing MDC ANI sequence refuses the change without showing any
                         ' message, unlike the DTMF case.
                         If (String.IsNullOrEmpty(.Field("DSDBM_MDC1200_ANI_SEQUENCE_HEX").ValueString(lngRecordNr))) Then
@@ -378,8 +378,8 @@ Public Class clsEmergency
                         End If
                     ' Visual Basic Select Case cases do not fall through. Selcall and PSTN both
                     ' end without a check, so both are accepted.
-                    Case cpcvnw_networkType_t.cpcvnw_networkType_selcall
-                    Case cpcvnw_networkType_t.cpcvnw_networkType_pstn
+                    Case cpcvnw_networkType_t.CPCVNW_SELCALL_NETWORK
+                    Case cpcvnw_networkType_pstn
                         Exit Select
                 End Select
             End If
@@ -401,7 +401,7 @@ Public Class clsEmergency
 
         ' User has selected / de-selected the emergency enabled button
         ' Disable or enable all fields
-        blnEmergencyEnabled = (value = dsdbm_enable_t.dsdbm_enable_enabled)
+        blnEmergencyEnabled = (value = dsdbm_enable_t.DSDBM_ENABLED)
         blnNetworkP25ConvOrRepeaterOrDualWithDigitalTx = gobjLocalTier.Emergency.IsNetworkP25ConvOrRepeaterOrDualWithDigitalTx(tier, recordNumber)
         ' Called for its side effect only. It resets EmCalloutType to None when a callout is not
         ' possible, and its return value is discarded.
@@ -468,44 +468,44 @@ Public Class clsEmergency
         ' A modulation type not listed below, or an analog signalling type not listed, leaves
         ' calloutEnabled False, so the callout type is reset.
         Select Case intModulationType
-            Case cpapcv_networkModulationType_t.cpapcv_networkModulationType_analog
+            Case cpapcv_networkModulationType_t.DSDBM_ANALOG_NETWORK
                 If blnEnabled Then
                     Select Case intSigType
-                        Case cpcvnw_networkType_t.cpcvnw_networkType_dtmf
+                        Case cpcvnw_networkType_t.CPCVNW_DTMF_NETWORK
                             calloutEnabled = (gobjLocalTier.DTMF.GetEmergencySequence(objTier, lngRecordNr) <> String.Empty)
-                        Case cpcvnw_networkType_t.cpcvnw_networkType_mdc
+                        Case cpcvnw_networkType_t.CPCVNW_MDC1200_NETWORK
                             calloutEnabled = (gobjLocalTier.MDC.GetEmergencySequence(objTier, lngRecordNr) <> String.Empty)
-                        Case cpcvnw_networkType_t.cpcvnw_networkType_selcall
+                        Case cpcvnw_networkType_t.CPCVNW_SELCALL_NETWORK
                             ' Selcall allows a callout only when at least one free-form selcall
                             ' record points at this profile's signalling system ID.
                             calloutEnabled = (itemSelcall.CountMatchesLong("DSDBM_SELCALL_FREE_FORM_SIG_SYSTEM_ID", lngCurSigSystemRecId) > 0)
-                        Case cpcvnw_networkType_t.cpcvnw_networkType_pstn
+                        Case cpcvnw_networkType_pstn
                             calloutEnabled = False
                     End Select
                 End If
-            Case cpapcv_networkModulationType_t.cpapcv_networkModulationType_digital
+            Case cpapcv_networkModulationType_t.DSDBM_APCO_P25_CONV_NETWORK
                 calloutEnabled = blnEnabled
-            Case cpapcv_networkModulationType_t.cpapcv_networkModulationType_dual
+            Case cpapcv_networkModulationType_t.DSDBM_DUALMODE_NETWORK
                 Select Case intApcoTalkbackType
-                    Case dsdbm_apcoTalkback_t.dsdbm_apcoTalkback_analog
+                    Case dsdbm_apcoTalkback_t.DSDBM_ANALOG_TALKBACK
                         If blnEnabled Then
                             Select Case intSigType
-                                Case cpcvnw_networkType_t.cpcvnw_networkType_dtmf
+                                Case cpcvnw_networkType_t.CPCVNW_DTMF_NETWORK
                                     calloutEnabled = (gobjLocalTier.DTMF.GetEmergencySequence(objTier, lngRecordNr) <> String.Empty)
-                                Case cpcvnw_networkType_t.cpcvnw_networkType_mdc
+                                Case cpcvnw_networkType_t.CPCVNW_MDC1200_NETWORK
                                     calloutEnabled = (gobjLocalTier.MDC.GetEmergencySequence(objTier, lngRecordNr) <> String.Empty)
-                                Case cpcvnw_networkType_t.cpcvnw_networkType_selcall
+                                Case cpcvnw_networkType_t.CPCVNW_SELCALL_NETWORK
                                     calloutEnabled = (itemSelcall.CountMatchesLong("DSDBM_SELCALL_FREE_FORM_SIG_SYSTEM_ID", lngCurSigSystemRecId) > 0)
-                                Case cpcvnw_networkType_t.cpcvnw_networkType_pstn
+                                Case cpcvnw_networkType_pstn
                                     calloutEnabled = False
                             End Select
                         End If
-                    Case dsdbm_apcoTalkback_t.dsdbm_apcoTalkback_digital
+                    Case dsdbm_apcoTalkback_t.DSDBM_APCO_P25_TALKBACK
                         calloutEnabled = blnEnabled
                 End Select
-            Case cpapcv_networkModulationType_t.cpapcv_networkModulationType_simul1
+            Case cpapcv_networkModulationType_t.DSDBM_APCO_P25_TRUNKED_NETWORK
                 calloutEnabled = blnEnabled
-            Case cpapcv_networkModulationType_t.cpapcv_networkModulationType_p25
+            Case cpapcv_networkModulationType_t.DSDBM_APCO_REPEATER_NETWORK
                 calloutEnabled = blnEnabled
         End Select
 
@@ -630,7 +630,7 @@ Public Class clsEmergency
     End Sub
 
     Private Sub SetChannelIDTracker(objTier As ITier, lngEmergencyRecordNr As Integer, lngChannelNr As Integer, lngZoneId As Integer)
-        Dim arrChannelValues() As Integer
+        Dim arrChannelValues() As Object
         Dim lngChannelTableRecordNumber As Integer
         Dim lngChannelID As Integer
 
@@ -644,7 +644,7 @@ Public Class clsEmergency
 
             ' Find channel ID of selected channel
             lngChannelTableRecordNumber = .Items(cALL_CHANNELS_ITEM_NUMBER).FindMatch(strChannelFields, _
-                                      arrChannelValues, MatchType.dbmFIND_FIRST)
+                                      arrChannelValues, MatchType.mtFirst)
             ' The ID is taken from the first channel in item 1123 that matches both the channel
             ' number and the zone.
             lngChannelID = .Items(cALL_CHANNELS_ITEM_NUMBER).Fields("ChannelIdTracker").ValueLong(lngChannelTableRecordNumber)
@@ -709,19 +709,19 @@ Public Class clsEmergency
         itemEmergency = tier.CurrentProvider.Items(230)
         itemNetworkInfo = tier.CurrentProvider.Items(53)
 
-        If (itemZone.GetAField("EmergencyEnabled").ValueLong(profileRecordNumber) = 1) Then
-            If ((itemNetworkInfo.GetAField("CyclingType").ValueLong(profileRecordNumber) = pscvem_calloutCyclingOption_t.pscvem_calloutcyclingOptionNone) OrElse _
-              (itemNetworkInfo.Fields.Exists("DSDBM_EMERGENCY_CYCLING_ENABLED") AndAlso itemNetworkInfo.GetAField("DSDBM_EMERGENCY_CYCLING_ENABLED").ValueLong(profileRecordNumber) = enum_Misc_EmergencyCycling.enum_Misc_EmergencyCycling_disable)) Then
+        If (itemZone.Fields("EmergencyEnabled").ValueLong(profileRecordNumber) = 1) Then
+            If ((itemNetworkInfo.Fields("CyclingType").ValueLong(profileRecordNumber) = pscvem_calloutCyclingOption_t.pscvem_calloutcyclingOptionNone) OrElse _
+              (itemNetworkInfo.Fields.Exists("DSDBM_EMERGENCY_CYCLING_ENABLED") AndAlso itemNetworkInfo.Fields("DSDBM_EMERGENCY_CYCLING_ENABLED").ValueLong(profileRecordNumber) = enum_Misc_EmergencyCycling.enum_Misc_EmergencyCycling_disable)) Then
                 ' With no callout and a non-zero post-emergency action, a dial string is needed.
                 ' It is accepted only for a trunked profile whose dial string starts with "*".
-                If ((itemNetworkInfo.GetAField("CalloutType").ValueLong(profileRecordNumber) = pscvem_calloutCyclingOption_t.pscvem_calloutcyclingOptionNone) AndAlso _
-                    (itemNetworkInfo.GetAField("DSDBM_EMERG_POST_EMERG_ACTION").ValueLong(profileRecordNumber) <> 0)) Then
+                If ((itemNetworkInfo.Fields("CalloutType").ValueLong(profileRecordNumber) = pscvem_calloutCyclingOption_t.pscvem_calloutcyclingOptionNone) AndAlso _
+                    (itemNetworkInfo.Fields("DSDBM_EMERG_POST_EMERG_ACTION").ValueLong(profileRecordNumber) <> 0)) Then
                     ' if trunked then always there will be dialstring
                     If (Not itemEmergency.Fields.Exists("DSDBM_EMERGENCY_DIAL_STRING")) OrElse _
                         (Not gobjLocalTier.TrunkedNetwork.IsProfileTrunked(tier.CurrentProvider, profileRecordNumber)) Then
                         tier.Messenger.MsgBox(ACalloutAndorCyclingPhaseMustBeSpecifiedWhenTheEmergencyEnabledCheckBoxIsSelectedSelectContinuousOrF, MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly)
                         Return False
-                    ElseIf itemEmergency.GetAField("DSDBM_EMERGENCY_DIAL_STRING").ValueString(profileRecordNumber).StartsWith("*") Then
+                    ElseIf itemEmergency.Fields("DSDBM_EMERGENCY_DIAL_STRING").ValueString(profileRecordNumber).StartsWith("*") Then
                         'mmdt- 1402	MM3_EMER_SIGNALING_DTMF_TONE_INDEX should not be set for *Unit Dial String for TRUNKED
                         Return True
                     Else
@@ -734,14 +734,14 @@ Public Class clsEmergency
 
         ' ChannelType 1 with channel number -1 means no channel was picked. This is checked before
         ' the callout type is validated.
-        If (itemNetworkInfo.GetAField("ChannelType").ValueLong(profileRecordNumber) = 1 AndAlso _
-             itemNetworkInfo.GetAField("DSDBM_53_CHANNEL_NUMBER").ValueLong(profileRecordNumber) = -1) Then
+        If (itemNetworkInfo.Fields("ChannelType").ValueLong(profileRecordNumber) = 1 AndAlso _
+             itemNetworkInfo.Fields("DSDBM_53_CHANNEL_NUMBER").ValueLong(profileRecordNumber) = -1) Then
             tier.Messenger.MsgBox(YouMustSpecifyAChannelWhenTheChannelTypeIsSetToDedicated, MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly)
             Return False
-        ElseIf itemNetworkInfo.GetAField("CalloutType").ValueLong(profileRecordNumber) <> pscvem_calloutCyclingOption_t.pscvem_calloutcyclingOptionNone Then
+        ElseIf itemNetworkInfo.Fields("CalloutType").ValueLong(profileRecordNumber) <> pscvem_calloutCyclingOption_t.pscvem_calloutcyclingOptionNone Then
             ' The callout check runs only when the dedicated channel check has passed, and its
             ' result becomes the form result.
-            Return ValidateEmergencyCalloutType(tier, "EmCalloutType", itemNetworkInfo.GetAField("CalloutType").ValueLong(profileRecordNumber), profileRecordNumber)
+            Return ValidateEmergencyCalloutType(tier, "EmCalloutType", itemNetworkInfo.Fields("CalloutType").ValueLong(profileRecordNumber), profileRecordNumber)
         Else
             Return True
         End If
@@ -916,7 +916,7 @@ Public Class clsEmergency
             ' In Visual Basic, And binds tighter than Or. The test therefore reads as modulation
             ' 1, or modulation 2 with an analog dual Tx mode.
             If dsdbm_networkModulationType_t = 1 Or dsdbm_networkModulationType_t = 2 _
-                    And itemVpTable.Fields("DSDBM_APCO_DUAL_TX_MODE").ValueLong(intVpRecNr) = dsdbm_apcoTalkback_t.dsdbm_apcoTalkback_analog Then
+                    And itemVpTable.Fields("DSDBM_APCO_DUAL_TX_MODE").ValueLong(intVpRecNr) = dsdbm_apcoTalkback_t.DSDBM_ANALOG_TALKBACK Then
                 itemVpTable.Fields("DSDBM_APCO_EMERG_IMPOLITE").ValueLong(intVpRecNr) = cEMERGENCY_PRIORITY_IMPOLITE_DISABLED
             End If
         Next
@@ -978,7 +978,7 @@ Public Class clsEmergency
 
             ' Priority calling cannot be turned off while manual response is on. Turning it on is
             ' always accepted.
-            If (priorityCallingValue = dsdbm_enable_t.dsdbm_enable_disabled) AndAlso _
+            If (priorityCallingValue = dsdbm_enable_t.DSDBM_DISABLED) AndAlso _
                 .Field("DSDBM_NETWORK_EMERGENCY_MANUAL_RESPONSE_ENABLED").ValueLong(lngRecordNumber) = enum_Common_Boolean_CntrlState_t.enum_Common_Boolean_CntrlState_true Then
                 strMessage = UnableToUnselectEnablePriorityCallingAsManualResponseIsSelected
                 objTier.Messenger.MsgBox(strMessage, MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly)
@@ -1014,7 +1014,7 @@ Public Class clsEmergency
 
         networksWithEmergencyManualResponseEnabled = itemNetwork.RecordNumbers.Where(Function(networkRecord) _
                                                                  IsManualResponseCheckboxChecked(tier.CurrentProvider, networkRecord) _
-                                                                 AndAlso channelProfile.GetGpsReportingFormat(tier.CurrentProvider, networkRecord) = locrep_gpsReportingFormat_t.locrep_gpsReportingFormat_p25nmea) _
+                                                                 AndAlso channelProfile.GetGpsReportingFormat(tier.CurrentProvider, networkRecord) = locrep_gpsReportingFormat_t.LOCREP_FORMAT_P25_NMEA) _
                                                                 .Select(Function(networkRecord) networkRecord)
 
         If networksWithEmergencyManualResponseEnabled.Any Then
@@ -1027,11 +1027,11 @@ Public Class clsEmergency
     End Function
 
     Public Overridable Function OnChangeStateManualResponse(tier As ITier, newState As dsdbm_enable_t, recordNumber As Integer) As Boolean
-        Const cNewStateEnabled As dsdbm_enable_t = dsdbm_enable_t.dsdbm_enable_enabled
+        Const cNewStateEnabled As dsdbm_enable_t = dsdbm_enable_t.DSDBM_ENABLED
         Dim blnEnable As Boolean = newState = cNewStateEnabled
         Dim strMessage As String = String.Empty
 
-        If blnEnable AndAlso gobjLocalTier.ChannelProfile.GetGpsReportingFormat(tier.CurrentProvider, recordNumber) = locrep_gpsReportingFormat_t.locrep_gpsReportingFormat_p25nmea Then
+        If blnEnable AndAlso gobjLocalTier.ChannelProfile.GetGpsReportingFormat(tier.CurrentProvider, recordNumber) = locrep_gpsReportingFormat_t.LOCREP_FORMAT_P25_NMEA Then
             strMessage = ManualResponseRequiresThatGpsReportingFormatIsP25Nmea
             tier.Messenger.MsgBox(strMessage, MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly)
             Return False

@@ -1,4 +1,3 @@
-Imports Garteno.CommandArchitecture.XpaObjects
 Imports TerminalSupportSoftwareResources.Properties
 Imports XpaCore.CommonGlobals
 Imports ComVectorLib1

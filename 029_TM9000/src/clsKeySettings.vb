@@ -230,7 +230,7 @@ Public Class clsKeySettings
 
         ' Reading and writing labels use the raw label pairs, while
         ' FinalValidateCustomFunctionKeyLabels uses the virtual ones.
-        OnPostReadCustomFunctionKeyLabelsImpl(tier, ApcoCustomLabelPairsRaw(tier.CurrentProvider), fldFnActionType, fldCustomLabel, fldCustomLabelDefined)
+        OnPostReadCustomFunctionKeyLabelsImpl(tier, DmrCustomLabelPairsVirtual(tier.CurrentProvider), fldFnActionType, fldCustomLabel, fldCustomLabelDefined)
 
     End Sub
 
@@ -246,7 +246,7 @@ Public Class clsKeySettings
         Dim fldCustomLabel = tblTorsoFnProxy.Fields("DSDBM_TORSO_PROG_ACTION_LABEL")
         Dim fldCustomLabelDefined = tblTorsoFnProxy.Fields("DSDBM_CUSTOM_TOSRO_PROG_ACTION_LABEL_DEFINED")
 
-        OnPreWriteCustomFunctionKeyLabelsImpl(tier, ApcoCustomLabelPairsRaw(tier.CurrentProvider), fldFnActionType, fldCustomLabel, fldCustomLabelDefined)
+        OnPreWriteCustomFunctionKeyLabelsImpl(tier, DmrCustomLabelPairsVirtual(tier.CurrentProvider), fldFnActionType, fldCustomLabel, fldCustomLabelDefined)
 
     End Sub
 
@@ -254,7 +254,7 @@ Public Class clsKeySettings
     ''' Validates any custom defined labeling.
     ''' </summary>
     Public Sub FinalValidateCustomFunctionKeyLabels(tier As Types.Itier)
-        FinalValidateCustomFunctionKeyLabelsImpl(tier, ApcoCustomLabelPairsVirtual(tier.CurrentProvider))
+        FinalValidateCustomFunctionKeyLabelsImpl(tier, DmrCustomLabelPairsVirtual(tier.CurrentProvider))
     End Sub
 
     Public Sub OnFunctionKeyActionValidated(tier As Types.Itier, delegateTier As Types.Itier, uiid As String, oldAction As Integer)
@@ -275,7 +275,7 @@ Public Class clsKeySettings
         ' The old action is handled before the new one. If a key goes from PA speaker to PA
         ' speaker, it is first disabled and then enabled again.
         Select Case oldAction
-            Case pcapps_functionKey_t.PCAPPS_FN_PASPEAKER
+            Case pcapps_functionKey_t.PCAPPS_FK_PA_SPEAKER_TOGGLE
                 ' Tri-mode programming tiers never receive the PA speaker hooks, either on disable
                 ' or on enable.
                 If Not CommonGlobals.IsTriModeProgTier(tier.CurrentTierInfo.TierName) Then
@@ -284,7 +284,7 @@ Public Class clsKeySettings
         End Select
 
         Select Case newAction
-            Case pcapps_functionKey_t.PCAPPS_FN_PASPEAKER
+            Case pcapps_functionKey_t.PCAPPS_FK_PA_SPEAKER_TOGGLE
                 If Not CommonGlobals.IsTriModeProgTier(tier.CurrentTierInfo.TierName) Then
                     gobjLocalTier.PASpeaker.OnPASpeakerFunctionKeyEnabled(tier.CurrentProvider, uiid)
                 End If
@@ -325,7 +325,7 @@ Public Class clsKeySettings
 
         ' Activate Repeater returns straight from the repeater dependency check. None of the
         ' conflict rules, the parameter reset or the write to item 1099 below run on this path.
-        If CInt(vntValue) = pcapps_functionKey_t.PCAPPS_FN_KEY_ACTIVATE_REPEATER Then
+        If CInt(vntValue) = pcapps_functionKey_t.PCAPPS_FK_ACTIVATE_REPEATER_TOGGLE Then
             Return gobjLocalTier.RepeaterNetwork.ValidateDependencies(objTier, Resources.ActivateRepeaterCannotBeSetBothAsDigitalIoActionAndFunctionKeyAction, _
                                                                   Resources.ActivateRepeaterCannotBeSetAsFunctionKeyActionUnlessPermitRepeaterOperationsIsChecked)
         End If
@@ -336,7 +336,7 @@ Public Class clsKeySettings
             Return False
         Else
             Select Case CType(vntValue, pcapps_functionKey_t)
-                Case pcapps_functionKey_t.PCAPPS_FN_NO_MENU_ACTION
+                Case pcapps_functionKey_t.PCAPPS_FK_NONE
                     'check if the function key assigned to any digital I/O line
                     If objTier.ProgIODefinitions Is Nothing Then
                         With objProvider.Items(1108)
@@ -368,7 +368,7 @@ Public Class clsKeySettings
                     ' The 3-way selector checks only apply when item 220 exists.
                     If ValidateFunctionKeys AndAlso objTier.CurrentProvider.Items.Exists(220) Then
 
-                        If CInt(vntValue) = pcapps_functionKey_t.PCAPPS_FN_KEY_TALKAROUND Then
+                        If CInt(vntValue) = pcapps_functionKey_t.PCAPPS_FK_REPEATER_TALKAROUND Then
                             ' Talkaround is refused when the 3-way selector assignment of this
                             ' record is 3. The record number of the key is used to index item 220.
                             If objTier.CurrentProvider.Items(220).Fields("DSDBM_3WAY_SELECTOR_ASSIGNMENT").ValueLong(lngRecordNr) = 3 Then
@@ -388,7 +388,7 @@ Public Class clsKeySettings
                     ValidateFunctionKeys = True
                     Select Case CType(vntValue, pcapps_functionKey_t)
 
-                        Case pcapps_functionKey_t.PCAPPS_FN_KEY_ENCR
+                        Case pcapps_functionKey_t.PCAPPS_FK_ENCRYPTION
                             If objTier.CurrentProvider.Items.Exists(220) Then
                                 If objTier.CurrentProvider.Items(220).Fields("DSDBM_3WAY_SELECTOR_ASSIGNMENT").ValueLong(lngRecordNr) = 1 Then
                                     strNewValMsg = Resources.CannotSelectEncryptionFunctionKeyAs3WaySelectorhasAlreadyBeenAssigned
@@ -445,7 +445,7 @@ Public Class clsKeySettings
                                     objMessenger.MsgBox(strNewValMsg, vbExclamation)
                                 End If
                             End If
-                        Case pcapps_functionKey_t.PCAPPS_FN_KEY_110W_LOW_TX_POWER
+                        Case pcapps_functionKey_t.PCAPPS_FK_LOW_POWER_TRANSMIT
                             ' With the 110 W booster enabled, low power transmit is still
                             ' accepted; the message is informational only.
                             If objTier.CurrentProvider.Field("DSDBM_ENABLE_110W_BOOSTER").ValueLong(1) = 1 Then
@@ -453,21 +453,21 @@ Public Class clsKeySettings
                                 objTier.Messenger.MsgBox(strNewValMsg, vbInformation)
                             End If
 
-                        Case pcapps_functionKey_t.PCAPPS_FN_KEY_LONE_WORKER_ACTIVITY
+                        Case pcapps_functionKey_t.PCAPPS_APCO_LONEWORKER_TOGGLE
                             'validate if the current function key (proposed/new) is different than from existing lone worker record
                             Dim lwTier = gobjLocalTier.LoneWorker
-                            Dim lngLoneWorkerSelectedRecord = lwTier.GetConventionalRecordNumber(objTier.CurrentProvider)
+                            Dim lngLoneWorkerSelectedRecord = lwTier.GetConventionalOrP25RecordNumber(objTier.CurrentProvider)
                             ' Lone worker acceptance depends entirely on the lone worker tier's
                             ' check for its conventional record.
                             ValidateFunctionKeys = lwTier.ValidateLoneWorkerIsSelectable(objTier, lngLoneWorkerSelectedRecord)
 
-                        Case pcapps_functionKey_t.PCAPPS_FN_KEY_PRIORITY_CALL
+                        Case pcapps_functionKey_t.PCAPPS_APCO_PRIORITY_CALL
                             'provide priority call warning if required
                             DisplayPriorityCallWarningIfRequired(objTier)
-                        Case pcapps_functionKey_t.PCAPPS_FN_PASPEAKER
+                        Case pcapps_functionKey_t.PCAPPS_FK_PA_SPEAKER_TOGGLE
                             ValidateFunctionKeys = gobjLocalTier.PASpeaker.ValidateEnablePASpeakerFunctionKey(objTier, strUIID)
 
-                        Case pcapps_functionKey_t.PCAPPS_FN_KEY_GPS_LOG
+                        Case pcapps_functionKey_t.PCAPPS_FK_SEND_GPS_LOGS
                             'validate if GPS Logs can be sent 
                             ValidateFunctionKeys = (gobjLocalTier.ChannelProfile.AnyProfileSetToP25Nmea(objTier.CurrentProvider) AndAlso gobjLocalTier.GPS.IsP25NmeaOptionalExtensionsEnabled(objTier.CurrentProvider))
                             If Not ValidateFunctionKeys Then
@@ -497,7 +497,7 @@ Public Class clsKeySettings
             ' Checks every key, since the excluded UIID is empty, for action 8, the same value
             ' OnPrewriteProcessing tests when writing custom press durations. When no key holds
             ' it, the single virtual duration setting is disabled and set back to its default.
-            blnAreFnKeysAssigned = IsFunctionAssignedToKey(objTier.CurrentProvider, CType(8, pcapps_functionKey_t), "")
+            blnAreFnKeysAssigned = IsFunctionAssignedToKey(objTier.CurrentProvider, CType(8, pcapps_functionKey_t))
 
             If Not blnAreFnKeysAssigned Then
                 infoProvider.Field("DSDBM_VIRTUAL_FN_KEY_ENABLE_CUSTOM_KEYPRESS_DURATION_1").ValueLong(1) = 0
@@ -517,66 +517,66 @@ Public Class clsKeySettings
         Dim blnCheck = True
         Dim strMsg = String.Empty
         Select Case lngValue
-            Case pcapps_functionKey_t.PCAPPS_FN_KEY_BACKLIGHTING_TIMER
+            Case pcapps_functionKey_t.PCAPPS_FK_BACKLIGHT_TIMER
                 'A User cannot assign a Backlighting Timer to a Function Key if a Backlighting Toggle/ 
                 'Backlighting Timer Toggle is assigned to any Function Key
-                If IsFunctionAssignedToKey(objProvider, pcapps_functionKey_t.PCAPPS_FN_KEY_BACKLIGHTING_TOGGLE, strUIID) Or IsFunctionAssignedToKey(objProvider, pcapps_functionKey_t.PCAPPS_FN_KEY_BACKLIGHTING_TIMER_TOGGLE, strUIID) Then
+                If IsFunctionAssignedToKey(objProvider, pcapps_functionKey_t.PCAPPS_FK_BACKLIGHT_TOGGLE) Or IsFunctionAssignedToKey(objProvider, pcapps_functionKey_t.PCAPPS_FK_BACKLIGHT_TIMER_TOG) Then
                     blnCheck = False
                     strMsg = Resources.YouCanNotAssignBacklightingTimerIfBacklightingToggleOrBacklightTimerToggleIsAlreadyAssignedToAFuncti
                 End If
-            Case pcapps_functionKey_t.PCAPPS_FN_KEY_BACKLIGHTING_TOGGLE
+            Case pcapps_functionKey_t.PCAPPS_FK_BACKLIGHT_TOGGLE
                 'A User cannot assign a Backlighting Toggle if a Backlighting Timer /Backlighting Timer Toggle is assigned to any Function Key
-                If IsFunctionAssignedToKey(objProvider, pcapps_functionKey_t.PCAPPS_FN_KEY_BACKLIGHTING_TIMER, strUIID) Or IsFunctionAssignedToKey(objProvider, pcapps_functionKey_t.PCAPPS_FN_KEY_BACKLIGHTING_TIMER_TOGGLE, strUIID) Then
+                If IsFunctionAssignedToKey(objProvider, pcapps_functionKey_t.PCAPPS_FK_BACKLIGHT_TIMER) Or IsFunctionAssignedToKey(objProvider, pcapps_functionKey_t.PCAPPS_FK_BACKLIGHT_TIMER_TOG) Then
                     blnCheck = False
                     strMsg = Resources.YouCanNotAssignBacklightingToggleIfBacklightingTimerOrBacklightTimerToggleIsAlreadyAssignedToAFuncti
                 End If
             ' The timer toggle conflict shares the message text used for Backlighting Toggle.
-            Case pcapps_functionKey_t.PCAPPS_FN_KEY_BACKLIGHTING_TIMER_TOGGLE
+            Case pcapps_functionKey_t.PCAPPS_FK_BACKLIGHT_TIMER_TOG
                 'A User cannot assign a Backlighting Toggle/Backlighting Timer if a Backlighting Timer /Backlighting Toggle is assigned to any Function Key
-                If IsFunctionAssignedToKey(objProvider, pcapps_functionKey_t.PCAPPS_FN_KEY_BACKLIGHTING_TIMER, strUIID) Or IsFunctionAssignedToKey(objProvider, pcapps_functionKey_t.PCAPPS_FN_KEY_BACKLIGHTING_TOGGLE, strUIID) Then
+                If IsFunctionAssignedToKey(objProvider, pcapps_functionKey_t.PCAPPS_FK_BACKLIGHT_TIMER) Or IsFunctionAssignedToKey(objProvider, pcapps_functionKey_t.PCAPPS_FK_BACKLIGHT_TOGGLE) Then
                     blnCheck = False
                     strMsg = Resources.YouCanNotAssignBacklightingToggleIfBacklightingTimerOrBacklightTimerToggleIsAlreadyAssignedToAFuncti
                 End If
-            Case pcapps_functionKey_t.PCAPPS_FN_KEY_GROUP_SCAN_ACTIVITY
+            Case pcapps_functionKey_t.PCAPPS_FK_GRP_SCAN_ACTIVITY
                 'A User cannot assign a Scanning/Nuisance Delete Scan if a Scanning/Nuisance Delete and Edit is assigned to any Function Key
-                If IsFunctionAssignedToKey(objProvider, pcapps_functionKey_t.PCAPPS_FN_KEY_NUISCANCE_DELETE_AND_EDIT, strUIID) Then
+                If IsFunctionAssignedToKey(objProvider, pcapps_functionKey_t.PCAPPS_FK_SCAN_NUISANCE_DELETE) Then
                     blnCheck = False
                     strMsg = Resources.YouCanNotAssignGroupScanningActivityIfScanningnuisanceDeleteAndEditIsAlreadyAssignedToAFunctionKey
                 End If
-            Case pcapps_functionKey_t.PCAPPS_FN_KEY_NUISCANCE_DELETE_AND_EDIT
+            Case pcapps_functionKey_t.PCAPPS_FK_SCAN_NUISANCE_DELETE
                 'A User cannot assign a Scanning/Nuisance Delete and Edit if a Nuisance Delete and Edit Scan or Group Scanning Activity is assigned to any Function Key
-                If IsFunctionAssignedToKey(objProvider, pcapps_functionKey_t.PCAPPS_FN_KEY_NUISANCE_DELETE, strUIID) Or IsFunctionAssignedToKey(objProvider, pcapps_functionKey_t.PCAPPS_FN_KEY_GROUP_SCAN_ACTIVITY, strUIID) Then
+                If IsFunctionAssignedToKey(objProvider, pcapps_functionKey_t.PCAPPS_FK_NUISANCE_DELETE) Or IsFunctionAssignedToKey(objProvider, pcapps_functionKey_t.PCAPPS_FK_GRP_SCAN_ACTIVITY) Then
                     blnCheck = False
                     strMsg = Resources.YouCanNotAssignScanningnuisanceDeleteAndEditIfNuisanceDeleteAndEditScanOrGroupScanningActivity
                 End If
-            Case pcapps_functionKey_t.PCAPPS_FN_KEY_NUISANCE_DELETE
+            Case pcapps_functionKey_t.PCAPPS_FK_NUISANCE_DELETE
                 'Nuisance Delete Scan if a Scanning/Nuisance Delete and Edit is assigned to any Function Key
-                If IsFunctionAssignedToKey(objProvider, pcapps_functionKey_t.PCAPPS_FN_KEY_NUISCANCE_DELETE_AND_EDIT, strUIID) Then
+                If IsFunctionAssignedToKey(objProvider, pcapps_functionKey_t.PCAPPS_FK_SCAN_NUISANCE_DELETE) Then
                     blnCheck = False
                     strMsg = Resources.YouCanNotAssignNuisanceDeleteAndEditScanIfScanningnuisanceDeleteAndEditIsAlreadyAssignedToAFunctionK
                 End If
-            Case pcapps_functionKey_t.PCAPPS_FN_KEY_MONITOR_SQUELCH_OVER_MOMENTARY
+            Case pcapps_functionKey_t.PCAPPS_FK_MONITOR_SQUA_OVERRIDE
                 'A User cannot assign a Monitor/Squelch Override if a Monitor/Squelch Override is assigned to any Function Key
-                If IsFunctionAssignedToKey(objProvider, pcapps_functionKey_t.PCAPPS_FN_KEY_MONITOR_MOMENTARY, strUIID) Or IsFunctionAssignedToKey(objProvider, pcapps_functionKey_t.PCAPPS_FN_KEY_RADIO_SQ_OV, strUIID) Then
+                If IsFunctionAssignedToKey(objProvider, pcapps_functionKey_t.PCAPPS_FK_MONITOR) Or IsFunctionAssignedToKey(objProvider, pcapps_functionKey_t.PCAPPS_FK_SQUELCH_OVERRIDE) Then
                     blnCheck = False
                     strMsg = Resources.YouCanNotAssignMonitorsquelchOverrideIfMonitorOrSquelchOverrideIsAlreadyAssignedToAFunctionKey
                 End If
-            Case pcapps_functionKey_t.PCAPPS_FN_KEY_MONITOR_MOMENTARY
+            Case pcapps_functionKey_t.PCAPPS_FK_MONITOR
                 'A User cannot assign a Monitor if a Monitor/Squelch Override/ Squelch Override is assigned to any Function Key
-                If IsFunctionAssignedToKey(objProvider, pcapps_functionKey_t.PCAPPS_FN_KEY_MONITOR_SQUELCH_OVER_MOMENTARY, strUIID) Or IsFunctionAssignedToKey(objProvider, pcapps_functionKey_t.PCAPPS_FN_KEY_RADIO_SQ_OV, strUIID) Then
+                If IsFunctionAssignedToKey(objProvider, pcapps_functionKey_t.PCAPPS_FK_MONITOR_SQUA_OVERRIDE) Or IsFunctionAssignedToKey(objProvider, pcapps_functionKey_t.PCAPPS_FK_SQUELCH_OVERRIDE) Then
                     blnCheck = False
                     strMsg = Resources.YouCanNotAssignMonitorIfMonitorsquelchOverrideOrSquelchOverrideIsAlreadyAssignedToAFunctionKey
                 End If
-            Case pcapps_functionKey_t.PCAPPS_FN_KEY_RADIO_SQ_OV
+            Case pcapps_functionKey_t.PCAPPS_FK_SQUELCH_OVERRIDE
                 'A User cannot assign a Squelch Override if a Monitor/Squelch Override / Monitor is assigned to any Function Key
-                If IsFunctionAssignedToKey(objProvider, pcapps_functionKey_t.PCAPPS_FN_KEY_MONITOR_SQUELCH_OVER_MOMENTARY, strUIID) Or IsFunctionAssignedToKey(objProvider, pcapps_functionKey_t.PCAPPS_FN_KEY_MONITOR_MOMENTARY, strUIID) Then
+                If IsFunctionAssignedToKey(objProvider, pcapps_functionKey_t.PCAPPS_FK_MONITOR_SQUA_OVERRIDE) Or IsFunctionAssignedToKey(objProvider, pcapps_functionKey_t.PCAPPS_FK_MONITOR) Then
                     blnCheck = False
                     strMsg = Resources.YouCanNotAssignSquelchOverrideIfMonitorsquelchOverrideOrMonitorIsAlreadyAssignedToAFunctionKey
                 End If
             ' Unlike the other rules, this one passes an empty string instead of strUIID, so it
             ' asks whether PA speaker is assigned to any key at all.
-            Case pcapps_functionKey_t.PCAPPS_FN_PASPEAKER
-                If IsFunctionAssignedToKey(objProvider, pcapps_functionKey_t.PCAPPS_FN_PASPEAKER, "") Then
+            Case pcapps_functionKey_t.PCAPPS_FK_PA_SPEAKER_TOGGLE
+                If IsFunctionAssignedToKey(objProvider, pcapps_functionKey_t.PCAPPS_FK_PA_SPEAKER_TOGGLE) Then
                     blnCheck = False
                     strMsg = Resources.YouCanNotAssignPaSpeakerStatusToggleToMoreThanOneFunctionKey
                 End If
@@ -638,7 +638,7 @@ Public Class clsKeySettings
             For lngL = 1 To objTier.CurrentProvider.Items(15).RecordCount
                 strFnKey = "FunctionKey" & lngL
 
-                If .Items.Exists(strFnKey) AndAlso (.Field(strFnKey).ValueLong(1) = pcapps_functionKey_t.PCAPPS_FN_KEY_GROUP_SCAN_ACTIVITY Or .Field(strFnKey).ValueLong(1) = pcapps_functionKey_t.PCAPPS_FN_KEY_NUISCANCE_DELETE_AND_EDIT) Then
+                If .DoesFieldExist(strFnKey) AndAlso (.Field(strFnKey).ValueLong(1) = pcapps_functionKey_t.PCAPPS_FK_GRP_SCAN_ACTIVITY Or .Field(strFnKey).ValueLong(1) = pcapps_functionKey_t.PCAPPS_FK_SCAN_NUISANCE_DELETE) Then
                     strParam1 = "FK" & lngL & "Parameter1"
                     ' Parameter1 holds either the InZone text or a zone number written as a
                     ' string. Only the numeric form is checked, and Integer.Parse throws on any
@@ -755,7 +755,7 @@ Public Class clsKeySettings
                 Case pcapps_lskSelections.PCAPPS_LSK_LONE_WORKER_ACTIVITY
                     'validate if the current function key (proposed/new) is different than from existing lone worker record
                     Dim lwTier = gobjLocalTier.LoneWorker
-                    Dim lngLoneWorkerSelectedRecord = lwTier.GetConventionalRecordNumber(tier.CurrentProvider)
+                    Dim lngLoneWorkerSelectedRecord = lwTier.GetConventionalOrP25RecordNumber(tier.CurrentProvider)
                     Return lwTier.ValidateLoneWorkerIsSelectable(tier, lngLoneWorkerSelectedRecord)
                 Case pcapps_lskSelections.PCAPPS_LSK_MANNED_REPEATER
                     Return gobjLocalTier.RepeaterNetwork.ValidateDependencies(tier, Resources.TerminalRepeaterCannotBeSetBothAsDigitalIoActionAndLSKAction, _
@@ -781,7 +781,7 @@ Public Class clsKeySettings
             strFnKey = "1099.FunctionKey" & lngL
             lngFunctionKeyProp = objTier.CurrentProvider.Field(strFnKey).ValueLong(1)
             'A Warning is displayed when you assign a Function Key to Low Power Transmit (110W) and AFTER setting Enable 110W mobile booster to Yes.
-            If lngFunctionKeyProp = pcapps_functionKey_t.PCAPPS_FN_KEY_110W_LOW_TX_POWER Then
+            If lngFunctionKeyProp = pcapps_functionKey_t.PCAPPS_FK_LOW_POWER_TRANSMIT Then
                 If Not blnWarned Then
                     strMsg = Resources.WarningAFunctionKeyIsAssignedToLowPowerTransmitThisWillBeIneffectiveWhileTheRadioIsSetFor110WMobileOp
                     objTier.Messenger.MsgBox(strMsg, vbInformation)
@@ -809,10 +809,10 @@ Public Class clsKeySettings
 
             For lngL = 1 To .Items(15).RecordCount
                 strFnKey = "FunctionKey" & lngL
-                If .Items.Exists(strFnKey) Then
+                If .DoesFieldExist(strFnKey) Then
                     lngFunctionKeyProp = .Field(strFnKey).ValueLong(1)
-                    If lngFunctionKeyProp = pcapps_functionKey_t.PCAPPS_FN_KEY_GROUP_SCAN_ACTIVITY Or _
-                       lngFunctionKeyProp = pcapps_functionKey_t.PCAPPS_FN_KEY_NUISCANCE_DELETE_AND_EDIT Then
+                    If lngFunctionKeyProp = pcapps_functionKey_t.PCAPPS_FK_GRP_SCAN_ACTIVITY Or _
+                       lngFunctionKeyProp = pcapps_functionKey_t.PCAPPS_FK_SCAN_NUISANCE_DELETE Then
                         strParam1 = "FK" & lngL & "Parameter1"
                         If .Field(strParam1).ValueString(1) = lngOld.ToString() Then
                             .Field(strParam1).ValueString(1) = CStr(Value)
@@ -932,15 +932,15 @@ Public Class clsKeySettings
             'next.. if default FK exists set default pointers.
             For i2 = 0 To 3
                 Select Case i2
-                    Case FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS
+                    Case FnKeyActions.actShort
                         ' The stored proxy references are zero-based while record numbers are
                         ' one-based. A reference of 0 therefore resolves to record 1.
                         FunctionKeyLinkPointer = tblFnKeySrc.Fields("DSDBM_FN_KEY_SHORT_PRESS_PROXY_REF").ValueLong(i1) + 1
-                    Case FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_LONG_PRESS
+                    Case FnKeyActions.actLong
                         FunctionKeyLinkPointer = tblFnKeySrc.Fields("DSDBM_FN_KEY_LONG_PRESS_PROXY_REF").ValueLong(i1) + 1
-                    Case FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_DOWN
+                    Case FnKeyActions.actDown
                         FunctionKeyLinkPointer = tblFnKeySrc.Fields("DSDBM_FN_KEY_DOWN_PROXY_REF").ValueLong(i1) + 1
-                    Case FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_UP
+                    Case FnKeyActions.actUp
                         FunctionKeyLinkPointer = tblFnKeySrc.Fields("DSDBM_FN_KEY_UP_PROXY_REF").ValueLong(i1) + 1
                 End Select
 
@@ -1332,10 +1332,10 @@ Public Class clsKeySettings
         'probablity and reset face menu if necessary
         Dim FNproc(3) As FnKeyActions
         Dim i As Integer
-        FNproc(0) = FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS
-        FNproc(1) = FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_LONG_PRESS
-        FNproc(2) = FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_DOWN
-        FNproc(3) = FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_UP
+        FNproc(0) = FnKeyActions.actShort
+        FNproc(1) = FnKeyActions.actLong
+        FNproc(2) = FnKeyActions.actDown
+        FNproc(3) = FnKeyActions.actUp
 
         ' A key whose only action is the digital output pair reaches the writer through the down
         ' slot. SetTorsoActionToPreBlue then sees RadioNoAction on short press and writes the
@@ -1388,40 +1388,40 @@ Public Class clsKeySettings
         Dim lngNewRec As Integer
 
 
-        Select Case arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).torsoAction
+        Select Case arrActions(FnKeyActions.actShort).torsoAction
             ' With no short-press torso action, the key is rebuilt only from the down/up digital
             ' output pair and a long-press emergency action. Either, both or neither may be
             ' written.
             Case RadioNoAction
-                Select Case arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_DOWN).torsoAction
+                Select Case arrActions(FnKeyActions.actDown).torsoAction
                     Case RadioDigitalOutputLine
                         'set actions to cy+ local
                         lngNewRec = tblDestProgActions.AddRecord()
                         tblDestFK.Fields("FnKeyDownActionID").ValueLong(lngRec) = lngNewRec
                         tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_ACTION_DIGITAL_OUTPUT_LINE
 
-                        tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_DOWN).param1
-                        tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_DOWN).param2
+                        tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actDown).param1
+                        tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actDown).param2
 
                         lngNewRec = tblDestProgActions.AddRecord()
                         tblDestFK.Fields("FnKeyUpActionID").ValueLong(lngRec) = lngNewRec
                         tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_ACTION_DIGITAL_OUTPUT_LINE
 
 
-                        tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_UP).param1
-                        tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_UP).param2
+                        tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actUp).param1
+                        tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actUp).param2
 
                 End Select
 
-                Select Case arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_LONG_PRESS).torsoAction
+                Select Case arrActions(FnKeyActions.actLong).torsoAction
                     Case RadioEmergencyMode
 
                         lngNewRec = tblDestProgActions.AddRecord()
                         tblDestFK.Fields("FnKeyLongPressActionID").ValueLong(lngRec) = lngNewRec
                         tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_ACTIVATE_EMERGENCY_MODE
 
-                        tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_LONG_PRESS).param1
-                        tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_LONG_PRESS).param2
+                        tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actLong).param1
+                        tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actLong).param2
                 End Select
 
             Case RadioScramblerToggle
@@ -1429,36 +1429,36 @@ Public Class clsKeySettings
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_TOGGLE_SCRAMBLER_STATUS
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
 
             Case RadioLowTxPower
                 lngNewRec = tblDestProgActions.AddRecord()
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_TOGGLE_LOW_POWER_TRANSMIT_MODE
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
 
             Case RadioMonitor
                 lngNewRec = tblDestProgActions.AddRecord()
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_TOGGLE_MONITOR
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
                 ' Paired actions rebuilt here mirror ConvertMenuActionToBlue: Monitor with Squelch
                 ' Override, Group Activity with Nuisance Delete, and Reset Monitor with Call
                 ' Cleardown. The long-press row is only added when the long-press slot holds the
                 ' matching action.
-                Select Case arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_LONG_PRESS).torsoAction
+                Select Case arrActions(FnKeyActions.actLong).torsoAction
                     Case RadioSquelchOverride
                         lngNewRec = tblDestProgActions.AddRecord()
                         tblDestFK.Fields("FnKeyLongPressActionID").ValueLong(lngRec) = lngNewRec
                         tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_TOGGLE_SQUELCH_OVERRIDE
 
-                        tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_LONG_PRESS).param1
-                        tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_LONG_PRESS).param2
+                        tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actLong).param1
+                        tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actLong).param2
                 End Select
 
             Case RadioPresetChannel
@@ -1466,40 +1466,40 @@ Public Class clsKeySettings
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_PRESET_CHANNEL
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
 
             Case RadioPublicAddress
                 lngNewRec = tblDestProgActions.AddRecord()
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_TOGGLE_PUBLIC_ADDRESS
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
 
             Case RadioRepeaterTalkaround
                 lngNewRec = tblDestProgActions.AddRecord()
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_TOGGLE_REPEATER_TALK_AROUND
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
 
             Case RadioGroupActivity
                 lngNewRec = tblDestProgActions.AddRecord()
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_TOGGLE_GROUP_ACTIVITY
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
-                Select Case arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_LONG_PRESS).torsoAction
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
+                Select Case arrActions(FnKeyActions.actLong).torsoAction
                     Case RadioNuisanceDelete
                         lngNewRec = tblDestProgActions.AddRecord()
                         tblDestFK.Fields("FnKeyLongPressActionID").ValueLong(lngRec) = lngNewRec
                         tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_NUISANCE_DELETE
 
-                        tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_LONG_PRESS).param1
-                        tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_LONG_PRESS).param2
+                        tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actLong).param1
+                        tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actLong).param2
                 End Select
 
             Case RadioNuisanceDelete
@@ -1507,56 +1507,56 @@ Public Class clsKeySettings
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_NUISANCE_DELETE
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
 
             Case RadioNetworkPreset
                 lngNewRec = tblDestProgActions.AddRecord()
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_NETWORK_FREE_FORM_PRESET_CALL
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
 
             Case RadioChannelPresetCall
                 lngNewRec = tblDestProgActions.AddRecord()
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_CHANNEL_PRESET_CALL
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
 
             Case RadioSquelchOverride
                 lngNewRec = tblDestProgActions.AddRecord()
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_TOGGLE_SQUELCH_OVERRIDE
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
 
             Case RadioEmergencyMode
                 lngNewRec = tblDestProgActions.AddRecord()
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_ACTIVATE_EMERGENCY_MODE
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
 
             Case RadioResetMonitor
                 lngNewRec = tblDestProgActions.AddRecord()
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_RESET_MONITOR
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
-                Select Case arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_LONG_PRESS).torsoAction
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
+                Select Case arrActions(FnKeyActions.actLong).torsoAction
                     Case RadioClearDownCall
                         lngNewRec = tblDestProgActions.AddRecord()
                         tblDestFK.Fields("FnKeyLongPressActionID").ValueLong(lngRec) = lngNewRec
                         tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_CLEARDOWN_CALL
 
-                        tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_LONG_PRESS).param1
-                        tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_LONG_PRESS).param2
+                        tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actLong).param1
+                        tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actLong).param2
                 End Select
 
             Case RadioExternalAlert
@@ -1564,32 +1564,32 @@ Public Class clsKeySettings
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_TOGGLE_EXTERNAL_ALERT
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
 
             Case RadioRepeaterAccessTone
                 lngNewRec = tblDestProgActions.AddRecord()
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_TX_REPEATER_ACCESS_TONE
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
 
             Case RadioClearDownCall
                 lngNewRec = tblDestProgActions.AddRecord()
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_CLEARDOWN_CALL
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
 
             Case RadioIgnoreTwoTone
                 lngNewRec = tblDestProgActions.AddRecord()
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_TOGGLE_T99_DECODEING
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
 
             ' The patch request is always written together with a long-press patch release row,
             ' whatever the long-press slot holds.
@@ -1598,39 +1598,39 @@ Public Class clsKeySettings
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_INITATE_DTMF_PATCH_CALL_REQUEST
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
 
                 lngNewRec = tblDestProgActions.AddRecord()
                 tblDestFK.Fields("FnKeyLongPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_INITATE_DTMF_PATCH_CALL_RELEASE
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_LONG_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_LONG_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actLong).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actLong).param2
 
             Case RadioInBandTone
                 lngNewRec = tblDestProgActions.AddRecord()
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_SINGLE_INBAND_TONE
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
 
             Case RadioVoxActivation
                 lngNewRec = tblDestProgActions.AddRecord()
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_TOGGLE_VOX_ACTIVATION
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
 
             Case RadioAddressBookCall
                 lngNewRec = tblDestProgActions.AddRecord()
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_GLOBAL_PRESET_ACTIVATION
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
 
                 'setting which defined here does not exist in CY+
             Case RadioCallQueuing
@@ -1638,67 +1638,67 @@ Public Class clsKeySettings
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_TOGGLE_CALL_QUEUING
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
             Case RadioDoNotDisturb
                 lngNewRec = tblDestProgActions.AddRecord()
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_TOGGLE_DO_NOT_DISTURB
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
 
             Case RadioPresetCall
                 lngNewRec = tblDestProgActions.AddRecord()
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_MPT_PRESET_CALL
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
             Case RadioSwitchMode
                 lngNewRec = tblDestProgActions.AddRecord()
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_TOGGLE_CONVENTIONAL_MPT_MODE
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
 
             Case RadioGpsDataDisplay
                 lngNewRec = tblDestProgActions.AddRecord()
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_TOGGLE_GPS_DATA_DISPLAY
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
             Case RadioZonesDecrement
                 lngNewRec = tblDestProgActions.AddRecord()
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_APCO_ZONES_DECREMENT
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
             Case RadioZonesIncrement
                 lngNewRec = tblDestProgActions.AddRecord()
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_APCO_ZONES_INCREMENT
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
             Case RadioPriorityCall
                 lngNewRec = tblDestProgActions.AddRecord()
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_APCO_ZONES_INCREMENT
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
 
             Case RadioEncryption
                 lngNewRec = tblDestProgActions.AddRecord()
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_TOGGLE_ENCRYPTION
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
 
         End Select
     End Sub
@@ -1720,119 +1720,119 @@ Public Class clsKeySettings
         tblDestFK.Fields("FnKeyLongPressActionID").ValueLong(lngRec) = 0
         Dim lngNewRec As Integer
 
-        Select Case arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).headAction
+        Select Case arrActions(FnKeyActions.actShort).headAction
 
             Case HeadSilentOp
                 lngNewRec = tblDestProgActions.AddRecord()
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_TOGGLE_SILENT_MODE
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
 
             Case HeadQuietOp
                 lngNewRec = tblDestProgActions.AddRecord()
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_TOGGLE_QUIET_MODE
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
             Case HeadAudibleIndLevel
                 lngNewRec = tblDestProgActions.AddRecord()
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_TOGGLE_AUDIBLE_INDICATOR_LEVEL
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
             Case HeadContinuousBacklight
                 lngNewRec = tblDestProgActions.AddRecord()
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_TOGGLE_CONTINUOUS_BACKLIGHTING
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
 
             Case HeadConfidenceTone
                 lngNewRec = tblDestProgActions.AddRecord()
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_TOGGLE_CONFIDENCE_TONES
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
             Case HeadConfidenceToneLevel
                 lngNewRec = tblDestProgActions.AddRecord()
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_TOGGLE_CONFIDENCE_TONE_LEVEL
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
 
             Case HeadBacklightTimer
                 lngNewRec = tblDestProgActions.AddRecord()
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_ACTIVATE_BACKLIGHTING
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
-                If arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_LONG_PRESS).headAction = HeadContinuousBacklight Then
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
+                If arrActions(FnKeyActions.actLong).headAction = HeadContinuousBacklight Then
                     lngNewRec = tblDestProgActions.AddRecord()
                     tblDestFK.Fields("FnKeyLongPressActionID").ValueLong(lngRec) = lngNewRec
                     tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_TOGGLE_CONTINUOUS_BACKLIGHTING
 
-                    tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_LONG_PRESS).param1
-                    tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_LONG_PRESS).param2
+                    tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actLong).param1
+                    tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actLong).param2
                 End If
             Case HeadLockUi
                 lngNewRec = tblDestProgActions.AddRecord()
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_LOCK_UI
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
 
             Case HeadApcoKeypadLock
                 lngNewRec = tblDestProgActions.AddRecord()
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_APCO_KEYPAD_LOCK_TOGGLE
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
 
             Case HeadApcoLoneWorker
                 lngNewRec = tblDestProgActions.AddRecord()
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_APCO_LONEWORKER_TOGGLE
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
             Case HeadApcoCallQueue
                 lngNewRec = tblDestProgActions.AddRecord()
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_APCO_CALL_QUEUE
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
             Case HeadApcoIndividualCall
                 lngNewRec = tblDestProgActions.AddRecord()
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_APCO_INDIVIDUAL_CALL
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
             Case HeadApcoMessage
                 lngNewRec = tblDestProgActions.AddRecord()
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_APCO_MESSAGE_TX
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
             Case HeadApcoStatus
                 lngNewRec = tblDestProgActions.AddRecord()
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
                 tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_APCO_STATUS_UPDATE_TX
 
-                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param1
-                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.pre_blue_FN_PROGRAMMABLE_ACTION_MODE_SHORT_PRESS).param2
+                tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
+                tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2
 
         End Select
     End Sub
@@ -1888,9 +1888,9 @@ Public Class clsKeySettings
             strFkParam2 = "FK" & lngKeyNumber & "Parameter2"
 
 
-            If .Items.Exists("1099." & strFnKey) Then
+            If .DoesFieldExist("1099." & strFnKey) Then
                 lngFunctionPropery = .Field("1099." & strFnKey).ValueLong(1)
-                If lngFunctionPropery = pcapps_functionKey_t.PCAPPS_FN_KEY_GROUP_SCAN_ACTIVITY Or lngFunctionPropery = pcapps_functionKey_t.PCAPPS_FN_KEY_NUISCANCE_DELETE_AND_EDIT Then
+                If lngFunctionPropery = pcapps_functionKey_t.PCAPPS_FK_GRP_SCAN_ACTIVITY Or lngFunctionPropery = pcapps_functionKey_t.PCAPPS_FK_SCAN_NUISANCE_DELETE Then
                     If objTier.CurrentProvider.Field("1099." & strFkParam1).ValueString(1) = Resources.InZone Then
                         Return True
                     End If
@@ -1944,7 +1944,7 @@ Public Class clsKeySettings
                     lngFunctionPropery = fldFnKey.Fields(strFkHolder).ValueLong(1)
 
                     '/* preset channel check under Fn key validation */
-                    If lngFunctionPropery = pcapps_functionKey_t.PCAPPS_FN_KEY_PRESET_CHANNEL Then
+                    If lngFunctionPropery = pcapps_functionKey_t.PCAPPS_FK_PRESET_CHAN Then
                         ' A preset channel key needs at least one channel with HiddenChannel 0. An
                         ' empty channel table therefore also fails.
                         blnEmptyChannels = (True)
@@ -1968,13 +1968,13 @@ Public Class clsKeySettings
                 End If
 
 
-                If lngFunctionPropery = pcapps_functionKey_t.PCAPPS_FN_KEY_LONE_WORKER_ACTIVITY Then
+                If lngFunctionPropery = pcapps_functionKey_t.PCAPPS_APCO_LONEWORKER_TOGGLE Then
                     'validate if the current function key (proposed/new) is different than from existing lone worker record
                     Dim lwTier = gobjLocalTier.LoneWorker
                     Dim lwRecordNumber = GetLoneWorkerRecordNumber(tier, lngS)
                     ' The enum text for the lone worker action is passed so the lone worker tier
                     ' can compare it with its own record.
-                    Dim fkParameter = .Field(strFkHolder).GetEnumString(pcapps_functionKey_t.PCAPPS_FN_KEY_LONE_WORKER_ACTIVITY)
+                    Dim fkParameter = .Field(strFkHolder).GetEnumString(pcapps_functionKey_t.PCAPPS_APCO_LONEWORKER_TOGGLE)
                     Dim blnFnKeyIsTheSameAsInLoneWorkerTier = lwTier.FinalValidateLoneWorkerFunctionKey(tier, lwRecordNumber, fkParameter)
                     If Not blnFnKeyIsTheSameAsInLoneWorkerTier Then
                         Return False
@@ -2097,7 +2097,7 @@ Public Class clsKeySettings
 
         Dim fkProgrammableActionType = provider.Field(FunctionKeyUiids(fkNumber)).ValueLong(1)
         Select Case fkProgrammableActionType
-            Case pcapps_functionKey_t.PCAPPS_FN_KEY_PRESET_CHANNEL
+            Case pcapps_functionKey_t.PCAPPS_FK_PRESET_CHAN
                 If fpNumber = 1 Then
                     retVal = New Types.ForeignKeyRelationship(1119, "ZoneId", "ZoneLabel", True)
                 ElseIf fpNumber = 2 Then
@@ -2107,7 +2107,7 @@ Public Class clsKeySettings
                     Dim zoneRecordNumber = Integer.Parse(provider.Field(FunctionParam1Uiids(fkNumber)).ValueString(foreignRecordNumber))
                     retVal = gobjLocalTier.Channels.GetChannelInZoneRelationship(zoneRecordNumber, True)
                 End If
-            Case pcapps_functionKey_t.PCAPPS_FN_KEY_GROUP_SCAN_ACTIVITY, pcapps_functionKey_t.PCAPPS_FN_KEY_NUISCANCE_DELETE_AND_EDIT
+            Case pcapps_functionKey_t.PCAPPS_FK_GRP_SCAN_ACTIVITY, pcapps_functionKey_t.PCAPPS_FK_SCAN_NUISANCE_DELETE
                 If fpNumber = 1 Then
                     ' Parameter 1 offers only zones that have at least one scan group whose type
                     ' is not a talkgroup scan.
@@ -2161,7 +2161,7 @@ Public Class clsKeySettings
         If fpNumber = 1 Then
             Dim fkProgrammableActionType = provider.Field(FunctionKeyUiids(fkNumber)).ValueLong(recordNumber)
             Select Case fkProgrammableActionType
-                Case pcapps_functionKey_t.PCAPPS_FN_KEY_GROUP_SCAN_ACTIVITY, pcapps_functionKey_t.PCAPPS_FN_KEY_NUISCANCE_DELETE_AND_EDIT
+                Case pcapps_functionKey_t.PCAPPS_FK_GRP_SCAN_ACTIVITY, pcapps_functionKey_t.PCAPPS_FK_SCAN_NUISANCE_DELETE
                     'inzone check
                     If gobjLocalTier.ScanGroups.InZoneScanGroupExists(provider) Then
                         comboItems.Insert(0, Resources.InZone, Resources.InZone)
@@ -2169,5 +2169,32 @@ Public Class clsKeySettings
             End Select
         End If
     End Sub
+
+    ''' <summary>
+    ''' The parameter (1 or 2) that a key parameter UIID names: "FK7Parameter2" gives 2. Any other UIID
+    ''' gives 0.
+    ''' </summary>
+    Public Function GetFunctionKeyParameterIndexByUiid(ByVal uiid As String) As Integer
+        Return CInt(Val(System.Text.RegularExpressions.Regex.Match(uiid, "^FK\d+Parameter(\d+)$", System.Text.RegularExpressions.RegexOptions.IgnoreCase).Groups(1).Value))
+    End Function
+
+    ''' <summary>
+    ''' Sets every function key (short or long press) that holds the action to no action. True when one
+    ''' was changed.
+    ''' </summary>
+    Public Function ResetFunctionKeyActionToNone(ByVal provider As Types.Iprovider, ByVal action As pcapps_functionKey_t) As Boolean
+        Dim changed As Boolean = False
+        For Each row In Garteno.DataSchema.ProviderExtensions.Torso(provider).DSDBM_FUNCTION_KEYS_UI
+            If row.DSDBM_PRIMARY_ACTION = action Then
+                row.DSDBM_PRIMARY_ACTION = pcapps_functionKey_t.PCAPPS_FK_NONE
+                changed = True
+            End If
+            If row.DSDBM_LONGPRESS_ACTION = action Then
+                row.DSDBM_LONGPRESS_ACTION = pcapps_functionKey_t.PCAPPS_FK_NONE
+                changed = True
+            End If
+        Next
+        Return changed
+    End Function
 
 End Class

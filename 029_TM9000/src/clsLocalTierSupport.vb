@@ -62,10 +62,10 @@ Friend Class clsLocalTierSupport
     Public ReadOnly Property Compliance() As New FccCompliance()
 
     Public ReadOnly Property Ppp() As New T8200.clsPointToPointProtocol()
-    Public Property GPS() As T8200.clsGps = New T8200.clsGps()
     Public ReadOnly Property SerialPortSettings() As New T8200.clsSerialPortSettings()
     Public ReadOnly Property NetworkAddressTranslation() As New T8200.clsNetworkAddressTranslation()
     Public Property AlphaLabelUtil() As T8200.clsAlphaLabelUtil = New T8200.clsAlphaLabelUtil()
+    Public Property GPS() As T8200.clsGps = New T8200.clsGps(AlphaLabelUtil)
     Public Property CustomStringUtil() As CustomStrings = New CustomStrings
     Public Property RepeaterNetwork() As clsRepeaterNetwork = New clsRepeaterNetwork()
     Public ReadOnly Property DatabaseLog() As clsDatabaseLog = New clsDatabaseLog()
@@ -218,7 +218,7 @@ Friend Class clsKMFProfiles
             ' Re-sorts the profile records by the tracker ID, so the list stays in ascending
             ' ID order after the new ID is assigned.
             larrSortFields(0) = lobjProfileIdTracker
-            .Items(NoPartitionsource.KmfParticipantProfiles).SortValuesByField(larrSortFields)
+            .Items(NoPartitionsource.KmfParticipantProfiles).SortValuesByField(larrSortFields, -1)
             .UpdateUIOnFieldChange = True
             .UpdateUIOnFieldChange = lblnUpdateState
             Return True

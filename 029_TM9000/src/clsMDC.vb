@@ -102,7 +102,7 @@ Friend Class clsMDC
     ''' </summary>
     Public Sub GetSequences(ByVal tier As Itier, ByVal recordNr As Integer)
         Dim UIIDString(1) As String
-        Dim SearchFor(1) As Integer
+        Dim SearchFor(1) As Object
         Dim AniSeqLoc As Integer
         Dim EmergencySeqLoc As Integer
         Dim SignallingSystemLoc As Integer
@@ -123,32 +123,32 @@ Friend Class clsMDC
         ' blocks differ only in the type code.
         SearchFor(0) = NetworkID      'SigSystemID
         SearchFor(1) = 101
-        AniSeqLoc = tier.CurrentProvider.Items(147).FindMatch(UIIDString, SearchFor, MatchType.Exact)
+        AniSeqLoc = tier.CurrentProvider.Items(147).FindMatch(UIIDString, SearchFor, MatchType.mtFirst)
 
         ReDim SearchFor(1)
         SearchFor(0) = NetworkID      'SigSystemID
         SearchFor(1) = 106
-        EmergencySeqLoc = tier.CurrentProvider.Items(147).FindMatch(UIIDString, SearchFor, MatchType.Exact)
+        EmergencySeqLoc = tier.CurrentProvider.Items(147).FindMatch(UIIDString, SearchFor, MatchType.mtFirst)
 
         ReDim SearchFor(1)
         SearchFor(0) = NetworkID     'SigSystemID
         SearchFor(1) = 222
-        StunSeqLoc = tier.CurrentProvider.Items(147).FindMatch(UIIDString, SearchFor, MatchType.Exact)
+        StunSeqLoc = tier.CurrentProvider.Items(147).FindMatch(UIIDString, SearchFor, MatchType.mtFirst)
 
         ReDim SearchFor(1)
         SearchFor(0) = NetworkID      'SigSystemID
         SearchFor(1) = 223
-        ReviveSeqLoc = tier.CurrentProvider.Items(147).FindMatch(UIIDString, SearchFor, MatchType.Exact)
+        ReviveSeqLoc = tier.CurrentProvider.Items(147).FindMatch(UIIDString, SearchFor, MatchType.mtFirst)
 
         ReDim SearchFor(1)
         SearchFor(0) = NetworkID      'SigSystemID
         SearchFor(1) = 224
-        StunAckSeqLoc = tier.CurrentProvider.Items(147).FindMatch(UIIDString, SearchFor, MatchType.Exact)
+        StunAckSeqLoc = tier.CurrentProvider.Items(147).FindMatch(UIIDString, SearchFor, MatchType.mtFirst)
 
         ReDim SearchFor(1)
         SearchFor(0) = NetworkID      'SigSystemID
         SearchFor(1) = 225
-        ReviveAckSeqLoc = tier.CurrentProvider.Items(147).FindMatch(UIIDString, SearchFor, MatchType.Exact)
+        ReviveAckSeqLoc = tier.CurrentProvider.Items(147).FindMatch(UIIDString, SearchFor, MatchType.mtFirst)
 
         SignallingSystemLoc = tier.CurrentProvider.Items(146).Fields("DSDBM_MDC1200_NETWORK_SIG_SYSTEM_ID").FindLong(NetworkID)
 
@@ -585,7 +585,7 @@ Friend Class clsMDC
         Dim SortFields(1) As IdbField
         Dim RecordNr As Integer
         Dim Keys() As String
-        Dim Data() As Integer
+        Dim Data() As Object
         Dim Rows() As Integer
         With mdc1200PresetSequences
             ' The loop bounds are taken once, so rows appended during the loop are beyond the

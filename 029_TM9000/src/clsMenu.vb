@@ -246,18 +246,18 @@ Public Class clsMenu
     ''' passed.
     ''' </summary>
     Public Overridable Overloads Sub SetCustomApcoMenuLabel(ByVal tier As Itier, ByVal menuLabelId As uichwm_menuLabelId_t, ByVal newMenuLabel As String)
-        SetCustomMenuLabel(tier, dsdbm_items_head.DSDBM_APCO_MENU, "DSDBM_APCO_CUSTOM_MENU_LABEL_DEFINED", "DSDBM_APCO_MENU_LABEL_ID", "DSDBM_APCO_MENU_STRING", menuLabelId, newMenuLabel)
+        SetCustomMenuLabel(tier, DSDBM_APCO_MENU, "DSDBM_APCO_CUSTOM_MENU_LABEL_DEFINED", "DSDBM_APCO_MENU_LABEL_ID", "DSDBM_APCO_MENU_STRING", menuLabelId, newMenuLabel)
     End Sub
 
     Public Overridable Overloads Sub SetCustomPopupMenuLabel(ByVal tier As Itier, ByVal menuLabelId As uichwm_menuLabelId_t, ByVal newMenuLabel As String)
-        SetCustomMenuLabel(tier, dsdbm_items_head.DSDBM_POPUP_MENU, "DSDBM_POPUP_CUSTOM_MENU_LABEL_DEFINED", "DSDBM_POPUP_MENU_LABEL_ID", "DSDBM_POPUP_MENU_STRING", menuLabelId, newMenuLabel)
+        SetCustomMenuLabel(tier, DSDBM_POPUP_MENU, "DSDBM_POPUP_CUSTOM_MENU_LABEL_DEFINED", "DSDBM_POPUP_MENU_LABEL_ID", "DSDBM_POPUP_MENU_STRING", menuLabelId, newMenuLabel)
     End Sub
 
     Public Sub OnMenuItemValidatedByRecordNumber(ByVal tier As Itier, ByVal recordNumber As Integer, ByVal oldState As dsdbm_enable_t)
         Dim part As Types.IdbPartition = tier.CurrentProvider.HeadPartition
         ' The window id field of the record holds the menu action id that the checks below switch
         ' on.
-        Dim menuWindowId As Integer = part.Items(dsdbm_items_head.DSDBM_APCO_MENU).Fields("DSDBM_APCO_MENU_WINDOW_ID").ValueLong(recordNumber)
+        Dim menuWindowId As Integer = part.Items(DSDBM_APCO_MENU).Fields("DSDBM_APCO_MENU_WINDOW_ID").ValueLong(recordNumber)
         OnMenuItemValidated(tier, menuWindowId, oldState)
     End Sub
 
@@ -280,7 +280,7 @@ Public Class clsMenu
         ' tierType is the first six characters of the tier key, the length of "TM9000".
         tierType = Left(destTier.CurrentProvider.TierKey, VB6Methods.Len6("TM9000"))
 
-        menuWindowId = part.Items(dsdbm_items_head.DSDBM_APCO_MENU).Fields("DSDBM_APCO_MENU_WINDOW_ID").ValueLong(recordNumber)
+        menuWindowId = part.Items(DSDBM_APCO_MENU).Fields("DSDBM_APCO_MENU_WINDOW_ID").ValueLong(recordNumber)
         If (IsMobileTier(tierType)) Then
             Select Case (menuWindowId)
                 ' Yes is the only option in the dbVal table so no need to check the new state.
@@ -305,7 +305,7 @@ Public Class clsMenu
                 Case uichwm_menuActionId_t.UICHWM_SELECT_ENCRYPTION_KEY
                     ' Record 1 holds the 3-way selector assignment. A value of 1 conflicts with
                     ' selecting an encryption key from the menu.
-                    If (destTier.CurrentProvider.Items(dsdbm_items_head.DSDBM_3WAY_SELECTOR).Fields("DSDBM_3WAY_SELECTOR_ASSIGNMENT").ValueLong(1) = 1) Then
+                    If (destTier.CurrentProvider.Items(DSDBM_3WAY_SELECTOR).Fields("DSDBM_3WAY_SELECTOR_ASSIGNMENT").ValueLong(1) = 1) Then
                         destTier.Messenger.MsgBox(Resources.CannotSelectEncryptionMenuAs3WaySelectorhasAlreadyBeenAssigned, MsgBoxStyle.Exclamation)
                         validMenu = False
                     End If
@@ -340,7 +340,7 @@ Public Class clsMenu
 
         ' The base class check runs first. If it fails, none of the item-specific checks below are
         ' reached.
-        If Not MyBase.ValidateMenuItemStateChange(tier, tier.CurrentProvider.HeadPartition.Items(dsdbm_items_head.DSDBM_APCO_MENU), windowId, newState) Then
+        If Not MyBase.ValidateMenuItemStateChange(tier, tier.CurrentProvider.HeadPartition.Items(DSDBM_APCO_MENU), windowId, newState) Then
             Return False
         End If
 
@@ -358,8 +358,8 @@ Public Class clsMenu
                 With tier.CurrentProvider
                     ' Providers without a 3-way selector item skip this check. An assignment of 5
                     ' conflicts with the scanning menu.
-                    If .Items.Exists(dsdbm_items_head.DSDBM_3WAY_SELECTOR) Then
-                        If (.Items(dsdbm_items_head.DSDBM_3WAY_SELECTOR).Fields("DSDBM_3WAY_SELECTOR_ASSIGNMENT").ValueLong(1) = 5) Then
+                    If .Items.Exists(DSDBM_3WAY_SELECTOR) Then
+                        If (.Items(DSDBM_3WAY_SELECTOR).Fields("DSDBM_3WAY_SELECTOR_ASSIGNMENT").ValueLong(1) = 5) Then
                             tier.Messenger.MsgBox(Resources.CannotAssignMenuToScanningAsThe3WaySelectorHasAlreadyBeenAssigned, MsgBoxStyle.Exclamation)
                             Return False
                         End If
@@ -401,7 +401,7 @@ Public Class clsMenu
         Dim bolValid As Boolean
 
         'Initialize variables
-        objAPCOMenu = objHeadPart.Items(dsdbm_items_head.DSDBM_APCO_MENU)
+        objAPCOMenu = objHeadPart.Items(DSDBM_APCO_MENU)
         lngMenuWindowId = GetMenuId(objAPCOMenu, lngRecord)
 
         ' Only if this is a location services menu item do we skip these tests.
@@ -434,7 +434,7 @@ Public Class clsMenu
         Dim bolRequiresReset As Boolean
 
         'Disable location services
-        Dim objGBMenu As IdbItem = provider.HeadPartition.Items(dsdbm_items_head.DSDBM_APCO_MENU)
+        Dim objGBMenu As IdbItem = provider.HeadPartition.Items(DSDBM_APCO_MENU)
         ' Or, not OrElse, is used so both items are always disabled; with OrElse the GPSEXT item
         ' would be left alone whenever the first call returned True.
         bolRequiresReset = ChangeMenuItemState(objGBMenu, uichwm_menuActionId_t.UICHWM_FM_GPS_POSITION_STAMP_SERVICES, dsdbm_enable_t.DSDBM_DISABLED) Or _
@@ -454,10 +454,10 @@ Public Class clsMenu
 
     Public Sub DisableTerminalRepeaterMenuItems(ByVal tier As Itier)
         ' Disable the repeater and remote programming menu selections
-        Dim objGBMenu As IdbItem = tier.CurrentProvider.HeadPartition.Items(dsdbm_items_head.DSDBM_APCO_MENU)
+        Dim objGBMenu As IdbItem = tier.CurrentProvider.HeadPartition.Items(DSDBM_APCO_MENU)
         ' Remote programming stays as it is only on a tri-mode tier that has mobile remote
         ' programming enabled. The repeater item below is always disabled.
-        If Not IsTriModeProgTier(tier.CurrentTierInfo.TierName) OrElse Not IsMenuItemEnabled(tier.CurrentProvider, dsdbm_items_head.DSDBM_APCO_MENU, uichwm_menuActionId_t.UICHWM_REMOTE_RADIO_PROGRAMMING_ENABLE_MOBILE) Then
+        If Not IsTriModeProgTier(tier.CurrentTierInfo.TierName) OrElse Not IsMenuItemEnabled(tier.CurrentProvider, DSDBM_APCO_MENU, uichwm_menuActionId_t.UICHWM_REMOTE_RADIO_PROGRAMMING_ENABLE_MOBILE) Then
             ChangeMenuItemState(objGBMenu, uichwm_menuActionId_t.UICHWM_REMOTE_RADIO_PROGRAMMING_ENABLE, dsdbm_enable_t.DSDBM_DISABLED)
         End If
         ChangeMenuItemState(objGBMenu, uichwm_menuActionId_t.UICHWM_REPEATER_ON, dsdbm_enable_t.DSDBM_DISABLED)
@@ -473,7 +473,7 @@ Public Class clsMenu
     Public Function IsTerminalRepeaterItemEnabled(ByVal provider As Iprovider) As Boolean
         ' The menu action is checked on record 1 of the APCO menu, under the main radio screen.
         Const recordNumber As Integer = 1
-        Return IsMenuActionEnabled(provider, dsdbm_items_head.DSDBM_APCO_MENU, recordNumber, uichwm_menuActionId_t.UICHWM_MAIN_RADIO_SCREEN, uichwm_menuActionId_t.UICHWM_REMOTE_RADIO_PROGRAMMING_ENABLE)
+        Return IsMenuActionEnabled(provider, DSDBM_APCO_MENU, recordNumber, uichwm_menuActionId_t.UICHWM_MAIN_RADIO_SCREEN, uichwm_menuActionId_t.UICHWM_REMOTE_RADIO_PROGRAMMING_ENABLE)
     End Function
 
     Public Function GetMenuId(ByVal menuStructure As IdbItem, ByVal recordNumber As Integer) As Integer
@@ -510,7 +510,7 @@ Public Class clsMenu
         ' The new menu string(s) would have been defined in the MenuCustomStrings form.
         ' Since this form did not exist earlier, the menu string value in the new Tx/Rx and Repeater screen
         ' was pre-defined in the program memory and it would be assigned a framework value.
-        menuLevelOverriddenString = part.Items(dsdbm_items_head.DSDBM_OEM_INFO_RW).Fields(virtualField).ValueString(1)
+        menuLevelOverriddenString = part.Items(DSDBM_OEM_INFO_RW).Fields(virtualField).ValueString(1)
         SetCustomApcoMenuLabel(tier, labelId, menuLevelOverriddenString)
     End Sub
 
@@ -519,12 +519,12 @@ Public Class clsMenu
         ' The whole label transfer is skipped when the destination has no item 5.
         If destinationPartition.Items.Exists(5) Then
             'Transfer the menu items
-            TransferCommonVirtualMenuItems(sourcePartition.Items(dsdbm_items_head.DSDBM_APCO_MENU), destinationPartition.Items(dsdbm_items_head.DSDBM_APCO_MENU), destinationTier)
+            TransferCommonVirtualMenuItems(sourcePartition.Items(DSDBM_APCO_MENU), destinationPartition.Items(DSDBM_APCO_MENU), destinationTier)
 
             ' TM 8200 DB 3.89 and less will use the old menu strings which were in the OEM info table and
             ' which are not shared between the T8200 and TM9000/8100/9100 families of tiers
 
-            Dim sourceVirtualPartition As IdbItem = sourcePartition.Items(dsdbm_items_head.DSDBM_OEM_INFO_RW)
+            Dim sourceVirtualPartition As IdbItem = sourcePartition.Items(DSDBM_OEM_INFO_RW)
             ' These labels come from the OEM info table of the source partition and are written
             ' into the APCO and popup menus of the destination.
             Dim enableCustomMenuString As String = sourceVirtualPartition.Fields("DSDBM_CUSTOM_ZONES_MENU_LABEL").ValueString(1)

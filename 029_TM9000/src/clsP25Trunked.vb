@@ -23,23 +23,23 @@ Public Class clsP25Trunked
         Dim CID As Integer
         Dim BaseFrequency As Double
 
-        With provider.partition.Items.One(DSDBM_APCO_TRUNKED_CONTROL_CHANNEL_LIST)
-            CID = .Fields.One(DSDBM_APCO_TRUNKED_CHANNEL_IDENTIFIER).ValueLong(recordNumber)
+        With provider.Items(DSDBM_APCO_TRUNKED_CONTROL_CHANNEL_LIST)
+            CID = .Fields(DSDBM_APCO_TRUNKED_CHANNEL_IDENTIFIER).ValueLong(recordNumber)
             ' The label always follows the identifier. For example, ID 3 becomes "CID 3".
-            .Fields.One(DSDBM_APCO_TRUNKED_CHANNEL_LABEL).ValueString(recordNumber) = "CID " & CID
+            .Fields(DSDBM_APCO_TRUNKED_CHANNEL_LABEL).ValueString(recordNumber) = "CID " & CID
 
             'Get value for base frequency
-            BaseFrequency = .Fields.One(DSDBM_APCO_TRUNKED_CHANNEL_BASE_FREQUENCY).ValueDouble(recordNumber)
+            BaseFrequency = .Fields(DSDBM_APCO_TRUNKED_CHANNEL_BASE_FREQUENCY).ValueDouble(recordNumber)
             ' Only the first record falls back to the band default when its base frequency is 0.
             ' Other records show 0.
             If recordNumber = 1 And BaseFrequency = 0 Then
-                .Fields.One(DSDBM_APCO_TRUNKED_CHANNEL_BASE_FREQ_UI).ValueString(recordNumber) = ConvertHzToMHz(GetDefaultValue(provider, DSDBM_APCO_TRUNKED_CHANNEL_BASE_FREQ_UI))
+                .Fields(DSDBM_APCO_TRUNKED_CHANNEL_BASE_FREQ_UI).ValueString(recordNumber) = ConvertHzToMHz(GetDefaultValue(provider, DSDBM_APCO_TRUNKED_CHANNEL_BASE_FREQ_UI))
             Else
-                .Fields.One(DSDBM_APCO_TRUNKED_CHANNEL_BASE_FREQ_UI).ValueString(recordNumber) = ConvertHzToMHz(BaseFrequency)
+                .Fields(DSDBM_APCO_TRUNKED_CHANNEL_BASE_FREQ_UI).ValueString(recordNumber) = ConvertHzToMHz(BaseFrequency)
             End If
 
-            .Fields.One(DSDBM_APCO_TRUNKED_CHANNEL_SPACING_UI).ValueString(recordNumber) = ConvertHzTokHz(.Fields.One(DSDBM_APCO_TRUNKED_CHANNEL_SPACING).ValueLong(recordNumber))
-            .Fields.One(DSDBM_APCO_TRUNKED_CHANNEL_TX_OFFSET_UI).ValueString(recordNumber) = ConvertHzToMHzNoFormat(.Fields.One(DSDBM_APCO_TRUNKED_CHANNEL_TX_OFFSET).ValueLong(recordNumber))
+            .Fields(DSDBM_APCO_TRUNKED_CHANNEL_SPACING_UI).ValueString(recordNumber) = ConvertHzTokHz(.Fields(DSDBM_APCO_TRUNKED_CHANNEL_SPACING).ValueLong(recordNumber))
+            .Fields(DSDBM_APCO_TRUNKED_CHANNEL_TX_OFFSET_UI).ValueString(recordNumber) = ConvertHzToMHzNoFormat(.Fields(DSDBM_APCO_TRUNKED_CHANNEL_TX_OFFSET).ValueLong(recordNumber))
 
         End With
     End Sub
@@ -49,10 +49,10 @@ Public Class clsP25Trunked
     ''' </summary>
     Public Sub SetChannelIDListFrequencies(ByVal provider As Iprovider, ByVal recordNumber As Integer)
 
-        With provider.partition.Items.One(DSDBM_APCO_TRUNKED_CONTROL_CHANNEL_LIST)
-            .Fields.One(DSDBM_APCO_TRUNKED_CHANNEL_BASE_FREQUENCY).ValueLong(recordNumber) = ConvertMHzToHz(.Fields.One(DSDBM_APCO_TRUNKED_CHANNEL_BASE_FREQ_UI).ValueString(recordNumber))
-            .Fields.One(DSDBM_APCO_TRUNKED_CHANNEL_SPACING).ValueLong(recordNumber) = ConvertkHzToHz(.Fields.One(DSDBM_APCO_TRUNKED_CHANNEL_SPACING_UI).ValueString(recordNumber))
-            .Fields.One(DSDBM_APCO_TRUNKED_CHANNEL_TX_OFFSET).ValueLong(recordNumber) = ConvertMHzToHz(.Fields.One(DSDBM_APCO_TRUNKED_CHANNEL_TX_OFFSET_UI).ValueString(recordNumber))
+        With provider.Items(DSDBM_APCO_TRUNKED_CONTROL_CHANNEL_LIST)
+            .Fields(DSDBM_APCO_TRUNKED_CHANNEL_BASE_FREQUENCY).ValueLong(recordNumber) = ConvertMHzToHz(.Fields(DSDBM_APCO_TRUNKED_CHANNEL_BASE_FREQ_UI).ValueString(recordNumber))
+            .Fields(DSDBM_APCO_TRUNKED_CHANNEL_SPACING).ValueLong(recordNumber) = ConvertkHzToHz(.Fields(DSDBM_APCO_TRUNKED_CHANNEL_SPACING_UI).ValueString(recordNumber))
+            .Fields(DSDBM_APCO_TRUNKED_CHANNEL_TX_OFFSET).ValueLong(recordNumber) = ConvertMHzToHz(.Fields(DSDBM_APCO_TRUNKED_CHANNEL_TX_OFFSET_UI).ValueString(recordNumber))
         End With
 
     End Sub
@@ -62,16 +62,16 @@ Public Class clsP25Trunked
     Public Sub DisplayVirtualFields(ByVal provider As Iprovider, ByVal recordNumber As Integer)
         Dim hexValue As String = String.Empty
 
-        With provider.partition.Items.One(DSDBM_APCO_TRUNKED)
-            hexValue = Hex(.Fields.One(DSDBM_APCO_TRUNKED_HOME_SYS_ID).ValueLong(recordNumber))
+        With provider.Items(DSDBM_APCO_TRUNKED)
+            hexValue = Hex(.Fields(DSDBM_APCO_TRUNKED_HOME_SYS_ID).ValueLong(recordNumber))
             ' Character code 48 is '0'. Three zeros are prepended and the last three characters
             ' kept, so 26 becomes "1A" and then "01A". Digits above the third are dropped.
             hexValue = Right(VB6Methods.String6(3, 48) & hexValue, 3) 'Prepend leading zeros.
-            .Fields.One(DSDBM_APCO_TRUNKED_HOME_SYS_ID_HEX).ValueString(recordNumber) = hexValue
-            hexValue = Hex(.Fields.One(DSDBM_APCO_TRUNKED_HOME_WACN_ID).ValueLong(recordNumber))
+            .Fields(DSDBM_APCO_TRUNKED_HOME_SYS_ID_HEX).ValueString(recordNumber) = hexValue
+            hexValue = Hex(.Fields(DSDBM_APCO_TRUNKED_HOME_WACN_ID).ValueLong(recordNumber))
             ' WACN keeps five hex digits, padded the same way.
             hexValue = Right(VB6Methods.String6(5, 48) & hexValue, 5) 'Prepend leading zeros.
-            .Fields.One(DSDBM_APCO_TRUNKED_HOME_WACN_ID_HEX).ValueString(recordNumber) = hexValue
+            .Fields(DSDBM_APCO_TRUNKED_HOME_WACN_ID_HEX).ValueString(recordNumber) = hexValue
         End With
 
     End Sub
@@ -79,12 +79,12 @@ Public Class clsP25Trunked
 
     ''' <summary>Saves data to real fields that has been edited on the UI</summary>
     Public Sub SaveVirtualFields(ByVal provider As Iprovider, ByVal recordNumber As Integer)
-        With provider.partition.Items.One(DSDBM_APCO_TRUNKED)
+        With provider.Items(DSDBM_APCO_TRUNKED)
 
             ' This is the inverse of DisplayVirtualFields. The hex strings are parsed back into
             ' the numeric fields.
-            .Fields.One(DSDBM_APCO_TRUNKED_HOME_SYS_ID).ValueLong(recordNumber) = CInt(ConvertHexToNumeric(.Fields.One(DSDBM_APCO_TRUNKED_HOME_SYS_ID_HEX).ValueString(recordNumber)))
-            .Fields.One(DSDBM_APCO_TRUNKED_HOME_WACN_ID).ValueLong(recordNumber) = CInt(ConvertHexToNumeric(.Fields.One(DSDBM_APCO_TRUNKED_HOME_WACN_ID_HEX).ValueString(recordNumber)))
+            .Fields(DSDBM_APCO_TRUNKED_HOME_SYS_ID).ValueLong(recordNumber) = CInt(ConvertHexToNumeric(.Fields(DSDBM_APCO_TRUNKED_HOME_SYS_ID_HEX).ValueString(recordNumber)))
+            .Fields(DSDBM_APCO_TRUNKED_HOME_WACN_ID).ValueLong(recordNumber) = CInt(ConvertHexToNumeric(.Fields(DSDBM_APCO_TRUNKED_HOME_WACN_ID_HEX).ValueString(recordNumber)))
 
         End With
     End Sub
@@ -96,10 +96,10 @@ Public Class clsP25Trunked
     ''' </summary>
     Public Function GetDefaultValue(ByVal provider As Iprovider, ByVal uiid As String) As Integer
         ' The band comes from record 1 of the radio item.
-        Dim limits As ChanBandLimits = mod9000BandLimits.GetBandLimitsByBandEnum(provider.partition.Items.One(DSDBM_ITEMS_RADIO).Fields.One("Band").ValueLong(1)).Clone()
+        Dim limits As T9000.ChanBandLimits = T9000.mod9000BandLimits.GetBandLimitsByBandEnum(provider.Items(DSDBM_ITEMS_RADIO).Fields("Band").ValueLong(1)).Clone()
         Select Case uiid
             Case DSDBM_APCO_TRUNKED_CHANNEL_BASE_FREQ_UI
-                    If (limits.BandType = pcapps_radiobands_t.PCAPS_BAND_TYPE_800) Then
+                    If (limits.BandType = pcapps_radiobands_t.PCAPPS_K5) Then
                         ' 851006250 Hz shows as 851.00625 MHz.
                         Return 851006250
                     Else
@@ -108,7 +108,7 @@ Public Class clsP25Trunked
                         Return limits.FreqMin + 30000000 ' 30000000 = 30MHz
                     End If
             Case DSDBM_APCO_TRUNKED_CHANNEL_TX_OFFSET_UI
-                    If (limits.BandType = pcapps_radiobands_t.PCAPS_BAND_TYPE_800) Then
+                    If (limits.BandType = pcapps_radiobands_t.PCAPPS_K5) Then
                         ' The value is in MHz and is written straight into the MHz UI field.
                         Return -45
                     Else
@@ -143,19 +143,19 @@ Public Class clsP25Trunked
         Dim employeeId As String = String.Empty
 
         currentProvider = tier.CurrentProvider
-        apcoVirtualProtectedTrunked = currentProvider.Partition.Items.One(DSDBM_APCO_VIRTUAL_PROTECTED_TRUNKED_PROFILES)
+        apcoVirtualProtectedTrunked = currentProvider.Items(DSDBM_APCO_VIRTUAL_PROTECTED_TRUNKED_PROFILES)
         employeeId = currentProvider.SerialNumber.ToString()
 
         ' Check all the records that are trunked and anti-cloning enabled. If there is a regular employee ID and the new secret key
         ' provided by TEA is the same as the regular employee ID and the Kind ID returned is for all radios, this trunked profile
         ' is a protected profile.
-        With currentProvider.Partition.Items.One(DSDBM_APCO_TRUNKED)
+        With currentProvider.Items(DSDBM_APCO_TRUNKED)
             ' Find the profile with network type is trunked APCO P25 Phase 1 or 2
-            If currentProvider.Partition.Items.One(DSDBM_CHANNEL_PROFILES).FindMatchesLong(DSDBM_NETWORK_MODULATION_TYPE, DSDBM_NETWORK_MODULATION_TYPE_APCO, indexes) AndAlso employeeId <> Nothing Then
+            If currentProvider.Items(DSDBM_CHANNEL_PROFILES).FindMatchesLong(DSDBM_NETWORK_MODULATION_TYPE, DSDBM_NETWORK_MODULATION_TYPE_APCO, indexes) AndAlso employeeId <> Nothing Then
                 ' Compare each trunked profile for the values above
                 For recordNumber = 0 To indexes.Length - 1
                     'Anti-cloning is enabled, both trunked profile and the tamper check string needs to be validated
-                    employeeIDInProvider = .Fields.One(DSDBM_DATA_TAMPER_CHECK).ValueString(indexes(recordNumber))
+                    employeeIDInProvider = .Fields(DSDBM_DATA_TAMPER_CHECK).ValueString(indexes(recordNumber))
                     ' The stored tamper check string decrypts to the layout built in
                     ' OnPrewriteProcessing: one anti-cloning flag digit, then the radio serial
                     ' number, then one key type digit. For example, flag 1, serial 12345678 and
@@ -165,7 +165,7 @@ Public Class clsP25Trunked
                     ' A stored tamper value of "A" skips the key type comparison. Any other value
                     ' must decrypt to a string whose last character parses as a digit equal to
                     ' this profile's key type.
-                    If employeeIDInProvider = "A" OrElse (Int32.TryParse(decryptString.Substring(decryptString.Length - 1, 1), encryptedString) AndAlso encryptedString = .Fields.One(DSDBM_APCO_TRUNKED_PROFILE_KEY_TYPE).ValueLong(indexes(recordNumber))) Then
+                    If employeeIDInProvider = "A" OrElse (Int32.TryParse(decryptString.Substring(decryptString.Length - 1, 1), encryptedString) AndAlso encryptedString = .Fields(DSDBM_APCO_TRUNKED_PROFILE_KEY_TYPE).ValueLong(indexes(recordNumber))) Then
                         employeeIDFromDecryption = Mid(decryptString, 1, 1)
                         If employeeIDFromDecryption = CStr(DSDBM_ENABLE_YES) Then
 
@@ -180,16 +180,16 @@ Public Class clsP25Trunked
                                 ' talkgroup, call and site list IDs so FinalValidation and
                                 ' OnChangeAntiCloningField can check those lists for sharing.
                                 Select Case employeeIDFromDecryption
-                                    Case currentProvider.Partition.Items.One(DSDBM_APCO_TRUNKED).Fields.One(DSDBM_ANTI_CLONING_ENABLED).ValueLong(indexes(recordNumber)).ToString()
+                                    Case currentProvider.Items(DSDBM_APCO_TRUNKED).Fields(DSDBM_ANTI_CLONING_ENABLED).ValueLong(indexes(recordNumber)).ToString()
                                         IsAllAntiCloningSettingsAreValid = True
                                         newRecordNumberIdx = apcoVirtualProtectedTrunked.AddRecord()
                                         ' The same record number indexes the profile list, the
                                         ' network item and the trunked item, so these items must
                                         ' keep their records aligned.
-                                        apcoVirtualProtectedTrunked.Fields.One(DSDBM_APCO_VIRTUAL_PROTECTED_TRUNKED_PROFILE_ID).ValueLong(newRecordNumberIdx) = currentProvider.Partition.Items.One(DSDBM_APCO_TRUNKED).Fields.One(DSDBM_APCO_TRUNKED_PROFILE_ID).ValueLong(indexes(recordNumber))
-                                        apcoVirtualProtectedTrunked.Fields.One(DSDBM_APCO_VIRTUAL_PROTECTED_TALKGROUP_LIST_ID).ValueLong(newRecordNumberIdx) = currentProvider.Partition.Items.One(DSDBM_NETWORK).Fields.One(DSDBM_NETWORK_TALKGROUP_SET_ID).ValueLong(indexes(recordNumber))
-                                        apcoVirtualProtectedTrunked.Fields.One(DSDBM_APCO_VIRTUAL_PROTECTED_CALL_LIST_ID).ValueLong(newRecordNumberIdx) = currentProvider.Partition.Items.One(DSDBM_NETWORK).Fields.One(DSDBM_NETWORK_CALLID_SET_ID).ValueLong(indexes(recordNumber))
-                                        apcoVirtualProtectedTrunked.Fields.One(DSDBM_APCO_VIRTUAL_PROTECTED_SITE_LIST_ID).ValueLong(newRecordNumberIdx) = currentProvider.Partition.Items.One(DSDBM_APCO_TRUNKED).Fields.One(DSDBM_APCO_TRUNKED_SITE_LIST_ID).ValueLong(indexes(recordNumber))
+                                        apcoVirtualProtectedTrunked.Fields(DSDBM_APCO_VIRTUAL_PROTECTED_TRUNKED_PROFILE_ID).ValueLong(newRecordNumberIdx) = currentProvider.Items(DSDBM_APCO_TRUNKED).Fields(DSDBM_APCO_TRUNKED_PROFILE_ID).ValueLong(indexes(recordNumber))
+                                        apcoVirtualProtectedTrunked.Fields(DSDBM_APCO_VIRTUAL_PROTECTED_TALKGROUP_LIST_ID).ValueLong(newRecordNumberIdx) = currentProvider.Items(DSDBM_NETWORK).Fields(DSDBM_NETWORK_TALKGROUP_SET_ID).ValueLong(indexes(recordNumber))
+                                        apcoVirtualProtectedTrunked.Fields(DSDBM_APCO_VIRTUAL_PROTECTED_CALL_LIST_ID).ValueLong(newRecordNumberIdx) = currentProvider.Items(DSDBM_NETWORK).Fields(DSDBM_NETWORK_CALLID_SET_ID).ValueLong(indexes(recordNumber))
+                                        apcoVirtualProtectedTrunked.Fields(DSDBM_APCO_VIRTUAL_PROTECTED_SITE_LIST_ID).ValueLong(newRecordNumberIdx) = currentProvider.Items(DSDBM_APCO_TRUNKED).Fields(DSDBM_APCO_TRUNKED_SITE_LIST_ID).ValueLong(indexes(recordNumber))
                                     Case Else
                                         IsAllAntiCloningSettingsAreValid = False
                                 End Select
@@ -224,53 +224,53 @@ Public Class clsP25Trunked
         If Not IsAllAntiCloningSettingsAreValid Then
             Dim ValidationStr As String = Resources.AnticloningInformationIsNotValidOrCorrupttheLoadedDataShallNotBehaveAsExpected
             tier.Messenger.MsgBox(ValidationStr, MsgBoxStyle.Exclamation)
-            If currentProvider.Partition.Items.One(DSDBM_CHANNEL_PROFILES).FindMatchesLong(DSDBM_NETWORK_MODULATION_TYPE, DSDBM_NETWORK_MODULATION_TYPE_APCO, indexes) Then
+            If currentProvider.Items(DSDBM_CHANNEL_PROFILES).FindMatchesLong(DSDBM_NETWORK_MODULATION_TYPE, DSDBM_NETWORK_MODULATION_TYPE_APCO, indexes) Then
                 For recordNumberInNetwork = 0 To indexes.Length - 1
-                    networkId = currentProvider.Partition.Items.One(DSDBM_NETWORK).Fields.One("NetworkIdTracker").ValueLong(indexes(recordNumberInNetwork))
+                    networkId = currentProvider.Items(DSDBM_NETWORK).Fields("NetworkIdTracker").ValueLong(indexes(recordNumberInNetwork))
                     'Clears it.
-                    currentProvider.Partition.Items.One(DSDBM_APCO_TRUNKED_CONTROL_CHANNEL_LIST).EmptyItemByFilterLong(DSDBM_CHANNEL_PROFILE_ID, networkId, True)
-                    newRecordNumberIdx = currentProvider.Partition.Items.One(DSDBM_APCO_TRUNKED_CONTROL_CHANNEL_LIST).AddRecord()
-                    currentProvider.Partition.Items.One(DSDBM_APCO_TRUNKED_CONTROL_CHANNEL_LIST).Fields.One(DSDBM_CHANNEL_PROFILE_ID).ValueLong(newRecordNumberIdx) = networkId
+                    currentProvider.Items(DSDBM_APCO_TRUNKED_CONTROL_CHANNEL_LIST).EmptyItemByFilterLong(DSDBM_CHANNEL_PROFILE_ID, networkId, True)
+                    newRecordNumberIdx = currentProvider.Items(DSDBM_APCO_TRUNKED_CONTROL_CHANNEL_LIST).AddRecord()
+                    currentProvider.Items(DSDBM_APCO_TRUNKED_CONTROL_CHANNEL_LIST).Fields(DSDBM_CHANNEL_PROFILE_ID).ValueLong(newRecordNumberIdx) = networkId
 
-                    currentProvider.Partition.Items.One(DSDBM_APCO_TRUNKED).EmptyItemByFilterLong(DSDBM_APCO_TRUNKED_PROFILE_ID, networkId, True)
-                    newRecordNumberIdx = currentProvider.Partition.Items.One(DSDBM_APCO_TRUNKED).AddRecord()
-                    currentProvider.Partition.Items.One(DSDBM_APCO_TRUNKED).Fields.One(DSDBM_APCO_TRUNKED_PROFILE_ID).ValueLong(newRecordNumberIdx) = networkId
+                    currentProvider.Items(DSDBM_APCO_TRUNKED).EmptyItemByFilterLong(DSDBM_APCO_TRUNKED_PROFILE_ID, networkId, True)
+                    newRecordNumberIdx = currentProvider.Items(DSDBM_APCO_TRUNKED).AddRecord()
+                    currentProvider.Items(DSDBM_APCO_TRUNKED).Fields(DSDBM_APCO_TRUNKED_PROFILE_ID).ValueLong(newRecordNumberIdx) = networkId
                     'Deletes the record of APCOPhase2 profile
-                    If currentProvider.Partition.Items.Exists(DSDBM_APCO_PHASE2_TRUNKED) Then
-                        currentProvider.Partition.Items.One(DSDBM_APCO_PHASE2_TRUNKED).EmptyItemByFilterLong(DSDBM_APCO_TRUNKED_PHASE2_PROFILE_ID, networkId, True)
-                        newRecordNumberIdx = currentProvider.Partition.Items.One(DSDBM_APCO_PHASE2_TRUNKED).AddRecord()
-                        currentProvider.Partition.Items.One(DSDBM_APCO_PHASE2_TRUNKED).Fields.One(DSDBM_APCO_TRUNKED_PHASE2_PROFILE_ID).ValueLong(newRecordNumberIdx) = networkId
+                    If currentProvider.Items.Exists(DSDBM_APCO_PHASE2_TRUNKED) Then
+                        currentProvider.Items(DSDBM_APCO_PHASE2_TRUNKED).EmptyItemByFilterLong(DSDBM_APCO_TRUNKED_PHASE2_PROFILE_ID, networkId, True)
+                        newRecordNumberIdx = currentProvider.Items(DSDBM_APCO_PHASE2_TRUNKED).AddRecord()
+                        currentProvider.Items(DSDBM_APCO_PHASE2_TRUNKED).Fields(DSDBM_APCO_TRUNKED_PHASE2_PROFILE_ID).ValueLong(newRecordNumberIdx) = networkId
                     End If
                 Next
                 ' Sort the records stored in Item DSDBM_APCO_TRUNKED just incase if they are not in order
-                currentProvider.Partition.Items.One(DSDBM_APCO_TRUNKED).SortValuesByField(DSDBM_APCO_TRUNKED_PROFILE_ID)
-                If currentProvider.Partition.Items.Exists(DSDBM_APCO_PHASE2_TRUNKED) Then
-                    currentProvider.Partition.Items.One(DSDBM_APCO_PHASE2_TRUNKED).SortValuesByField(DSDBM_APCO_TRUNKED_PHASE2_PROFILE_ID)
+                currentProvider.Items(DSDBM_APCO_TRUNKED).SortValuesByField(DSDBM_APCO_TRUNKED_PROFILE_ID)
+                If currentProvider.Items.Exists(DSDBM_APCO_PHASE2_TRUNKED) Then
+                    currentProvider.Items(DSDBM_APCO_PHASE2_TRUNKED).SortValuesByField(DSDBM_APCO_TRUNKED_PHASE2_PROFILE_ID)
                 End If
                 ' Sort the records stored in item DSDBM_APCO_TRUNKED_CONTROL_CHANNEL_LIST just incase if they are not in order
-                currentProvider.Partition.Items.One(DSDBM_APCO_TRUNKED_CONTROL_CHANNEL_LIST).SortValuesByField(DSDBM_CHANNEL_PROFILE_ID)
+                currentProvider.Items(DSDBM_APCO_TRUNKED_CONTROL_CHANNEL_LIST).SortValuesByField(DSDBM_CHANNEL_PROFILE_ID)
             End If
         End If
 
-        For recordNumberInNetwork = 1 To currentProvider.Partition.Items.One(DSDBM_APCO_TRUNKED).RecordCount()
-            If currentProvider.Partition.Items.One(DSDBM_APCO_TRUNKED).Fields.One(DSDBM_APCO_TRUNKED_DYNAMIC_REGROUPING_ENABLE).ValueLong(recordNumberInNetwork) = DSDBM_ENABLE_YES Then
+        For recordNumberInNetwork = 1 To currentProvider.Items(DSDBM_APCO_TRUNKED).RecordCount()
+            If currentProvider.Items(DSDBM_APCO_TRUNKED).Fields(DSDBM_APCO_TRUNKED_DYNAMIC_REGROUPING_ENABLE).ValueLong(recordNumberInNetwork) = DSDBM_ENABLE_YES Then
                 ' The stored regrouping channel is a ZONE_CHANNELS record number minus
                 ' GlobalIdRecordOffset. OnPrewriteProcessing stores it the same way, so stored
                 ' value n refers to record n + GlobalIdRecordOffset.
-                recordNumber = currentProvider.Partition.Items.One(DSDBM_APCO_TRUNKED).Fields.One(DSDBM_APCO_TRUNKED_DYN_REGROUPING_CHANNEL).ValueLong(recordNumberInNetwork) + GlobalIdRecordOffset
+                recordNumber = currentProvider.Items(DSDBM_APCO_TRUNKED).Fields(DSDBM_APCO_TRUNKED_DYN_REGROUPING_CHANNEL).ValueLong(recordNumberInNetwork) + GlobalIdRecordOffset
                 'Update DYN_REGROUP_ZONE
-                currentProvider.Partition.Items.One(DSDBM_APCO_TRUNKED).Fields.One(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_ZONE).ValueString(recordNumberInNetwork) = currentProvider.Partition.Items.One(DSDBM_ZONE_CHANNELS).Fields.One(ZoneId).ValueLong(recordNumber).ToString()
+                currentProvider.Items(DSDBM_APCO_TRUNKED).Fields(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_ZONE).ValueString(recordNumberInNetwork) = currentProvider.Items(DSDBM_ZONE_CHANNELS).Fields(ZoneId).ValueLong(recordNumber).ToString()
                 ' Update DYN_REGROUP_CHANNEL
-                currentProvider.Partition.Items.One(DSDBM_APCO_TRUNKED).Fields.One(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_CHANNEL).ValueString(recordNumberInNetwork) = currentProvider.Partition.Items.One(DSDBM_ZONE_CHANNELS).Fields.One(DSDBM_CHANNEL_CHANNEL_NUMBER).ValueLong(recordNumber).ToString()
+                currentProvider.Items(DSDBM_APCO_TRUNKED).Fields(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_CHANNEL).ValueString(recordNumberInNetwork) = currentProvider.Items(DSDBM_ZONE_CHANNELS).Fields(DSDBM_CHANNEL_CHANNEL_NUMBER).ValueLong(recordNumber).ToString()
             End If
 
             'Set the Announcement ID Hex Field.
-            Dim announcementIDDec As Integer = currentProvider.Partition.Items.One(DSDBM_APCO_TRUNKED).Fields.One(DSDBM_APCO_TRUNKED_ANNOUNCEMENT_GROUP_ID).ValueLong(recordNumberInNetwork)
+            Dim announcementIDDec As Integer = currentProvider.Items(DSDBM_APCO_TRUNKED).Fields(DSDBM_APCO_TRUNKED_ANNOUNCEMENT_GROUP_ID).ValueLong(recordNumberInNetwork)
             ' Pads to four hex digits. For example, 255 becomes "FF" and then "00FF".
-            currentProvider.Partition.Items.One(DSDBM_APCO_TRUNKED).Fields.One(DSDBM_APCO_TRUNKED_ANNOUNCEMENT_GROUP_ID_HEX).ValueString(recordNumberInNetwork) = Right(VB6Methods.String6(4, 48) & ConvertNumericToHex(CStr(announcementIDDec), True), 4) 'Prepend leading zeros.
+            currentProvider.Items(DSDBM_APCO_TRUNKED).Fields(DSDBM_APCO_TRUNKED_ANNOUNCEMENT_GROUP_ID_HEX).ValueString(recordNumberInNetwork) = Right(VB6Methods.String6(4, 48) & ConvertNumericToHex(CStr(announcementIDDec), True), 4) 'Prepend leading zeros.
             ' An ID of 0 is shown as empty. OnPrewriteProcessing turns an empty field back into 0.
             If announcementIDDec = 0 Then
-                currentProvider.Partition.Items.One(DSDBM_APCO_TRUNKED).Fields.One(DSDBM_APCO_TRUNKED_ANNOUNCEMENT_GROUP_ID_HEX).ValueString(recordNumberInNetwork) = String.Empty
+                currentProvider.Items(DSDBM_APCO_TRUNKED).Fields(DSDBM_APCO_TRUNKED_ANNOUNCEMENT_GROUP_ID_HEX).ValueString(recordNumberInNetwork) = String.Empty
             End If
         Next
 
@@ -338,11 +338,11 @@ Public Class clsP25Trunked
         Dim provider As Iprovider = tier.CurrentProvider
 
         With provider
-            .Partition.Items.One(DSDBM_APCO_VIRTUAL_TRUNKED_CHANNEL_ID_LIST).EmptyItemByFilterLong(DSDBM_CHANNEL_PROFILE_ID, profileId, True)
-            .Partition.Items.One(DSDBM_APCO_TRUNKED_CONTROL_CHANNEL_LIST).EmptyItemByFilterLong(DSDBM_CHANNEL_PROFILE_ID, profileId, True)
-            .Partition.Items.One(DSDBM_APCO_TRUNKED).DeleteRecord(recordNumber)
-            If .Partition.Items.Exists(DSDBM_APCO_PHASE2_TRUNKED) Then
-                .Partition.Items.One(DSDBM_APCO_PHASE2_TRUNKED).DeleteRecord(recordNumber)
+            .Items(DSDBM_APCO_VIRTUAL_TRUNKED_CHANNEL_ID_LIST).EmptyItemByFilterLong(DSDBM_CHANNEL_PROFILE_ID, profileId, True)
+            .Items(DSDBM_APCO_TRUNKED_CONTROL_CHANNEL_LIST).EmptyItemByFilterLong(DSDBM_CHANNEL_PROFILE_ID, profileId, True)
+            .Items(DSDBM_APCO_TRUNKED).DeleteRecord(recordNumber)
+            If .Items.Exists(DSDBM_APCO_PHASE2_TRUNKED) Then
+                .Items(DSDBM_APCO_PHASE2_TRUNKED).DeleteRecord(recordNumber)
             End If
         End With
         Return True
@@ -371,42 +371,42 @@ Public Class clsP25Trunked
         Dim currentProvider As Iprovider
 
         currentProvider = tier.CurrentProvider
-        items = currentProvider.Partition.Items.One(DSDBM_CHANNEL_PROFILES)
-        trunkedChannelList = currentProvider.Partition.Items.One(DSDBM_APCO_TRUNKED)
+        items = currentProvider.Items(DSDBM_CHANNEL_PROFILES)
+        trunkedChannelList = currentProvider.Items(DSDBM_APCO_TRUNKED)
         employeeID = currentProvider.SerialNumber().ToString()
 
         With currentProvider
             For networkNr = 1 To items.RecordCount
-                If items.Fields.One(DSDBM_NETWORK_MODULATION_TYPE).ValueLong(networkNr) = DSDBM_NETWORK_MODULATION_TYPE_APCO Then
+                If items.Fields(DSDBM_NETWORK_MODULATION_TYPE).ValueLong(networkNr) = DSDBM_NETWORK_MODULATION_TYPE_APCO Then
                     ' The tamper check string must keep the same layout that OnPostReadProcessing
                     ' parses: flag digit, serial, key type digit. Changing the order or width here
                     ' makes every protected profile fail on the next read. Record networkNr is
                     ' used across the profile, trunked and network items, so their records must
                     ' stay aligned one to one.
-                    key = CStr(trunkedChannelList.Fields.One(DSDBM_ANTI_CLONING_ENABLED).ValueLong(networkNr)) & employeeID & CStr(trunkedChannelList.Fields.One(DSDBM_APCO_TRUNKED_PROFILE_KEY_TYPE).ValueLong(networkNr))
-                    trunkedChannelList.Fields.One(DSDBM_DATA_TAMPER_CHECK).ValueString(networkNr) = tier.Messenger.TEAEncryptString(key, "", True)
+                    key = CStr(trunkedChannelList.Fields(DSDBM_ANTI_CLONING_ENABLED).ValueLong(networkNr)) & employeeID & CStr(trunkedChannelList.Fields(DSDBM_APCO_TRUNKED_PROFILE_KEY_TYPE).ValueLong(networkNr))
+                    trunkedChannelList.Fields(DSDBM_DATA_TAMPER_CHECK).ValueString(networkNr) = tier.Messenger.TEAEncryptString(key, "", True)
                     ' Set the Announcement Group ID from the hex value
-                    announcementID = trunkedChannelList.Fields.One(DSDBM_APCO_TRUNKED_ANNOUNCEMENT_GROUP_ID_HEX).ValueString(networkNr)
+                    announcementID = trunkedChannelList.Fields(DSDBM_APCO_TRUNKED_ANNOUNCEMENT_GROUP_ID_HEX).ValueString(networkNr)
                     If String.IsNullOrEmpty(announcementID) Then
-                        trunkedChannelList.Fields.One(DSDBM_APCO_TRUNKED_ANNOUNCEMENT_GROUP_ID).ValueLong(networkNr) = 0
+                        trunkedChannelList.Fields(DSDBM_APCO_TRUNKED_ANNOUNCEMENT_GROUP_ID).ValueLong(networkNr) = 0
                     Else
-                        trunkedChannelList.Fields.One(DSDBM_APCO_TRUNKED_ANNOUNCEMENT_GROUP_ID).ValueLong(networkNr) = ConvertHexToNumericInteger(announcementID)
+                        trunkedChannelList.Fields(DSDBM_APCO_TRUNKED_ANNOUNCEMENT_GROUP_ID).ValueLong(networkNr) = ConvertHexToNumericInteger(announcementID)
                     End If
                     ' Save virtual DynamicRegroupChannel and DynamicRegroupZone fields
-                    dynRegroupZone = trunkedChannelList.Fields.One(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_ZONE).ValueString(networkNr)
+                    dynRegroupZone = trunkedChannelList.Fields(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_ZONE).ValueString(networkNr)
                     ' An empty zone turns dynamic regrouping off. A zone with an empty channel
                     ' leaves the stored enable flag and channel as they were.
                     If String.IsNullOrEmpty(dynRegroupZone) Then
-                        trunkedChannelList.Fields.One(DSDBM_APCO_TRUNKED_DYNAMIC_REGROUPING_ENABLE).ValueLong(networkNr) = 0
-                        trunkedChannelList.Fields.One(DSDBM_APCO_TRUNKED_DYN_REGROUPING_CHANNEL).ValueLong(networkNr) = 0
+                        trunkedChannelList.Fields(DSDBM_APCO_TRUNKED_DYNAMIC_REGROUPING_ENABLE).ValueLong(networkNr) = 0
+                        trunkedChannelList.Fields(DSDBM_APCO_TRUNKED_DYN_REGROUPING_CHANNEL).ValueLong(networkNr) = 0
                     Else
-                        dynRegroupChannel = trunkedChannelList.Fields.One(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_CHANNEL).ValueString(networkNr)
+                        dynRegroupChannel = trunkedChannelList.Fields(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_CHANNEL).ValueString(networkNr)
                         If Not String.IsNullOrEmpty(dynRegroupChannel) Then
-                            trunkedChannelList.Fields.One(DSDBM_APCO_TRUNKED_DYNAMIC_REGROUPING_ENABLE).ValueLong(networkNr) = DSDBM_ENABLE_YES
-                            dynamicChannelRecordNumber = tier.CurrentProvider.Partition.Items.One(DSDBM_ITEMS_MAIN_CHANNELS).FindMatch(New String() {ZoneId, DSDBM_CHANNEL_CHANNEL_NUMBER}, New Object() {CInt(dynRegroupZone), CInt(dynRegroupChannel)})
+                            trunkedChannelList.Fields(DSDBM_APCO_TRUNKED_DYNAMIC_REGROUPING_ENABLE).ValueLong(networkNr) = DSDBM_ENABLE_YES
+                            dynamicChannelRecordNumber = tier.CurrentProvider.Items(DSDBM_ITEMS_MAIN_CHANNELS).FindMatch(New String() {ZoneId, DSDBM_CHANNEL_CHANNEL_NUMBER}, New Object() {CInt(dynRegroupZone), CInt(dynRegroupChannel)}, MatchType.mtFirst)
                             ' This is the inverse of the offset added in OnPostReadProcessing, so
                             ' the stored value is the record number minus GlobalIdRecordOffset.
-                            trunkedChannelList.Fields.One(DSDBM_APCO_TRUNKED_DYN_REGROUPING_CHANNEL).ValueLong(networkNr) = dynamicChannelRecordNumber - GlobalIdRecordOffset
+                            trunkedChannelList.Fields(DSDBM_APCO_TRUNKED_DYN_REGROUPING_CHANNEL).ValueLong(networkNr) = dynamicChannelRecordNumber - GlobalIdRecordOffset
                         End If
                     End If
 
@@ -419,21 +419,21 @@ Public Class clsP25Trunked
                     End If
                 Else
                     ' Non-APCO profiles never keep dynamic regrouping settings.
-                    trunkedChannelList.Fields.One(DSDBM_APCO_TRUNKED_DYNAMIC_REGROUPING_ENABLE).ValueLong(networkNr) = 0
-                    trunkedChannelList.Fields.One(DSDBM_APCO_TRUNKED_DYN_REGROUPING_CHANNEL).ValueLong(networkNr) = 0
+                    trunkedChannelList.Fields(DSDBM_APCO_TRUNKED_DYNAMIC_REGROUPING_ENABLE).ValueLong(networkNr) = 0
+                    trunkedChannelList.Fields(DSDBM_APCO_TRUNKED_DYN_REGROUPING_CHANNEL).ValueLong(networkNr) = 0
                 End If
 
                 ' Save OTAR KMF profile ID
-                kmfID = items.Fields.One(DSDBM_VIRTUAL_KMF_PROFILE_ID).ValueString(networkNr)
+                kmfID = items.Fields(DSDBM_VIRTUAL_KMF_PROFILE_ID).ValueString(networkNr)
                 If String.IsNullOrEmpty(kmfID) Then
-                    items.Fields.One(DSDBM_NETWORK_APCO_KMF_PROFILE_ID).ValueLong(networkNr) = 0
-                    items.Fields.One(DSDBM_NETWORK_APCO_OTAR_ENABLE).ValueLong(networkNr) = 0
+                    items.Fields(DSDBM_NETWORK_APCO_KMF_PROFILE_ID).ValueLong(networkNr) = 0
+                    items.Fields(DSDBM_NETWORK_APCO_OTAR_ENABLE).ValueLong(networkNr) = 0
                 Else
                     ' The stored KMF value is a record number minus GlobalIdRecordOffset, not the
                     ' KMF profile ID itself. GetKMFProfileID reverses this.
-                    kmfRecordNumber = currentProvider.Partition.Items.One(DSDBM_APCO_KMF).Fields.One(DSDBM_APCO_KMF_PROFILE_ID).FindLong(CInt(kmfID))
-                    items.Fields.One(DSDBM_NETWORK_APCO_KMF_PROFILE_ID).ValueLong(networkNr) = kmfRecordNumber - GlobalIdRecordOffset
-                    items.Fields.One(DSDBM_NETWORK_APCO_OTAR_ENABLE).ValueLong(networkNr) = DSDBM_ENABLE_YES
+                    kmfRecordNumber = currentProvider.Items(DSDBM_APCO_KMF).Fields(DSDBM_APCO_KMF_PROFILE_ID).FindLong(CInt(kmfID))
+                    items.Fields(DSDBM_NETWORK_APCO_KMF_PROFILE_ID).ValueLong(networkNr) = kmfRecordNumber - GlobalIdRecordOffset
+                    items.Fields(DSDBM_NETWORK_APCO_OTAR_ENABLE).ValueLong(networkNr) = DSDBM_ENABLE_YES
                 End If
             Next
         End With
@@ -470,18 +470,18 @@ Public Class clsP25Trunked
         With objTier.CurrentProvider
             recordNumberForSingleNetwork = .Field("CURRENTNETWORKNR").ValueLong(1)
             ' Check the encryption key field if the patch key group is enable
-            If .Partition.Items.One(DSDBM_APCO_TRUNKED).Fields.One(DSDBM_APCO_TRUNKED_PATCH_DYNAMIC_ENCRYPT_MODE).ValueLong(recordNumberForSingleNetwork) <> 0 And .Partition.Items.One(DSDBM_APCO_TRUNKED).Fields.One(DSDBM_APCO_TRUNKED_VIRTUAL_PATCH_DYNAMIC_ENCRYPT_LABEL).ValueString(recordNumberForSingleNetwork) = String.Empty Then
+            If .Items(DSDBM_APCO_TRUNKED).Fields(DSDBM_APCO_TRUNKED_PATCH_DYNAMIC_ENCRYPT_MODE).ValueLong(recordNumberForSingleNetwork) <> 0 And .Items(DSDBM_APCO_TRUNKED).Fields(DSDBM_APCO_TRUNKED_VIRTUAL_PATCH_DYNAMIC_ENCRYPT_LABEL).ValueString(recordNumberForSingleNetwork) = String.Empty Then
                 objTier.Messenger.MsgBox(Resources.EncryptionKeyNotSetForPatchKey, MsgBoxStyle.Exclamation)
                 Return False
             End If
             ' Check the encryption key field if the supergroup key is enable
-            If .Partition.Items.One(DSDBM_APCO_TRUNKED).Fields.One(DSDBM_APCO_TRUNKED_PATCH_SUPERGROUP_ENCRYPT_MODE).ValueLong(recordNumberForSingleNetwork) <> 0 And .Partition.Items.One(DSDBM_APCO_TRUNKED).Fields.One(DSDBM_APCO_TRUNKED_VIRTUAL_PATCH_SUPERGROUP_ENCRYPT_LABEL).ValueString(recordNumberForSingleNetwork) = String.Empty Then
+            If .Items(DSDBM_APCO_TRUNKED).Fields(DSDBM_APCO_TRUNKED_PATCH_SUPERGROUP_ENCRYPT_MODE).ValueLong(recordNumberForSingleNetwork) <> 0 And .Items(DSDBM_APCO_TRUNKED).Fields(DSDBM_APCO_TRUNKED_VIRTUAL_PATCH_SUPERGROUP_ENCRYPT_LABEL).ValueString(recordNumberForSingleNetwork) = String.Empty Then
                 objTier.Messenger.MsgBox(Resources.EncryptionKeyNotSetForPatchKey, MsgBoxStyle.Exclamation)
                 Return False
             End If
         End With
 
-        recordNumberForSingleNetwork = objTier.CurrentProvider.Partition.Items.One(1107).Fields.One(FieldIdentifier.CurrentNetworkNr).ValueLong(1)
+        recordNumberForSingleNetwork = objTier.CurrentProvider.Items(1107).Fields(FieldIdentifier.CurrentNetworkNr).ValueLong(1)
         ' This holds the network ID of the current network, which is used to filter the channel
         ' list. It is not a record number.
         recordNumberForMultipleNetwork = objTier.CurrentProvider.Field(FieldIdentifier.NetworkId).ValueLong(recordNumberForSingleNetwork)
@@ -507,10 +507,10 @@ Public Class clsP25Trunked
         Dim currentRecord As Integer
         Dim isNewDRMatched As Boolean
 
-        apcoTrunked = tier.CurrentProvider.Partition.Items.One(DSDBM_APCO_TRUNKED)
+        apcoTrunked = tier.CurrentProvider.Items(DSDBM_APCO_TRUNKED)
 
-        currentDynamicRegroupingZone = apcoTrunked.Fields.One(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_ZONE).ValueString(recordNr)
-        currentDynamicRegroupingChannel = apcoTrunked.Fields.One(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_CHANNEL).ValueString(recordNr)
+        currentDynamicRegroupingZone = apcoTrunked.Fields(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_ZONE).ValueString(recordNr)
+        currentDynamicRegroupingChannel = apcoTrunked.Fields(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_CHANNEL).ValueString(recordNr)
 
         ' The edited record is excluded, so the result is the same whether its hex fields already
         ' hold the new IDs or still hold the old ones.
@@ -520,12 +520,12 @@ Public Class clsP25Trunked
         ' Set the new dynamic regroup to record with matching SysId/Wacn
         If recordFromSystemAndWacnId.Count > 0 Then
             currentRecord = recordFromSystemAndWacnId.First()
-            apcoTrunked.Fields.One(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_ZONE).ValueString(recordNr) = apcoTrunked.Fields.One(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_ZONE).ValueString(currentRecord)
-            apcoTrunked.Fields.One(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_CHANNEL).ValueString(recordNr) = apcoTrunked.Fields.One(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_CHANNEL).ValueString(currentRecord)
+            apcoTrunked.Fields(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_ZONE).ValueString(recordNr) = apcoTrunked.Fields(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_ZONE).ValueString(currentRecord)
+            apcoTrunked.Fields(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_CHANNEL).ValueString(recordNr) = apcoTrunked.Fields(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_CHANNEL).ValueString(currentRecord)
         Else
             ' Reset the current dynamic regroup for the original SysId/Wacn
-            apcoTrunked.Fields.One(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_ZONE).ValueString(recordNr) = apcoTrunked.Fields.One(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_ZONE).DefaultValueString()
-            apcoTrunked.Fields.One(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_CHANNEL).ValueString(recordNr) = apcoTrunked.Fields.One(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_CHANNEL).DefaultValueString()
+            apcoTrunked.Fields(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_ZONE).ValueString(recordNr) = apcoTrunked.Fields(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_ZONE).DefaultValueString()
+            apcoTrunked.Fields(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_CHANNEL).ValueString(recordNr) = apcoTrunked.Fields(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_CHANNEL).DefaultValueString()
         End If
 
         ' Records still matching the original SysId/Wacn
@@ -539,8 +539,8 @@ Public Class clsP25Trunked
         If (isNewDRMatched) Then
             ' Reset the dynamic regroup for the original SysId
             For Each record As Integer In recordsMatchingOldSystemWacn
-                apcoTrunked.Fields.One(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_ZONE).ValueString(record) = apcoTrunked.Fields.One(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_ZONE).DefaultValueString()
-                apcoTrunked.Fields.One(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_CHANNEL).ValueString(record) = apcoTrunked.Fields.One(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_CHANNEL).DefaultValueString()
+                apcoTrunked.Fields(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_ZONE).ValueString(record) = apcoTrunked.Fields(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_ZONE).DefaultValueString()
+                apcoTrunked.Fields(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_CHANNEL).ValueString(record) = apcoTrunked.Fields(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_CHANNEL).DefaultValueString()
             Next
         End If
 
@@ -551,7 +551,7 @@ Public Class clsP25Trunked
     ''' ZONE_CHANNELS, and that channel's network ID equals the profile's network ID. CInt requires
     ''' both strings to be numeric.
     ''' </summary>
-    Private Function DynamicRegroupChannelInProfile(ByVal tier As Itier, _
+    Friend Function DynamicRegroupChannelInProfile(ByVal tier As Itier, _
         ByVal profileRecordNumber As Integer, _
         ByVal zone As String, _
         ByVal channel As String) As Boolean
@@ -563,18 +563,18 @@ Public Class clsP25Trunked
         Dim recordInZoneChannels As Integer
         Dim zoneChannelNetworkId As Integer
         Dim profileNetworkId As Integer
-        recordInZoneChannels = tier.CurrentProvider.Partition.Items.One(DSDBM_ZONE_CHANNELS).FindMatch( _
+        recordInZoneChannels = tier.CurrentProvider.Items(DSDBM_ZONE_CHANNELS).FindMatch( _
             New String() { _
                 ZoneId, _
                 DSDBM_CHANNEL_CHANNEL_NUMBER _
-            }, New Object() {CInt(zone), CInt(channel)})
-        ' FindMatch returns -1 when no record matches.
-        If recordInZoneChannels = -1 Then
+            }, New Object() {CInt(zone), CInt(channel)}, MatchType.mtFirst)
+        ' FindMatch returns 0 when no record matches.
+        If recordInZoneChannels = 0 Then
             Return False
         End If
         With tier.CurrentProvider
-            profileNetworkId = .Partition.Items.One(DSDBM_NETWORK).Fields.One(NetworkIDTracker).ValueLong(profileRecordNumber)
-            zoneChannelNetworkId = .Partition.Items.One(DSDBM_ZONE_CHANNELS).Fields.One(ChannelNetworkIdUI).ValueLong(recordInZoneChannels)
+            profileNetworkId = .Items(DSDBM_NETWORK).Fields(NetworkIDTracker).ValueLong(profileRecordNumber)
+            zoneChannelNetworkId = .Items(DSDBM_ZONE_CHANNELS).Fields(ChannelNetworkIdUI).ValueLong(recordInZoneChannels)
             Return (zoneChannelNetworkId = profileNetworkId)
         End With
     End Function
@@ -586,15 +586,15 @@ Public Class clsP25Trunked
         Dim channel As String
         Dim apcoTrunkedRecordNumber As Integer
 
-        zoneRecord = provider.partition.Items.One(DSDBM_ITEMS_MAIN_CHANNELS)
-        apcoVirtualTrunkedRecord = provider.partition.Items.One(DSDBM_APCO_TRUNKED)
-        zoneValue = zoneRecord.Fields.One(ZoneId).ValueLong(recordNumber).ToString()
-        channel = zoneRecord.Fields.One(DSDBM_CHANNEL_CHANNEL_NUMBER).ValueLong(recordNumber).ToString()
+        zoneRecord = provider.Items(DSDBM_ITEMS_MAIN_CHANNELS)
+        apcoVirtualTrunkedRecord = provider.Items(DSDBM_APCO_TRUNKED)
+        zoneValue = zoneRecord.Fields(ZoneId).ValueLong(recordNumber).ToString()
+        channel = zoneRecord.Fields(DSDBM_CHANNEL_CHANNEL_NUMBER).ValueLong(recordNumber).ToString()
         apcoTrunkedRecordNumber = gobjLocalTier.Channels.GetChannelProfileRecord(provider, recordNumber, DSDBM_ITEMS_MAIN_CHANNELS)
 
         ' The virtual fields are written with Long.ToString in OnPostReadProcessing, so comparing
         ' strings here matches without padding. A value such as "05" would not match.
-        If Not (apcoVirtualTrunkedRecord.Fields.One(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_ZONE).ValueString(apcoTrunkedRecordNumber) = zoneValue AndAlso apcoVirtualTrunkedRecord.Fields.One(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_CHANNEL).ValueString(apcoTrunkedRecordNumber) = channel) Then
+        If Not (apcoVirtualTrunkedRecord.Fields(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_ZONE).ValueString(apcoTrunkedRecordNumber) = zoneValue AndAlso apcoVirtualTrunkedRecord.Fields(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_CHANNEL).ValueString(apcoTrunkedRecordNumber) = channel) Then
             Return False
         End If
 
@@ -616,20 +616,20 @@ Public Class clsP25Trunked
         Dim dynRegroupChannel As String
         Dim dynRegroupZone As String
 
-        item = provider.partition.Items.One(DSDBM_APCO_TRUNKED)
+        item = provider.Items(DSDBM_APCO_TRUNKED)
 
-        systemID = item.Fields.One(DSDBM_APCO_TRUNKED_HOME_SYS_ID_HEX).ValueString(RecordNr)
-        wacn = item.Fields.One(DSDBM_APCO_TRUNKED_HOME_WACN_ID_HEX).ValueString(RecordNr)
+        systemID = item.Fields(DSDBM_APCO_TRUNKED_HOME_SYS_ID_HEX).ValueString(RecordNr)
+        wacn = item.Fields(DSDBM_APCO_TRUNKED_HOME_WACN_ID_HEX).ValueString(RecordNr)
 
-        dynRegroupZone = item.Fields.One(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_ZONE).ValueString(RecordNr)
-        dynRegroupChannel = item.Fields.One(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_CHANNEL).ValueString(RecordNr)
+        dynRegroupZone = item.Fields(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_ZONE).ValueString(RecordNr)
+        dynRegroupChannel = item.Fields(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_CHANNEL).ValueString(RecordNr)
 
         ' Update all other matching System ID and WACN 
         If item.FindMatches(New String() {DSDBM_APCO_TRUNKED_HOME_SYS_ID_HEX, DSDBM_APCO_TRUNKED_HOME_WACN_ID_HEX}, New String() {systemID, wacn}, recordsMatchingSystemAndWacn) Then
             For thisRecordNumber = 0 To recordsMatchingSystemAndWacn.Length - 1
                 If Not (recordsMatchingSystemAndWacn(thisRecordNumber) = RecordNr) Then
-                    item.Fields.One(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_ZONE).ValueString(recordsMatchingSystemAndWacn(thisRecordNumber)) = dynRegroupZone
-                    item.Fields.One(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_CHANNEL).ValueString(recordsMatchingSystemAndWacn(thisRecordNumber)) = dynRegroupChannel
+                    item.Fields(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_ZONE).ValueString(recordsMatchingSystemAndWacn(thisRecordNumber)) = dynRegroupZone
+                    item.Fields(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_CHANNEL).ValueString(recordsMatchingSystemAndWacn(thisRecordNumber)) = dynRegroupChannel
                 End If
             Next
         End If
@@ -652,21 +652,21 @@ Public Class clsP25Trunked
         Dim lngProfileId As Integer
         Dim lngNetworkProfileId As Integer
 
-        objAPCOChan = objProvider.Partition.Items.One(DSDBM_APCO_VIRTUAL_TRUNKED_CHANNEL_ID_LIST)
+        objAPCOChan = objProvider.Items(DSDBM_APCO_VIRTUAL_TRUNKED_CHANNEL_ID_LIST)
         lngRecordNr = objAPCOChan.RecordCount
 
-        lngCNR = objProvider.Partition.Items.One(1107).Fields.One(FieldIdentifier.CurrentNetworkNr).ValueLong(1)
+        lngCNR = objProvider.Items(1107).Fields(FieldIdentifier.CurrentNetworkNr).ValueLong(1)
         lngNetworkProfileId = objProvider.Field(FieldIdentifier.NetworkId).ValueLong(lngCNR)
-        objAPCOChan.Fields.One(DSDBM_CHANNEL_PROFILE_ID).ValueLong(lngRecordNr) = lngNetworkProfileId
+        objAPCOChan.Fields(DSDBM_CHANNEL_PROFILE_ID).ValueLong(lngRecordNr) = lngNetworkProfileId
 
-        objNewField = objAPCOChan.Fields.One(DSDBM_APCO_TRUNKED_CHANNEL_IDENTIFIER)
+        objNewField = objAPCOChan.Fields(DSDBM_APCO_TRUNKED_CHANNEL_IDENTIFIER)
         lngProfileId = GenerateID(objNewField)
-        objAPCOChan.Fields.One(DSDBM_APCO_TRUNKED_CHANNEL_IDENTIFIER).ValueLong(lngRecordNr) = lngProfileId
-        objAPCOChan.Fields.One(DSDBM_APCO_TRUNKED_CHANNEL_LABEL).ValueString(lngRecordNr) = "CID " & lngProfileId
+        objAPCOChan.Fields(DSDBM_APCO_TRUNKED_CHANNEL_IDENTIFIER).ValueLong(lngRecordNr) = lngProfileId
+        objAPCOChan.Fields(DSDBM_APCO_TRUNKED_CHANNEL_LABEL).ValueString(lngRecordNr) = "CID " & lngProfileId
 
-        objAPCOChan.Fields.One(DSDBM_APCO_TRUNKED_CHANNEL_BASE_FREQ_UI).ValueString(lngRecordNr) = ConvertHzToMHz(GetDefaultValue(objProvider, DSDBM_APCO_TRUNKED_CHANNEL_BASE_FREQ_UI).ToString)
+        objAPCOChan.Fields(DSDBM_APCO_TRUNKED_CHANNEL_BASE_FREQ_UI).ValueString(lngRecordNr) = ConvertHzToMHz(GetDefaultValue(objProvider, DSDBM_APCO_TRUNKED_CHANNEL_BASE_FREQ_UI).ToString)
         ' The offset default is already in MHz, so no conversion is needed.
-        objAPCOChan.Fields.One(DSDBM_APCO_TRUNKED_CHANNEL_TX_OFFSET_UI).ValueString(lngRecordNr) = GetDefaultValue(objProvider, DSDBM_APCO_TRUNKED_CHANNEL_TX_OFFSET_UI).ToString
+        objAPCOChan.Fields(DSDBM_APCO_TRUNKED_CHANNEL_TX_OFFSET_UI).ValueString(lngRecordNr) = GetDefaultValue(objProvider, DSDBM_APCO_TRUNKED_CHANNEL_TX_OFFSET_UI).ToString
 
         Return True
 
@@ -681,8 +681,8 @@ Public Class clsP25Trunked
         Dim APCOVirtualTrunkedChannel As IdbItem
         Dim APCOTrunkedChannel As IdbItem
 
-        APCOTrunkedChannel = objTier.CurrentProvider.Partition.Items.One(DSDBM_APCO_TRUNKED_CONTROL_CHANNEL_LIST)
-        APCOVirtualTrunkedChannel = objTier.CurrentProvider.Partition.Items.One(DSDBM_APCO_VIRTUAL_TRUNKED_CHANNEL_ID_LIST)
+        APCOTrunkedChannel = objTier.CurrentProvider.Items(DSDBM_APCO_TRUNKED_CONTROL_CHANNEL_LIST)
+        APCOVirtualTrunkedChannel = objTier.CurrentProvider.Items(DSDBM_APCO_VIRTUAL_TRUNKED_CHANNEL_ID_LIST)
 
         'Clear the virtual channel list
         APCOVirtualTrunkedChannel.EmptyItem(True)
@@ -702,11 +702,11 @@ Public Class clsP25Trunked
         Dim APCOVirtualTrunkedChannel As IdbItem
         Dim lngProfileId As Integer
 
-        APCOTrunkedChannel = objTier.CurrentProvider.Partition.Items.One(DSDBM_APCO_TRUNKED_CONTROL_CHANNEL_LIST)
-        APCOVirtualTrunkedChannel = objTier.CurrentProvider.Partition.Items.One(DSDBM_APCO_VIRTUAL_TRUNKED_CHANNEL_ID_LIST)
+        APCOTrunkedChannel = objTier.CurrentProvider.Items(DSDBM_APCO_TRUNKED_CONTROL_CHANNEL_LIST)
+        APCOVirtualTrunkedChannel = objTier.CurrentProvider.Items(DSDBM_APCO_VIRTUAL_TRUNKED_CHANNEL_ID_LIST)
         ' All virtual rows are assumed to carry the same profile ID as the first one, because
         ' GetVirtualTrunkedChannelIDListView fills the list from a single ID.
-        lngProfileId = APCOVirtualTrunkedChannel.Fields.One(DSDBM_CHANNEL_PROFILE_ID).ValueLong(FIRST_RECORD)
+        lngProfileId = APCOVirtualTrunkedChannel.Fields(DSDBM_CHANNEL_PROFILE_ID).ValueLong(FIRST_RECORD)
 
         ' Clear DSDBM_APCO_TRUNKED_CONTROL_CHANNEL_LIST matching ProfileId (First Record)
         APCOTrunkedChannel.EmptyItemByFilterLong(DSDBM_CHANNEL_PROFILE_ID, lngProfileId, False)
@@ -734,13 +734,13 @@ Public Class clsP25Trunked
         Dim recordNumberForMultipleNetwork As Integer
 
         If checkForCloning Then
-            For i = 1 To tier.CurrentProvider.Partition.Items.One(DSDBM_NETWORK).RecordCount
+            For i = 1 To tier.CurrentProvider.Items(DSDBM_NETWORK).RecordCount
                 ' The loop bound comes from the network item, while the records come from the
                 ' profile and trunked items, so all three are assumed to have aligned record
                 ' counts.
-                If tier.CurrentProvider.Partition.Items.One(DSDBM_CHANNEL_PROFILES).Fields.One(DSDBM_NETWORK_MODULATION_TYPE).ValueLong(i) = DSDBM_NETWORK_MODULATION_TYPE_APCO And tier.CurrentProvider.Partition.Items.One(DSDBM_APCO_TRUNKED).Fields.One(DSDBM_ANTI_CLONING_ENABLED).ValueLong(i) = DSDBM_ENABLE_YES Then
-                    strNumericId = tier.CurrentProvider.Partition.Items.One(DSDBM_APCO_TRUNKED).Fields.One(DSDBM_APCO_TRUNKED_HOME_SYS_ID_HEX).ValueString(i)
-                    strWacnId = tier.CurrentProvider.Partition.Items.One(DSDBM_APCO_TRUNKED).Fields.One(DSDBM_APCO_TRUNKED_HOME_WACN_ID_HEX).ValueString(i)
+                If tier.CurrentProvider.Items(DSDBM_CHANNEL_PROFILES).Fields(DSDBM_NETWORK_MODULATION_TYPE).ValueLong(i) = DSDBM_NETWORK_MODULATION_TYPE_APCO And tier.CurrentProvider.Items(DSDBM_APCO_TRUNKED).Fields(DSDBM_ANTI_CLONING_ENABLED).ValueLong(i) = DSDBM_ENABLE_YES Then
+                    strNumericId = tier.CurrentProvider.Items(DSDBM_APCO_TRUNKED).Fields(DSDBM_APCO_TRUNKED_HOME_SYS_ID_HEX).ValueString(i)
+                    strWacnId = tier.CurrentProvider.Items(DSDBM_APCO_TRUNKED).Fields(DSDBM_APCO_TRUNKED_HOME_WACN_ID_HEX).ValueString(i)
                     If Not String.IsNullOrEmpty(strNumericId) Then
                         validForTrunkingKey = tier.Messenger.IsValidTrunkingKeyConnected(strNumericId, strWacnId)
                     End If
@@ -751,15 +751,15 @@ Public Class clsP25Trunked
             validForTrunkingKey = True
         Else
             recordNumberForMultipleNetwork = If(networkToValidate = 0, tier.CurrentProvider.Field(FieldIdentifier.CurrentNetworkNr).ValueLong(1), networkToValidate)
-            strNumericId = tier.CurrentProvider.Partition.Items.One(DSDBM_APCO_TRUNKED).Fields.One(DSDBM_APCO_TRUNKED_HOME_SYS_ID_HEX).ValueString(recordNumberForMultipleNetwork)
-            strWacnId = tier.CurrentProvider.Partition.Items.One(DSDBM_APCO_TRUNKED).Fields.One(DSDBM_APCO_TRUNKED_HOME_WACN_ID_HEX).ValueString(recordNumberForMultipleNetwork)
+            strNumericId = tier.CurrentProvider.Items(DSDBM_APCO_TRUNKED).Fields(DSDBM_APCO_TRUNKED_HOME_SYS_ID_HEX).ValueString(recordNumberForMultipleNetwork)
+            strWacnId = tier.CurrentProvider.Items(DSDBM_APCO_TRUNKED).Fields(DSDBM_APCO_TRUNKED_HOME_WACN_ID_HEX).ValueString(recordNumberForMultipleNetwork)
 
             ' A profile with both a blank system ID and a blank WACN needs no key.
             validForTrunkingKey = (strNumericId = String.Empty) And (strWacnId = String.Empty)
             If Not validForTrunkingKey Then
                 ' A TEA keying profile asks for a key of that type. Other key types accept any
                 ' matching key.
-                If tier.CurrentProvider.Partition.Items.One(DSDBM_APCO_TRUNKED).Fields.One(DSDBM_APCO_TRUNKED_PROFILE_KEY_TYPE).ValueLong(recordNumberForMultipleNetwork) = DSDBM_TRUNKING_KEY_VALUE_TEA_KEYING Then
+                If tier.CurrentProvider.Items(DSDBM_APCO_TRUNKED).Fields(DSDBM_APCO_TRUNKED_PROFILE_KEY_TYPE).ValueLong(recordNumberForMultipleNetwork) = DSDBM_TRUNKING_KEY_VALUE_TEA_KEYING Then
                     validForTrunkingKey = tier.Messenger.IsValidTrunkingKeyConnected(strNumericId, strWacnId, DSDBM_TRUNKING_KEY_VALUE_TEA_KEYING)
                 Else
                     validForTrunkingKey = tier.Messenger.IsValidTrunkingKeyConnected(strNumericId, strWacnId)
@@ -772,7 +772,7 @@ Public Class clsP25Trunked
     Public Function ValidateForAntiCloning(ByVal objTier As Itier) As Boolean
 
         ' When no profile's modulation type field holds 3, this passes without checking keys.
-        If Not objTier.CurrentProvider.Partition.Items.One(DSDBM_CHANNEL_PROFILES).Fields.One(DSDBM_NETWORK_MODULATION_TYPE).FindLong(3) > 0 _
+        If Not objTier.CurrentProvider.Items(DSDBM_CHANNEL_PROFILES).Fields(DSDBM_NETWORK_MODULATION_TYPE).FindLong(3) > 0 _
         OrElse ValidateForTrunkingKey(objTier, True, 0) Then
             ValidateForAntiCloning = True
         Else
@@ -788,9 +788,9 @@ Public Class clsP25Trunked
         Dim i As Integer
 
         'Change all System ID values of 4095 to 4094
-        item = objDestProvider.Partition.Items.One(DSDBM_APCO_TRUNKED)
-        With item.Fields.One(DSDBM_APCO_TRUNKED_HOME_SYS_ID)
-            For i = 1 To objDestProvider.Partition.Items.One(DSDBM_APCO_TRUNKED).RecordCount()
+        item = objDestProvider.Items(DSDBM_APCO_TRUNKED)
+        With item.Fields(DSDBM_APCO_TRUNKED_HOME_SYS_ID)
+            For i = 1 To objDestProvider.Items(DSDBM_APCO_TRUNKED).RecordCount()
                 If .ValueLong(i) = 4095 Then .ValueLong(i) = 4094
             Next 'i
         End With
@@ -808,12 +808,12 @@ Public Class clsP25Trunked
         Dim item As IdbItem
         Dim lngKMFProfileId As Integer
 
-        item = objTier.CurrentProvider.Partition.Items.One(DSDBM_CHANNEL_PROFILES)
-        lngKMFProfileId = item.Fields.One(DSDBM_NETWORK_APCO_KMF_PROFILE_ID).ValueLong(lngRecordNr)
-        If lngKMFProfileId = 0 And item.Fields.One(DSDBM_NETWORK_APCO_OTAR_ENABLE).ValueLong(lngRecordNr) = DSDBM_ENABLE_NO Then
-            item.Fields.One(DSDBM_VIRTUAL_KMF_PROFILE_ID).ValueString(lngRecordNr) = String.Empty
+        item = objTier.CurrentProvider.Items(DSDBM_CHANNEL_PROFILES)
+        lngKMFProfileId = item.Fields(DSDBM_NETWORK_APCO_KMF_PROFILE_ID).ValueLong(lngRecordNr)
+        If lngKMFProfileId = 0 And item.Fields(DSDBM_NETWORK_APCO_OTAR_ENABLE).ValueLong(lngRecordNr) = DSDBM_ENABLE_NO Then
+            item.Fields(DSDBM_VIRTUAL_KMF_PROFILE_ID).ValueString(lngRecordNr) = String.Empty
         Else
-            item.Fields.One(DSDBM_VIRTUAL_KMF_PROFILE_ID).ValueString(lngRecordNr) = objTier.CurrentProvider.Partition.Items.One(DSDBM_APCO_KMF).Fields.One(DSDBM_APCO_KMF_PROFILE_ID).ValueLong(lngKMFProfileId + GlobalIdRecordOffset).ToString
+            item.Fields(DSDBM_VIRTUAL_KMF_PROFILE_ID).ValueString(lngRecordNr) = objTier.CurrentProvider.Items(DSDBM_APCO_KMF).Fields(DSDBM_APCO_KMF_PROFILE_ID).ValueLong(lngKMFProfileId + GlobalIdRecordOffset).ToString
         End If
         item = Nothing
 
@@ -830,27 +830,27 @@ Public Class clsP25Trunked
             ZoneId, _
             "ZoneLabel", _
             True, _
-            Function(providerParam As Iprovider, recordNumber As Integer) gobjLocalTier.Zones.HasChannelForProfiles(providerParam, providerParam.Partition.Items.One(DSDBM_ZONE).Fields.One(ZoneId).ValueLong(recordNumber), trunkedProfileIds))
+            Function(providerParam As Iprovider, recordNumber As Integer) gobjLocalTier.Zones.HasChannelForProfiles(providerParam, providerParam.Items(DSDBM_ZONE).Fields(ZoneId).ValueLong(recordNumber), trunkedProfileIds))
     End Function
 
     Public Function GetDynamicChannelsRelationship(ByVal provider As Iprovider, ByVal foreignRecordNumber As Integer) As ForeignKeyRelationship
         Dim trunkedProfileIds As IEnumerable(Of Integer) = Me.GetTrunkedProfileIdsMatchingSystem(provider, foreignRecordNumber)
         ' The zone is captured now, so the channel filter follows the zone chosen at call time.
-        Dim zoneValue As String = provider.Partition.Items.One(DSDBM_APCO_TRUNKED).Fields.One(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_ZONE).ValueString(foreignRecordNumber)
+        Dim zoneValue As String = provider.Items(DSDBM_APCO_TRUNKED).Fields(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_ZONE).ValueString(foreignRecordNumber)
         Return New ForeignKeyRelationship( _
             DSDBM_ZONE_CHANNELS, _
             DSDBM_CHANNEL_CHANNEL_NUMBER, _
             "ChannelLabel", _
             True, _
             Function(providerParam As Iprovider, recordNumber As Integer)
-                Dim item As IdbItem = providerParam.Partition.Items.One(DSDBM_ZONE_CHANNELS)
-                Return (item.Fields.One(ZoneId).ValueLong(recordNumber).ToString() = zoneValue AndAlso trunkedProfileIds.Contains(item.Fields.One(ChannelNetworkIdUI).ValueLong(recordNumber)))
+                Dim item As IdbItem = providerParam.Items(DSDBM_ZONE_CHANNELS)
+                Return (item.Fields(ZoneId).ValueLong(recordNumber).ToString() = zoneValue AndAlso trunkedProfileIds.Contains(item.Fields(ChannelNetworkIdUI).ValueLong(recordNumber)))
             End Function)
     End Function
 
     Public Sub OnDynamicRegroupingZoneChanged(ByVal tier As Itier, ByVal oldZone As String, ByVal recordNumber As Integer)
-        Dim apcoTrunked As IdbItem = tier.CurrentProvider.Partition.Items.One(DSDBM_APCO_TRUNKED)
-        Dim currentZone As String = apcoTrunked.Fields.One(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_ZONE).ValueString(recordNumber)
+        Dim apcoTrunked As IdbItem = tier.CurrentProvider.Items(DSDBM_APCO_TRUNKED)
+        Dim currentZone As String = apcoTrunked.Fields(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_ZONE).ValueString(recordNumber)
         Dim resetChannelString As String = String.Empty
         ' If we switch to another zone
         If Not String.IsNullOrEmpty(currentZone) Then
@@ -858,7 +858,7 @@ Public Class clsP25Trunked
             ' empty zone clears the channel.
             resetChannelString = GetDynamicChannelsRelationship(tier.CurrentProvider, recordNumber).GetItems(tier.CurrentProvider).First().Key.ToString()
         End If
-        apcoTrunked.Fields.One(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_CHANNEL).ValueString(recordNumber) = resetChannelString
+        apcoTrunked.Fields(DSDBM_APCO_VIRTUAL_TG_DYN_REGROUP_CHANNEL).ValueString(recordNumber) = resetChannelString
     End Sub
 
     Public Function ValidateIPAddress(ByVal objTier As Itier, ByVal lngProfileRecNr As Integer) As Boolean
@@ -866,17 +866,17 @@ Public Class clsP25Trunked
         ValidateIPAddress = True
         Dim errorMsg As String = String.Empty
 
-        With objTier.CurrentProvider.Partition.Items.One(DSDBM_CHANNEL_PROFILES)
+        With objTier.CurrentProvider.Items(DSDBM_CHANNEL_PROFILES)
             ' Validate IP Address values
-            If .Fields.One(DSDBM_VIRTUAL_NETWORK_SU_CAI_IP_ADDRESS_NUM1).ValueLong(lngProfileRecNr) = 0 AndAlso .Fields.One(DSDBM_VIRTUAL_NETWORK_SU_CAI_IP_ADDRESS_NUM2).ValueLong(lngProfileRecNr) = 0 AndAlso .Fields.One(DSDBM_VIRTUAL_NETWORK_SU_CAI_IP_ADDRESS_NUM3).ValueLong(lngProfileRecNr) = 0 AndAlso .Fields.One(DSDBM_VIRTUAL_NETWORK_SU_CAI_IP_ADDRESS_NUM4).ValueLong(lngProfileRecNr) = 0 Then
+            If .Fields(DSDBM_VIRTUAL_NETWORK_SU_CAI_IP_ADDRESS_NUM1).ValueLong(lngProfileRecNr) = 0 AndAlso .Fields(DSDBM_VIRTUAL_NETWORK_SU_CAI_IP_ADDRESS_NUM2).ValueLong(lngProfileRecNr) = 0 AndAlso .Fields(DSDBM_VIRTUAL_NETWORK_SU_CAI_IP_ADDRESS_NUM3).ValueLong(lngProfileRecNr) = 0 AndAlso .Fields(DSDBM_VIRTUAL_NETWORK_SU_CAI_IP_ADDRESS_NUM4).ValueLong(lngProfileRecNr) = 0 Then
                 errorMsg = Resources.IpAddress0000IsInvalid
                 ValidateIPAddress = False
 
-            ElseIf .Fields.One(DSDBM_VIRTUAL_NETWORK_SU_CAI_IP_ADDRESS_NUM1).ValueLong(lngProfileRecNr) = 255 AndAlso .Fields.One(DSDBM_VIRTUAL_NETWORK_SU_CAI_IP_ADDRESS_NUM2).ValueLong(lngProfileRecNr) = 255 AndAlso .Fields.One(DSDBM_VIRTUAL_NETWORK_SU_CAI_IP_ADDRESS_NUM3).ValueLong(lngProfileRecNr) = 255 AndAlso .Fields.One(DSDBM_VIRTUAL_NETWORK_SU_CAI_IP_ADDRESS_NUM4).ValueLong(lngProfileRecNr) = 255 Then
+            ElseIf .Fields(DSDBM_VIRTUAL_NETWORK_SU_CAI_IP_ADDRESS_NUM1).ValueLong(lngProfileRecNr) = 255 AndAlso .Fields(DSDBM_VIRTUAL_NETWORK_SU_CAI_IP_ADDRESS_NUM2).ValueLong(lngProfileRecNr) = 255 AndAlso .Fields(DSDBM_VIRTUAL_NETWORK_SU_CAI_IP_ADDRESS_NUM3).ValueLong(lngProfileRecNr) = 255 AndAlso .Fields(DSDBM_VIRTUAL_NETWORK_SU_CAI_IP_ADDRESS_NUM4).ValueLong(lngProfileRecNr) = 255 Then
                 errorMsg = Resources.IpAddress255255255255IsInvalid
                 ValidateIPAddress = False
 
-            ElseIf .Fields.One(DSDBM_VIRTUAL_NETWORK_SU_CAI_IP_ADDRESS_NUM1).ValueLong(lngProfileRecNr) >= 224 AndAlso .Fields.One(DSDBM_VIRTUAL_NETWORK_SU_CAI_IP_ADDRESS_NUM1).ValueLong(lngProfileRecNr) <= 239 Then
+            ElseIf .Fields(DSDBM_VIRTUAL_NETWORK_SU_CAI_IP_ADDRESS_NUM1).ValueLong(lngProfileRecNr) >= 224 AndAlso .Fields(DSDBM_VIRTUAL_NETWORK_SU_CAI_IP_ADDRESS_NUM1).ValueLong(lngProfileRecNr) <= 239 Then
                 errorMsg = Resources.TheFirstPartOfTheIpAddressShouldNotBeInTheRangeOf224239Inclusive
                 ValidateIPAddress = False
             End If
@@ -889,7 +889,7 @@ Public Class clsP25Trunked
     End Function
 
     Private Function ValidateControlChannelListAssigned(ByVal tier As Itier, ByVal profileRecord As Integer) As Boolean
-        If tier.CurrentProvider.Partition.Items.One(DSDBM_APCO_TRUNKED).Fields.One(DSDBM_APCO_TRUNKED_CONTROL_CHANNEL_LIST_ID).ValueLong(profileRecord) = 0 Then
+        If tier.CurrentProvider.Items(DSDBM_APCO_TRUNKED).Fields(DSDBM_APCO_TRUNKED_CONTROL_CHANNEL_LIST_ID).ValueLong(profileRecord) = 0 Then
             tier.Messenger.MsgBox(Resources.TrunkedProfileIsMissingControlChannelList, MsgBoxStyle.Exclamation)
             Return False
         End If
@@ -902,10 +902,10 @@ Public Class clsP25Trunked
         Dim headProfiles As IdbItem
         Dim isPhoneCallEnabledInTrunked As Boolean
         Dim networkNr As Integer
-        networkVn = tier.CurrentProvider.Partition.Items.One(DSDBM_NETWORK)
-        channelProfiles = tier.CurrentProvider.Partition.Items.One(DSDBM_CHANNEL_PROFILES)
+        networkVn = tier.CurrentProvider.Items(DSDBM_NETWORK)
+        channelProfiles = tier.CurrentProvider.Items(DSDBM_CHANNEL_PROFILES)
 
-        Dim trunkingItem As IdbItem = tier.CurrentProvider.Partition.Items.One(DSDBM_APCO_TRUNKED)
+        Dim trunkingItem As IdbItem = tier.CurrentProvider.Items(DSDBM_APCO_TRUNKED)
 
         For networkNr = 1 To channelProfiles.RecordCount
             If Me.IsProfileTrunked(tier.CurrentProvider, networkNr) AndAlso Not (FinalValidateTrunkedProfile(tier, networkNr)) Then
@@ -915,7 +915,7 @@ Public Class clsP25Trunked
 
         ' Trunked record numbers are used directly as profile and network record numbers, which
         ' relies on the records being aligned.
-        Dim affectedTrunkedProfiles As IEnumerable(Of Integer) = trunkingItem.RecordNumbers.Where(Function(recordNumber) trunkingItem.Fields.One(DSDBM_ANTI_CLONING_ENABLED).ValueLong(recordNumber) = DSDBM_ENABLE_YES)
+        Dim affectedTrunkedProfiles As IEnumerable(Of Integer) = trunkingItem.RecordNumbers.Where(Function(recordNumber) trunkingItem.Fields(DSDBM_ANTI_CLONING_ENABLED).ValueLong(recordNumber) = DSDBM_ENABLE_YES)
         For Each trunkedProfile As Integer In affectedTrunkedProfiles
             If ValueInUseByOtherP25Profile(channelProfiles, networkVn, DSDBM_NETWORK_TALKGROUP_SET_ID, trunkedProfile) Then
                 tier.Messenger.MsgBox(Resources.OneOfTheProtectedP25TrunkingProfilesIsAssignedASharedTalkgroupList, MsgBoxStyle.Exclamation)
@@ -931,15 +931,15 @@ Public Class clsP25Trunked
             End If
         Next
 
-        headProfiles = tier.CurrentProvider.HeadPartition.Items.One(DSDBM_ITEMS_DC_MORE_MENU_MAIN)
+        headProfiles = tier.CurrentProvider.HeadPartition.Items(DSDBM_ITEMS_DC_MORE_MENU_MAIN)
         isPhoneCallEnabledInTrunked = IsTrunkedPhoneCallEnabled(tier)
         ' The phone call key, the menu action and the menu values tested below are only allowed
         ' when at least one trunked profile has phone call enabled.
         If Not isPhoneCallEnabledInTrunked Then
             If gobjLocalTier.KeySettings.IsFunctionSet(tier, DSDBM_TRUNKED_PHONE_CALL_FUNCTION_VALUE) _
             OrElse gobjLocalTier.MenuEdit.IsMenuActionEnabled(tier.CurrentProvider, DSDBM_ITEMS_DCKEY, APPLICATION_PACKAGE_2, uichwm_menuActionId_t.PhoneCall) _
-            OrElse headProfiles.Fields.One(DSDBM_CONV_QUICK_ACCESS_MENU).ValueLong(1) = 15 _
-            OrElse headProfiles.Fields.One(DSDBM_CONV_LSK_ACCESS_MENU).ValueLong(1) = 16 Then
+            OrElse headProfiles.Fields(DSDBM_CONV_QUICK_ACCESS_MENU).ValueLong(1) = 15 _
+            OrElse headProfiles.Fields(DSDBM_CONV_LSK_ACCESS_MENU).ValueLong(1) = 16 Then
                 tier.Messenger.MsgBox(Resources.TheMenuAndFunctionKeysCannotBeSetToPhoneCallUnlessOneTrunkedNetworkHasPhoneCallSet, MsgBoxStyle.Exclamation)
                 Return False
             End If
@@ -951,9 +951,9 @@ Public Class clsP25Trunked
 
     Public Overridable Function IsTrunkedPhoneCallEnabled(ByVal tier As Itier) As Boolean
         Dim i As Integer
-        With tier.CurrentProvider.Partition.Items.One(DSDBM_CHANNEL_PROFILES)
+        With tier.CurrentProvider.Items(DSDBM_CHANNEL_PROFILES)
             For i = 1 To .RecordCount
-                If Me.IsProfileTrunked(tier.CurrentProvider, i) AndAlso .Fields.One(DSDBM_NETWORK_APCO_PHONE_CALL).ValueLong(i) <> DSDBM_ENABLE_NO Then
+                If Me.IsProfileTrunked(tier.CurrentProvider, i) AndAlso .Fields(DSDBM_NETWORK_APCO_PHONE_CALL).ValueLong(i) <> DSDBM_ENABLE_NO Then
                     Return True
                 End If
             Next
@@ -969,10 +969,10 @@ Public Class clsP25Trunked
 
         Dim errMessage As String = String.Empty
 
-        Dim apcoEncrypted As IdbItem = tier.CurrentProvider.Partition.Items.One(DSDBM_APCO_VIRTUAL_PROTECTED_TRUNKED_PROFILES)
-        Dim apcoNetwork As IdbItem = tier.CurrentProvider.Partition.Items.One(DSDBM_NETWORK)
-        Dim channelProfiles As IdbItem = tier.CurrentProvider.Partition.Items.One(DSDBM_CHANNEL_PROFILES)
-        Dim trunkedItem As IdbItem = tier.CurrentProvider.Partition.Items.One(DSDBM_APCO_TRUNKED)
+        Dim apcoEncrypted As IdbItem = tier.CurrentProvider.Items(DSDBM_APCO_VIRTUAL_PROTECTED_TRUNKED_PROFILES)
+        Dim apcoNetwork As IdbItem = tier.CurrentProvider.Items(DSDBM_NETWORK)
+        Dim channelProfiles As IdbItem = tier.CurrentProvider.Items(DSDBM_CHANNEL_PROFILES)
+        Dim trunkedItem As IdbItem = tier.CurrentProvider.Items(DSDBM_APCO_TRUNKED)
         Dim networkId As Integer = trunkedItem.Fields(DSDBM_APCO_TRUNKED_PROFILE_ID).ValueLong(recordNumber)
 
         If (newValue = DSDBM_ENABLE_NO) Then
@@ -994,10 +994,10 @@ Public Class clsP25Trunked
                 Return False
             End If
             Dim newRecordNumberIdx As Integer = apcoEncrypted.AddRecord()
-            apcoEncrypted.Fields.One(DSDBM_APCO_VIRTUAL_PROTECTED_TRUNKED_PROFILE_ID).ValueLong(newRecordNumberIdx) = networkId
-            apcoEncrypted.Fields.One(DSDBM_APCO_VIRTUAL_PROTECTED_TALKGROUP_LIST_ID).ValueLong(newRecordNumberIdx) = apcoNetwork.Fields.One(DSDBM_NETWORK_TALKGROUP_SET_ID).ValueLong(recordNumber)
-            apcoEncrypted.Fields.One(DSDBM_APCO_VIRTUAL_PROTECTED_CALL_LIST_ID).ValueLong(newRecordNumberIdx) = apcoNetwork.Fields.One(DSDBM_NETWORK_CALLID_SET_ID).ValueLong(recordNumber)
-            apcoEncrypted.Fields.One(DSDBM_APCO_VIRTUAL_PROTECTED_SITE_LIST_ID).ValueLong(newRecordNumberIdx) = trunkedItem.Fields.One(DSDBM_APCO_TRUNKED_SITE_LIST_ID).ValueLong(recordNumber)
+            apcoEncrypted.Fields(DSDBM_APCO_VIRTUAL_PROTECTED_TRUNKED_PROFILE_ID).ValueLong(newRecordNumberIdx) = networkId
+            apcoEncrypted.Fields(DSDBM_APCO_VIRTUAL_PROTECTED_TALKGROUP_LIST_ID).ValueLong(newRecordNumberIdx) = apcoNetwork.Fields(DSDBM_NETWORK_TALKGROUP_SET_ID).ValueLong(recordNumber)
+            apcoEncrypted.Fields(DSDBM_APCO_VIRTUAL_PROTECTED_CALL_LIST_ID).ValueLong(newRecordNumberIdx) = apcoNetwork.Fields(DSDBM_NETWORK_CALLID_SET_ID).ValueLong(recordNumber)
+            apcoEncrypted.Fields(DSDBM_APCO_VIRTUAL_PROTECTED_SITE_LIST_ID).ValueLong(newRecordNumberIdx) = trunkedItem.Fields(DSDBM_APCO_TRUNKED_SITE_LIST_ID).ValueLong(recordNumber)
         End If
 
         Return True
@@ -1079,8 +1079,8 @@ Public Class clsP25Trunked
     ''' <param name="provider">Provider that network resides.</param>
     ''' <returns>Record numbers of trunked profiles.</returns>
     Public Function GetTrunkedNetworkRecords(ByVal provider As Iprovider) As IEnumerable(Of Integer)
-        Dim networkItem As IdbItem = provider.Partition.Items.One(DSDBM_CHANNEL_PROFILES)
-        Return networkItem.RecordNumbers.Where(Function(recordNumber) networkItem.Fields.One(DSDBM_NETWORK_MODULATION_TYPE).ValueLong(recordNumber) = DSDBM_NETWORK_MODULATION_TYPE_APCO).ToArray()
+        Dim networkItem As IdbItem = provider.Items(DSDBM_CHANNEL_PROFILES)
+        Return networkItem.RecordNumbers.Where(Function(recordNumber) networkItem.Fields(DSDBM_NETWORK_MODULATION_TYPE).ValueLong(recordNumber) = DSDBM_NETWORK_MODULATION_TYPE_APCO).ToArray()
     End Function
 
     ''' <summary>
@@ -1090,7 +1090,7 @@ Public Class clsP25Trunked
     ''' <returns>Profile ids of the trunked profiles.</returns>
     Public Overridable Function GetTrunkedProfileIds(ByVal provider As Iprovider) As IEnumerable(Of Integer)
         Return Me.GetTrunkedNetworkRecords(provider).Select( _
-            Function(recordNumber As Integer) provider.Partition.Items.One(DSDBM_NETWORK).Fields.One(NetworkIDTracker).ValueLong(recordNumber))
+            Function(recordNumber As Integer) provider.Items(DSDBM_NETWORK).Fields(NetworkIDTracker).ValueLong(recordNumber))
     End Function
 
     ''' <summary>
@@ -1105,8 +1105,8 @@ Public Class clsP25Trunked
         Dim sysId As String
         Dim wacn As String
 
-        Dim sysIdField As IdbField = provider.Partition.Items.One(DSDBM_APCO_TRUNKED).Fields.One(DSDBM_APCO_TRUNKED_HOME_SYS_ID_HEX)
-        Dim wacnField As IdbField = provider.Partition.Items.One(DSDBM_APCO_TRUNKED).Fields.One(DSDBM_APCO_TRUNKED_HOME_WACN_ID_HEX)
+        Dim sysIdField As IdbField = provider.Items(DSDBM_APCO_TRUNKED).Fields(DSDBM_APCO_TRUNKED_HOME_SYS_ID_HEX)
+        Dim wacnField As IdbField = provider.Items(DSDBM_APCO_TRUNKED).Fields(DSDBM_APCO_TRUNKED_HOME_WACN_ID_HEX)
 
         sysId = sysIdField.ValueString(profileRecordNumber)
         wacn = wacnField.ValueString(profileRecordNumber)
@@ -1116,20 +1116,32 @@ Public Class clsP25Trunked
         ).Where( _
             Function(recordNumber As Integer) wacnField.ValueString(recordNumber) = wacn _
         ).Select( _
-            Function(recordNumber As Integer) provider.Partition.Items.One(DSDBM_NETWORK).Fields.One(NetworkIDTracker).ValueLong(recordNumber) _
+            Function(recordNumber As Integer) provider.Items(DSDBM_NETWORK).Fields(NetworkIDTracker).ValueLong(recordNumber) _
         ).ToArray()
 
     End Function
 
+    ''' <summary>
+    ''' A trunked profile is the master of its system when it is the first trunked profile with its
+    ''' system ID and WACN.
+    ''' </summary>
+    Public Function IsMasterTrunkedNetwork(ByVal provider As Iprovider, ByVal recordNumber As Integer) As Boolean
+        Dim sysIdField As IdbField = provider.Items(DSDBM_APCO_TRUNKED).Fields(DSDBM_APCO_TRUNKED_HOME_SYS_ID_HEX)
+        Dim wacnField As IdbField = provider.Items(DSDBM_APCO_TRUNKED).Fields(DSDBM_APCO_TRUNKED_HOME_WACN_ID_HEX)
+        Return Me.GetTrunkedNetworkRecords(provider).FirstOrDefault(
+            Function(record As Integer) sysIdField.ValueString(record) = sysIdField.ValueString(recordNumber) AndAlso
+                wacnField.ValueString(record) = wacnField.ValueString(recordNumber)) = recordNumber
+    End Function
+
     Public Function GetSystemIDByRecordNumber(ByVal tier As Itier, ByVal recordNumber As Integer) As String
         Dim sysIDString As String
-        sysIDString = tier.CurrentProvider.Partition.Items.One(DSDBM_APCO_TRUNKED).Fields.One(DSDBM_APCO_TRUNKED_HOME_SYS_ID_HEX).ValueString(recordNumber)
+        sysIDString = tier.CurrentProvider.Items(DSDBM_APCO_TRUNKED).Fields(DSDBM_APCO_TRUNKED_HOME_SYS_ID_HEX).ValueString(recordNumber)
         Return sysIDString
     End Function
 
     Public Function GetWacnIDByRecordNumber(ByVal tier As Itier, ByVal recordNumber As Integer) As String
         Dim WacnIDString As String
-        WacnIDString = tier.CurrentProvider.Partition.Items.One(DSDBM_APCO_TRUNKED).Fields.One(DSDBM_APCO_TRUNKED_HOME_WACN_ID_HEX).ValueString(recordNumber)
+        WacnIDString = tier.CurrentProvider.Items(DSDBM_APCO_TRUNKED).Fields(DSDBM_APCO_TRUNKED_HOME_WACN_ID_HEX).ValueString(recordNumber)
         Return WacnIDString
     End Function
 
@@ -1146,7 +1158,7 @@ Public Class clsP25Trunked
     Public Function GetWacnIdComboItems(ByVal tier As Itier, ByVal comboItems As List(Of String), Optional ByVal systemId As String = "") As Boolean
         If String.IsNullOrEmpty(systemId) Then
             Dim currentNetworkNr As Integer = tier.CurrentProvider.Field(FieldIdentifier.CurrentNetworkNr).ValueLong(FIRST_RECORD)
-            systemId = tier.CurrentProvider.Partition.Items.One(DSDBM_APCO_TRUNKED).Fields.One(DSDBM_APCO_TRUNKED_HOME_SYS_ID_HEX).ValueString(currentNetworkNr)
+            systemId = tier.CurrentProvider.Items(DSDBM_APCO_TRUNKED).Fields(DSDBM_APCO_TRUNKED_HOME_SYS_ID_HEX).ValueString(currentNetworkNr)
         End If
 
         comboItems.Clear()
@@ -1176,8 +1188,8 @@ Public Class clsP25Trunked
         Dim invalidValues As IEnumerable(Of Integer) = tier.Messenger.GetValuesInRestrictedRange(DSDBM_NETWORK_APCO_UNIT_ID, systemId, wacn)
         If Not invalidValues.IsEmpty() Then
             Dim unitId As Integer
-            With tier.CurrentProvider.Partition.Items.One(DSDBM_CHANNEL_PROFILES)
-                unitId = .Fields.One(DSDBM_NETWORK_APCO_UNIT_ID).ValueLong(profileRecordNumber)
+            With tier.CurrentProvider.Items(DSDBM_CHANNEL_PROFILES)
+                unitId = .Fields(DSDBM_NETWORK_APCO_UNIT_ID).ValueLong(profileRecordNumber)
                 If Not tier.Messenger.IsValueAllowedByTrunkingRestrictions(DSDBM_NETWORK_APCO_UNIT_ID, unitId, systemId, wacn) Then
                     If Not tier.Validator.ValidatingByUIID(DSDBM_NETWORK_APCO_UNIT_ID, invalidValues.First(), profileRecordNumber) Then
                         Return False
@@ -1201,7 +1213,7 @@ Public Class clsP25Trunked
 
         ' Not TEA keying, validate talkgroup set.
 
-        Dim talkgroupSetId As Integer = tier.CurrentProvider.Partition.Items.One(DSDBM_NETWORK).Fields.One(DSDBM_NETWORK_TALKGROUP_SET_ID).ValueLong(recordNumber)
+        Dim talkgroupSetId As Integer = tier.CurrentProvider.Items(DSDBM_NETWORK).Fields(DSDBM_NETWORK_TALKGROUP_SET_ID).ValueLong(recordNumber)
         If gobjLocalTier.TalkGroups.IsTalkgroupSetUsedByAnotherTaskProfile(tier, systemId, wacn, talkgroupSetId, recordNumber) Then
             ' Profile's TG set is available in another P25 trunked profile also managed by the New task key.
             tier.Messenger.MsgBox( _

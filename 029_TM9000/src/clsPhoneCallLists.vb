@@ -38,9 +38,9 @@ Friend Class clsPhoneCallLists
         End Get
     End Property
 
-    Protected Overrides ReadOnly Property ListLabelType() As XpaCore.dsdbm_alphaLabelType_t
+    Protected Overrides ReadOnly Property ListLabelType() As dsdbm_alphaLabelType_t
         Get
-            Return XpaCore.dsdbm_alphaLabelType_t.DSDBM_AL_PHONE_CALL_LIST
+            Return dsdbm_alphaLabelType_t.DSDBM_ALT_APCO_PHONE_CALLLIST_SET
         End Get
     End Property
 
@@ -80,9 +80,9 @@ Friend Class clsPhoneCallLists
         End Get
     End Property
 
-    Protected Overrides ReadOnly Property MemberLabelType() As XpaCore.dsdbm_alphaLabelType_t
+    Protected Overrides ReadOnly Property MemberLabelType() As dsdbm_alphaLabelType_t
         Get
-            Return XpaCore.dsdbm_alphaLabelType_t.DSDBM_AL_PHONE_CALL_ID
+            Return dsdbm_alphaLabelType_t.DSDBM_ALT_APCO_PHONE_CALLID
         End Get
     End Property
 
@@ -1080,7 +1080,7 @@ OnExit:
         Return Me.IsMemberUsedByAddressBookEntries(tier, _
                                                    "DSDBM_ADDRESS_BOOK_P25_AND_CONV_PHONE_CALL_ID", _
                                                    "DSDBM_ADDRESS_BOOK_P25_AND_CONV_PHONE_CALL_SET_ID", _
-                                                   XpaCore.dsdbm_p25AddressBookEntry_t.DSDBM_AB_PHONE_CALL_ENTRY, _
+                                                   dsdbm_p25AddressBookEntry_t.DSDBM_AB_PHONE_CALL_ENTRY, _
                                                    phoneCallId, _
                                                    phoneCallListId)
 
@@ -1091,7 +1091,7 @@ OnExit:
 
         Return Me.IsListUsedByAddressBookEntries(tier, _
                                                  "DSDBM_ADDRESS_BOOK_P25_AND_CONV_PHONE_CALL_SET_ID", _
-                                                 XpaCore.dsdbm_p25AddressBookEntry_t.DSDBM_AB_PHONE_CALL_ENTRY, _
+                                                 dsdbm_p25AddressBookEntry_t.DSDBM_AB_PHONE_CALL_ENTRY, _
                                                  phoneCallListId)
 
     End Function

@@ -319,36 +319,36 @@ Public Class clsProgIO
         End If
 
         'Create Output Action List
-        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.OT_NO_ACTION, "NO_ACTION", XpaResource.NoAction, False)
+        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.UIPRIO_UNDEFINED_TRIGGER_EVENT, "NO_ACTION", XpaResource.NoAction, False)
         ' NO_ACTION, added just above, must stay the first output action.
-        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.OT_BUSY_STATUS, "BUSY_STATUS", XpaResource.BusyStatus, False)
-        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.OT_TRANSMISSION_STATUS, "RADIO_TRANSMISSION_STATUS", XpaResource.RadioTransmissionStatus, False)
-        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.OT_LOCK_DETECT_STATUS, "LOCK_DETECT_STATUS", XpaResource.ChannelLockStatus, False)
-        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.OT_MIRROR_PTT_STATUS, "PTT_STATUS", XpaResource.ReflectPttStatus, False)
-        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.OT_EXTERNAL_ALERT_1, "EXTERNAL_ALERT_1", XpaResource.ExternalAlert1, False)
-        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.OT_EXTERNAL_ALERT_2, "EXTERNAL_ALERT_2", XpaResource.ExternalAlert2, False)
-        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.OT_REFLECT_PTT_INHIBIT_STATUS, "REFLECT_PTT_INHIBIT_STATUS", XpaResource.ReflectPttInhibitStatus, False)
-        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.OT_SIGNALING_AUDIO_MUTE_STATUS, "SIGNALLING_AUDIO_MUTE_STATUS", XpaResource.SignallingAudioMuteStatus, False)
-        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.OT_MONITOR_STATUS, "MONITOR_STATUS", XpaResource.MonitorStatus, False)
-        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.OT_MIC_HOOKSWITCH_STATUS, "MIC_HOOKSWITCH_STATUS", XpaResource.HookswitchStatus, False)
-        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.OT_RADIO_STUNNED, "RADIO_STUNNED", XpaResource.RadioStunned, False)
-        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.OT_FN1_KEY_STATUS, "FN1_KEY_STATUS", XpaResource.F1KeyStatus, False)
-        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.OT_FN2_KEY_STATUS, "FN2_KEY_STATUS", XpaResource.F2KeyStatus, False)
-        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.OT_FN3_KEY_STATUS, "FN3_KEY_STATUS", XpaResource.F3KeyStatus, False)
-        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.OT_FN4_KEY_STATUS, "FN4_KEY_STATUS", XpaResource.F4KeyStatus, False)
-        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.OT_CTS_CONTROL, "CTS_CONTROL", XpaResource.CtsControlDce, False)
-        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.OT_RADIO_IS_MASTER, "RADIO_IS_MASTER", XpaResource.RadioIsMaster, False)
-        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.OT_110WATT_RX_TX_CONTROL, "110W_BOOSTER_RX_TX_CONTROL", XpaResource.ExtRfAmpModeControl, False)
-        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.OT_110WATT_TX_KEY, "110W_BOOSTER_TX_KEY", XpaResource.ExtRfAmpTxKeyControl, False)
-        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.OT_FN5_KEY_STATUS, "FN5_KEY_STATUS", XpaResource.F5KeyStatus, False)
-        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.OT_FN6_KEY_STATUS, "FN6_KEY_STATUS", XpaResource.F6KeyStatus, False)
-        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.OT_SPEAKER_UNMUTE_STATUS, "SPEAKER_UNMUTE_STATUS", XpaResource.SpeakerUnmuteStatus, False)
+        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.UIPRIO_BUSY_STATUS, "BUSY_STATUS", XpaResource.BusyStatus, False)
+        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.UIPRIO_RADIO_TRANSMISSION_STATUS, "RADIO_TRANSMISSION_STATUS", XpaResource.RadioTransmissionStatus, False)
+        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.UIPRIO_LOCK_DETECT_STATUS, "LOCK_DETECT_STATUS", XpaResource.ChannelLockStatus, False)
+        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.UIPRIO_PTT_STATUS, "PTT_STATUS", XpaResource.ReflectPttStatus, False)
+        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.UIPRIO_EXTERNAL_ALERT_1, "EXTERNAL_ALERT_1", XpaResource.ExternalAlert1, False)
+        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.UIPRIO_EXTERNAL_ALERT_2, "EXTERNAL_ALERT_2", XpaResource.ExternalAlert2, False)
+        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.UIPRIO_PTT_INHIBIT_STATUS, "REFLECT_PTT_INHIBIT_STATUS", XpaResource.ReflectPttInhibitStatus, False)
+        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.UIPRIO_SIGNALLING_AUDIO_MUTE_STATUS, "SIGNALLING_AUDIO_MUTE_STATUS", XpaResource.SignallingAudioMuteStatus, False)
+        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.UIPRIO_MONITOR_STATUS, "MONITOR_STATUS", XpaResource.MonitorStatus, False)
+        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.UIPRIO_MIC_HOOKSWITCH_STATUS, "MIC_HOOKSWITCH_STATUS", XpaResource.HookswitchStatus, False)
+        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.UIPRIO_RADIO_STUNNED, "RADIO_STUNNED", XpaResource.RadioStunned, False)
+        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.UIPRIO_FN1_KEY_STATUS, "FN1_KEY_STATUS", XpaResource.F1KeyStatus, False)
+        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.UIPRIO_FN2_KEY_STATUS, "FN2_KEY_STATUS", XpaResource.F2KeyStatus, False)
+        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.UIPRIO_FN3_KEY_STATUS, "FN3_KEY_STATUS", XpaResource.F3KeyStatus, False)
+        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.UIPRIO_FN4_KEY_STATUS, "FN4_KEY_STATUS", XpaResource.F4KeyStatus, False)
+        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.UIPRIO_CTS_CONTROL_DCE, "CTS_CONTROL", XpaResource.CtsControlDce, False)
+        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.UIPRIO_RADIO_IS_MASTER, "RADIO_IS_MASTER", XpaResource.RadioIsMaster, False)
+        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.UIPRIO_110W_BOOSTER_RX_TX_CTRL, "110W_BOOSTER_RX_TX_CONTROL", XpaResource.ExtRfAmpModeControl, False)
+        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.UIPRIO_110W_BOOSTER_TX_KEY, "110W_BOOSTER_TX_KEY", XpaResource.ExtRfAmpTxKeyControl, False)
+        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.UIPRIO_FN5_KEY_STATUS, "FN5_KEY_STATUS", XpaResource.F5KeyStatus, False)
+        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.UIPRIO_FN6_KEY_STATUS, "FN6_KEY_STATUS", XpaResource.F6KeyStatus, False)
+        SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.UIPRIO_SPEAKER_UNMUTE_STATUS, "SPEAKER_UNMUTE_STATUS", XpaResource.SpeakerUnmuteStatus, False)
 
         ' Phase 2 only.
         If (XpaCore.CommonGlobals.IsApcoPhase2Tier(tier.CurrentTierInfo.TierName)) Then
-            SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.OT_OTA_INCOMING_STATUS_CONTROL_1, "OTA_INCOMING_STATUS_CONTROL_1", XpaResource.ControlStatusRxLine1, False)
-            SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.OT_OTA_INCOMING_STATUS_CONTROL_2, "OTA_INCOMING_STATUS_CONTROL_2", XpaResource.ControlStatusRxLine2, False)
-            SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.OT_OTA_INCOMING_STATUS_CONTROL_3, "OTA_INCOMING_STATUS_CONTROL_3", XpaResource.ControlStatusRxLine3, False)
+            SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.UIPRIO_OTA_INCOMING_STATUS_CONTROL_1, "OTA_INCOMING_STATUS_CONTROL_1", XpaResource.ControlStatusRxLine1, False)
+            SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.UIPRIO_OTA_INCOMING_STATUS_CONTROL_2, "OTA_INCOMING_STATUS_CONTROL_2", XpaResource.ControlStatusRxLine2, False)
+            SetActionData(False, XpaCore.uiprio_outputTriggerEvents_t.UIPRIO_OTA_INCOMING_STATUS_CONTROL_3, "OTA_INCOMING_STATUS_CONTROL_3", XpaResource.ControlStatusRxLine3, False)
         End If
     End Sub
 
@@ -829,9 +829,9 @@ Public Class clsProgIO
 
                 If (Provider.Field("1108.Direction").ValueString(x) = XpaResource.Input) Then
                     ' Direction per row.
-                    Provider.Field("55.DigitalIOInputDirection").ValueLong(lngRecordNr) = Enums.enmDigitalIODirection.Input
+                    Provider.Field("55.DigitalIOInputDirection").ValueLong(lngRecordNr) = enmDigitalIODirection.Input
                 Else
-                    Provider.Field("55.DigitalIOInputDirection").ValueLong(lngRecordNr) = Enums.enmDigitalIODirection.Output
+                    Provider.Field("55.DigitalIOInputDirection").ValueLong(lngRecordNr) = enmDigitalIODirection.Output
                 End If
 
                 If (Provider.Field("1108.Direction").ValueString(x) = XpaResource.Input) Then
@@ -892,9 +892,9 @@ Public Class clsProgIO
                 Provider.Field("55.DigitalIOInputPinID").ValueLong(lngRecordNr) = GetDigitalIOPinID(Provider.Field("1108.Pin").ValueString(x))
                 Provider.Field("55.DigitalIOInputLabel").ValueString(lngRecordNr) = String.Empty
                 Provider.Field("55.DigitalIOInputDirection").ValueLong(lngRecordNr) = 0
-                Provider.Field("55.DigitalIOInputActiveState").ValueLong(lngRecordNr) = Enums.enmDigitalIOActiveState.Undefined
-                Provider.Field("55.DigitalIOInputActivationAction").ValueLong(lngRecordNr) = Enums.enmDigitalIOActionMap.IT_NO_ACTION
-                Provider.Field("55.DigitalIOInputDeactivationAction").ValueLong(lngRecordNr) = Enums.enmDigitalIOActionMap.IT_NO_ACTION
+                Provider.Field("55.DigitalIOInputActiveState").ValueLong(lngRecordNr) = enmDigitalIOActiveState.Undefined
+                Provider.Field("55.DigitalIOInputActivationAction").ValueLong(lngRecordNr) = XpaCore.uiprio_inputTriggeredActions_t.IT_NO_ACTION
+                Provider.Field("55.DigitalIOInputDeactivationAction").ValueLong(lngRecordNr) = XpaCore.uiprio_inputTriggeredActions_t.IT_NO_ACTION
                 ' Debounce 10.
                 Provider.Field("55.DigitalIOInputDebounceTime").ValueLong(lngRecordNr) = 10
                 Provider.Field("55.DigitalIOInputMirroredTo").ValueLong(lngRecordNr) = 0
@@ -1057,17 +1057,17 @@ Public Class clsProgIO
 
         Select Case DerivedFieldID
             Case "0.PresetChannel"
-                lngAction = Enums.enmDigitalIOActionMap.IT_PRESET_CHANNEL
+                lngAction = XpaCore.uiprio_inputTriggeredActions_t.IT_PRESET_CHANNEL
             Case "0.HomeChannel"
-                lngAction = Enums.enmDigitalIOActionMap.IT_GOTO_HOME_CHANNEL
+                lngAction = XpaCore.uiprio_inputTriggeredActions_t.IT_GOTO_HOME_CHANNEL
             Case "0.EmergencyMode"
-                lngAction = Enums.enmDigitalIOActionMap.IT_SEND_EMERGENCY_CALL
+                lngAction = XpaCore.uiprio_inputTriggeredActions_t.IT_SEND_EMERGENCY_CALL
             Case "0.UnMuteAudioOutput"
-                lngAction = Enums.enmDigitalIOActionMap.IT_UNMUTE_AUDIO_OUTPUT_PATH
+                lngAction = XpaCore.uiprio_inputTriggeredActions_t.IT_UNMUTE_AUDIO_OUTPUT_PATH
             Case "0.MuteAudioOutput"
-                lngAction = Enums.enmDigitalIOActionMap.IT_MUTE_AUDIO_OUTPUT_PATH
+                lngAction = XpaCore.uiprio_inputTriggeredActions_t.IT_MUTE_AUDIO_OUTPUT_PATH
             Case "0.ToggleMuteExternalAudio"
-                lngAction = Enums.enmDigitalIOActionMap.IT_TOGGLE_MUTE_EXTERNAL_AUDIO_INPUT
+                lngAction = XpaCore.uiprio_inputTriggeredActions_t.IT_TOGGLE_MUTE_EXTERNAL_AUDIO_INPUT
             Case Else
                 lngAction = -1
         End Select
@@ -1079,7 +1079,7 @@ Public Class clsProgIO
                     If .Field("55.DigitalIOInputActivationAction").ValueLong(x) = lngAction Then
                         lngValue = .Field("55.GPIOActivation1").ValueLong(x)
 
-                        If lngAction = Enums.enmDigitalIOActionMap.IT_PRESET_CHANNEL Or lngAction = Enums.enmDigitalIOActionMap.IT_GOTO_HOME_CHANNEL Then
+                        If lngAction = XpaCore.uiprio_inputTriggeredActions_t.IT_PRESET_CHANNEL Or lngAction = XpaCore.uiprio_inputTriggeredActions_t.IT_GOTO_HOME_CHANNEL Then
                             ' For preset and home channel the stored value is a zero-based index
                             ' into record 7. For example, a stored 4 reads 7.CibChannelID(5).
                             lngCounter = lngValue + 1
@@ -1520,13 +1520,13 @@ Public Class clsProgIO
             ' menu item.
             If Value = XpaResource.ActivateRepeater Then
                 If objTier.CurrentProvider.Items(34).Fields("DSDBM_SPECS_PERMIT_REPEATER_OPERATIONS").ValueLong(1) = 1 Then
-                    If (CType(modTierSupport.gobjLocalTier.KeySettings, XpaCore.CommonTier.FunctionKeys).IsFunctionAssignedToKey(objTier.CurrentProvider, XpaCore.pcapps_functionKey_t.kc_repeater_activate, "")) Then
+                    If (CType(modTierSupport.gobjLocalTier.KeySettings, XpaCore.CommonTier.FunctionKeys).IsFunctionAssignedToKey(objTier.CurrentProvider, XpaCore.pcapps_functionKey_t.PCAPPS_FK_ACTIVATE_REPEATER_TOGGLE)) Then
                         strMsg = XpaResource.ActivateRepeaterCannotBeSetBothAsDigitalIoActionAndFunctionKeyAction
                         objTier.Messenger.MsgBox(strMsg, vbOKOnly + vbExclamation)
                         Return (False)
                     End If
 
-                    If (CType(modTierSupport.gobjLocalTier.KeySettings, XpaCore.CommonTier.FunctionKeys).IsFunctionAssignedToConventionalLSK(objTier, XpaCore.uichwm_convLskAccessMenu_t.ch_t_t_repeater)) Then
+                    If (CType(modTierSupport.gobjLocalTier.KeySettings, XpaCore.CommonTier.FunctionKeys).IsFunctionAssignedToConventionalLSK(objTier, uichwm_convLskAccessMenu_t.UICHWM_APCO_LSK_TERMINAL_REPEATER)) Then
                         strMsg = XpaResource.TerminalRepeaterCannotBeSetBothAsDigitalIoActionAndLSKAction
                         objTier.Messenger.MsgBox(strMsg, vbOKOnly + vbExclamation)
                         Return (False)
@@ -2305,7 +2305,7 @@ Public Class clsProgIO
             For i As Integer = 1 To .Items(15).RecordCount
                 ' Key fields are named by number. For example, i = 3 reads "FunctionKey3", for as
                 ' many keys as item 15 has records.
-                If (.Field("FunctionKey" & i).ValueLong(1) = XpaCore.pcapps_functionKey_t.kc_vox_activate) Then
+                If (.Field("FunctionKey" & i).ValueLong(1) = XpaCore.pcapps_functionKey_t.PCAPPS_FK_VOX_ACTIVATION) Then
                     IsVoxActive = True
                     Exit For
                 End If
@@ -2776,9 +2776,9 @@ Public Class clsProgIO
         Me.ClearCTSRTSConfig(provider)
 
         ' Latching.
-        Me.SetPinParameters(provider, XpaCore.iogpio_sysLineId_t.IO_IOP_GPIO1, XpaResource.Output, XpaResource.Speaker, XpaResource.Low, XpaResource.Latching)
+        Me.SetPinParameters(provider, XpaCore.iogpio_sysLineId_t.IOGPIO_SYS_TORSO_IOP_GPIO1, XpaResource.Output, XpaResource.Speaker, XpaResource.Low, XpaResource.Latching)
         ' High.
-        Me.SetPinParameters(provider, XpaCore.iogpio_sysLineId_t.IO_IOP_GPIO7, XpaResource.Output, XpaResource.Speaker, XpaResource.High)
+        Me.SetPinParameters(provider, XpaCore.iogpio_sysLineId_t.IOGPIO_SYS_TORSO_IOP_GPIO7, XpaResource.Output, XpaResource.Speaker, XpaResource.High)
 
         ' Listen-in is off while the speaker is on.
         provider.Field("34.DSDBM_LISTEN_IN_ENABLED").ValueLong(1) = 0

@@ -1,5 +1,4 @@
 Imports XpaCore
-Imports XpaCore.XpaEnumerations
 Imports XpaCore.CommonTier
 Imports Types
 
@@ -165,7 +164,7 @@ Public Class clsRepeaterNetwork
                         lngChannelRecordNr = .Items(5).Fields("TxSignallingUI").ValueLong(arrOfChRecs(0))
 
                         If .Items(5).FindMatches((New String() {"ChannelNetworkIdUI", "TxSignallingUI"}), _
-                                                                        (New Integer() {lngProfileID, lngChannelRecordNr}), arrOfMatchingRecs) Then
+                                                                        (New Object() {lngProfileID, lngChannelRecordNr}), arrOfMatchingRecs) Then
                             If arrOfChRecs.Length <> arrOfMatchingRecs.Length Then
                                 struMessage = TerminalSupportSoftwareResources.Properties.Resources.AllRepeaterProfileChannelsBelongingToAProfileMustHaveTheSameTxSig 'VB_PW 567
                                 objTier.Messenger.MsgBox(struMessage, vbExclamation)
@@ -198,7 +197,7 @@ Public Class clsRepeaterNetwork
 
                         lngChannelRecordNr = .Items(1123).Fields("TxSignallingUI").ValueLong(arrOfChRecs(0))
                         If .Items(1123).FindMatches((New String() {"ChannelNetworkIdUI", "TxSignallingUI"}), _
-                                                                        (New Integer() {lngProfileID, lngChannelRecordNr}), arrOfMatchingRecs) Then
+                                                                        (New Object() {lngProfileID, lngChannelRecordNr}), arrOfMatchingRecs) Then
                             If arrOfChRecs.Length <> arrOfMatchingRecs.Length Then
                                 struMessage = TerminalSupportSoftwareResources.Properties.Resources.AllRepeaterProfileChannelsBelongingToAProfileMustHaveTheSameTxSig 'VB_PW 567
                                 objTier.Messenger.MsgBox(struMessage, vbExclamation)
@@ -452,7 +451,7 @@ Public Class clsRepeaterNetwork
 
         With objTier.CurrentProvider 'VB_PW 615
             If (.Items(34).Fields("DSDBM_SPECS_PERMIT_REPEATER_OPERATIONS").ValueLong(1) = 0 And
-                gobjLocalTier.KeySettings.IsFunctionAssignedToKey(objTier.CurrentProvider, CType(70, pcapps_functionKey_t), "")) Then
+                gobjLocalTier.KeySettings.IsFunctionAssignedToKey(objTier.CurrentProvider, CType(70, pcapps_functionKey_t))) Then
 
                 strErrorMsg = TerminalSupportSoftwareResources.Properties.Resources.ActivateRepeaterCannotBeSetAsFunctionKeyActionUnlessPermitRepeaterOperationsIsChecked
                 objTier.Messenger.MsgBox(strErrorMsg, vbExclamation)
@@ -467,7 +466,7 @@ Public Class clsRepeaterNetwork
                 Return False
             End If
 
-            If (gobjLocalTier.KeySettings.IsFunctionAssignedToKey(objTier.CurrentProvider, CType(70, pcapps_functionKey_t), "") AndAlso
+            If (gobjLocalTier.KeySettings.IsFunctionAssignedToKey(objTier.CurrentProvider, CType(70, pcapps_functionKey_t)) AndAlso
                 gobjLocalTier.ProgIO.IsProgIOActionInList("1108.Action", TerminalSupportSoftwareResources.Properties.Resources.ActivateRepeater, objTier)) Then
 
                 strErrorMsg = TerminalSupportSoftwareResources.Properties.Resources.ActivateRepeaterCannotBeSetBothAsDigitalIoActionAndFunctionKeyAction

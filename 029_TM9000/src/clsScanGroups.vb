@@ -131,10 +131,10 @@ Public Class clsScanGroups
         Next
 
         'Keep the startup group pointing to the changed group
-        If provider.Items(dsdbm_items_main.dsdbm_global).Fields(cFIELDID_STARTUP_GROUP).ValueString(1) = lngOldID.ToString Then
+        If provider.Items(dsdbm_items_main.DSDBM_ITEM_UI).Fields(cFIELDID_STARTUP_GROUP).ValueString(1) = lngOldID.ToString Then
             ' The startup field holds text, so both IDs are compared and written through
             ' ToString.
-            provider.Items(dsdbm_items_main.dsdbm_global).Fields(cFIELDID_STARTUP_GROUP).ValueString(1) = lngNewID.ToString
+            provider.Items(dsdbm_items_main.DSDBM_ITEM_UI).Fields(cFIELDID_STARTUP_GROUP).ValueString(1) = lngNewID.ToString
         End If
 
         fldTracker = provider.Items(dsdbm_items_main.dsdbm_rx_group_mgmt).Fields("GroupIDTracker")
@@ -223,7 +223,7 @@ Public Class clsScanGroups
         If Not blnIsGroupMember Then
             ' A reference outside the channel item's range falls back to 0, which reads the
             ' first record.
-            If (lngChannelRecord < 0) Or (lngChannelRecord > (provider.Items(dsdbm_items_main.dsdbm_channel).RecordCount - 1)) Then
+            If (lngChannelRecord < 0) Or (lngChannelRecord > (provider.Items(dsdbm_items_main.ditm_channels).RecordCount - 1)) Then
                 lngChannelRecord = 0
             End If
 
@@ -379,15 +379,15 @@ Public Class clsScanGroups
         With provider.Items(dsdbm_items_main.dsdbm_temp_group_member_rec)
             ' Only the active zone is searched, so the same channel number in another zone
             ' does not count.
-            If .FindMatches(New String() {"DSDBM_GROUP_CHANNEL_ZONE_ID", "DSDBM_GROUP_CHANNEL_NR"}, New Integer() {intActiveZoneId, channelNr}, intMemberRecords) Then
+            If .FindMatches(New String() {"DSDBM_GROUP_CHANNEL_ZONE_ID", "DSDBM_GROUP_CHANNEL_NR"}, New Object() {intActiveZoneId, channelNr}, intMemberRecords) Then
                 itemGroupMember = provider.Items(dsdbm_items_main.dsdbm_temp_group_member_rec)
             Else
                 With provider.Items(dsdbm_items_main.dsdbm_temp_group_member_rec_delete)
-                    If .FindMatches(New String() {"DSDBM_GROUP_CHANNEL_ZONE_ID", "DSDBM_GROUP_CHANNEL_NR"}, New Integer() {intActiveZoneId, channelNr}, intMemberRecords) Then
+                    If .FindMatches(New String() {"DSDBM_GROUP_CHANNEL_ZONE_ID", "DSDBM_GROUP_CHANNEL_NR"}, New Object() {intActiveZoneId, channelNr}, intMemberRecords) Then
                         itemGroupMember = provider.Items(dsdbm_items_main.dsdbm_temp_group_member_rec_delete)
                     Else
                         With provider.Items(dsdbm_items_main.dsdbm_temp_group_member_rec_vote)
-                            If .FindMatches(New String() {"DSDBM_GROUP_CHANNEL_ZONE_ID", "DSDBM_GROUP_CHANNEL_NR"}, New Integer() {intActiveZoneId, channelNr}, intMemberRecords) Then
+                            If .FindMatches(New String() {"DSDBM_GROUP_CHANNEL_ZONE_ID", "DSDBM_GROUP_CHANNEL_NR"}, New Object() {intActiveZoneId, channelNr}, intMemberRecords) Then
                                 itemGroupMember = provider.Items(dsdbm_items_main.dsdbm_temp_group_member_rec_vote)
                             Else
                                 Return False
@@ -412,7 +412,7 @@ Public Class clsScanGroups
             'Return True if the member belongs to an in-zone group
             For intMember = 0 To intMemberRecords.Length - 1
                 intGroupId = itemGroupMember.Fields("GroupIDTracker").ValueLong(intMemberRecords(intMember))
-                If tier.CurrentProvider.Items(dsdbm_items_main.dsdbm_rx_group_mgmt).FindMatches(New String() {"GroupIDTracker", "ScanType"}, New Integer() {intGroupId, pscvcs_scanType_t.pscvcs_st_inZoneGrp}, groupRecords) Then
+                If tier.CurrentProvider.Items(dsdbm_items_main.dsdbm_rx_group_mgmt).FindMatches(New String() {"GroupIDTracker", "ScanType"}, New Object() {intGroupId, pscvcs_scanType_t.pscvcs_st_inZoneGrp}, groupRecords) Then
                     Return True
                 End If
             Next
@@ -424,7 +424,7 @@ Public Class clsScanGroups
         If scanType = pscvcs_scanType_t.pscvcs_st_talkgroups Then
             For intMember = 0 To intMemberRecords.Length - 1
                 intGroupId = itemGroupMember.Fields("GroupIDTracker").ValueLong(intMemberRecords(intMember))
-                If Not tier.CurrentProvider.Items(dsdbm_items_main.dsdbm_rx_group_mgmt).FindMatches(New String() {"GroupIDTracker", "ScanType"}, New Integer() {intGroupId, pscvcs_scanType_t.pscvcs_st_talkgroups}, groupRecords) Then
+                If Not tier.CurrentProvider.Items(dsdbm_items_main.dsdbm_rx_group_mgmt).FindMatches(New String() {"GroupIDTracker", "ScanType"}, New Object() {intGroupId, pscvcs_scanType_t.pscvcs_st_talkgroups}, groupRecords) Then
                     Return True
                 End If
             Next
@@ -432,7 +432,7 @@ Public Class clsScanGroups
             'TMS-2064
             For intMember = 0 To intMemberRecords.Length - 1
                 intGroupId = itemGroupMember.Fields("GroupIDTracker").ValueLong(intMemberRecords(intMember))
-                If tier.CurrentProvider.Items(dsdbm_items_main.dsdbm_rx_group_mgmt).FindMatches(New String() {"GroupIDTracker", "ScanType"}, New Integer() {intGroupId, pscvcs_scanType_t.pscvcs_st_talkgroups}, groupRecords) Then
+                If tier.CurrentProvider.Items(dsdbm_items_main.dsdbm_rx_group_mgmt).FindMatches(New String() {"GroupIDTracker", "ScanType"}, New Object() {intGroupId, pscvcs_scanType_t.pscvcs_st_talkgroups}, groupRecords) Then
                     Return True
                 End If
             Next
@@ -535,7 +535,7 @@ Public Class clsScanGroups
         scanGroups = tier.CurrentProvider.Items(dsdbm_items_main.dsdbm_scan_groups)
         zones = tier.CurrentProvider.Items(dsdbm_items_main.dsdbm_config_zones)
         allChannels = tier.CurrentProvider.Items(dsdbm_items_main.dsdbm_scan_channel)
-        zoneChannels = tier.CurrentProvider.Items(dsdbm_items_main.dsdbm_channel)
+        zoneChannels = tier.CurrentProvider.Items(dsdbm_items_main.ditm_channels)
 
         'An in-zone scan group is added to each of the other zones
         'TMS-2843
@@ -1179,7 +1179,7 @@ Public Class clsScanGroups
                 Dim intCurrentScanType As Integer = providerParam.Items(dsdbm_items_main.dsdbm_scan_groups).Fields("ScanType").ValueLong(intGroupRecord)
                 Dim intZoneId As Integer
 
-                If intGroupType = pscvcs_groupType_t.pscvcs_gt_vote OrElse (intCurrentScanType <> pscvcs_scanType_t.pscvcs_st_undef AndAlso intCurrentScanType <> pscvcs_scanType_t.pscvcs_st_normal) Then
+                If intGroupType = pscvcs_groupType_t.PSCVCS_VOTING_GROUP OrElse (intCurrentScanType <> pscvcs_scanType_t.pscvcs_st_undef AndAlso intCurrentScanType <> pscvcs_scanType_t.pscvcs_st_normal) Then
                     Return False
                 End If
 
@@ -1196,7 +1196,7 @@ Public Class clsScanGroups
                 End If
 
                 ' A candidate must be a vote group in the member's zone.
-                If intZoneId = filterZoneId AndAlso providerParam.Items(scanGroupItem).Fields("GroupType").ValueLong(recordNumber) = pscvcs_groupType_t.pscvcs_gt_vote Then
+                If intZoneId = filterZoneId AndAlso providerParam.Items(scanGroupItem).Fields("GroupType").ValueLong(recordNumber) = pscvcs_groupType_t.PSCVCS_VOTING_GROUP Then
                     Return True
                 End If
 
@@ -1240,7 +1240,7 @@ Public Class clsScanGroups
         Dim channelMatches As IEnumerable(Of String) = From channelId In channelItem.RecordNumbers
                                                        Where channelItem.Fields("ZoneID").ValueLong(channelId) = zoneId AndAlso
                                                            profileIds.Contains(channelItem.Fields("ChannelNetworkIdUI").ValueLong(channelId))
-                                                       Select channelItem.Fields("DSDBM_CHANNEL_CHANNEL_NUMBER").ValueLong(channelId).ToString()
+                                                       Select channelNumber = channelItem.Fields("DSDBM_CHANNEL_CHANNEL_NUMBER").ValueLong(channelId).ToString()
 
         comboItems.AddRange(channelMatches)
         ' Callers take the first entry that is not yet used, so this order decides which
@@ -1521,7 +1521,7 @@ Public Class clsScanGroups
         If matchListIDs.Any Then
             groupMembers.Fields("DSDBM_GROUP_MEMBER_TYPE").ValueLong(recordNumber) = dsdbm_scanGroupMember_t.dsdbm_sgmt_vote
 
-            With provider.Items(dsdbm_items_main.dsdbm_global).Fields("DSDBM_GLOBAL_ALLOW_VOTE_IN_SCAN")
+            With provider.Items(dsdbm_items_main.DSDBM_ITEM_UI).Fields("DSDBM_GLOBAL_ALLOW_VOTE_IN_SCAN")
                 If .ValueLong(1) = Enum_Global.enumNO Then
                     .ValueLong(1) = Enum_Global.enumYES
                     userWasInformed = True
@@ -1960,7 +1960,7 @@ Public Class clsScanGroups
 
         objChannels = objTier.CurrentProvider.Items(dsdbm_items_main.dsdbm_cib_rec)
         ' The CIB record supplies the channel ID stored in GroupChannelUI.
-        intCibRecord = objChannels.FindMatch(New String() {"DSDBM_CIB_ZONE_ID", "DSDBM_CIB_CHANNEL_NUMBER"}, New Object() {lngZoneId, lngChannelNr})
+        intCibRecord = objChannels.FindMatch(New String() {"DSDBM_CIB_ZONE_ID", "DSDBM_CIB_CHANNEL_NUMBER"}, New Object() {lngZoneId, lngChannelNr}, MatchType.mtFirst)
 
         intChannelId = objTier.CurrentProvider.Items(dsdbm_items_main.dsdbm_cib_rec).Fields("CibChannelID").ValueLong(intCibRecord)
 
@@ -2247,7 +2247,7 @@ Public Class clsScanGroups
 
         currentGroupId = groupMembers.Fields("GroupIdTracker").ValueLong(1)
 
-        If groupScans.Fields("GroupType").ValueLong(1) = pscvcs_groupType_t.pscvcs_gt_vote Then
+        If groupScans.Fields("GroupType").ValueLong(1) = pscvcs_groupType_t.PSCVCS_VOTING_GROUP Then
             'If all members of the vote group are digital the preamble vote system is reset.
             profileId = FindMemberChannelProfileID(tier, zoneId, newChannelNumber)
             modulation = networkProfiles.Fields("DSDBM_NETWORK_MODULATION_TYPE").ValueLong(profileId)
@@ -2292,7 +2292,7 @@ Public Class clsScanGroups
         groupMembers = tier.CurrentProvider.Items(dsdbm_items_main.dsdbm_temp_group_member_rec)
         networkProfiles = tier.CurrentProvider.Items(dsdbm_items_main.dsdbm_network_profile)
 
-        If groupScans.Fields("GroupType").ValueLong(1) = pscvcs_groupType_t.pscvcs_gt_vote Then
+        If groupScans.Fields("GroupType").ValueLong(1) = pscvcs_groupType_t.PSCVCS_VOTING_GROUP Then
             isoModulation = True
 
             For grpMemb = 1 To groupMembers.RecordCount
@@ -2414,7 +2414,7 @@ Public Class clsScanGroups
     Public Function GetMaximumTalkgroupScanConventionalMembers(provider As Iprovider) As Integer
         ' This is the limit on conventional members, shared by the talkgroup and in-zone
         ' checks.
-        Return provider.Items(dsdbm_items_main.dsdbm_global).Fields("DSDBM_TALKGROUP_SCAN_MAX_CONV_MEMBERS").ValueLong(1)
+        Return provider.Items(dsdbm_items_main.DSDBM_ITEM_UI).Fields("DSDBM_TALKGROUP_SCAN_MAX_CONV_MEMBERS").ValueLong(1)
     End Function
 
     ''' <summary>Checks that at least one member of the scan group remains trunked.</summary>
@@ -2507,12 +2507,12 @@ Public Class clsScanGroups
     ''' when its profile changes to that type.
     ''' </summary>
     Public Sub OnChangeChannelProfileId(provider As Iprovider, recordNumber As Integer)
-        Dim channels As IdbItem = provider.Items(dsdbm_items_main.dsdbm_channel)
+        Dim channels As IdbItem = provider.Items(dsdbm_items_main.ditm_channels)
 
         Dim profileId As Integer = channels.Fields("ChannelNetworkIdUI").ValueLong(recordNumber)
         Dim modulation As cpapcv_networkModulationType_t = gobjLocalTier.ChannelProfile.GetProfileModulationTypeById(provider, profileId)
 
-        If modulation = cpapcv_networkModulationType_t.cpapcv_nmt_terminalRepeater Then
+        If modulation = cpapcv_networkModulationType_t.DSDBM_APCO_REPEATER_NETWORK Then
             channels.Fields("DSDBM_CHANNEL_IS_INZONE_SCAN_MEMBER").ValueLong(recordNumber) = enumNO
         End If
 
@@ -2576,7 +2576,7 @@ Public Class clsScanGroups
                                                  Where scanGroups.Fields("ScanType").ValueLong(scangroup) = pscvcs_scanType_t.pscvcs_st_inZoneGrp AndAlso
                                                      scangroupMembers.Fields("GroupRecordNumber").ValueLong(member) = scangroup - 1 AndAlso
                                                      scangroupMembers.Fields("GroupNextMemberRecordNum").ValueLong(member) > 0 AndAlso
-                                                     gobjLocalTier.Channels.GetChannelProfileModulationType(provider, scangroupMembers.Fields("GroupChannelRecordNum").ValueLong(member) + 1) = cpapcv_networkModulationType_t.cpapcv_nmt_trunked
+                                                     gobjLocalTier.Channels.GetChannelProfileModulationType(provider, scangroupMembers.Fields("GroupChannelRecordNum").ValueLong(member) + 1) = cpapcv_networkModulationType_t.DSDBM_APCO_P25_TRUNKED_NETWORK
                                                  Select member
 
         Return matches.Any()
@@ -2605,7 +2605,7 @@ Public Class clsScanGroups
     ''' option.
     ''' </summary>
     Public Function IsPriorityChannelEnabledForPriorityChannelOption(priorityChannelOption As cpcvgr_priorityChannelOption_t) As Boolean
-        If (priorityChannelOption = cpcvgr_priorityChannelOption_t.cpcvgr_pco_priorityChannel1 Or priorityChannelOption = cpcvgr_priorityChannelOption_t.cpcvgr_pco_bothPriorityChannels) Then
+        If (priorityChannelOption = cpcvgr_pco_priorityChannel1 Or priorityChannelOption = cpcvgr_pco_bothPriorityChannels) Then
             Return True
         Else
             Return False
@@ -2620,7 +2620,7 @@ Public Class clsScanGroups
     ''' priority or preset. The group change itself is made here.
     ''' </summary>
     Friend Function ValidateInZoneScanMemberChange(tier As Itier, newValue As pcapps_controlStatus_t, recordNumber As Integer) As Boolean
-        Dim channels As IdbItem = tier.CurrentProvider.Items(dsdbm_items_main.dsdbm_channel)
+        Dim channels As IdbItem = tier.CurrentProvider.Items(dsdbm_items_main.ditm_channels)
         Dim groups As IdbItem = tier.CurrentProvider.Items(dsdbm_items_main.dsdbm_scan_groups)
         Dim allGroups As IdbItem = tier.CurrentProvider.Items(dsdbm_items_main.dsdbm_rx_group_mgmt)
         Dim channelNumber As Integer
@@ -2637,8 +2637,8 @@ Public Class clsScanGroups
         channelProfileId = channels.Fields("ChannelNetworkIdUI").ValueLong(recordNumber)
         modulation = gobjLocalTier.ChannelProfile.GetProfileModulationTypeById(tier.CurrentProvider, channelProfileId)
 
-        If modulation = cpapcv_networkModulationType_t.cpapcv_nmt_terminalRepeater Then
-            If newValue = pcapps_controlStatus_t.pcapps_cs_on Then
+        If modulation = cpapcv_networkModulationType_t.DSDBM_APCO_REPEATER_NETWORK Then
+            If newValue = pcapps_controlStatus_t.PCAPPS_CONTROL_STATUS_YES Then
                 tier.Messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.CannotAddThisChannelAsAnInZoneScanGroupMemberAsItIsATerminalRepeaterChannel, MsgBoxStyle.Exclamation)
                 Return False
             End If
@@ -2657,7 +2657,7 @@ Public Class clsScanGroups
         ' This counts flagged rows in the channel item, which holds the zone being edited.
         currentInZoneMembers = (From record In channels.RecordNumbers Where channels.Fields("DSDBM_CHANNEL_IS_INZONE_SCAN_MEMBER").ValueLong(record) = enumYES Select record)
 
-        If newValue = pcapps_controlStatus_t.pcapps_cs_on Then
+        If newValue = pcapps_controlStatus_t.PCAPPS_CONTROL_STATUS_YES Then
 
             If currentInZoneMembers.Count() >= maxInzoneScanMember Then
                 tier.Messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.Only_Tk0_ChannelsCanBeMembersInAnInzoneScanGroup, MsgBoxStyle.Exclamation, CStr(maxInzoneScanMember))
@@ -2670,7 +2670,7 @@ Public Class clsScanGroups
 
             ' A trunked member matters only when priority scanning is on. Then both priority
             ' channels must already be trunked, or the user confirms the reset.
-            If modulation = cpapcv_networkModulationType_t.cpapcv_nmt_trunked Then
+            If modulation = cpapcv_networkModulationType_t.DSDBM_APCO_P25_TRUNKED_NETWORK Then
                 prioritesEnabled = IsPriorityChannelEnabledForPriorityChannelOption(groups.Fields("PriorityScan").ValueLong(currentScanGroupRecord)) Or
                     IsPriorityChannelEnabledForPriorityChannelOption(groups.Fields("DualPriorityScan").ValueLong(currentScanGroupRecord))
             Else
@@ -2751,7 +2751,7 @@ Public Class clsScanGroups
     Friend Sub InZoneScanMemberChanged(tier As Itier, oldValue As pcapps_controlStatus_t, recordNumber As Integer)
         Dim groups As IdbItem = tier.CurrentProvider.Items(dsdbm_items_main.dsdbm_scan_groups)
         Dim allGroups As IdbItem = tier.CurrentProvider.Items(dsdbm_items_main.dsdbm_rx_group_mgmt)
-        Dim channelItem As IdbItem = tier.CurrentProvider.Items(dsdbm_items_main.dsdbm_channel)
+        Dim channelItem As IdbItem = tier.CurrentProvider.Items(dsdbm_items_main.ditm_channels)
         Dim activeZoneId As Integer
         Dim channelNumber As Integer
         Dim matches As IEnumerable(Of Integer)
@@ -2769,7 +2769,7 @@ Public Class clsScanGroups
         activeZoneId = channelItem.Fields("ZoneId").ValueLong(recordNumber)
         channelNumber = channelItem.Fields("DSDBM_CHANNEL_CHANNEL_NUMBER").ValueLong(recordNumber)
 
-        If oldValue = pcapps_controlStatus_t.pcapps_cs_on Then
+        If oldValue = pcapps_controlStatus_t.PCAPPS_CONTROL_STATUS_YES Then
             UpdateInZonePresetAndPriority(tier.CurrentProvider, groups, activeZoneId, channelNumber, True)
             UpdateInZonePresetAndPriority(tier.CurrentProvider, allGroups, activeZoneId, channelNumber, True)
         Else
@@ -2833,7 +2833,7 @@ Public Class clsScanGroups
         Dim groupId As Integer = groups.Fields("GroupIDTracker").ValueLong(inZoneRecordNumber)
         Dim memberSummary As ScanGroupMemberSummary = GetScanGroupMemberSummary(tier.CurrentProvider, groupId)
 
-        If gobjLocalTier.Channels.IsTrunkingChannelRecord(tier, channelRecordNumber, dsdbm_items_main.dsdbm_channel) Then
+        If gobjLocalTier.Channels.IsTrunkingChannelRecord(tier, channelRecordNumber, dsdbm_items_main.ditm_channels) Then
 
             If memberSummary.ConventionalChannelCount > memberSummary.MaximumConventionalChannels Then
                 tier.Messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.CannotChangeTrunkedChannelToInZoneMemberAsMaximumHasBeenReached, MsgBoxStyle.Exclamation, {memberSummary.MaximumConventionalChannels.ToString()})
@@ -2922,11 +2922,11 @@ Public Class clsScanGroups
         Dim groupScans As IdbItem = tier.CurrentProvider.Items(dsdbm_items_main.dsdbm_scan_groups)
         Dim currentValue As pscvcs_groupType_t = CType(groupScans.Fields("GroupType").ValueLong(recordNumber), pscvcs_groupType_t)
 
-        If newValue = pscvcs_groupType_t.pscvcs_gt_vote Then
+        If newValue = pscvcs_groupType_t.PSCVCS_VOTING_GROUP Then
             If Not OnChangeScanGroupToVoteGroup(tier, delegateTier, recordNumber) Then
                 Return False
             End If
-        ElseIf currentValue = pscvcs_groupType_t.pscvcs_gt_vote Then
+        ElseIf currentValue = pscvcs_groupType_t.PSCVCS_VOTING_GROUP Then
             If Not OnChangeVoteGroupToScan(tier, recordNumber) Then
                 Return False
             End If
@@ -3063,7 +3063,7 @@ Public Class clsScanGroups
 
         ' Allow-vote-in-scan cannot be switched off while any scan group, including the one
         ' being edited, has a vote group member.
-        If newValue = dsdbm_enable_t.dsdbm_e_no AndAlso gobjLocalTier.ScanGroups.VoteGroupsInScanGroups(tier.CurrentProvider, True) Then
+        If newValue = dsdbm_enable_t.DSDBM_DISABLED AndAlso gobjLocalTier.ScanGroups.VoteGroupsInScanGroups(tier.CurrentProvider, True) Then
 
             Dim label As String = tier.Messenger.GetFieldLabel("DSDBM_GLOBAL_ALLOW_VOTE_IN_SCAN")
             tier.Messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.VoteGroupsInScanGroupsRequires_Tk0_ToBeChecked, MsgBoxStyle.Exclamation, label)

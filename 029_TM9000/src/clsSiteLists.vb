@@ -48,7 +48,7 @@ Class clsSiteLists
 
     Protected Overrides ReadOnly Property ListLabelType As dsdbm_alphaLabelType_t
         Get
-            Return dsdbm_alphaLabelType_t.DSDBM_APCO_SITE_LIST_VFIELD_LABEL
+            Return dsdbm_alphaLabelType_t.DSDBM_ALT_APCO_SITELIST_SET
         End Get
     End Property
 
@@ -90,7 +90,7 @@ Class clsSiteLists
 
     Protected Overrides ReadOnly Property MemberLabelType As dsdbm_alphaLabelType_t
         Get
-            Return dsdbm_alphaLabelType_t.DSDBM_APCO_SITE_ID_VFIELD_LABEL
+            Return dsdbm_alphaLabelType_t.DSDBM_ALT_APCO_SITEID
         End Get
     End Property
 
@@ -478,7 +478,7 @@ Class clsSiteLists
             Else
                 ' Every member matching the list, site and RFSS ID is deleted, so repeated records
                 ' with the same key go together.
-                If .Items(dsdbm_items_main.DSDBM_APCO_SITELIST_MEMBER_ITEM).FindMatches(New String() {"DSDBM_APCO_SITE_LIST_ID", "DSDBM_APCO_SITE_ID", "DSDBM_APCO_RFSS_ID"}, New Integer() {intSiteListSetId, intSiteID, intRFSSID}, siteListNrs) Then
+                If .Items(dsdbm_items_main.DSDBM_APCO_SITELIST_MEMBER_ITEM).FindMatches(New String() {"DSDBM_APCO_SITE_LIST_ID", "DSDBM_APCO_SITE_ID", "DSDBM_APCO_RFSS_ID"}, New Object() {intSiteListSetId, intSiteID, intRFSSID}, siteListNrs) Then
                     For Each siteListMemberRecordNum In siteListNrs
                         .Items(dsdbm_items_main.DSDBM_APCO_SITELIST_MEMBER_ITEM).DeleteRecord(siteListMemberRecordNum)
                     Next
@@ -508,7 +508,7 @@ Class clsSiteLists
             'Handle DorteTia
             arrFields(0) = .Items(dsdbm_items_main.DSDBM_APCO_SITELIST_MEMBER_ITEM).Fields("DSDBM_APCO_SITE_LIST_ID")
             arrFields(1) = .Items(dsdbm_items_main.DSDBM_APCO_SITELIST_MEMBER_ITEM).Fields("DSDBM_APCO_SITE_ID")
-            .Items(dsdbm_items_main.DSDBM_APCO_SITELIST_MEMBER_ITEM).SortValuesByField(arrFields)
+            .Items(dsdbm_items_main.DSDBM_APCO_SITELIST_MEMBER_ITEM).SortValuesByField(arrFields, -1)
             'Handle DorteTia
             intCurrentSiteListSetRecord = .Field("1107.DSDBM_APCO_CURRENT_SITELIST_SET_RECORD").ValueLong(1)
             ' Rebuilds the grid rows from the sorted members of the current list.
@@ -613,7 +613,7 @@ Class clsSiteLists
 
 
                         With .Items(dsdbm_items_main.DSDBM_APCO_SITELIST_MEMBER_ITEM)
-                            Call .SortValuesByField(idxFields)
+                            Call .SortValuesByField(idxFields, -1)
                         End With
                     End If
                     'clear the virtual items
@@ -799,7 +799,7 @@ Class clsSiteLists
                 ' Now that we know the Virtual Site ID  and RFSS ID is different we need to see if we 
                 ' aleady have that is allowed (uniqueness contraint) in our list for 
                 ' site ID has the changed site id
-                If siteListMemberDataItem.FindMatch(New String() {"DSDBM_APCO_SITE_LIST_ID", "DSDBM_APCO_SITE_ID", "DSDBM_APCO_RFSS_ID"}, New Object() {intSiteSetID, varTempValue, varRFSSID}, MatchType.IdbExactMatch) > 0 Then
+                If siteListMemberDataItem.FindMatch(New String() {"DSDBM_APCO_SITE_LIST_ID", "DSDBM_APCO_SITE_ID", "DSDBM_APCO_RFSS_ID"}, New Object() {intSiteSetID, varTempValue, varRFSSID}, MatchType.mtFirst) > 0 Then
                     'Site id already exist 
                     Call tier.Messenger.MsgBox(Resources.ThisCombinationOfSiteIdAndRfssIdAlreadyExistsForASiteListMemberPleaseChooseAnotherId, vbExclamation)
                     Exit Function
@@ -939,7 +939,7 @@ Class clsSiteLists
                 ' Now that we know the Virtual RFSS ID is different we need to see if we 
                 ' aleady have that is allowed (uniqueness contraint) in our list for 
                 ' site ID has the changed site id
-                If siteListMemberDataItem.FindMatch(New String() {"DSDBM_APCO_SITE_LIST_ID", "DSDBM_APCO_SITE_ID", "DSDBM_APCO_RFSS_ID"}, New Object() {intSiteSetID, intSiteID, newValue}, MatchType.IdbExactMatch) > 0 Then
+                If siteListMemberDataItem.FindMatch(New String() {"DSDBM_APCO_SITE_LIST_ID", "DSDBM_APCO_SITE_ID", "DSDBM_APCO_RFSS_ID"}, New Object() {intSiteSetID, intSiteID, newValue}, MatchType.mtFirst) > 0 Then
                     'Site id already exist 
                     Call tier.Messenger.MsgBox(Resources.ThisCombinationOfSiteIdAndRfssIdAlreadyExistsForASiteListMemberPleaseChooseAnotherId, MsgBoxStyle.Exclamation)
                 Else
@@ -1150,7 +1150,7 @@ Class clsSiteLists
                 ' The member item is re-sorted by list ID and site ID after every add.
                 duplicateName(1) = .Field("214.DSDBM_APCO_SITE_ID")
                 With .Items(dsdbm_items_main.DSDBM_APCO_SITELIST_MEMBER_ITEM)
-                    Call .SortValuesByField(duplicateName)
+                    Call .SortValuesByField(duplicateName, -1)
                 End With
                 ProcessNewSiteID = True
             End If
@@ -1181,7 +1181,7 @@ Class clsSiteLists
 
         'Current ID is already used in the site list - this should only happen with discrepancy between the two
         For poolRecord = 1 To poolDataItem.MaxRecords
-            If poolDataItem.FindMatch("DSDBM_APCO_VIRTUAL_SITE_ID", poolRecord, MatchType.IdbExactMatch) = 0 Then
+            If poolDataItem.FindMatch("DSDBM_APCO_VIRTUAL_SITE_ID", poolRecord, MatchType.mtFirst) = 0 Then
                 GenerateSiteListId = poolRecord
                 Exit Function
             End If

@@ -1,4 +1,3 @@
-Imports DorteTia.VBLibrary
 Imports T8200
 Imports Types
 Imports XpaCore
@@ -29,8 +28,8 @@ Public Class clsTM9000ProvOwn
     Private Sub MapFromControlHead(ByVal provider As Iprovider)
         If provider.colPartitions.Count > 1 Then
             gobjLocalTier.ControlHead.MapUIPrefsFromControlHead(provider)
-            gobjLocalTier.ControlHead.MapItemFromControlHead(provider, dsdbm_items_main.GARTENO_NDF_RSSI_SCALE_COEFFICIENT, dsdbm_items_head.GARTENO_NDF_RSSI_SCALE_COEFFICIENT, False)
-            gobjLocalTier.ControlHead.MapItemFromControlHead(provider, dsdbm_items_main.DSDBM_TRANSMIT_OFF_TIMER, dsdbm_items_head.TX_OFF_TIMER, False)
+            gobjLocalTier.ControlHead.MapItemFromControlHead(provider, dsdbm_items_main.GARTENO_NDF_RSSI_SCALE_COEFFICIENT, GARTENO_NDF_RSSI_SCALE_COEFFICIENT, False)
+            gobjLocalTier.ControlHead.MapItemFromControlHead(provider, dsdbm_items_main.DSDBM_TRANSMIT_OFF_TIMER, TX_OFF_TIMER, False)
 
         End If
     End Sub
@@ -44,9 +43,9 @@ Public Class clsTM9000ProvOwn
             gobjLocalTier.ControlHead.MapUIPrefsToControlHead(provider)
 
             gobjLocalTier.ControlHead.MapItemToControlHead(provider, dsdbm_items_main.GARTENO_NDF_RSSI_SCALE_COEFFICIENT,
-                                                            dsdbm_items_head.GARTENO_NDF_RSSI_SCALE_COEFFICIENT, False)
+                                                            GARTENO_NDF_RSSI_SCALE_COEFFICIENT, False)
             gobjLocalTier.ControlHead.MapItemToControlHead(provider, dsdbm_items_main.DSDBM_TRANSMIT_OFF_TIMER,
-                                                            dsdbm_items_head.TX_OFF_TIMER, False)
+                                                            TX_OFF_TIMER, False)
 
         End If
     End Sub
@@ -83,13 +82,13 @@ Public Class clsTM9000ProvOwn
     ''' </summary>
     Public Function GetBandDesc(ByVal objProvider As Iprovider) As String Implements IproviderOwner.GetBandDesc
         'gets the band description for the frequency range label
-        Dim BandLimit As ChanBandLimits
+        Dim BandLimit As T9000.ChanBandLimits
 
-        BandLimit = mod9000BandLimits.GetBandLimitsByBandEnum(objProvider.Item(dsdbm_items_main.DSDBM_BAND).ValueLong(1))
+        BandLimit = T9000.mod9000BandLimits.GetBandLimitsByBandEnum(objProvider.Field("34.Band").ValueLong(1))
         Return Left(BandLimit.Display, 2)
     End Function
 
-    Public Function BackwardsCompatibility(ByVal objTier As Itier, ByVal SourceKey As String, ByVal SourceProvider As Iprovider, ByVal DestKey As String, ByVal destProvider As Iprovider, ByVal blnLastBackwardsCompatibilityCall As Boolean) As Boolean Implements IproviderOwner.BackwardsCompatibility
+    Public Function BackwardsCompatibility(ByVal objTier As Itier, ByVal SourceKey As String, ByVal SourceProvider As Iprovider, ByVal DestKey As String, ByVal destProvider As Iprovider, ByVal blnLastBackwardsCompatibilityCall As Boolean) As Boolean Implements IproviderOwner.RunBackwardsCompatibility
         ' This function is called for each UIID that has a backwards compatibility group ID.
         ' blnLastBackwardsCompatibilityCall should be true on the last call from a clone to another tier.
         ' This ensures that any post-clone is done after all fields and records have been cloned.
@@ -129,7 +128,7 @@ Public Class clsTM9000ProvOwn
         gobjLocalTier.TwoToneSignalling.CorrectTwoToneConfiguration(_primaryTier)
 
         ' Overwrites whatever was read on every read, so no other stored value reaches the UI.
-        _primaryTier.CurrentProvider.Item(dsdbm_items_main.GpsPollResponseChannelType).ValueLong(1) = 0 'only allowed option
+        _primaryTier.CurrentProvider.Field("DSDBM_GPS_POLL_RESPONSE_CHANNEL_TYPE").ValueLong(1) = 0 'only allowed option
         gobjLocalTier.DTMF.OnPostReadProcessing(_primaryTier)
 
         gobjLocalTier.DatabaseLog.PopulateVirtualLogItem(_primaryTier)
@@ -335,7 +334,7 @@ Public Class clsTM9000ProvOwn
     Implements IproviderOwner.GetCurrentFrequencyRanges
         'this routine will fill the variables with the current frequency range minimum,maximum, and divisor
         Dim Band As Integer
-        Band = _primaryTier.CurrentProvider.Item(dsdbm_items_main.DSDBM_BAND).ValueLong(1)
+        Band = _primaryTier.CurrentProvider.Field("34.Band").ValueLong(1)
         GetFrequencyRanges(Band, RxMin, RxMax, TxMin, TxMax, Divisor)
     End Sub
 
@@ -346,9 +345,9 @@ Public Class clsTM9000ProvOwn
     Public Sub GetFrequencyRanges(ByRef Band As Integer, ByRef RxMin As Integer, ByRef RxMax As Integer, ByRef TxMin As Integer, ByRef TxMax As Integer, ByRef Divisor As String) _
     Implements IproviderOwner.GetFrequencyRanges
         'this routine will fill the variables with the frequency range minimums,maximums and divisor, passed a band enum
-        Dim BandLimit As ChanBandLimits
+        Dim BandLimit As T9000.ChanBandLimits
 
-        BandLimit = mod9000BandLimits.GetBandLimitsByBandEnum(Band).Clone
+        BandLimit = T9000.mod9000BandLimits.GetBandLimitsByBandEnum(Band).Clone
         RxMin = BandLimit.FreqMin
         RxMax = BandLimit.FreqMax
         TxMin = BandLimit.FreqMin

@@ -4,7 +4,6 @@ Option Infer On
 
 Imports T8200
 Imports TM9000.modTierSupport
-Imports Garteno.Utilities.Framework
 Imports Garteno.XpaPublicInterface
 Imports TerminalSupportSoftwareResources
 
@@ -49,7 +48,7 @@ Public Class clsTM9000Tier
 
         ' InitBandLimits has already run in Initialize. This only narrows the limits to the
         ' active tier's name, and it needs mobjTierInfo to be set.
-        Call mod9000BandLimits.UpdateBandLimits(mobjTierInfo.TierName)
+        Call T9000.mod9000BandLimits.UpdateBandLimits(mobjTierInfo.TierName)
 
         ' Both subcomponents get this tier as primary and the delegate as fallback. They are
         ' set up before the delegate is told to act for this tier.
@@ -96,7 +95,7 @@ Public Class clsTM9000Tier
 
         mstrTierName = tierName
         mobjMsg = messenger
-        mod9000BandLimits.InitBandLimits()
+        T9000.mod9000BandLimits.InitBandLimits()
 
         ' Instantiate the subcomponents
         mobjProvOwner = New TM9000.clsTM9000ProvOwn
@@ -164,7 +163,7 @@ Public Class clsTM9000Tier
     ''' A new array is built on every read, so callers can change it without affecting other
     ''' callers.
     ''' </summary>
-    Public ReadOnly Property UserInterfaceDatFiles As String()
+    Public ReadOnly Property UserInterfaceDatFiles As String() Implements Itier.UserInterfaceDatFiles
         Get
             Return New String() {"TM9000_UI_U.dat", "TP9000_UI_U.dat"}
         End Get
@@ -286,7 +285,7 @@ Public Class clsTM9000Tier
         End Select
     End Function
 
-    Public Sub ResetProgIOStrings() Implements Itier.ResetProgIOStrings
+    Public Sub ResetProgIOStrings()
         ' This invalidates the shared ProgIO state on gobjLocalTier, not mobjCurrentProgIO.
         gobjLocalTier.ProgIO.InvalidateState()
     End Sub
@@ -329,7 +328,7 @@ Public Class clsTM9000Tier
                 End If
 
                 'Release the band limits
-                mod9000BandLimits.DisposeBandLimits()
+                T9000.mod9000BandLimits.DisposeBandLimits()
 
                 ' Shared local tier support is reset only on an explicit Dispose, not when
                 ' disposing is False.
@@ -398,8 +397,8 @@ Public Class clsTM9000TierValidator
         Return modvalTM9000PermitOpenForm.PermissionToOpenFormByFormName(formName, _primaryTier)
     End Function
 
-    Public Function ExecuteByTriggerID(ByVal triggerID As String, ByVal recordNumber As Integer) As Boolean Implements Types.ItierValidator.ExecuteByTriggerID
-        Return modvalTM9000Trigger.ExecuteByTriggerID(triggerID, recordNumber, _primaryTier, _delegateTier)
+    Public Function ExecuteByTriggerID(ByVal triggerID As String, ByVal recordNumber As Integer, ParamArray arguments As Object()) As Boolean Implements Types.ItierValidator.ExecuteByTriggerID
+        Return modvalTM9000Trigger.ExecuteByTriggerID(triggerID, recordNumber, _primaryTier, _delegateTier, arguments)
     End Function
 
     ''' <summary>
@@ -607,6 +606,17 @@ Public Class clsTM9000TierValidator
             _validator = objNewValidator
         End Set
     End Property
+
+    ''' <summary>
+    ''' The screens' grids take their room from the delegate.
+    ''' </summary>
+    Public Function HowManyRowsCanBeAddedToGrid(ByVal gridId As String) As Integer Implements ItierValidator.HowManyRowsCanBeAddedToGrid
+        Return _delegateTier.Validator.HowManyRowsCanBeAddedToGrid(gridId)
+    End Function
+
+    Public Sub AddSideEffect(ByVal sideEffect As Action) Implements ItierValidator.AddSideEffect
+        _validator.AddSideEffect(sideEffect)
+    End Sub
 
 #End Region
 

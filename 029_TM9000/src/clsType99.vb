@@ -1,10 +1,5 @@
-Imports DorteTia.VBLibrary
 Imports ComVectorLib1
-Imports T8200.Common
 Imports T8200
-Imports T8200.CommonObjectList
-Imports T8200.Common.Global_Renamed
-Imports T8200.clsUistate
 Imports Garteno.XpaPublicInterface
 Imports Garteno.Utilities
 Imports TerminalSupportSoftwareResources
@@ -290,7 +285,7 @@ Friend Class clsType99
 
                         'find all occurrences of this networkID
                         Dim xUpgradeVectorIndices() As Integer
-                        If .FindMatches(New String() {"T99NetworkID"}, New Integer() {xUpgradeNetId}, xUpgradeVectorIndices) Then
+                        If .FindMatches(New String() {"T99NetworkID"}, New Object() {xUpgradeNetId}, xUpgradeVectorIndices) Then
                             ' The first match is the record that survives and gets corrected.
                             xRecordIndex = xUpgradeVectorIndices(0)
 
@@ -628,7 +623,7 @@ Friend Class clsType99
 
                 'does the record exist ?
                 If xItem37.FindMatches(New String() {"T99NetworkID"}, _
-                                       New Integer() {lngProfileId}, xVectorIndices) Then
+                                       New Object() {lngProfileId}, xVectorIndices) Then
                     For xVectorIndex = xVectorIndices.Length - 1 To 0 Step -1
                     Next
                 End If
@@ -755,9 +750,9 @@ Friend Class clsType99
         ' Both supported formats default to the localized "0". Any other format throws
         ' ArgumentException.
         Select Case eformat
-            Case pcapps_t99tableformat_t.pcapps_t99tableformat_16tones
+            Case pcapps_t99tableformat_t.PCAPPS_T99_MOTOROLA
                 Return CommonGlobals.LocalizeString("0")
-            Case pcapps_t99tableformat_t.pcapps_t99tableformat_9tones
+            Case pcapps_t99tableformat_t.PCAPPS_T99_COMNET
                 Return CommonGlobals.LocalizeString("0")
             Case Else
                 Throw New ArgumentException("Unsupported format " & eformat.ToString())

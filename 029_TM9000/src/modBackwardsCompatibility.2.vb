@@ -50,7 +50,7 @@ Partial Module modBackwardsCompatibility
         For Each idbLastTorsoPartition In objDestProvider.colPartitions
             ' Every destination partition is stamped with the destination version before any
             ' mapping. The stamp is therefore already in place when a later check returns False.
-            idbLastTorsoPartition.Items(dsdbm_items_head.DSDBM_ITEM_DATABASEVERSION).Fields("Databaseversion").ValueLong(1) = CInt(strShortDestKey)
+            idbLastTorsoPartition.Items(DSDBM_ITEM_DATABASEVERSION).Fields("Databaseversion").ValueLong(1) = CInt(strShortDestKey)
         Next
 
         'Perform backwards compatibility accommodation between
@@ -118,7 +118,7 @@ Partial Module modBackwardsCompatibility
                 ' upgrade.
                 If tier.CurrentTierInfo.TierName = "TP9000" Then
                     'this is a new field that gets defaulted in at 253
-                    objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_SECURITY_SETTINGS).Fields("DSDBM_SECURITY_LOCK_SETTING").ValueLong(1) = 0
+                    objDestProvider.Items(DSDBM_ITEM_SECURITY_SETTINGS).Fields("DSDBM_SECURITY_LOCK_SETTING").ValueLong(1) = 0
                     MapSelectorsToMrBlue(objSrcProvider, objDestProvider)
                 End If
 
@@ -129,12 +129,12 @@ Partial Module modBackwardsCompatibility
                 ScrollLskKeyMenuFromBlue(objSrcProvider, objDestProvider)
                 MenuFromBlue(objSrcProvider, objDestProvider)
                 gobjLocalTier.KeySettings.MapFromBlue(objSrcProvider, objDestProvider)
-                With objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_ALPHA_LABELS).Fields("DSDBM_ALPHA_LABEL_TYPE")
+                With objDestProvider.Items(DSDBM_ITEM_ALPHA_LABELS).Fields("DSDBM_ALPHA_LABEL_TYPE")
                     .ReplaceLong(41, 0)
                     .ReplaceLong(40, 0)
                 End With
                 If (tier.TierName = "TM9000") Then
-                    With objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_16WAY_ZONES)
+                    With objDestProvider.Items(DSDBM_ITEM_16WAY_ZONES)
                         Dim intItemNum As Integer
                         ' The 16-way zones are padded up to MinRecords. The record numbered 1 gets
                         ' label reference 0 and every other added record gets 1, and each position
@@ -146,7 +146,7 @@ Partial Module modBackwardsCompatibility
                             .Fields("DSDBM_16_WAY_POSITION").ValueLong(intItemNum) = intItemNum
                         End While
                     End With
-                    With objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_16WAY_SELECTOR_MODE)
+                    With objDestProvider.Items(DSDBM_ITEM_16WAY_SELECTOR_MODE)
                         .AddRecord()
                         ' The zone label reference is written to record 1, whatever record number
                         ' AddRecord returned.
@@ -156,7 +156,7 @@ Partial Module modBackwardsCompatibility
                 MapEditableScanGroupsFromMrBlue(objSrcProvider, objDestProvider)
                 MapStandardsComplianceFromMrBlue(objSrcProvider, objDestProvider)
                 ' DataCCDIPort is set to 1 on every 253->244 downgrade, whatever the source held.
-                objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_SERIAL).Fields("DataCCDIPort").ValueLong(1) = 1
+                objDestProvider.Items(DSDBM_ITEM_SERIAL).Fields("DataCCDIPort").ValueLong(1) = 1
                 If tier.CurrentTierInfo.TierName = "TP9000" Then
                     MapSelectorsFromMrBlue(objSrcProvider, objDestProvider)
                 End If
@@ -215,15 +215,15 @@ Partial Module modBackwardsCompatibility
 
             Case "TM9000.0257->TM9000.0256", "TP9000.0257->TP9000.0256"
                 ' A count of 513 channels or more fails; 512 passes.
-                If (objSrcProvider.Items(dsdbm_items_head.DSDBM_ITEM_CHANNEL).RecordCount > 512) Then
+                If (objSrcProvider.Items(DSDBM_ITEM_CHANNEL).RecordCount > 512) Then
                     Dim strCheck As String = TerminalSupportSoftwareResources.Properties.Resources.TheDatabaseVersionYouAreTryingToSaveOrProgramOnlySupportsUpTo512ChannelsInTotaldeleteSomeChannelsToM
                     tier.Messenger.MsgBox(strCheck, MsgBoxStyle.Exclamation)
                     Return False
                 End If
                 ' Any unit ID or call ID from 10000000 to 16777215 fails, and 9999999 passes. Or
                 ' evaluates both searches even when the first one matches.
-                If (objSrcProvider.Items(dsdbm_items_head.DSDBM_ITEM_OPTIONS).Fields("DSDBM_NETWORK_APCO_UNIT_ID").FindMatchesRangeLong(10000000, 16777215, arrPtr) Or _
-                    objSrcProvider.Items(dsdbm_items_head.DSDBM_ITEM_CONV_CHAN_INFO).Fields("DSDBM_APCO_CALL_ID").FindMatchesRangeLong(10000000, 16777215, arrPtr)) Then
+                If (objSrcProvider.Items(DSDBM_ITEM_OPTIONS).Fields("DSDBM_NETWORK_APCO_UNIT_ID").FindMatchesRangeLong(10000000, 16777215, arrPtr) Or _
+                    objSrcProvider.Items(DSDBM_ITEM_CONV_CHAN_INFO).Fields("DSDBM_APCO_CALL_ID").FindMatchesRangeLong(10000000, 16777215, arrPtr)) Then
 
                     Dim strCheck As String = TerminalSupportSoftwareResources.Properties.Resources.P25RadioIdCallUnitIdOrInhibitUninhibitRxIdCannotHaveValueGreaterThan9999999ForThisDatabaseVersion
                     tier.Messenger.MsgBox(strCheck, MsgBoxStyle.Exclamation)
@@ -242,35 +242,35 @@ Partial Module modBackwardsCompatibility
                 gobjLocalTier.MenuEdit.RebuildMenu(objDestProvider)
                 ' eu keeps the 0260 source custom labels item so the 265->266 step can put those
                 ' records back after the 0265 format has dropped them.
-                eu = objSrcProvider.Items(dsdbm_items_head.DSDBM_ITEM_CUSTOM_LABELS)
+                eu = objSrcProvider.Items(DSDBM_ITEM_CUSTOM_LABELS)
 
             Case "TM9000.0265->TM9000.0260", "TP9000.0265->TP9000.0260"
                 Dim strCheck As String = String.Empty
                 ' The Repeater and GPS info menu entries only raise a warning, and the conversion
                 ' continues. These checks read tier.CurrentProvider rather than objSrcProvider.
-                If gobjLocalTier.MenuEdit.IsMenuActionEnabled(tier.CurrentProvider, dsdbm_items_head.DSDBM_ITEM_MENU, 1, uichwm_menuActionId_t.UICHWM_MENU_ACTION_ID_16WAY_GROUP, uichwm_menuActionId_t.UICHWM_MENU_ACTION_ID_REPEATER) Then
+                If gobjLocalTier.MenuEdit.IsMenuActionEnabled(tier.CurrentProvider, DSDBM_ITEM_MENU, 1, uichwm_menuActionId_t.UICHWM_MENU_ACTION_ID_16WAY_GROUP, uichwm_menuActionId_t.UICHWM_MENU_ACTION_ID_REPEATER) Then
                     strCheck = TerminalSupportSoftwareResources.Properties.Resources.TheDatabaseVersionYouAreTryingToSaveOrProgramDoesNotSupportTheMenuEntryRepeaterItWillBeRemov
                     tier.Messenger.MsgBox(strCheck, MsgBoxStyle.Exclamation)
                 End If
-                If gobjLocalTier.MenuEdit.IsMenuActionEnabled(tier.CurrentProvider, dsdbm_items_head.DSDBM_ITEM_MENU, 1, uichwm_menuActionId_t.UICHWM_MENU_ACTION_ID_16WAY_GROUP, uichwm_menuActionId_t.UICHWM_MENU_ACTION_ID_GPSINFO) Then
+                If gobjLocalTier.MenuEdit.IsMenuActionEnabled(tier.CurrentProvider, DSDBM_ITEM_MENU, 1, uichwm_menuActionId_t.UICHWM_MENU_ACTION_ID_16WAY_GROUP, uichwm_menuActionId_t.UICHWM_MENU_ACTION_ID_GPSINFO) Then
                     strCheck = TerminalSupportSoftwareResources.Properties.Resources.TheDatabaseVersionYouAreTryingToSaveOrProgramDoesNotSupportTheMenuEntryGpsInfoItWillBeRemovedFromTheM
                     tier.Messenger.MsgBox(strCheck, MsgBoxStyle.Exclamation)
                 End If
 
                 ' Any one of these six function key assignments stops the downgrade. Or evaluates
                 ' all six lookups.
-                If DirectCast(gobjLocalTier.KeySettings, CommonTier.FunctionKeys).IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FUNCTIONKEY_DUAL_BODY_MODE, "") Or _
-                    DirectCast(gobjLocalTier.KeySettings, CommonTier.FunctionKeys).IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FUNCTIONKEY_SINGLE_BODY_MODE, "") Or _
-                    DirectCast(gobjLocalTier.KeySettings, CommonTier.FunctionKeys).IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FUNCTIONKEY_DUALSINGLE_BODY_MODE_SWITCH, "") Or _
-                    DirectCast(gobjLocalTier.KeySettings, CommonTier.FunctionKeys).IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FUNCTIONKEY_ACTIVE_RADIO, "") Or _
-                    DirectCast(gobjLocalTier.KeySettings, CommonTier.FunctionKeys).IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FUNCTIONKEY_GPSDISP, "") Or _
-                    DirectCast(gobjLocalTier.KeySettings, CommonTier.FunctionKeys).IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FUNCTIONKEY_CHANNEL_SELECT_00, "") Then
+                If DirectCast(gobjLocalTier.KeySettings, CommonTier.FunctionKeys).IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FK_DUAL_BODY_MODE) Or _
+                    DirectCast(gobjLocalTier.KeySettings, CommonTier.FunctionKeys).IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FK_SINGLE_BODY_MODE) Or _
+                    DirectCast(gobjLocalTier.KeySettings, CommonTier.FunctionKeys).IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FK_DUAL_SINGLE_BODY_MODE) Or _
+                    DirectCast(gobjLocalTier.KeySettings, CommonTier.FunctionKeys).IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FK_ACTIVE_RADIO_SELECTION) Or _
+                    DirectCast(gobjLocalTier.KeySettings, CommonTier.FunctionKeys).IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FK_GPS_DISPLAY_TOGGLE) Or _
+                    DirectCast(gobjLocalTier.KeySettings, CommonTier.FunctionKeys).IsFunctionAssignedToKey(tier.CurrentProvider, PCAPPS_FUNCTIONKEY_CHANNEL_SELECT_00) Then
 
                     strCheck = TerminalSupportSoftwareResources.Properties.Resources.TheFollowingFunctionKeySettingsOfDualBodyModeSingleBodyModeDualsingleBodyModeSwitchActiveRadioGpsDisp
                     tier.Messenger.MsgBox(strCheck, MsgBoxStyle.Exclamation)
                     Return False
                 End If
-                With objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_CONFIG_IO)
+                With objDestProvider.Items(DSDBM_ITEM_CONFIG_IO)
                     ' A repeater input action or a leader indicator output action stops the
                     ' downgrade before the menu is rebuilt.
                     If (.Fields("DigitalIOInputActivationAction").FindMatchesLong(dcdio_inputState_t.DCDIO_CONFIG_I_REPEATER, arrPtr)) Or (.Fields("DigitalIOInputDeactivationAction").FindMatchesLong(dcdio_inputState_t.DCDIO_CONFIG_I_REPEATER, arrPtr)) Then
@@ -278,7 +278,7 @@ Partial Module modBackwardsCompatibility
                         tier.Messenger.MsgBox(strCheck, MsgBoxStyle.Exclamation)
                         Return False
                     End If
-                    If (objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_CONFIG_IO_OUTPUT).Fields("DigitalIOOutputAction").FindMatchesLong(dcdio_outputState_t.DCDIO_CONFIG_O_RADIO_IS_LEADER_IND, arrPtr)) Then
+                    If (objDestProvider.Items(DSDBM_ITEM_CONFIG_IO_OUTPUT).Fields("DigitalIOOutputAction").FindMatchesLong(dcdio_outputState_t.DCDIO_CONFIG_O_RADIO_IS_LEADER_IND, arrPtr)) Then
                         strCheck = TerminalSupportSoftwareResources.Properties.Resources.RadioIsMasterIsNotSupportedAsAnDigitalIoOutputActionForThisDatabaseVersionPleaseRemoveThisDigitalIoAc
                         tier.Messenger.MsgBox(strCheck, MsgBoxStyle.Exclamation)
                         Return False
@@ -297,8 +297,8 @@ Partial Module modBackwardsCompatibility
                 If eu IsNot Nothing Then
                     ' The destination custom labels item is cleared first, so the records from eu
                     ' replace it rather than being added to it.
-                    objDestProvider.ClearItemValues(dsdbm_items_head.DSDBM_ITEM_CUSTOM_LABELS, True)
-                    eu.CopyToItem(objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_CUSTOM_LABELS))
+                    objDestProvider.ClearItemValues(DSDBM_ITEM_CUSTOM_LABELS, True)
+                    eu.CopyToItem(objDestProvider.Items(DSDBM_ITEM_CUSTOM_LABELS))
                 End If
                 gobjLocalTier.MenuEdit.RebuildMenu(objDestProvider)
 
@@ -320,8 +320,8 @@ Partial Module modBackwardsCompatibility
             Case "TM9000.0268->TM9000.0269", "TP9000.0268->TP9000.0269"
                 ' This upgrade can fail: APCO TIA compliance combined with band K5 in the source
                 ' stops it.
-                If (objSrcProvider.Items(dsdbm_items_head.DSDBM_ITEM_MODE).Fields("DSDBM_GLOBAL_STANDARDS_COMPLIANCE").ValueLong(1) = dssc_standardsCompliance_t.SSC_STANDARDS_COMPLIANCE_APCO_TIA And _
-                   objSrcProvider.Items(dsdbm_items_head.DSDBM_ITEM_MODE).Fields("Band").ValueLong(1) = DSDBM_BAND_ENUM.DSDBM_BAND_K5) Then
+                If (objSrcProvider.Items(DSDBM_ITEM_MODE).Fields("DSDBM_GLOBAL_STANDARDS_COMPLIANCE").ValueLong(1) = dssc_standardsCompliance_t.SSC_STANDARDS_COMPLIANCE_APCO_TIA And _
+                   objSrcProvider.Items(DSDBM_ITEM_MODE).Fields("Band").ValueLong(1) = DSDBM_BAND_ENUM.DSDBM_BAND_K5) Then
                     Dim strCheck As String = TerminalSupportSoftwareResources.Properties.Resources.AustralianComplianceStandardsAreNotAvailableForK5BandDataNotSupported
                     tier.Messenger.MsgBox(strCheck, MsgBoxStyle.Exclamation)
                     Return False
@@ -332,7 +332,7 @@ Partial Module modBackwardsCompatibility
                 gobjLocalTier.MenuEdit.RebuildMenu(objDestProvider)
 
             Case "TM9000.0269->TM9000.0302", "TP9000.0269->TP9000.0302"
-                With objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_CALLOUT)
+                With objDestProvider.Items(DSDBM_ITEM_CALLOUT)
                     Dim i As Integer
                     ' Every tone callout whose number is 1 gets a repeat interval of 200. An empty
                     ' item is left unchanged.
@@ -349,7 +349,7 @@ Partial Module modBackwardsCompatibility
                 ' On TP9000 a Lock Squelch Radio key stops the downgrade. Otherwise the security
                 ' lock setting is cleared in both the head and torso partitions.
                 If (tier.CurrentTierInfo.TierName = "TP9000") Then
-                    If DirectCast(gobjLocalTier.KeySettings, CommonTier.FunctionKeys).IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FUNCTIONKEY_LOCK_SQUELCH_RADIO, "") Then
+                    If DirectCast(gobjLocalTier.KeySettings, CommonTier.FunctionKeys).IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FK_RADIO_LOCK) Then
                         Dim strCheck As String = TerminalSupportSoftwareResources.Properties.Resources.LockRadioForPortablesIsNotSupportedInThisDatabaseVersionRecheckTheFunctionKeysBeforeContinuing
                         tier.Messenger.MsgBox(strCheck, MsgBoxStyle.Exclamation)
                         Return False
@@ -360,7 +360,7 @@ Partial Module modBackwardsCompatibility
 
                 ' FindLong returns -1 when no match exists, so any zone scan type stops the
                 ' downgrade.
-                If objSrcProvider.Items(dsdbm_items_head.DSDBM_ITEM_REPEATER_ID).Fields("ScanType").FindLong(scanType_t.UICHWM_SCAN_TYPE_ZONE) <> -1 Then
+                If objSrcProvider.Items(DSDBM_ITEM_REPEATER_ID).Fields("ScanType").FindLong(scanType_t.UICHWM_SCAN_TYPE_ZONE) <> -1 Then
                     Dim strCheck As String
                     strCheck = TerminalSupportSoftwareResources.Properties.Resources.InzoneScanGroupsAreNotSupportedInThisDatabaseVersionSelectADifferentScanTypeForAllAffectedGroupsBefo
                     tier.Messenger.MsgBox(strCheck, MsgBoxStyle.Exclamation)
@@ -370,8 +370,8 @@ Partial Module modBackwardsCompatibility
 
                 ' This check reads the destination torso partition and runs after the menu
                 ' rebuild, so a failure here returns with the menu already rebuilt.
-                For i As Integer = 1 To objDestTorsoPartition.Items(dsdbm_items_head.DSDBM_ITEM_REPEATER_ID).RecordCount
-                    If objDestTorsoPartition.Items(dsdbm_items_head.DSDBM_ITEM_REPEATER_ID).Fields("ScanGroupDisplayIndicator").ValueLong(i) = ddbds_sgDisplayIndicator_t.DDS_SG_DISPLAY_INDICATOR_ALWAYS_GROUP_INFO Then
+                For i As Integer = 1 To objDestTorsoPartition.Items(DSDBM_ITEM_REPEATER_ID).RecordCount
+                    If objDestTorsoPartition.Items(DSDBM_ITEM_REPEATER_ID).Fields("ScanGroupDisplayIndicator").ValueLong(i) = ddbds_sgDisplayIndicator_t.DDS_SG_DISPLAY_INDICATOR_ALWAYS_GROUP_INFO Then
                         Dim strCheck As String
                         strCheck = TerminalSupportSoftwareResources.Properties.Resources.OneOrMoreGroupsHasTheScanGroupDisplayIndicatorSetToAlwaysGroupInfoThisIsNotSupportedInThisDatabaseVe
                         tier.Messenger.MsgBox(strCheck, MsgBoxStyle.Exclamation)
@@ -387,16 +387,16 @@ Partial Module modBackwardsCompatibility
                 ' taking the profile ID from DUPNET NetworkPointer(i) and the source ID from
                 ' fields _1 to _4. For example, 3 networks give 12 records. DUPNET is read by the
                 ' same index, so it needs at least as many records as OPTIONS.
-                objDestProvider.ClearItemValues(dsdbm_items_head.DSDBM_ITEM_HOME_NET, True)
-                For i As Integer = 1 To objSrcProvider.Items(dsdbm_items_head.DSDBM_ITEM_OPTIONS).RecordCount
-                    intNetPointer = objSrcProvider.Items(dsdbm_items_head.DSDBM_ITEM_DUPNET).Fields("NetworkPointer").ValueLong(i)
+                objDestProvider.ClearItemValues(DSDBM_ITEM_HOME_NET, True)
+                For i As Integer = 1 To objSrcProvider.Items(DSDBM_ITEM_OPTIONS).RecordCount
+                    intNetPointer = objSrcProvider.Items(DSDBM_ITEM_DUPNET).Fields("NetworkPointer").ValueLong(i)
 
                     For intIndex = 1 To 4
-                        intItemNumber2 = objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_HOME_NET).AddRecord
-                        objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_HOME_NET).Fields("DSDBM_APCO_INHIBIT_PROFILE_ID").ValueLong(intItemNumber2) = intNetPointer
+                        intItemNumber2 = objDestProvider.Items(DSDBM_ITEM_HOME_NET).AddRecord
+                        objDestProvider.Items(DSDBM_ITEM_HOME_NET).Fields("DSDBM_APCO_INHIBIT_PROFILE_ID").ValueLong(intItemNumber2) = intNetPointer
 
-                        objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_HOME_NET).Fields("DSDBM_NETWORK_APCO_INHIBIT_SRC_ID").ValueLong(intItemNumber2) = _
-                        objSrcProvider.Items(dsdbm_items_head.DSDBM_ITEM_OPTIONS).Fields("DSDBM_NETWORK_APCO_INHIBIT_SRC_ID_" & intIndex).ValueLong(i)
+                        objDestProvider.Items(DSDBM_ITEM_HOME_NET).Fields("DSDBM_NETWORK_APCO_INHIBIT_SRC_ID").ValueLong(intItemNumber2) = _
+                        objSrcProvider.Items(DSDBM_ITEM_OPTIONS).Fields("DSDBM_NETWORK_APCO_INHIBIT_SRC_ID_" & intIndex).ValueLong(i)
                     Next
                 Next
 
@@ -404,8 +404,8 @@ Partial Module modBackwardsCompatibility
 
                 gobjLocalTier.MenuEdit.RebuildMenu(objDestProvider)
                 ' Every group's MaxGroupMembers is set to 50, replacing any value it held.
-                For i As Integer = 1 To objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_REPEATER_ID).RecordCount
-                    objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_REPEATER_ID).Fields("MaxGroupMembers").ValueLong(i) = 50
+                For i As Integer = 1 To objDestProvider.Items(DSDBM_ITEM_REPEATER_ID).RecordCount
+                    objDestProvider.Items(DSDBM_ITEM_REPEATER_ID).Fields("MaxGroupMembers").ValueLong(i) = 50
                 Next
 
             Case "TM9000.0320->TM9000.0302", "TP9000.0320->TP9000.0302"
@@ -415,7 +415,7 @@ Partial Module modBackwardsCompatibility
                     Return False
                 End If
 
-                If objSrcProvider.Items(dsdbm_items_head.DSDBM_ITEM_REPEATER_ID).Fields("Scantype").FindLong(scanType_t.UICHWM_SCAN_TYPE_TGNAME) <> -1 Then
+                If objSrcProvider.Items(DSDBM_ITEM_REPEATER_ID).Fields("Scantype").FindLong(scanType_t.UICHWM_SCAN_TYPE_TGNAME) <> -1 Then
                     Dim strCheck As String
                     strCheck = TerminalSupportSoftwareResources.Properties.Resources.TalkgroupScanGroupsAreNotSupportedInThisDatabaseVersionSelectADifferentScanTypeForAllAffectedGroupsB
                     tier.Messenger.MsgBox(strCheck, MsgBoxStyle.Exclamation)
@@ -427,7 +427,7 @@ Partial Module modBackwardsCompatibility
                 blnReturn = MapDatabaseChangesDB315ToDB302(tier, objSrcProvider, objDestProvider)
                 If blnReturn Then blnReturn = MapDatabaseChangesDB316ToDB315(tier, objSrcProvider, objDestProvider)
                 If Not blnReturn Then Return False
-                With objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_ALPHA_LABELS).Fields("DSDBM_ALPHA_LABEL_TYPE")
+                With objDestProvider.Items(DSDBM_ITEM_ALPHA_LABELS).Fields("DSDBM_ALPHA_LABEL_TYPE")
                     .ReplaceLong(44, 0)
                     .ReplaceLong(45, 0)
                 End With
@@ -436,7 +436,7 @@ Partial Module modBackwardsCompatibility
                 ' failure there returns with the destination already changed.
                 gobjLocalTier.MDC.DowngradeDatabaseTo302(DestKey, objDestProvider)
                 gobjLocalTier.MenuEdit.RebuildMenu(objDestProvider)
-                If DirectCast(gobjLocalTier.KeySettings, CommonTier.FunctionKeys).IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FUNCTIONKEY_BACKLIGHT_SW, "") Then
+                If DirectCast(gobjLocalTier.KeySettings, CommonTier.FunctionKeys).IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FK_BACKLIGHT_LEVEL) Then
                     Dim strCheck As String
                     strCheck = TerminalSupportSoftwareResources.Properties.Resources.BacklightingLevelOnFunctionKeyIsNotSupportedInThisDatabaseVersionRecheckTheFunctionKeysBeforeContinu
                     tier.Messenger.MsgBox(strCheck, MsgBoxStyle.Exclamation)
@@ -468,19 +468,19 @@ Partial Module modBackwardsCompatibility
 
             Case "TM9000.0324->TM9000.0323", "TP9000.0324->TP9000.0323"
                 ' Either crossband function key, or band H4 in the source, stops the downgrade.
-                If DirectCast(gobjLocalTier.KeySettings, CommonTier.FunctionKeys).IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FUNCTIONKEY_REPEATER_LINK_TOGGLE, "") Then
+                If DirectCast(gobjLocalTier.KeySettings, CommonTier.FunctionKeys).IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FK_CROSSBAND_HUNT_FORCE_TOGGLE) Then
                     Dim strCheck As String
                     strCheck = TerminalSupportSoftwareResources.Properties.Resources.CrossbandHuntForceToggleOnFunctionKeyIsNotSupportedInThisDatabaseVersionRecheckTheFunctionKeysBefore
                     tier.Messenger.MsgBox(strCheck, MsgBoxStyle.Exclamation)
                     Return False
                 End If
-                If DirectCast(gobjLocalTier.KeySettings, CommonTier.FunctionKeys).IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FUNCTIONKEY_REPEATER_LINK, "") Then
+                If DirectCast(gobjLocalTier.KeySettings, CommonTier.FunctionKeys).IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FK_CROSSBAND_HUNT_TOGGLE) Then
                     Dim strCheck As String
                     strCheck = TerminalSupportSoftwareResources.Properties.Resources.CrossbandHuntToggleOnFunctionKeyIsNotSupportedInThisDatabaseVersionRecheckTheFunctionKeysBeforeConti
                     tier.Messenger.MsgBox(strCheck, MsgBoxStyle.Exclamation)
                     Return False
                 End If
-                If objSrcProvider.Items(dsdbm_items_head.DSDBM_ITEM_MODE).Fields("Band_T9k").ValueLong(1) = DSDBM_BAND_ENUM.DSDBM_BAND_H4 Then
+                If objSrcProvider.Items(DSDBM_ITEM_MODE).Fields("Band_T9k").ValueLong(1) = DSDBM_BAND_ENUM.DSDBM_BAND_H4 Then
                     Dim strCheck As String
                     strCheck = TerminalSupportSoftwareResources.Properties.Resources.H4BandNotSupportedInThisDatabaseVersion
                     tier.Messenger.MsgBox(strCheck, MsgBoxStyle.Exclamation)
@@ -499,7 +499,7 @@ Partial Module modBackwardsCompatibility
                 ' the chain.
                 er = objSrcProvider
                 'Store 2 tone items
-                es = objSrcProvider.Items(dsdbm_items_head.DSDBM_ITEM_2_TONE)
+                es = objSrcProvider.Items(DSDBM_ITEM_2_TONE)
                 blnReturn = True
                 gobjLocalTier.MDC.RegisterUpgradeSourceProvider(SourceKey, objSrcProvider)
                 gobjLocalTier.TwoToneSignalling.RegisterUpgradeSource(SourceKey, objSrcProvider)
@@ -515,17 +515,17 @@ Partial Module modBackwardsCompatibility
                 ' The rekey timer takes the Kind3 response timer with a floor of 20. For example,
                 ' 15 becomes 20, 20 stays 20 and 45 stays 45. Records are matched by index, so the
                 ' source needs at least as many DTMF sequence records as the destination.
-                For intRecord = 1 To objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_DTMF_SEQUENCES).RecordCount
-                    objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_DTMF_SEQUENCES).Fields("DSDBM_APCO_OTAR_REKEY_TIMER").ValueLong(intRecord) = _
-                        If(objSrcProvider.Items(dsdbm_items_head.DSDBM_ITEM_DTMF_SEQUENCES).Fields("DSDBM_APCO_OTAR_KIND3_RSP_TIMER").ValueLong(intRecord) <= 20, _
+                For intRecord = 1 To objDestProvider.Items(DSDBM_ITEM_DTMF_SEQUENCES).RecordCount
+                    objDestProvider.Items(DSDBM_ITEM_DTMF_SEQUENCES).Fields("DSDBM_APCO_OTAR_REKEY_TIMER").ValueLong(intRecord) = _
+                        If(objSrcProvider.Items(DSDBM_ITEM_DTMF_SEQUENCES).Fields("DSDBM_APCO_OTAR_KIND3_RSP_TIMER").ValueLong(intRecord) <= 20, _
                                  20, _
-                                 objSrcProvider.Items(dsdbm_items_head.DSDBM_ITEM_DTMF_SEQUENCES).Fields("DSDBM_APCO_OTAR_KIND3_RSP_TIMER").ValueLong(intRecord))
+                                 objSrcProvider.Items(DSDBM_ITEM_DTMF_SEQUENCES).Fields("DSDBM_APCO_OTAR_KIND3_RSP_TIMER").ValueLong(intRecord))
                 Next
                 er = Nothing
                 gobjLocalTier.MenuEdit.RebuildMenu(objDestProvider)
 
                 'add 2 tone items back to the database
-                es.CopyToItemOverwrite(objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_2_TONE))
+                es.CopyToItemOverwrite(objDestProvider.Items(DSDBM_ITEM_2_TONE))
                 es = Nothing
 
                 If blnLastBackwardsCompatibilityCall Then gobjLocalTier.MDC.ForceDatabase347Compliance(DestKey, objDestProvider)
@@ -554,43 +554,43 @@ Partial Module modBackwardsCompatibility
                     Dim strSn As String
                     strSn = objDestProvider.SerialNumber.ToString()
 
-                    For i As Integer = 1 To objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_PROGRAMMED_UIDS).RecordCount
+                    For i As Integer = 1 To objDestProvider.Items(DSDBM_ITEM_PROGRAMMED_UIDS).RecordCount
                         'Tamper check is built from the anti cloning setting and the radio serial number
                         Dim input As String
                         ' The tamper check input is the anti-cloning value as decimal text
                         ' followed by the serial number. For example, 1 and serial 12345678 give
                         ' "112345678", which is then passed to TEAEncryptString.
-                        input = CStr(objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_PROGRAMMED_UIDS).Fields("DSDBM_ANTI_CLONING_ENABLED").ValueLong(i)) & strSn
-                        objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_PROGRAMMED_UIDS).Fields("DSDBM_DATA_TAMPER_CHECK").ValueString(i) = tier.Messenger.TEAEncryptString(input, "", True)
+                        input = CStr(objDestProvider.Items(DSDBM_ITEM_PROGRAMMED_UIDS).Fields("DSDBM_ANTI_CLONING_ENABLED").ValueLong(i)) & strSn
+                        objDestProvider.Items(DSDBM_ITEM_PROGRAMMED_UIDS).Fields("DSDBM_DATA_TAMPER_CHECK").ValueString(i) = tier.Messenger.TEAEncryptString(input, "", True)
 
                     Next
 
-                    For intNetwork As Integer = 1 To objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_OPTIONS).RecordCount
-                        objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_OPTIONS).Fields("DSDBM_NETWORK_PACKET_DATA_LINK_ROAMING").ValueLong(intNetwork) = 0
+                    For intNetwork As Integer = 1 To objDestProvider.Items(DSDBM_ITEM_OPTIONS).RecordCount
+                        objDestProvider.Items(DSDBM_ITEM_OPTIONS).Fields("DSDBM_NETWORK_PACKET_DATA_LINK_ROAMING").ValueLong(intNetwork) = 0
                     Next
                     gobjLocalTier.MenuEdit.RebuildMenu(objDestProvider)
 
                     'Store programmed uid items
-                    et = objSrcProvider.Items(dsdbm_items_head.DSDBM_ITEM_PROGRAMMED_UIDS)
+                    et = objSrcProvider.Items(DSDBM_ITEM_PROGRAMMED_UIDS)
 
                 Else
 
                     ' es is taken from er before er is cleared, so a later 347->349 step can
                     ' restore the 2-tone records.
-                    es = er.Items(dsdbm_items_head.DSDBM_ITEM_2_TONE)
+                    es = er.Items(DSDBM_ITEM_2_TONE)
                     objSrcProvider = er
                     er = Nothing
 
-                    For intRecord As Integer = 1 To objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_DTMF_SEQUENCES).RecordCount
+                    For intRecord As Integer = 1 To objDestProvider.Items(DSDBM_ITEM_DTMF_SEQUENCES).RecordCount
                         ' This is the reverse of the 336->324 mapping: the Kind3 response timer is
                         ' copied back from the rekey timer, with no floor applied.
-                        objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_DTMF_SEQUENCES).Fields("DSDBM_APCO_OTAR_KIND3_RSP_TIMER").ValueLong(intRecord) = _
-                            objSrcProvider.Items(dsdbm_items_head.DSDBM_ITEM_DTMF_SEQUENCES).Fields("DSDBM_APCO_OTAR_REKEY_TIMER").ValueLong(intRecord)
+                        objDestProvider.Items(DSDBM_ITEM_DTMF_SEQUENCES).Fields("DSDBM_APCO_OTAR_KIND3_RSP_TIMER").ValueLong(intRecord) = _
+                            objSrcProvider.Items(DSDBM_ITEM_DTMF_SEQUENCES).Fields("DSDBM_APCO_OTAR_REKEY_TIMER").ValueLong(intRecord)
 
                     Next
 
-                    For intNetwork As Integer = 1 To objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_OPTIONS).RecordCount
-                        objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_OPTIONS).Fields("DSDBM_NETWORK_PACKET_DATA_LINK_ROAMING").ValueLong(intNetwork) = 0
+                    For intNetwork As Integer = 1 To objDestProvider.Items(DSDBM_ITEM_OPTIONS).RecordCount
+                        objDestProvider.Items(DSDBM_ITEM_OPTIONS).Fields("DSDBM_NETWORK_PACKET_DATA_LINK_ROAMING").ValueLong(intNetwork) = 0
                     Next
                 End If
                 gobjLocalTier.MenuEdit.RebuildMenu(objDestProvider)
@@ -609,7 +609,7 @@ Partial Module modBackwardsCompatibility
                 blnReturn = True
 
             Case "TM9000.0347->TM9000.0337", "TP9000.0347->TP9000.0337"
-                With objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_ALPHA_LABELS)
+                With objDestProvider.Items(DSDBM_ITEM_ALPHA_LABELS)
                     ' Both 2-tone detection label types are reset only when at least one DETECTION
                     ' label exists. DETECTION2 labels alone are left as they are.
                     If .FindMatchesLong("DSDBM_ALPHA_LABEL_TYPE", dsdbm_alphaLabel_Type_t.DSDBM_ALPHA_LABEL_TYPE_2_TONE_DETECTION, arrPtr) Then
@@ -630,7 +630,7 @@ Partial Module modBackwardsCompatibility
 
             Case "TM9000.0347->TM9000.0349", "TP9000.0347->TP9000.0349"
                 If (es IsNot Nothing) Then
-                    es.CopyToItemOverwrite(objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_2_TONE))
+                    es.CopyToItemOverwrite(objDestProvider.Items(DSDBM_ITEM_2_TONE))
                     es = Nothing
                 End If
                 blnReturn = True
@@ -639,17 +639,17 @@ Partial Module modBackwardsCompatibility
                 'Validate we are not trying to re-write an encrypted trunked network
                 'and the anti cloning option is enabled
 
-                If objSrcProvider.Items(dsdbm_items_head.DSDBM_ITEM_OPTIONS).FindMatchesLong("DSDBM_NETWORK_MODULATION_TYPE", dsdbm_networkModulation_t.DSDBM_NETWORK_MODULATION_PSK, arrPtr) Then
+                If objSrcProvider.Items(DSDBM_ITEM_OPTIONS).FindMatchesLong("DSDBM_NETWORK_MODULATION_TYPE", dsdbm_networkModulation_t.DSDBM_NETWORK_MODULATION_PSK, arrPtr) Then
                     ' Each PSK network index from OPTIONS is also used as the record number in
                     ' PROGRAMMED_UIDS, in both the current and source providers. With anti-cloning
                     ' enabled, a missing valid trunking key for that home system and WACN stops
                     ' the downgrade.
                     For Each intNetwork As Integer In arrPtr
                         'Use current values
-                        Dim strHomesys As String = tier.CurrentProvider.Items(dsdbm_items_head.DSDBM_ITEM_PROGRAMMED_UIDS).Fields("DSDBM_APCO_TRUNKED_HOME_SYS_ID_HEX").ValueString(intNetwork)
-                        Dim strHomeWacn As String = tier.CurrentProvider.Items(dsdbm_items_head.DSDBM_ITEM_PROGRAMMED_UIDS).Fields("DSDBM_APCO_TRUNKED_HOME_WACN_ID_HEX").ValueString(intNetwork)
+                        Dim strHomesys As String = tier.CurrentProvider.Items(DSDBM_ITEM_PROGRAMMED_UIDS).Fields("DSDBM_APCO_TRUNKED_HOME_SYS_ID_HEX").ValueString(intNetwork)
+                        Dim strHomeWacn As String = tier.CurrentProvider.Items(DSDBM_ITEM_PROGRAMMED_UIDS).Fields("DSDBM_APCO_TRUNKED_HOME_WACN_ID_HEX").ValueString(intNetwork)
 
-                        If (objSrcProvider.Items(dsdbm_items_head.DSDBM_ITEM_PROGRAMMED_UIDS).Fields("DSDBM_ANTI_CLONING_ENABLED").ValueLong(intNetwork) = 1) And _
+                        If (objSrcProvider.Items(DSDBM_ITEM_PROGRAMMED_UIDS).Fields("DSDBM_ANTI_CLONING_ENABLED").ValueLong(intNetwork) = 1) And _
                         Not tier.Messenger.IsValidTrunkingKeyConnected(strHomesys, strHomeWacn) Then
                             blnReturn = False
                             Dim strCheck As String
@@ -660,13 +660,13 @@ Partial Module modBackwardsCompatibility
                     Next
                 End If
                 ' es keeps the 0349 2-tone item for a later 347->349 step or 336->324 step.
-                es = objSrcProvider.Items(dsdbm_items_head.DSDBM_ITEM_2_TONE)
+                es = objSrcProvider.Items(DSDBM_ITEM_2_TONE)
                 blnReturn = True
 
             Case "TM9000.0349->TM9000.0352", "TP9000.0349->TP9000.0352"
                 If (et IsNot Nothing) Then
                     'Add programmed uid records back
-                    et.CopyToItemOverwrite(objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_PROGRAMMED_UIDS))
+                    et.CopyToItemOverwrite(objDestProvider.Items(DSDBM_ITEM_PROGRAMMED_UIDS))
                     et = Nothing
                 End If
                 blnReturn = True
@@ -688,23 +688,23 @@ Partial Module modBackwardsCompatibility
             Case "TM9000.0354->TM9000.0353", "TP9000.0354->TP9000.0353"
                 ' Only the NONE_CONV_CHANNEL startup value is mapped to NONE; all other values are
                 ' copied unchanged.
-                If objSrcProvider.Items(dsdbm_items_head.DSDBM_ITEM_STARTUP).Fields("DSDBM_STARTUP_ON_CHANNEL_OR_GROUP").ValueLong(1) = ddsg_changestate_t.DDSG_CHANGESTATE_NONE_CONV_CHANNEL Then
-                    objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_STARTUP).Fields("DSDBM_STARTUP_ON_CHANNEL_OR_GROUP").ValueLong(1) = ddsg_changestate_t.DDSG_CHANGESTATE_NONE
+                If objSrcProvider.Items(DSDBM_ITEM_STARTUP).Fields("DSDBM_STARTUP_ON_CHANNEL_OR_GROUP").ValueLong(1) = ddsg_changestate_t.DDSG_CHANGESTATE_NONE_CONV_CHANNEL Then
+                    objDestProvider.Items(DSDBM_ITEM_STARTUP).Fields("DSDBM_STARTUP_ON_CHANNEL_OR_GROUP").ValueLong(1) = ddsg_changestate_t.DDSG_CHANGESTATE_NONE
                 End If
 
                 blnReturn = True
 
             Case "TM9000.0354->TM9000.0356", "TP9000.0354->TP9000.0356"
-                gobjLocalTier.MDC.EnsureMDCStunReceiveAckSequencesValid(objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_RPTR_MONITOR))
+                gobjLocalTier.MDC.EnsureMDCStunReceiveAckSequencesValid(objDestProvider.Items(DSDBM_ITEM_RPTR_MONITOR))
                 blnReturn = True
 
             Case "TM9000.0356->TM9000.0354", "TP9000.0356->TP9000.0354"
                 ' With infrastructure failsoft on, every talkgroup fallback YES value is replaced
                 ' with NO.
-                If (objSrcProvider.Items(dsdbm_items_head.DSDBM_ITEM_APCO_GLOBAL_SETTINGS).Fields("DSDBM_APCO_GLOBAL_ENABLE_INFRASTRUCTURE_FAILSOFT").ValueLong(1) = dstcs_infraFailsoft_t.DSTCS_INFRA_FAILSOFT_ON) Then
-                    objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_SCAN_AUDIBLE_INDICATOR).Fields("DSDBM_TALKGROUP_FALLBACK_ENABLE").ReplaceLong(dsdtones_enable_t.DSD_TONES_ENABLE_YES, dsdtones_enable_t.DSD_TONES_ENABLE_NO)
+                If (objSrcProvider.Items(DSDBM_ITEM_APCO_GLOBAL_SETTINGS).Fields("DSDBM_APCO_GLOBAL_ENABLE_INFRASTRUCTURE_FAILSOFT").ValueLong(1) = dstcs_infraFailsoft_t.DSTCS_INFRA_FAILSOFT_ON) Then
+                    objDestProvider.Items(DSDBM_ITEM_SCAN_AUDIBLE_INDICATOR).Fields("DSDBM_TALKGROUP_FALLBACK_ENABLE").ReplaceLong(dsdtones_enable_t.DSD_TONES_ENABLE_YES, dsdtones_enable_t.DSD_TONES_ENABLE_NO)
                 End If
-                gobjLocalTier.MDC.RemoveMDCStunReceiveAckSequences(objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_RPTR_MONITOR))
+                gobjLocalTier.MDC.RemoveMDCStunReceiveAckSequences(objDestProvider.Items(DSDBM_ITEM_RPTR_MONITOR))
                 blnReturn = True
 
             Case "TM9000.0356->TM9000.0357", "TP9000.0356->TP9000.0357"
@@ -722,13 +722,13 @@ Partial Module modBackwardsCompatibility
             Case "TM9000.0358->TM9000.0398", "TP9000.0358->TP9000.0398"
                 ' The welcome banner moves from the source head partition into the destination
                 ' torso PROGRAMMING item. The 398->358 step copies it back the other way.
-                objSrcHeadPartition.Items(dsdbm_items_head.DSDBM_ITEM_WELCOME_BANNER).CopyToItem(objDestTorsoPartition.Items(dsdbm_items_head.DSDBM_ITEM_PROGRAMMING))
+                objSrcHeadPartition.Items(DSDBM_ITEM_WELCOME_BANNER).CopyToItem(objDestTorsoPartition.Items(DSDBM_ITEM_PROGRAMMING))
 
                 'Remove items
                 RemovePublicAddressFromKeySettings(objDestProvider)
                 RemovePublicAddressFromProgIO(objDestProvider)
 
-                gobjLocalTier.MDC.EnsureMDCStunReceiveAckSequencesValid(objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_RPTR_MONITOR))
+                gobjLocalTier.MDC.EnsureMDCStunReceiveAckSequencesValid(objDestProvider.Items(DSDBM_ITEM_RPTR_MONITOR))
                 With gobjLocalTier.MenuEdit
                     .UpdateMenuForDbV385To389(objDestProvider)
                     .RebuildMenu(objDestProvider)
@@ -744,8 +744,8 @@ Partial Module modBackwardsCompatibility
             Case "TM9000.0398->TM9000.0358", "TP9000.0398->TP9000.0358"
 
                 ' OrElse skips the uninhibit search when an inhibit match is already found.
-                If objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_MDC_LEGACY_TELEGRAMS).FindMatchesLong("DSDBM_MDC1200_INHIBIT_ENABLE", ddsadj_disable_t.DDSADJ_ENABLE, arrPtr) OrElse _
-                    objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_MDC_LEGACY_TELEGRAMS).FindMatchesLong("DSDBM_MDC1200_UNINHIBIT_ENABLE", ddsadj_disable_t.DDSADJ_ENABLE, arrPtr) Then
+                If objDestProvider.Items(DSDBM_ITEM_MDC_LEGACY_TELEGRAMS).FindMatchesLong("DSDBM_MDC1200_INHIBIT_ENABLE", ddsadj_disable_t.DDSADJ_ENABLE, arrPtr) OrElse _
+                    objDestProvider.Items(DSDBM_ITEM_MDC_LEGACY_TELEGRAMS).FindMatchesLong("DSDBM_MDC1200_UNINHIBIT_ENABLE", ddsadj_disable_t.DDSADJ_ENABLE, arrPtr) Then
                     Dim strCheck As String
                     strCheck = TerminalSupportSoftwareResources.Properties.Resources.MDCInhibitUnInhibitNotSupported
                     tier.Messenger.MsgBox(strCheck, MsgBoxStyle.Exclamation)
@@ -753,14 +753,14 @@ Partial Module modBackwardsCompatibility
                 End If
 
                 'Put items back
-                objSrcTorsoPartition.Items(dsdbm_items_head.DSDBM_ITEM_PROGRAMMING).CopyToItem(objDestHeadPartition.Items(dsdbm_items_head.DSDBM_ITEM_WELCOME_BANNER))
+                objSrcTorsoPartition.Items(DSDBM_ITEM_PROGRAMMING).CopyToItem(objDestHeadPartition.Items(DSDBM_ITEM_WELCOME_BANNER))
 
                 With gobjLocalTier.MenuEdit
                     .UpdateMenuForDbV389To385(objDestProvider)
                     .RebuildMenu(objDestProvider)
                 End With
 
-                If DirectCast(gobjLocalTier.KeySettings, CommonTier.FunctionKeys).IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FUNCTIONKEY_PA_SPEAKER_TOGGLE, "") Then
+                If DirectCast(gobjLocalTier.KeySettings, CommonTier.FunctionKeys).IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FK_PA_SPEAKER_TOGGLE) Then
                     Dim strCheck As String
                     strCheck = TerminalSupportSoftwareResources.Properties.Resources.PaSpeakerToggleIsntASupportedFunctionKeyActionInThisDatabaseVersionChangeTheFunctionKeyAssignedThisA
                     tier.Messenger.MsgBox(strCheck, MsgBoxStyle.Exclamation, CStr(intItemNumber))
@@ -770,7 +770,7 @@ Partial Module modBackwardsCompatibility
 
                 ' These checks read the source head partition, and a NONE value here stops the
                 ' downgrade.
-                With objSrcHeadPartition.Items(dsdbm_items_head.DSDBM_ITEM_SWITCHES).Fields("DSDBM_CONV_QUICK_ACCESS_MENU")
+                With objSrcHeadPartition.Items(DSDBM_ITEM_SWITCHES).Fields("DSDBM_CONV_QUICK_ACCESS_MENU")
                     If .ValueLong(1) = DSDBM_CONV_QUICK_ACCESS.DSDBM_CONV_QUICK_ACCESS_NONE Then
                         Dim strCheck As String
                         strCheck = TerminalSupportSoftwareResources.Properties.Resources.ChannelsMenuActionIsntSupportedOnTheScrollKeysInThisDatabaseVersionChangeTheScrollKeysActionToAnothe
@@ -780,7 +780,7 @@ Partial Module modBackwardsCompatibility
                 End With
 
 
-                With objSrcHeadPartition.Items(dsdbm_items_head.DSDBM_ITEM_SWITCHES).Fields("DSDBM_CONV_LSK_ACCESS_MENU")
+                With objSrcHeadPartition.Items(DSDBM_ITEM_SWITCHES).Fields("DSDBM_CONV_LSK_ACCESS_MENU")
                     If .ValueLong(1) = DSDBM_CONV_LSK_ACCESS.DSDBM_CONV_LSK_DIA_SQUELCH Then
                         Dim strCheck As String
                         strCheck = TerminalSupportSoftwareResources.Properties.Resources.LockunlockKeypadIsntSupportedOnTheLeftSelectionKeyInThisDatabaseVersionChangeTheLeftSelectionKeyActi
@@ -842,13 +842,13 @@ Partial Module modBackwardsCompatibility
                 ' record and one channel record whose profile ID is DUPNET NetworkPointer at the
                 ' same index. For example, 4 networks give 3 profiles, and 0 or 1 networks add
                 ' nothing.
-                For ctr = 2 To objSrcProvider.Items(dsdbm_items_head.DSDBM_ITEM_OPTIONS).RecordCount
+                For ctr = 2 To objSrcProvider.Items(DSDBM_ITEM_OPTIONS).RecordCount
 
                     'Add a Terminal repeater channel profile
-                    objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_TERMINAL_REPEATER).AddRecord()
-                    intItemNumber = objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_TERMINAL_REPEATER_CHANNELS).AddRecord
-                    intPriInc = objSrcProvider.Items(dsdbm_items_head.DSDBM_ITEM_DUPNET).Fields("NetworkPointer").ValueLong(ctr)
-                    objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_TERMINAL_REPEATER_CHANNELS).Fields("DSDBM_TERMINAL_REPEATER_CHANNEL_PROFILE_ID").ValueLong(intItemNumber) = intPriInc
+                    objDestProvider.Items(DSDBM_ITEM_TERMINAL_REPEATER).AddRecord()
+                    intItemNumber = objDestProvider.Items(DSDBM_ITEM_TERMINAL_REPEATER_CHANNELS).AddRecord
+                    intPriInc = objSrcProvider.Items(DSDBM_ITEM_DUPNET).Fields("NetworkPointer").ValueLong(ctr)
+                    objDestProvider.Items(DSDBM_ITEM_TERMINAL_REPEATER_CHANNELS).Fields("DSDBM_TERMINAL_REPEATER_CHANNEL_PROFILE_ID").ValueLong(intItemNumber) = intPriInc
 
                 Next
                 gobjLocalTier.MenuEdit.RebuildMenu(objDestProvider)
@@ -867,20 +867,20 @@ Partial Module modBackwardsCompatibility
 
                 ' The Repeater menu entry only raises a warning, while the function key and
                 ' digital I/O checks below stop the downgrade.
-                If gobjLocalTier.MenuEdit.IsMenuActionEnabled(tier.CurrentProvider, dsdbm_items_head.DSDBM_ITEM_APCO_SYSTEMS_NETWORK, 1, uichwm_menuActionId_t.UICHWM_MENU_ACTION_ID_TRUNKED_PROFILE_FUNC_KEY, uichwm_menuActionId_t.UICHWM_MENU_ACTION_ID_ACTIVATE_REPEATER) Then
+                If gobjLocalTier.MenuEdit.IsMenuActionEnabled(tier.CurrentProvider, DSDBM_ITEM_APCO_SYSTEMS_NETWORK, 1, uichwm_menuActionId_t.UICHWM_MENU_ACTION_ID_TRUNKED_PROFILE_FUNC_KEY, uichwm_menuActionId_t.UICHWM_MENU_ACTION_ID_ACTIVATE_REPEATER) Then
                     Dim strCheck As String
                     strCheck = TerminalSupportSoftwareResources.Properties.Resources.TheDatabaseVersionYouAreTryingToSaveOrProgramDoesNotSupportTheMenuEntryRepeaterItWillBeRemovedFromTh
                     tier.Messenger.MsgBox(strCheck, MsgBoxStyle.Exclamation)
                 End If
 
-                If DirectCast(gobjLocalTier.KeySettings, CommonTier.FunctionKeys).IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FUNCTIONKEY_REPEATER, "") Then
+                If DirectCast(gobjLocalTier.KeySettings, CommonTier.FunctionKeys).IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FK_REPEATER_TOGGLE) Then
                     Dim strCheck As String
                     strCheck = TerminalSupportSoftwareResources.Properties.Resources.TheFunctionKeyActionActivateRepeaterisNotSupportedInThisDatabaseVersionRecheckTheFunctionKeysBeforeCo
                     tier.Messenger.MsgBox(strCheck, MsgBoxStyle.Exclamation)
                     Return False
                 End If
 
-                With objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_CONFIG_IO)
+                With objDestProvider.Items(DSDBM_ITEM_CONFIG_IO)
                     If (.Fields("DigitalIOInputActivationAction").FindMatchesLong(dcdio_inputState_t.DCDIO_CONFIG_I_ACTIVATE_REPEATER, arrPtr) Or _
                         .Fields("DigitalIOInputDeactivationAction").FindMatchesLong(dcdio_inputState_t.DCDIO_CONFIG_I_ACTIVATE_REPEATER, arrPtr)) Then
                         Dim strCheck As String
@@ -918,7 +918,7 @@ Partial Module modBackwardsCompatibility
 
                 ' An LSK access value of 19 in the source head partition stops the downgrade with
                 ' the terminal repeater message.
-                If objSrcHeadPartition.Items(dsdbm_items_head.DSDBM_ITEM_SWITCHES).Fields("DSDBM_CONV_LSK_ACCESS_MENU").ValueLong(1) = 19 Then
+                If objSrcHeadPartition.Items(DSDBM_ITEM_SWITCHES).Fields("DSDBM_CONV_LSK_ACCESS_MENU").ValueLong(1) = 19 Then
                     Dim strCheck As String
                     strCheck = TerminalSupportSoftwareResources.Properties.Resources.TerminalRepeaterIsNotSupportedOnLSKInThisDatabaseVersion
                     tier.Messenger.MsgBox(strCheck, MsgBoxStyle.Exclamation)
@@ -949,7 +949,7 @@ Partial Module modBackwardsCompatibility
                 ' 3-way selector item.
                 StoreEnhancedLSMField(objSrcProvider)
                 'Scanning on the 3 way selector is not supported in lower versions
-                If objSrcProvider.Items.Exists(dsdbm_items_head.DSDBM_ITEM_3WAY_SELECTOR) AndAlso objSrcProvider.Items(dsdbm_items_head.DSDBM_ITEM_3WAY_SELECTOR).Fields("DSDBM_3WAY_SELECTOR_ASSIGNMENT").ValueLong(1) = dscon_3WaySelectorValue_t.DSCON_3WAYSLCT_P25_TRUNK Then
+                If objSrcProvider.Items.Exists(DSDBM_ITEM_3WAY_SELECTOR) AndAlso objSrcProvider.Items(DSDBM_ITEM_3WAY_SELECTOR).Fields("DSDBM_3WAY_SELECTOR_ASSIGNMENT").ValueLong(1) = dscon_3WaySelectorValue_t.DSCON_3WAYSLCT_P25_TRUNK Then
                     tier.Messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.ScanningNotSupportedOn3WaySelectorInThisDatabaseVersion, MsgBoxStyle.Exclamation)
                     Return False
                 End If
@@ -959,7 +959,7 @@ Partial Module modBackwardsCompatibility
                 blnReturn = True
 
             Case "TM9000.0415->TM9000.0414", "TP9000.0415->TP9000.0414"
-                If objSrcProvider.Items(dsdbm_items_head.DSDBM_ITEM_SERIAL).Fields("DSDBM_DATA_FFSK_BAUD_RATE").ValueLong(1) = dscon_baudRate_t.DSCON_BAUDRATE_2400 Then
+                If objSrcProvider.Items(DSDBM_ITEM_SERIAL).Fields("DSDBM_DATA_FFSK_BAUD_RATE").ValueLong(1) = dscon_baudRate_t.DSCON_BAUDRATE_2400 Then
                     tier.Messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.Ffsk2400BaudNotSupportedInThisDatabaseVersion, MsgBoxStyle.Exclamation)
                     Return False
                 End If
@@ -975,10 +975,10 @@ Partial Module modBackwardsCompatibility
             Case "TM9000.0416->TM9000.0418", "TP9000.0416->TP9000.0418"
                 ' When both PTT priorities are equal, the destination gets 2 and 1. For example, 3
                 ' and 3 become 2 and 1. The item needs at least two records.
-                If objSrcProvider.Items(dsdbm_items_head.DSDBM_ITEM_PRIORITY_RT_TIMERS).Fields("PTTPriority").ValueLong(1) = objSrcProvider.Items(dsdbm_items_head.DSDBM_ITEM_PRIORITY_RT_TIMERS).Fields("PTTPriority").ValueLong(2) Then
+                If objSrcProvider.Items(DSDBM_ITEM_PRIORITY_RT_TIMERS).Fields("PTTPriority").ValueLong(1) = objSrcProvider.Items(DSDBM_ITEM_PRIORITY_RT_TIMERS).Fields("PTTPriority").ValueLong(2) Then
                     'In order to preserve radio tuning, make the two priority values differ on write.
-                    objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_PRIORITY_RT_TIMERS).Fields("PTTPriority").ValueLong(1) = 2
-                    objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_PRIORITY_RT_TIMERS).Fields("PTTPriority").ValueLong(2) = 1
+                    objDestProvider.Items(DSDBM_ITEM_PRIORITY_RT_TIMERS).Fields("PTTPriority").ValueLong(1) = 2
+                    objDestProvider.Items(DSDBM_ITEM_PRIORITY_RT_TIMERS).Fields("PTTPriority").ValueLong(2) = 1
                 End If
                 gobjLocalTier.MenuEdit.RebuildMenu(objDestProvider)
                 'Synchronise the global list pointers and generate the crossband labels
@@ -992,7 +992,7 @@ Partial Module modBackwardsCompatibility
 
             Case "TM9000.0418->TM9000.0416", "TP9000.0418->TP9000.0416"
                 gobjLocalTier.MenuEdit.RebuildMenu(objDestProvider)
-                If objSrcProvider.Items.Exists(dsdbm_items_head.DSDBM_ITEM_3WAY_SELECTOR) AndAlso objSrcProvider.Items(dsdbm_items_head.DSDBM_ITEM_3WAY_SELECTOR).Fields("DSDBM_3WAY_SELECTOR_ASSIGNMENT").ValueLong(1) = dscon_3WaySelectorValue_t.DSCON_3WAYSLCT_NETWORK_REPEATER_LOCK Then
+                If objSrcProvider.Items.Exists(DSDBM_ITEM_3WAY_SELECTOR) AndAlso objSrcProvider.Items(DSDBM_ITEM_3WAY_SELECTOR).Fields("DSDBM_3WAY_SELECTOR_ASSIGNMENT").ValueLong(1) = dscon_3WaySelectorValue_t.DSCON_3WAYSLCT_NETWORK_REPEATER_LOCK Then
                     tier.Messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.NetworkRepeaterModeLockNotSupportedByThisDatabaseVersion, MsgBoxStyle.Exclamation)
                     Return False
                 End If
@@ -1047,7 +1047,7 @@ Partial Module modBackwardsCompatibility
                 Dim strCheck As String = String.Empty
 
                 ' Switch Radio only warns and rebuilds the menu, and the downgrade goes on.
-                If gobjLocalTier.MenuEdit.IsMenuActionEnabled(tier.CurrentProvider, dsdbm_items_head.DSDBM_ITEM_APCO_SYSTEMS_NETWORK, 1, uichwm_menuActionId_t.UICHWM_MENU_ACTION_ID_TRUNKED_PROFILE_FUNC_KEY, uichwm_menuActionId_t.UICHWM_MENU_ACTION_ID_SWITCH_RADIO) Then
+                If gobjLocalTier.MenuEdit.IsMenuActionEnabled(tier.CurrentProvider, DSDBM_ITEM_APCO_SYSTEMS_NETWORK, 1, uichwm_menuActionId_t.UICHWM_MENU_ACTION_ID_TRUNKED_PROFILE_FUNC_KEY, uichwm_menuActionId_t.UICHWM_MENU_ACTION_ID_SWITCH_RADIO) Then
                     tier.Messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.SwitchRadioMenuItemNotSupported, MsgBoxStyle.Exclamation)
                     gobjLocalTier.MenuEdit.RebuildMenu(objDestProvider)
                 End If
@@ -1088,8 +1088,8 @@ Partial Module modBackwardsCompatibility
 
             Case "TM9000.0427->TM9000.0428", "TP9000.0427->TP9000.0428"
                 'Disable economy mode to guarantee compatibility with database types prior to 428.
-                If objDestProvider.Items.Exists(dsdbm_items_head.DSDBM_ITEM_BOARD_CONFIG) Then
-                    objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_BOARD_CONFIG).Fields("DSDBM_ECONOMY_MODE_ENABLED").ValueLong(1) = 0
+                If objDestProvider.Items.Exists(DSDBM_ITEM_BOARD_CONFIG) Then
+                    objDestProvider.Items(DSDBM_ITEM_BOARD_CONFIG).Fields("DSDBM_ECONOMY_MODE_ENABLED").ValueLong(1) = 0
                 End If
                 'Field naming change.
                 AccommodateBirdieKillerFieldRenaming(objSrcProvider, objDestProvider)
@@ -1122,7 +1122,7 @@ Partial Module modBackwardsCompatibility
             Case "TM9000.0432->TM9000.0431", "TP9000.0432->TP9000.0431"
                 gobjLocalTier.Data.WarnAboutUnsupportedIcmpFields(tier.Messenger, objSrcProvider)
 
-                If Not DirectCast(gobjLocalTier.KeySettings, CommonTier.FunctionKeys).ValidateFunctionKeyNotAssigned(tier.CurrentProvider, tier.Messenger, pcapps_functionKey_t.PCAPPS_FUNCTIONKEY_PATCH_KEY, rdclcm_uiOpMode_t.UICHWM_OP_MODE_ANALOG_PATCH) Then
+                If Not DirectCast(gobjLocalTier.KeySettings, CommonTier.FunctionKeys).ValidateConventionalOrP25FunctionKeyNotAssigned(tier.CurrentProvider, tier.Messenger, pcapps_functionKey_t.PCAPPS_FK_PATCH_CALL_REQ_RELEASE) Then
                     Return False
                 End If
 
@@ -1386,7 +1386,7 @@ Partial Module modBackwardsCompatibility
                         Not DirectCast(gobjLocalTier.GPS, CommonTier.LocationServices).BackwardsCompatibilityCheckForP25NmeaOnTrunkedProfile(objSrcProvider, tier.Messenger, DirectCast(gobjLocalTier.ChannelProfile, CommonTier.ChannelProfile)) Then
                     Return False
                 End If
-                DirectCast(gobjLocalTier.GPS, CommonTier.LocationServices).BackwardsCompatibilitySetGartenoSdmAvl(objSrcProvider, objDestProvider, DirectCast(gobjLocalTier.ChannelProfile, CommonTier.ChannelProfile))
+                DirectCast(gobjLocalTier.GPS, CommonTier.LocationServices).BackwardsCompatibilitySetGartenoSdmAvl(tier.CurrentProvider, objSrcProvider, objDestProvider, DirectCast(gobjLocalTier.ChannelProfile, CommonTier.ChannelProfile))
 
                 ' The manual response menu state is read from the raw destination before the
                 ' location reporting is downgraded.
@@ -1401,7 +1401,7 @@ Partial Module modBackwardsCompatibility
                 gobjLocalTier.ChannelProfile.BackwardsCompatibilitySetGpsReportingFormat(objDestProvider)
 
                 'An empty set of location settings can be saved in 478 upwards.
-                objDestProvider.Items(dsdbm_items_head.DSDBM_ITEM_GPS_SETTINGS).EmptyItem(True)
+                objDestProvider.Items(DSDBM_ITEM_GPS_SETTINGS).EmptyItem(True)
                 blnReturn = True
 
             Case "TM9000.0479->TM9000.0478", "TP9000.0479->TP9000.0478"
@@ -1443,7 +1443,7 @@ Partial Module modBackwardsCompatibility
             Case "TM9000.0483->TM9000.0482", "TP9000.0483->TP9000.0482"
                 'Both have same binary but can be saved with different dropdown values.
                 If Not gobjLocalTier.AlphaLabelUtil.BackwardsCompatibilityCheckForInvalidStatusAndMessageListMemberLabels(objDestProvider, tier.Messenger) OrElse _
-                   Not gobjLocalTier.BackwardsCompatibility.EnsureEnumValuesSupported(objSrcProvider, objDestProvider, tier.Messenger, dsdbm_items_head.DSDBM_ITEM_DISPLAY_OPTIONS, "DSDBM_GPS_DISPLAY_OPTION") Then
+                   Not gobjLocalTier.BackwardsCompatibility.EnsureEnumValuesSupported(objSrcProvider, objDestProvider, tier.Messenger, DSDBM_ITEM_DISPLAY_OPTIONS, "DSDBM_GPS_DISPLAY_OPTION") Then
                     Return False
                 Else
                     blnReturn = True
@@ -1529,7 +1529,7 @@ Partial Module modBackwardsCompatibility
             If nFileVersion >= 434 Then
                 gobjLocalTier.CustomStringUtil.RebuildMenuTitleStringsItem(objDestProvider)
             Else
-                RegenStringTables(objDestProvider, dsdbm_items_head.DSDBM_ITEM_CUSTOM_MENU_TITLES)
+                RegenStringTables(objDestProvider, {DSDBM_ITEM_CUSTOM_MENU_TITLES})
             End If
 
             If nFileVersion >= 391 Then
@@ -1537,7 +1537,7 @@ Partial Module modBackwardsCompatibility
                 gobjLocalTier.CustomStringUtil.RebuildLSKStringItem(objDestProvider)
                 gobjLocalTier.MenuEdit.CopyAllCustomMenuTitles(objDestProvider)
             Else
-                RegenStringTables(objDestProvider, dsdbm_items_head.DSDBM_ITEM_INFO_MESSAGES, dsdbm_items_head.DSDBM_ITEM_LSK_MENU_LABELS)
+                RegenStringTables(objDestProvider, {DSDBM_ITEM_INFO_MESSAGES, DSDBM_ITEM_LSK_MENU_LABELS})
             End If
 
             If nFileVersion >= 257 Then

@@ -1,5 +1,4 @@
 Option Explicit On
-Imports Garteno.XPA.PublicInterface
 Imports ComVectorLib1
 
 Partial Friend Module modBackwardsCompatibility

@@ -184,7 +184,7 @@ Partial Module modBackwardsCompatibility
         Next
         For Each objPart In arrPartitionKey
             ' Nothing is changed in a partition that is Nothing or that lacks the item.field key.
-            If objPart IsNot Nothing AndAlso objPart.Items.Exists(strFieldKey) Then
+            If objPart IsNot Nothing AndAlso objPart.Items.Exists(CInt(Split(strFieldKey, ".")(0))) AndAlso objPart.Items(CInt(Split(strFieldKey, ".")(0))).Fields.Exists(Split(strFieldKey, ".")(1)) Then
                 With objPart.Field(strFieldKey)
                     Dim AKey As String
                     Dim lngLoop2 As Integer

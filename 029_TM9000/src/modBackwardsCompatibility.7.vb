@@ -178,8 +178,8 @@ Partial Friend Module modBackwardsCompatibility
                 eAlphaType = objAlphaLabelItem.Fields("DSDBM_ALPHA_LABEL_TYPE").ValueLong(i)
                 ' Only option mode and option name labels are trimmed; other label types keep any
                 ' prefix.
-                If eAlphaType = dsdbm_alphaLabelType_t.dsdbm_alphaLabelOptionMode Or _
-                  eAlphaType = dsdbm_alphaLabelType_t.dsdbm_alphaLabelOptionName Then
+                If eAlphaType = dsdbm_alphaLabelOptionMode Or _
+                  eAlphaType = dsdbm_alphaLabelOptionName Then
 
                     str = objAlphaLabelItem.Fields.Item("DSDBM_ALPHA_LABEL_LABEL").ValueString(i)
                     ' Left returns the whole string when it is shorter than lngTrimLength, so
@@ -465,7 +465,7 @@ Partial Friend Module modBackwardsCompatibility
         ' With no records the loop is skipped, but the menu is still rebuilt.
         If objItem.RecordCount > 0 Then
             For i = 1 To objItem.RecordCount
-                If objItem.Fields.Item("DSDBM_GROUP_EDITABLE_SCAN_GROUP").ValueLong(i) = dsdbm_enable_t.dsdbm_enableEnabled Then
+                If objItem.Fields.Item("DSDBM_GROUP_EDITABLE_SCAN_GROUP").ValueLong(i) = dsdbm_enable_t.DSDBM_ENABLED Then
                     lngGroupCount = lngGroupCount + 1
                 End If
 
@@ -474,7 +474,7 @@ Partial Friend Module modBackwardsCompatibility
                     ' Once the count passes 50, every remaining record is disabled, including ones
                     ' whose editable flag is off.
                     objDestProvider.Items.Item(dsdbItems_t.dsdbItemProgGroup). _
-                       Fields.Item("DSDBM_PROG_GROUP_ENABLED").ValueLong(i) = dsdbm_enable_t.dsdbm_enableDisabled
+                       Fields.Item("DSDBM_PROG_GROUP_ENABLED").ValueLong(i) = dsdbm_enable_t.DSDBM_DISABLED
                 Else
                     ' Below the cap the flag value is copied as is, so a disabled editable flag
                     ' gives a disabled group.
@@ -509,7 +509,7 @@ Partial Friend Module modBackwardsCompatibility
 
             ' ScanType_t9k is read with the same record number i, so that field must be indexed in
             ' step with the group item.
-            If (objItem.Fields.Item("DSDBM_PROG_GROUP_ENABLED").ValueLong(i) = dsdbm_enable_t.dsdbm_enableEnabled) AndAlso _
+            If (objItem.Fields.Item("DSDBM_PROG_GROUP_ENABLED").ValueLong(i) = dsdbm_enable_t.DSDBM_ENABLED) AndAlso _
                 (objSrcProvider.Field("ScanType_t9k").ValueLong(i) = dsdbm_scanType_t9k_t.dsdbm_scanType_t9kGroupScan) Then
                 'Set this scan group to editable if enabled
                 objDestProvider.Items.Item(dsdbItems_t.dsdbItemProgGroup). _
@@ -518,14 +518,14 @@ Partial Friend Module modBackwardsCompatibility
             Else
                 'Always disable as this is now being used as an editable flag.
                 objDestProvider.Items.Item(dsdbItems_t.dsdbItemProgGroup). _
-                    Fields.Item("DSDBM_GROUP_EDITABLE_SCAN_GROUP").ValueLong(i) = dsdbm_enable_t.dsdbm_enableDisabled
+                    Fields.Item("DSDBM_GROUP_EDITABLE_SCAN_GROUP").ValueLong(i) = dsdbm_enable_t.DSDBM_DISABLED
             End If
 
-            If (objItem.Fields.Item("DSDBM_PROG_GROUP_ENABLED").ValueLong(i) = dsdbm_enable_t.dsdbm_enableEnabled) Then
+            If (objItem.Fields.Item("DSDBM_PROG_GROUP_ENABLED").ValueLong(i) = dsdbm_enable_t.DSDBM_ENABLED) Then
                 'Disable this scan group if enabled - only the editables are used for DB268 onwards
                 objDestProvider.Items.Item(dsdbItems_t.dsdbItemProgGroup). _
                     Fields.Item("DSDBM_PROG_GROUP_ENABLED").ValueLong(i) = _
-                    dsdbm_enable_t.dsdbm_enableDisabled
+                    dsdbm_enable_t.DSDBM_DISABLED
             End If
 
         Next
@@ -597,7 +597,7 @@ Partial Friend Module modBackwardsCompatibility
         'be lost.
 
         If CType(gobjLocalTier.KeySettings, XpaCore.CommonTier.FunctionKeys).IsFunctionAssignedToKey(tier.CurrentProvider, _
-            pcapps_functionKey_t.pcappsFunctionBacklightKey, "") = True Then
+            pcapps_functionKey_t.PCAPPS_FK_BACKLIGHT_LEVEL) = True Then
 
             ' The backlight key check reads tier.CurrentProvider, not objSrcProvider.
             sMessage = Resources.BacklightingLevelOnFunctionKeyIsNotSupportedInThisDatabaseVersionRecheckTheFunctionKeysBeforeContinu

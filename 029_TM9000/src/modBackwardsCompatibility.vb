@@ -1,3 +1,5 @@
+Imports Types
+
 Partial Friend Module modBackwardsCompatibility
 
 #Region "Constants"
@@ -26,6 +28,12 @@ Partial Friend Module modBackwardsCompatibility
     ' compatible with ACC systems the DB needed a particular length that did provide the correct
     ' *practical* timing, but was not the correct actual preamble length by a long way.
     Dim _trunkedPreambleLengths As New Queue(Of Integer)
+    ' Data the upgrade steps of one conversion chain hand on to a later step: the source provider
+    ' and its 2-tone item, the programmed unit IDs and the custom labels.
+    Dim er As Iprovider
+    Dim es As IdbItem
+    Dim et As IdbItem
+    Dim eu As IdbItem
 #End Region
 
 End Module

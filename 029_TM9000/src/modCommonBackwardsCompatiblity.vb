@@ -57,7 +57,7 @@ Module modCommonBackwardsCompatiblity
         Dim fieldsToSearch(1) As String
         fieldsToSearch(0) = "DSDBM_AUDIBLE_INDICATORS_TONESET" ' Configurable strings to search.
         fieldsToSearch(1) = "DSDBM_AUDIBLE_INDICATORS_ID" ' "Is configurable" field to search for as well.
-        Dim matchValues(1) As Integer
+        Dim matchValues(1) As Object
 
         ' Records are 1-based. After the padding above, this runs over at least MinRecords
         ' records.
@@ -67,7 +67,7 @@ Module modCommonBackwardsCompatiblity
             matchValues(1) = lng_IndicatorNewHitNumber ' This should search for the correct types in the old db
             ' A result of 0 means no old record has this toneset and ID pair, so nothing is copied
             ' for it.
-            lng_IndicatorOldHitNumber = itm_old.FindMatch(fieldsToSearch, matchValues)
+            lng_IndicatorOldHitNumber = itm_old.FindMatch(fieldsToSearch, matchValues, Types.MatchType.mtFirst)
 
             If lng_IndicatorOldHitNumber <> 0 Then
                 itm_new.Fields("EnabledFlag").ValueLong(lng_index) = _
@@ -115,7 +115,7 @@ Module modCommonBackwardsCompatiblity
                 string_tableNumber = CType(lng_ItemNumber, String)
                 ' The string table is cleared by its item number as a string, then read back by
                 ' the same number as an integer.
-                head.ClearItemValues(string_tableNumber, False)
+                head.ClearItemValues(lng_ItemNumber, False)
                 itm_new = DirectCast(head, Types.IPartitionReader).Items(lng_ItemNumber)
                 ' Clearing can leave fewer than MinRecords records, so the table is padded again.
                 Do While itm_new.RecordCount < itm_new.MinRecords
@@ -188,7 +188,7 @@ Module modCommonBackwardsCompatiblity
                     strFields = New String() {"DigitalIOInputDirection", "DigitalIOInputActiveState", "DigitalIOInputDebounceTime", "DSDBM_MPT_GPIO_OP_MODE"}
                     ' The input is found by pin ID rather than by record number, because record
                     ' numbers and IDs can differ.
-                    lDeadRecordIndex = .FindRecNumOfId("DigitalIOInputPinID", lPinId)
+                    lDeadRecordIndex = .FindRecNumOfId("DigitalIOInputPinID", lPinId, ComVectorLib1.CVOptBase.cvOptBase1)
                     For lPinIndex = 0 To strFields.Length - 1
                         With .Fields(strFields(lPinIndex))
                             .ValueLong(lDeadRecordIndex) = CInt(.DefaultRecordValue(lDeadRecordIndex))

@@ -8,7 +8,7 @@ Friend Module modvalTM9000AddRecord
     ''' </summary>
     Public Function AddRecord(ByVal lngItemNr As Integer, ByVal lngRecordCount As Integer, ByVal objTier As Types.Itier, ByVal delegateTier As Types.Itier) As Boolean
         Select Case lngItemNr
-            Case dsdbm_items_main.dsdbm_ITEM_SCAN_GROUP, dsdbm_items_main.dsdbm_ITEM_ZONE
+            Case dsdbm_items_main.DSDBM_SCAN_GROUP, dsdbm_items_main.dsdbm_config_zones
                 ' Scan groups and zones share one validator, so the item number is passed on to
                 ' say which of the two is being checked.
                 Return gobjLocalTier.ScanGroups.OnValidateAddScanGroupRecord(CType(lngItemNr, dsdbm_items_main), objTier)
@@ -28,7 +28,7 @@ Friend Module modvalTM9000AddRecord
             Case dsdbm_items_main.dsdbm_ITEM_MESSAGE_IDS
                 Return gobjLocalTier.MessageLists.OnValidateAddMessageID(objTier)
 
-            Case dsdbm_items_main.dsdbm_ITEM_NETWORK
+            Case ItemNumbers.DSDBM_NETWORKS_APCO_VIRTUAL_INHIBITS
                 Return gobjLocalTier.ChannelProfile.CanAddDeleteInhibitID(objTier)
 
             Case dsdbm_items_main.dsdbm_ITEM_SITE_IDS

@@ -28,27 +28,27 @@ Module modvalTM9000DeleteRecord
 
             Case 18
                 ' An in-zone scan type blocks the delete outright after warning the user.
-                If gobjLocalTier.ScanGroups.GetCurrentScanType(objTier.CurrentProvider) = XpaCore.pscvcs_scanType_t.pscvcs_scanType_inzone Then
+                If gobjLocalTier.ScanGroups.GetCurrentScanType(objTier.CurrentProvider) = pscvcs_scanType_t.pscvcs_scanType_inzone Then
                     strErrors = TerminalSupportSoftwareResources.Properties.Resources.ChannelsAreMembersOfAnInzoneScanGroupBasedOnTheInzoneScanMemberFieldChannelsFormSetInzoneScanMemberT
                     objTier.Messenger.MsgBox(strErrors, MsgBoxStyle.Exclamation)
                     Return False
                 End If
 
                 'first get the appropriate next to current selection channel namber so we can set that after
-                If objTier.CurrentProvider("DSDBM_GROUP_CHANNEL_NR").RecordCount = 1 Then
+                If objTier.CurrentProvider.Field("DSDBM_GROUP_CHANNEL_NR").RecordCount = 1 Then
                     ' With a single record, its values come from record 1 even if that is the
                     ' record being deleted.
-                    lngChannelNumber = CType(objTier.CurrentProvider("DSDBM_CHANNEL_CHANNEL_NUMBER").ValueLong(1), Integer)
-                    lngZoneId = CType(objTier.CurrentProvider("DSDBM_GROUP_CHANNEL_ZONE_ID").ValueLong(1), Integer)
+                    lngChannelNumber = CType(objTier.CurrentProvider.Field("DSDBM_CHANNEL_CHANNEL_NUMBER").ValueLong(1), Integer)
+                    lngZoneId = CType(objTier.CurrentProvider.Field("DSDBM_GROUP_CHANNEL_ZONE_ID").ValueLong(1), Integer)
 
                 Else
                     ' Takes the first record other than the one being deleted. Deleting record 1
                     ' of 3 uses record 2's channel and zone. With zero records the loop does not
                     ' run and both values stay 0.
-                    For i = 1 To CType(objTier.CurrentProvider("DSDBM_GROUP_CHANNEL_NR").RecordCount, Integer)
+                    For i = 1 To CType(objTier.CurrentProvider.Field("DSDBM_GROUP_CHANNEL_NR").RecordCount, Integer)
                         If i <> recordNumbers.Single() Then
-                            lngChannelNumber = CType(objTier.CurrentProvider("DSDBM_GROUP_CHANNEL_NR").ValueLong(i), Integer)
-                            lngZoneId = CType(objTier.CurrentProvider("DSDBM_GROUP_CHANNEL_ZONE_ID").ValueLong(i), Integer)
+                            lngChannelNumber = CType(objTier.CurrentProvider.Field("DSDBM_GROUP_CHANNEL_NR").ValueLong(i), Integer)
+                            lngZoneId = CType(objTier.CurrentProvider.Field("DSDBM_GROUP_CHANNEL_ZONE_ID").ValueLong(i), Integer)
                             Exit For
                         End If
                     Next

@@ -1,7 +1,4 @@
 Imports T8200
-Imports XpaCore.Framework.NCL
-Imports XpaCore.Framework.NCL.Channel
-Imports XpaCore.Framework.NCL.Network
 
 ''' <summary>
 ''' Editability rules for fields that depend on other settings. Unlisted fields defer to the
@@ -110,7 +107,7 @@ Friend Module modvalTM9000FieldEnabled
             Case UCase$("SignallingOnPTTPress_t9k"), UCase$("SignallingOnPTTRelease_t9k")
                 ' Both PTT signalling fields are enabled unless the active signalling type is
                 ' none.
-                GetEnabledStateByUIID = Not gobjLocalTier.ChannelProfile.ActiveSignallingType(objTier, "Undefined", "Undefined", lngRecordNr) = XpaCore.cpcvnw_networkType_t.CPCVNW_NETWORK_TYPE_NONE
+                GetEnabledStateByUIID = Not gobjLocalTier.ChannelProfile.ActiveSignallingType(objTier, "Undefined", "Undefined", lngRecordNr) = XpaCore.cpcvnw_networkType_t.CPCVNW_NO_SIGNALLING_SCHEME_SPECIFIED
             Case UCase$("DSDBM_NETWORK_AUDIBLE_SIDETONES")
                 GetEnabledStateByUIID = .Field("SignallingOnPTTPress_t9k").ValueLong(lngRecordNr) = 1
                 GetEnabledStateByUIID = GetEnabledStateByUIID Or .Field("SignallingOnPTTRelease_t9k").ValueLong(lngRecordNr) = 1
@@ -213,7 +210,7 @@ Friend Module modvalTM9000FieldEnabled
             Case UCase$("EMChannel")
                 ' The emergency channel is chosen only when the channel type is the
                 ' chosen-channel type.
-                GetEnabledStateByUIID = (.Field("EmergencyEnabled").ValueLong(lngRecordNr) = 1) And (.Field("EmChannelType").ValueLong(lngRecordNr) = XpaCore.cpcven_emergencyChannelType_t.PCCVEN_EMERGENCY_CHANNEL_TYPE_CHOSEN_CHANNEL)
+                GetEnabledStateByUIID = (.Field("EmergencyEnabled").ValueLong(lngRecordNr) = 1) And (.Field("EmChannelType").ValueLong(lngRecordNr) = pscvem_emergencyChannelType_t.pscvem_emChannelTypeDedicated)
 
             Case UCase$("EMCalloutType")
                 'Check whether the network validates for callout implementation
@@ -768,10 +765,10 @@ Friend Module modvalTM9000FieldEnabled
                 End If
             Case UCase$("DSDBM_VIRTUAL_FN_KEY_ENABLE_CUSTOM_KEYPRESS_DURATION_1")
                 ' virtual tx function key function keypress duration
-                GetEnabledStateByUIID = gobjLocalTier.KeySettings.IsFunctionAssignedToKey(objTier.CurrentProvider, XpaCore.pcapps_functionKey_t.PCAPPS_FUNCTION_KEY_TX_DYNAMIC, String.Empty)
+                GetEnabledStateByUIID = gobjLocalTier.KeySettings.IsFunctionAssignedToKey(objTier.CurrentProvider, PCAPPS_FUNCTION_KEY_TX_DYNAMIC)
             Case UCase$("DSDBM_VIRTUAL_FN_KEY_CUSTOM_KEYPRESS_DURATION_1")
                 ' virtual tx function key function keypress duration
-                GetEnabledStateByUIID = (objTier.CurrentProvider.Field("DSDBM_VIRTUAL_FN_KEY_ENABLE_CUSTOM_KEYPRESS_DURATION_1").ValueLong(1) = 1) And gobjLocalTier.KeySettings.IsFunctionAssignedToKey(objTier.CurrentProvider, XpaCore.pcapps_functionKey_t.PCAPPS_FUNCTION_KEY_TX_DYNAMIC, String.Empty)
+                GetEnabledStateByUIID = (objTier.CurrentProvider.Field("DSDBM_VIRTUAL_FN_KEY_ENABLE_CUSTOM_KEYPRESS_DURATION_1").ValueLong(1) = 1) And gobjLocalTier.KeySettings.IsFunctionAssignedToKey(objTier.CurrentProvider, PCAPPS_FUNCTION_KEY_TX_DYNAMIC)
             Case UCase$("DSDBM_MANUAL_RESPONSE_ALERT_TIMER")
                 'Check whether the checkbox is checked or not.
                 GetEnabledStateByUIID = .Items(21).Fields("DSDBM_NETWORK_EMERGENCY_MANUAL_RESPONSE_ENABLED").FindLong(1) <> -1

@@ -159,11 +159,11 @@ Module modvalTM9000FieldValidation
 
                 ' Only trunked and terminal repeater profiles need follow-up work. Other
                 ' modulation types accept the change with no further refresh.
-                If objChannelModulationType = cpapcv_networkModulationType_t.cpapcv_networkModulationType_trunked Then
+                If objChannelModulationType = cpapcv_networkModulationType_t.DSDBM_APCO_P25_TRUNKED_NETWORK Then
                     gobjLocalTier.TrunkedNetwork.OnChangeChannelProfile(tier, lngNetworkNr)
                 End If
 
-                If objChannelModulationType = cpapcv_networkModulationType_t.cpapcv_networkModulationType_terminalRepeater Then
+                If objChannelModulationType = cpapcv_networkModulationType_t.DSDBM_APCO_REPEATER_NETWORK Then
                     gobjLocalTier.RepeaterNetwork.GetVirtualRepeaterChannelListView(tier, lngNetworkId)
                 End If
 
@@ -321,8 +321,8 @@ Module modvalTM9000FieldValidation
                 ' Dynamic control channel signalling, or a profile whose signalling type is APCO
                 ' conventional, is validated by the shared validator alone. Every other
                 ' combination goes through ValidateSignallingOnPTTPress.
-                If CInt(value) = pcapps_signalOnPttPress_t.pcapps_signalOnPttPress_pcapps_signalOnPttPress_dynamicCC _
-                OrElse CType(gobjLocalTier.ChannelProfile, XpaCore.CommonTier.ChannelProfile).GetSignallingType(tier.CurrentProvider, recordNr) = cpcvnw_networkType_t.cpcvnw_networkType_apcoConventional Then
+                If CInt(value) = pcapps_signalOnPttPress_pcapps_signalOnPttPress_dynamicCC _
+                OrElse CType(gobjLocalTier.ChannelProfile, XpaCore.CommonTier.ChannelProfile).GetSignallingType(tier.CurrentProvider, recordNr) = cpcvnw_networkType_t.CPCVNW_APCO_NETWORK Then
                     Return delegateTier.Validator.ValidatingByUIID(uiid, value, recordNr)
                 End If
 
@@ -330,7 +330,7 @@ Module modvalTM9000FieldValidation
 
             Case "SIGNALLINGONPTTRELEASE_T9K" ' Item (Signalling On PTT Release field)
 
-                If CType(gobjLocalTier.ChannelProfile, XpaCore.CommonTier.ChannelProfile).GetSignallingType(tier.CurrentProvider, recordNr) = cpcvnw_networkType_t.cpcvnw_networkType_apcoConventional Then
+                If CType(gobjLocalTier.ChannelProfile, XpaCore.CommonTier.ChannelProfile).GetSignallingType(tier.CurrentProvider, recordNr) = cpcvnw_networkType_t.CPCVNW_APCO_NETWORK Then
 
                     ' Accept value for validation & update. Verification will be automatic if others must change
                     Return delegateTier.Validator.ValidatingByUIID(uiid, value, recordNr)
@@ -394,7 +394,7 @@ Module modvalTM9000FieldValidation
                 If blnValid Then
                     ' Update Profile Key type
                     ' Known limitation - only works when a valid profile key set exists
-                    gobjLocalTier.ChannelProfile.RefreshProfileKeyType(tier, recordNr, cpapcv_networkModulationType_t.cpapcv_networkModulationType_trunked)
+                    gobjLocalTier.ChannelProfile.RefreshProfileKeyType(tier, recordNr, cpapcv_networkModulationType_t.DSDBM_APCO_P25_TRUNKED_NETWORK)
                     gobjLocalTier.ChannelProfile.RefreshAllProfileKeyTypes(tier)
 
                 End If
@@ -713,7 +713,7 @@ Module modvalTM9000FieldValidation
 
                 ' Item (Scan Group Type Values field)
 
-                Dim lngNewView As pscvcs_groupType_t
+                Dim lngNewView As T8200.pscvcs_groupType_t
                 Dim lngOldScanType As pscvcs_scanType_t
 
                 ' The scan type is read before either validation runs and before the group type is
@@ -737,7 +737,7 @@ Module modvalTM9000FieldValidation
                 End If
 
                 ' When scan group type changes to normal group then any in zone scan members that have this group set as their normal scan group must be changed to "Not Member"
-                If lngNewView = pscvcs_groupType_t.pscvcs_groupType_normal AndAlso lngOldScanType = 2 Then
+                If lngNewView = T8200.pscvcs_groupType_t.PSCVCS_SCANNING_GROUP AndAlso lngOldScanType = 2 Then
 
                     gobjLocalTier.ScanGroups.RemoveInZoneScangroups(tier)
 
@@ -1200,7 +1200,7 @@ Module modvalTM9000FieldValidation
 
                     gobjLocalTier.MenuEdit.DisableLocationServices(tier.CurrentProvider)
 
-                    CType(gobjLocalTier.KeySettings, XpaCore.CommonTier.FunctionKeys).ResetFunctionKeyActionToNone(tier.CurrentProvider, pcapps_functionKey_t.pcapps_functionKey_gps)
+                    gobjLocalTier.KeySettings.ResetFunctionKeyActionToNone(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FK_GPS_DISPLAY_TOGGLE)
 
                 End If
 
@@ -1290,7 +1290,7 @@ Module modvalTM9000FieldValidation
 
             Case "DSDBM_GPS_NMEA_PAYLOAD_OPTIONAL_EXTENSIONS" 'PMR-33259
 
-                Return CType(gobjLocalTier.GPS, XpaCore.CommonTier.LocationServices).ValidateChangeOfOptionalExtensions(tier, gobjLocalTier.MenuEdit, gobjLocalTier.KeySettings, value)
+                Return CType(gobjLocalTier.GPS, XpaCore.CommonTier.LocationServices).ValidateChangeOfOptionalExtensions(tier, gobjLocalTier.MenuEdit, gobjLocalTier.KeySettings, value, gobjLocalTier.ChannelProfile)
 
             ' Any uiid not handled above is validated only by the shared validator.
             Case Else

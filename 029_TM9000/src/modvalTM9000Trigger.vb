@@ -5,7 +5,8 @@ Friend Module modvalTM9000Trigger
     Public Function ExecuteByTriggerID(ByVal triggerID As String,
                                        ByVal recordNumber As Integer,
                                        ByVal tier As Itier,
-                                       ByVal delegateTier As Itier) As Boolean
+                                       ByVal delegateTier As Itier,
+                                       ByVal ParamArray arguments As Object()) As Boolean
 
         Dim blnIsValid As Boolean = False
 
@@ -20,7 +21,7 @@ Friend Module modvalTM9000Trigger
                 Return True
         End Select
 
-        Return delegateTier.Validator.ExecuteByTriggerID(triggerID, recordNumber)
+        Return delegateTier.Validator.ExecuteByTriggerID(triggerID, recordNumber, arguments)
     End Function
 
 End Module

@@ -1,0 +1,5 @@
+Imports Xunit
+
+' The tier's helpers (gobjLocalTier), its band table and the data provider's messenger are
+' process-wide, as in the program, where one thread drives the tiers: the tests run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>

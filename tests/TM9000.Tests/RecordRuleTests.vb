@@ -1,0 +1,30 @@
+Imports TerminalSupportSoftwareResources.Properties
+Imports Types
+Imports Xunit
+
+''' <summary>
+''' The rules the TM9000 validator applies when the screens add or delete records.
+''' </summary>
+Public Class RecordRuleTests
+
+    <Fact>
+    Public Sub DeleteRecords_RefusesAKmfProfileANetworkUses()
+        Dim host As New TM9000Host()
+        Dim provider = New TM8200Data().
+            Item(233, "DSDBM_APCO_KMF", initial:=2).Field("DSDBM_APCO_KMF_PROFILE_ID").
+            Item(200, "DSDBM_CHANNEL_PROFILES").Field("DSDBM_VIRTUAL_KMF_PROFILE_ID").
+            Provider(host)
+        Dim kmf = provider.Items(233).Fields("DSDBM_APCO_KMF_PROFILE_ID")
+        kmf.ValueLong(1) = 4
+        kmf.ValueLong(2) = 7
+        provider.Items(200).Fields("DSDBM_VIRTUAL_KMF_PROFILE_ID").ValueLong(1) = 7
+        Dim tier = TM9000.Tier(provider, host)
+
+        Assert.True(tier.Validator.DeleteRecords(233, {1}))
+        Assert.Empty(host.Prompts)
+
+        Assert.False(tier.Validator.DeleteRecords(233, {2}))
+        Assert.Equal(String.Format(Resources.KmfProfileId_Tk0_CannotBeDeletedAsItIsBeingUsedByOneOrMoreNetworks, 7), host.Prompts.Single())
+    End Sub
+
+End Class

@@ -1,0 +1,67 @@
+Imports TerminalSupportSoftwareResources.Properties
+Imports XpaCore
+Imports Types
+Imports Xunit
+
+''' <summary>
+''' Field and form validation through the TM9000 tier's validator, as the screens call it.
+''' </summary>
+Public Class ValidationTests
+
+    <Fact>
+    Public Sub FieldValidation_RefusesTheFFFFAnnouncementGroupAndPadsAGoodOne()
+        Dim host As New TM9000Host()
+        Dim provider = New TM8200Data().Item(230, "DSDBM_APCO_TRUNKED").Text("DSDBM_APCO_TRUNKED_ANNOUNCEMENT_GROUP_ID_HEX").Provider(host)
+        Dim tier = TM9000.Tier(provider, host)
+
+        Dim reserved As Object = "FFFF"
+        Assert.False(tier.Validator.ValidatingByUIID("DSDBM_APCO_TRUNKED_ANNOUNCEMENT_GROUP_ID_HEX", reserved, 1))
+        Assert.Equal(Resources.Validation_AnnouncementGroupNotFFFF, host.Prompts.Single())
+
+        Dim group As Object = "1A"
+        Assert.True(tier.Validator.ValidatingByUIID("DSDBM_APCO_TRUNKED_ANNOUNCEMENT_GROUP_ID_HEX", group, 1))
+        Assert.Equal("001A", CStr(group))
+        Assert.Single(host.Prompts)
+    End Sub
+
+    <Fact>
+    Public Sub FieldValidation_RefusesTheReservedWacnIdZero()
+        Dim host As New TM9000Host()
+        Dim provider = New TM8200Data().Item(230, "DSDBM_APCO_TRUNKED").Text("DSDBM_APCO_TRUNKED_HOME_WACN_ID_HEX", "00001").Text("DSDBM_APCO_TRUNKED_HOME_SYS_ID_HEX", "001").Provider(host)
+        Dim tier = TM9000.Tier(provider, host)
+
+        Dim wacn As Object = "0"
+        Assert.False(tier.Validator.ValidatingByUIID("DSDBM_APCO_TRUNKED_HOME_WACN_ID_HEX", wacn, 1))
+        Assert.Equal(Resources.CannotUse0AsItIsAReservedWacnId, host.Prompts.Single())
+        Assert.Equal("00001", provider.Field("DSDBM_APCO_TRUNKED_HOME_WACN_ID_HEX").ValueString(1))
+    End Sub
+
+    ''' <summary>
+    ''' Two function keys (item 1099) set to group scan: key 1 on the scan group in the zone, key 2
+    ''' on nothing yet.
+    ''' </summary>
+    Private Shared Function Keys(host As TM9000Host) As Iprovider
+        Return New TM8200Data().
+            Item(15, "DSDBM_FUNCTION_KEY_LIST", initial:=2).Field("KeyNumber").
+            Item(1099, "DSDBM_FUNCTION_KEYS").
+                Field("FunctionKey1", pcapps_functionKey_t.PCAPPS_FK_GRP_SCAN_ACTIVITY).Text("FK1Parameter1", Resources.InZone).Field("FK1Parameter2").
+                Field("FunctionKey2").Text("FK2Parameter1").Field("FK2Parameter2").
+            Provider(host)
+    End Function
+
+    <Fact>
+    Public Sub FormValidation_RefusesTwoKeysBothSetToScanTheGroupInTheZone()
+        Dim host As New TM9000Host()
+        Dim provider = Keys(host)
+        Dim tier = TM9000.Tier(provider, host)
+
+        Assert.True(tier.Validator.FormValidationByFormName("usrctlKeySettingsApco"))
+        Assert.Empty(host.Prompts)
+
+        provider.Field("FunctionKey2").ValueLong(1) = pcapps_functionKey_t.PCAPPS_FK_GRP_SCAN_ACTIVITY
+        provider.Field("FK2Parameter1").ValueString(1) = Resources.InZone
+        Assert.False(tier.Validator.FormValidationByFormName("usrctlKeySettingsApco"))
+        Assert.Equal(String.Format(Resources.FunctionKeys_Tk0_And_Tk1_HaveBothBeenSetToBackgroundinzoneOrTalkgroupScanGroupsOnlyOneFunctionKeyCan, 1, 2), host.Prompts.Single())
+    End Sub
+
+End Class
