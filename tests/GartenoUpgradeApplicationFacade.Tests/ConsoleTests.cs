@@ -7,6 +7,7 @@ using Garteno.UpgradeApplication.UserInterface;
 using Garteno.UpgradeApplication.UserInterface.Facade;
 using Garteno.Utilities;
 using Ionic.Zip;
+using GartenoProtocolsUpgradeApplication.Tests;
 using Xunit;
 
 namespace GartenoUpgradeApplicationFacade.Tests

@@ -7,6 +7,7 @@ using System.Windows.Forms;
 using Garteno.ComponentModel;
 using Garteno.UpgradeApplication.UserInterface;
 using Garteno.UpgradeApplication.UserInterface.Facade;
+using GartenoProtocolsUpgradeApplication.Tests;
 using Xunit;
 
 namespace GartenoUpgradeApplicationFacade.Tests
