@@ -2167,7 +2167,7 @@ Public MustInherit Class clsMenuBase
   ''' <summary>
   ''' Returns the first raw record with this window id, or 0 when there is none.
   ''' </summary>
-  Friend Function GetRootRecord(destProvider As Iprovider, rootAction As uichwm_menuActionId_t) As Integer
+  Public Function GetRootRecord(destProvider As Iprovider, rootAction As uichwm_menuActionId_t) As Integer
 
     Dim menuStructureItem As IdbItem = DirectCast(destProvider, IProviderReader(Of IdbPartition)).HeadPartition.Items(DSDBM_ITEMS_HEAD.DSDBM_MENU_STRUCTURE)
     Return menuStructureItem.RecordNumbers _
@@ -2181,7 +2181,7 @@ Public MustInherit Class clsMenuBase
   ''' back when not. Only the first descendant found is changed, and its label id only when it
   ''' still holds the source label id.
   ''' </summary>
-  Friend Sub SwapMenuIdsOnBackwardsCompatibility(destProvider As Iprovider, rootRecord As Integer, upgrade As Boolean, oldId As uichwm_menuActionId_t, _
+  Public Sub SwapMenuIdsOnBackwardsCompatibility(destProvider As Iprovider, rootRecord As Integer, upgrade As Boolean, oldId As uichwm_menuActionId_t, _
                                                   newId As uichwm_menuActionId_t, oldLabelId As uichwm_menuLabelId_t, newLabelId As uichwm_menuLabelId_t)
 
     Dim menuStructureItem As IdbItem = DirectCast(destProvider, IProviderReader(Of IdbPartition)).HeadPartition.Items(DSDBM_ITEMS_HEAD.DSDBM_MENU_STRUCTURE)
@@ -2222,7 +2222,7 @@ Public MustInherit Class clsMenuBase
 
   End Sub
   'Dual Watch (aka PC Mode).
-  Friend Overridable Sub AddSubMenuItem(provider As Iprovider, rootMenuId As uichwm_menuActionId_t, parentMenuId As uichwm_menuActionId_t, _
+  Public Overridable Sub AddSubMenuItem(provider As Iprovider, rootMenuId As uichwm_menuActionId_t, parentMenuId As uichwm_menuActionId_t, _
                                          newLabel As String, childMenuId As uichwm_menuActionId_t, childLabelId As uichwm_menuLabelId_t)
 
     ' The new child is shown only when its parent is not hidden. A parentMenuId equal to

@@ -6,7 +6,7 @@ Imports Types
 ''' Signalling tables. Each mode record stores an internal index into a per-write list of distinct
 ''' codes, so the write and read paths below must stay exact inverses.
 ''' </summary>
-Friend Class clsSubAudSignalling
+Public Class clsSubAudSignalling
     '************************************************************************************
     '* Name:         clsSubAudSignalling
     '* Description:  Implements, reads and writes code signalling data in table

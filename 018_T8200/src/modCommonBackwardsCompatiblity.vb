@@ -6,7 +6,7 @@ Imports TerminalSupportSoftwareResources.Properties
 
 #End Region
 
-Friend Module modCommonBackwardsCompatiblity
+Public Module modCommonBackwardsCompatiblity
 
 #Region " Public Methods "
 
@@ -17,7 +17,7 @@ Friend Module modCommonBackwardsCompatiblity
     ''' <param name="sourceProvider">The provider to get the old display indicator data from.</param>
     ''' <param name="destProvider">The destination provider to set the new display indicator data in.</param>
     ''' <remarks></remarks>
-    Friend Sub RegenDisplayIndicators(ByVal sourceProvider As Iprovider, ByVal destProvider As Iprovider)
+    Public Sub RegenDisplayIndicators(ByVal sourceProvider As Iprovider, ByVal destProvider As Iprovider)
         Const mode As MatchType = MatchType.mtFirst
         Dim matchedRecord As Integer
         Dim dsi As IdbItem = sourceProvider.Items(4)
@@ -75,7 +75,7 @@ Friend Module modCommonBackwardsCompatiblity
     ''' </summary>
     ''' <param name="destProvider">The provider to fix the string tables in.</param>
     ''' <remarks></remarks>
-    Friend Sub RegenStringTables(ByVal destProvider As Iprovider, ByVal ParamArray itemNumbes() As Integer)
+    Public Sub RegenStringTables(ByVal destProvider As Iprovider, ByVal ParamArray itemNumbes() As Integer)
         Dim newPart As IdbPartition
 
         Dim strTableItem As IdbItem

@@ -159,7 +159,7 @@ Public Class Ptt
     ''' <summary>
     ''' Add MCP PTT as a function key
     ''' </summary>
-    Friend Overridable Sub GetRawFunctionKeyActionForExternalPTT1(functionKeyField As IdbField, opMode As rdclcm_uiOpMode_t, uiAction As Integer,
+    Public Overridable Sub GetRawFunctionKeyActionForExternalPTT1(functionKeyField As IdbField, opMode As rdclcm_uiOpMode_t, uiAction As Integer,
                                                functionKeyData() As CommonTier.FunctionKeyRawData, functionKey As clsKeySettingsBase)
 
         ' Entry 1 holds the plain PTT1 action and entry 0 the MCP variant; both take the same
@@ -176,7 +176,7 @@ Public Class Ptt
     ''' <summary>
     ''' Get the raw function key actions for programmable PTT
     ''' </summary>
-    Friend Overridable Sub GetRawFunctionKeyActionForProgrammablePtt(functionKeyField As IdbField, opMode As rdclcm_uiOpMode_t, uiAction As Integer,
+    Public Overridable Sub GetRawFunctionKeyActionForProgrammablePtt(functionKeyField As IdbField, opMode As rdclcm_uiOpMode_t, uiAction As Integer,
                                                functionKeyData() As CommonTier.FunctionKeyRawData, functionKey As clsKeySettingsBase)
 
         ' Entry 1 holds the PTT action and entry 0 the non-PTT action, both with the same label.

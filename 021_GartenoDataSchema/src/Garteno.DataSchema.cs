@@ -211,6 +211,9 @@ namespace Garteno.DataSchema {
         DSDBM_MENU_STRUCTURE_APCO = 1004,
         DSDBM_UTM_ELLIPSOID_LOOKUP = 1102,
         DSDBM_UTM_MERCATOR_LOOKUP = 1103,
+        // Named by 032_TxTriMode and given no value in the tree: numbered from 30601.
+        DSDBM_RADIO_PROMINENT_INDICATORS = 30609,
+        DSDBM_RADIO_RSSI = 30610,
     }
     
     /// <summary>

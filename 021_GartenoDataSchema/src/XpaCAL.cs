@@ -141,7 +141,10 @@ namespace XpaCore
         /// Same value as ON_OFF_KEY; a range check against the chest lines is FIRST_ENTRY to
         /// LAST_ENTRY inclusive, 36 to 39.
         /// </summary>
-        IOGPIO_SYS_CH_LAST_ENTRY = 39
+        IOGPIO_SYS_CH_LAST_ENTRY = 39,
+        // Named by 032_TxTriMode and given no value in the tree: numbered from 30601.
+        IOGPIO_PIN_SU_PA_SPEAKER = 30607,
+        IOGPIO_PIN_SU_PA_INHIBIT = 30608,
     }
 
     public enum iohp_portable16WayAssignment_t : int
@@ -560,7 +563,26 @@ namespace XpaCore
         PCAPPS_FK_VIEW_TIME_AND_DATE = 78,
         PCAPPS_FK_TOGGLE_VOICE_ANNUNCIATION = 72,
         PCAPPS_FK_VOX_ACTIVATION = 31,
-        PCAPPS_FK_TOGGLE_BLUETOOTH = 74
+        PCAPPS_FK_TOGGLE_BLUETOOTH = 74,
+        // Named by 030_Tx9400 and given no value in the tree: numbered from 30401.
+        pcapps_controlChannelBeacon = 30401,
+        pcapps_controlChannelScan = 30402,
+        pcapps_controlChannelRescanningChannelIndicator = 30403,
+        pcapps_controlChannelHomeChannelIndicator = 30404,
+        pcapps_displayUnitId = 30405,
+        pcapps_functionKey_voiceAnnun_time = 30406,
+        FUNCKEY_MICROPHONE_CONFIGURATION = 30414,
+        FUNCKEY_MICROPHONE_SELECT = 30415,
+        FUNCKEY_RESERVE_PRIVATE_FAV = 30416,
+        FUNCKEY_RESERVE_PRIVATE_FAV_INCREMENT = 30417,
+        FUNCKEY_RESERVE_PRIVATE_FAV_DECREMENT = 30418,
+        FUNCKEY_RESERVE_CH_RESET = 30419,
+        FUNCKEY_RESERVE_CH_UP = 30420,
+        FUNCKEY_RESERVE_CH_DOWN = 30421,
+        FUNCKEY_DISPLAY_CH_TYPE = 30422,
+        FUNCKEY_CHANNEL_PROFILE_EDIT = 30423,
+        // Named by 032_TxTriMode and given no value in the tree: numbered from 30601.
+        PCAPPS_FOUR_BUTTON_KEYPAD_VOLUME = 30613,
     }
 
     public enum pcapps_gpsEllipsoidType_t : int

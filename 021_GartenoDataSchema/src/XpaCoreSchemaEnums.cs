@@ -103,4 +103,13 @@ namespace XpaCore
         uiprio_inputTrigActTakeThisSpace = 49,
         uiprio_inputTrigNoAction = 50,
     }
+
+    /// <summary>
+    /// Named by 030_Tx9400 and given no value in the tree: numbered from 30401 with the tiers'
+    /// other leftover members.
+    /// </summary>
+    public enum rdclcm_optionalAccessPages_t
+    {
+        OA_REPEATER_COUPLING = 30424,
+    }
 }

@@ -976,5 +976,167 @@ namespace TerminalSupportSoftwareResources.Properties {
                 return ResourceManager.GetString("YouCanNotAssignSquelchOverrideIfMonitorsquelchOverrideOrMonitorIsAlreadyAssignedToAFunctionKey", resourceCulture);
             }
         }
+        
+        public static string DisableVoiceAnnunciationByClearingTheVoiceAnnunciationField {
+            get {
+                return ResourceManager.GetString("DisableVoiceAnnunciationByClearingTheVoiceAnnunciationField", resourceCulture);
+            }
+        }
+        
+        public static string FunctionKeyAnnunciateBatteryLevel {
+            get {
+                return ResourceManager.GetString("FunctionKeyAnnunciateBatteryLevel", resourceCulture);
+            }
+        }
+        
+        public static string AssigningAction_ToKey_WillForceTheTrunkedKeyToSameAction {
+            get {
+                return ResourceManager.GetString("AssigningAction_ToKey_WillForceTheTrunkedKeyToSameAction", resourceCulture);
+            }
+        }
+        
+        public static string AssigningAction_ToKey_WillForceTheConventionalP25KeyToSameAction {
+            get {
+                return ResourceManager.GetString("AssigningAction_ToKey_WillForceTheConventionalP25KeyToSameAction", resourceCulture);
+            }
+        }
+        
+        public static string BacklightingLevelFunctionKeyNotSupported {
+            get {
+                return ResourceManager.GetString("BacklightingLevelFunctionKeyNotSupported", resourceCulture);
+            }
+        }
+        
+        public static string DatabaseBefore75DoesNotSupportConventionalGroupAssignments {
+            get {
+                return ResourceManager.GetString("DatabaseBefore75DoesNotSupportConventionalGroupAssignments", resourceCulture);
+            }
+        }
+        
+        public static string Deleted_Tk0_Records {
+            get {
+                return ResourceManager.GetString("Deleted_Tk0_Records", resourceCulture);
+            }
+        }
+        
+        public static string GroupSubscriptionDataWillBeDeleted {
+            get {
+                return ResourceManager.GetString("GroupSubscriptionDataWillBeDeleted", resourceCulture);
+            }
+        }
+        
+        public static string IncrementDecrementZoneBCValidationMessage {
+            get {
+                return ResourceManager.GetString("IncrementDecrementZoneBCValidationMessage", resourceCulture);
+            }
+        }
+        
+        public static string InvalidStartupWorkgroupSubscriptionsResetForNetwork {
+            get {
+                return ResourceManager.GetString("InvalidStartupWorkgroupSubscriptionsResetForNetwork", resourceCulture);
+            }
+        }
+        
+        public static string MPTFleetDiallingSchemeBackwardsCompatibilityValidation {
+            get {
+                return ResourceManager.GetString("MPTFleetDiallingSchemeBackwardsCompatibilityValidation", resourceCulture);
+            }
+        }
+        
+        public static string MyWorkgroupsNotSupportedInTargetDb {
+            get {
+                return ResourceManager.GetString("MyWorkgroupsNotSupportedInTargetDb", resourceCulture);
+            }
+        }
+        
+        public static string NetworkID_Tk0_Tk1 {
+            get {
+                return ResourceManager.GetString("NetworkID_Tk0_Tk1", resourceCulture);
+            }
+        }
+        
+        public static string NonGroupAssignmentsWouldBeDeletedInHiddenWorkgroup {
+            get {
+                return ResourceManager.GetString("NonGroupAssignmentsWouldBeDeletedInHiddenWorkgroup", resourceCulture);
+            }
+        }
+        
+        public static string NotAllNetworksAreConfiguredToUseTheWorkgroupUI {
+            get {
+                return ResourceManager.GetString("NotAllNetworksAreConfiguredToUseTheWorkgroupUI", resourceCulture);
+            }
+        }
+        
+        public static string PleaseReviewTheSettingsForTheFollowingNetworks {
+            get {
+                return ResourceManager.GetString("PleaseReviewTheSettingsForTheFollowingNetworks", resourceCulture);
+            }
+        }
+        
+        public static string ScanningToggleHomegroupBCValidationMessage {
+            get {
+                return ResourceManager.GetString("ScanningToggleHomegroupBCValidationMessage", resourceCulture);
+            }
+        }
+        
+        public static string SetWorkgroupSetZoneGoToHomegroupMenuBCValidationMessage {
+            get {
+                return ResourceManager.GetString("SetWorkgroupSetZoneGoToHomegroupMenuBCValidationMessage", resourceCulture);
+            }
+        }
+        
+        public static string TheTargetDatabaseVersionRequiresAtLeastOneTrunkedNetwork {
+            get {
+                return ResourceManager.GetString("TheTargetDatabaseVersionRequiresAtLeastOneTrunkedNetwork", resourceCulture);
+            }
+        }
+        
+        public static string TheUserStatusInputProgrammableInputActionsNotSupported {
+            get {
+                return ResourceManager.GetString("TheUserStatusInputProgrammableInputActionsNotSupported", resourceCulture);
+            }
+        }
+        
+        public static string ThisWillForceConventionalLSKToBeUnassigned {
+            get {
+                return ResourceManager.GetString("ThisWillForceConventionalLSKToBeUnassigned", resourceCulture);
+            }
+        }
+        
+        public static string ThisWillForceConventionalSettingsToUseLeftSelectionKeyForKeypadLock {
+            get {
+                return ResourceManager.GetString("ThisWillForceConventionalSettingsToUseLeftSelectionKeyForKeypadLock", resourceCulture);
+            }
+        }
+        
+        public static string ThisWillForceTrunkedLSKToBeUnassigned {
+            get {
+                return ResourceManager.GetString("ThisWillForceTrunkedLSKToBeUnassigned", resourceCulture);
+            }
+        }
+        
+        public static string ThisWillForceTrunkedSettingsToUseLeftSelectionKeyForKeypadLock {
+            get {
+                return ResourceManager.GetString("ThisWillForceTrunkedSettingsToUseLeftSelectionKeyForKeypadLock", resourceCulture);
+            }
+        }
+        
+        public static string WorkGroupsAssignmentsUsing1434DiallingSchemeNotSupportedByOldDB {
+            get {
+                return ResourceManager.GetString("WorkGroupsAssignmentsUsing1434DiallingSchemeNotSupportedByOldDB", resourceCulture);
+            }
+        }
+        
+        public static string WorkgroupZoneScrollKeyBCValidationMessage {
+            get {
+                return ResourceManager.GetString("WorkgroupZoneScrollKeyBCValidationMessage", resourceCulture);
+            }
+        }
+        
+        public static string ZoneLSKeyBCValidationMessage {
+            get {
+                return ResourceManager.GetString("ZoneLSKeyBCValidationMessage", resourceCulture);
+            }
+        }
     }
 }

@@ -7,6 +7,8 @@ using TerminalSupportSoftwareResources;
 using TerminalSupportSoftwareResources.Properties;
 using Types;
 using XpaCore;
+using Garteno.DataSchema;
+using dsdbm_items_main = XpaCore.dsdbm_items_main;
 using Microsoft.VisualBasic;
 
 namespace Tx9400
@@ -63,7 +65,7 @@ namespace Tx9400
         {
             return channelTypeField.RecordNumbers.Where(record => channelTypeField
                                                                           .get_ValueLong(record) ==
-                                                                  (int)dsdbm_channelType_t.DSDBM_TRUNKED_PHASE_2)
+                                                                  (int)Garteno.DataSchema.cpapcv_trunkedChannelType_t.CPAPCV_TRUNKED_CHANNEL_TYPE_TDMA_2SLOT)
                                                  .Any();
         }
 

@@ -2,9 +2,9 @@ using System.Collections.Generic;
 using T8200;
 using Types;
 using XpaCore;
+using Garteno.DataSchema;
+using dsdbm_items_main = XpaCore.dsdbm_items_main;
 using XpaCore.CommonTier;
-using AutoUpdate = Types.UITypes.UIGridType.AutoUpdate;
-using XpaCore.Framework;
 using System.Collections;
 using TerminalSupportSoftwareResources.Properties;
 using Garteno.XpaPublicInterface;
@@ -49,14 +49,14 @@ namespace Tx9400
                     case Bluetooth:
                         // Bluetooth counts as used if a menu action, a function key or the
                         // Bluetooth setting needs it.
-                        if (TierSupport.gobjLocalTier.Menu.IsMenuActionEnabled(tier.CurrentProvider, dsdbm_items_head.DSDBM_MENU_ACTION_ITEM, 1, uichwm_menuActionId_t.UICHWM_SHOW_BLUETOOTH_UTILITY, uichwm_menuActionId_t.UICHWM_SHOW_BLUETOOTH_MANAGE_DEVICES)
-                        || TierSupport.gobjLocalTier.KeySettings.IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FUNCTION_BLUETOOTH_UTILITY)
+                        if (TierSupport.gobjLocalTier.Menu.IsMenuActionEnabled(tier.CurrentProvider, dsdbm_items_head.DSDBM_MENU_STRUCTURE_APCO, 1, uichwm_menuActionId_t.UICHWM_SHOW_BLUETOOTH_UTILITY, uichwm_menuActionId_t.UICHWM_SHOW_BLUETOOTH_MANAGE_DEVICES)
+                        || TierSupport.gobjLocalTier.KeySettings.IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FK_TOGGLE_BLUETOOTH)
                         || TierSupport.gobjLocalTier.Bluetooth.IsBluetoothEnabled(tier.CurrentProvider))
                             featureDescriptions.Add(new ExactFeature(Bluetooth, Resources.DisableBluetoothApco));
                         break;
                     case EnhancedTerminal:
                         // Enhanced terminal is on when record 1 equals 1.
-                        if (tier.CurrentProvider.Items[(int)dsdbm_items_main.DSDBM_GENERAL_SYSTEM_SETTINGS].Fields["DSDBM_ENHANCED_TERMINAL"].ValueLong[1] == 1)
+                        if (tier.CurrentProvider.Items[(int)dsdbm_items_main.DSDBM_GENERAL_SYSTEM_SETTINGS].Fields["DSDBM_ENHANCED_TERMINAL"].get_ValueLong(1) == 1)
                             featureDescriptions.Add(new ExactFeature(EnhancedTerminal, Resources.DisableEnhancedTerminal));
                         break;
                     case P25Phase2Trunking:

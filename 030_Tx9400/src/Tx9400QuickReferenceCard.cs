@@ -21,7 +21,7 @@ namespace Tx9400
         /// </summary>
         protected override IEnumerable<CustomLabelCombination> GetCustomLabelCombinations(Iprovider provider)
         {
-            return TierSupport.gobjLocalTier.KeySettings.ApcoCustomLabelPairsVirtual(provider);
+            return TierSupport.gobjLocalTier.KeySettings.DmrCustomLabelPairsVirtual(provider);
         }
     }
 }

@@ -4,7 +4,8 @@ using Types;
 using TM9000;
 using TxDmr;
 using XpaCore;
-using XpaPublicInterface;
+using XpaGlobals;
+using Properties = TerminalSupportSoftwareResources.Properties;
 using TerminalSupportSoftwareResources;
 
 namespace Tx9400
@@ -18,7 +19,7 @@ namespace Tx9400
             IdbItem chpsTable = tier.CurrentProvider.Items[(int)XpaPublicTable.DSDBM_CONTROL_CHANNELS];
             // Only standard (non-enhanced) terminals are capped here; enhanced terminals skip
             // straight to the shared validator.
-            if (modulationType == cpapcv_networkModulationType_t.cpapcv_DMR_TRUNKED_NETWORK
+            if (modulationType == cpapcv_networkModulationType_t.DSDBM_APCO_P25_TRUNKED_NETWORK
                 && !TierSupport.gobjLocalTier.Specifications.IsEnhanced(tier))
             {
                 int maxDmrControlChannels = TierSupport.gobjLocalTier.Specifications.GetLimit(tier, (int)XpaPublicTable.DSDBM_CONTROL_CHANNEL_LIST_ID);
@@ -48,7 +49,7 @@ namespace Tx9400
             long networkId = tier.CurrentProvider.Items[(int)XpaPublicTable.DSDBM_CHANNEL_PROFILES].Fields[clsXpaUiId.s_NetworkIdTrackerName].get_ValueLong(recordNr);
             // Leaving trunked resets the control-channel sub-list; staying trunked keeps it, even
             // with no control-channel rows.
-            if (modulationType != cpapcv_networkModulationType_t.cpapcv_DMR_TRUNKED_NETWORK)
+            if (modulationType != cpapcv_networkModulationType_t.DSDBM_APCO_P25_TRUNKED_NETWORK)
             {
                 tier.CurrentProvider.Items[(int)XpaPublicTable.DSDBM_CONTROL_CHANNEL_LISTS].Fields[clsXpaUiId.s_ControlChannelSubListId].ResetToDefault(recordNr);
             }

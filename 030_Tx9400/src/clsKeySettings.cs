@@ -7,7 +7,10 @@ using TM9000;
 using T8200;
 using TerminalSupportSoftwareResources;
 using XpaCore;
+using Properties = TerminalSupportSoftwareResources.Properties;
+using Garteno.DataSchema;
 using XpaGlobals;
+using CommonTier = XpaCore.CommonTier;
 
 namespace Tx9400
 {
@@ -23,10 +26,10 @@ namespace Tx9400
         /// </summary>
         protected override IEnumerable<int> UniqueFunctionKeyActions
         {
-            get { return (new []{ (int)pcapps_functionKey_t.pcapps_externalPtt1,
-                                (int)pcapps_functionKey_t.pcapps_programmablePtt,       
-                                (int)pcapps_functionKey_t.pcapps_externalPtt1,
-                                (int)pcapps_functionKey_t.pcapps_programmablePtt }); }
+            get { return (new []{ (int)pcapps_functionKey_t.PCAPPS_FK_EXTERNAL_PTT_1,
+                                (int)pcapps_functionKey_t.PCAPPS_FK_PROGRAMMABLE_PTT,       
+                                (int)pcapps_functionKey_t.PCAPPS_FK_EXTERNAL_PTT_1,
+                                (int)pcapps_functionKey_t.PCAPPS_FK_PROGRAMMABLE_PTT }); }
         }
 
         /// <summary>
@@ -50,14 +53,14 @@ namespace Tx9400
             if (!tier.Messenger.IsAlphaBuild && !CommonGlobals.IsTriModeProgTier(tier.CurrentTierInfo.TierName)
                 && _unsupportedActions.Contains((pcapps_functionKey_t)vntValue))
             {
-                string actionLabel = GetFunctionKeyLabel(tier.CurrentProvider, Convert.ToInt32(vntValue), rdclcm_uiOpMode_t.rdclcm_read);
+                string actionLabel = GetFunctionKeyLabel(tier.CurrentProvider, (pcapps_functionKey_t)Convert.ToInt32(vntValue));
                 tier.Messenger.MsgBox(Properties.Resources.FunctionKeyActionNotCurrentlySupported, Microsoft.VisualBasic.MsgBoxStyle.Exclamation, actionLabel);
                 return false;
             }
 
             // A zero in the first voice-annunciation record means the feature is off, so actions
             // that depend on it are refused.
-            if (tier.CurrentProvider.Field(XpaPublicTable.DSDBM_VOICE_ANNUNCIATION, XpaGlobalField.DSDBM_FIRST_RECORD).ValueLong == 0
+            if (tier.CurrentProvider.get_Field(XpaPublicTable.DSDBM_VOICE_ANNUNCIATION.ToString()).get_ValueLong(XpaGlobalField.DSDBM_FIRST_RECORD) == 0
                 && TierSupport.gobjLocalTier.VoiceAnnunciation.IsVoiceAnnunciationFunctionKeyAction((pcapps_functionKey_t)vntValue))
             {
                 tier.Messenger.MsgBox(Properties.Resources.OptionCannotBeSelectedEnableVoiceAnnunciationsTryAgain, Microsoft.VisualBasic.MsgBoxStyle.Exclamation);
@@ -87,7 +90,7 @@ namespace Tx9400
                     int lngShortPress, int lngLongPress, int lngUp, int lngDown, int lngRec, int lngMode)
         {
             CommonTier.FunctionKeyComboData objData = new CommonTier.FunctionKeyComboData();
-            objData.fkcFunctionKeyCombo = (int)pcapps_functionKey_t.pcapps_fkcNotSet;
+            objData.fkcFunctionKeyCombo = (int)pcapps_functionKey_t.PCAPPS_FK_NONE;
             objData.strParam1 = "0";
             objData.lngParam2 = 0;
             uicmpa_uiProgrammableActionType_t enumHeadAction = GetHeadActionFromPointer(tblHeadFnProxy, tblHeadProgAction,
@@ -100,8 +103,8 @@ namespace Tx9400
                 case uicmpa_uiProgrammableActionType_t.uicmpa_controlRescanChannel:
                     objData.fkcFunctionKeyCombo = (int)pcapps_functionKey_t.pcapps_controlChannelScan;
                     break;
-                case uicmpa_uiProgrammableActionType_t.uicmpa_callQueuing:
-                    objData.fkcFunctionKeyCombo = (int)pcapps_functionKey_t.pcapps_callQueuing;
+                case uicmpa_uiProgrammableActionType_t.UICMPA_CALL_QUEUE:
+                    objData.fkcFunctionKeyCombo = (int)pcapps_functionKey_t.PCAPPS_FK_CALL_QUEUE;
                     break;
                 // "Current" control channel maps to the rescanning indicator key, and "Home" maps
                 // to the home indicator key; these pairs are intentional mappings, not a name
@@ -141,10 +144,10 @@ namespace Tx9400
             switch (enumUpAction)
             {
                 case uicmpa_radioProgrammableActionType_t.uicmpa_torsoRecentCalls:
-                    objData.fkcFunctionKeyCombo = (int)pcapps_functionKey_t.pcapps_externalPtt1;
+                    objData.fkcFunctionKeyCombo = (int)pcapps_functionKey_t.PCAPPS_FK_EXTERNAL_PTT_1;
                     break;
                 case uicmpa_radioProgrammableActionType_t.uicmpa_torsoNewCallAlertPresetDefined:
-                    objData.fkcFunctionKeyCombo = (int)pcapps_functionKey_t.pcapps_programmablePtt;
+                    objData.fkcFunctionKeyCombo = (int)pcapps_functionKey_t.PCAPPS_FK_PROGRAMMABLE_PTT;
                     break;
             }
             return objData;
@@ -160,7 +163,7 @@ namespace Tx9400
             for (int i = 0; i <= 3; i++)
                 arrActions[i] = nullRawAction();
 
-            pcapps_functionKey_t eFk = (pcapps_functionKey_t)fldFk.ValueLong;
+            pcapps_functionKey_t eFk = (pcapps_functionKey_t)fldFk.get_ValueLong();
             switch (eFk)
             {
                 case pcapps_functionKey_t.pcapps_controlChannelBeacon:
@@ -190,15 +193,15 @@ namespace Tx9400
                     arrActions[2].headAction = uicmpa_uiProgrammableActionType_t.uicmpa_indicatorControlChannelHome;
                     arrActions[2].Label = FunctionKeyComboLabels(fldFk, opMode)[(int) eFk];
                     break;
-                case pcapps_functionKey_t.pcapps_callQueuing:
+                case pcapps_functionKey_t.PCAPPS_FK_CALL_QUEUE:
                     arrActions[2].actionType = rdclcm_proxyActionType_t.rdclcm_pactHeadAction;
-                    arrActions[2].headAction = uicmpa_uiProgrammableActionType_t.uicmpa_callQueuing;
+                    arrActions[2].headAction = uicmpa_uiProgrammableActionType_t.UICMPA_CALL_QUEUE;
                     arrActions[2].Label = FunctionKeyComboLabels(fldFk, opMode)[(int)eFk];
                     break;
-                case pcapps_functionKey_t.pcapps_externalPtt1:
+                case pcapps_functionKey_t.PCAPPS_FK_EXTERNAL_PTT_1:
                     TierSupport.gobjLocalTier.Ptt.GetRawFunctionKeyActionForExternalPTT1(fldFk, opMode, (int)eFk, arrActions, this);
                     break;
-                case pcapps_functionKey_t.pcapps_programmablePtt:
+                case pcapps_functionKey_t.PCAPPS_FK_PROGRAMMABLE_PTT:
                     TierSupport.gobjLocalTier.Ptt.GetRawFunctionKeyActionForProgrammablePtt(fldFk, opMode, (int)eFk, arrActions, this);
                     break;
             }

@@ -3,6 +3,7 @@ using XpaCore.CommonTier.UserInterface;
 using TM9000;
 using T8200;
 using TxDmr;
+using clsZones = TM9000.clsZones;
 
 namespace Tx9400
 {
@@ -38,7 +39,7 @@ namespace Tx9400
         private clsNetworkAddressTranslation _networkAddressTranslation = new clsNetworkAddressTranslation();
         private clsSerialPortSettings _serialPortSettings = new clsSerialPortSettings();
         private Ptt _ptt = new Ptt();
-        private clsGps _gps = new clsGps();
+        private clsGps _gps = new clsGps(new clsAlphaLabelUtil());
         private PatchKeys _patchKeys = new PatchKeys();
         private Bluetooth _bluetooth = new Bluetooth();
         private RadioSpecifications _radioSpecs = new RadioSpecifications();

@@ -6,8 +6,9 @@ using Types;
 using TM9000;
 using TerminalSupportSoftwareResources;
 using XpaCore;
+using Properties = TerminalSupportSoftwareResources.Properties;
+using Garteno.DataSchema;
 using XpaGlobals;
-using XpaPublicInterface;
 
 namespace Tx9400
 {
@@ -42,19 +43,19 @@ namespace Tx9400
         {
             // We need to hide these temporarily from users (Ticket 200808) and 3Mode
             if (!tier.Messenger.IsAlphaBuild && !CommonGlobals.IsTriModeProgTier(tier.CurrentTierInfo.TierName)
-                && _unsupportedMenuItems.Contains(menuId) && newValue == dsdbm_enable_t.dsdbm_enabled)
+                && _unsupportedMenuItems.Contains(menuId) && newValue == dsdbm_enable_t.DSDBM_ENABLED)
             {
                 tier.Messenger.MsgBox(Properties.Resources.FeatureNotCurrentlySupported, Microsoft.VisualBasic.MsgBoxStyle.Exclamation);
                 return false;
             }
 
-            if (!TierSupport.gobjLocalTier.Bluetooth.ValidateEnableBluetoothMenu(tier.Messenger, tier.CurrentTierInfo.TierName, newValue, menuId))
+            if (!TierSupport.gobjLocalTier.Bluetooth.ValidateEnableBluetoothMenu(tier.Messenger, tier.CurrentTierInfo.TierName, newValue == dsdbm_enable_t.DSDBM_ENABLED, menuId))
             {
                 return false;
             }
             
-            if (tier.CurrentProvider.Field(XpaPublicTable.DSDBM_VOICE_ANNUNCIATION, XpaGlobalField.DSDBM_FIRST_RECORD).ValueLong == 0 
-                && newValue == dsdbm_enable_t.dsdbm_enabled
+            if (tier.CurrentProvider.get_Field(XpaPublicTable.DSDBM_VOICE_ANNUNCIATION.ToString()).get_ValueLong(XpaGlobalField.DSDBM_FIRST_RECORD) == 0 
+                && newValue == dsdbm_enable_t.DSDBM_ENABLED
                 && TierSupport.gobjLocalTier.VoiceAnnunciation.IsVoiceAnnunciationMenuItem(menuId))
             {
                 tier.Messenger.MsgBox(Properties.Resources.OptionCannotBeSelectedEnableVoiceAnnunciationsTryAgain, Microsoft.VisualBasic.MsgBoxStyle.Exclamation);

@@ -8,6 +8,8 @@ using TerminalSupportSoftwareResources;
 using TM9000;
 using Types;
 using XpaCore;
+using XpaGlobals;
+using Properties = TerminalSupportSoftwareResources.Properties;
 
 namespace Tx9400
 {

@@ -17,7 +17,7 @@ namespace Tx9400
         private Itier _primaryTier;
         private Itier _delegateTier;
 
-        public bool BackwardsCompatibility(Itier tier, string SourceKey, Iprovider SourceProvider, string DestKey, Iprovider destProvider, bool blnLastBackwardsCompatibilityCall)
+        public bool RunBackwardsCompatibility(Itier tier, string SourceKey, Iprovider SourceProvider, string DestKey, Iprovider destProvider, bool blnLastBackwardsCompatibilityCall)
         {
             return modBackwardsCompatibility.BackwardsCompatibility(tier, SourceKey, SourceProvider, DestKey, destProvider, blnLastBackwardsCompatibilityCall);
         }
@@ -25,26 +25,26 @@ namespace Tx9400
         public string GetBandDesc(Iprovider objProvider)
         {
             // Only the first two characters of the band's display text are returned.
-            return T8200.mod9000BandLimits.GetBandLimitsByBandEnum(objProvider.Field(Partitions.Channels.band).ValueLong()).Display.Left(2);
+            return Microsoft.VisualBasic.Strings.Left(T9000.mod9000BandLimits.GetBandLimitsByBandEnum(objProvider.get_Field(Partitions.Channels.band).get_ValueLong()).Display, 2);
         }  
               
         public void GetBands(ref List<string> xComboItems)
         {
-            T8200.ChanBandLimits objChanBandLimits = default(T8200.ChanBandLimits);
+            T9000.ChanBandLimits objChanBandLimits = default(T9000.ChanBandLimits);
             xComboItems.Clear();
             // Bands 0 to 12 inclusive give 13 entries, so a combo index equals the band value.
             for (int i = 0; i <= 12; i++)
             {
                 // The limits are cloned so that the shared band table is not changed through the
                 // list.
-                objChanBandLimits = T8200.mod9000BandLimits.GetBandLimitsByBandEnum(i).Clone();
+                objChanBandLimits = T9000.mod9000BandLimits.GetBandLimitsByBandEnum(i).Clone();
                 xComboItems.Add(objChanBandLimits.Display);
             }
         }
 
         public bool GetComboItemsByUIID(Iprovider provider, string uiid, int recordNumber, List<string> comboItems)
         {
-            int uiidMappingId = provider.Field(uiid).MappingID;
+            int uiidMappingId = provider.get_Field(uiid).MappingID;
             // The range is inclusive at both ends: 1500 and 1999 are handled here, while 1499 and
             // 2000 go to the delegate.
             if ((uiidMappingId >= 1500) && (uiidMappingId <= 1999))
@@ -68,7 +68,7 @@ namespace Tx9400
 
         public void GetCurrentFrequencyRanges(ref int RxMin, ref int RxMax, ref int TxMin, ref int TxMax, ref string Divisor)
         {
-            int Band = _primaryTier.CurrentProvider.Field(Partitions.Channels.band).ValueLong();
+            int Band = _primaryTier.CurrentProvider.get_Field(Partitions.Channels.band).get_ValueLong();
             // Band is passed by ref, so GetFrequencyRanges could change the local copy, but the
             // field value is not written back.
             GetFrequencyRanges(ref Band, ref RxMin, ref RxMax, ref TxMin, ref TxMax, ref Divisor);
@@ -77,7 +77,7 @@ namespace Tx9400
         public void GetFrequencyRanges(ref int Band, ref int RxMin, ref int RxMax, ref int TxMin, ref int TxMax, ref string Divisor)
         {
             // Receive and transmit get the same limits because a single band entry supplies both.
-            T8200.ChanBandLimits objChanBandLimits = T8200.mod9000BandLimits.GetBandLimitsByBandEnum(Band).Clone();
+            T9000.ChanBandLimits objChanBandLimits = T9000.mod9000BandLimits.GetBandLimitsByBandEnum(Band).Clone();
             RxMin = objChanBandLimits.FreqMin;
             RxMax = objChanBandLimits.FreqMax;
             TxMin = objChanBandLimits.FreqMin;

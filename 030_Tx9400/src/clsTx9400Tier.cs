@@ -40,7 +40,7 @@ namespace Tx9400
         public bool Activate()
         {
             // Ensure this is the active tier then call the tier's activate method
-            mod9000BandLimits.UpdateBandLimits(mobjTierInfo.TierName);
+            T9000.mod9000BandLimits.UpdateBandLimits(mobjTierInfo.TierName);
 
             // Band limits are keyed by mobjTierInfo.TierName, which only a non-delegate Initialize
             // or the CurrentTierInfo setter assigns. Activate needs one of those to have run
@@ -81,7 +81,7 @@ namespace Tx9400
 
             // Band limits are set up on every Initialize, whether or not this tier is a delegate.
             // Dispose releases them again.
-            mod9000BandLimits.InitBandLimits(); // Required for 9000 and 9400
+            T9000.mod9000BandLimits.InitBandLimits(); // Required for 9000 and 9400
             mobjProvOwner = new clsTx9400ProvOwn();
 
             if (!isDelegate)
@@ -210,7 +210,7 @@ namespace Tx9400
         {
             Tx9400QuickReferenceCard objTx9400Card = new Tx9400QuickReferenceCard();
             // The default ID of 0 is passed through the cast to DeviceId unchanged.
-            return objTx9400Card.Generate(this, strPath, (DeviceId)lngTierDeviceID, PortableType.Standard);
+            return objTx9400Card.Generate(this, strPath, (DeviceId)lngTierDeviceID, PortableType.TPA);
         }
 
         public Itier TierByMappingID(int lngDataType)
@@ -246,7 +246,7 @@ namespace Tx9400
                     }
                     // Shared band limits and local transfer support are reset only after the inner
                     // tier has been disposed.
-                    mod9000BandLimits.DisposeBandLimits();
+                    T9000.mod9000BandLimits.DisposeBandLimits();
                     TierSupport.ResetLocalTierSupport();
                 }
             }

@@ -69,10 +69,10 @@ namespace Tx9400
         {
             return _delegateTier.Validator.EnterFocusByUIID(uiid, value, recordNumber);
         }
-        public bool ExecuteByTriggerID(string triggerID, int recordNumber)
+        public bool ExecuteByTriggerID(string triggerID, int recordNumber, params object[] arguments)
         {
             // Local trigger handling runs only if the delegate did not handle the trigger.
-            return _delegateTier.Validator.ExecuteByTriggerID(triggerID, recordNumber) || modvalTx9400Trigger.ExecuteByTriggerID(triggerID, recordNumber, _primaryTier);
+            return _delegateTier.Validator.ExecuteByTriggerID(triggerID, recordNumber, arguments) || modvalTx9400Trigger.ExecuteByTriggerID(triggerID, recordNumber, _primaryTier);
         }
         public bool ExitFocusByUIID(string uiid, object value, int recordNumber)
         {
@@ -124,6 +124,15 @@ namespace Tx9400
         {
             uiid.ToUpper();
             _delegateTier.Validator.FieldValidated(uiid, oldValue, recordNumber);
+        }
+        public int HowManyRowsCanBeAddedToGrid(string gridId)
+        {
+            return _delegateTier.Validator.HowManyRowsCanBeAddedToGrid(gridId);
+        }
+
+        public void AddSideEffect(Action sideEffect)
+        {
+            _validator.AddSideEffect(sideEffect);
         }
         #region Properties
         public Ivalidator Validator

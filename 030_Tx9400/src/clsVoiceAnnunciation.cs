@@ -4,8 +4,9 @@ using TM9000;
 using T8200;
 using XpaCore.CommonTier;
 using XpaCore;
+using Garteno.DataSchema;
+using dsdbm_items_main = XpaCore.dsdbm_items_main;
 using Types;
-using TerminalSupportSoftwareResources.clsConstants;
 using TerminalSupportSoftwareResources.Properties;
 using TerminalSupportSoftwareResources;
 using System.IO;
@@ -558,12 +559,12 @@ namespace Tx9400
 
         private void ClearVoiceAnnunciationFunctionKeyActions(Itier tier)
         {
-            ((FunctionKeys)TierSupport.gobjLocalTier.KeySettings).ResetFunctionKeysToNone(tier.CurrentProvider, (key) => IsVoiceAnnunciationFunctionKeyAction((pcapps_functionKey_t)key));
+            ((FunctionKeys)TierSupport.gobjLocalTier.KeySettings).ResetFunctionKeysToNone(tier.CurrentProvider, Array.FindAll((pcapps_functionKey_t[])Enum.GetValues(typeof(pcapps_functionKey_t)), IsVoiceAnnunciationFunctionKeyAction));
         }
 
         private void ClearVoiceAnnunciationMenuItems(Itier tier)
         {
-            ((clsMenuBase)TierSupport.gobjLocalTier.Menu).SetMenuItemState(tier.CurrentProvider, (int)uichwm_menuActionId_t.uichwm_menuAction_VoiceAnnunciation, dsdbm_enable_t.DSDBM_DISABLED, dsdbm_items_head.DSDBM_MENU_ITEM_VIRTUAL);
+            ((clsMenuBase)TierSupport.gobjLocalTier.Menu).SetMenuItemState(tier.CurrentProvider, (int)uichwm_menuActionId_t.uichwm_menuAction_VoiceAnnunciation, dsdbm_enable_t.DSDBM_DISABLED, dsdbm_items_head.DSDBM_MENU_STRUCTURE_APCO);
         }
 
         /// <summary>
@@ -573,8 +574,8 @@ namespace Tx9400
         {
             switch (action)
             {
-                case pcapps_functionKey_t.pcapps_functionKey_voiceAnnun_batteryLevel:
-                case pcapps_functionKey_t.pcapps_functionKey_voiceAnnun_play:
+                case pcapps_functionKey_t.PCAPPS_FK_VOICE_ANNUNCIATE_BATTERY_LEVEL:
+                case pcapps_functionKey_t.PCAPPS_FK_VOICE_ANNUNCIATE_CURRENT_CHANNEL:
                 case pcapps_functionKey_t.pcapps_functionKey_voiceAnnun_time:
                     return true;
 
@@ -596,7 +597,7 @@ namespace Tx9400
 
         public Boolean IsVoiceAnnunciatioEnabled(Iprovider provider)
         {
-            return provider.HeadPartition.Items[(int)dsdbm_items_head.DSDBM_VOICE_ANNUNCIATION].Fields["DSDBM_VOICE_ANNUNCIATION"].get_ValueLong(1) == (int)dsdbm_enable_t.DSDBM_ENABLED;
+            return provider.HeadPartition.Items[(int)dsdbm_items_head.DSDBM_UI].Fields["DSDBM_VOICE_ANNUNCIATION"].get_ValueLong(1) == (int)dsdbm_enable_t.DSDBM_ENABLED;
         }
 
         /// <summary>

@@ -40,7 +40,7 @@ namespace Tx9400
                 if (objPartition.Name != "DSDBM_RADIO_ASSEMBLY") // Radio assembly does not have Databaseversion field.
                 {
                     // ReSharper disable once PossibleNullReferenceException
-                    objPartition.Items[(int)XpaCore.dsdbm_items_main.DSDBM_GLOBAL_TERMINAL_GLOBALS].Fields["Databaseversion"].ValueLong[1] = destinationVersionId;
+                    objPartition.Items[(int)XpaCore.dsdbm_items_main.DSDBM_GLOBAL_TERMINAL_GLOBALS].Fields["Databaseversion"].set_ValueLong(1, destinationVersionId);
                 }
 			}
             
@@ -73,7 +73,7 @@ namespace Tx9400
                 case "TP9400.0003->TP9400.0002":
                     // Version 2 cannot represent the announce-battery-level function key, so the
                     // downgrade is refused while any key is assigned to it.
-                    if(TierSupport.gobjLocalTier.KeySettings.IsFunctionSet(objTier, XpaCore.pcapps_functionKey_t.FUNCKEY_ANNOUNCE_BATTERY_LEVEL))
+                    if(TierSupport.gobjLocalTier.KeySettings.IsFunctionSet(objTier, (int)XpaCore.pcapps_functionKey_t.PCAPPS_FK_VOICE_ANNUNCIATE_BATTERY_LEVEL))
                     {
                         string message = string.Format(TerminalSupportSoftwareResources.Properties.Resources.FunctionKeyNotSupported, TerminalSupportSoftwareResources.Properties.Resources.FunctionKeyAnnunciateBatteryLevel);                    
                         objTier.Messenger.MsgBox(message, MsgBoxStyle.Exclamation);
@@ -101,7 +101,7 @@ namespace Tx9400
                 case "TP9400.0005->TP9400.0004":
             	    // Version 4 has no view-date/time function key, so the downgrade is refused
             	    // while one is assigned.
-            	    if(TierSupport.gobjLocalTier.KeySettings.IsFunctionSet(objTier, XpaCore.pcapps_functionKey_t.FUNCKEY_VIEW_DATE_TIME))
+            	    if(TierSupport.gobjLocalTier.KeySettings.IsFunctionSet(objTier, (int)XpaCore.pcapps_functionKey_t.PCAPPS_FK_VIEW_TIME_AND_DATE))
                     {                        
                         string message = string.Format(TerminalSupportSoftwareResources.Properties.Resources.FunctionKeyNotSupported, "View Time and Date");                        
                         objTier.Messenger.MsgBox(message, MsgBoxStyle.Exclamation);
@@ -153,7 +153,7 @@ namespace Tx9400
                     // Version 8 cannot place the repeater coupling page on the left soft key
                     // access menu, so the downgrade stops before the anti-tamper and network
                     // address data are changed.
-                    if (sourceProvider.HeadPartition.Items[(int)XpaCore.dsdbm_items_main.DSDBM_GLOBAL_TERMINAL_DISP_ACCESS].Fields["DSDBM_CONV_LSK_ACCESS_MENU"].ValueLong[1] == (int)XpaCore.rdclcm_optionalAccessPages_t.OA_REPEATER_COUPLING)
+                    if (sourceProvider.HeadPartition.Items[(int)XpaCore.dsdbm_items_main.DSDBM_GLOBAL_TERMINAL_DISP_ACCESS].Fields["DSDBM_CONV_LSK_ACCESS_MENU"].get_ValueLong(1) == (int)XpaCore.rdclcm_optionalAccessPages_t.OA_REPEATER_COUPLING)
                     {
                         var errorMessage = TerminalSupportSoftwareResources.Properties.Resources.TerminalRepeaterIsNotSupportedOnLSKInThisDatabaseVersion;
                         objTier.Messenger.MsgBox(errorMessage, MsgBoxStyle.Exclamation);
@@ -450,7 +450,7 @@ namespace Tx9400
                 case "TP9400.0051->TP9400.0050":
                     // The && stops after the first key found assigned, so at most one warning
                     // comes from this check.
-                    result = ((XpaCore.CommonTier.FunctionKeys)TierSupport.gobjLocalTier.KeySettings).ValidateFunctionKeyNotAssigned(objTier.CurrentProvider, objTier.Messenger, XpaCore.pcapps_functionKey_t.FUNCKEY_ANNOUNCE_CHANNEL)
+                    result = ((XpaCore.CommonTier.FunctionKeys)TierSupport.gobjLocalTier.KeySettings).ValidateFunctionKeyNotAssigned(objTier.CurrentProvider, objTier.Messenger, XpaCore.pcapps_functionKey_t.PCAPPS_FK_VOICE_ANNUNCIATE_CURRENT_CHANNEL)
                         && ((XpaCore.CommonTier.FunctionKeys)TierSupport.gobjLocalTier.KeySettings).ValidateFunctionKeyNotAssigned(objTier.CurrentProvider, objTier.Messenger, XpaCore.pcapps_functionKey_t.FUNCKEY_MICROPHONE_SELECT);
                 break;
 
@@ -602,7 +602,7 @@ namespace Tx9400
                     // Selcall networks are checked only when none of the listed reserve and
                     // display function keys is assigned. Otherwise the step fails with no further
                     // check.
-                    if (((XpaCore.CommonTier.FunctionKeys)TierSupport.gobjLocalTier.KeySettings).ValidateFunctionKeysNotAssigned(objTier.CurrentProvider,objTier.Messenger, default(XpaCore.rdclcm_uiOpMode_t),
+                    if (((XpaCore.CommonTier.FunctionKeys)TierSupport.gobjLocalTier.KeySettings).ValidateFunctionKeysNotAssigned(objTier.CurrentProvider,objTier.Messenger,
                         new [] {XpaCore.pcapps_functionKey_t.FUNCKEY_RESERVE_PRIVATE_FAV,XpaCore.pcapps_functionKey_t.FUNCKEY_RESERVE_PRIVATE_FAV_INCREMENT,
                                 XpaCore.pcapps_functionKey_t.FUNCKEY_RESERVE_PRIVATE_FAV_DECREMENT,XpaCore.pcapps_functionKey_t.FUNCKEY_RESERVE_CH_RESET,
                                 XpaCore.pcapps_functionKey_t.FUNCKEY_RESERVE_CH_UP,XpaCore.pcapps_functionKey_t.FUNCKEY_RESERVE_CH_DOWN,
@@ -695,16 +695,16 @@ namespace Tx9400
                     {
                         return false;
                     }
-                    ((XpaCore.CommonTier.LocationServices)TierSupport.gobjLocalTier.Gps).BackwardsCompatibilitySetGartenoSdmAvl(sourceProvider, destProvider, (XpaCore.CommonTier.ChannelProfile)TierSupport.gobjLocalTier.ChannelProfiles);
+                    ((XpaCore.CommonTier.LocationServices)TierSupport.gobjLocalTier.Gps).BackwardsCompatibilitySetGartenoSdmAvl(objTier.CurrentProvider, sourceProvider, destProvider, (XpaCore.CommonTier.ChannelProfile)TierSupport.gobjLocalTier.ChannelProfiles);
                     // The manual-response menu state is read from the destination before the
                     // location reporting downgrade, because that downgrade needs the state.
-                    bool manualResponseEnabled = ((T8200.clsMenuBase)TierSupport.gobjLocalTier.Menu).IsMenuItemEnabledInRaw(destProvider, XpaCore.uichwm_menuActionId_t.UICHWM_MENU_ACTION_ID_CONV_MANUAL_RESPONSE);
+                    bool manualResponseEnabled = ((T8200.clsMenuBase)TierSupport.gobjLocalTier.Menu).IsMenuItemEnabledInRaw(destProvider, Garteno.DataSchema.uichwm_menuActionId_t.UICHWM_MENU_ACTION_ID_CONV_MANUAL_RESPONSE);
                     ((XpaCore.CommonTier.LocationServices)TierSupport.gobjLocalTier.Gps).BackwardsCompatibilityDowngradeLocationReportingForManualResponse(destProvider, manualResponseEnabled);
                 break;
 
                 case "TM9400.0075->TM9400.0076":
                 case "TP9400.0075->TP9400.0076":
-                    bool manualResponseEnabled2 = ((T8200.clsMenuBase)TierSupport.gobjLocalTier.Menu).IsMenuItemEnabledInRaw(destProvider, XpaCore.uichwm_menuActionId_t.UICHWM_MENU_ACTION_ID_CONV_MANUAL_RESPONSE);
+                    bool manualResponseEnabled2 = ((T8200.clsMenuBase)TierSupport.gobjLocalTier.Menu).IsMenuItemEnabledInRaw(destProvider, Garteno.DataSchema.uichwm_menuActionId_t.UICHWM_MENU_ACTION_ID_CONV_MANUAL_RESPONSE);
                     ((XpaCore.CommonTier.LocationServices)TierSupport.gobjLocalTier.Gps).BackwardsCompatibilityUpgradeLocationReportingForManualResponse(destProvider, manualResponseEnabled2);
                     // The GPS reporting item is emptied only after its settings have been moved
                     // into the channel profiles by the calls above it.
@@ -766,7 +766,7 @@ namespace Tx9400
                     // This overload reads the enum field from the head globals item instead of the
                     // default item.
                     if (!TierSupport.gobjLocalTier.BackwardsCompatibility.EnsureEnumValuesSupported(
-                        sourceProvider, destProvider, objTier.Messenger, XpaCore.dsdbm_items_head.DSDBM_GLOBAL_GLOBALS,
+                        sourceProvider, destProvider, objTier.Messenger, Garteno.DataSchema.dsdbm_items_head.DSDBM_GPS_DISPLAY_OPTIONS,
                         "DSDBM_GPS_DISPLAY_OPTION")){ return false; }
                 break;
 
@@ -855,7 +855,7 @@ namespace Tx9400
                     }
                     else
                     {
-                        T8200.modCommonBackwardsCompatiblity.RegenStringTables(destProvider, new[] { (int)XpaCore.dsdbm_items_list.DSDBM_GLOBAL_GLOBALS_MENU });
+                        T8200.modCommonBackwardsCompatiblity.RegenStringTables(destProvider, new[] { (int)Garteno.DataSchema.dsdbm_items_head.DSDBM_MENU_TITLE_STRINGS });
                     }
 
 					((T8200.clsMenuBase)TierSupport.gobjLocalTier.Menu).CopyAllCustomMenuTitles(destProvider);

@@ -12,7 +12,7 @@ namespace Tx9400
         public static bool GetComboItemsByUIID(Itier tier, Iprovider provider, string uiid, int recordNumber,
             object comboItems)
         {
-            int mappingID = provider.Field(uiid).MappingID;
+            int mappingID = provider.get_Field(uiid).MappingID;
 
             return false;
         }

@@ -1,6 +1,8 @@
 using Types;
 using XpaCore.CommonTier;
 using XpaCore;
+using Garteno.DataSchema;
+using dsdbm_items_main = XpaCore.dsdbm_items_main;
 
 namespace Tx9400
 {
@@ -34,7 +36,7 @@ namespace Tx9400
 
                         // Voice annunciation is a single head record (index 1). Default files are
                         // only assigned when it is on and the base add succeeded.
-                        if (RetVal && mainPartition.Items[(int)dsdbm_items_main.DSDBM_GENERAL_SYSTEM_SETTINGS].Fields["DSDBM_VOICE_ANNUNCIATION"].ValueLong[1] == (int)dsdbm_enable_t.DSDBM_ENABLE_ON)
+                        if (RetVal && mainPartition.Items[(int)dsdbm_items_main.DSDBM_GENERAL_SYSTEM_SETTINGS].Fields["DSDBM_VOICE_ANNUNCIATION"].get_ValueLong(1) == (int)dsdbm_enable_t.DSDBM_ENABLED)
                         {
                             var currentChannelItem = tier.CurrentProvider.Items[(int)dsdbm_items_main.DSDBM_CHANNEL_CHANNEL];
                             var voiceAnnunciation = TierSupport.gobjLocalTier.VoiceAnnunciation;
@@ -44,7 +46,7 @@ namespace Tx9400
                             int zoneNumber = (int)dsdbm_items_main.DSDBM_CHANNEL_CHANNEL;
                             // The new channel is the last record, so RecordCount is its record
                             // number. With 3 channels, record 3 is read.
-                            int channelRecordNumber = _withZoneAdding ? 1 : currentChannelItem.Fields["DSDBM_CHANNEL_CHANNEL_NUMBER"].ValueLong[currentChannelItem.RecordCount];
+                            int channelRecordNumber = _withZoneAdding ? 1 : currentChannelItem.Fields["DSDBM_CHANNEL_CHANNEL_NUMBER"].get_ValueLong(currentChannelItem.RecordCount);
                             voiceAnnunciation.AssignDefaultAnnunciationFileToChannel(currentTier, zoneNumber, channelRecordNumber, currentChannelItem.RecordCount);
                         }
                         // Cleared on every channel add, whether or not annunciation ran, so the
@@ -62,7 +64,7 @@ namespace Tx9400
 
                             // A new scan group starts from the global threshold, held in record 1
                             // of the default-threshold item.
-                            currentScanGroup.Fields["DSDBM_SCANNING_THRESHOLD"].ValueLong[currentScanGroup.RecordCount] = tier.CurrentProvider.Items[(int)dsdbm_items_main.DSDBM_DEFAULT_SCAN_THRESHOLD].Fields["DSDBM_GLOBAL_SCANNING_THRESHOLD"].ValueLong[1];
+                            currentScanGroup.Fields["DSDBM_SCANNING_THRESHOLD"].set_ValueLong(currentScanGroup.RecordCount, tier.CurrentProvider.Items[(int)dsdbm_items_main.DSDBM_DEFAULT_SCAN_THRESHOLD].Fields["DSDBM_GLOBAL_SCANNING_THRESHOLD"].get_ValueLong(1));
                         }
                         break;
                     }

@@ -1,6 +1,5 @@
 using System.Linq;
 using Types;
-using XpaCore.Framework;
 using XpaCore.CommonTier;
 using XpaCore;
 using Garteno.XpaPublicInterface;

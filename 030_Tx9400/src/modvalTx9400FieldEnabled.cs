@@ -3,7 +3,8 @@ using System.Linq;
 using Types;
 using XpaCore.CommonTier;
 using XpaCore;
-using XpaCore.Framework;
+using Garteno.DataSchema;
+using dsdbm_items_main = XpaCore.dsdbm_items_main;
 
 namespace Tx9400
 {
@@ -40,7 +41,7 @@ namespace Tx9400
                 case "DSDBM_CHANNEL_VA_FILENAME":
                     // Annunciation settings are enabled only while the global switch in record 1
                     // is on.
-                    return tier.CurrentProvider.Field("DSDBM_VOICE_ANNUNCIATION").ValueLong[1] == (int)dsdbm_enable_t.DSDBM_ENABLE_ON;
+                    return tier.CurrentProvider.get_Field("DSDBM_VOICE_ANNUNCIATION").get_ValueLong(1) == (int)dsdbm_enable_t.DSDBM_ENABLED;
                 case "DSDBM_APCO_VIRTUAL_BATTERY_LEVEL_VOICE_ANNUNCIATION_FLAT_PLAY":
                 case "DSDBM_APCO_VIRTUAL_BATTERY_LEVEL_VOICE_ANNUNCIATION_LOW_PLAY":
                 case "DSDBM_APCO_VIRTUAL_BATTERY_LEVEL_VOICE_ANNUNCIATION_GOOD_PLAY":
@@ -51,12 +52,12 @@ namespace Tx9400
                 case "DSDBM_SCANNING_THRESHOLD":
                     // A per-group threshold is editable only when the group does not use the
                     // global value.
-                    return tier.CurrentProvider.Items[(int)dsdbm_items_main.DSDBM_SCAN_GROUP_SCAN_GROUP].Fields["DSDBM_SCANNING_THRESHOLD_USE_GLOBAL"].ValueLong[recordNumber] == (int)dsdbm_enable_t.DSDBM_ENABLE_OFF;
+                    return tier.CurrentProvider.Items[(int)dsdbm_items_main.DSDBM_SCAN_GROUP_SCAN_GROUP].Fields["DSDBM_SCANNING_THRESHOLD_USE_GLOBAL"].get_ValueLong(recordNumber) == (int)dsdbm_enable_t.DSDBM_DISABLED;
                 case "DSDBM_BLUETOOTH_CONFIRM_BEFORE_CONNECTING":
                     return TierSupport.gobjLocalTier.Bluetooth.ShouldConfirmBeforeConnectingBeEnabled(tier.CurrentProvider, recordNumber);
                 case "DSDBM_APCO_TRUNKED_CHANNEL_TYPE":
                     // Phase 2 is checked for the current network, not for this record.
-                    int currentNetwork = tier.CurrentProvider.Items[(int)dsdbm_items_main.DSDBM_NETWORK_CURRENT_CHANNEL].Fields["CurrentNetworkNr"].ValueLong[1];
+                    int currentNetwork = tier.CurrentProvider.Items[(int)dsdbm_items_main.DSDBM_NETWORK_CURRENT_CHANNEL].Fields["CurrentNetworkNr"].get_ValueLong(1);
                     if (TierSupport.gobjLocalTier.TrunkedNetwork.IsPhase2OperationEnabled(tier.CurrentProvider, currentNetwork))
                         return TierSupport.gobjLocalTier.TrunkedNetwork.ValidateForTrunkingKey(tier, false);
                     // Without Phase 2, breaking out leaves the field disabled by the final false.

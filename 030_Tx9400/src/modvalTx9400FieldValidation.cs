@@ -3,7 +3,9 @@ using System.Linq;
 using Types;
 using XpaCore.CommonTier;
 using XpaCore;
-using XpaCore.Framework;
+using Garteno.DataSchema;
+using dsdbm_items_main = XpaCore.dsdbm_items_main;
+using cpapcv_networkModulationType_t = XpaCore.cpapcv_networkModulationType_t;
 
 namespace Tx9400
 {
@@ -69,7 +71,7 @@ namespace Tx9400
                 case "DSDBM_NETWORK_MODULATION_TYPE":
                     return TierSupport.gobjLocalTier.ChannelProfiles.ValidateModulationType(tier, delegateTier, (cpapcv_networkModulationType_t)value, recordNr);
                 case "DSDBM_SCANNING_THRESHOLD_USE_GLOBAL":
-                    return TierSupport.gobjLocalTier.ScanGroups.HandleUseGlobalIndicatorStateChange(tier, (dsdbm_enable_t) value == dsdbm_enable_t.DSDBM_ENABLE_ON, recordNr);
+                    return TierSupport.gobjLocalTier.ScanGroups.HandleUseGlobalIndicatorStateChange(tier, (dsdbm_enable_t) value == dsdbm_enable_t.DSDBM_ENABLED, recordNr);
                 case "DSDBM_GLOBAL_SCANNING_THRESHOLD":
                     // Changing the global threshold is pushed to every group that uses it.
                     return TierSupport.gobjLocalTier.ScanGroups.ApplyGlobalScanningThresholdToSubscribers(tier, value);

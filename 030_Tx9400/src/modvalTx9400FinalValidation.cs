@@ -1,8 +1,6 @@
 using Types;
 using XpaCore.CommonTier;
 using XpaCore;
-using XpaCore.Framework;
-using Types.UITypes.UIGridType;
 
 
 namespace Tx9400

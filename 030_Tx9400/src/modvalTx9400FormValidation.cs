@@ -2,13 +2,10 @@ using System;
 using Types;
 using XpaCore.CommonTier;
 using XpaCore;
-using XpaCore.Framework;
-using Types.UITypes.UIGridType;
 
 
 namespace Tx9400
 {
-    using XpaCore.Framework;
 
     static class modvalTx9400FormValidation
     {

@@ -2,7 +2,6 @@ namespace TxDmr
 {
     using System.Collections.Generic;
     using System.Linq;
-    using GartenoTerminal;
     using TerminalSupportSoftwareResources.Properties;
     using Garteno.Utilities;
     using Types;
@@ -71,7 +70,7 @@ namespace TxDmr
 			// under another type do not count.
 			return !assignments.RecordNumbers
                 .Where(recordNumber => assignments.Fields["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_CROSS_MAPPING_NETWORK"].get_ValueLong(recordNumber) == networkId)
-                .Where(recordNumber => assignments.Fields["DSDBM_MATRIX_ELEMENT_TYPE"].get_ValueLong(recordNumber) == (int)uimpdm_matrixElementType_t.e_MatrixCrossNetwork)
+                .Where(recordNumber => assignments.Fields["DSDBM_MATRIX_ELEMENT_TYPE"].get_ValueLong(recordNumber) == (int)uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_NETWORK)
                 .IsEmpty();
         }
 
@@ -107,7 +106,7 @@ namespace TxDmr
 			// to the table between calls shows up in the next enumeration.
 			return assignments.RecordNumbers
                 .Where(recordNumber => assignments.Fields["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_CROSS_MAPPING_NETWORK"].get_ValueLong(recordNumber) == networkId)
-                .Where(recordNumber => assignments.Fields["DSDBM_MATRIX_ELEMENT_TYPE"].get_ValueLong(recordNumber) == (int)uimpdm_matrixElementType_t.e_MatrixCrossNetwork)
+                .Where(recordNumber => assignments.Fields["DSDBM_MATRIX_ELEMENT_TYPE"].get_ValueLong(recordNumber) == (int)uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_NETWORK)
                 .Where(recordNumber => string.IsNullOrEmpty(workgroupName) || assignments.Fields["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_CROSS_MAPPING_WORKGROUP"].get_ValueString(recordNumber) == workgroupName)
                 .Where(recordNumber => string.IsNullOrEmpty(zoneName) || assignments.Fields["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_CROSS_MAPPING_ZONE"].get_ValueString(recordNumber) == zoneName);
         }
@@ -203,7 +202,7 @@ namespace TxDmr
 
             // Enabling the setting needs a non-empty assignment name. Disabling it is allowed even
             // when the name is blank.
-            if ( (value == dsdbm_enable_t.DSDBM_ENABLE) &&
+            if ( (value == dsdbm_enable_t.DSDBM_ENABLED) &&
                 (string.IsNullOrEmpty(assignmentName)))
             {
                 tier.Messenger.MsgBox(Resources.PleaseSpecifyAssignmentName, MsgBoxStyle.Exclamation);
@@ -280,9 +279,9 @@ namespace TxDmr
             // high individual number. Any other element type falls through and is rejected.
             switch (assignmentType)
             {
-                case uimpdm_matrixElementType_t.e_MatrixGroup:
+                case uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_GROUP:
                     return ((MptDmrTrunkedNetworks)TierSupport.gobjLocalTier.TrunkedNetworks).ValidateMPT1343Number(tier, value, "DSDBM_MPT_FLEET_HIGH_GROUP_NUMBER", true);
-                case uimpdm_matrixElementType_t.e_MatrixIndividual:
+                case uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_INDIVIDUAL:
                     return ((MptDmrTrunkedNetworks)TierSupport.gobjLocalTier.TrunkedNetworks).ValidateMPT1343Number(tier, value, "DSDBM_MPT_FLEET_HIGH_INDIVIDUAL_NUM", true);
             }
 
@@ -313,7 +312,7 @@ namespace TxDmr
         {
             var assignments = provider.Items[(int)dsdbm_items_main.DSDBM_ITEM_VIRTUAL_MATRIX_ASSIGNMENT_RAW];
 			return assignments.RecordNumbers
-                .Where(record => assignments.Fields["DSDBM_MATRIX_ELEMENT_TYPE"].get_ValueLong(record) == (int)uimpdm_matrixElementType_t.e_MatrixChannel)
+                .Where(record => assignments.Fields["DSDBM_MATRIX_ELEMENT_TYPE"].get_ValueLong(record) == (int)uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_CONVENTIONAL_CHANNEL)
                 .Where(record => assignments.Fields["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_CONVENTIONAL_CHANNEL_OR_GROUP"].get_ValueLong(record) == channelNumber)
                 .Where(record => assignments.Fields["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_CONVENTIONAL_ZONE"].get_ValueLong(record) == zoneId);
         }

@@ -3,6 +3,7 @@ using System.Collections.Generic;
 using System.Linq;
 using Types;
 using XpaCore;
+using ComVectorLib1;
 
 namespace TxDmr
 {
@@ -25,7 +26,7 @@ namespace TxDmr
         
         public virtual String DimensionNameRowZero(Iprovider provider)
         {
-            return provider.Items[RawItemNumber].Fields[DimensionNameField].get_DefaultRecordValue(1);
+            return provider.Items[(int)RawItemNumber].Fields[DimensionNameField].get_DefaultRecordValue(1);
         }
         protected void Update3WayAssignmentPositionName(Iprovider provider, String oldName, String newName)
         {
@@ -39,7 +40,7 @@ namespace TxDmr
                 UpdateFieldIfMatch(provider, "DSDBM_3WAY_TRUNKED_VALUE_C", trunkedTxNetworkId, oldName, newName);
             }
         }
-        protected void Update16WayAssignmentPositionName(Iprovider provider, String fieldName, String oldName, String newName, iohp_portable16WayAssignment_t[] sixteenWayAssignmentTypes)
+        protected void Update16WayAssignmentPositionName(Iprovider provider, String fieldName, String oldName, String newName, params iohp_portable16WayAssignment_t[] sixteenWayAssignmentTypes)
         {
             // The sixteen-way selector names are rewritten only when the current assignment type
             // is one of the given types. After the rename, Persist16WayToRaw writes the change
@@ -68,7 +69,7 @@ namespace TxDmr
         {
             base.CopyVirtualToRaw(provider, activeId);
 
-            IdbItem rawItem = provider.Items[RawItemNumber];
+            IdbItem rawItem = provider.Items[(int)RawItemNumber];
 
             // The raw table always starts with a default row whose name is DimensionNameRowZero
             // and whose id is 0. If row 1 already holds that name, nothing is inserted, so
@@ -84,14 +85,14 @@ namespace TxDmr
         {
             base.CopyRawToVirtual(provider, activeId);
 
-            IdbItem virtualItem = provider.Items[VirtualItemNumber];
+            IdbItem virtualItem = provider.Items[(int)VirtualItemNumber];
 
             // This undoes the raw-side insert: the default row is dropped from the virtual view so
             // users only see their own rows. A user row that happens to carry the default name is
             // dropped too.
             if (virtualItem.Fields[DimensionNameField].get_ValueString(1) == DimensionNameRowZero(provider))
             {
-                provider.Items[VirtualItemNumber].DeleteRecord(1);
+                provider.Items[(int)VirtualItemNumber].DeleteRecord(1);
             }
         }
    
@@ -101,7 +102,7 @@ namespace TxDmr
             // rows they meant once every row moves down by one.
             this.BackwardsCompatibilityIncrementRecordPointers(destProvider);
 
-            IdbItem rawItem = destProvider.Items[RawItemNumber];
+            IdbItem rawItem = destProvider.Items[(int)RawItemNumber];
             rawItem.InsertRecord(1);
 
             IdbItem alphaLabelItem = destProvider.Items[(int)dsdbi_items.DSDBI_ALPHA_LABEL_ITEM];
@@ -123,7 +124,7 @@ namespace TxDmr
         {
             // This is the reverse of BackwardsCompatibilityAddZerothRecord, in reverse order: the
             // row is deleted first and the pointers are decremented afterwards.
-            destProvider.Items[RawItemNumber].DeleteRecord(1);
+            destProvider.Items[(int)RawItemNumber].DeleteRecord(1);
             this.BackwardsCompatibilityDecrementRecordPointers(destProvider);
         }
 
@@ -175,8 +176,8 @@ namespace TxDmr
             IdbField selectorAssignmentField = destItem.Fields["DSDBM_3WAY_SELECTOR_ASSIGNMENT"];
             IdbField selectorSettingsTypeField = destItem.Fields["DSDBM_SELECTOR_SETTINGS_TYPE"];
             HashSet<iohp_portable3WayAssignment_t> ofInterest = new HashSet<iohp_portable3WayAssignment_t>();
-            ofInterest.Add(iohp_portable3WayAssignment_t.IOHP_P_3_WAY_VALUES);
-            ofInterest.Add(iohp_portable3WayAssignment_t.IOHP_P_3_WAY_POINTERS);
+            ofInterest.Add(iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_WORKGROUPS);
+            ofInterest.Add(iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_ZONES);
             // Only user-assigned selectors that hold values or pointers reference rows of this
             // table. Other assignment types keep their stored numbers unchanged.
             IEnumerable<int> lobRecordsToBeAdjusted = destItem.RecordNumbers.Where(record =>
@@ -211,9 +212,9 @@ namespace TxDmr
             IdbField sixteenWayRecordType = mptDmrItem.Fields["DSDBM_16_WAY_RECORD_TYPE"];
 
             HashSet<iohp_portable16WayAssignment_t> ofInterest = new HashSet<iohp_portable16WayAssignment_t>();
-            ofInterest.Add(iohp_portable16WayAssignment_t.IOHP_P_16_WAY_POINTERS);
-            ofInterest.Add(iohp_portable16WayAssignment_t.IOHP_P_16_WAY_CONTACT_IN_VALUES);
-            ofInterest.Add(iohp_portable16WayAssignment_t.IOHP_P_16_WAY_SWITCH_VALUES);
+            ofInterest.Add(iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_ZONES_AND_WORKGROUPS);
+            ofInterest.Add(iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_WORKGROUPS);
+            ofInterest.Add(iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_ZONES);
             
             IEnumerable<int> lobRecordsToBeAdjusted = destItem.RecordNumbers.Where(record => ofInterest.Contains((iohp_portable16WayAssignment_t)selectorAssignmentField.get_ValueLong(record)));
             foreach(int lobRecord in lobRecordsToBeAdjusted)
@@ -231,7 +232,7 @@ namespace TxDmr
                     recordPointer1.set_ValueLong(sixteenwayRecord, recordPointer1.get_ValueLong(sixteenwayRecord) + increment);
                     // The second pointer is shifted only for the pure-pointer assignment. For the
                     // values assignments only the first pointer refers to this table.
-                    if (ioHPportable16WayAssignment == iohp_portable16WayAssignment_t.IOHP_P_16_WAY_POINTERS)
+                    if (ioHPportable16WayAssignment == iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_ZONES_AND_WORKGROUPS)
                     {
                         recordPointer2.set_ValueLong(sixteenwayRecord, recordPointer2.get_ValueLong(sixteenwayRecord) + increment);
                     }
@@ -242,7 +243,7 @@ namespace TxDmr
         public void UpdateNotScannableField(Iprovider provider)
         {
             IdbItem assignmentItem = provider.Items[(int)dsdbi_items.DSDBI_MPT3_ASSIGNMENT_ITEM];
-            IdbItem rawItem = provider.Items[RawItemNumber];
+            IdbItem rawItem = provider.Items[(int)RawItemNumber];
             int[] currentOperationalModeAssignmentRecords = assignmentItem.RecordNumbers.Where(recordNumber => assignmentItem.Fields["DSDBM_MATRIX_ELEMENT_TYPE"].get_ValueLong(recordNumber) == (int)iohp_matrixElement_t.IOHP_CURRENT_OPERATING_MODE).ToArray();
             // Row 1 is the default row added by CopyVirtualToRaw, so it is skipped and its flag is
             // never written.

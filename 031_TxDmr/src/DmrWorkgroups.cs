@@ -29,12 +29,12 @@ namespace TxDmr
 
         protected override iohp_portable3WayAssignment_t ThreeWayAssignmentType
         {
-            get { return iohp_portable3WayAssignment_t.EN3WAY_DMR_WORKGROUP_PREFIX; }
+            get { return iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_WORKGROUPS; }
         }
 
         protected override dsdbm_alphaLabelType_t AlphaLabelType
         {
-            get { return dsdbm_alphaLabelType_t.ALT_WORKGROUP; }
+            get { return dsdbm_alphaLabelType_t.DSDBM_ALT_WORKGROUPS; }
         }
 
         protected override string DimensionNameField
@@ -59,13 +59,13 @@ namespace TxDmr
 
         protected override string BackwardsCompatibility38To39ZerothName
         {
-            get { return TerminalSupportSoftwareResources.DontUseThisItsForBackwardsCompatabilityOnlyNotAssigned; }
+            get { return TerminalSupportSoftwareResources.DontUseThisItsForBackwardsCompatibilityOnlyNotAssigned; }
         }
 
         public bool ValidateDeleteWorkgroup(Itier tier, int workgroupRecordNumber)
         {
-            var networkId = tier.CurrentProvider.Items[(int)VirtualItemNumber].Fields[IdField].ValueLong[workgroupRecordNumber];
-            var workgroupName = tier.CurrentProvider.Items[(int)VirtualItemNumber].Fields["DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME"].ValueString[workgroupRecordNumber];
+            var networkId = tier.CurrentProvider.Items[(int)VirtualItemNumber].Fields[IdField].get_ValueLong(workgroupRecordNumber);
+            var workgroupName = tier.CurrentProvider.Items[(int)VirtualItemNumber].Fields["DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME"].get_ValueString(workgroupRecordNumber);
 
             // Deletion is refused while any assignment on another network still refers to this
             // workgroup's network and name.
@@ -135,7 +135,7 @@ namespace TxDmr
 
             // The old name must be read before anything is renamed, because every update below
             // finds its records by the old name.
-            var oldName = tier.CurrentProvider.Items[(int)VirtualItemNumber].Fields["DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME"].ValueString[recordNr];
+            var oldName = tier.CurrentProvider.Items[(int)VirtualItemNumber].Fields["DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME"].get_ValueString(recordNr);
             TierSupport.gobjLocalTier.Matrix.UpdateAssignmentDimensionMemberNames(tier.CurrentProvider, MatrixDimension.Workgroup, oldName, value);
 
             UpdateSubscriptionWorkgroupNames(tier.CurrentProvider, oldName, value);
@@ -146,10 +146,10 @@ namespace TxDmr
             {
                 Update3WayAssignmentPositionName(tier.CurrentProvider, oldName, value);
 
-                // Only the trunked 16-way positions from workgroup 0 through workgroup 7 are
-                // scanned for the old name.
+                // Only the trunked 16-way positions of the workgroup assignment types are scanned
+                // for the old name.
                 Update16WayAssignmentPositionName(tier.CurrentProvider, "DSDBM_16_WAY_OPTION_TRUNKED", oldName, value,
-                    iohp_portable16WayAssignment_t.EN16WAY_TRUNK_WORKGROUP_0, iohp_portable16WayAssignment_t.EN16WAY_TRUNK_WORKGROUP_7);
+                    iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_WORKGROUPS, iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_ZONES_AND_WORKGROUPS);
             }
 
             UpdateEmergencyWorkgroupName(tier.CurrentProvider, oldName, value);
@@ -194,12 +194,12 @@ namespace TxDmr
                 var idField = emWorkgroupsItem.Fields["DSDBM_WORKGROUPS_NETWORK_ID"];
                 var networkId = ((MptDmrTrunkedNetworks)TierSupport.gobjLocalTier.TrunkedNetworks).GetCurrentNetworkId(provider);
                 var emergencyWorkgroups = emWorkgroupsItem.RecordNumbers
-                    .Select(workgroupRecord => new { workgroupRecord, workgroupName = nameField.ValueString[workgroupRecord] })
+                    .Select(workgroupRecord => new { workgroupRecord, workgroupName = nameField.get_ValueString(workgroupRecord) })
                     // keep non-broadcast and non receive only workgroups or DimensionNameRowZero in the Current network id
                     // No filtering by zone here, emergency assignments aren't zone bound
-                    .Where(c => (((idField.ValueLong[c.workgroupRecord] == networkId)    // Current network and
-                                 && (broadcastField.ValueLong[c.workgroupRecord] == 0)   // not broadcast and 
-                                 && (receiveOnlyField.ValueLong[c.workgroupRecord] == 0))// not receive only
+                    .Where(c => (((idField.get_ValueLong(c.workgroupRecord) == networkId)    // Current network and
+                                 && (broadcastField.get_ValueLong(c.workgroupRecord) == 0)   // not broadcast and 
+                                 && (receiveOnlyField.get_ValueLong(c.workgroupRecord) == 0))// not receive only
                                  || (c.workgroupName == DimensionNameRowZero(provider)))) // OR unassigned workgroup
                     // return just the name for combo box
                     .Select(c=>c.workgroupName);
@@ -217,10 +217,10 @@ namespace TxDmr
             var emergencyIdItem = provider.Items[(int)dsdbm_items_main.DSDBM_MPT_FLEET_IDS];
             // The stored emergency reference is zero-based and skips the workgroup record at row
             // zero. For example, a stored reference of 0 reads the name from workgroup record 1.
-            var workgroupIndex = emergencyIdItem.Fields["DSDBM_EMERGENCY_WORKGROUP_REF"].ValueLong[recordNumber] + 1;
+            var workgroupIndex = emergencyIdItem.Fields["DSDBM_EMERGENCY_WORKGROUP_REF"].get_ValueLong(recordNumber) + 1;
             var workgroupsItem = provider.Items[(int)dsdbm_items_main.DSDBM_WORKGROUPS];
-            var workgroupName = workgroupsItem.Fields["DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME"].ValueString[workgroupIndex];
-            emergencyIdItem.Fields["DSDBM_EMERGENCY_WORKGROUP_NAME"].ValueString[recordNumber] = workgroupName;
+            var workgroupName = workgroupsItem.Fields["DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME"].get_ValueString(workgroupIndex);
+            emergencyIdItem.Fields["DSDBM_EMERGENCY_WORKGROUP_NAME"].set_ValueString(recordNumber, workgroupName);
         }
 
         public void PopulateAllEmergencyWorkgroups(Iprovider provider)
@@ -243,22 +243,22 @@ namespace TxDmr
             foreach (var record in emergencyItem.RecordNumbers)
             {
                 // select workgroup record with valid com box entry
-                var networkId = emergencyItem.Fields["DSDBM_MPT_FLEET_ID_NETWORK_ID"].ValueLong[record];
+                var networkId = emergencyItem.Fields["DSDBM_MPT_FLEET_ID_NETWORK_ID"].get_ValueLong(record);
                 var workgroups = provider.Items[(int)DatabaseItem.DSDBM_WORKGROUPS];
                 var workgroupNetworkField = workgroups.Fields["DSDBM_WORKGROUPS_NETWORK_ID"];
                 var workgroupField = workgroups.Fields["DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME"];
-                var workgroupName = emergencyItem.Fields["DSDBM_EMERGENCY_WORKGROUP_NAME"].ValueString[record];
+                var workgroupName = emergencyItem.Fields["DSDBM_EMERGENCY_WORKGROUP_NAME"].get_ValueString(record);
                 var matches = workgroupField.RecordNumbers
-                    .Select(rec => new { record = rec, workgroupNameFromWorkgroupItem = workgroupField.ValueString[rec] })
+                    .Select(rec => new { record = rec, workgroupNameFromWorkgroupItem = workgroupField.get_ValueString(rec) })
                     .Where(c => c.workgroupNameFromWorkgroupItem == workgroupName
-                                && ((workgroupNetworkField.ValueLong[c.record] == networkId)
+                                && ((workgroupNetworkField.get_ValueLong(c.record) == networkId)
                                 || (c.workgroupNameFromWorkgroupItem == DimensionNameRowZero(provider)))
                     ).Select(c => c.record);
 
                 // This is the inverse of the +1 in PopulateEmergencyWorkgroup: a match at
                 // workgroup record 3 is stored as 2. First() throws if no workgroup of that name
                 // exists on the network and the name is not the row-zero name.
-                emergencyItem.Fields["DSDBM_EMERGENCY_WORKGROUP_REF"].ValueLong[record] = matches.First() - 1;
+                emergencyItem.Fields["DSDBM_EMERGENCY_WORKGROUP_REF"].set_ValueLong(record, matches.First() - 1);
             }
         }
 
@@ -269,8 +269,8 @@ namespace TxDmr
             var networkIdField = mptFleetIdsItem.Fields["DSDBM_MPT_FLEET_ID_NETWORK_ID"];
             var currentNetworkId = ((MptDmrTrunkedNetworks)TierSupport.gobjLocalTier.TrunkedNetworks).GetCurrentNetworkId(provider);
             var records = mptFleetIdsItem.RecordNumbers
-                .Where(record => workgroupNameField.ValueString[record] == oldName)
-                .Where(record => networkIdField.ValueLong[record] == currentNetworkId);
+                .Where(record => workgroupNameField.get_ValueString(record) == oldName)
+                .Where(record => networkIdField.get_ValueLong(record) == currentNetworkId);
 
             // When no emergency record on the current network uses the old name, there is nothing
             // to rename.
@@ -281,7 +281,7 @@ namespace TxDmr
 
             // Single() throws if more than one emergency record on the current network holds the
             // old name. The code assumes each network has at most one such record.
-            workgroupNameField.ValueString[records.Single()] = newName;
+            workgroupNameField.set_ValueString(records.Single(), newName);
         }
 
         public virtual bool IsEmergencyWorkgroupSetOnAtLeastOneNetwork(Iprovider provider)
@@ -299,7 +299,7 @@ namespace TxDmr
             var emergencyIdItem = provider.Items[(int)dsdbm_items_main.DSDBM_MPT_FLEET_IDS];
             // Any name other than the row-zero name counts as set; the name is not checked against
             // the existing workgroups.
-            return emergencyIdItem.Fields["DSDBM_EMERGENCY_WORKGROUP_NAME"].ValueString[recordNumber] != DimensionNameRowZero(provider);
+            return emergencyIdItem.Fields["DSDBM_EMERGENCY_WORKGROUP_NAME"].get_ValueString(recordNumber) != DimensionNameRowZero(provider);
         }
 
         public virtual void OnEmergencyWorkgroupChanged(Iprovider provider, int recordNumber)
@@ -310,12 +310,12 @@ namespace TxDmr
             // Once a specific emergency workgroup is chosen, send-to-current-workgroup and the
             // prime emergency address fields are cleared. These values are left untouched when the
             // row-zero name is chosen.
-            if (emergencyWorkgroupField.ValueString[recordNumber] != DimensionNameRowZero(provider))
+            if (emergencyWorkgroupField.get_ValueString(recordNumber) != DimensionNameRowZero(provider))
             {
-                emergencyIdItem.Fields["DSDBM_TRUNKED_EMERGENCY_SEND_TO_CURRENT_WORKGROUP"].ValueLong[recordNumber] = 0;
-                emergencyIdItem.Fields["DSDBM_MPT_PRIME_EMERGENCY_ADDRESS_NUM"].ValueLong[recordNumber] = 0;
-                emergencyIdItem.Fields["DSDBM_MPT_PRIME_EMERGENCY_PREFIX"].ValueLong[recordNumber] = 0;
-                emergencyIdItem.Fields["DSDBM_MPT_PRIME_EMERGENCY_ADDRESS_IDENT"].ValueLong[recordNumber] = 0;
+                emergencyIdItem.Fields["DSDBM_TRUNKED_EMERGENCY_SEND_TO_CURRENT_WORKGROUP"].set_ValueLong(recordNumber, 0);
+                emergencyIdItem.Fields["DSDBM_MPT_PRIME_EMERGENCY_ADDRESS_NUM"].set_ValueLong(recordNumber, 0);
+                emergencyIdItem.Fields["DSDBM_MPT_PRIME_EMERGENCY_PREFIX"].set_ValueLong(recordNumber, 0);
+                emergencyIdItem.Fields["DSDBM_MPT_PRIME_EMERGENCY_ADDRESS_IDENT"].set_ValueLong(recordNumber, 0);
             }
         }
 
@@ -326,8 +326,8 @@ namespace TxDmr
             var currentNetworkId = ((MptDmrTrunkedNetworks)TierSupport.gobjLocalTier.TrunkedNetworks).GetCurrentNetworkId(provider);
             var emergencyWorkgroupField = emergencyIdItem.Fields["DSDBM_EMERGENCY_WORKGROUP_NAME"];
             var records = emergencyIdItem.RecordNumbers
-                .Where(record => networkIdField.ValueLong[record] == currentNetworkId)
-                .Where(record => emergencyWorkgroupField.ValueString[record] == workgroupName);       
+                .Where(record => networkIdField.get_ValueLong(record) == currentNetworkId)
+                .Where(record => emergencyWorkgroupField.get_ValueString(record) == workgroupName);       
             
             return records.Any();
         }
@@ -339,15 +339,15 @@ namespace TxDmr
             // Distinct() is applied to record numbers, which are already unique, so the result is
             // simply the matching assignment records.
             return assignments.RecordNumbers
-                .Where(record => assignments.Fields["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_WORKGROUP_NAME"].ValueString[record] == workgroupName)
-                .Where(record => assignmentTypes.Contains((uimpdm_matrixElementType_t)assignments.Fields["DSDBM_MATRIX_ELEMENT_TYPE"].ValueLong[record])).Distinct();
+                .Where(record => assignments.Fields["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_WORKGROUP_NAME"].get_ValueString(record) == workgroupName)
+                .Where(record => assignmentTypes.Contains((uimpdm_matrixElementType_t)assignments.Fields["DSDBM_MATRIX_ELEMENT_TYPE"].get_ValueLong(record))).Distinct();
         }
 
         private IEnumerable<string> ListVisibleWorkgroupsWithAssignmentsMatchingType(IdbItem workgroups, IdbItem assignments, IEnumerable<uimpdm_matrixElementType_t> assignmentTypes)
         {
             // Hidden workgroups are always left out of this list, whatever the caller's field is.
-            return workgroups.RecordNumbers.Select(record => new { record, workgroupName = workgroups.Fields["DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME"].ValueString[record] })
-                                            .Where(c => workgroups.Fields["DSDBM_WORKGROUP_HIDDEN"].ValueLong[c.record] == 0)
+            return workgroups.RecordNumbers.Select(record => new { record, workgroupName = workgroups.Fields["DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME"].get_ValueString(record) })
+                                            .Where(c => workgroups.Fields["DSDBM_WORKGROUP_HIDDEN"].get_ValueLong(c.record) == 0)
                                             .Where(c => GetAssignementsMatchingTypeFromWorkgroup(assignments, c.workgroupName, assignmentTypes).Any()).Select(c => c.workgroupName);
         }
 
@@ -373,7 +373,7 @@ namespace TxDmr
                     // record is used.
                     if (string.IsNullOrEmpty(zoneName))
                     {
-                        zoneName = provider.Items[(int)dsdbm_items_main.DSDBM_DMR_RADIO_UNIT_ID].Fields["DSDBM_DMR_STARTUP_ZONE_NAME"].ValueString[recordNumber];
+                        zoneName = provider.Items[(int)dsdbm_items_main.DSDBM_DMR_RADIO_UNIT_ID].Fields["DSDBM_DMR_STARTUP_ZONE_NAME"].get_ValueString(recordNumber);
                     }
 
                     // With the zone taken from the selector, no zone filter applies: every visible
@@ -396,7 +396,7 @@ namespace TxDmr
                     workgroupComboValues.Add(DimensionNameRowZero(provider));
                     if (string.IsNullOrEmpty(zoneName))
                     {
-                        zoneName = provider.Items[(int)dsdbm_items_main.DSDBM_DMR_RADIO_UNIT_ID].Fields["DSDBM_DMR_HOME_ZONE_NAME"].ValueString[recordNumber];
+                        zoneName = provider.Items[(int)dsdbm_items_main.DSDBM_DMR_RADIO_UNIT_ID].Fields["DSDBM_DMR_HOME_ZONE_NAME"].get_ValueString(recordNumber);
                     }
 
                     assignmentTypes = AssignmentTypesAllowedForHomeZone();
@@ -406,10 +406,10 @@ namespace TxDmr
                 case "DSDBM_GROUP_MEMBERSHIP_WORKGROUP_NAME":
                     if (string.IsNullOrEmpty(zoneName))
                     {
-                        zoneName = provider.Items[(int)DatabaseItem.DSDBM_MPT_GROUPS].Fields["DSDBM_GROUP_MEMBERSHIP_ZONE_NAME"].ValueString[recordNumber];
+                        zoneName = provider.Items[(int)DatabaseItem.DSDBM_MPT_GROUPS].Fields["DSDBM_GROUP_MEMBERSHIP_ZONE_NAME"].get_ValueString(recordNumber);
                     }
 
-                    var isSubscribed = (dsdbm_mptGroupIsSubscribed_t)provider.Items[(int)DatabaseItem.DSDBM_MPT_GROUPS].Fields["DSDBM_MPT_GROUP_IS_SUBSCRIBED"].ValueLong[recordNumber];
+                    var isSubscribed = (dsdbm_mptGroupIsSubscribed_t)provider.Items[(int)DatabaseItem.DSDBM_MPT_GROUPS].Fields["DSDBM_MPT_GROUP_IS_SUBSCRIBED"].get_ValueLong(recordNumber);
                     assignmentTypes = AssignmentTypesAllowedForZoneSubscriptions(isSubscribed);
                     break;
                 default:
@@ -430,14 +430,14 @@ namespace TxDmr
             var matrixAssignmentField = assignments.Fields["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_NAME"];
             var virtualMatrixAssignmentWorkgroupNameField = assignments.Fields["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_WORKGROUP_NAME"];
             var onlyAssignments = assignments.RecordNumbers
-                .Where(assignmentRecord => isAssignmentInZone(zoneName, virtualMatrixAssignmentZoneNameField.ValueString[assignmentRecord]))
-                .Where(assignmentRecord => assignmentTypes.Contains((uimpdm_matrixElementType_t)matrixElementTypeField.ValueLong[assignmentRecord]))
-                .Select(assignmentRecord => new { assignmentRecord, workgroupName = virtualMatrixAssignmentWorkgroupNameField.ValueString[assignmentRecord] })
+                .Where(assignmentRecord => isAssignmentInZone(zoneName, virtualMatrixAssignmentZoneNameField.get_ValueString(assignmentRecord)))
+                .Where(assignmentRecord => assignmentTypes.Contains((uimpdm_matrixElementType_t)matrixElementTypeField.get_ValueLong(assignmentRecord)))
+                .Select(assignmentRecord => new { assignmentRecord, workgroupName = virtualMatrixAssignmentWorkgroupNameField.get_ValueString(assignmentRecord) })
                 .Select(c => new { ca = c, workgroupRecord = GetWorkgroupRecordByName(provider, c.workgroupName) })
-                .Where(c => (allowHiddenWorkgroups || workgroupsItem.Fields["DSDBM_WORKGROUP_HIDDEN"].ValueLong[c.workgroupRecord] == 0))
+                .Where(c => (allowHiddenWorkgroups || workgroupsItem.Fields["DSDBM_WORKGROUP_HIDDEN"].get_ValueLong(c.workgroupRecord) == 0))
                 .OrderBy(c => c.workgroupRecord)
-                .Select(c => new { cb = c, replaceWorkgroupName = matrixElementReplaceWorkgroupNameField.ValueLong[c.ca.assignmentRecord] == 1 && zoneName != TierSupport.gobjLocalTier.DmrZones.DimensionNameRowZero(provider) })
-                .Select(c => c.replaceWorkgroupName ? matrixAssignmentField.ValueString[c.cb.ca.assignmentRecord] : c.cb.ca.workgroupName);
+                .Select(c => new { cb = c, replaceWorkgroupName = matrixElementReplaceWorkgroupNameField.get_ValueLong(c.ca.assignmentRecord) == 1 && zoneName != TierSupport.gobjLocalTier.DmrZones.DimensionNameRowZero(provider) })
+                .Select(c => c.replaceWorkgroupName ? matrixAssignmentField.get_ValueString(c.cb.ca.assignmentRecord) : c.cb.ca.workgroupName);
 
             return workgroupComboValues.Concat(onlyAssignments);
         }
@@ -458,10 +458,10 @@ namespace TxDmr
             // List only those named workgroups where there is at least one non-empty start assignment present
             // This is different to the combo list implementation because it is anchored in a zone ref.
             var workGroups = item.RecordNumbers
-                .Where(assignmentRecord => ((assignmentNetworkIdField.ValueLong[assignmentRecord] == networkId)
-                                                && (zoneRef == zoneRefField.ValueLong[assignmentRecord]))
-                                                && assignmentTypes.Contains((uimpdm_matrixElementType_t)matrixElementTypeField.ValueLong[assignmentRecord]))
-                .Select(assignmentRecord => workgroupRefField.ValueLong[assignmentRecord]);
+                .Where(assignmentRecord => ((assignmentNetworkIdField.get_ValueLong(assignmentRecord) == networkId)
+                                                && (zoneRef == zoneRefField.get_ValueLong(assignmentRecord)))
+                                                && assignmentTypes.Contains((uimpdm_matrixElementType_t)matrixElementTypeField.get_ValueLong(assignmentRecord)))
+                .Select(assignmentRecord => workgroupRefField.get_ValueLong(assignmentRecord));
 
             return workGroups;
         }
@@ -471,39 +471,39 @@ namespace TxDmr
             var provider = tier.CurrentProvider;
             var assignmentsItem = provider.Items[(int)TierSupport.gobjLocalTier.DmrAssignments.VirtualItemNumber];
             var assignmentZoneNameField = assignmentsItem.Fields["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_ZONE_NAME"];
-            var zoneName = assignmentZoneNameField.ValueString[recordNumber];
+            var zoneName = assignmentZoneNameField.get_ValueString(recordNumber);
             var assignmentNameField = assignmentsItem.Fields["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_NAME"];
             var workgroupName = string.Empty;
             var assignmentWorkgoupNameField = assignmentsItem.Fields["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_WORKGROUP_NAME"];
-            var assignmentWorkgroupName = assignmentWorkgoupNameField.ValueString[recordNumber];
-            var assignmentName = assignmentNameField.ValueString[recordNumber];
-            var networkId = assignmentsItem.Fields["DSDBM_MATRIX_NETWORK_ID"].ValueLong[recordNumber];
+            var assignmentWorkgroupName = assignmentWorkgoupNameField.get_ValueString(recordNumber);
+            var assignmentName = assignmentNameField.get_ValueString(recordNumber);
+            var networkId = assignmentsItem.Fields["DSDBM_MATRIX_NETWORK_ID"].get_ValueLong(recordNumber);
 
             // By default the records that move together are those sharing this record's zone and
             // workgroup. A named assignment instead groups every record with the same assignment
             // name, whatever its zone.
-            System.Func<int, bool> assignmentsPredicate = rec => assignmentZoneNameField.ValueString[rec] == zoneName && assignmentWorkgoupNameField.ValueString[rec] == assignmentWorkgroupName;
+            System.Func<int, bool> assignmentsPredicate = rec => assignmentZoneNameField.get_ValueString(rec) == zoneName && assignmentWorkgoupNameField.get_ValueString(rec) == assignmentWorkgroupName;
             if (!string.IsNullOrEmpty(assignmentName))
             {
-                assignmentsPredicate = rec => assignmentNameField.ValueString[rec] == assignmentName;
+                assignmentsPredicate = rec => assignmentNameField.get_ValueString(rec) == assignmentName;
             }
 
             var otherAssignments = assignmentsItem.RecordNumbers.Where(assignmentRecord => assignmentsPredicate(assignmentRecord));
 
-            var trunkedNetworkRecordNumber = provider.Field["DSDBM_CURRENT_MPT_NETWORK_ID"].ValueLong[(int)DatabaseRecordNumber.DSDBM_RECNUM_ONE];
+            var trunkedNetworkRecordNumber = provider.get_Field("DSDBM_CURRENT_MPT_NETWORK_ID").get_ValueLong((int)DatabaseRecordNumber.DSDBM_RECNUM_ONE);
             var radioUnitId = provider.Items[(int)dsdbm_items_main.DSDBM_DMR_RADIO_UNIT_ID];
             foreach (var otherAssignment in otherAssignments)
             {
-                zoneName = assignmentZoneNameField.ValueString[otherAssignment];
-                assignmentWorkgroupName = assignmentWorkgoupNameField.ValueString[otherAssignment];
-                assignmentName = assignmentNameField.ValueString[otherAssignment];
-                if (assignmentsItem.Fields["DSDBM_MATRIX_ELEMENT_REPLACE_WORKGROUP_NAME"].ValueLong[otherAssignment] == 1)
+                zoneName = assignmentZoneNameField.get_ValueString(otherAssignment);
+                assignmentWorkgroupName = assignmentWorkgoupNameField.get_ValueString(otherAssignment);
+                assignmentName = assignmentNameField.get_ValueString(otherAssignment);
+                if (assignmentsItem.Fields["DSDBM_MATRIX_ELEMENT_REPLACE_WORKGROUP_NAME"].get_ValueLong(otherAssignment) == 1)
                 {
                     workgroupName = assignmentName;
                 }
                 else
                 {
-                    workgroupName = assignmentsItem.Fields["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_WORKGROUP_NAME"].ValueString[otherAssignment];
+                    workgroupName = assignmentsItem.Fields["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_WORKGROUP_NAME"].get_ValueString(otherAssignment);
                 }
 
                 TierSupport.gobjLocalTier.DmrWorkgroupSubscriptions.CleanupSubscriptionsForAssignmentTypeChange(provider, zoneName, workgroupName, networkId, assignmentType, cleanup);
@@ -513,12 +513,12 @@ namespace TxDmr
                 System.Func<bool> matchesWorkgroup = () => true;
                 if (assignmentWorkgroupName == workgroupName)
                 {
-                    matchesWorkgroup = () => radioUnitId.Fields["DSDBM_DMR_STARTUP_ZONE_NAME"].ValueString[trunkedNetworkRecordNumber] == zoneName;
+                    matchesWorkgroup = () => radioUnitId.Fields["DSDBM_DMR_STARTUP_ZONE_NAME"].get_ValueString(trunkedNetworkRecordNumber) == zoneName;
                 }
 
                 // Startup is reset only if the new assignment type can no longer serve as a
                 // startup type. The reset is queued on the cleanup, not applied here.
-                if (matchesWorkgroup() && radioUnitId.Fields["DSDBM_DMR_STARTUP_WORKGROUP_NAME"].ValueString[trunkedNetworkRecordNumber] == workgroupName
+                if (matchesWorkgroup() && radioUnitId.Fields["DSDBM_DMR_STARTUP_WORKGROUP_NAME"].get_ValueString(trunkedNetworkRecordNumber) == workgroupName
                     && !AssignmentTypesAllowedForStartupZone().Contains(assignmentType))
                 {
                     void resetStartupForTrunkedNetwork(int record) => TierSupport.gobjLocalTier.DmrWorkgroupSubscriptions.ResetStartup(radioUnitId, record);
@@ -529,8 +529,8 @@ namespace TxDmr
 
                 // Home is always matched on both zone and name, and is queued for reset when the
                 // new type is not allowed for home.
-                if ((radioUnitId.Fields["DSDBM_DMR_HOME_ZONE_NAME"].ValueString[trunkedNetworkRecordNumber] == zoneName)
-                    && (radioUnitId.Fields["DSDBM_DMR_HOME_WORKGROUP_NAME"].ValueString[trunkedNetworkRecordNumber] == workgroupName)
+                if ((radioUnitId.Fields["DSDBM_DMR_HOME_ZONE_NAME"].get_ValueString(trunkedNetworkRecordNumber) == zoneName)
+                    && (radioUnitId.Fields["DSDBM_DMR_HOME_WORKGROUP_NAME"].get_ValueString(trunkedNetworkRecordNumber) == workgroupName)
                     && (!AssignmentTypesAllowedForHomeZone().Contains(assignmentType)))
                 {
                     void resetHomeForTrunkedNetwork(int record) => TierSupport.gobjLocalTier.DmrWorkgroupSubscriptions.ResetHome(radioUnitId, record, provider);
@@ -548,16 +548,16 @@ namespace TxDmr
             // subscription state accepts DMR conventional only.
             if (subscriptionType == dsdbm_mptGroupIsSubscribed_t.DSDBM_MPT_GROUP_IS_ENABLED)
             {
-                requiredTypes.Add(uimpdm_matrixElementType_t.DSDBM_MATRIX_ELEMENT_TYPE_TRUNKED_MENU);
-                requiredTypes.Add(uimpdm_matrixElementType_t.DSDBM_MATRIX_ELEMENT_TYPE_TRUNKED);
-                requiredTypes.Add(uimpdm_matrixElementType_t.DSDBM_MATRIX_ELEMENT_TYPE_TRUNKED_DIGITAL);
-                requiredTypes.Add(uimpdm_matrixElementType_t.DSDBM_MATRIX_ELEMENT_TYPE_DMR_CONVENTIONAL);
-                requiredTypes.Add(uimpdm_matrixElementType_t.DSDBM_MATRIX_ELEMENT_TYPE_CONVENTIONAL);
-                requiredTypes.Add(uimpdm_matrixElementType_t.DSDBM_MATRIX_ELEMENT_TYPE_CONVENTIONAL_REPEATER);
+                requiredTypes.Add(uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_DIAL_STRING);
+                requiredTypes.Add(uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_NETWORK);
+                requiredTypes.Add(uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_INDIVIDUAL);
+                requiredTypes.Add(uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_GROUP);
+                requiredTypes.Add(uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_CONVENTIONAL_CHANNEL);
+                requiredTypes.Add(uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_CONVENTIONAL_GROUP);
             }
             else
             {
-                requiredTypes.Add(uimpdm_matrixElementType_t.DSDBM_MATRIX_ELEMENT_TYPE_DMR_CONVENTIONAL);
+                requiredTypes.Add(uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_GROUP);
             }
 
             return requiredTypes;
@@ -568,27 +568,27 @@ namespace TxDmr
             // Startup accepts a narrower set than home: trunked menu, trunked and conventional
             // repeater are excluded.
             return new HashSet<uimpdm_matrixElementType_t>() {
-                      uimpdm_matrixElementType_t.DSDBM_MATRIX_ELEMENT_TYPE_TRUNKED_DIGITAL,
-                      uimpdm_matrixElementType_t.DSDBM_MATRIX_ELEMENT_TYPE_DMR_CONVENTIONAL,
-                      uimpdm_matrixElementType_t.DSDBM_MATRIX_ELEMENT_TYPE_CONVENTIONAL        };
+                      uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_INDIVIDUAL,
+                      uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_GROUP,
+                      uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_CONVENTIONAL_CHANNEL        };
         }
 
         public HashSet<uimpdm_matrixElementType_t> AssignmentTypesAllowedForHomeZone()
         {
             return new HashSet<uimpdm_matrixElementType_t>() {
-                      uimpdm_matrixElementType_t.DSDBM_MATRIX_ELEMENT_TYPE_TRUNKED_MENU,
-                      uimpdm_matrixElementType_t.DSDBM_MATRIX_ELEMENT_TYPE_TRUNKED,
-                      uimpdm_matrixElementType_t.DSDBM_MATRIX_ELEMENT_TYPE_TRUNKED_DIGITAL,
-                      uimpdm_matrixElementType_t.DSDBM_MATRIX_ELEMENT_TYPE_DMR_CONVENTIONAL,
-                      uimpdm_matrixElementType_t.DSDBM_MATRIX_ELEMENT_TYPE_CONVENTIONAL,
-                      uimpdm_matrixElementType_t.DSDBM_MATRIX_ELEMENT_TYPE_CONVENTIONAL_REPEATER      };
+                      uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_DIAL_STRING,
+                      uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_NETWORK,
+                      uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_INDIVIDUAL,
+                      uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_GROUP,
+                      uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_CONVENTIONAL_CHANNEL,
+                      uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_CONVENTIONAL_GROUP      };
         }
 
         public void UpdateSubscriptionWorkgroupNames(Iprovider provider, string zoneName, string oldWorkgroupName, string newWorkgroupName)
         {
-            var trunkedNetworkRecordNumber = provider.Field["DSDBM_CURRENT_MPT_NETWORK_ID"].ValueLong[(int)DatabaseRecordNumber.DSDBM_RECNUM_ONE];
+            var trunkedNetworkRecordNumber = provider.get_Field("DSDBM_CURRENT_MPT_NETWORK_ID").get_ValueLong((int)DatabaseRecordNumber.DSDBM_RECNUM_ONE);
             var radioUnitId = provider.Items[(int)dsdbm_items_main.DSDBM_DMR_RADIO_UNIT_ID];
-            var startupZoneName = radioUnitId.Fields["DSDBM_DMR_STARTUP_ZONE_NAME"].ValueString[trunkedNetworkRecordNumber];
+            var startupZoneName = radioUnitId.Fields["DSDBM_DMR_STARTUP_ZONE_NAME"].get_ValueString(trunkedNetworkRecordNumber);
             // The startup workgroup is renamed only when the startup zone is exactly this zone.
             if (startupZoneName == zoneName)
             {
@@ -596,7 +596,7 @@ namespace TxDmr
                     trunkedNetworkRecordNumber);
             }
 
-            var homeZoneName = radioUnitId.Fields["DSDBM_DMR_HOME_ZONE_NAME"].ValueString[trunkedNetworkRecordNumber];
+            var homeZoneName = radioUnitId.Fields["DSDBM_DMR_HOME_ZONE_NAME"].get_ValueString(trunkedNetworkRecordNumber);
             // The home workgroup is also renamed when the home zone is the zones' row-zero name,
             // because that zone matches every zone.
             if (homeZoneName == zoneName || homeZoneName == TierSupport.gobjLocalTier.DmrZones.DimensionNameRowZero(provider))
@@ -609,12 +609,12 @@ namespace TxDmr
             var subscriptionWorkgroup = zoneSubscriptions.Fields["DSDBM_GROUP_MEMBERSHIP_WORKGROUP_NAME"];
             var subscriptionZone = zoneSubscriptions.Fields["DSDBM_GROUP_MEMBERSHIP_ZONE_NAME"];
             var records = zoneSubscriptions.RecordNumbers
-                .Select(subscription => new { subscription, rowZone = subscriptionZone.ValueString[subscription] })
-                .Where(c => (subscriptionWorkgroup.ValueString[c.subscription] == oldWorkgroupName) && (c.rowZone == zoneName))
+                .Select(subscription => new { subscription, rowZone = subscriptionZone.get_ValueString(subscription) })
+                .Where(c => (subscriptionWorkgroup.get_ValueString(c.subscription) == oldWorkgroupName) && (c.rowZone == zoneName))
                 .Select(c => c.subscription);
             foreach (var id in records)
             {
-                subscriptionWorkgroup.ValueString[id] = newWorkgroupName;
+                subscriptionWorkgroup.set_ValueString(id, newWorkgroupName);
             }
         }
 
@@ -622,7 +622,7 @@ namespace TxDmr
         {
             // Unlike the zone-scoped overload, this renames startup, home and every subscription
             // that matches the old name, in any zone.
-            var trunkedNetworkRecordNumber = provider.Field["DSDBM_CURRENT_MPT_NETWORK_ID"].ValueLong[(int)DatabaseRecordNumber.DSDBM_RECNUM_ONE];
+            var trunkedNetworkRecordNumber = provider.get_Field("DSDBM_CURRENT_MPT_NETWORK_ID").get_ValueLong((int)DatabaseRecordNumber.DSDBM_RECNUM_ONE);
             var radioUnitId = provider.Items[(int)dsdbm_items_main.DSDBM_DMR_RADIO_UNIT_ID];
             UpdateWorkgroupField(radioUnitId, "DSDBM_DMR_STARTUP_WORKGROUP_NAME", oldWorkgroupName, newWorkgroupName,
                 trunkedNetworkRecordNumber);
@@ -631,10 +631,10 @@ namespace TxDmr
 
             var zoneSubscriptions = provider.Items[(int)DatabaseItem.DSDBM_MPT_GROUPS];
             var subscriptionWorkgroup = zoneSubscriptions.Fields["DSDBM_GROUP_MEMBERSHIP_WORKGROUP_NAME"];
-            var records = zoneSubscriptions.RecordNumbers.Where(subscription => subscriptionWorkgroup.ValueString[subscription] == oldWorkgroupName);
+            var records = zoneSubscriptions.RecordNumbers.Where(subscription => subscriptionWorkgroup.get_ValueString(subscription) == oldWorkgroupName);
             foreach (var id in records)
             {
-                subscriptionWorkgroup.ValueString[id] = newWorkgroupName;
+                subscriptionWorkgroup.set_ValueString(id, newWorkgroupName);
             }
         }
 
@@ -642,40 +642,40 @@ namespace TxDmr
         {
             var workgroupField = radioUnitIdItem.Fields[uiid];
             // Only the radio-unit record for the current trunked network is touched.
-            if (workgroupField.ValueString[trunkedNetworkRecordNumber] == oldWorkgroupName)
+            if (workgroupField.get_ValueString(trunkedNetworkRecordNumber) == oldWorkgroupName)
             {
-                workgroupField.ValueString[trunkedNetworkRecordNumber] = newWorkgroupName;
+                workgroupField.set_ValueString(trunkedNetworkRecordNumber, newWorkgroupName);
             }
         }
 
         private bool IsWorkgroupUsedByZoneSubscriptions(Itier tier, int workgroupRecordNumber)
         {
-            var workgroupName = tier.CurrentProvider.Items[(int)VirtualItemNumber].Fields[DimensionNameField].ValueString[workgroupRecordNumber];
+            var workgroupName = tier.CurrentProvider.Items[(int)VirtualItemNumber].Fields[DimensionNameField].get_ValueString(workgroupRecordNumber);
             var assignmentsItem = tier.CurrentProvider.Items[(int)TierSupport.gobjLocalTier.DmrAssignments.VirtualItemNumber];
             IEnumerable<string> workgroupAssignmentNames = new List<string>() { workgroupName };
             // Besides the workgroup's own name, the names its replace-name assignments present are
             // collected, because subscriptions may store either.
             workgroupAssignmentNames = workgroupAssignmentNames.Concat(assignmentsItem.RecordNumbers
-                .Where(assignmentRecord => assignmentsItem.Fields["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_WORKGROUP_NAME"].ValueString[assignmentRecord] == workgroupName)
-                .Select(assignmentRecord => assignmentsItem.Fields["DSDBM_MATRIX_ELEMENT_REPLACE_WORKGROUP_NAME"].ValueLong[assignmentRecord] == 1
-                    ? assignmentsItem.Fields["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_NAME"].ValueString[assignmentRecord]
-                    : assignmentsItem.Fields["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_WORKGROUP_NAME"].ValueString[assignmentRecord])).Distinct();
+                .Where(assignmentRecord => assignmentsItem.Fields["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_WORKGROUP_NAME"].get_ValueString(assignmentRecord) == workgroupName)
+                .Select(assignmentRecord => assignmentsItem.Fields["DSDBM_MATRIX_ELEMENT_REPLACE_WORKGROUP_NAME"].get_ValueLong(assignmentRecord) == 1
+                    ? assignmentsItem.Fields["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_NAME"].get_ValueString(assignmentRecord)
+                    : assignmentsItem.Fields["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_WORKGROUP_NAME"].get_ValueString(assignmentRecord))).Distinct();
 
             var radioUnitId = tier.CurrentProvider.Items[(int)dsdbm_items_main.DSDBM_DMR_RADIO_UNIT_ID];
-            var trunkedNetworkRecordNumber = tier.CurrentProvider.Field["DSDBM_CURRENT_MPT_NETWORK_ID"].ValueLong[(int)DatabaseRecordNumber.DSDBM_RECNUM_ONE];
-            if (workgroupAssignmentNames.Contains(radioUnitId.Fields["DSDBM_DMR_STARTUP_WORKGROUP_NAME"].ValueString[trunkedNetworkRecordNumber]))
+            var trunkedNetworkRecordNumber = tier.CurrentProvider.get_Field("DSDBM_CURRENT_MPT_NETWORK_ID").get_ValueLong((int)DatabaseRecordNumber.DSDBM_RECNUM_ONE);
+            if (workgroupAssignmentNames.Contains(radioUnitId.Fields["DSDBM_DMR_STARTUP_WORKGROUP_NAME"].get_ValueString(trunkedNetworkRecordNumber)))
             {
                 return true;
             }
 
-            if (workgroupAssignmentNames.Contains(radioUnitId.Fields["DSDBM_DMR_HOME_WORKGROUP_NAME"].ValueString[trunkedNetworkRecordNumber]))
+            if (workgroupAssignmentNames.Contains(radioUnitId.Fields["DSDBM_DMR_HOME_WORKGROUP_NAME"].get_ValueString(trunkedNetworkRecordNumber)))
             {
                 return true;
             }
 
             var zoneSubscriptions = tier.CurrentProvider.Items[(int)DatabaseItem.DSDBM_MPT_GROUPS];
             var anySubscription = zoneSubscriptions.RecordNumbers
-                 .Where(subscription => workgroupAssignmentNames.Contains(zoneSubscriptions.Fields["DSDBM_GROUP_MEMBERSHIP_WORKGROUP_NAME"].ValueString[subscription]));
+                 .Where(subscription => workgroupAssignmentNames.Contains(zoneSubscriptions.Fields["DSDBM_GROUP_MEMBERSHIP_WORKGROUP_NAME"].get_ValueString(subscription)));
 
             return anySubscription.Any();
         }
@@ -684,28 +684,28 @@ namespace TxDmr
         {
             // Turning replace name on moves references from the workgroup name to the assignment
             // name; turning it off moves them back.
-            var oldWorkgroupName = value == dsdbm_enable_t.DSDBM_ENABLE_ON ? workgroupName : assignmentName;
-            var newWorkgroupName = value == dsdbm_enable_t.DSDBM_ENABLE_ON ? assignmentName : workgroupName;
-            var trunkedNetworkRecordNumber = provider.Field["DSDBM_CURRENT_MPT_NETWORK_ID"].ValueLong[(int)DatabaseRecordNumber.DSDBM_RECNUM_ONE];
+            var oldWorkgroupName = value == dsdbm_enable_t.DSDBM_ENABLED ? workgroupName : assignmentName;
+            var newWorkgroupName = value == dsdbm_enable_t.DSDBM_ENABLED ? assignmentName : workgroupName;
+            var trunkedNetworkRecordNumber = provider.get_Field("DSDBM_CURRENT_MPT_NETWORK_ID").get_ValueLong((int)DatabaseRecordNumber.DSDBM_RECNUM_ONE);
             var radioUnitId = provider.Items[(int)dsdbm_items_main.DSDBM_DMR_RADIO_UNIT_ID];
-            if (radioUnitId.Fields["DSDBM_DMR_STARTUP_ZONE_NAME"].ValueString[trunkedNetworkRecordNumber] == zoneName
-                && radioUnitId.Fields["DSDBM_DMR_STARTUP_WORKGROUP_NAME"].ValueString[trunkedNetworkRecordNumber] == oldWorkgroupName)
+            if (radioUnitId.Fields["DSDBM_DMR_STARTUP_ZONE_NAME"].get_ValueString(trunkedNetworkRecordNumber) == zoneName
+                && radioUnitId.Fields["DSDBM_DMR_STARTUP_WORKGROUP_NAME"].get_ValueString(trunkedNetworkRecordNumber) == oldWorkgroupName)
             {
-                radioUnitId.Fields["DSDBM_DMR_STARTUP_WORKGROUP_NAME"].ValueString[trunkedNetworkRecordNumber] = newWorkgroupName;
+                radioUnitId.Fields["DSDBM_DMR_STARTUP_WORKGROUP_NAME"].set_ValueString(trunkedNetworkRecordNumber, newWorkgroupName);
             }
 
-            if (radioUnitId.Fields["DSDBM_DMR_HOME_ZONE_NAME"].ValueString[trunkedNetworkRecordNumber] == zoneName
-                && radioUnitId.Fields["DSDBM_DMR_HOME_WORKGROUP_NAME"].ValueString[trunkedNetworkRecordNumber] == oldWorkgroupName)
+            if (radioUnitId.Fields["DSDBM_DMR_HOME_ZONE_NAME"].get_ValueString(trunkedNetworkRecordNumber) == zoneName
+                && radioUnitId.Fields["DSDBM_DMR_HOME_WORKGROUP_NAME"].get_ValueString(trunkedNetworkRecordNumber) == oldWorkgroupName)
             {
-                radioUnitId.Fields["DSDBM_DMR_HOME_WORKGROUP_NAME"].ValueString[trunkedNetworkRecordNumber] = newWorkgroupName;
+                radioUnitId.Fields["DSDBM_DMR_HOME_WORKGROUP_NAME"].set_ValueString(trunkedNetworkRecordNumber, newWorkgroupName);
             }
 
             var zoneSubscriptions = provider.Items[(int)DatabaseItem.DSDBM_MPT_GROUPS];
-            var records = zoneSubscriptions.RecordNumbers.Where(subscription => ((zoneSubscriptions.Fields["DSDBM_GROUP_MEMBERSHIP_ZONE_NAME"].ValueString[subscription] == zoneName)
-                    && (zoneSubscriptions.Fields["DSDBM_GROUP_MEMBERSHIP_WORKGROUP_NAME"].ValueString[subscription] == oldWorkgroupName)));
+            var records = zoneSubscriptions.RecordNumbers.Where(subscription => ((zoneSubscriptions.Fields["DSDBM_GROUP_MEMBERSHIP_ZONE_NAME"].get_ValueString(subscription) == zoneName)
+                    && (zoneSubscriptions.Fields["DSDBM_GROUP_MEMBERSHIP_WORKGROUP_NAME"].get_ValueString(subscription) == oldWorkgroupName)));
             foreach (var id in records)
             {
-                zoneSubscriptions.Fields["DSDBM_GROUP_MEMBERSHIP_WORKGROUP_NAME"].ValueString[id] = newWorkgroupName;
+                zoneSubscriptions.Fields["DSDBM_GROUP_MEMBERSHIP_WORKGROUP_NAME"].set_ValueString(id, newWorkgroupName);
             }
         }
 
@@ -713,7 +713,7 @@ namespace TxDmr
         {
             // The workgroup alpha-label pointers shift together with the workgroup references
             // below, so both stay aligned with the row-zero offset.
-            this.BackwardsCompatibilityDecrementAlphaLabelRecordPointers(destprovider, dsdbm_alphaLabelType_t.ALT_WORKGROUP);
+            this.BackwardsCompatibilityDecrementAlphaLabelRecordPointers(destprovider, dsdbm_alphaLabelType_t.DSDBM_ALT_WORKGROUPS);
 
             const dsdbm_items_main DSDBM_DMR_WORKGROUPS_UNORDERED = (dsdbm_items_main)171;
             var workgroupAssignmentsItem = destprovider.Items[(int)DSDBM_DMR_WORKGROUPS_UNORDERED];
@@ -722,7 +722,7 @@ namespace TxDmr
             {
                 // Every stored workgroup reference in this item drops by one, so a reference of 5
                 // becomes 4. The increment version reverses this exactly.
-                workgroupAssignmentsRef.ValueLong[workgroupAssignment] = (workgroupAssignmentsRef.ValueLong[workgroupAssignment] - 1);
+                workgroupAssignmentsRef.set_ValueLong(workgroupAssignment, (workgroupAssignmentsRef.get_ValueLong(workgroupAssignment) - 1));
             }
 
             // 8.4 onwards also need to backwards compatibility for portable to skipover 3 and 16-way zeroth workgroup
@@ -735,7 +735,7 @@ namespace TxDmr
 
         protected override void BackwardsCompatibilityIncrementRecordPointers(Iprovider destprovider)
         {
-            this.BackwardsCompatibilityIncrementAlphaLabelRecordPointers(destprovider, dsdbm_alphaLabelType_t.ALT_WORKGROUP);
+            this.BackwardsCompatibilityIncrementAlphaLabelRecordPointers(destprovider, dsdbm_alphaLabelType_t.DSDBM_ALT_WORKGROUPS);
 
             const dsdbm_items_main DSDBM_DMR_WORKGROUPS_UNORDERED = (dsdbm_items_main)171;
             var workgroupAssignmentsItem = destprovider.Items[(int)DSDBM_DMR_WORKGROUPS_UNORDERED];
@@ -743,7 +743,7 @@ namespace TxDmr
             foreach (var workgroupAssignment in workgroupAssignmentsItem.RecordNumbers)
             {
                 // This mirrors the decrement exactly: a reference of 4 becomes 5.
-                workgroupAssignmentsRef.ValueLong[workgroupAssignment] = (workgroupAssignmentsRef.ValueLong[workgroupAssignment] + 1);
+                workgroupAssignmentsRef.set_ValueLong(workgroupAssignment, (workgroupAssignmentsRef.get_ValueLong(workgroupAssignment) + 1));
             }
 
             // 8.4 onwards also need to backwards compatibility for portable to skipover 3 and 16-way zeroth workgroup
@@ -757,7 +757,7 @@ namespace TxDmr
         private int GetWorkgroupRecordByName(Iprovider provider, string workgroupName)
         {
             var workgroupsInCurrentNetworkItem = provider.Items[(int)dsdbm_items_main.DSDBM_VIRTUAL_MATRIX_WORKGROUPS];
-            var records = workgroupsInCurrentNetworkItem.RecordNumbers.Where(record => workgroupsInCurrentNetworkItem.Fields["DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME"].ValueString[record] == workgroupName);
+            var records = workgroupsInCurrentNetworkItem.RecordNumbers.Where(record => workgroupsInCurrentNetworkItem.Fields["DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME"].get_ValueString(record) == workgroupName);
             // Returns -1 when no workgroup has the name; with duplicate names, the lowest record
             // wins.
             return records.Any() ? records.First() : -1;
@@ -766,8 +766,8 @@ namespace TxDmr
         private int GetRawWorkgroupRecordByName(Iprovider provider, string workgroupName, int networkId)
         {
             var workgroups = provider.Items[(int)dsdbm_items_main.DSDBM_WORKGROUPS];
-            var records = workgroups.RecordNumbers.Where(record => workgroups.Fields["DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME"].ValueString[record] == workgroupName)
-                                                  .Where(record => workgroups.Fields["DSDBM_WORKGROUPS_NETWORK_ID"].ValueLong[record] == networkId);
+            var records = workgroups.RecordNumbers.Where(record => workgroups.Fields["DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME"].get_ValueString(record) == workgroupName)
+                                                  .Where(record => workgroups.Fields["DSDBM_WORKGROUPS_NETWORK_ID"].get_ValueLong(record) == networkId);
             // Same as the name lookup, but the name must also be on the given network.
             return records.Any() ? records.First() : -1;
         }
@@ -777,14 +777,14 @@ namespace TxDmr
             var workgroupsInCurrentNetworkItem = provider.Items[(int)dsdbm_items_main.DSDBM_VIRTUAL_MATRIX_WORKGROUPS];
             var workgroupRecord = GetWorkgroupRecordByName(provider, workgroupName);
             // An unknown name is reported as not hidden.
-            return (workgroupRecord != -1) && (workgroupsInCurrentNetworkItem.Fields["DSDBM_WORKGROUP_HIDDEN"].ValueLong[workgroupRecord] == (int)dsdbm_enable_t.DSDBM_ENABLE_ON);
+            return (workgroupRecord != -1) && (workgroupsInCurrentNetworkItem.Fields["DSDBM_WORKGROUP_HIDDEN"].get_ValueLong(workgroupRecord) == (int)dsdbm_enable_t.DSDBM_ENABLED);
         }
 
         public bool IsRawWorkgroupHidden(Iprovider provider, string workgroupName, int networkId)
         {
             var workgroupsItem = provider.Items[(int)dsdbm_items_main.DSDBM_WORKGROUPS];
             var workgroupRecord = GetRawWorkgroupRecordByName(provider, workgroupName, networkId);
-            return (workgroupRecord != -1) && (workgroupsItem.Fields["DSDBM_WORKGROUP_HIDDEN"].ValueLong[workgroupRecord] == (int)dsdbm_enable_t.DSDBM_ENABLE_ON);
+            return (workgroupRecord != -1) && (workgroupsItem.Fields["DSDBM_WORKGROUP_HIDDEN"].get_ValueLong(workgroupRecord) == (int)dsdbm_enable_t.DSDBM_ENABLED);
         }
 
         public void ResetInvalidStartupZoneSettings(Iprovider destProvider, ITransMessage messenger)
@@ -797,19 +797,19 @@ namespace TxDmr
             int rawNetworkId = -1;
             foreach (var trunkedNetworkRecord in trunkedNetworks.RecordNumbers)
             {
-                var networkId = trunkedNetworks.Fields["DSDBM_MPT_GROUPS_NETWORK_ID"].ValueLong[trunkedNetworkRecord];
+                var networkId = trunkedNetworks.Fields["DSDBM_MPT_GROUPS_NETWORK_ID"].get_ValueLong(trunkedNetworkRecord);
                 // Only the first record of each network id is checked; later records with the same
                 // id are skipped. This holds only while records of one network are consecutive.
                 if (networkId != rawNetworkId)
                 {
                     rawNetworkId = networkId;
 
-                    var workgroupRef = trunkedNetworks.Fields["DSDBM_MPT_GROUP_WORKGROUP_REF"].ValueLong[trunkedNetworkRecord];
+                    var workgroupRef = trunkedNetworks.Fields["DSDBM_MPT_GROUP_WORKGROUP_REF"].get_ValueLong(trunkedNetworkRecord);
 
                     // Get all the assignment types present in the current workgroup
                     var presentAssignmentTypes =
-                        assignments.RecordNumbers.Where(assignmentRecord => assignments.Fields["DSDBM_MATRIX_WORKGROUP_REF"].ValueLong[assignmentRecord] == workgroupRef)
-                        .Select(assignmentRecord => assignments.Fields["DSDBM_MATRIX_ELEMENT_TYPE"].ValueLong[assignmentRecord]).Distinct();
+                        assignments.RecordNumbers.Where(assignmentRecord => assignments.Fields["DSDBM_MATRIX_WORKGROUP_REF"].get_ValueLong(assignmentRecord) == workgroupRef)
+                        .Select(assignmentRecord => assignments.Fields["DSDBM_MATRIX_ELEMENT_TYPE"].get_ValueLong(assignmentRecord)).Distinct();
 
                     // If no present assignment type is one of the required then mark this subscription as invalid
                     var invalidSubscription = !presentAssignmentTypes.Any(assignmentType => requiredAssignmentTypes.Contains((uimpdm_matrixElementType_t)assignmentType));
@@ -817,7 +817,7 @@ namespace TxDmr
                     {
                         // Resetting the reference to 0 clears the startup workgroup for that
                         // network.
-                        trunkedNetworks.Fields["DSDBM_MPT_GROUP_WORKGROUP_REF"].ValueLong[trunkedNetworkRecord] = 0;
+                        trunkedNetworks.Fields["DSDBM_MPT_GROUP_WORKGROUP_REF"].set_ValueLong(trunkedNetworkRecord, 0);
                         invalidSubscriptions.Add(networkId);
                     }
                 }

@@ -4,13 +4,10 @@ using System.Linq;
 using System.Text;
 using Microsoft.VisualBasic;
 using Garteno;
-using Garteno.UimpApis.FunctionKeySelect;
 using Garteno.XpaPublicInterface;
-using TxDmr.FixedTier.NetworkTransport;
 using Types;
 using XpaCore;
 using XpaCore.CommonTier.MptDmrTrunking;
-using XpaCore.MptTrunking;
 
 namespace TxDmr
 {
@@ -667,10 +664,10 @@ namespace TxDmr
         {
             // A permanent attribute is refused unless the assignments item has a group-type
             // element. FindMatch returning 0 is treated here as no such element.
-            if (groupSelectAttribute == dsdbm_groupSelect_t.DSDBM_GROUP_SELECT_ATTRIBUTES_PERMANENT)
+            if (groupSelectAttribute == dsdbm_groupSelect_t.DSDBM_GROUP_SELECT_PERMANENT)
             {
                 var matrix = ((IPartitionReader)tier.CurrentProvider).Items[(int)TierSupport.gobjLocalTier.DmrAssignments.VirtualItemNumber];
-                if (matrix.FindMatch(dsdbm_items_dmr_trunked_matrix_assignment_virtual_fieldnames.DSDBM_MATRIX_ELEMENT_TYPE, uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_TYPE_GROUP, MatchType.MATCH_EXACT) == 0)
+                if (matrix.FindMatch(dsdbm_items_dmr_trunked_matrix_assignment_virtual_fieldnames.DSDBM_MATRIX_ELEMENT_TYPE, uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_GROUP, MatchType.mtFirst) == 0)
                 {
                     tier.Messenger.MsgBox(TerminalSupportSoftwareResources.PermanentWorkgroupSubscriptionsRequireAGroupAssignment, MsgBoxStyle.Exclamation);
                     return false;
@@ -681,7 +678,7 @@ namespace TxDmr
             var subscribedField = item.Fields[dsdbm_items_dmr_group_assignments_virtual_fieldnames.DSDBM_MPT_GROUP_IS_SUBSCRIBED];
             // Choosing permanent forces the subscribed value to not subscribed, unless it is
             // already not subscribed or set to user parameters.
-            if (groupSelectAttribute == dsdbm_groupSelect_t.DSDBM_GROUP_SELECT_ATTRIBUTES_PERMANENT &&
+            if (groupSelectAttribute == dsdbm_groupSelect_t.DSDBM_GROUP_SELECT_PERMANENT &&
                 subscribedField.get_ValueLong(recordNumber) != (int)dsdbm_mptGroupIsSubscribed_t.DSDBM_MPT_GROUP_NOT_SUBSCRIBED &&
                 subscribedField.get_ValueLong(recordNumber) != (int)dsdbm_mptGroupIsSubscribed_t.DSDBM_MPT_GROUP_SUBSCRIBED_USER_PARAMETERS)
                 subscribedField.set_ValueLong(recordNumber, (int)dsdbm_mptGroupIsSubscribed_t.DSDBM_MPT_GROUP_NOT_SUBSCRIBED);
@@ -940,13 +937,13 @@ namespace TxDmr
             var trunkedMatrix = ((IPartitionReader)provider).Items[(int)TierSupport.gobjLocalTier.DmrAssignments.RawItemNumber];
             // This finds the assignment for this zone and workgroup pair. -1 means there is none,
             // and the prefix and ident are then left unchanged.
-            var record = trunkedMatrix.FindMatch(new string[] { dsdbm_items_virtual_matrix_assignment_fieldnames.DSDBM_MATRIX_ZONE_REF, dsdbm_items_dmr_trunked_matrix_assignment_fieldnames.DSDBM_MATRIX_WORKGROUP_REF,}, new object[] { zoneRef, workgroupRef }, MatchType.MATCH_EXACT);
+            var record = trunkedMatrix.FindMatch(new string[] { dsdbm_items_virtual_matrix_assignment_fieldnames.DSDBM_MATRIX_ZONE_REF, dsdbm_items_dmr_trunked_matrix_assignment_fieldnames.DSDBM_MATRIX_WORKGROUP_REF,}, new object[] { zoneRef, workgroupRef }, MatchType.mtFirst);
 
             if (record != -1)
             {
                 var matrixElementType = (uimpdm_matrixElementType_t) trunkedMatrix.Fields[dsdbm_items_virtual_matrix_assignment_fieldnames.DSDBM_MATRIX_ELEMENT_TYPE].get_ValueLong(record);
 
-                if(matrixElementType == uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_TYPE_GROUP || matrixElementType == uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_TYPE_INDIVIDUAL_TX)
+                if(matrixElementType == uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_GROUP || matrixElementType == uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_INDIVIDUAL)
                 {
                     // reference to the individual records
                     var individualRef = trunkedMatrix.Fields[dsdbm_items_virtual_matrix_assignment_fieldnames.DSDBM_MATRIX_ELEMENT_REF].get_ValueLong(record) + 1;
@@ -1153,8 +1150,8 @@ namespace TxDmr
 
             // Group select is editable only when it is on or off. Other attributes, such as
             // permanent, disable it.
-            return subAttributes == dsdbm_groupSelect_t.DSDBM_GROUP_SELECT_ATTRIBUTES_ON ||
-                   subAttributes == dsdbm_groupSelect_t.DSDBM_GROUP_SELECT_ATTRIBUTES_OFF;
+            return subAttributes == dsdbm_groupSelect_t.DSDBM_GROUP_SELECT_SELECTABLE ||
+                   subAttributes == dsdbm_groupSelect_t.DSDBM_GROUP_SELECT_SCAN;
         }
     }
 }

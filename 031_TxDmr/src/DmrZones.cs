@@ -3,8 +3,7 @@ using System.Collections.Generic;
 using System.Linq;
 using Types;
 using XpaCore;
-using TierSupport;
-using ViewDefinitions;
+using static TxDmr.TierSupport;
 using TerminalSupportSoftwareResources;
 using Microsoft.VisualBasic;
 using Garteno.XpaPublicInterface;
@@ -22,8 +21,8 @@ namespace TxDmr
         public override string IdField { get { return "DSDBM_MPT_DMR_ZONES_NETWORK_ID"; } }
         public override dsdbm_items_main RawItemNumber { get { return dsdbm_items_main.DSDBM_ITEM_NUMBER_MPT_DMR_MATRIX_ZONES; } }
         public override dsdbm_items_main VirtualItemNumber { get { return dsdbm_items_main.DSDBM_ITEM_NUMBER_MPT_DMR_MATRIX_ZONES_MATRIX_VIEW_ASSIGNMENT; } }
-        protected override iohp_portable3WayAssignment_t ThreeWayAssignmentType { get { return iohp_portable3WayAssignment_t.DSDB_DMR_3WAY_ASSIGNMENT_ZONE_STEPPING; } }        
-        protected override dsdbm_alphaLabelType_t AlphaLabelType { get { return dsdbm_alphaLabelType_t.DSDBM_ALPHA_LABEL_TYPE_ZONES; } }
+        protected override iohp_portable3WayAssignment_t ThreeWayAssignmentType { get { return iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_ZONES; } }        
+        protected override dsdbm_alphaLabelType_t AlphaLabelType { get { return dsdbm_alphaLabelType_t.DSDBM_ALT_MPT_DMR_ZONES; } }
         protected override string DimensionNameField { get { return "DSDBM_VIRTUAL_MATRIX_ZONE_NAME"; } }
         protected override string DimensionNameAssignmentField { get { return "DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_ZONE_NAME"; } }
         protected override string LabelRefField { get { return "DSDBM_MPT_DMR_ZONES_LABEL_REF"; } }
@@ -31,7 +30,7 @@ namespace TxDmr
 
         protected override string BackwardsCompatibility38To39ZerothName
         {
-            get { return TerminalSupportSoftwareResources.Properties.Resources.DontUseThisItsForBackwardsCompatabilityOnlyCurrentZone; }
+            get { return TerminalSupportSoftwareResources.Properties.Resources.DontUseThisItsForBackwardsCompatibilityOnlyCurrentZone; }
         }        
         #endregion
 
@@ -65,7 +64,7 @@ namespace TxDmr
                 int currentTrunkedNetwork = DmrNetworkIdTrunked.Fields["DSDBM_MPT_DMR_NETWORK_ID_TRUNKED"].FindLong(deletedRecord);
                 // The 3-way selector only holds zone names when it is in zone-stepping mode, so
                 // the name lookup is skipped for other modes.
-                if (DmrNetworkIdTrunked.Fields["DSDBM_3WAY_SELECTOR_ASSIGNMENT_TRUNKED"].get_ValueLong(currentTrunkedNetwork) == (Int32)iohp_portable3WayAssignment_t.DSDB_DMR_3WAY_ASSIGNMENT_ZONE_STEPPING)
+                if (DmrNetworkIdTrunked.Fields["DSDBM_3WAY_SELECTOR_ASSIGNMENT_TRUNKED"].get_ValueLong(currentTrunkedNetwork) == (Int32)iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_ZONES)
                 {
                     if (gobjLocalTier.TrunkedSelectors.IsValueAssignedToAny3WayPosition(DmrNetworkIdTrunked, currentTrunkedNetwork, deletedZoneName))
                     {
@@ -75,13 +74,13 @@ namespace TxDmr
                 }
                 iohp_portable16WayAssignment_t assignmentType = gobjLocalTier.TrunkedSelectors.Get16WayAssignmentType(tier.CurrentProvider);
                 // 16-way positions only matter when rotary selectors are the assignment mode.
-                if (gobjLocalTier.TrunkedSelectors.GetSelectorAssignmentMode(tier.CurrentProvider) == pcapps_chanListTypeSelect_t.DSDB_CHANNEL_LIST_TYPE_ROTARY_SELECTORS)
+                if (gobjLocalTier.TrunkedSelectors.GetSelectorAssignmentMode(tier.CurrentProvider) == pcapps_chanListTypeSelect_t.PCAPPS_CHAN_LIST_MANUAL)
                 {
                     // The two zone-stepping modes keep their names in different fields: new zone
                     // stepping uses DSDBM_16_WAY_OPTION_TRUNKED and zone stepping uses
                     // DSDBM_16_WAY_OPTION_FILTER_TRUNKED. The field must match the active type.
-                    if ((assignmentType == iohp_portable16WayAssignment_t.DSDB_DMR_16WAY_ASSIGNMENT_NEW_ZONE_STEPPING && gobjLocalTier.TrunkedSelectors.IsValueAssignedTo16WayPostionForCurrentNetwork(tier.CurrentProvider, deletedZoneName, "DSDBM_16_WAY_OPTION_TRUNKED"))
-                        || (assignmentType == iohp_portable16WayAssignment_t.DSDB_DMR_16WAY_ASSIGNMENT_ZONE_STEPPING && gobjLocalTier.TrunkedSelectors.IsValueAssignedTo16WayPostionForCurrentNetwork(tier.CurrentProvider, deletedZoneName, "DSDBM_16_WAY_OPTION_FILTER_TRUNKED")))
+                    if ((assignmentType == iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_ZONES && gobjLocalTier.TrunkedSelectors.IsValueAssignedTo16WayPostionForCurrentNetwork(tier.CurrentProvider, deletedZoneName, "DSDBM_16_WAY_OPTION_TRUNKED"))
+                        || (assignmentType == iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_ZONES_AND_WORKGROUPS && gobjLocalTier.TrunkedSelectors.IsValueAssignedTo16WayPostionForCurrentNetwork(tier.CurrentProvider, deletedZoneName, "DSDBM_16_WAY_OPTION_FILTER_TRUNKED")))
                     {
                         tier.Messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.CannotRemoveZoneDueToSixteenWaySelectorAssignment, MsgBoxStyle.Exclamation);
                         return false;
@@ -129,8 +128,8 @@ namespace TxDmr
                 if (CommonGlobals.IsPortable(tier))
                 {
                     this.Update3WayAssignmentPositionName(tier.CurrentProvider, originalName, value);
-                    this.Update16WayAssignmentPositionName(tier.CurrentProvider, "DSDBM_16_WAY_OPTION_FILTER_TRUNKED", originalName, value, iohp_portable16WayAssignment_t.DSDB_DMR_16WAY_ASSIGNMENT_ZONE_STEPPING);
-                    this.Update16WayAssignmentPositionName(tier.CurrentProvider, "DSDBM_16_WAY_OPTION_TRUNKED", originalName, value, iohp_portable16WayAssignment_t.DSDB_DMR_16WAY_ASSIGNMENT_NEW_ZONE_STEPPING);
+                    this.Update16WayAssignmentPositionName(tier.CurrentProvider, "DSDBM_16_WAY_OPTION_FILTER_TRUNKED", originalName, value, iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_ZONES_AND_WORKGROUPS);
+                    this.Update16WayAssignmentPositionName(tier.CurrentProvider, "DSDBM_16_WAY_OPTION_TRUNKED", originalName, value, iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_ZONES);
                 }
                 
                 // Runs on every terminal type, because startup, home and membership settings refer
@@ -217,7 +216,7 @@ namespace TxDmr
         /// </summary>
         protected override void BackwardsCompatibilityDecrementRecordPointers(Iprovider destprovider)
         {
-            BackwardsCompatibilityDecrementAlphaLabelRecordPointers(destprovider, dsdbm_alphaLabelType_t.DSDBM_ALPHA_LABEL_TYPE_ZONES);
+            BackwardsCompatibilityDecrementAlphaLabelRecordPointers(destprovider, dsdbm_alphaLabelType_t.DSDBM_ALT_MPT_DMR_ZONES);
             IdbItem mptMatrixDmrMatrixAssignment = destprovider.Items[(int)dsdbm_items_main.DSDBM_ITEM_NUMBER_MPT_DMR_MATRIX_ASSIGNMENT];
             IdbField field = mptMatrixDmrMatrixAssignment.Fields["DSDBM_MATRIX_ZONE_REF"];
             foreach (int record in mptMatrixDmrMatrixAssignment.RecordNumbers)
@@ -231,7 +230,7 @@ namespace TxDmr
         /// </summary>
         protected override void BackwardsCompatibilityIncrementRecordPointers(Iprovider destprovider)
         {
-            BackwardsCompatibilityIncrementAlphaLabelRecordPointers(destprovider, dsdbm_alphaLabelType_t.DSDBM_ALPHA_LABEL_TYPE_ZONES);
+            BackwardsCompatibilityIncrementAlphaLabelRecordPointers(destprovider, dsdbm_alphaLabelType_t.DSDBM_ALT_MPT_DMR_ZONES);
             IdbItem mptMatrixDmrMatrixAssignment = destprovider.Items[(int)dsdbm_items_main.DSDBM_ITEM_NUMBER_MPT_DMR_MATRIX_ASSIGNMENT];
             IdbField field = mptMatrixDmrMatrixAssignment.Fields["DSDBM_MATRIX_ZONE_REF"];
             foreach (int record in mptMatrixDmrMatrixAssignment.RecordNumbers)

@@ -2,8 +2,6 @@ using System;
 using System.Linq;
 using Types;
 using XpaCore;
-using TierSupport;
-using ViewDefinitions;
 
 
 namespace TxDmr

@@ -26,7 +26,7 @@ namespace TxDmr
                 "DSDBM_CIB_ZONE_ID",
                 "DSDBM_CIB_CHANNEL_NUMBER"
             };
-            int[] values = new int[]
+            object[] values = new object[]
             {
                 zoneId,
                 channel
@@ -34,7 +34,7 @@ namespace TxDmr
             IdbItem itemNumber = provider.Items[7];
             // FindMatch returns a value below 1 when no channel has this zone and number. That is
             // reported as a channel that no longer exists, not as record 0.
-            int recordNumber = itemNumber.FindMatch(fieldIdList, values, MatchType.Any);
+            int recordNumber = itemNumber.FindMatch(fieldIdList, values, MatchType.mtFirst);
             if (recordNumber < 1)
             {
                 throw new ApplicationException(Resources.ConventionalChannelNoLongerExists);
@@ -50,7 +50,7 @@ namespace TxDmr
                 "ZoneID",
                 "DSDBM_GROUP_GROUP_NUMBER_UI"
             };
-            int[] values = new int[]
+            object[] values = new object[]
             {
                 zoneId,
                 group
@@ -59,7 +59,7 @@ namespace TxDmr
             IdbItem itemNumber = provider.Items[1016];
             // FindMatch returns a value below 1 when no group has this zone and group number, and
             // that is reported as a group that no longer exists.
-            int recordNumber = itemNumber.FindMatch(fieldIdList, values, MatchType.Any);
+            int recordNumber = itemNumber.FindMatch(fieldIdList, values, MatchType.mtFirst);
             if (recordNumber < 1)
             {
                 throw new ApplicationException(Resources.ConventionalGroupNoLongerExists);
@@ -87,7 +87,7 @@ namespace TxDmr
             IdbItem itemNumber = provider.Items[171];
             // The matching assignment must agree on network, workgroup name and zone name. Any
             // value below 1 means the assignment in the other network no longer exists.
-            int recordNumber = itemNumber.FindMatch(fieldIdList, values, MatchType.Any);
+            int recordNumber = itemNumber.FindMatch(fieldIdList, values, MatchType.mtFirst);
             if (recordNumber < 1)
             {
                 throw new ApplicationException(Resources.AssignmentFromAnotherNetowkrNoLongerExists);
@@ -169,7 +169,7 @@ namespace TxDmr
             //
             // Update this record from another record if the name matches
             //
-            int matchingRecord = assignmentItem.FindMatch("DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_NAME", name, MatchType.IgnoreCase | MatchType.Any);
+            int matchingRecord = assignmentItem.FindMatchIgnoreCase("DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_NAME", name, MatchType.mtFirst);
             // The old name has to be read before any copy, because CopyAssignment writes the new
             // name into this record.
             string oldName = assignmentItem.Fields["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_NAME"].get_ValueString(recordNumber);
@@ -190,9 +190,9 @@ namespace TxDmr
             dsdbm_enable_t newReplaceWorkgroup = (dsdbm_enable_t)assignmentItem.Fields["DSDBM_MATRIX_ELEMENT_REPLACE_WORKGROUP_NAME"].get_ValueLong(recordNumber);
             // An empty name cannot stand in for the workgroup name, so replace-workgroup is
             // switched off. Otherwise the subscriptions would be renamed to an empty string.
-            if (string.IsNullOrEmpty(name) && newReplaceWorkgroup == dsdbm_enable_t.dsdbm_enable_ON)
+            if (string.IsNullOrEmpty(name) && newReplaceWorkgroup == dsdbm_enable_t.DSDBM_ENABLED)
             {
-                newReplaceWorkgroup = dsdbm_enable_t.dsdbm_enable_OFF;
+                newReplaceWorkgroup = dsdbm_enable_t.DSDBM_DISABLED;
                 assignmentItem.Fields["DSDBM_MATRIX_ELEMENT_REPLACE_WORKGROUP_NAME"].set_ValueLong(recordNumber, (int)newReplaceWorkgroup);
             }
             //
@@ -202,11 +202,11 @@ namespace TxDmr
             string workgroupName = assignmentItem.Fields["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_WORKGROUP_NAME"].get_ValueString(recordNumber);
             // With replace-workgroup on, subscriptions take the assignment name as their workgroup
             // name. With it off, they keep the workgroup name, and this call changes nothing.
-            string newWorkgroupName = (newReplaceWorkgroup == dsdbm_enable_t.dsdbm_enable_ON) ? name : workgroupName;
+            string newWorkgroupName = (newReplaceWorkgroup == dsdbm_enable_t.DSDBM_ENABLED) ? name : workgroupName;
             // Before the rename the subscriptions carried the old assignment name only if
             // replace-workgroup was on; otherwise they carried the plain workgroup name. The
             // rename has to look for whichever name they actually held.
-            string oldTransientWorkgroupName = (oldReplaceWorkgroup == dsdbm_enable_t.dsdbm_enable_ON) ? oldName : workgroupName;
+            string oldTransientWorkgroupName = (oldReplaceWorkgroup == dsdbm_enable_t.DSDBM_ENABLED) ? oldName : workgroupName;
             TierSupport.gobjLocalTier.DmrWorkgroups.UpdateSubscriptionWorkgroupNames(tier.CurrentProvider, zoneName, oldTransientWorkgroupName, newWorkgroupName);
             return true;
         }
@@ -448,7 +448,7 @@ namespace TxDmr
             IdbItem matrixAssignmentItem = tier.CurrentProvider.Items[2005];
             int prefix = matrixAssignmentItem.Fields["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_TALKGROUP_INDIVIDUAL_PREFIX"].get_ValueLong(recordNumber);
             IdbItem matrixTalkgroupIndividualPrefixesItem = tier.CurrentProvider.Items[173];
-            int matchingIdentRecord = matrixTalkgroupIndividualPrefixesItem.FindMatch(new string[]
+            int matchingIdentRecord = matrixTalkgroupIndividualPrefixesItem.FindMatchIgnoreCase(new string[]
             {
                 "DSDBM_TALKGROUP_INDIVIDUAL_PREFIX",
                 "DSDBM_TALKGROUP_INDIVIDUAL_IDENT"
@@ -456,7 +456,7 @@ namespace TxDmr
             {
                 prefix,
                 ident
-            }, MatchType.IgnoreCase | MatchType.Any);
+            }, MatchType.mtFirst);
             // Each prefix and ident pair is stored only once. A second pair that matches is not
             // added.
             if (matchingIdentRecord > 0)
@@ -508,12 +508,12 @@ namespace TxDmr
 
         private IEnumerable<string> GetConventionalChannelOrGroupComboItems(Iprovider provider, uimpdm_matrixElementType_t assignmentType, int zoneId)
         {
-            if (assignmentType == uimpdm_matrixElementType_t.uimpdm_matrixElementType_CHANNEL)
+            if (assignmentType == uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_CONVENTIONAL_CHANNEL)
             {
                 return from c in GetChannelsInConventionalZoneForAssignment(provider, zoneId)
                        select c.ToString();
             }
-            if (assignmentType == uimpdm_matrixElementType_t.uimpdm_matrixElementType_SCAN_GROUP)
+            if (assignmentType == uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_CONVENTIONAL_GROUP)
             {
                 return from g in GetScanGroupsInConventionalZoneForAssignment(provider, zoneId)
                        select g.ToString();

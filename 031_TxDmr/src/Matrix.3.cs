@@ -4,16 +4,10 @@ using System.Linq;
 using Microsoft.VisualBasic;
 using TerminalSupportSoftwareResources.Properties;
 using Garteno.Utilities;
-using Garteno.XpaCoreVectors;
 using Types;
 using XpaCore;
 using XpaCore.CommonTier;
 using XpaCore.CommonTier.MptDmrTrunking;
-using XpaCore.CommonTier.MptDmrTrunking.MptIdentityDatabases;
-using XpaCore.CommonTier.MptDmrTrunking.MptZoneWorkgroupSelectorAssignments;
-using XpaCore.T8200;
-using WorkgroupId = Garteno.Utilities.Maybe<int>;
-using PortableIndex16StartupNetwork = Garteno.Utilities.Maybe<int>;
 
 namespace TxDmr
 {
@@ -47,10 +41,10 @@ namespace TxDmr
 
             return from c in
                        (from recordNumber in scanGroupsInZoneItem.RecordNumbers
-                        where ((int)scanGroupsInZoneItem.Fields[(int)dsdbm_dmr_scan_groups_in_zone_fields_t.DSDBM_DMR_ZONE_SCAN_GROUP_ZONE].get_ValueLong(recordNumber) == zoneId)
+                        where ((int)scanGroupsInZoneItem.Fields[dsdbm_dmr_scan_groups_in_zone_fields_t.DSDBM_DMR_ZONE_SCAN_GROUP_ZONE].get_ValueLong(recordNumber) == zoneId)
                         select new
                         {
-                            scanGroupNumber = (int)scanGroupsInZoneItem.Fields[(int)dsdbm_dmr_scan_groups_in_zone_fields_t.DSDBM_DMR_ZONE_SCAN_GROUP_ZONE_SCAN_GROUP_NUMBER].get_ValueLong(recordNumber)
+                            scanGroupNumber = (int)scanGroupsInZoneItem.Fields[dsdbm_dmr_scan_groups_in_zone_fields_t.DSDBM_DMR_ZONE_SCAN_GROUP_ZONE_SCAN_GROUP_NUMBER].get_ValueLong(recordNumber)
                         })
                    orderby c.scanGroupNumber
                    select c.scanGroupNumber;
@@ -66,17 +60,17 @@ namespace TxDmr
             IdbItem assignmentItem = tier.CurrentProvider.Items[(int)dsdbm_items_main.dsdbm_virtual_matrix_assignment];
             uimpdm_matrixElementType_t assignmentType = (uimpdm_matrixElementType_t)assignmentItem.Fields["DSDBM_MATRIX_ELEMENT_TYPE"].get_ValueLong(recordNumber);
             ValidationResult validationResult = ValidationResult.Success();
-            if (assignmentType == uimpdm_matrixElementType_t.matrixElementType_dialString)
+            if (assignmentType == uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_DIAL_STRING)
             {
                 validationResult = ValidateDialStringAssignment(assignmentItem, recordNumber);
             }
 
-            if (assignmentType == uimpdm_matrixElementType_t.matrixElementType_individual)
+            if (assignmentType == uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_INDIVIDUAL)
             {
                 validationResult = ValidateIndividualAssignment(tier, recordNumber);
             }
 
-            if (assignmentType == uimpdm_matrixElementType_t.matrixElementType_group)
+            if (assignmentType == uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_GROUP)
             {
                 validationResult = ValidateGroupAssignment(tier, recordNumber);
             }
@@ -87,7 +81,7 @@ namespace TxDmr
                 return false;
             }
 
-            return (assignmentType != uimpdm_matrixElementType_t.matrixElementType_networkTie) || true;
+            return (assignmentType != uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_NETWORK) || true;
         }
 
         /// <summary>
@@ -97,7 +91,7 @@ namespace TxDmr
         private ValidationResult ValidateIndividualAssignment(Itier tier,
                                                               int recordNumber)
         {
-            if (TierSupport.gobjLocalTier.TrunkedNetworks.GetCurrentDiallingScheme(tier.CurrentProvider) != dsdbm_diallingScheme_t.dsdbm_diallingScheme_mpt1343)
+            if (TierSupport.gobjLocalTier.TrunkedNetworks.GetCurrentDiallingScheme(tier.CurrentProvider) != dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_MPT1343)
             {
                 return ValidationResult.Success();
             }
@@ -118,7 +112,7 @@ namespace TxDmr
         private ValidationResult ValidateGroupAssignment(Itier tier,
                                                          int recordNumber)
         {
-            if (TierSupport.gobjLocalTier.TrunkedNetworks.GetCurrentDiallingScheme(tier.CurrentProvider) != dsdbm_diallingScheme_t.dsdbm_diallingScheme_mpt1343)
+            if (TierSupport.gobjLocalTier.TrunkedNetworks.GetCurrentDiallingScheme(tier.CurrentProvider) != dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_MPT1343)
             {
                 return ValidationResult.Success();
             }
@@ -188,7 +182,7 @@ namespace TxDmr
             }
 
             // Some T8200-specific cleanup
-            TierSupport.gobjLocalTier.TrunkedSelectors.AssignNewComboValuesIfRequired(tier, iohp_portable16WayAssignment_t.iohp_portable16WayAssignment_TrunkingSelector);
+            TierSupport.gobjLocalTier.TrunkedSelectors.AssignNewComboValuesIfRequired(tier, iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_ZONES_AND_WORKGROUPS);
 
             return true;
         }
@@ -199,7 +193,7 @@ namespace TxDmr
         /// by this method, when a check fails or the user declines.
         /// </summary>
         public bool OnAssignmentTypeChanged(Itier tier,
-                                            XpaCore.uimpdm_matrixElementType_t assignmentType,
+                                            uimpdm_matrixElementType_t assignmentType,
                                             int recordNumber)
         {
             DependencyCleanup cleanup = new DependencyCleanup(Resources.ChangingAssignmentTypeWillAffectOtherDataDoYouWishToContinue);
@@ -209,7 +203,7 @@ namespace TxDmr
             string workgroupName = assignmentsItem.Fields["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_WORKGROUP_NAME"].get_ValueString(recordNumber);
             // A hidden workgroup may only hold a group assignment. This is checked first, so no
             // cleanup is queued for a change that is refused.
-            if (assignmentType != uimpdm_matrixElementType_t.matrixElementType_group
+            if (assignmentType != uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_GROUP
                 && TierSupport.gobjLocalTier.DmrWorkgroups.IsWorkgroupHidden(tier.CurrentProvider, workgroupName))
             {
                 tier.Messenger.MsgBox(Resources.HiddenWorkgroupCannotHaveAssignmentTypeOtherThanGroup, MsgBoxStyle.Exclamation);
@@ -227,26 +221,26 @@ namespace TxDmr
             // applied together with the matrix changes.
             TierSupport.gobjLocalTier.DmrWorkgroups.OnChangeAssignmentType(tier, assignmentType, recordNumber, cleanup);
 
-            if (assignmentType == uimpdm_matrixElementType_t.matrixElementType_conventionalChannel
+            if (assignmentType == uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_CONVENTIONAL_CHANNEL
                 && ValidateAssignmentTypeChangedToConventionalChannel(tier, recordNumber, cleanup) == false)
             {
                 return false;
             }
 
-            if (assignmentType == uimpdm_matrixElementType_t.matrixElementType_conventionalGroup
+            if (assignmentType == uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_CONVENTIONAL_GROUP
                 && ValidateAssignmentTypeChangedToConventionalGroup(tier, recordNumber, cleanup) == false)
             {
                 return false;
             }
 
-            if (assignmentType == uimpdm_matrixElementType_t.matrixElementType_networkTie
+            if (assignmentType == uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_NETWORK
                 && OnAssignmentTypeChangedToCrossNetwork(tier, recordNumber, cleanup) == false)
             {
                 return false;
             }
 
-            if (assignmentType == uimpdm_matrixElementType_t.matrixElementType_group
-                || assignmentType == uimpdm_matrixElementType_t.matrixElementType_individual)
+            if (assignmentType == uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_GROUP
+                || assignmentType == uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_INDIVIDUAL)
             {
                 IdbItem assignmentItem = tier.CurrentProvider.Items[(int)dsdbm_items_main.dsdbm_virtual_matrix_assignment];
                 // For group or individual types, the stored number is zeroed through the cleanup,
@@ -262,8 +256,8 @@ namespace TxDmr
             // The existing type is read before any cleanup runs, so it is still the old type.
             // Cross-network values are reset only when a network tie is being changed to something
             // else.
-            if (assignmentType != uimpdm_matrixElementType_t.matrixElementType_networkTie
-                && assignmentsItem.Fields["DSDBM_MATRIX_ELEMENT_TYPE"].get_ValueLong(recordNumber) == (int)uimpdm_matrixElementType_t.matrixElementType_networkTie)
+            if (assignmentType != uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_NETWORK
+                && assignmentsItem.Fields["DSDBM_MATRIX_ELEMENT_TYPE"].get_ValueLong(recordNumber) == (int)uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_NETWORK)
             {
                 Action<int> revertCrossNetworkAssignmentValuesToDefaults = record =>
                 {
@@ -296,7 +290,7 @@ namespace TxDmr
                                                                        int recordNumber,
                                                                        DependencyCleanup cleanup)
         {
-            IEnumerable<string> zones = GetConventionalZoneComboItems(tier.CurrentProvider, uimpdm_matrixElementType_t.matrixElementType_conventionalChannel);
+            IEnumerable<string> zones = GetConventionalZoneComboItems(tier.CurrentProvider, uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_CONVENTIONAL_CHANNEL);
             if (!zones.Any())
             {
                 tier.Messenger.MsgBox(Resources.CannotChangeAssignmentTypeToConvChannelMustHaveVisibleChannel, MsgBoxStyle.Exclamation);
@@ -327,7 +321,7 @@ namespace TxDmr
                                                                      int recordNumber,
                                                                      DependencyCleanup cleanup)
         {
-            IEnumerable<string> zones = GetConventionalZoneComboItems(tier.CurrentProvider, uimpdm_matrixElementType_t.matrixElementType_conventionalGroup);
+            IEnumerable<string> zones = GetConventionalZoneComboItems(tier.CurrentProvider, uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_CONVENTIONAL_GROUP);
             if (!zones.Any())
             {
                 tier.Messenger.MsgBox(Resources.CannotChangeAssignmentTypeToConvGroupMustHaveAScanGroup, MsgBoxStyle.Exclamation);
@@ -365,7 +359,7 @@ namespace TxDmr
         /// refusal.
         /// </summary>
         private bool ValidateAssignmentTypeChangeForSelectorStartup(Itier tier,
-                                                                    XpaCore.uimpdm_matrixElementType_t assignmentType,
+                                                                    uimpdm_matrixElementType_t assignmentType,
                                                                     int recordNumber)
         {
             Iprovider provider = tier.CurrentProvider;
@@ -410,9 +404,9 @@ namespace TxDmr
                 workgroupName = assignmentWorkgoupNameField.get_ValueString(_id);
                 assignmentName = assignmentNameField.get_ValueString(_id);
 
-                if (assignmentType != uimpdm_matrixElementType_t.matrixElementType_conventionalChannel
-                    && assignmentType != uimpdm_matrixElementType_t.matrixElementType_conventionalGroup
-                    && assignmentType != uimpdm_matrixElementType_t.matrixElementType_networkTie)
+                if (assignmentType != uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_CONVENTIONAL_CHANNEL
+                    && assignmentType != uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_CONVENTIONAL_GROUP
+                    && assignmentType != uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_NETWORK)
                     continue;
                 string activeStartupZone = generalConfigurationItem.Fields["DSDBM_DMR_STARTUP_ZONE_NAME"].get_ValueString(startupNetworkRecordNumber);
                 String startupWorkgroup = generalConfigurationItem.Fields["DSDBM_DMR_STARTUP_WORKGROUP_NAME"].get_ValueString(startupNetworkRecordNumber);

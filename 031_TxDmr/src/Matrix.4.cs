@@ -35,12 +35,21 @@ namespace TxDmr
             // 16-way selector is in talkgroup 2-way trunking mode. recordNumbers is assumed to
             // hold no duplicates, because only its count is compared.
             if (recordNumbers.Count() == provider.Items[(int)dsdbm_items_main.DSDBM_VIRTUAL_MATRIX_ASSIGNMENT].RecordCount
-                && audioSelector == iohp_portable16WayAssignment_t.iohp_16way_talkgroup_2way_trunking)
+                && audioSelector == iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_ZONES_AND_WORKGROUPS)
             {
                 return true;
             }
             return false;
         }
+        /// <summary>
+        /// Whether the assignment is a cross-network one: its element type maps it to another
+        /// network.
+        /// </summary>
+        private bool IsCrossNetwork(Iprovider provider, int recordNumber, int crossNetworkId, string crossZone, string crossWorkgroup)
+        {
+            return provider.Items[(int)dsdbm_items_main.DSDBM_MATRIX_ASSIGNMENT].Fields["DSDBM_MATRIX_ELEMENT_TYPE"].get_ValueLong(recordNumber) == (int)uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_NETWORK;
+        }
+
         /// <summary>
         /// Check if there are non-cross-network assignments on other networks.
         /// </summary>
@@ -275,7 +284,7 @@ namespace TxDmr
             for (int recordNumber = 1; recordNumber <= assignmentItem.RecordCount; recordNumber++)
             {
                 uimpdm_matrixElementType_t elementType = (uimpdm_matrixElementType_t)assignmentItem.Fields["DSDBM_MATRIX_ELEMENT_TYPE"].get_ValueLong(recordNumber);
-                if (elementType == uimpdm_matrixElementType_t.SDBMIMPDM_CELL_PHONE_ACCESS)
+                if (elementType == uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_DIAL_STRING)
                 {
                     string dialString = assignmentItem.Fields["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_DIAL_STRING"].get_ValueString(recordNumber);
                     // The Contains check is redundant with HashSet.Add, which already ignores
@@ -321,7 +330,7 @@ namespace TxDmr
             var query =
                 from record in assignmentItem.RecordNumbers
                 select new { record, elementType = (uimpdm_matrixElementType_t)elementTypeField.get_ValueLong(record) } into c
-                where c.elementType == uimpdm_matrixElementType_t.SDBMIMPDM_INDIVIDUAL_CALL || c.elementType == uimpdm_matrixElementType_t.SDBMIMPDM_GROUP_CALL
+                where c.elementType == uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_INDIVIDUAL || c.elementType == uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_GROUP
                 select new { c, networkRecordNumber = TierSupport.gobjLocalTier.TrunkedNetworks.GetNetworkRecordNumberFromRawId(provider, networkIdField.get_ValueLong(c.record)) } into c
                 select new { c, number = numField.get_ValueLong(c.c.record) } into c
                 select new { c, prefix = (c.number == 0 ? prefixField.get_ValueLong(c.c.c.record) : TierSupport.gobjLocalTier.TrunkedNetworks.GetMPT1327PrefixForMPT1343Network(provider, (c.c.networkRecordNumber))) } into c
@@ -350,11 +359,11 @@ namespace TxDmr
         }
         public int GetMpt1327Ident(Iprovider provider, int number, int networkRecordNumber, uimpdm_matrixElementType_t elementType)
         {
-            if (elementType == uimpdm_matrixElementType_t.SDBMIMPDM_GROUP_CALL)
+            if (elementType == uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_GROUP)
             {
                 return TierSupport.gobjLocalTier.TrunkedNetworks.GetIdentFromGroupNumber(provider, number, networkRecordNumber);
             }
-            else if (elementType == uimpdm_matrixElementType_t.SDBMIMPDM_INDIVIDUAL_CALL)
+            else if (elementType == uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_INDIVIDUAL)
             {
                 return TierSupport.gobjLocalTier.TrunkedNetworks.GetIdentFromIndividualNumber(provider, number, networkRecordNumber);
             }

@@ -139,14 +139,14 @@ namespace TxDmr {
         public void OnChangeConventionalZone(Iprovider provider, int recordNumber, uimpdm_matrixElementType_t assignmentType, int zoneId) {
             int groupOrChannelNumber = 0;
             switch (assignmentType) {
-                case uimpdm_matrixElementType_t.uimpdm_matrixElementType_conventional: {
+                case uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_CONVENTIONAL_CHANNEL: {
                         // First() throws InvalidOperationException when the zone has no channels,
                         // so the zone must hold at least one.
                         groupOrChannelNumber = GetChannelsInConventionalZoneForAssignment(provider, zoneId).First();
                         break;
                     }
 
-                case uimpdm_matrixElementType_t.uimpdm_matrixElementType_group: {
+                case uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_CONVENTIONAL_GROUP: {
                         // First() throws InvalidOperationException when the zone has no scan
                         // groups.
                         groupOrChannelNumber = GetScanGroupsInConventionalZoneForAssignment(provider, zoneId).First();
@@ -166,7 +166,7 @@ namespace TxDmr {
         public void RemoveDefaultEmptyAssignment(Iprovider provider) {
             IdbItem assignmentItem = provider.Items[171];
             // Only the first empty assignment is deleted, even if several exist.
-            int[] emptyMatrixAssignments = assignmentItem.FindMatches(new string[] { "DSDBM_MATRIX_ELEMENT_TYPE" }, new uimpdm_matrixElementType_t[] { uimpdm_matrixElementType_t.uimpdm_matrixElementType_empty });
+            int[] emptyMatrixAssignments = assignmentItem.FindMatches(new string[] { "DSDBM_MATRIX_ELEMENT_TYPE" }, new object[] { (int)uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_NOT_ASSIGNED });
             if (emptyMatrixAssignments.Count() > 0) {
                 provider.Items[171].DeleteRecord(emptyMatrixAssignments[0]);
             }

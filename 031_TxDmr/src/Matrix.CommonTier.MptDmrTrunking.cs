@@ -35,7 +35,7 @@ namespace TxDmr
             var networkId = 0;
             var workgroupName = (string)null;
             var zoneName = (string)null;
-            var elementType = default(XpaCore.uimpdm_matrixElementType_t);
+            var elementType = default(uimpdm_matrixElementType_t);
 
             var assignmentRecordItem = useVirtual ? virtualAssignmentItem : rawAssignmentItem;
             networkId = assignmentRecordItem.Fields[
@@ -44,7 +44,7 @@ namespace TxDmr
                 "DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_WORKGROUP_NAME"].get_ValueString(assignmentRecord);
             zoneName = assignmentRecordItem.Fields[
                 "DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_ZONE_NAME"].get_ValueString(assignmentRecord);
-            elementType = (XpaCore.uimpdm_matrixElementType_t)assignmentRecordItem.Fields[
+            elementType = (uimpdm_matrixElementType_t)assignmentRecordItem.Fields[
                 "DSDBM_MATRIX_ELEMENT_TYPE"].get_ValueLong(assignmentRecord);
 
             if (performDeletion)
@@ -70,7 +70,7 @@ namespace TxDmr
                         {
                             elementType, networkId, workgroupName, zoneName
                         },
-                            MatchType.All);
+                            MatchType.mtFirst);
                         virtualRecordNumber = assignmentRecord;
                     }
                     else
@@ -87,7 +87,7 @@ namespace TxDmr
                         {
                             elementType, networkId, workgroupName, zoneName
                         },
-                            MatchType.All);
+                            MatchType.mtFirst);
                     }
                     // The twin virtual record is only queued for deletion when FindMatch returned
                     // a positive record number; a result of zero or less means no virtual record
@@ -131,7 +131,7 @@ namespace TxDmr
                 },
                 new object[]
                 {
-                    XpaCore.uimpdm_matrixElementType_t.uimpdm_matrixElementType_crossNetworkTrunkingGroup,
+                    uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_NETWORK,
                     networkId,
                     workgroupName, zoneName
                 });
@@ -164,9 +164,9 @@ namespace TxDmr
             // selectors do not point at matrix assignments.
             if (XpaCore.CommonGlobals.IsPortable(tier) &&
                 TierSupport.gobjLocalTier.TrunkedSelectors.Get16WayAssignmentType(tier.CurrentProvider) ==
-                XpaCore.iohp_portable16WayAssignment_t.iohp_16WayAssignmentType_trunked &&
+                XpaCore.iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_ZONES_AND_WORKGROUPS &&
                 TierSupport.gobjLocalTier.TrunkedSelectors.GetSelectorAssignmentMode(tier.CurrentProvider) ==
-                XpaCore.pcapps_chanListTypeSelect_t.pcapps_chanListTypeSelect_trunking)
+                XpaCore.pcapps_chanListTypeSelect_t.PCAPPS_CHAN_LIST_MANUAL)
             {
                 var selectorsReset1 = false;
                 var selectorsReset2 = false;
@@ -204,7 +204,7 @@ namespace TxDmr
                 // that assignment is the one whose subscriptions are reset.
                 var workgroup = assignmentRecordItem.Fields[
                     "DSDBM_MATRIX_ELEMENT_REPLACE_WORKGROUP_NAME"].get_ValueLong(assignmentRecord) ==
-                        (int)XpaCore.uimpdm_enable_t.uimpdm_enable_ON ?
+                        (int)dsdbm_enable_t.DSDBM_ENABLED ?
                     assignmentRecordItem.Fields[
                         "DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_NAME"].get_ValueString(assignmentRecord) :
                     assignmentRecordItem.Fields[
@@ -219,8 +219,8 @@ namespace TxDmr
                     workgroup,
                     networkId,
                     cleanup,
-                    isTransmitSubscription: true,
-                    isTransmitSubscriptionEnableAllFlag: false);
+                    true,
+                    false);
 
                 TierSupport.gobjLocalTier.DmrWorkgroupSubscriptions.ResetWorkgroupSubscriptionsAndReportChanges(
                     provider,
@@ -228,8 +228,8 @@ namespace TxDmr
                     workgroup,
                     networkId,
                     cleanup,
-                    isTransmitSubscription: false,
-                    isTransmitSubscriptionEnableAllFlag: true);
+                    false,
+                    true);
             }
         }
 
@@ -259,7 +259,7 @@ namespace TxDmr
                 Action<int> resetSelector16WayAssignment = record =>
                 {
                     sixteenWayAssignmentTypeField.set_ValueLong(record, // reset to group trunking
-                        (int)XpaCore.iohp_portable16WayAssignment_t.iohp_16WayAssignmentType_groupTrunking);
+                        (int)XpaCore.iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_DISABLED);
                 };
                 foreach (var record in subItem.RecordNumbers)
                 {
@@ -307,7 +307,7 @@ namespace TxDmr
                     {
                         workgroupName,
                         zoneName,
-                        XpaCore.iohp_portableSelectorSettings_t.iohp_portableSelectorSettings_assignment,
+                        XpaCore.iohp_portableSelectorSettings_t.DSDBM_SELECTOR_SETTINGS_MPT_OR_DMR_TRUNKED,
                         network
                     });
 
@@ -428,7 +428,7 @@ namespace TxDmr
                 let networkId = rawAssignmentItem.Fields["DSDBM_MATRIX_NETWORK_ID"].get_ValueLong(record)
                 let elementType = rawAssignmentItem.Fields["DSDBM_MATRIX_ELEMENT_TYPE"].get_ValueLong(record)
                 where networkId != currentNetworkId
-                where elementType != (int)XpaCore.uimpdm_matrixElementType_t.uimpdm_matrixElementType_crossNetworkTrunkingGroup
+                where elementType != (int)uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_NETWORK
                 where networkId != 0
                 orderby networkId
                 select networkId;
@@ -459,7 +459,7 @@ namespace TxDmr
             // passed on for deletion.
             var channelAssignmentRecords = dsdbm_matrixAssignment.RecordNumbers.Where(
                 record =>
-                    elementTypeField.get_ValueLong(record) == (int)XpaCore.uimpdm_matrixElementType_t.uimpdm_matrixElementType_conventionalChannel &&
+                    elementTypeField.get_ValueLong(record) == (int)uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_CONVENTIONAL_CHANNEL &&
                     conventionalZoneField.get_ValueLong(record) == zoneID &&
                     conventionalChannel.get_ValueLong(record) == channelNumber);
 
@@ -498,7 +498,7 @@ namespace TxDmr
             // id and group number.
             var groupAssignmentRecords = dsdbm_matrixAssignment.RecordNumbers.Where(
                 record =>
-                    elementTypeField.get_ValueLong(record) == (int)XpaCore.uimpdm_matrixElementType_t.uimpdm_matrixElementType_conventionalScanGroup &&
+                    elementTypeField.get_ValueLong(record) == (int)uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_CONVENTIONAL_GROUP &&
                     conventionalZoneField.get_ValueLong(record) == zoneID &&
                     conventionalGroup.get_ValueLong(record) == scanGroupNumber);
 
@@ -543,7 +543,7 @@ namespace TxDmr
                     tier.CurrentProvider.Items[(int)targetTable].FindMatchIgnoreCase(
                     targetField,
                     name,
-                    MatchType.Exact) >= 1);
+                    MatchType.mtFirst) >= 1);
 
             if (!isValid)
             {
@@ -593,7 +593,7 @@ namespace TxDmr
             for (var record = 1; record <= matrixAssignment.RecordCount; record++)
             {
                 var elementType = matrixAssignment.Fields["DSDBM_MATRIX_ELEMENT_TYPE"].get_ValueLong(record);
-                if (elementType == (int)XpaCore.uimpdm_matrixElementType_t.uimpdm_matrixElementType_crossNetworkTrunkingGroup)
+                if (elementType == (int)uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_NETWORK)
                 {
                     var cmNetwork = matrixAssignment.Fields[
                         "DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_CROSS_MAPPING_NETWORK"].get_ValueLong(record);
@@ -621,7 +621,7 @@ namespace TxDmr
             // so callers that delete records should copy it first.
             var zones = from record in assignments.RecordNumbers
                         where assignments.Fields["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_WORKGROUP_NAME"].get_ValueString(record) == workgroupName
-                        where assignments.Fields["DSDBM_MATRIX_ELEMENT_TYPE"].get_ValueLong(record) != (int)XpaCore.uimpdm_matrixElementType_t.uimpdm_matrixElementType_trunkingGroup
+                        where assignments.Fields["DSDBM_MATRIX_ELEMENT_TYPE"].get_ValueLong(record) != (int)uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_GROUP
                         select record;
 
             return zones;
@@ -634,13 +634,13 @@ namespace TxDmr
         /// <param name="newValue">True if hidden</param>
         /// <param name="recordNumber">The record number</param>
         /// <returns>true If value changed is okay</returns>
-        public bool ValidateHiddenAttributeChange(Itier tier, XpaCore.dsdbm_enable_t newValue, int recordNumber)
+        public bool ValidateHiddenAttributeChange(Itier tier, dsdbm_enable_t newValue, int recordNumber)
         {
             var workgroups = tier.CurrentProvider.Items[(int)XpaCore.dsdbm_items_main.DSDBM_VIRTUAL_MATRIX_WORKGROUP];
             // Clearing the hidden flag is always allowed; only setting it needs confirmation. Each
             // dependent kind of assignment asks separately, and cancelling either one refuses the
             // change.
-            if (newValue == XpaCore.dsdbm_enable_t.dsdbm_enable_ON)
+            if (newValue == dsdbm_enable_t.DSDBM_ENABLED)
             {
                 var workgroupName = workgroups.Fields["DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME"].get_ValueString(recordNumber);
                 var networkId = tier.CurrentProvider.get_Field("DSDBM_CURRENT_MPT_NETWORK_ID").get_ValueLong(1);
@@ -713,8 +713,8 @@ namespace TxDmr
             var workgroups = provider.Items[(int)XpaCore.dsdbm_items_main.DSDBM_VIRTUAL_MATRIX_WORKGROUP];
             // Linked fields are only changed when the attribute was switched on; switching one off
             // leaves the others as they are.
-            var attributeValue = (XpaCore.dsdbm_enable_t)workgroups.Fields[uiid].get_ValueLong(recordNumber);
-            if (attributeValue == XpaCore.dsdbm_enable_t.dsdbm_enable_ON)
+            var attributeValue = (dsdbm_enable_t)workgroups.Fields[uiid].get_ValueLong(recordNumber);
+            if (attributeValue == dsdbm_enable_t.DSDBM_ENABLED)
             {
                 switch (uiid)
                 {
@@ -722,13 +722,13 @@ namespace TxDmr
                     // broadcast is turned on.
                     case "DSDBM_WORKGROUP_BROADCAST":
                         workgroups.Fields["DSDBM_WORKGROUP_RECEIVE_ONLY"].set_ValueLong(
-                            recordNumber, (int)XpaCore.dsdbm_enable_t.dsdbm_enable_OFF);
+                            recordNumber, (int)dsdbm_enable_t.DSDBM_DISABLED);
                         workgroups.Fields["DSDBM_WORKGROUP_HIDDEN"].set_ValueLong(
-                            recordNumber, (int)XpaCore.dsdbm_enable_t.dsdbm_enable_OFF);
+                            recordNumber, (int)dsdbm_enable_t.DSDBM_DISABLED);
                         break;
                     case "DSDBM_WORKGROUP_RECEIVE_ONLY":
                         workgroups.Fields["DSDBM_WORKGROUP_BROADCAST"].set_ValueLong(
-                            recordNumber, (int)XpaCore.dsdbm_enable_t.dsdbm_enable_OFF);
+                            recordNumber, (int)dsdbm_enable_t.DSDBM_DISABLED);
                         break;
                     // Turning hidden on clears broadcast and deletes the cross-network and
                     // non-group assignments of this workgroup, which the hidden-attribute
@@ -739,7 +739,7 @@ namespace TxDmr
                             var dsdbm_memberAssignment = provider.Items[(int)XpaCore.dsdbm_items_main.DSDBM_MATRIX_ASSIGNMENT];
 
                             workgroups.Fields["DSDBM_WORKGROUP_BROADCAST"].set_ValueLong(
-                                recordNumber, (int)XpaCore.dsdbm_enable_t.dsdbm_enable_OFF);
+                                recordNumber, (int)dsdbm_enable_t.DSDBM_DISABLED);
                             var workgroupName = workgroups.Fields["DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME"].get_ValueString(recordNumber);
 
                             var networkId = provider.get_Field("DSDBM_CURRENT_MPT_NETWORK_ID").get_ValueLong(1);
@@ -790,8 +790,8 @@ namespace TxDmr
             // zone, whatever their channel or group number.
             var zoneAssignmentRecords = dsdbm_matrixAssignment.RecordNumbers.Where(
                 record =>
-                    (elementTypeField.get_ValueLong(record) == (int)XpaCore.uimpdm_matrixElementType_t.uimpdm_matrixElementType_conventionalChannel ||
-                     elementTypeField.get_ValueLong(record) == (int)XpaCore.uimpdm_matrixElementType_t.uimpdm_matrixElementType_conventionalScanGroup) &&
+                    (elementTypeField.get_ValueLong(record) == (int)uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_CONVENTIONAL_CHANNEL ||
+                     elementTypeField.get_ValueLong(record) == (int)uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_CONVENTIONAL_GROUP) &&
                      conventionalZoneField.get_ValueLong(record) == zoneID);
 
             if (zoneAssignmentRecords.Any())

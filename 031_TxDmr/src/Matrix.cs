@@ -103,8 +103,8 @@ namespace TxDmr
             TierSupport.gobjLocalTier.AlphaLabelUtil.CopyLabelsFromAlphaLabelItem(provider, provider.Items[156], "DSDBM_VIRTUAL_MATRIX_ZONE_NAME", "DSDBM_MPT_DMR_ZONES_LABEL_REF");
 
             // copy the default labels over the first records
-            provider.Items[170].get_GetAField("DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME").set_ValueString(1, provider.Items[170].get_GetAField("DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME").get_DefaultRecordValue(1));
-            provider.Items[156].get_GetAField("DSDBM_VIRTUAL_MATRIX_ZONE_NAME").set_ValueString(1, provider.Items[156].get_GetAField("DSDBM_VIRTUAL_MATRIX_ZONE_NAME").get_DefaultRecordValue(1));
+            provider.Items[170]["DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME"].set_ValueString(1, provider.Items[170]["DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME"].get_DefaultRecordValue(1));
+            provider.Items[156]["DSDBM_VIRTUAL_MATRIX_ZONE_NAME"].set_ValueString(1, provider.Items[156]["DSDBM_VIRTUAL_MATRIX_ZONE_NAME"].get_DefaultRecordValue(1));
 
             // Assignment labels are copied after the workgroup and zone labels are in place.
             TierSupport.gobjLocalTier.AlphaLabelUtil.CopyLabelsFromAlphaLabelItem(provider, provider.Items[171], "DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_NAME", "DSDBM_MATRIX_ELEMENT_LABEL");
@@ -130,10 +130,10 @@ namespace TxDmr
             CleanupUnusedDialStrings(provider);
             CleanupUnusedGroupIndividual(provider);
 
-            TierSupport.gobjLocalTier.AlphaLabelUtil.CopyLabelsToAlphaLabelItem(provider, provider.Items[170], "DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME", "DSDBM_WORKGROUPS_LABEL_REF", dsdbm_alphaLabelType_t.dsdbm_alphaLabelType_mptWorkgroup);
-            TierSupport.gobjLocalTier.AlphaLabelUtil.CopyLabelsToAlphaLabelItem(provider, provider.Items[156], "DSDBM_VIRTUAL_MATRIX_ZONE_NAME", "DSDBM_MPT_DMR_ZONES_LABEL_REF", dsdbm_alphaLabelType_t.dsdbm_alphaLabelType_mptZone);
+            TierSupport.gobjLocalTier.AlphaLabelUtil.CopyLabelsToAlphaLabelItem(provider, provider.Items[170], "DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME", "DSDBM_WORKGROUPS_LABEL_REF", dsdbm_alphaLabelType_t.DSDBM_ALT_WORKGROUPS);
+            TierSupport.gobjLocalTier.AlphaLabelUtil.CopyLabelsToAlphaLabelItem(provider, provider.Items[156], "DSDBM_VIRTUAL_MATRIX_ZONE_NAME", "DSDBM_MPT_DMR_ZONES_LABEL_REF", dsdbm_alphaLabelType_t.DSDBM_ALT_MPT_DMR_ZONES);
             // Assignment labels are written as unique values rather than one per record.
-            TierSupport.gobjLocalTier.AlphaLabelUtil.CopyUniqueWorkgroupAssignmentLabelsToAlphaLabelItem(provider, provider.Items[171], "DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_NAME", "DSDBM_MATRIX_ELEMENT_LABEL", dsdbm_alphaLabelType_t.dsdbm_alphaLabelType_zoneWorkgroupAssignment);
+            TierSupport.gobjLocalTier.AlphaLabelUtil.CopyUniqueWorkgroupAssignmentLabelsToAlphaLabelItem(provider, provider.Items[171], "DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_NAME", "DSDBM_MATRIX_ELEMENT_LABEL", dsdbm_alphaLabelType_t.DSDBM_ALT_MATRIX_ELEMENT);
 
             PreWriteProcessingMatrixAssignment(provider);
         }
@@ -157,24 +157,24 @@ namespace TxDmr
 
                 switch ((uimpdm_matrixElementType_t)zoneWkGrpRxTxItem.Fields["DSDBM_MATRIX_ELEMENT_TYPE"].get_ValueLong(currentRecord))
                 {
-                    case uimpdm_matrixElementType_t.uimpdm_matrixElementType_talkgroup:
-                    case uimpdm_matrixElementType_t.uimpdm_matrixElementType_individual:
+                    case uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_GROUP:
+                    case uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_INDIVIDUAL:
                         foundRecord = GetTalkgroupIndividualRecordNumber(provider, currentRecord);
                         break;
 
-                    case uimpdm_matrixElementType_t.uimpdm_matrixElementType_dialString:
+                    case uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_DIAL_STRING:
                         foundRecord = GetDialStringRecordNumber(provider, currentRecord);
                         break;
 
-                    case uimpdm_matrixElementType_t.uimpdm_matrixElementType_conventional_channel:
+                    case uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_CONVENTIONAL_CHANNEL:
                         foundRecord = GetConventionalChannelRecordNumber(provider, currentRecord);
                         break;
 
-                    case uimpdm_matrixElementType_t.uimpdm_matrixElementType_conventional_group:
+                    case uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_CONVENTIONAL_GROUP:
                         foundRecord = GetConventionalGroupRecordNumber(provider, currentRecord);
                         break;
 
-                    case uimpdm_matrixElementType_t.uimpdm_matrixElementType_cross_mapping:
+                    case uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_NETWORK:
                         foundRecord = GetCrossNetworkMappingRecordNumber(provider, currentRecord);
                         break;
 
@@ -224,8 +224,8 @@ namespace TxDmr
 
                 IEnumerable<int> assignments = from record in zoneWkGrpRxTxItem.RecordNumbers
                                                 where // criteria
-                                                (elementType.get_ValueLong(record) == (int)uimpdm_matrixElementType_t.uimpdm_matrixElementType_talkgroup
-                                                || elementType.get_ValueLong(record) == (int)uimpdm_matrixElementType_t.uimpdm_matrixElementType_individual)
+                                                (elementType.get_ValueLong(record) == (int)uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_GROUP
+                                                || elementType.get_ValueLong(record) == (int)uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_INDIVIDUAL)
                                                 && elementRef.get_ValueLong(record) == checkTalkGroupElementRefenceRef
                                                 orderby record ascending
                                                 select record;
@@ -308,7 +308,7 @@ namespace TxDmr
 
             if (uiid == "DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_TALKGROUP_INDIVIDUAL_PREFIX" || uiid == "DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_TALKGROUP_INDIVIDUAL_IDENT")
             {
-                return (assignmentType == uimpdm_matrixElementType_t.uimpdm_matrixElementType_talkgroup || assignmentType == uimpdm_matrixElementType_t.uimpdm_matrixElementType_individual);
+                return (assignmentType == uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_GROUP || assignmentType == uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_INDIVIDUAL);
             }
 
             if (uiid == "DSDBM_VIRTUAL_MATRIX_MPT1343_NUMBER")
@@ -318,12 +318,12 @@ namespace TxDmr
 
                 // The MPT1343 number is only editable under dialling scheme 0. Individuals
                 // additionally need a non-zero fleet group number on the current network.
-                if (assignmentType == uimpdm_matrixElementType_t.uimpdm_matrixElementType_individual && provider.get_Field("DSDBM_MPT_DIALLING_SCHEME").get_ValueLong(currentNetworkIndex) == 0)
+                if (assignmentType == uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_INDIVIDUAL && provider.get_Field("DSDBM_MPT_DIALLING_SCHEME").get_ValueLong(currentNetworkIndex) == 0)
                 {
                     return (provider.get_Field("DSDBM_MPT_FLEET_GROUP_NUMBER").get_ValueLong(currentNetworkIndex) != 0);
                 }
 
-                if (assignmentType == uimpdm_matrixElementType_t.uimpdm_matrixElementType_talkgroup && provider.get_Field("DSDBM_MPT_DIALLING_SCHEME").get_ValueLong(currentNetworkIndex) == 0)
+                if (assignmentType == uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_GROUP && provider.get_Field("DSDBM_MPT_DIALLING_SCHEME").get_ValueLong(currentNetworkIndex) == 0)
                 {
                     return true;
                 }
@@ -333,17 +333,17 @@ namespace TxDmr
 
             if (uiid == "DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_DIAL_STRING")
             {
-                return (assignmentType == uimpdm_matrixElementType_t.uimpdm_matrixElementType_dialString);
+                return (assignmentType == uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_DIAL_STRING);
             }
 
             if (uiid == "DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_CONVENTIONAL_ZONE" || uiid == "DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_CONVENTIONAL_CHANNEL_OR_GROUP")
             {
-                return (assignmentType == uimpdm_matrixElementType_t.uimpdm_matrixElementType_conventional_channel || assignmentType == uimpdm_matrixElementType_t.uimpdm_matrixElementType_conventional_group);
+                return (assignmentType == uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_CONVENTIONAL_CHANNEL || assignmentType == uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_CONVENTIONAL_GROUP);
             }
 
             if (uiid == "DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_CROSS_MAPPING_NETWORK" || uiid == "DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_CROSS_MAPPING_WORKGROUP" || uiid == "DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_CROSS_MAPPING_ZONE")
             {
-                return (assignmentType == uimpdm_matrixElementType_t.uimpdm_matrixElementType_cross_mapping);
+                return (assignmentType == uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_NETWORK);
             }
 
             // Any uiid not listed above is rejected, so each new popup field needs a branch here.
@@ -358,14 +358,14 @@ namespace TxDmr
             IdbItem itemZoneWorkGroups = provider.Items[170];
             // Names are matched case-insensitively and only within the assignment's own network,
             // so the same name can exist on different networks.
-            int workGroupRecordNumber = itemZoneWorkGroups.FindMatch(new string[] { "DSDBM_WORKGROUPS_NETWORK_ID", "DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME" },
+            int workGroupRecordNumber = itemZoneWorkGroups.FindMatchIgnoreCase(new string[] { "DSDBM_WORKGROUPS_NETWORK_ID", "DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME" },
                                 new object[] { networkId, zoneWkGrpRxTxItem.Fields["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_WORKGROUP_NAME"].get_ValueString(recordNumber) },
-                                MatchType.AnyCaseString);
+                                MatchType.mtFirst);
 
             IdbItem itemZones = provider.Items[156];
-            int zoneRecordNumber = itemZones.FindMatch(new string[] { "DSDBM_MPT_DMR_ZONES_NETWORK_ID", "DSDBM_VIRTUAL_MATRIX_ZONE_NAME" },
+            int zoneRecordNumber = itemZones.FindMatchIgnoreCase(new string[] { "DSDBM_MPT_DMR_ZONES_NETWORK_ID", "DSDBM_VIRTUAL_MATRIX_ZONE_NAME" },
                                     new object[] { networkId, zoneWkGrpRxTxItem.Fields["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_ZONE_NAME"].get_ValueString(recordNumber) },
-                                    MatchType.AnyCaseString);
+                                    MatchType.mtFirst);
             // The refs are written only when both the workgroup and the zone are found. Otherwise
             // all three refs, including the element ref, stay as they were.
             if (workGroupRecordNumber > 0 && zoneRecordNumber > 0)
@@ -394,8 +394,8 @@ namespace TxDmr
             uimpdm_matrixElementType_t elementType = (uimpdm_matrixElementType_t)zoneWkGrpRxTxItem.Fields["DSDBM_MATRIX_ELEMENT_TYPE"].get_ValueLong(recordNumber);
             switch (elementType)
             {
-                case uimpdm_matrixElementType_t.uimpdm_matrixElementType_talkgroup:
-                case uimpdm_matrixElementType_t.uimpdm_matrixElementType_individual:
+                case uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_GROUP:
+                case uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_INDIVIDUAL:
                     // determine whether the group element uses a prefix and identifier or an MPT1343 number
                     if (zoneWkGrpRxTxItem.Fields["DSDBM_MATRIX_ELEMENT_GROUP_USES_PREFIX_IDENT"].get_ValueLong(recordNumber) == 1)
                     {
@@ -413,11 +413,11 @@ namespace TxDmr
                         int networkIndex = provider.Items[106].Fields["DSDBM_MPT_NETWORK_IDTRACKER"].FindLong(networkIdentTracker);
                         int identifier = provider.Items[173].Fields["DSDBM_TALKGROUP_INDIVIDUAL_IDENT"].get_ValueLong(elementRef);
                         int groupIndividualNumber = 0;
-                        if (elementType == uimpdm_matrixElementType_t.uimpdm_matrixElementType_individual)
+                        if (elementType == uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_INDIVIDUAL)
                         {
                             groupIndividualNumber = TierSupport.gobjLocalTier.TrunkedNetworks.GetGroupNumFromGroupIdentBasedOnNumberOfDigits(provider, identifier, networkIndex);
                         }
-                        else if (elementType == uimpdm_matrixElementType_t.uimpdm_matrixElementType_talkgroup)
+                        else if (elementType == uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_GROUP)
                         {
                             groupIndividualNumber = TierSupport.gobjLocalTier.TrunkedNetworks.GetIndividualNumFromMPT1327IdentBasedOnNumberOfDigits(provider, identifier, networkIndex);
                         }
@@ -426,26 +426,26 @@ namespace TxDmr
                     }
                     break;
 
-                case uimpdm_matrixElementType_t.uimpdm_matrixElementType_dialString:
+                case uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_DIAL_STRING:
                     zoneWkGrpRxTxItem.Fields["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_DIAL_STRING"].set_ValueString(recordNumber,
                         provider.Items[172].Fields["DSDBM_DIAL_STRING"].get_ValueString(elementRef));
                     break;
 
-                case uimpdm_matrixElementType_t.uimpdm_matrixElementType_conventional_channel:
+                case uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_CONVENTIONAL_CHANNEL:
                     zoneWkGrpRxTxItem.Fields["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_CONVENTIONAL_ZONE"].set_ValueLong(recordNumber,
                         provider.Items[7].Fields["DSDBM_CIB_ZONE_ID"].get_ValueLong(elementRef));
                     zoneWkGrpRxTxItem.Fields["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_CONVENTIONAL_CHANNEL_OR_GROUP"].set_ValueLong(recordNumber,
                         provider.Items[7].Fields["DSDBM_CIB_CHANNEL_NUMBER"].get_ValueLong(elementRef));
                     break;
 
-                case uimpdm_matrixElementType_t.uimpdm_matrixElementType_conventional_group:
+                case uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_CONVENTIONAL_GROUP:
                     zoneWkGrpRxTxItem.Fields["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_CONVENTIONAL_ZONE"].set_ValueLong(recordNumber,
                         provider.Items[1016].Fields["ZoneID"].get_ValueLong(elementRef));
                     zoneWkGrpRxTxItem.Fields["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_CONVENTIONAL_CHANNEL_OR_GROUP"].set_ValueLong(recordNumber,
                         provider.Items[1016].Fields["DSDBM_GROUP_GROUP_NUMBER_UI"].get_ValueLong(elementRef));
                     break;
 
-                case uimpdm_matrixElementType_t.uimpdm_matrixElementType_cross_mapping:
+                case uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_NETWORK:
                     // For cross mappings, the element ref indexes another record of this same
                     // matrix item, and that record's network, workgroup and zone are shown.
                     zoneWkGrpRxTxItem.Fields["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_CROSS_MAPPING_NETWORK"].set_ValueLong(recordNumber,
@@ -488,9 +488,9 @@ namespace TxDmr
 
             // Identical prefix/ident pairs share one record, so several assignments can reference
             // the same talkgroup/individual record.
-            int foundIndex = provider.Items[173].FindMatch(new string[] { "DSDBM_TALKGROUP_INDIVIDUAL_PREFIX", "DSDBM_TALKGROUP_INDIVIDUAL_IDENT" },
-                                                new int[] { prefix, identifier },
-                                                MatchType.AnyCaseString);
+            int foundIndex = provider.Items[173].FindMatchIgnoreCase(new string[] { "DSDBM_TALKGROUP_INDIVIDUAL_PREFIX", "DSDBM_TALKGROUP_INDIVIDUAL_IDENT" },
+                                                new object[] { prefix, identifier },
+                                                MatchType.mtFirst);
 
             // If there is no match, a new record is appended; the returned number is one-based
             // either way.
@@ -511,9 +511,9 @@ namespace TxDmr
             string dialString = provider.Items[171].Fields["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_DIAL_STRING"].get_ValueString(indexInVirtual);
 
             IdbItem itemDialString = provider.Items[172];
-            int foundIndex = itemDialString.FindMatch(new string[] { "DSDBM_DIAL_STRING" },
+            int foundIndex = itemDialString.FindMatchIgnoreCase(new string[] { "DSDBM_DIAL_STRING" },
                                                    new string[] { dialString },
-                                                   MatchType.AnyCaseString);
+                                                   MatchType.mtFirst);
 
             // Dial strings are deduplicated case-insensitively. A string that is not found is
             // appended, and its one-based record number is returned.

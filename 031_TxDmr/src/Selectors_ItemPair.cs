@@ -19,7 +19,7 @@ namespace TxDmr
         {
             get
             {
-                return new SortedSet<iohp_portable3WayAssignment_t>{iohp_portable3WayAssignment_t.IOHP_FNACTION_TELEPHONE_KEYLOCK_VOLUME, iohp_portable3WayAssignment_t.IOHP_FNACTION_TELEPHONE_KEYLOCK_SCAN};
+                return new SortedSet<iohp_portable3WayAssignment_t>{iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_KEYPAD_LOCK, iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_RTA_AND_KEYPAD_LOCK};
             }
         }
 
@@ -101,7 +101,7 @@ namespace TxDmr
                 {
                     return false;
                 }
-                TierSupport.gobjLocalTier.TrunkedSelectors.Update3WayAssignmentTypes(tier.CurrentProvider, iohp_portable3WayAssignment_t.IOHP_FNACTION_INACTIVE);
+                TierSupport.gobjLocalTier.TrunkedSelectors.Update3WayAssignmentTypes(tier.CurrentProvider, iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_DISABLED);
             }
             else if (ChangingToKeypadLockAction(oldValue, newValueIOHP))
             {
@@ -110,7 +110,7 @@ namespace TxDmr
                 {
                     return false;
                 }
-                TierSupport.gobjLocalTier.TrunkedSelectors.Update3WayAssignmentTypes(tier.CurrentProvider, iohp_portable3WayAssignment_t.IOHP_FNACTION_TELEPHONE_KEYLOCK_VOLUME);
+                TierSupport.gobjLocalTier.TrunkedSelectors.Update3WayAssignmentTypes(tier.CurrentProvider, iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_KEYPAD_LOCK);
             }
 
             // The raw field is written directly rather than through its UIID.

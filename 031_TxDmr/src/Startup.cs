@@ -50,9 +50,9 @@ namespace TxDmr
             // value is accepted as is.
             if (CommonGlobals.IsPortable(tier))
             {
-                if ((Convert.ToInt32(newValue) == (int)pcapps_chanListTypeSelect_t.pcApps_specialSelector ||
-                    Convert.ToInt32(newValue) == (int)pcapps_chanListTypeSelect_t.pcApps_basicSelector ||
-                    Convert.ToInt32(newValue) == (int)pcapps_chanListTypeSelect_t.pcApps_typeNSelector))
+                if ((Convert.ToInt32(newValue) == (int)SchemaValues.pcApps_specialSelector ||
+                    Convert.ToInt32(newValue) == (int)SchemaValues.pcApps_basicSelector ||
+                    Convert.ToInt32(newValue) == (int)SchemaValues.pcApps_typeNSelector))
                 {
                     string sWarningMessage = TerminalSupportSoftwareResources.Properties.Resources.ConfiguringStartOptionToChannelsGroupsSelectors_DMR;
 
@@ -68,7 +68,7 @@ namespace TxDmr
                     // A selector counts as in use if the 16-way selector is assigned or has an
                     // operation. The 3-way selector counts only when it is trunked-assigned with
                     // an operation.
-                    bIsSelectorSelected = ms16WayAssignmentVirtual != (int)iohp_portable16WayAssignment_t.iohp_portableDisabled ||
+                    bIsSelectorSelected = ms16WayAssignmentVirtual != (int)iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_DISABLED ||
                                             ms16WayOperation != (int)sioSelectorOperation_t.sioSelectorNull ||
                                             (ms3WayAssignmentVirtual == (int)io_portable3WayAssignment_t.io_portable3WayTrunked && ms3WayOperation != (int)sio3WaySelectorOperation_t.sio3WaySelNull);
 
@@ -81,7 +81,7 @@ namespace TxDmr
                             // Remove 3/16 way selector settings.
                             Types.IdbItem item = tier.CurrentProvider.Items[220];
 
-                            item.Fields["DSDBM_16WAY_SELECTOR_ASSIGNMENT_VIRTUAL"].set_ValueLong(selectorRec, (int)iohp_portable16WayAssignment_t.iohp_portableDisabled);
+                            item.Fields["DSDBM_16WAY_SELECTOR_ASSIGNMENT_VIRTUAL"].set_ValueLong(selectorRec, (int)iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_DISABLED);
                             item.Fields["DSDBM_16WAY_SELECTOR_OPERATION"].set_ValueLong(selectorRec, (int)sioSelectorOperation_t.sioSelectorNull);
 
                             // The 3-way operation is cleared only when that selector is

@@ -9,7 +9,7 @@ namespace TxDmr
             // Labels are renamed in the 16-way trunked options only when item 2009 exists and the
             // 16-way selector is trunked-assigned. The result is then persisted to raw.
             if (provider.Items.Exists(2009) &&
-                TierSupport.gobjLocalTier.TrunkedSelectors.Get16WayAssignmentType(provider) == XpaCore.iohp_portable16WayAssignment_t.iohp_portableTrunked)
+                TierSupport.gobjLocalTier.TrunkedSelectors.Get16WayAssignmentType(provider) == XpaCore.iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_PRESETS)
             {
                 Types.IdbItem trunkOptions = provider.Items[2008];
                 trunkOptions.Fields["DSDBM_16_WAY_OPTION_TRUNKED"].ReplaceString(oldValue, newValue);
@@ -25,9 +25,9 @@ namespace TxDmr
         {
             if (tier.CurrentProvider.Items.Exists(2009))
             {
-                if (TierSupport.gobjLocalTier.TrunkedSelectors.Get16WayAssignmentType(tier.CurrentProvider) == XpaCore.iohp_portable16WayAssignment_t.iohp_portableTrunked)
+                if (TierSupport.gobjLocalTier.TrunkedSelectors.Get16WayAssignmentType(tier.CurrentProvider) == XpaCore.iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_PRESETS)
                 {
-                    if (TierSupport.gobjLocalTier.TrunkedSelectors.GetSelectorAssignmentMode(tier.CurrentProvider) == XpaCore.pcapps_chanListTypeSelect_t.pcApps_typeNSelector)
+                    if (TierSupport.gobjLocalTier.TrunkedSelectors.GetSelectorAssignmentMode(tier.CurrentProvider) == XpaCore.pcapps_chanListTypeSelect_t.PCAPPS_CHAN_LIST_MANUAL)
                     {
                         string presetLabel = tier.CurrentProvider.Items[1227].Fields["DSDBM_MPT_PRESET_CALL_LABEL"].get_ValueString(recordNumber);
                     

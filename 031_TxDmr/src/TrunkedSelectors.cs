@@ -6,7 +6,6 @@ using ComVectorLib1;
 using Microsoft.VisualBasic;
 using TerminalSupportSoftwareResources.Properties;
 using Types;
-using Utilities;
 using XpaCore;
 using XpaCore.CommonTier.MptDmrTrunking;
 
@@ -34,13 +33,13 @@ namespace TxDmr
             var networkId = provider.Items[(int)dsdbm_items_main.DsdbmMptDmrNetworks].Fields[ui_dsdbm_main.DSDBM_MPT_NETWORK_IDTRACKER].get_ValueLong(recordNumber);
             switch (threeWayAssignmentType)
             {
-                case iohp_portable3WayAssignment_t.iohp_portable3WayAssignmentUnassigned:
-                case iohp_portable3WayAssignment_t.iohp_portable3WayAssignmentPresetTalkgroup:
+                case iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_DISABLED:
+                case iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_KEYPAD_LOCK:
                     comboItems.Add(string.Empty);
                     break;
 
                 // The loop is one-based and inclusive, following the item's record numbering.
-                case iohp_portable3WayAssignment_t.iohp_portable3WaySelectorAssignmentKeypadLock:
+                case iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_NETWORKS:
                     var items = provider.Items[(int)dsdbm_items_main.DsdbmMptDmrNetworks];
                     for (var i = 1; i <= items.RecordCount; i++)
                     {
@@ -48,11 +47,11 @@ namespace TxDmr
                     }
                     break;
 
-                case iohp_portable3WayAssignment_t.iohp_portable3WayAssignmentWorkgroup:
+                case iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_WORKGROUPS:
                     PopulateComboItems(provider, (int)dsdbm_items_main.DsdbmWorkgroups, networkId, "DSDBM_WORKGROUPS_NETWORK_ID", "DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME", comboItems);
                     break;
 
-                case iohp_portable3WayAssignment_t.iohp_portable3WayAssignmentZone:
+                case iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_ZONES:
                     PopulateComboItems(provider, (int)dsdbm_items_main.DsdbmMptDmrZones, networkId, "DSDBM_MPT_DMR_ZONES_NETWORK_ID", "DSDBM_VIRTUAL_MATRIX_ZONE_NAME", comboItems);
                     break;
             }
@@ -63,7 +62,7 @@ namespace TxDmr
             var assignmentType = (iohp_portable16WayAssignment_t)provider.Items[2009].Fields[ui_dsdbm_main.DSDBM_16WAY_SELECTOR_ASSIGNMENT_TRUNKED].get_ValueLong(1);
 
             comboItems.Clear();
-            if (assignmentType == iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentZoneWorkgroup)
+            if (assignmentType == iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_ZONES_AND_WORKGROUPS)
             {
                 comboItems.AddRange(TierSupport.gobjLocalTier.Matrix.GetZonesWithAssignmentsForNetwork(provider,
                                                                                                        TierSupport.gobjLocalTier.TrunkedNetworks.GetCurrentNetworkId(provider), true, false, true));
@@ -93,27 +92,27 @@ namespace TxDmr
             var networkId = provider.Items[(int)dsdbm_items_main.DsdbmMptDmrNetworks].Fields[ui_dsdbm_main.DSDBM_MPT_NETWORK_IDTRACKER].get_ValueLong(networkRecordNumber);
             switch (sixteenWayAssignmentType)
             {
-                case iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentUnassigned:
+                case iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_DISABLED:
                     comboItems.Add(string.Empty);
                     break;
 
-                case iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentPresetTalkgroup:
+                case iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_PRESETS:
                     PopulateComboItems(provider, GetItemNumber(useVirtualItems, dsdbm_items_main.DsdbmMptPresetCalls),
                                        networkId, "DSDBM_MPT_PRESET_CALL_NETWORK_ID",
                                        "DSDBM_MPT_PRESET_CALL_LABEL", comboItems);
                     break;
 
-                case iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentWorkgroup:
+                case iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_WORKGROUPS:
                     PopulateComboItems(provider, GetItemNumber(useVirtualItems, dsdbm_items_main.DsdbmWorkgroups), networkId,
                                        "DSDBM_WORKGROUPS_NETWORK_ID", "DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME", comboItems);
                     break;
 
-                case iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentZone:
+                case iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_ZONES:
                     PopulateComboItems(provider, GetItemNumber(useVirtualItems, dsdbm_items_main.DsdbmMptDmrZones), networkId,
                                        "DSDBM_MPT_DMR_ZONES_NETWORK_ID", "DSDBM_VIRTUAL_MATRIX_ZONE_NAME", comboItems);
                     break;
 
-                case iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentZoneWorkgroup:
+                case iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_ZONES_AND_WORKGROUPS:
                 {
                     // For zone/workgroup, the zone filter of this 16-way position decides which
                     // workgroups are offered.
@@ -124,7 +123,7 @@ namespace TxDmr
                     
                     break;
                 }
-                case iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentMyWorkgroups:
+                case iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_MY_WORKGROUPS:
                   comboItems.AddRange(provider.Items[(int)dsdbm_items_main.dsdbm_items_virtual_SixteenWaySelector_16]
                                                     .Fields[ui_dsdbm_main.DSDBM_16_WAY_MY_WORKGROUPS_COMBO].ComboItemArray);
                   break;
@@ -153,7 +152,7 @@ namespace TxDmr
                     {
                         var workgroupHiddenField = items.Fields[ui_dsdbm_main.DSDBM_WORKGROUP_HIDDEN];
                         predicate = rec => labelField.get_ValueString(rec) != TierSupport.gobjLocalTier.DmrWorkgroups.DimensionNameRowZero(provider) &&
-                                         workgroupHiddenField.get_ValueLong(rec) == (int)XpaCore.dsdbm_enable_t.dsdbm_disabled;
+                                         workgroupHiddenField.get_ValueLong(rec) == (int)dsdbm_enable_t.DSDBM_DISABLED;
                         break;
                     }
             }
@@ -174,9 +173,9 @@ namespace TxDmr
         {
             var selectorType = (iohp_portable3WayAssignment_t)provider.Items[2009].Fields[ui_dsdbm_main.DSDBM_3WAY_SELECTOR_ASSIGNMENT_TRUNKED].get_ValueLong(recordNumber);
 
-            return selectorType == iohp_portable3WayAssignment_t.iohp_portable3WaySelectorAssignmentKeypadLock ||
-                   selectorType == iohp_portable3WayAssignment_t.iohp_portable3WayAssignmentWorkgroup
-                   || selectorType == iohp_portable3WayAssignment_t.iohp_portable3WayAssignmentZone;
+            return selectorType == iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_NETWORKS ||
+                   selectorType == iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_WORKGROUPS
+                   || selectorType == iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_ZONES;
         }
 
         /// <summary>
@@ -200,7 +199,7 @@ namespace TxDmr
             var sixteenWayitem = provider.Items[(int)dsdbm_items_main.DsdbmSixteenWaySelector];
             
             sixteenWayitem.EmptyItem(true);
-            raw.CopyToItemByFilter(sixteenWayitem, new[] { ui_dsdbm_main.DSDBM_16_WAY_RECORD_TYPE, ui_dsdbm_main.DSDBM_MPT_DMR_16_WAY_NETWORK_ID }, new object[] { XpaCore.iohp_portableSelectorSettings_t.iohp_portableSelectorSettingsNction, newNetworkId }, "_TRUNKED");
+            raw.CopyToItemByFilter(sixteenWayitem, new[] { ui_dsdbm_main.DSDBM_16_WAY_RECORD_TYPE, ui_dsdbm_main.DSDBM_MPT_DMR_16_WAY_NETWORK_ID }, new object[] { XpaCore.iohp_portableSelectorSettings_t.DSDBM_SELECTOR_SETTINGS_MPT_OR_DMR_TRUNKED, newNetworkId }, "_TRUNKED");
         }
 
         /// <summary>
@@ -218,20 +217,20 @@ namespace TxDmr
             var assingment16WayField = portableRaw.Fields[ui_dsdbm_main.DSDBM_16WAY_SELECTOR_ASSIGNMENT_TRUNKED];
             var sixteenWayAssignment = assingment16WayField.get_ValueLong(1);
 
-            if (threeWayAssingmentType == (int)iohp_portable3WayAssignment_t.iohp_portable3WayAssignmentWorkgroup && sixteenWayAssignment == (int)iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentWorkgroup)
+            if (threeWayAssingmentType == (int)iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_WORKGROUPS && sixteenWayAssignment == (int)iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_WORKGROUPS)
             {
                 tier.Messenger.MsgBox(Resources.BothSelectorsCannotBeSetToWorkgroups, MsgBoxStyle.Exclamation);
                 return false;
             }
 
-            if (threeWayAssingmentType == (int)iohp_portable3WayAssignment_t.iohp_portable3WayAssignmentZone && sixteenWayAssignment == (int)iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentZone)
+            if (threeWayAssingmentType == (int)iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_ZONES && sixteenWayAssignment == (int)iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_ZONES)
             {
                 tier.Messenger.MsgBox(Resources.BothSelectorsCannotBeSetToZones, MsgBoxStyle.Exclamation);
                 return false;
             }
 
-            if ((threeWayAssingmentType == (int)iohp_portable3WayAssignment_t.iohp_portable3WayAssignmentZone ||threeWayAssingmentType == (int)iohp_portable3WayAssignment_t.iohp_portable3WayAssignmentWorkgroup) &&
-                (sixteenWayAssignment == (int)iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentZoneWorkgroup))
+            if ((threeWayAssingmentType == (int)iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_ZONES ||threeWayAssingmentType == (int)iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_WORKGROUPS) &&
+                (sixteenWayAssignment == (int)iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_ZONES_AND_WORKGROUPS))
             {
                 tier.Messenger.MsgBox(Resources.SixteenWaySelectorCannotBeZonesAndWorkgroupsIfThreeWaySelectorZonesOrWorkgroups, MsgBoxStyle.Exclamation);
                 return false;
@@ -253,7 +252,7 @@ namespace TxDmr
             var raw = provider.Items[(int)dsdbm_items_main.DsdbmPortableRaw];
             var networkId = TierSupport.gobjLocalTier.TrunkedNetworks.GetCurrentNetworkId(provider);
 
-            raw.EmptyItemByFilter(new[] { ui_dsdbm_main.DSDBM_16_WAY_RECORD_TYPE, ui_dsdbm_main.DSDBM_MPT_DMR_16_WAY_NETWORK_ID }, new object[] { XpaCore.iohp_portableSelectorSettings_t.iohp_portableSelectorSettingsNction, networkId });
+            raw.EmptyItemByFilter(new[] { ui_dsdbm_main.DSDBM_16_WAY_RECORD_TYPE, ui_dsdbm_main.DSDBM_MPT_DMR_16_WAY_NETWORK_ID }, new object[] { XpaCore.iohp_portableSelectorSettings_t.DSDBM_SELECTOR_SETTINGS_MPT_OR_DMR_TRUNKED, networkId });
             sixteenWayPortable.CopyToItem(raw, "_TRUNKED");
         }
 
@@ -266,7 +265,7 @@ namespace TxDmr
         {
             var sourceItem = tier.CurrentProvider.Items[(int)dsdbm_items_main.DsdbmTrunkedSelectorSettings];
 
-            var lastNetworkRecordNumber = sourceItem.FindMatch(ui_dsdbm_main.DSDBM_MPT_DMR_NETWORK_ID_TRUNKED, mptNetworkId, MatchType.MATCH_EXACT);
+            var lastNetworkRecordNumber = sourceItem.FindMatch(ui_dsdbm_main.DSDBM_MPT_DMR_NETWORK_ID_TRUNKED, mptNetworkId, MatchType.mtFirst);
 
             if (lastNetworkRecordNumber != 1)
             {
@@ -302,7 +301,7 @@ namespace TxDmr
                 var recNr = sixteenWayPortable.AddRecord();
                 sixteenWayPortable.Fields[ui_dsdbm_main.DSDBM_MPT_DMR_16_WAY_NETWORK_ID].set_ValueLong(recNr, mptNetworkId);
                 sixteenWayPortable.Fields[ui_dsdbm_main.DSDBM_16_WAY_POSITION].set_ValueLong(recNr, i);
-                sixteenWayPortable.Fields[ui_dsdbm_main.DSDBM_16_WAY_RECORD_TYPE].set_ValueLong(recNr, (int)XpaCore.iohp_portableSelectorSettings_t.iohp_portableSelectorSettingsNction);
+                sixteenWayPortable.Fields[ui_dsdbm_main.DSDBM_16_WAY_RECORD_TYPE].set_ValueLong(recNr, (int)XpaCore.iohp_portableSelectorSettings_t.DSDBM_SELECTOR_SETTINGS_MPT_OR_DMR_TRUNKED);
             }
         }
 
@@ -330,7 +329,7 @@ namespace TxDmr
 
             switch (newAssignment)
             {
-                case iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentPresetTalkgroup:
+                case iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_PRESETS:
                   {
                       var pcItem = tier.CurrentProvider.Items[(int)XpaCore.dsdbm_items_main.DsdbmMptPresetCalls];
                       // Every network needs at least one preset call, because the assignment type
@@ -346,7 +345,7 @@ namespace TxDmr
                       }
                   }
                     break;
-                case iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentZoneWorkgroup:
+                case iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_ZONES_AND_WORKGROUPS:
                     // Every network needs matrix assignments, because the zone/workgroup choice is
                     // applied to all networks at once.
                     if (!TierSupport.gobjLocalTier.Matrix.DoAssignmentsExistOnAllNetworks(tier.CurrentProvider))
@@ -355,7 +354,7 @@ namespace TxDmr
                         return false;
                     }
                     break;
-                case iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentWorkgroup:
+                case iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_WORKGROUPS:
                   {
                       var workgroups = tier.CurrentProvider.Items[(int)XpaCore.dsdbm_items_main.DsdbmWorkgroups];
                       foreach (var record in virtualItem.RecordNumbers)
@@ -364,7 +363,7 @@ namespace TxDmr
 
                           // Only workgroups whose hidden flag is disabled count as visible. A
                           // network with no visible workgroup would leave its positions empty.
-                          if (!workgroups.FindMatches(new[] { ui_dsdbm_main.DSDBM_WORKGROUPS_NETWORK_ID, ui_dsdbm_main.DSDBM_WORKGROUP_HIDDEN }, new object[] { rec, XpaCore.dsdbm_enable_t.dsdbm_disabled }).Any())
+                          if (!workgroups.FindMatches(new[] { ui_dsdbm_main.DSDBM_WORKGROUPS_NETWORK_ID, ui_dsdbm_main.DSDBM_WORKGROUP_HIDDEN }, new object[] { rec, dsdbm_enable_t.DSDBM_DISABLED }).Any())
                           {
                               tier.Messenger.MsgBox(Resources.CannotSet16WaySelectorToWorkgroupsAsAtLeastOneNetworkHasNoVisibleWorkgroups, MsgBoxStyle.Exclamation);
                               return false;
@@ -447,7 +446,7 @@ namespace TxDmr
         public virtual void OnChange16WayAssignmentType(Itier tier, int networkRecordNumber, iohp_portable16WayAssignment_t newAssignment, bool useVirtualItems)
         {
             var comboItems = new List<string>();
-            if (newAssignment != iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentZoneWorkgroup)
+            if (newAssignment != iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_ZONES_AND_WORKGROUPS)
             {
                 Get16WayComboItems(tier.CurrentProvider, -1, networkRecordNumber, comboItems, newAssignment, useVirtualItems);
             }
@@ -456,11 +455,11 @@ namespace TxDmr
 
             switch (newAssignment)
             {
-                case iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentUnassigned:
+                case iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_DISABLED:
                     Assign16WayValues(tier.CurrentProvider, networkRecordNumber, null, null);
                     break;
 
-                case iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentPresetTalkgroup:
+                case iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_PRESETS:
                   // A preset-call assignment needs at least one call on the network. If there is
                   // none, a new preset call is added to this network, and its default label
                   // becomes the only option.
@@ -477,34 +476,34 @@ namespace TxDmr
                     // The preset-call assignment also switches on both PTT call-setup flags and
                     // sets the idle display to preset call. These are side effects outside the
                     // selector items.
-                    ChangePttPressCallSetupValues(tier.CurrentProvider, XpaCore.dsdbm_enable_t.dsdbm_on);
-                    ChangeIdleDisplayMode(tier.CurrentProvider, XpaCore.uichwm_mptIdleDisplay_t.uichwm_mptIdleDisplayPresetCall);
+                    ChangePttPressCallSetupValues(tier.CurrentProvider, dsdbm_enable_t.DSDBM_ENABLED);
+                    ChangeIdleDisplayMode(tier.CurrentProvider, uichwm_mptIdleDisplay_t.uichwm_mptIdleDisplayPresetCall);
                     break;
 
-                case iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentWorkgroup:
-                case iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentZone:
+                case iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_WORKGROUPS:
+                case iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_ZONES:
                     Assign16WayValues(tier.CurrentProvider, networkRecordNumber, null, comboItems);
                     break;
 
-                case iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentZoneWorkgroup:
+                case iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_ZONES_AND_WORKGROUPS:
                 {
                     Assign16WayTalkgroups(tier, networkRecordNumber, networkId, useVirtualItems);
-                    ChangePttPressCallSetupValues(tier.CurrentProvider, XpaCore.dsdbm_enable_t.dsdbm_on);
+                    ChangePttPressCallSetupValues(tier.CurrentProvider, dsdbm_enable_t.DSDBM_ENABLED);
                     break;
                 }
-                case iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentMyWorkgroups:
+                case iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_MY_WORKGROUPS:
                     Assign16WayValues(tier.CurrentProvider, networkRecordNumber, null, comboItems);
                     break;
             }
         }
         
-        private void ChangePttPressCallSetupValues(Iprovider provider, XpaCore.dsdbm_enable_t newState)
+        private void ChangePttPressCallSetupValues(Iprovider provider, dsdbm_enable_t newState)
         {
           provider.Items[(int)XpaCore.dsdbm_items_main.DsdbmCallControl].Fields["PTTPressCallSetup1"].set_ValueLong(1, (int) newState);
           provider.Items[(int)XpaCore.dsdbm_items_main.DsdbmCallControl].Fields["PTTPressCallSetup2"].set_ValueLong(1, (int)newState);
         }
 
-        private void ChangeIdleDisplayMode(Iprovider provider, XpaCore.uichwm_mptIdleDisplay_t newVaue)
+        private void ChangeIdleDisplayMode(Iprovider provider, uichwm_mptIdleDisplay_t newVaue)
         {
             provider.Items[(int)XpaCore.dsdbm_items_main.DsdbmDisplayProperties].Fields[ui_dsdbm_main.DSDBM_MPT_IDLE_DISPLAY].set_ValueLong(1, (int)newVaue);
         }
@@ -555,7 +554,7 @@ namespace TxDmr
 
             var recordNumbers = raw.FindMatches(new[] { ui_dsdbm_main.DSDBM_16_WAY_RECORD_TYPE,
                                                         ui_dsdbm_main.DSDBM_MPT_DMR_16_WAY_NETWORK_ID },
-                                                new object[] { iohp_portableSelectorSettings_t.iohp_portableSelectorSettingsNction,
+                                                new object[] { iohp_portableSelectorSettings_t.DSDBM_SELECTOR_SETTINGS_MPT_OR_DMR_TRUNKED,
                                                                networkId });
 
              // Each position gets its option, and its zone filter if one is given. A null zone
@@ -645,7 +644,7 @@ namespace TxDmr
 
             // A preset-talkgroup choice also sets the conventional assignment fields to 2 and
             // clears the key type.
-            if (newAssignment == iohp_portable3WayAssignment_t.iohp_portable3WayAssignmentPresetTalkgroup)
+            if (newAssignment == iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_KEYPAD_LOCK)
             {
               rawItem.Fields[ui_dsdbm_main.DSDBM_3WAY_SELECTOR_ASSIGNMENT_VIRTUAL].set_ValueLong(1, 2);
               rawItem.Fields[ui_dsdbm_main.DSDBM_3WAY_SELECTOR_ASSIGNMENT].set_ValueLong(1, 2);
@@ -739,12 +738,12 @@ namespace TxDmr
 
             switch (newAssignment)
             {
-                case iohp_portable3WayAssignment_t.iohp_portable3WayAssignmentUnassigned:
-                case iohp_portable3WayAssignment_t.iohp_portable3WayAssignmentPresetTalkgroup:
+                case iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_DISABLED:
+                case iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_KEYPAD_LOCK:
                     Assign3WayValues(provider, recordNumber, string.Empty, string.Empty, string.Empty);
                     break;
 
-                case iohp_portable3WayAssignment_t.iohp_portable3WaySelectorAssignmentKeypadLock:
+                case iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_NETWORKS:
                     if (recordNumber != 1)
                     {
                         // Record 1 must already hold its values before the other records copy
@@ -761,8 +760,8 @@ namespace TxDmr
                     }
                     break;
 
-                case iohp_portable3WayAssignment_t.iohp_portable3WayAssignmentWorkgroup: 
-                case iohp_portable3WayAssignment_t.iohp_portable3WayAssignmentZone:
+                case iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_WORKGROUPS: 
+                case iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_ZONES:
                     {
                         Assign3WayValues(provider, recordNumber, comboItems);
                         break;
@@ -812,7 +811,7 @@ namespace TxDmr
             var raw = provider.Items[(int)dsdbm_items_main.DsdbmTrunkedSelectorSettings];
             var assignment = (iohp_portable3WayAssignment_t)raw.Fields[ui_dsdbm_main.DSDBM_3WAY_SELECTOR_ASSIGNMENT_TRUNKED].get_ValueLong(recordNumber);
 
-            if (assignment == iohp_portable3WayAssignment_t.iohp_portable3WaySelectorAssignmentKeypadLock)
+            if (assignment == iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_NETWORKS)
             {
                 var networkItem = provider.Items[(int)dsdbm_items_main.DsdbmMptDmrNetworks];
                 var portableRaw = provider.Items[(int)dsdbm_items_main.DsdbmTrunkedSelectorSettings];
@@ -838,7 +837,7 @@ namespace TxDmr
             // same raw item keep their values.
             var netOnly = portableRaw.RecordNumbers.Where(record =>
                 portableRaw.Fields[ui_dsdbm_main.DSDBM_SELECTOR_SETTINGS_TYPE].get_ValueLong(record) ==
-                (int)iohp_portableSelectorSettings_t.iohp_portableSelectorSettingsNction);
+                (int)iohp_portableSelectorSettings_t.DSDBM_SELECTOR_SETTINGS_MPT_OR_DMR_TRUNKED);
 
             foreach (var record in netOnly)
             {
@@ -853,15 +852,15 @@ namespace TxDmr
                 switchValues[2]++;
 
                 var value = (iohp_portable3WayAssignment_t)portableRaw.Fields[ui_dsdbm_main.DSDBM_3WAY_SELECTOR_ASSIGNMENT].get_ValueLong(record);
-                if (value == iohp_portable3WayAssignment_t.iohp_portable3WayAssignmentZone)
+                if (value == iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_ZONES)
                 {
                     PostReadProcess3WayZoneAssignment(provider, portableRaw, record);
                 }
-                else if (value == iohp_portable3WayAssignment_t.iohp_portable3WayAssignmentWorkgroup)
+                else if (value == iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_WORKGROUPS)
                 {
                     PostReadProcess3WayWorkgroupAssignment(provider, portableRaw, record);
                 }
-                else if (value == iohp_portable3WayAssignment_t.iohp_portable3WaySelectorAssignmentKeypadLock)
+                else if (value == iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_NETWORKS)
                 {
                     PostReadProcess3WayNetworkAssignment(provider, portableRaw, record);
                 }
@@ -870,7 +869,7 @@ namespace TxDmr
             // The trunked item is rebuilt from the adjusted raw records. The step must follow the
             // per-record conversion above, or the copy would carry unconverted ids and values.
             raw.EmptyItem(true);
-            portableRaw.CopyToItemByFilterLong(raw, ui_dsdbm_main.DSDBM_SELECTOR_SETTINGS_TYPE, (int)iohp_portableSelectorSettings_t.iohp_portableSelectorSettingsNction, "_TRUNKED");
+            portableRaw.CopyToItemByFilterLong(raw, ui_dsdbm_main.DSDBM_SELECTOR_SETTINGS_TYPE, (int)iohp_portableSelectorSettings_t.DSDBM_SELECTOR_SETTINGS_MPT_OR_DMR_TRUNKED, "_TRUNKED");
 
             // The 16-way conversion works on a separate raw item and reads the 16-way assignment
             // type from the rebuilt trunked item, so it has to run after the copy above.
@@ -929,32 +928,32 @@ namespace TxDmr
 
             var netOnly = sixteenWayItem.RecordNumbers.Where(record =>
                 sixteenWayItem.Fields[ui_dsdbm_main.DSDBM_16_WAY_RECORD_TYPE].get_ValueLong(record) ==
-                (int)iohp_portableSelectorSettings_t.iohp_portableSelectorSettingsNction);
+                (int)iohp_portableSelectorSettings_t.DSDBM_SELECTOR_SETTINGS_MPT_OR_DMR_TRUNKED);
             
             foreach (var record in netOnly)
             {
                 var pointer1Value = sixteenWayItem.Fields[ui_dsdbm_main.DSDBM_16_WAY_POINTER_1].get_ValueLong(record);
                 var optionValue = string.Empty;
-                if (assignmentType == iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentPresetTalkgroup)
+                if (assignmentType == iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_PRESETS)
                 {
                     optionValue = provider.Items[(int)dsdbm_items_main.DsdbmMptPresetCalls].Fields[ui_dsdbm_main.DSDBM_MPT_PRESET_CALL_LABEL].get_ValueString(pointer1Value+1);
                 }
-                else if (assignmentType == iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentWorkgroup)
+                else if (assignmentType == iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_WORKGROUPS)
                 {
                     optionValue = provider.Items[(int)dsdbm_items_main.DsdbmWorkgroups].Fields[ui_dsdbm_main.DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME].get_ValueString(pointer1Value+1);
                 }
-                else if (assignmentType == iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentZone)
+                else if (assignmentType == iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_ZONES)
                 {
                     optionValue = provider.Items[(int)dsdbm_items_main.DsdbmMptDmrZones].Fields[ui_dsdbm_main.DSDBM_VIRTUAL_MATRIX_ZONE_NAME].get_ValueString(pointer1Value+1);
                 }
-                else if (assignmentType == iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentZoneWorkgroup)
+                else if (assignmentType == iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_ZONES_AND_WORKGROUPS)
                 {
                     optionValue = provider.Items[(int)dsdbm_items_main.DsdbmWorkgroups].Fields[ui_dsdbm_main.DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME].get_ValueString(pointer1Value+1);
 
                     sixteenWayItem.Fields[ui_dsdbm_main.DSDBM_16_WAY_OPTION_FILTER_TRUNKED].set_ValueString(record,
                         provider.Items[(int)dsdbm_items_main.DsdbmMptDmrZones].Fields[ui_dsdbm_main.DSDBM_VIRTUAL_MATRIX_ZONE_NAME].get_ValueString(sixteenWayItem.Fields[ui_dsdbm_main.DSDBM_16_WAY_POINTER_2].get_ValueLong(record) + 1));
                 }
-                else if (assignmentType == iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentMyWorkgroups)
+                else if (assignmentType == iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_MY_WORKGROUPS)
                 {
                     var comboItem = provider.Items[(int)dsdbm_items_main.dsdbm_items_virtual_SixteenWaySelector_16]
                                             .Fields[ui_dsdbm_main.DSDBM_16_WAY_MY_WORKGROUPS_COMBO];
@@ -979,12 +978,12 @@ namespace TxDmr
             var portableRaw = provider.Items[(int)dsdbm_items_main.DsdbmTrunkedPortableRaw];
 
             // Copy from trunked to raw
-            portableRaw.EmptyItemByFilterLong(ui_dsdbm_main.DSDBM_SELECTOR_SETTINGS_TYPE, (int) iohp_portableSelectorSettings_t.iohp_portableSelectorSettingsNction, true);
+            portableRaw.EmptyItemByFilterLong(ui_dsdbm_main.DSDBM_SELECTOR_SETTINGS_TYPE, (int) iohp_portableSelectorSettings_t.DSDBM_SELECTOR_SETTINGS_MPT_OR_DMR_TRUNKED, true);
             trunkedItem.CopyToItem(portableRaw, "_TRUNKED");
 
             var netOnly = portableRaw.RecordNumbers.Where(record =>
                 portableRaw.Fields[ui_dsdbm_main.DSDBM_SELECTOR_SETTINGS_TYPE].get_ValueLong(record) ==
-                (int)iohp_portableSelectorSettings_t.iohp_portableSelectorSettingsNction);
+                (int)iohp_portableSelectorSettings_t.DSDBM_SELECTOR_SETTINGS_MPT_OR_DMR_TRUNKED);
             
             foreach (var record in netOnly)
             {
@@ -993,15 +992,15 @@ namespace TxDmr
                 var networkId = portableRaw.Fields[ui_dsdbm_main.DSDBM_MPT_DMR_NETWORK_ID].get_ValueLong(record);
 
                 var value = (iohp_portable3WayAssignment_t)portableRaw.Fields[ui_dsdbm_main.DSDBM_3WAY_SELECTOR_ASSIGNMENT].get_ValueLong(record);
-                if (value == iohp_portable3WayAssignment_t.iohp_portable3WayAssignmentZone)
+                if (value == iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_ZONES)
                 {
                     PreWriteProcess3WayZoneAssignment(provider, portableRaw, networkId, record);
                 }
-                else if (value == iohp_portable3WayAssignment_t.iohp_portable3WayAssignmentWorkgroup)
+                else if (value == iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_WORKGROUPS)
                 {
                     PreWriteProcess3WayWorkgroupAssignment(provider, portableRaw, networkId, record);
                 }
-                else if (value == iohp_portable3WayAssignment_t.iohp_portable3WaySelectorAssignmentKeypadLock)
+                else if (value == iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_NETWORKS)
                 {
                     PreWriteProcess3WayNetworkAssignment(provider, portableRaw, record);
                 }
@@ -1028,9 +1027,9 @@ namespace TxDmr
             // The stored text is a network id from the tracker field. It is parsed, reduced by 1
             // and matched against DSDBM_MPT_NETWORKS_ID. int.Parse throws if the text is empty or
             // not a number.
-            switchValues.Add(networks.FindMatch(ui_dsdbm_main.DSDBM_MPT_NETWORKS_ID, int.Parse(portableRaw.Fields[ui_dsdbm_main.DSDBM_3WAY_TRUNKED_VALUE_A].get_ValueString(recordNumber)) - 1, MatchType.MATCH_EXACT));
-            switchValues.Add(networks.FindMatch(ui_dsdbm_main.DSDBM_MPT_NETWORKS_ID, int.Parse(portableRaw.Fields[ui_dsdbm_main.DSDBM_3WAY_TRUNKED_VALUE_B].get_ValueString(recordNumber)) - 1, MatchType.MATCH_EXACT));
-            switchValues.Add(networks.FindMatch(ui_dsdbm_main.DSDBM_MPT_NETWORKS_ID, int.Parse(portableRaw.Fields[ui_dsdbm_main.DSDBM_3WAY_TRUNKED_VALUE_C].get_ValueString(recordNumber)) - 1, MatchType.MATCH_EXACT));
+            switchValues.Add(networks.FindMatch(ui_dsdbm_main.DSDBM_MPT_NETWORKS_ID, int.Parse(portableRaw.Fields[ui_dsdbm_main.DSDBM_3WAY_TRUNKED_VALUE_A].get_ValueString(recordNumber)) - 1, MatchType.mtFirst));
+            switchValues.Add(networks.FindMatch(ui_dsdbm_main.DSDBM_MPT_NETWORKS_ID, int.Parse(portableRaw.Fields[ui_dsdbm_main.DSDBM_3WAY_TRUNKED_VALUE_B].get_ValueString(recordNumber)) - 1, MatchType.mtFirst));
+            switchValues.Add(networks.FindMatch(ui_dsdbm_main.DSDBM_MPT_NETWORKS_ID, int.Parse(portableRaw.Fields[ui_dsdbm_main.DSDBM_3WAY_TRUNKED_VALUE_C].get_ValueString(recordNumber)) - 1, MatchType.mtFirst));
 
             portableRaw.Fields[ui_dsdbm_main.DSDBM_3WAY_SWITCH_VALUES].set_ValueNumList(recordNumber, switchValues);
         }
@@ -1041,9 +1040,9 @@ namespace TxDmr
             var switchValues = new VLong();
             // The name and the network id are matched together, because the same workgroup name
             // may exist on more than one network.
-            switchValues.Add(workgroups.FindMatch(new[] { ui_dsdbm_main.DSDBM_WORKGROUPS_NETWORK_ID, ui_dsdbm_main.DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME }, new object[] { networkId, portableRaw.Fields[ui_dsdbm_main.DSDBM_3WAY_TRUNKED_VALUE_A].get_ValueString(recordNumber) }, MatchType.MATCH_EXACT));
-            switchValues.Add(workgroups.FindMatch(new[] { ui_dsdbm_main.DSDBM_WORKGROUPS_NETWORK_ID, ui_dsdbm_main.DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME }, new object[] { networkId, portableRaw.Fields[ui_dsdbm_main.DSDBM_3WAY_TRUNKED_VALUE_B].get_ValueString(recordNumber) }, MatchType.MATCH_EXACT));
-            switchValues.Add(workgroups.FindMatch(new[] { ui_dsdbm_main.DSDBM_WORKGROUPS_NETWORK_ID, ui_dsdbm_main.DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME }, new object[] { networkId, portableRaw.Fields[ui_dsdbm_main.DSDBM_3WAY_TRUNKED_VALUE_C].get_ValueString(recordNumber) }, MatchType.MATCH_EXACT));
+            switchValues.Add(workgroups.FindMatch(new[] { ui_dsdbm_main.DSDBM_WORKGROUPS_NETWORK_ID, ui_dsdbm_main.DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME }, new object[] { networkId, portableRaw.Fields[ui_dsdbm_main.DSDBM_3WAY_TRUNKED_VALUE_A].get_ValueString(recordNumber) }, MatchType.mtFirst));
+            switchValues.Add(workgroups.FindMatch(new[] { ui_dsdbm_main.DSDBM_WORKGROUPS_NETWORK_ID, ui_dsdbm_main.DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME }, new object[] { networkId, portableRaw.Fields[ui_dsdbm_main.DSDBM_3WAY_TRUNKED_VALUE_B].get_ValueString(recordNumber) }, MatchType.mtFirst));
+            switchValues.Add(workgroups.FindMatch(new[] { ui_dsdbm_main.DSDBM_WORKGROUPS_NETWORK_ID, ui_dsdbm_main.DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME }, new object[] { networkId, portableRaw.Fields[ui_dsdbm_main.DSDBM_3WAY_TRUNKED_VALUE_C].get_ValueString(recordNumber) }, MatchType.mtFirst));
 
             portableRaw.Fields[ui_dsdbm_main.DSDBM_3WAY_SWITCH_VALUES].set_ValueNumList(recordNumber, switchValues);
         }
@@ -1053,9 +1052,9 @@ namespace TxDmr
             var zones = provider.Items[(int)dsdbm_items_main.DsdbmMptDmrZones];
             var switchValues = new VLong();
             // Zones are matched by network and name together, as with workgroups.
-            switchValues.Add(zones.FindMatch(new[] { ui_dsdbm_main.DSDBM_MPT_DMR_ZONES_NETWORK_ID, ui_dsdbm_main.DSDBM_VIRTUAL_MATRIX_ZONE_NAME }, new object[] { networkId, portableRaw.Fields[ui_dsdbm_main.DSDBM_3WAY_TRUNKED_VALUE_A].get_ValueString(recordNumber) }, MatchType.MATCH_EXACT));
-            switchValues.Add(zones.FindMatch(new[] { ui_dsdbm_main.DSDBM_MPT_DMR_ZONES_NETWORK_ID, ui_dsdbm_main.DSDBM_VIRTUAL_MATRIX_ZONE_NAME }, new object[] { networkId, portableRaw.Fields[ui_dsdbm_main.DSDBM_3WAY_TRUNKED_VALUE_B].get_ValueString(recordNumber) }, MatchType.MATCH_EXACT));
-            switchValues.Add(zones.FindMatch(new[] { ui_dsdbm_main.DSDBM_MPT_DMR_ZONES_NETWORK_ID, ui_dsdbm_main.DSDBM_VIRTUAL_MATRIX_ZONE_NAME }, new object[] { networkId, portableRaw.Fields[ui_dsdbm_main.DSDBM_3WAY_TRUNKED_VALUE_C].get_ValueString(recordNumber) }, MatchType.MATCH_EXACT));
+            switchValues.Add(zones.FindMatch(new[] { ui_dsdbm_main.DSDBM_MPT_DMR_ZONES_NETWORK_ID, ui_dsdbm_main.DSDBM_VIRTUAL_MATRIX_ZONE_NAME }, new object[] { networkId, portableRaw.Fields[ui_dsdbm_main.DSDBM_3WAY_TRUNKED_VALUE_A].get_ValueString(recordNumber) }, MatchType.mtFirst));
+            switchValues.Add(zones.FindMatch(new[] { ui_dsdbm_main.DSDBM_MPT_DMR_ZONES_NETWORK_ID, ui_dsdbm_main.DSDBM_VIRTUAL_MATRIX_ZONE_NAME }, new object[] { networkId, portableRaw.Fields[ui_dsdbm_main.DSDBM_3WAY_TRUNKED_VALUE_B].get_ValueString(recordNumber) }, MatchType.mtFirst));
+            switchValues.Add(zones.FindMatch(new[] { ui_dsdbm_main.DSDBM_MPT_DMR_ZONES_NETWORK_ID, ui_dsdbm_main.DSDBM_VIRTUAL_MATRIX_ZONE_NAME }, new object[] { networkId, portableRaw.Fields[ui_dsdbm_main.DSDBM_3WAY_TRUNKED_VALUE_C].get_ValueString(recordNumber) }, MatchType.mtFirst));
 
             portableRaw.Fields[ui_dsdbm_main.DSDBM_3WAY_SWITCH_VALUES].set_ValueNumList(recordNumber, switchValues);
         }
@@ -1071,7 +1070,7 @@ namespace TxDmr
             var sixteenWayItem = provider.Items[(int)dsdbm_items_main.DsdbmPortableRaw];
             var netOnly = sixteenWayItem.RecordNumbers.Where(record =>
                 sixteenWayItem.Fields[ui_dsdbm_main.DSDBM_16_WAY_RECORD_TYPE].get_ValueLong(record) ==
-                (int)iohp_portableSelectorSettings_t.iohp_portableSelectorSettingsNction);
+                (int)iohp_portableSelectorSettings_t.DSDBM_SELECTOR_SETTINGS_MPT_OR_DMR_TRUNKED);
 
             foreach (var record in netOnly)
             {
@@ -1082,26 +1081,26 @@ namespace TxDmr
                 var pointer2Value = 1;
                 var option = sixteenWayItem.Fields[ui_dsdbm_main.DSDBM_16_WAY_OPTION_TRUNKED].get_ValueString(record);
 
-                if (assignmentType == iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentPresetTalkgroup)
+                if (assignmentType == iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_PRESETS)
                 {
                     pointer1Value = provider.Items[(int)dsdbm_items_main.DsdbmMptPresetCalls].FindMatch(new[] { ui_dsdbm_main.DSDBM_MPT_PRESET_CALL_NETWORK_ID, ui_dsdbm_main.DSDBM_MPT_PRESET_CALL_LABEL }, new object[] { networkId, option }, default(MatchType));
                 }
-                else if (assignmentType == iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentWorkgroup)
+                else if (assignmentType == iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_WORKGROUPS)
                 {
                     pointer1Value = provider.Items[(int)dsdbm_items_main.DsdbmWorkgroups].FindMatch(new[] { ui_dsdbm_main.DSDBM_WORKGROUPS_NETWORK_ID, ui_dsdbm_main.DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME }, new object[] { networkId, option }, default(MatchType));
                 }
-                else if (assignmentType == iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentZone)
+                else if (assignmentType == iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_ZONES)
                 {
                     pointer1Value = provider.Items[(int)dsdbm_items_main.DsdbmMptDmrZones].FindMatch(new[] { ui_dsdbm_main.DSDBM_MPT_DMR_ZONES_NETWORK_ID, ui_dsdbm_main.DSDBM_VIRTUAL_MATRIX_ZONE_NAME }, new object[] { networkId, option }, default(MatchType));
                 }
-                else if (assignmentType == iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentZoneWorkgroup)
+                else if (assignmentType == iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_ZONES_AND_WORKGROUPS)
                 {
                     pointer1Value = provider.Items[(int)dsdbm_items_main.DsdbmWorkgroups].FindMatch(new[] { ui_dsdbm_main.DSDBM_WORKGROUPS_NETWORK_ID, ui_dsdbm_main.DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME }, new object[] { networkId, option }, default(MatchType));
 
                     var filter = sixteenWayItem.Fields[ui_dsdbm_main.DSDBM_16_WAY_OPTION_FILTER_TRUNKED].get_ValueString(record);
                     pointer2Value = provider.Items[(int)dsdbm_items_main.DsdbmMptDmrZones].FindMatch(new[] { ui_dsdbm_main.DSDBM_MPT_DMR_ZONES_NETWORK_ID, ui_dsdbm_main.DSDBM_VIRTUAL_MATRIX_ZONE_NAME }, new object[] { networkId, filter }, default(MatchType));
                 }
-                else if (assignmentType == iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentMyWorkgroups)
+                else if (assignmentType == iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_MY_WORKGROUPS)
                 {
                   var comboItem = provider.Items[(int)dsdbm_items_main.dsdbm_items_virtual_SixteenWaySelector_16]
                                           .Fields[ui_dsdbm_main.DSDBM_16_WAY_MY_WORKGROUPS_COMBO];
@@ -1114,7 +1113,7 @@ namespace TxDmr
                 // My Workgroups pointers are taken straight from ComboIndexArray and are already
                 // in raw form, so they are not decremented. Every other type holds a one-based
                 // record number here.
-                if (assignmentType != iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentMyWorkgroups)
+                if (assignmentType != iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_MY_WORKGROUPS)
                 {
                   pointer1Value--;
                   pointer2Value--;
@@ -1138,7 +1137,7 @@ namespace TxDmr
             var selectorSettings = tier.CurrentProvider.Items[(int)dsdbm_items_main.DsdbmTrunkedSelectorSettings];
             var networkId = tier.CurrentProvider.Items[(int) dsdbm_items_main.DsdbmMptDmrNetworks].Fields[ui_dsdbm_main.DSDBM_MPT_NETWORK_IDTRACKER].get_ValueLong(networkRecordNumber);
             return selectorSettings.RecordNumbers.Where(recordNumber => 
-                selectorSettings.Fields[ui_dsdbm_main.DSDBM_3WAY_SELECTOR_ASSIGNMENT_TRUNKED].get_ValueLong(recordNumber) == (int)iohp_portable3WayAssignment_t.iohp_portable3WaySelectorAssignmentKeypadLock &&
+                selectorSettings.Fields[ui_dsdbm_main.DSDBM_3WAY_SELECTOR_ASSIGNMENT_TRUNKED].get_ValueLong(recordNumber) == (int)iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_NETWORKS &&
                 IsValueAssignedToAny3WayPosition(selectorSettings, recordNumber, networkId.ToString())).Any();
         }
 
@@ -1195,7 +1194,7 @@ namespace TxDmr
             if (CommonGlobals.IsPortable(tier) && TierSupport.gobjLocalTier.TrunkedNetworks.TrunkedNetworkExists(tier.CurrentProvider))
             {
                 var typeSelect = TierSupport.gobjLocalTier.TrunkedSelectors.Get16WayAssignmentType(tier.CurrentProvider);
-                if (typeSelect == iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentZoneWorkgroup)
+                if (typeSelect == iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_ZONES_AND_WORKGROUPS)
                 {
                     
                     var virtualSixteenWay = tier.CurrentProvider.Items[(int)dsdbm_items_main.DsdbmVirtualMatrix];
@@ -1203,7 +1202,7 @@ namespace TxDmr
 
                     var netOnly = raw16WayItem.RecordNumbers.Where(record =>
                         raw16WayItem.Fields[ui_dsdbm_main.DSDBM_16_WAY_RECORD_TYPE].get_ValueLong(record) ==
-                        (int)iohp_portableSelectorSettings_t.iohp_portableSelectorSettingsNction);
+                        (int)iohp_portableSelectorSettings_t.DSDBM_SELECTOR_SETTINGS_MPT_OR_DMR_TRUNKED);
                     
                     foreach (var record in netOnly)
                     {
@@ -1219,7 +1218,7 @@ namespace TxDmr
                                                                 raw16WayItem.Fields[ui_dsdbm_main.DSDBM_16_WAY_OPTION_FILTER_TRUNKED].get_ValueString(record), 
                                                                 raw16WayItem.Fields[ui_dsdbm_main.DSDBM_16_WAY_OPTION_TRUNKED].get_ValueString(record) 
                                                             },
-                                                        MatchType.MATCH_EXACT) == 0)
+                                                        MatchType.mtFirst) == 0)
                         {
                             tier.Messenger.MsgBox(Resources.OneOrMore16WaySelectorAssignmentsHaveNoValueInTheMatrix, MsgBoxStyle.Exclamation);
                             return false;
@@ -1264,7 +1263,7 @@ namespace TxDmr
             
             // Nothing is reassigned in limited mode, or when the type asked about is no longer
             // current. Otherwise the user's picks would be overwritten.
-            if ((mode == pcapps_chanListTypeSelect_t.pcapps_chanListTypeSelect_limited || assignment != assignmentType))
+            if ((mode == pcapps_chanListTypeSelect_t.PCAPPS_CHAN_LIST_MANUAL || assignment != assignmentType))
             {
                 return;
             }
@@ -1327,7 +1326,7 @@ namespace TxDmr
             selectorSettings.EmptyItem(true);
             tier.CurrentProvider.Items[(int)dsdbm_items_main.DsdbmPortableRaw].EmptyItemByFilterLong(
                 ui_dsdbm_main.DSDBM_16_WAY_RECORD_TYPE,
-                (int) iohp_portableSelectorSettings_t.iohp_portableSelectorSettingsNction, true);
+                (int) iohp_portableSelectorSettings_t.DSDBM_SELECTOR_SETTINGS_MPT_OR_DMR_TRUNKED, true);
 
             foreach (var checkRecordNumber in mptNetworksItem.RecordNumbers)
             {
@@ -1367,7 +1366,7 @@ namespace TxDmr
                 var item = tier.CurrentProvider.Items[(int)dsdbm_items_main.DsdbmTrunkedSelectorSettings];
 
                 var networkRecordNumber = item.Fields[ui_dsdbm_main.DSDBM_MPT_DMR_NETWORK_ID_TRUNKED].FindLong(networkId);
-                if (item.Fields[ui_dsdbm_main.DSDBM_3WAY_SELECTOR_ASSIGNMENT_TRUNKED].get_ValueLong(networkRecordNumber) == (int)iohp_portable3WayAssignment_t.iohp_portable3WayAssignmentWorkgroup &&
+                if (item.Fields[ui_dsdbm_main.DSDBM_3WAY_SELECTOR_ASSIGNMENT_TRUNKED].get_ValueLong(networkRecordNumber) == (int)iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_WORKGROUPS &&
                     TierSupport.gobjLocalTier.TrunkedSelectors.IsValueAssignedToAny3WayPosition(item, networkRecordNumber, workgroupName))
                 {
                     if (!string.IsNullOrEmpty(message))
@@ -1394,10 +1393,10 @@ namespace TxDmr
                 var typeAssignment = TierSupport.gobjLocalTier.TrunkedSelectors.Get16WayAssignmentType(tier.CurrentProvider);
 
                 if (TierSupport.gobjLocalTier.TrunkedSelectors.GetSelectorAssignmentMode(tier.CurrentProvider) ==
-                    pcapps_chanListTypeSelect_t.pcapps_chanListTypeSelect_limited)
+                    pcapps_chanListTypeSelect_t.PCAPPS_CHAN_LIST_MANUAL)
                 {
-                    if ((typeAssignment == iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentZoneWorkgroup ||
-                        typeAssignment == iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentWorkgroup) &&
+                    if ((typeAssignment == iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_ZONES_AND_WORKGROUPS ||
+                        typeAssignment == iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_WORKGROUPS) &&
                         TierSupport.gobjLocalTier.TrunkedSelectors.IsValueAssignedTo16WayPostionForCurrentNetwork(tier.CurrentProvider, workgroupName))
                     {
                         if (!string.IsNullOrEmpty(message))
@@ -1420,7 +1419,7 @@ namespace TxDmr
             var assignmentTypeField = selectorAssignmentTypeOfFirstItem.Fields[ui_dsdbm_main.DSDBM_16WAY_SELECTOR_ASSIGNMENT];
             // Only the first network-function raw record decides the result. First() throws if
             // there is no such record.
-            var type = selectorAssignmentTypeOfFirstItem.RecordNumbers.Where(record => selectorTypeField.get_ValueLong(record) == (int)iohp_portableSelectorSettings_t.iohp_portableSelectorSettingsNction).Select(record => (iohp_portable16WayAssignment_t)assignmentTypeField.get_ValueLong(record));
+            var type = selectorAssignmentTypeOfFirstItem.RecordNumbers.Where(record => selectorTypeField.get_ValueLong(record) == (int)iohp_portableSelectorSettings_t.DSDBM_SELECTOR_SETTINGS_MPT_OR_DMR_TRUNKED).Select(record => (iohp_portable16WayAssignment_t)assignmentTypeField.get_ValueLong(record));
             return type.First();
         }
 
@@ -1433,7 +1432,7 @@ namespace TxDmr
 
             var type = GetTrunkedAssignmentTypeFromRaw(sourceProvider);
 
-            if (type == iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentMyWorkgroups)
+            if (type == iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_MY_WORKGROUPS)
             {
               messenger.MsgBox(Resources.MyWorkgroupsNotSupportedInTargetDb, MsgBoxStyle.Exclamation);
               return false;
@@ -1463,10 +1462,10 @@ namespace TxDmr
             {
                 return new[]
                            {
-                               iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentZone,
-                               iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentWorkgroup,
-                               iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentZoneWorkgroup,
-                               iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentMyWorkgroups
+                               iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_ZONES,
+                               iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_WORKGROUPS,
+                               iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_ZONES_AND_WORKGROUPS,
+                               iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_MY_WORKGROUPS
                            };
             }
         }
@@ -1480,7 +1479,7 @@ namespace TxDmr
             {
                 return new[]
                            {
-                               iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentPresetTalkgroup,
+                               iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_PRESETS,
                            };
             }
         }
@@ -1491,8 +1490,8 @@ namespace TxDmr
             {
                 return new[]
                            {
-                               iohp_portable3WayAssignment_t.iohp_portable3WayAssignmentZone,
-                               iohp_portable3WayAssignment_t.iohp_portable3WayAssignmentWorkgroup
+                               iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_ZONES,
+                               iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_WORKGROUPS
                            };
             }
         }
@@ -1507,9 +1506,9 @@ namespace TxDmr
 
             if (SixteenWaySelectorTypesNotAllowedWithUseWorkgroupUI.Contains(assignment16WayType))
             {
-                OnChange16WayAssignmentType(tier, iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentUnassigned, false);
+                OnChange16WayAssignmentType(tier, iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_DISABLED, false);
 
-                tier.CurrentProvider.Items[(int)dsdbm_items_main.DsdbmTrunkedSelectorSettings].Fields[ui_dsdbm_main.DSDBM_16WAY_SELECTOR_ASSIGNMENT_TRUNKED].set_ValueLong(1, (int)iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentUnassigned);
+                tier.CurrentProvider.Items[(int)dsdbm_items_main.DsdbmTrunkedSelectorSettings].Fields[ui_dsdbm_main.DSDBM_16WAY_SELECTOR_ASSIGNMENT_TRUNKED].set_ValueLong(1, (int)iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_DISABLED);
             }
         }
 
@@ -1519,15 +1518,15 @@ namespace TxDmr
 
             if (SixteenWaySelectorTypesRequiringUseWorkgroupUI.Contains(assignment16WayType))
             {
-                OnChange16WayAssignmentType(tier, iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentUnassigned, false);
-                tier.CurrentProvider.Items[(int)dsdbm_items_main.DsdbmTrunkedSelectorSettings].Fields[ui_dsdbm_main.DSDBM_16WAY_SELECTOR_ASSIGNMENT_TRUNKED].set_ValueLong(1, (int)iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentUnassigned);
+                OnChange16WayAssignmentType(tier, iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_DISABLED, false);
+                tier.CurrentProvider.Items[(int)dsdbm_items_main.DsdbmTrunkedSelectorSettings].Fields[ui_dsdbm_main.DSDBM_16WAY_SELECTOR_ASSIGNMENT_TRUNKED].set_ValueLong(1, (int)iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_DISABLED);
             }
 
             var assignment3WayType = TierSupport.gobjLocalTier.TrunkedSelectors.Get3WayAssignmentType(tier.CurrentProvider);
             if (ThreeWaySelectorTypesRequiringUseWorkgroupUI.Contains(assignment3WayType))
             {
-                OnChange3WayAssignmentType(tier, iohp_portable3WayAssignment_t.iohp_portable3WayAssignmentUnassigned, false);
-                tier.CurrentProvider.Items[(int)dsdbm_items_main.DsdbmTrunkedSelectorSettings].Fields[ui_dsdbm_main.DSDBM_3WAY_SELECTOR_ASSIGNMENT_TRUNKED].set_ValueLong(1, (int)iohp_portable3WayAssignment_t.iohp_portable3WayAssignmentUnassigned);
+                OnChange3WayAssignmentType(tier, iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_DISABLED, false);
+                tier.CurrentProvider.Items[(int)dsdbm_items_main.DsdbmTrunkedSelectorSettings].Fields[ui_dsdbm_main.DSDBM_3WAY_SELECTOR_ASSIGNMENT_TRUNKED].set_ValueLong(1, (int)iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_DISABLED);
             }
         }
 
@@ -1550,13 +1549,13 @@ namespace TxDmr
                 var assignmentType3Way = (iohp_portable3WayAssignment_t)sourceSelectorSettings.Fields[ui_dsdbm_main.DSDBM_3WAY_SELECTOR_ASSIGNMENT].get_ValueLong(recNr);
                 if (ThreeWaySelectorTypesRequiringUseWorkgroupUI.Contains(assignmentType3Way))
                 {
-                    destSelectorSettings.Fields[ui_dsdbm_main.DSDBM_3WAY_SELECTOR_ASSIGNMENT].set_ValueLong(recNr, (int) iohp_portable3WayAssignment_t.iohp_portable3WayAssignmentUnassigned);
+                    destSelectorSettings.Fields[ui_dsdbm_main.DSDBM_3WAY_SELECTOR_ASSIGNMENT].set_ValueLong(recNr, (int) iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_DISABLED);
                 }
                 
                 var assignmentType16way = (iohp_portable16WayAssignment_t)sourceSelectorSettings.Fields[ui_dsdbm_main.DSDBM_16WAY_SELECTOR_ASSIGNMENT].get_ValueLong(recNr);
                 if (SixteenWaySelectorTypesRequiringUseWorkgroupUI.Contains(assignmentType16way))
                 {
-                    destSelectorSettings.Fields[ui_dsdbm_main.DSDBM_16WAY_SELECTOR_ASSIGNMENT].set_ValueLong(recNr, (int) iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentUnassigned);
+                    destSelectorSettings.Fields[ui_dsdbm_main.DSDBM_16WAY_SELECTOR_ASSIGNMENT].set_ValueLong(recNr, (int) iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_DISABLED);
                 }
             }
         }
@@ -1566,9 +1565,9 @@ namespace TxDmr
         /// </summary>
         private bool UsingZones(iohp_portable3WayAssignment_t threeWayAssignmentType, iohp_portable16WayAssignment_t sixteenWayAssignmentType)
         {
-            return sixteenWayAssignmentType == iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentZone ||
-                sixteenWayAssignmentType == iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentZoneWorkgroup ||
-                threeWayAssignmentType == iohp_portable3WayAssignment_t.iohp_portable3WayAssignmentZone;
+            return sixteenWayAssignmentType == iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_ZONES ||
+                sixteenWayAssignmentType == iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_ZONES_AND_WORKGROUPS ||
+                threeWayAssignmentType == iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_ZONES;
         }
 
         /// <summary>
@@ -1590,9 +1589,9 @@ namespace TxDmr
 
         private bool UsingWorkgroups(iohp_portable3WayAssignment_t threeWayAssignmentType, iohp_portable16WayAssignment_t sixteenWayAssignmentType)
         {
-            return sixteenWayAssignmentType == iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentWorkgroup ||
-                sixteenWayAssignmentType == iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentZoneWorkgroup ||
-                threeWayAssignmentType == iohp_portable3WayAssignment_t.iohp_portable3WayAssignmentWorkgroup;
+            return sixteenWayAssignmentType == iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_WORKGROUPS ||
+                sixteenWayAssignmentType == iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_ZONES_AND_WORKGROUPS ||
+                threeWayAssignmentType == iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_WORKGROUPS;
         }
 
         public virtual bool UsingWorkgroups(Iprovider provider)
@@ -1624,9 +1623,9 @@ namespace TxDmr
                     var recordNumber = destSelectorSettings.Fields[ui_dsdbm_main.DSDBM_SELECTOR_SETTINGS_TYPE].FindLong(1);
 
                     var assignment16Way = destSelectorSettings.Fields[ui_dsdbm_main.DSDBM_16WAY_SELECTOR_ASSIGNMENT];
-                    if (assignment16Way.get_ValueLong(recordNumber) == (int)iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentPresetTalkgroup)
+                    if (assignment16Way.get_ValueLong(recordNumber) == (int)iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_PRESETS)
                     {
-                        assignment16Way.set_ValueLong(recordNumber, (int) iohp_portable16WayAssignment_t.iohp_portable16WayAssignmentUnassigned);
+                        assignment16Way.set_ValueLong(recordNumber, (int) iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_DISABLED);
                     }
                 }
             }

@@ -2,7 +2,6 @@ using System;
 using System.Collections.Generic;
 using System.Linq;
 using System.Text;
-using BScreen;
 using Microsoft.VisualBasic;
 using Types;
 using XpaCore;
@@ -24,32 +23,32 @@ namespace TxDmr
             var rawItemsItem = provider.HeadPartition.Items[100];
 
             // Modify whether time/date is displayed for last dialled/incoming call
-            var displayValue = provider.Field[uiid].ValueLong;
+            var displayValue = provider.get_Field(uiid).get_ValueLong();
             // && binds tighter than ||, so this is true when the incoming-call display is off, or
             // when the dialled-call display is off, each for its own uiid. Any other uiid gives
             // false.
             var mptDisplayLastDiallingRadioCallIsOff = uiid == "DSDBM_MPT_DISPLAY_LAST_INCOMING_CALL" &&
-                                                       displayValue == (int)dsdbm_displayLastIncomingCall_t.dsdbm_displayLastIncomingCall_off ||
+                                                       displayValue == (int)dsdbm_displayLastDialledCall_t.DSDBM_DISPLAY_NEVER ||
                                                        uiid == "DSDBM_MPT_DISPLAY_LAST_DIALLED_CALL" &&
-                                                       displayValue == (int)dsdbm_displayLastDialledCall_t.dsdbm_displayLastDialledCall_off;
+                                                       displayValue == (int)dsdbm_displayLastDialledCall_t.DSDBM_DISPLAY_NEVER;
             // The PTT last-call flag can only be 1 while some PTT press call setup field is
             // enabled. Otherwise it is always forced to 0, whatever the display choice.
             if (IsPTTPressCallSetupEnabled(provider))
             {
                 // The MPT only shows the time if it is pressing PTT to see the details
                 // if the last call was a call received/made, the MPT will not show it using PTT 
-                rawItemsItem.Fields[pttLastCallFieldId].ValueLong = mptDisplayLastDiallingRadioCallIsOff ? 0 : 1;
+                rawItemsItem.Fields[pttLastCallFieldId].set_ValueLong(1, mptDisplayLastDiallingRadioCallIsOff ? 0 : 1);
             }
             else
             {
-                rawItemsItem.Fields[pttLastCallFieldId].ValueLong = 0;
+                rawItemsItem.Fields[pttLastCallFieldId].set_ValueLong(1, 0);
             }
 
             // We need to clear the date for last dialled, last incoming calls if the user chose not to show it
             if (mptDisplayLastDiallingRadioCallIsOff)
             {
                 var displayTimeOutputField = rawItemsItem.Fields[displayTimeFieldId];
-                displayTimeOutputField.ValueLong = displayTimeOutputField.DefaultValueLong;
+                displayTimeOutputField.set_ValueLong(1, displayTimeOutputField.DefaultValueLong);
             }
         }
         #endregion
@@ -62,10 +61,8 @@ namespace TxDmr
         public void EnablePttCallFieldsOnBackwardsCompatibility(Iprovider destProvider)
         {
             var rawItemsRecord = destProvider.HeadPartition.Items[100];
-            rawItemsRecord.Fields["DSDBM_MPT_PTT_LAST_DIALLED_CALL"].ValueLong = 
-                (int)dsdbm_pttLastDialledCall_t.dsdbm_pttLastDialledCall_enabled;
-            rawItemsRecord.Fields["DSDBM_MPT_PTT_LAST_INCOMING_CALL"].ValueLong = 
-                (int)dsdbm_pttLastIncomingCall_t.dsdbm_pttLastIncomingCall_enabled;
+            rawItemsRecord.Fields["DSDBM_MPT_PTT_LAST_DIALLED_CALL"].set_ValueLong(1, (int)dsdbm_pttLastDialledCall_t.dsdbm_pttLastDialledCall_enabled);
+            rawItemsRecord.Fields["DSDBM_MPT_PTT_LAST_INCOMING_CALL"].set_ValueLong(1, (int)dsdbm_pttLastIncomingCall_t.dsdbm_pttLastIncomingCall_enabled);
         }
         #endregion
 
@@ -78,7 +75,7 @@ namespace TxDmr
         public virtual bool ValidateIdleDisplayAgainstUseWorkgroupUiSetting(Itier tier, uichwm_mptIdleDisplay_t idleDisplay)
         {
             var item = tier.CurrentProvider.Items[148];
-            var useWorkgroupUi = item.Fields["DSDBM_MPT_USE_ZONE_WORKGROUP_UI"].ValueLong == (int)dsdbm_enable_t.dsdbm_enable_enabled;
+            var useWorkgroupUi = item.Fields["DSDBM_MPT_USE_ZONE_WORKGROUP_UI"].get_ValueLong() == (int)dsdbm_enable_t.DSDBM_ENABLED;
 
             if (useWorkgroupUi)
             {
@@ -129,7 +126,7 @@ namespace TxDmr
         public virtual bool UseWorkgroupUI(Iprovider provider)
         {
             var item = provider.Items[148];
-            return item.Fields["DSDBM_MPT_USE_ZONE_WORKGROUP_UI"].ValueLong == (int)dsdbm_enable_t.dsdbm_enable_enabled;
+            return item.Fields["DSDBM_MPT_USE_ZONE_WORKGROUP_UI"].get_ValueLong() == (int)dsdbm_enable_t.DSDBM_ENABLED;
         }
         #endregion
 
@@ -142,26 +139,26 @@ namespace TxDmr
         {
             // Reset the QAM item if it has a value which requires UseWorkGroup ui
             var rawItemsAccessMenuField = provider.HeadPartition.Items[100].Fields["DSDBM_MPT_QUICK_ACCESS_MENU"];
-            var rawItemsQuickAccessMenuValue = (uichwm_mptQuickAccessMenu_t)rawItemsAccessMenuField.ValueLong;
+            var rawItemsQuickAccessMenuValue = (uichwm_mptQuickAccessMenu_t)rawItemsAccessMenuField.get_ValueLong();
             // The quick access menu and left selector key sets come from KeySettings. The idle
             // display set is the local IdleOptionsDependentOnUseWorkgroupUI.
             if (TierSupport.gobjLocalTier.KeySettings.QuickAccessMenuItemsRequiringUseWorkgroupUI.Contains(rawItemsQuickAccessMenuValue))
             {
-                    rawItemsAccessMenuField.ResetToDefault();
+                    rawItemsAccessMenuField.ResetToDefault(1);
             }
 
             var rawItemsLeftSelectorKeyField = provider.HeadPartition.Items[100].Fields["DSDBM_MPT_LSK_ACCESS_MENU"];
-            var rawItemsLeftSelectorValue = (uichwm_mptLskAccessMenu_t)rawItemsLeftSelectorKeyField.ValueLong;
+            var rawItemsLeftSelectorValue = (uichwm_mptLskAccessMenu_t)rawItemsLeftSelectorKeyField.get_ValueLong();
             if (TierSupport.gobjLocalTier.KeySettings.LeftSelectorItemsRequiringUseWorkgroupUI.Contains(rawItemsLeftSelectorValue))
             {
-                    rawItemsLeftSelectorKeyField.ResetToDefault();
+                    rawItemsLeftSelectorKeyField.ResetToDefault(1);
             }
 
             var configGeneralItem = provider.Items[148];
             var rawItemsIdleDisplay = configGeneralItem.Fields["DSDBM_MPT_IDLE_DISPLAY"];
-            if(IdleOptionsDependentOnUseWorkgroupUI.Contains((uichwm_mptIdleDisplay_t)rawItemsIdleDisplay.ValueLong))
+            if(IdleOptionsDependentOnUseWorkgroupUI.Contains((uichwm_mptIdleDisplay_t)rawItemsIdleDisplay.get_ValueLong()))
             {
-                rawItemsIdleDisplay.ResetToDefault();
+                rawItemsIdleDisplay.ResetToDefault(1);
             }
         }
         #endregion
@@ -174,7 +171,7 @@ namespace TxDmr
         /// </summary>
         internal bool OnEnableUseWorkgroupUi(Itier tier)
         {
-            var schemeInUse = TierSupport.gobjLocalTier.FleetIdentity.DiallingSchemeInUse(tier.CurrentProvider, dsdbm_diallingScheme_t.dsdbm_diallingScheme_nokiaAnn);
+            var schemeInUse = TierSupport.gobjLocalTier.FleetIdentity.DiallingSchemeInUse(tier.CurrentProvider, dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_NOKIA_ANN);
             if (schemeInUse)
             {
                 tier.Messenger.MsgBox(Props.Resources.NokiaAnnNotSupportedWithUseWorkgroupUi, MsgBoxStyle.Exclamation);
@@ -195,15 +192,15 @@ namespace TxDmr
 
             var rawItemsLeftSelectorKeyField = tier.CurrentProvider.HeadPartition.Items[100]
             .Fields["DSDBM_MPT_LSK_ACCESS_MENU"];
-            var rawItemsLeftSelectorValue = (uichwm_mptLskAccessMenu_t) rawItemsLeftSelectorKeyField.ValueLong;
+            var rawItemsLeftSelectorValue = (uichwm_mptLskAccessMenu_t) rawItemsLeftSelectorKeyField.get_ValueLong();
             // Reset the raw item record if its option is about to be hidden due to UWUI
             if (rawItemsLeftSelectorValue == uichwm_mptLskAccessMenu_t.uichwm_mptLskAccessMenu_myWorkgroups)
             {
-                rawItemsLeftSelectorKeyField.ResetToDefault();
+                rawItemsLeftSelectorKeyField.ResetToDefault(1);
             }
 
             var configGeneralItem = tier.CurrentProvider.Items[148];
-            var rawItemsIdleDisplayValue = (uichwm_mptIdleDisplay_t)configGeneralItem.Fields["DSDBM_MPT_IDLE_DISPLAY"].ValueLong;
+            var rawItemsIdleDisplayValue = (uichwm_mptIdleDisplay_t)configGeneralItem.Fields["DSDBM_MPT_IDLE_DISPLAY"].get_ValueLong();
             /* 0053169
              * When the UWUI check box is selected, the Idle Display options that are hidden by it are reset.
              */
@@ -213,11 +210,11 @@ namespace TxDmr
                 // The value is set to root zone rather than the field default. Root zone is one of
                 // the options that require the workgroup UI, so it is valid once the UI is
                 // enabled.
-                configGeneralItem.Fields["DSDBM_MPT_IDLE_DISPLAY"].ValueLong = (int) uichwm_mptIdleDisplay_t.uichwm_mptIdleDisplay_rootZone;
+                configGeneralItem.Fields["DSDBM_MPT_IDLE_DISPLAY"].set_ValueLong(1, (int) uichwm_mptIdleDisplay_t.uichwm_mptIdleDisplay_rootZone);
             }
 
             var zoneSubscriptionsItem = tier.CurrentProvider.Items[1221];
-            zoneSubscriptionsItem.EmptyItem(includeDirty: true);
+            zoneSubscriptionsItem.EmptyItem(true);
 
             // 0056775 Refresh cached tier group numbers
             tier.Messenger.RefreshGridByUIID("DSDBM_MPT_GROUP_NUMBER");
@@ -227,7 +224,7 @@ namespace TxDmr
             tier.CurrentProvider.Items[2005].EmptyItem();
 
             var zoneworkgroupSubscriptions = tier.CurrentProvider.Items[121];
-            zoneworkgroupSubscriptions.EmptyItem(includeDirty: true);
+            zoneworkgroupSubscriptions.EmptyItem(true);
 
             // Selector assignments are adjusted only when item 220 exists.
             if (tier.CurrentProvider.Items.Exists(220))
@@ -274,7 +271,7 @@ namespace TxDmr
             tier.Messenger.RefreshGridByUIID("DSDBM_MPT_GROUP_NUMBER");
 
             var workGroupSubscriptionsItem = tier.CurrentProvider.Items[121];
-            workGroupSubscriptionsItem.EmptyItem(includeDirty: true);
+            workGroupSubscriptionsItem.EmptyItem(true);
 
             // Add new workgroup subscriptions for all networks, using the first scan group for each network other than the current one
             var networkIdTrackerItem = tier.CurrentProvider.Items[106];
@@ -302,23 +299,23 @@ namespace TxDmr
         {
             TierSupport.gobjLocalTier.MenuEdit.SetMenuItemState(tier.CurrentProvider,
                         189,
-                        dsdbm_enable_t.dsdbm_enable_disabled,
-                        dsdbm_items_head.dsdbm_items_head_mpt);
+                        dsdbm_enable_t.DSDBM_DISABLED,
+                        dsdbm_items_head.DSDBM_MENU_STRUCTURE_TRUNKED);
 
             TierSupport.gobjLocalTier.MenuEdit.SetMenuItemState(tier.CurrentProvider,
                         190,
-                        dsdbm_enable_t.dsdbm_enable_disabled,
-                        dsdbm_items_head.dsdbm_items_head_mpt);
+                        dsdbm_enable_t.DSDBM_DISABLED,
+                        dsdbm_items_head.DSDBM_MENU_STRUCTURE_TRUNKED);
 
             TierSupport.gobjLocalTier.MenuEdit.SetMenuItemState(tier.CurrentProvider,
                         191,
-                        dsdbm_enable_t.dsdbm_enable_disabled,
-                        dsdbm_items_head.dsdbm_items_head_mpt);
+                        dsdbm_enable_t.DSDBM_DISABLED,
+                        dsdbm_items_head.DSDBM_MENU_STRUCTURE_TRUNKED);
 
             TierSupport.gobjLocalTier.MenuEdit.SetMenuItemState(tier.CurrentProvider,
                         200,
-                        dsdbm_enable_t.dsdbm_enable_disabled,
-                        dsdbm_items_head.dsdbm_items_head_mpt);
+                        dsdbm_enable_t.DSDBM_DISABLED,
+                        dsdbm_items_head.DSDBM_MENU_STRUCTURE_TRUNKED);
         }
         #endregion
 
@@ -358,7 +355,7 @@ namespace TxDmr
             UpdateGroupSubscriptionsOnDisableWorkgroupUi(tier);
 
             var mptGroupSubscriptions = tier.CurrentProvider.Items[2010];
-            mptGroupSubscriptions.EmptyItem(includeDirty: true);
+            mptGroupSubscriptions.EmptyItem(true);
 
             // 0052939: If the zones and workgroups are to be cleared due to a change in UseWorkgroupUI, the Workgroup/Scan Groups must also be cleared
             tier.Messenger.RefreshGridByUIID("DSDBM_GROUP_MEMBERSHIP_ZONE_NAME");
@@ -387,9 +384,8 @@ namespace TxDmr
             }
 
             // zone lists - qa 31179
-            Predicate<int> keysToReset = key =>
-                                   key == 80 || key == 82 ||
-                                   key == 83 || key == 81;
+            pcapps_functionKey_t[] keysToReset = { (pcapps_functionKey_t)80, (pcapps_functionKey_t)82,
+                                                   (pcapps_functionKey_t)83, (pcapps_functionKey_t)81 };
             
             ((FunctionKeys)TierSupport.gobjLocalTier.KeySettings).ResetFunctionKeysToNone(tier.CurrentProvider, keysToReset);
 
@@ -421,7 +417,7 @@ namespace TxDmr
         public bool OnChangeUseWorkgroupUI(Itier tier, int useWorkgroupUI)
         {
             // transition from disabled to enabled
-            if (useWorkgroupUI == (int)dsdbm_enable_t.dsdbm_enable_enabled)
+            if (useWorkgroupUI == (int)dsdbm_enable_t.DSDBM_ENABLED)
             {
                 return OnEnableUseWorkgroupUi(tier);
             }
@@ -438,10 +434,10 @@ namespace TxDmr
 
             // The raw stored values are compared directly. An idle display of 8 together with the
             // use-workgroup field equal to 1 is replaced by the field default.
-            if (configGeneralItem.Fields["DSDBM_MPT_IDLE_DISPLAY"].ValueLong == 8 &&
-                configGeneralItem.Fields["DSDBM_MPT_USE_ZONE_WORKGROUP_UI"].ValueLong == 1)
+            if (configGeneralItem.Fields["DSDBM_MPT_IDLE_DISPLAY"].get_ValueLong() == 8 &&
+                configGeneralItem.Fields["DSDBM_MPT_USE_ZONE_WORKGROUP_UI"].get_ValueLong() == 1)
             {
-                configGeneralItem.Fields["DSDBM_MPT_IDLE_DISPLAY"].ValueLong = configGeneralItem.Fields["DSDBM_MPT_IDLE_DISPLAY"].DefaultValueLong;
+                configGeneralItem.Fields["DSDBM_MPT_IDLE_DISPLAY"].set_ValueLong(1, configGeneralItem.Fields["DSDBM_MPT_IDLE_DISPLAY"].DefaultValueLong);
             }
         }
         #endregion
@@ -462,10 +458,10 @@ namespace TxDmr
             var globalSettingsItem = tier.CurrentProvider.Items[148];
             // See QA #30635 
             var lastDialledCallDisplayField = globalItem.Fields["DSDBM_MPT_DISPLAY_LAST_DIALLED_CALL"];
-            var lastDialledCallDisplayValue = (dsdbm_displayLastDialledCall_t)lastDialledCallDisplayField.ValueLong;
+            var lastDialledCallDisplayValue = (dsdbm_displayLastDialledCall_t)lastDialledCallDisplayField.get_ValueLong();
             // The restriction applies only while the dialled-call display is set to PTT call. Any
             // other setting accepts every idle display value.
-            if (lastDialledCallDisplayValue != dsdbm_displayLastDialledCall_t.dsdbm_displayLastDialledCall_pttCall)
+            if (lastDialledCallDisplayValue != dsdbm_displayLastDialledCall_t.DSDBM_DISPLAY_ON_PTT)
             {
                 return true;
             }
@@ -481,8 +477,8 @@ namespace TxDmr
                 // The message lists only off and on as alternatives, because PTT call is the
                 // setting that conflicts with the chosen idle display.
                 sb.AppendLine(string.Format(Props.Resources.ToSet_To__MustBeSetToOneOf, idleDisplayFieldLabel, promptDisplayIdleValueString, lastDialledCallDisplayFieldLabel));
-                sb.AppendLine(lastDialledCallDisplayField.GetEnumString((int) dsdbm_displayLastDialledCall_t.dsdbm_displayLastDialledCall_off));
-                sb.AppendLine(lastDialledCallDisplayField.GetEnumString((int)dsdbm_displayLastDialledCall_t.dsdbm_displayLastDialledCall_on));
+                sb.AppendLine(lastDialledCallDisplayField.GetEnumString((int) dsdbm_displayLastDialledCall_t.DSDBM_DISPLAY_NEVER));
+                sb.AppendLine(lastDialledCallDisplayField.GetEnumString((int)dsdbm_displayLastDialledCall_t.DSDBM_DISPLAY_IMMEDIATELY));
                 tier.Messenger.MsgBox(sb.ToString(), MsgBoxStyle.Exclamation);
                 return false;
             }
@@ -499,7 +495,7 @@ namespace TxDmr
         public bool ValidatePttLastCallField(Itier tier, dsdbm_enable_t value)
         {
             //  We need to ensure the PTT Press call setup is enabled before using the Ptt last dialled/Incoming call
-            if (value == dsdbm_enable_t.dsdbm_enable_enabled & !IsPTTPressCallSetupEnabled(tier.CurrentProvider))
+            if (value == dsdbm_enable_t.DSDBM_ENABLED & !IsPTTPressCallSetupEnabled(tier.CurrentProvider))
             {
                 tier.Messenger.MsgBox(Props.Resources.YouMustEnablePttPressCallSetupForMicPttOrExternalPtt, MsgBoxStyle.Exclamation);
                 return false;
@@ -535,12 +531,12 @@ namespace TxDmr
             var configGeneralItem = tier.CurrentProvider.Items[148];
 
             // First check: Display last dialled Call On PTT
-            if (value != dsdbm_displayLastDialledCall_t.dsdbm_displayLastDialledCall_pttCall)
+            if (value != dsdbm_displayLastDialledCall_t.DSDBM_DISPLAY_ON_PTT)
             {
                 return true;
             }
             var displayLastDialledCallFieldName = tier.Messenger.GetFieldLabel("DSDBM_MPT_DISPLAY_LAST_DIALLED_CALL");
-            var displayLastDialledCallPttEnumString = globalItem.Fields["DSDBM_MPT_DISPLAY_LAST_DIALLED_CALL"].GetEnumString((int)dsdbm_displayLastDialledCall_t.dsdbm_displayLastDialledCall_pttCall);
+            var displayLastDialledCallPttEnumString = globalItem.Fields["DSDBM_MPT_DISPLAY_LAST_DIALLED_CALL"].GetEnumString((int)dsdbm_displayLastDialledCall_t.DSDBM_DISPLAY_ON_PTT);
 
             if (!IsPTTPressCallSetupEnabled(tier.CurrentProvider))
             {
@@ -553,7 +549,7 @@ namespace TxDmr
 
             // Second Check: are the Idle Display Options valid
             var idleDisplayField = configGeneralItem.Fields["DSDBM_MPT_IDLE_DISPLAY"];
-            var idleDisplayValue = (uichwm_mptIdleDisplay_t)idleDisplayField.ValueLong;
+            var idleDisplayValue = (uichwm_mptIdleDisplay_t)idleDisplayField.get_ValueLong();
 
             if (!LastDialledCallOnPTT_AllowedIdleDisplayValues.Contains(idleDisplayValue))
             {
@@ -596,16 +592,16 @@ namespace TxDmr
         {
             var globalItem = tier.CurrentProvider.HeadPartition.Items[100];
             var displayLastDialledCallField = globalItem.Fields["DSDBM_MPT_DISPLAY_LAST_DIALLED_CALL"];
-            var displayLastDialledCallValue = (dsdbm_displayLastDialledCall_t)displayLastDialledCallField.ValueLong;
+            var displayLastDialledCallValue = (dsdbm_displayLastDialledCall_t)displayLastDialledCallField.get_ValueLong();
 
-            if (displayLastDialledCallValue == dsdbm_displayLastDialledCall_t.dsdbm_displayLastDialledCall_pttCall)
+            if (displayLastDialledCallValue == dsdbm_displayLastDialledCall_t.DSDBM_DISPLAY_ON_PTT)
             {
                 tier.Messenger.MsgBox(Props.Resources.CannotDisablePttPressCallSetupWhenDisplayLastDialedCallIsOnPtt,MsgBoxStyle.Exclamation);
                 return false;
             }
 
-            if (globalItem.Fields["DSDBM_MPT_PTT_LAST_DIALLED_CALL"].ValueLong == (int)dsdbm_pttLastDialledCall_t.dsdbm_pttLastDialledCall_enabled ||
-                globalItem.Fields["DSDBM_MPT_PTT_LAST_INCOMING_CALL"].ValueLong == (int)dsdbm_pttLastIncomingCall_t.dsdbm_pttLastIncomingCall_enabled)
+            if (globalItem.Fields["DSDBM_MPT_PTT_LAST_DIALLED_CALL"].get_ValueLong() == (int)dsdbm_pttLastDialledCall_t.dsdbm_pttLastDialledCall_enabled ||
+                globalItem.Fields["DSDBM_MPT_PTT_LAST_INCOMING_CALL"].get_ValueLong() == (int)dsdbm_pttLastIncomingCall_t.dsdbm_pttLastIncomingCall_enabled)
             {
                 var warningMessage = Props.Resources.DisablingAllPTTPressCallSetupFieldsWillAlsoClearTheSettingsForPTTLastDialedCallAndPTTLastIncomingCall;
                 // The extra string of two newlines is passed as a formatting argument to the
@@ -615,8 +611,8 @@ namespace TxDmr
                     return false;
                 }   
 
-                globalItem.Fields["DSDBM_MPT_PTT_LAST_DIALLED_CALL"].ValueLong = (int)dsdbm_pttLastDialledCall_t.dsdbm_pttLastDialledCall_disabled;
-                globalItem.Fields["DSDBM_MPT_PTT_LAST_INCOMING_CALL"].ValueLong = (int)dsdbm_pttLastIncomingCall_t.dsdbm_pttLastIncomingCall_disabled;
+                globalItem.Fields["DSDBM_MPT_PTT_LAST_DIALLED_CALL"].set_ValueLong(1, (int)dsdbm_pttLastDialledCall_t.dsdbm_pttLastDialledCall_disabled);
+                globalItem.Fields["DSDBM_MPT_PTT_LAST_INCOMING_CALL"].set_ValueLong(1, (int)dsdbm_pttLastIncomingCall_t.dsdbm_pttLastIncomingCall_disabled);
             }
 
             return true;
@@ -669,15 +665,15 @@ namespace TxDmr
                 // change is seen as disabled.
                 if (fieldname == uiid)
                 {
-                    if (value == dsdbm_enable_t.dsdbm_enable_enabled)
+                    if (value == dsdbm_enable_t.DSDBM_ENABLED)
                     {
                         return true;
                     }
                     continue;
                 }
 
-                var field = provider.Field[fieldname];
-                if (field.ValueLong == (int) dsdbm_enable_t.dsdbm_enable_enabled)
+                var field = provider.get_Field(fieldname);
+                if (field.get_ValueLong() == (int) dsdbm_enable_t.DSDBM_ENABLED)
                 {
                     return true;
                 }
@@ -711,8 +707,8 @@ namespace TxDmr
             if (!needToEnforceRestrictions)
             {
                 var globalItem = targetProvider.HeadPartition.Items[100];
-                globalItem.Fields["DSDBM_MPT_PTT_LAST_DIALLED_CALL"].ValueLong = (int)dsdbm_pttLastDialledCall_t.dsdbm_pttLastDialledCall_disabled;
-                globalItem.Fields["DSDBM_MPT_PTT_LAST_INCOMING_CALL"].ValueLong = (int)dsdbm_pttLastIncomingCall_t.dsdbm_pttLastIncomingCall_disabled;
+                globalItem.Fields["DSDBM_MPT_PTT_LAST_DIALLED_CALL"].set_ValueLong(1, (int)dsdbm_pttLastDialledCall_t.dsdbm_pttLastDialledCall_disabled);
+                globalItem.Fields["DSDBM_MPT_PTT_LAST_INCOMING_CALL"].set_ValueLong(1, (int)dsdbm_pttLastIncomingCall_t.dsdbm_pttLastIncomingCall_disabled);
             }
         }
         #endregion
@@ -731,19 +727,19 @@ namespace TxDmr
                 //which did not go into the full TX 9.2.0 release.
                 var mptDisplayLskField = destProvider.HeadPartition.Items[100]
                     .Fields["DSDBM_MPT_LSK_ACCESS_MENU"];
-                if (mptDisplayLskField.ValueLong ==
+                if (mptDisplayLskField.get_ValueLong() ==
                     (int) uichwm_mptLskAccessMenu_t.uichwm_mptLskAccessMenu_myWorkGroups_unneeded)
                 {
-                    mptDisplayLskField.ValueLong = (int) uichwm_mptLskAccessMenu_t.uichwm_mptLskAccessMenu_myWorkgroups;
+                    mptDisplayLskField.set_ValueLong(1, (int) uichwm_mptLskAccessMenu_t.uichwm_mptLskAccessMenu_myWorkgroups);
                 }
 
                 // Console Tx 9.2.0 QA #21961 fixed misplaced changes.  This roll back is only applied to radios not upgrading to 9.2.0
                 // If a previously upgraded database value is the default, it will not change on upgrade.
                 var idleDisplayRecord = destProvider.Items[148];
-                if (idleDisplayRecord.Fields["DSDBM_MPT_IDLE_DISPLAY"].ValueLong ==
+                if (idleDisplayRecord.Fields["DSDBM_MPT_IDLE_DISPLAY"].get_ValueLong() ==
                         (int) uichwm_mptIdleDisplay_t.uichwm_mptIdleDisplay_future_scanGroups)
                 {
-                    idleDisplayRecord.Fields["DSDBM_MPT_IDLE_DISPLAY"].ValueLong = (int) uichwm_mptIdleDisplay_t.uichwm_mptIdleDisplay_scanGroupName;
+                    idleDisplayRecord.Fields["DSDBM_MPT_IDLE_DISPLAY"].set_ValueLong(1, (int) uichwm_mptIdleDisplay_t.uichwm_mptIdleDisplay_scanGroupName);
                 }
             }
         }
@@ -761,15 +757,15 @@ namespace TxDmr
             {
                 var mptDisplayLskField = destProvider.HeadPartition.Items[100]
                     .Fields["DSDBM_MPT_LSK_ACCESS_MENU"];
-                if (mptDisplayLskField.ValueLong == (int)uichwm_mptLskAccessMenu_t.uichwm_mptLskAccessMenu_myWorkgroups)
+                if (mptDisplayLskField.get_ValueLong() == (int)uichwm_mptLskAccessMenu_t.uichwm_mptLskAccessMenu_myWorkgroups)
                 {
-                    mptDisplayLskField.ValueLong = (int)uichwm_mptLskAccessMenu_t.uichwm_mptLskAccessMenu_myWorkGroups_unneeded;
+                    mptDisplayLskField.set_ValueLong(1, (int)uichwm_mptLskAccessMenu_t.uichwm_mptLskAccessMenu_myWorkGroups_unneeded);
                 }
 
                 var idleDisplayRecord = destProvider.Items[148];
-                if (idleDisplayRecord.Fields["DSDBM_MPT_IDLE_DISPLAY"].ValueLong == (int)uichwm_mptIdleDisplay_t.uichwm_mptIdleDisplay_scanGroupName)
+                if (idleDisplayRecord.Fields["DSDBM_MPT_IDLE_DISPLAY"].get_ValueLong() == (int)uichwm_mptIdleDisplay_t.uichwm_mptIdleDisplay_scanGroupName)
                 {
-                    idleDisplayRecord.Fields["DSDBM_MPT_IDLE_DISPLAY"].ValueLong = (int)uichwm_mptIdleDisplay_t.uichwm_mptIdleDisplay_future_scanGroups;
+                    idleDisplayRecord.Fields["DSDBM_MPT_IDLE_DISPLAY"].set_ValueLong(1, (int)uichwm_mptIdleDisplay_t.uichwm_mptIdleDisplay_future_scanGroups);
                 }
             }
         }
@@ -794,21 +790,21 @@ namespace TxDmr
                 // With the workgroup UI on, the custom label from item 38 is used. Otherwise the
                 // menu's default string for the label id is used.
                 stringField.set_ValueString(workgroupSetupIndex, UseWorkgroupUI(provider)
-                   ? customisableWorkgroupMenuItems.Fields["DSDBM_CUSTOM_WORKGROUPS_MENU_LABEL_WORKGROUP_SETUP"].ValueString
+                   ? customisableWorkgroupMenuItems.Fields["DSDBM_CUSTOM_WORKGROUPS_MENU_LABEL_WORKGROUP_SETUP"].get_ValueString()
                    : TierSupport.gobjLocalTier.MenuEdit.GetDefaultStringForLabelId(provider, uichwm_menuLabelId_t.uichwm_menuLabelId_workgroupSetup));
             }
 
             if (workgroupSelectIndex > 0)
             {
                 stringField.set_ValueString(workgroupSelectIndex, UseWorkgroupUI(provider)
-                    ? customisableWorkgroupMenuItems.Fields["DSDBM_CUSTOM_WORKGROUPS_MENU_LABEL_MY_WORKGROUPS"].ValueString
+                    ? customisableWorkgroupMenuItems.Fields["DSDBM_CUSTOM_WORKGROUPS_MENU_LABEL_MY_WORKGROUPS"].get_ValueString()
                     : TierSupport.gobjLocalTier.MenuEdit.GetDefaultStringForLabelId(provider, uichwm_menuLabelId_t.uichwm_menuLabelId_myWorkgroups));
             }
             // Menu item 192 and function key action 84 are disabled whichever way the workgroup UI
             // is set.
-            TierSupport.gobjLocalTier.MenuEdit.SetMenuItemState(provider, 192, dsdbm_enable_t.dsdbm_enable_disabled, dsdbm_items_head.dsdbm_items_head_mpt);
+            TierSupport.gobjLocalTier.MenuEdit.SetMenuItemState(provider, 192, dsdbm_enable_t.DSDBM_DISABLED, dsdbm_items_head.DSDBM_MENU_STRUCTURE_TRUNKED);
 
-            ((FunctionKeys)TierSupport.gobjLocalTier.KeySettings).ResetFunctionKeyActionToNone(provider, 84);
+            ((FunctionKeys)TierSupport.gobjLocalTier.KeySettings).ResetFunctionKeysToNone(provider, (pcapps_functionKey_t)84);
         }
         #endregion
     }

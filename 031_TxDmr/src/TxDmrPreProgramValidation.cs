@@ -116,8 +116,8 @@ namespace TxDmr
             // profile record exists.
             if (tier.CurrentProvider.Items[DsdbmItems.DsdbmProfileGps].RecordCount > 0)
             {
-              if (TierSupport.gobjLocalTier.KeySettings.IsFunctionAssignedToTrunkedKey(tier.CurrentProvider, (pcapps_mptFunctionKey_t)KeysEnumDef.keyTypeNext, "") ||
-                  TierSupport.gobjLocalTier.KeySettings.IsFunctionAssignedToTrunkedKey(tier.CurrentProvider, (pcapps_mptFunctionKey_t)KeysEnumDef.keyTypeLastCall, "") ||
+              if (TierSupport.gobjLocalTier.KeySettings.IsFunctionAssignedToMptOrDmrTrunkedKey(tier.CurrentProvider, (pcapps_functionKey_t)KeysEnumDef.keyTypeNext) ||
+                  TierSupport.gobjLocalTier.KeySettings.IsFunctionAssignedToMptOrDmrTrunkedKey(tier.CurrentProvider, (pcapps_functionKey_t)KeysEnumDef.keyTypeLastCall) ||
                   TierSupport.gobjLocalTier.MenuEdit.IsMenuActionEnabled(tier.CurrentProvider,
                                                                          (dsdbm_items_head)DsdbmItems.DsdbmPreMptMenuTabsHead,
                                                                          2,
@@ -139,9 +139,9 @@ namespace TxDmr
                   mptParams.Fields[DsdbmFields.DsdbmMptAvlSdmPoll].get_ValueLong(r) == 1) ||
                 gpsSettings.Fields[DsdbmFields.DsdbmUtmEnabled].get_ValueLong(1) == 1 ||
                 TierSupport.gobjLocalTier.KeySettings.IsFunctionAssignedToKey(tier.CurrentProvider,
-                                                                              (pcapps_functionKey_t)KeysEnumDef.keyTypeNext, "") ||
+                                                                              (pcapps_functionKey_t)KeysEnumDef.keyTypeNext) ||
                 TierSupport.gobjLocalTier.KeySettings.IsFunctionAssignedToKey(tier.CurrentProvider,
-                                                                              (pcapps_functionKey_t)KeysEnumDef.keyTypeStatus, "") ||
+                                                                              (pcapps_functionKey_t)KeysEnumDef.keyTypeStatus) ||
                 TierSupport.gobjLocalTier.MenuEdit.IsMenuActionEnabled(tier.CurrentProvider,
                                                                        (dsdbm_items_head)DsdbmItems.DsdbmMenuTabsHead,
                                                                        1,
@@ -184,10 +184,10 @@ namespace TxDmr
                                                                      1,
                                                                      (uichwm_menuActionId_t)DsdbmItems.DsdbmMenuSettingsEdit,
                                                                      (uichwm_menuActionId_t)MenuEnumDef.eActionBluetoothState);
-            bool fkacl = TierSupport.gobjLocalTier.KeySettings.IsFunctionAssignedToConventionalKey(tier.CurrentProvider,
-                                                                                  (pcapps_functionKey_t)KeysEnumDef.keyTypeButtonA, "");
-            bool fkactr = TierSupport.gobjLocalTier.KeySettings.IsFunctionAssignedToTrunkedKey(tier.CurrentProvider,
-                                                                            (pcapps_mptFunctionKey_t)KeysEnumDef.keyTypeButtonA, "");
+            bool fkacl = TierSupport.gobjLocalTier.KeySettings.IsFunctionAssignedToConventionalOrP25Key(tier.CurrentProvider,
+                                                                                  (pcapps_functionKey_t)KeysEnumDef.keyTypeButtonA);
+            bool fkactr = TierSupport.gobjLocalTier.KeySettings.IsFunctionAssignedToMptOrDmrTrunkedKey(tier.CurrentProvider,
+                                                                            (pcapps_functionKey_t)KeysEnumDef.keyTypeButtonA);
             bool spstp = tier.CurrentProvider.Items[DsdbmItems.DsdbmProfileGps].RecordCount > 0;
             if (meme || fkacl ||
                 (spstp && (meuge || fkactr)) || TierSupport.gobjLocalTier.Bluetooth.IsBluetoothEnabled(tier.CurrentProvider))

@@ -19,7 +19,7 @@ namespace TxDmr
     /// <summary>
     /// Custom key labels come from the DMR key settings of the given provider.
     /// </summary>
-    protected override IEnumerable<CommonTier.CustomLabelCombination> GetCustomLabelCombinations(Iprovider provider)
+    protected override IEnumerable<XpaCore.CommonTier.CustomLabelCombination> GetCustomLabelCombinations(Iprovider provider)
     {
       return TierSupport.gobjLocalTier.KeySettings.DmrCustomLabelPairsVirtual(provider);
     }

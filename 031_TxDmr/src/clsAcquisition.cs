@@ -146,16 +146,16 @@ namespace TxDmr
             {
                 switch ((dsdbm_dmrNetworkModel_t)lngDmrModel)
                 {
-                    case dsdbm_dmrNetworkModel_t.dsdbm_dmrConventional:
+                    case dsdbm_dmrNetworkModel_t.DSDBM_TINY:
                         blnFunctionRet = ValidateMaximum(objTier, strUIID, strDependentFields, 7, lngAcqAuthCode, strSourceDependentField);
                         break;
-                    case dsdbm_dmrNetworkModel_t.dsdbm_dmrRegional:
+                    case dsdbm_dmrNetworkModel_t.DSDBM_SMALL:
                         blnFunctionRet = ValidateMaximum(objTier, strUIID, strDependentFields, 31, lngAcqAuthCode, strSourceDependentField);
                         break;
-                    case dsdbm_dmrNetworkModel_t.dsdbm_dmrExtendedLa:
+                    case dsdbm_dmrNetworkModel_t.DSDBM_LARGE:
                         blnFunctionRet = ValidateMaximum(objTier, strUIID, strDependentFields, 255, lngAcqAuthCode, strSourceDependentField);
                         break;
-                    case dsdbm_dmrNetworkModel_t.dsdbm_dmrSingleHop:
+                    case dsdbm_dmrNetworkModel_t.DSDBM_HUGE:
                         blnFunctionRet = ValidateMaximum(objTier, strUIID, strDependentFields, 1023, lngAcqAuthCode, strSourceDependentField);
                         break;
                 }
@@ -187,16 +187,16 @@ namespace TxDmr
 
             switch ((dsdbm_dmrNetworkModel_t)lngDmrModel)
             {
-                case dsdbm_dmrNetworkModel_t.dsdbm_dmrConventional:
+                case dsdbm_dmrNetworkModel_t.DSDBM_TINY:
                     blnFunctionRet = ValidateMaximum(objTier, strUIID, "DMR Model", 3, lngNewValue, strSourceDependentField);
                     break;
-                case dsdbm_dmrNetworkModel_t.dsdbm_dmrRegional:
+                case dsdbm_dmrNetworkModel_t.DSDBM_SMALL:
                     blnFunctionRet = ValidateMaximum(objTier, strUIID, "DMR Model", 5, lngNewValue, strSourceDependentField);
                     break;
-                case dsdbm_dmrNetworkModel_t.dsdbm_dmrExtendedLa:
+                case dsdbm_dmrNetworkModel_t.DSDBM_LARGE:
                     blnFunctionRet = ValidateMaximum(objTier, strUIID, "DMR Model", 8, lngNewValue, strSourceDependentField);
                     break;
-                case dsdbm_dmrNetworkModel_t.dsdbm_dmrSingleHop:
+                case dsdbm_dmrNetworkModel_t.DSDBM_HUGE:
                     blnFunctionRet = ValidateMaximum(objTier, strUIID, "DMR Model", 10, lngNewValue, strSourceDependentField);
                     break;
             }

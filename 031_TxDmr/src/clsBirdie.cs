@@ -2,6 +2,7 @@ using System;
 using Types;
 using XpaCore;
 using T8200;
+using T9000;
 
 namespace TxDmr
 {
@@ -17,11 +18,11 @@ namespace TxDmr
             IdbItem channelItem = provider.Items[5];
             bool isBirdieChannel = CalcIsBirdieChannel(Convert.ToDouble(channelItem.Fields["ChannelRxFreqUI"].get_ValueString(recordNr)), band);
             bool enableBirdieChannel = (channelItem.Fields["DSDBM_CHANNEL_TOGGLE_BIRDIE_CHANNEL"].get_ValueLong(recordNr) == 1);
-            dsdbm_enable_t isBirdieEnum = dsdbm_enable_t.dsdbm_disable;
+            dsdbm_enable_t isBirdieEnum = dsdbm_enable_t.DSDBM_DISABLED;
 
             if (enableBirdieChannel ^ isBirdieChannel)
             {
-                isBirdieEnum = dsdbm_enable_t.dsdbm_enable;
+                isBirdieEnum = dsdbm_enable_t.DSDBM_ENABLED;
             }
 
             channelItem.Fields["IsBirdieChannel"].set_ValueLong(recordNr, (int)isBirdieEnum);

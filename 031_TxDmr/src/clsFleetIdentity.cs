@@ -33,7 +33,7 @@ namespace TxDmr
         {
 
             // Check if scheme is set to MPT1327, if it is we always need to empty the prefix 
-            if (value == (int)dsdbm_diallingScheme_t.dsdbmMPT1327DiallingScheme)
+            if (value == (int)dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_MPT1327)
             {
                 
                 // Selecting MPT1327 always clears this network's fleet number prefix to 0. Other
@@ -194,7 +194,7 @@ namespace TxDmr
 
             // Find the networks that use the MPT1327 dialling scheme.
             //
-            int[] diallingSchemeIndexes = dbItemMptNetwork.Fields["DSDBM_MPT_DIALLING_SCHEME"].FindMatchesLong((int)dsdbm_diallingScheme_t.dsdbmMPT1327DiallingScheme);
+            int[] diallingSchemeIndexes = dbItemMptNetwork.Fields["DSDBM_MPT_DIALLING_SCHEME"].FindMatchesLong((int)dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_MPT1327);
 
             // Using values from the fleet tables verify that each network's fleet
             // works inside the fleet structure.
@@ -250,7 +250,7 @@ namespace TxDmr
         public bool ValidateDiallingSchemeForWorkGroupAssignments(Itier tier, int diallingSchemeValue)
         {
             bool useWorkgroup = false;
-            int[] elementTypes = { (int)uimpdm_matrixElementType_t.uimpdmTalkgroup, (int)uimpdm_matrixElementType_t.uimpdmIndividual };
+            int[] elementTypes = { (int)uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_GROUP, (int)uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_INDIVIDUAL };
             Iprovider provider = tier.CurrentProvider;
 
             // Retrieve current network
@@ -275,7 +275,7 @@ namespace TxDmr
 
 
             // ETSI is refused outright while workgroups are in use.
-            if (diallingSchemeValue == (int)dsdbm_diallingScheme_t.dsdbmETSIDiallingScheme & useWorkgroup)
+            if (diallingSchemeValue == (int)dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_CPSX & useWorkgroup)
             {
                 tier.Messenger.MsgBox(Properties.Resources.YouMustDisableUseWorkgroupUiBeforeThisDiallingSchemeCanBeUsed, MsgBoxStyle.Exclamation);
                 return false;
@@ -285,7 +285,7 @@ namespace TxDmr
             // Don't pop up message if currently MPT1327 and selection passed in is none
             //************************************************************************************
 
-            if ((provider.get_Field("DSDBM_MPT_DIALLING_SCHEME").get_ValueLong(iNetworkRecordNr) == (int)dsdbm_diallingScheme_t.dsdbmMPT1327DiallingScheme) && (diallingSchemeValue == (int)dsdbm_diallingScheme_t.dsdbmNoDiallingScheme))
+            if ((provider.get_Field("DSDBM_MPT_DIALLING_SCHEME").get_ValueLong(iNetworkRecordNr) == (int)dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_MPT1327) && (diallingSchemeValue == (int)dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_PRESETS))
             {
                 return true;
             }
@@ -306,7 +306,7 @@ namespace TxDmr
 
                 // Only a change from no scheme to MPT1327 asks to delete existing talkgroup and
                 // individual assignments. Any other change passes.
-                if (existingDiallingScheme == dsdbm_diallingScheme_t.dsdbmNoDiallingScheme && diallingSchemeValue == (int)dsdbm_diallingScheme_t.dsdbmMPT1327DiallingScheme)
+                if (existingDiallingScheme == dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_PRESETS && diallingSchemeValue == (int)dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_MPT1327)
                 {
                     string additionalMessage = null;
                     additionalMessage = string.Format(Properties.Resources.ChangingDiallingSchemeWillDeleteAnyIndividualOrGroupAssignments, Environment.NewLine);
@@ -349,28 +349,28 @@ namespace TxDmr
             IdbField diallingSchemeField = provider.Items[115].Fields["DSDBM_MPT_DIALLING_SCHEME"];
 
             // Is dialling scheme mpt1327?
-            if (diallingSchemeField.get_ValueLong(networkIndex) != (int)dsdbm_diallingScheme_t.dsdbmMPT1327DiallingScheme)
+            if (diallingSchemeField.get_ValueLong(networkIndex) != (int)dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_MPT1327)
             {
                 return true; // No todo lists....Phew
             }
 
-            IdbField prefixStartField = fleetStructure.get_GetAField("DSDBM_MPT1327_PREFIX_START");
-            IdbField prefixStopField = fleetStructure.get_GetAField("DSDBM_MPT1327_PREFIX_STOP");
-            IdbField individualLowField = fleetStructure.get_GetAField("DSDBM_MPT1327_IND_LOW");
-            IdbField individualHighField = fleetStructure.get_GetAField("DSDBM_MPT1327_IND_HIGH");
-            IdbField groupLowField = fleetStructure.get_GetAField("DSDBM_VIRTUAL_MPT1327_GRP_LOW");
-            IdbField groupHighField = fleetStructure.get_GetAField("DSDBM_VIRTUAL_MPT1327_GRP_HIGH");
+            IdbField prefixStartField = fleetStructure["DSDBM_MPT1327_PREFIX_START"];
+            IdbField prefixStopField = fleetStructure["DSDBM_MPT1327_PREFIX_STOP"];
+            IdbField individualLowField = fleetStructure["DSDBM_MPT1327_IND_LOW"];
+            IdbField individualHighField = fleetStructure["DSDBM_MPT1327_IND_HIGH"];
+            IdbField groupLowField = fleetStructure["DSDBM_VIRTUAL_MPT1327_GRP_LOW"];
+            IdbField groupHighField = fleetStructure["DSDBM_VIRTUAL_MPT1327_GRP_HIGH"];
 
-            IdbField matrixNetworkIdField = dbItemMatrix.get_GetAField("DSDBM_MATRIX_NETWORK_ID");
-            IdbField matrixElementTypeField = dbItemMatrix.get_GetAField("DSDBM_MATRIX_ELEMENT_TYPE");
-            IdbField assignmentPrefixField = dbItemMatrix.get_GetAField("DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_TALKGROUP_INDIVIDUAL_PREFIX");
-            IdbField assignmentIdentField = dbItemMatrix.get_GetAField("DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_TALKGROUP_INDIVIDUAL_IDENT");
-            IdbField assignmentZoneNameField = dbItemMatrix.get_GetAField("DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_ZONE_NAME");
-            IdbField assignmentWorkgroupNameField = dbItemMatrix.get_GetAField("DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_WORKGROUP_NAME");
+            IdbField matrixNetworkIdField = dbItemMatrix["DSDBM_MATRIX_NETWORK_ID"];
+            IdbField matrixElementTypeField = dbItemMatrix["DSDBM_MATRIX_ELEMENT_TYPE"];
+            IdbField assignmentPrefixField = dbItemMatrix["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_TALKGROUP_INDIVIDUAL_PREFIX"];
+            IdbField assignmentIdentField = dbItemMatrix["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_TALKGROUP_INDIVIDUAL_IDENT"];
+            IdbField assignmentZoneNameField = dbItemMatrix["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_ZONE_NAME"];
+            IdbField assignmentWorkgroupNameField = dbItemMatrix["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_WORKGROUP_NAME"];
 
             // We only want to check workgroup assignments for individual and talkgroup types
 
-            uimpdm_matrixElementType_t[] assignmentTypes = new[] { uimpdm_matrixElementType_t.uimpdmTalkgroup, uimpdm_matrixElementType_t.uimpdmIndividual };
+            uimpdm_matrixElementType_t[] assignmentTypes = new[] { uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_GROUP, uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_INDIVIDUAL };
 
             var invalidMatrixRecords = from matrixElementRecord in dbItemMatrix.RecordNumbers
                                        let assignmentType = (uimpdm_matrixElementType_t)matrixElementTypeField.get_ValueLong(matrixElementRecord)
@@ -380,7 +380,7 @@ namespace TxDmr
                                             & assignmentTypes.Contains(assignmentType)
                                             & !fleetStructure.RecordNumbers.Where(sr => assignmentPrefix >= prefixStartField.get_ValueLong(sr)
                                                 & assignmentPrefix <= prefixStopField.get_ValueLong(sr)
-                                                & (assignmentType == uimpdm_matrixElementType_t.uimpdmTalkgroup & assignmentIdent >= Convert.ToInt32(string.IsNullOrEmpty(groupLowField.get_ValueString(sr)) ? "0" : groupLowField.get_ValueString(sr)) & assignmentIdent <= Convert.ToInt32(string.IsNullOrEmpty(groupHighField.get_ValueString(sr)) ? "0" : groupHighField.get_ValueString(sr)) | assignmentType == uimpdm_matrixElementType_t.uimpdmIndividual & (assignmentIdent >= individualLowField.get_ValueLong(sr) & assignmentIdent <= individualHighField.get_ValueLong(sr)))).Any()
+                                                & (assignmentType == uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_GROUP & assignmentIdent >= Convert.ToInt32(string.IsNullOrEmpty(groupLowField.get_ValueString(sr)) ? "0" : groupLowField.get_ValueString(sr)) & assignmentIdent <= Convert.ToInt32(string.IsNullOrEmpty(groupHighField.get_ValueString(sr)) ? "0" : groupHighField.get_ValueString(sr)) | assignmentType == uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_INDIVIDUAL & (assignmentIdent >= individualLowField.get_ValueLong(sr) & assignmentIdent <= individualHighField.get_ValueLong(sr)))).Any()
                                        select string.Format(Properties.Resources.TrunkedNetwork_InvalidDiallingSchemeConfigurationNoFleetRangeExistsForWorkgroupAssignment, assignmentWorkgroupNameField.get_ValueString(matrixElementRecord), assignmentZoneNameField.get_ValueString(matrixElementRecord), thisMPTNetId, assignmentPrefix, assignmentIdent, Environment.NewLine);
 
             if (invalidMatrixRecords.Any())
@@ -419,28 +419,28 @@ namespace TxDmr
             fleetStructure = provider.Items[157]; // Fleet range
             dbItemMatrix = provider.Items[171];
 
-            IdbField diallingSchemeField = dbItemFleetIdentity.get_GetAField("DSDBM_MPT_DIALLING_SCHEME");
-            IdbField fleetIdNetworkIdField = dbItemFleetIdentity.get_GetAField("DSDBM_MPT_FLEET_ID_NETWORK_ID");
+            IdbField diallingSchemeField = dbItemFleetIdentity["DSDBM_MPT_DIALLING_SCHEME"];
+            IdbField fleetIdNetworkIdField = dbItemFleetIdentity["DSDBM_MPT_FLEET_ID_NETWORK_ID"];
 
 
-            IdbField fleetStructureNetworkIdField = fleetStructure.get_GetAField("DSDBM_MPT1327_FLEET_NETWORK_ID");
-            IdbField prefixStartField = fleetStructure.get_GetAField("DSDBM_MPT1327_PREFIX_START");
-            IdbField prefixStopField = fleetStructure.get_GetAField("DSDBM_MPT1327_PREFIX_STOP");
-            IdbField individualLowField = fleetStructure.get_GetAField("DSDBM_MPT1327_IND_LOW");
-            IdbField individualHighField = fleetStructure.get_GetAField("DSDBM_MPT1327_IND_HIGH");
-            IdbField groupLowField = fleetStructure.get_GetAField("DSDBM_VIRTUAL_MPT1327_GRP_LOW");
-            IdbField groupHighField = fleetStructure.get_GetAField("DSDBM_VIRTUAL_MPT1327_GRP_HIGH");
+            IdbField fleetStructureNetworkIdField = fleetStructure["DSDBM_MPT1327_FLEET_NETWORK_ID"];
+            IdbField prefixStartField = fleetStructure["DSDBM_MPT1327_PREFIX_START"];
+            IdbField prefixStopField = fleetStructure["DSDBM_MPT1327_PREFIX_STOP"];
+            IdbField individualLowField = fleetStructure["DSDBM_MPT1327_IND_LOW"];
+            IdbField individualHighField = fleetStructure["DSDBM_MPT1327_IND_HIGH"];
+            IdbField groupLowField = fleetStructure["DSDBM_VIRTUAL_MPT1327_GRP_LOW"];
+            IdbField groupHighField = fleetStructure["DSDBM_VIRTUAL_MPT1327_GRP_HIGH"];
 
-            IdbField matrixNetworkIdField = dbItemMatrix.get_GetAField("DSDBM_MATRIX_NETWORK_ID");
-            IdbField matrixElementTypeField = dbItemMatrix.get_GetAField("DSDBM_MATRIX_ELEMENT_TYPE");
-            IdbField assignmentPrefixField = dbItemMatrix.get_GetAField("DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_TALKGROUP_INDIVIDUAL_PREFIX");
-            IdbField assignmentIdentField = dbItemMatrix.get_GetAField("DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_TALKGROUP_INDIVIDUAL_IDENT");
-            IdbField assignmentZoneNameField = dbItemMatrix.get_GetAField("DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_ZONE_NAME");
-            IdbField assignmentWorkgroupNameField = dbItemMatrix.get_GetAField("DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_WORKGROUP_NAME");
+            IdbField matrixNetworkIdField = dbItemMatrix["DSDBM_MATRIX_NETWORK_ID"];
+            IdbField matrixElementTypeField = dbItemMatrix["DSDBM_MATRIX_ELEMENT_TYPE"];
+            IdbField assignmentPrefixField = dbItemMatrix["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_TALKGROUP_INDIVIDUAL_PREFIX"];
+            IdbField assignmentIdentField = dbItemMatrix["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_TALKGROUP_INDIVIDUAL_IDENT"];
+            IdbField assignmentZoneNameField = dbItemMatrix["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_ZONE_NAME"];
+            IdbField assignmentWorkgroupNameField = dbItemMatrix["DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_WORKGROUP_NAME"];
 
             // We only want to check workgroup assignments for individual and talkgroup types
 
-            uimpdm_matrixElementType_t[] assignmentTypes = new[] { uimpdm_matrixElementType_t.uimpdmTalkgroup, uimpdm_matrixElementType_t.uimpdmIndividual };
+            uimpdm_matrixElementType_t[] assignmentTypes = new[] { uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_GROUP, uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_INDIVIDUAL };
 
 
 
@@ -454,12 +454,12 @@ namespace TxDmr
                                        let assignmentType = (uimpdm_matrixElementType_t)matrixElementTypeField.get_ValueLong(matrixElementRecord)
                                        let assignmentPrefix = assignmentPrefixField.get_ValueLong(matrixElementRecord)
                                        let assignmentIdent = assignmentIdentField.get_ValueLong(matrixElementRecord)
-                                       where diallingSchemeField.get_ValueLong(fleetRecord) == (int)dsdbm_diallingScheme_t.dsdbmMPT1327DiallingScheme
+                                       where diallingSchemeField.get_ValueLong(fleetRecord) == (int)dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_MPT1327
                                             & assignmentTypes.Contains(assignmentType)
                                             & !fleetStructure.RecordNumbers.Where(sr => fleetStructureNetworkIdField.get_ValueLong(sr) == fleetNetworkId
                                                & assignmentPrefix >= prefixStartField.get_ValueLong(sr)
                                                 & assignmentPrefix <= prefixStopField.get_ValueLong(sr)
-                                                & (assignmentType == uimpdm_matrixElementType_t.uimpdmTalkgroup & assignmentIdent >= Convert.ToInt32(string.IsNullOrEmpty(groupLowField.get_ValueString(sr)) ? "0" : groupLowField.get_ValueString(sr)) & assignmentIdent <= Convert.ToInt32(string.IsNullOrEmpty(groupHighField.get_ValueString(sr)) ? "0" : groupHighField.get_ValueString(sr)) | assignmentType == uimpdm_matrixElementType_t.uimpdmIndividual & (assignmentIdent >= individualLowField.get_ValueLong(sr) & assignmentIdent <= individualHighField.get_ValueLong(sr)))).Any()
+                                                & (assignmentType == uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_GROUP & assignmentIdent >= Convert.ToInt32(string.IsNullOrEmpty(groupLowField.get_ValueString(sr)) ? "0" : groupLowField.get_ValueString(sr)) & assignmentIdent <= Convert.ToInt32(string.IsNullOrEmpty(groupHighField.get_ValueString(sr)) ? "0" : groupHighField.get_ValueString(sr)) | assignmentType == uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_INDIVIDUAL & (assignmentIdent >= individualLowField.get_ValueLong(sr) & assignmentIdent <= individualHighField.get_ValueLong(sr)))).Any()
                                        select string.Format(Properties.Resources.TrunkedNetwork_InvalidDiallingSchemeConfigurationNoFleetRangeExistsForWorkgroupAssignment, assignmentWorkgroupNameField.get_ValueString(matrixElementRecord), assignmentZoneNameField.get_ValueString(matrixElementRecord), fleetNetworkId, assignmentPrefix, assignmentIdent, Environment.NewLine);
 
 
@@ -486,7 +486,7 @@ namespace TxDmr
         /// <returns></returns>
         public bool AreTalkGroupsAndIndividualsBackwardsCompatible(Iprovider CurrentProvider)
         {
-            int[] assignmentTypes = { (int)uimpdm_matrixElementType_t.uimpdmTalkgroup, (int)uimpdm_matrixElementType_t.uimpdmIndividual };
+            int[] assignmentTypes = { (int)uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_GROUP, (int)uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_INDIVIDUAL };
             foreach (int type in assignmentTypes)
             {
 
@@ -503,7 +503,7 @@ namespace TxDmr
                     // scheme of the first matching record decides the result for that network.
                     switch ((dsdbm_diallingScheme_t)(castProvider.Items[115].Fields["DSDBM_MPT_DIALLING_SCHEME"].get_ValueLong(networkMatches.First())))
                     {
-                        case dsdbm_diallingScheme_t.dsdbmNoDiallingScheme:
+                        case dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_PRESETS:
                             // A single talkgroup or individual assignment on a network with no
                             // dialling scheme makes the whole check fail at once.
                             return false;
@@ -730,7 +730,7 @@ namespace TxDmr
             int networkIndex = provider.Items[1107].Fields["DSDBM_CURRENT_MPT_NETWORK_ID"].get_ValueLong(1);
             var diallingScheme = GetDiallingScheme(provider, networkIndex);
 
-            if ((diallingScheme == dsdbm_diallingScheme_t.dsdbmMPT1327DiallingScheme))
+            if ((diallingScheme == dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_MPT1327))
             {
                 int numberOfItems = provider.get_Field("DSDBM_MPT1327_PREFIX_STOP").RecordCount;
 

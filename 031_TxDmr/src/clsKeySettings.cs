@@ -16,10 +16,10 @@ namespace TxDmr {
       // The list repeats EXTERNAL_PTT and PTT_1_KEY. A caller that needs unique values has to drop
       // the duplicates itself.
       get { return new[]{ 
-		(int) pcapps_mptFunctionKey_t.PCAPPS_MPT_FUNCTION_KEY_EXTERNAL_PTT,
-        (int) pcapps_mptFunctionKey_t.PCAPPS_MPT_FUNCTION_KEY_PTT_1_KEY,
-        (int) pcapps_mptFunctionKey_t.PCAPPS_MPT_FUNCTION_KEY_EXTERNAL_PTT,
-        (int) pcapps_mptFunctionKey_t.PCAPPS_MPT_FUNCTION_KEY_PTT_1_KEY,
+		(int) pcapps_mptFunctionKey_t.PCAPPS_MPT_FK_EXTERNAL_PTT_1,
+        (int) pcapps_mptFunctionKey_t.PCAPPS_MPT_FK_PROGRAMMABLE_PTT,
+        (int) pcapps_mptFunctionKey_t.PCAPPS_MPT_FK_EXTERNAL_PTT_1,
+        (int) pcapps_mptFunctionKey_t.PCAPPS_MPT_FK_PROGRAMMABLE_PTT,
 
       };}
     }
@@ -44,63 +44,63 @@ namespace TxDmr {
       var fk = (pcapps_mptFunctionKey_t) lngFunctionKey;
 
       switch(fk) {
-        case pcapps_mptFunctionKey_t.PCAPPS_MPT_FUNCTION_KEY_QALL:
+        case pcapps_mptFunctionKey_t.PCAPPS_MPT_FK_CALL_QUEUE:
           rawVirt[2].actionType = rdclcm_proxyActionType_t.defaultTrigger_actionType;
-          rawVirt[2].headAction = uicmpa_uiProgrammableActionType_t.UICMPA_PROGRAMMABLE_ACTION_LCM_TX_DMR_START_STOP_QUEUE_CALL;
+          rawVirt[2].headAction = uicmpa_uiProgrammableActionType_t.UICMPA_CALL_QUEUE;
           // The label list is indexed by the raw key value, so it must have an entry at every
           // function key number handled in this switch.
           rawVirt[2].Label = FunctionKeyComboLabels(functionKeyField, opMode)[lngFunctionKey];
           break;
-        case pcapps_mptFunctionKey_t.PCAPPS_MPT_FUNCTION_KEY_ANALOG_PTT: // Not active
+        case SchemaValues.PCAPPS_MPT_FUNCTION_KEY_ANALOG_PTT: // Not active
           break;
         // MCD Bluetooth Toggle begin
-        case pcapps_mptFunctionKey_t.PCAPPS_MPT_FUNCTION_KEY_BLUETOOTH_TOGGLE: // 74
+        case pcapps_mptFunctionKey_t.PCAPPS_MPT_FK_TOGGLE_BLUETOOTH: // 74
           // These delegated cases fill rawVirt in place. The array passed in must already hold the
           // four null actions set above.
           TierSupport.gobjLocalTier.Bluetooth.GetFunctionKeyActionsFromVirtual(functionKeyField, opMode, lngFunctionKey, rawVirt, this);
           break;
         // MCD Bluetooth Toggle end
         // MCD MNT 8985 Press To Talk (86) Begin
-        case pcapps_mptFunctionKey_t.PCAPPS_MPT_FUNCTION_KEY_EXTERNAL_PTT: // 86
+        case pcapps_mptFunctionKey_t.PCAPPS_MPT_FK_EXTERNAL_PTT_1: // 86
           TierSupport.gobjLocalTier.Ptt.GetRawFunctionKeyActionForExternalPTT1(functionKeyField, opMode, lngFunctionKey, rawVirt, this);
           break;
         // MCD 8985 End
         // MCD MNT 9394 Press To Talk - PPTT Button (92) Begin
-        case pcapps_mptFunctionKey_t.PCAPPS_MPT_FUNCTION_KEY_PTT_1_KEY: // 92
+        case pcapps_mptFunctionKey_t.PCAPPS_MPT_FK_PROGRAMMABLE_PTT: // 92
           TierSupport.gobjLocalTier.Ptt.GetRawFunctionKeyActionForProgrammablePtt(functionKeyField, opMode, lngFunctionKey, rawVirt, this);
           break;
         // MCD 9394 End
 
         // these impacted by call available 80-83 BEGIN
-        case pcapps_mptFunctionKey_t.PCAPPS_MPT_FUNCTION_KEY_SCAN_NEXT_PRIMARY_PEER:
+        case pcapps_mptFunctionKey_t.PCAPPS_MPT_FK_DECREMENT_ZONE:
           rawVirt[2].actionType = rdclcm_proxyActionType_t.defaultTrigger_actionType;
-          rawVirt[2].headAction = uicmpa_uiProgrammableActionType_t.UICMPA_PROGRAMMABLE_ACTION_ROAM; // 35
+          rawVirt[2].headAction = uicmpa_uiProgrammableActionType_t.UICMPA_MPT_DMR_ZONES_DECREMENT; // 35
           rawVirt[2].Label = FunctionKeyComboLabels(functionKeyField, opMode)[lngFunctionKey];
           break;
-        case pcapps_mptFunctionKey_t.PCAPPS_MPT_FUNCTION_KEY_SCAN_PREVIOUS_PRIMARY_PEER:
+        case pcapps_mptFunctionKey_t.PCAPPS_MPT_FK_INCREMENT_ZONE:
           rawVirt[2].actionType = rdclcm_proxyActionType_t.defaultTrigger_actionType;
-          rawVirt[2].headAction = uicmpa_uiProgrammableActionType_t.UICMPA_PROGRAMMABLE_ACTION_SYSTEM_FIND; // 36
+          rawVirt[2].headAction = uicmpa_uiProgrammableActionType_t.UICMPA_MPT_DMR_ZONES_INCREMENT; // 36
           rawVirt[2].Label = FunctionKeyComboLabels(functionKeyField, opMode)[lngFunctionKey];
           break;
-        case pcapps_mptFunctionKey_t.PCAPPS_MPT_FUNCTION_KEY_SCAN_NEXT_DEFAULT_PEER:
+        case pcapps_mptFunctionKey_t.PCAPPS_MPT_FK_HOMEGROUP_TOGGLE:
           rawVirt[2].actionType = rdclcm_proxyActionType_t.defaultTrigger_actionType;
-          rawVirt[2].headAction = uicmpa_uiProgrammableActionType_t.UICMPA_PROGRAMMABLE_ACTION_SCAN_NEXT_DEFAULT_PEER; // 37
+          rawVirt[2].headAction = uicmpa_uiProgrammableActionType_t.UICMPA_MPT_HOMEGROUP_TOGGLE; // 37
           rawVirt[2].Label = FunctionKeyComboLabels(functionKeyField, opMode)[lngFunctionKey];
           break;
-        case pcapps_mptFunctionKey_t.PCAPPS_MPT_FUNCTION_KEY_SCAN_PREVIOUS_DEFAULT_PEER:
+        case pcapps_mptFunctionKey_t.PCAPPS_MPT_FK_HOMEGROUP_TOGGLE_SET_HOMEGROUP:
           rawVirt[2].actionType = rdclcm_proxyActionType_t.defaultTrigger_actionType;
           // Previous default peer fills two slots: slot 2 gets the next default peer action and
           // slot 3 the previous one. GetHeadFnKeyCombo relies on the slot 3 action to tell this
           // key apart from next default peer, so keep both slots.
-          rawVirt[2].headAction = uicmpa_uiProgrammableActionType_t.UICMPA_PROGRAMMABLE_ACTION_SCAN_NEXT_DEFAULT_PEER; // 37
+          rawVirt[2].headAction = uicmpa_uiProgrammableActionType_t.UICMPA_MPT_HOMEGROUP_TOGGLE; // 37
           rawVirt[2].Label = FunctionKeyComboLabels(functionKeyField, opMode)[lngFunctionKey];
           rawVirt[3].actionType = rdclcm_proxyActionType_t.defaultTrigger_actionType;
-          rawVirt[3].headAction = uicmpa_uiProgrammableActionType_t.UICMPA_PROGRAMMABLE_ACTION_SCAN_PREVIOUS_DEFAULT_PEER; // 38
+          rawVirt[3].headAction = uicmpa_uiProgrammableActionType_t.UICMPA_MPT_SET_HOMEGROUP; // 38
           rawVirt[3].Label = FunctionKeyComboLabels(functionKeyField, opMode)[lngFunctionKey];
           break;
-        case pcapps_mptFunctionKey_t.PCAPPS_MPT_FUNCTION_KEY_SCAN_TOGGLE: // New Scan Toggle new feature for 7210 & 2.15
+        case pcapps_mptFunctionKey_t.PCAPPS_MPT_FK_SCANNING_TOGGLE: // New Scan Toggle new feature for 7210 & 2.15
           rawVirt[2].actionType = rdclcm_proxyActionType_t.defaultTrigger_actionType;
-          rawVirt[2].headAction = uicmpa_uiProgrammableActionType_t.UICMPA_PROGRAMMABLE_ACTION_SCAN_TOGGLE; // New Scan Toggle new
+          rawVirt[2].headAction = uicmpa_uiProgrammableActionType_t.UICMPA_MPT_SCANNING_TOGGLE; // New Scan Toggle new
           rawVirt[2].Label = FunctionKeyComboLabels(functionKeyField, opMode)[lngFunctionKey];
           break;
         // these impacted by call available 80-83 END
@@ -115,7 +115,7 @@ namespace TxDmr {
     ) {
       // these are all defaults
       var headFnCombo = new FunctionKeyComboData() {
-        fkcFunctionKeyCombo = (int) pcapps_mptFunctionKey_t.PCAPPS_MPT_FUNCTION_KEY_NONE, 
+        fkcFunctionKeyCombo = (int) pcapps_mptFunctionKey_t.PCAPPS_MPT_FK_NONE, 
         strParam1 = "0",
         lngParam2 = 0
       };
@@ -125,30 +125,30 @@ namespace TxDmr {
 
       // the short press decides the function key
       switch (shortPressRawActionData.headAction) {
-        case uicmpa_uiProgrammableActionType_t.UICMPA_PROGRAMMABLE_ACTION_ROAM:
-          headFnCombo.fkcFunctionKeyCombo = (int) pcapps_mptFunctionKey_t.PCAPPS_MPT_FUNCTION_KEY_SCAN_NEXT_PRIMARY_PEER;
+        case uicmpa_uiProgrammableActionType_t.UICMPA_MPT_DMR_ZONES_DECREMENT:
+          headFnCombo.fkcFunctionKeyCombo = (int) pcapps_mptFunctionKey_t.PCAPPS_MPT_FK_DECREMENT_ZONE;
           break;
-        case uicmpa_uiProgrammableActionType_t.UICMPA_PROGRAMMABLE_ACTION_SYSTEM_FIND:
-          headFnCombo.fkcFunctionKeyCombo = (int) pcapps_mptFunctionKey_t.PCAPPS_MPT_FUNCTION_KEY_SCAN_PREVIOUS_PRIMARY_PEER;
+        case uicmpa_uiProgrammableActionType_t.UICMPA_MPT_DMR_ZONES_INCREMENT:
+          headFnCombo.fkcFunctionKeyCombo = (int) pcapps_mptFunctionKey_t.PCAPPS_MPT_FK_INCREMENT_ZONE;
           break;
-        case uicmpa_uiProgrammableActionType_t.UICMPA_PROGRAMMABLE_ACTION_SCAN_NEXT_DEFAULT_PEER:
-          headFnCombo.fkcFunctionKeyCombo = (int) pcapps_mptFunctionKey_t.PCAPPS_MPT_FUNCTION_KEY_SCAN_NEXT_DEFAULT_PEER;
+        case uicmpa_uiProgrammableActionType_t.UICMPA_MPT_HOMEGROUP_TOGGLE:
+          headFnCombo.fkcFunctionKeyCombo = (int) pcapps_mptFunctionKey_t.PCAPPS_MPT_FK_HOMEGROUP_TOGGLE;
           break;
-        case uicmpa_uiProgrammableActionType_t.UICMPA_PROGRAMMABLE_ACTION_SCAN_TOGGLE: // new action added for 7210
-          headFnCombo.fkcFunctionKeyCombo = (int) pcapps_mptFunctionKey_t.PCAPPS_MPT_FUNCTION_KEY_SCAN_TOGGLE;
+        case uicmpa_uiProgrammableActionType_t.UICMPA_MPT_SCANNING_TOGGLE: // new action added for 7210
+          headFnCombo.fkcFunctionKeyCombo = (int) pcapps_mptFunctionKey_t.PCAPPS_MPT_FK_SCANNING_TOGGLE;
           break;
-        case uicmpa_uiProgrammableActionType_t.UICMPA_PROGRAMMABLE_ACTION_LCM_TX_DMR_START_STOP_QUEUE_CALL:
-          headFnCombo.fkcFunctionKeyCombo = (int) pcapps_mptFunctionKey_t.PCAPPS_MPT_FUNCTION_KEY_QALL;
+        case uicmpa_uiProgrammableActionType_t.UICMPA_CALL_QUEUE:
+          headFnCombo.fkcFunctionKeyCombo = (int) pcapps_mptFunctionKey_t.PCAPPS_MPT_FK_CALL_QUEUE;
           break;
-        case uicmpa_uiProgrammableActionType_t.UICMPA_PROGRAMMABLE_ACTION_SCAN_PREVIOUS_DEFAULT_PEER:
+        case uicmpa_uiProgrammableActionType_t.UICMPA_MPT_SET_HOMEGROUP:
           // A short press of previous default peer on its own yields no key here. Only the long
           // press test below can select SCAN_PREVIOUS_DEFAULT_PEER.
           break;
       }
 
       // a long press on previous default peer makes it the previous default peer key
-      if (longPressRawActionData.headAction == uicmpa_uiProgrammableActionType_t.UICMPA_PROGRAMMABLE_ACTION_SCAN_PREVIOUS_DEFAULT_PEER) {
-        headFnCombo.fkcFunctionKeyCombo = (int) pcapps_mptFunctionKey_t.PCAPPS_MPT_FUNCTION_KEY_SCAN_PREVIOUS_DEFAULT_PEER;
+      if (longPressRawActionData.headAction == uicmpa_uiProgrammableActionType_t.UICMPA_MPT_SET_HOMEGROUP) {
+        headFnCombo.fkcFunctionKeyCombo = (int) pcapps_mptFunctionKey_t.PCAPPS_MPT_FK_HOMEGROUP_TOGGLE_SET_HOMEGROUP;
       }
       return headFnCombo;
     }
@@ -158,7 +158,7 @@ namespace TxDmr {
     ) {
       // these are all defaults unless changed below
       var torsoFnCombo = new FunctionKeyComboData() {
-        fkcFunctionKeyCombo = (int) pcapps_mptFunctionKey_t.PCAPPS_MPT_FUNCTION_KEY_NONE, // default
+        fkcFunctionKeyCombo = (int) pcapps_mptFunctionKey_t.PCAPPS_MPT_FK_NONE, // default
         strParam1 = "0",
         lngParam2 = 0
       };
@@ -168,16 +168,16 @@ namespace TxDmr {
 
       switch (torsoShortAction.torsoAction) {
         // MCD Bluetooth Toggle begin
-        case uicmpa_radioProgrammableActionType_t.UICMPA_RADIO_PROGRAMMABLE_ACTION_BLUETOOTH_TOGGLE:
+        case uicmpa_radioProgrammableActionType_t.UICMPA_BLUETOOTH_CONNECT:
           // Both branches set the same key, so the op mode does not change the result for a
           // Bluetooth toggle.
           if (lngMode == (int) rdclcm_uiOpMode_t.rdclcm_uiOpMode_trunkedMode || lngMode == (int) rdclcm_uiOpMode_t.rdclcm_uiOpMode_rampOpMode) {
             // trunk or ramp:
-            torsoFnCombo.fkcFunctionKeyCombo = (int) pcapps_mptFunctionKey_t.PCAPPS_MPT_FUNCTION_KEY_BLUETOOTH_TOGGLE;
+            torsoFnCombo.fkcFunctionKeyCombo = (int) pcapps_mptFunctionKey_t.PCAPPS_MPT_FK_TOGGLE_BLUETOOTH;
           } else {
             // conv:
             //convert short press function key action to header function key value:
-            torsoFnCombo.fkcFunctionKeyCombo = (int) pcapps_mptFunctionKey_t.PCAPPS_MPT_FUNCTION_KEY_BLUETOOTH_TOGGLE;
+            torsoFnCombo.fkcFunctionKeyCombo = (int) pcapps_mptFunctionKey_t.PCAPPS_MPT_FK_TOGGLE_BLUETOOTH;
           } 
           break;
         // MCD Bluetooth Toggle end
@@ -185,11 +185,11 @@ namespace TxDmr {
 
       // and check for the external PTTs assigned to a button in the torso
       switch (torsoUpAction.torsoAction) {
-        case uicmpa_radioProgrammableActionType_t.UICMPA_RADIO_PROGRAMMABLE_ACTION_EXTERNAL_PTT:
-          torsoFnCombo.fkcFunctionKeyCombo = (int) pcapps_mptFunctionKey_t.PCAPPS_MPT_FUNCTION_KEY_EXTERNAL_PTT;
+        case uicmpa_radioProgrammableActionType_t.UICMPA_EXTERNAL_PTT_1_UP:
+          torsoFnCombo.fkcFunctionKeyCombo = (int) pcapps_mptFunctionKey_t.PCAPPS_MPT_FK_EXTERNAL_PTT_1;
           break;
-        case uicmpa_radioProgrammableActionType_t.UICMPA_RADIO_PROGRAMMABLE_ACTION_EXTERNAL_PTT2:
-          torsoFnCombo.fkcFunctionKeyCombo = (int) pcapps_mptFunctionKey_t.PCAPPS_MPT_FUNCTION_KEY_PTT_1_KEY;
+        case uicmpa_radioProgrammableActionType_t.UICMPA_PROGRAMMABLE_PTT_UP:
+          torsoFnCombo.fkcFunctionKeyCombo = (int) pcapps_mptFunctionKey_t.PCAPPS_MPT_FK_PROGRAMMABLE_PTT;
           break;
       }
 
@@ -296,7 +296,7 @@ namespace TxDmr {
     }
 
     public bool IsScanningEnableableViaFunctionKey(Iprovider provider) {
-        return TierSupport.gobjLocalTier.KeySettings.IsFunctionAssignedToTrunkedKey(provider, pcapps_mptFunctionKey_t.PCAPPS_MPT_FUNCTION_KEY_SCAN_TOGGLE, "");
+        return TierSupport.gobjLocalTier.KeySettings.IsFunctionAssignedToMptOrDmrTrunkedKey(provider, (pcapps_functionKey_t)pcapps_mptFunctionKey_t.PCAPPS_MPT_FK_SCANNING_TOGGLE);
     }
 
     // set that are dependent upon the WorkgroupUI:
@@ -339,10 +339,10 @@ namespace TxDmr {
     public IEnumerable<uicmpa_uiProgrammableActionType_t> RawFunctionKeysRequiringUseWorkgroupUI {
       get {
         return new[]{ 
-          uicmpa_uiProgrammableActionType_t.UICMPA_PROGRAMMABLE_ACTION_SCAN_NEXT_PRIMARY_PEER,
-          uicmpa_uiProgrammableActionType_t.UICMPA_PROGRAMMABLE_ACTION_SCAN_PREVIOUS_PRIMARY_PEER,
-          uicmpa_uiProgrammableActionType_t.UICMPA_PROGRAMMABLE_ACTION_SCAN_NEXT_DEFAULT_PEER,
-          uicmpa_uiProgrammableActionType_t.UICMPA_PROGRAMMABLE_ACTION_SCAN_PREVIOUS_DEFAULT_PEER
+          uicmpa_uiProgrammableActionType_t.UICMPA_MPT_DMR_ZONES_DECREMENT,
+          uicmpa_uiProgrammableActionType_t.UICMPA_MPT_DMR_ZONES_INCREMENT,
+          uicmpa_uiProgrammableActionType_t.UICMPA_MPT_HOMEGROUP_TOGGLE,
+          uicmpa_uiProgrammableActionType_t.UICMPA_MPT_SET_HOMEGROUP
       };
       }
     }
@@ -362,6 +362,17 @@ namespace TxDmr {
       // Pre-write and post-read use the raw label pairs, while the final check uses the virtual
       // pairs.
       OnPreWriteCustomFunctionKeyLabelsImpl(tier, DmrCustomLabelPairsRaw(tier.CurrentProvider), labelField, defLabelField, customLabelField);
+    }
+
+    /// <summary>
+    /// The custom label field of each raw head action (ProgrammableActionType) that has one: the
+    /// zone decrement and increment actions.
+    /// </summary>
+    private IEnumerable<CustomLabelCombination> DmrCustomLabelPairsRaw(Iprovider provider) {
+      return new[] {
+        new CustomLabelCombination { Field = provider.get_Field("DSDBM_CUSTOM_DECREMENT_ZONE_KEY_LABEL"), EnumValue = (int) uicmpa_uiProgrammableActionType_t.UICMPA_MPT_DMR_ZONES_DECREMENT },
+        new CustomLabelCombination { Field = provider.get_Field("DSDBM_CUSTOM_INCREMENT_ZONE_KEY_LABEL"), EnumValue = (int) uicmpa_uiProgrammableActionType_t.UICMPA_MPT_DMR_ZONES_INCREMENT }
+      };
     }
 
     public void FinalValidateCustomFunctionKeyLabels(Itier tier) {
@@ -416,7 +427,7 @@ namespace TxDmr {
         bool ucm2 = provider.Items[148].Fields["DSDBM_MPT_USE_ZONE_WORKGROUP_UI"].get_ValueLong(1) == 1;
         // Only SCAN_TOGGLE is checked against the workgroup UI option. Every other key passes this
         // method.
-        if (actionId == (int) pcapps_mptFunctionKey_t.PCAPPS_MPT_FUNCTION_KEY_SCAN_TOGGLE) {
+        if (actionId == (int) pcapps_mptFunctionKey_t.PCAPPS_MPT_FK_SCANNING_TOGGLE) {
           if ( !ucm2 ) {
             tier.Messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.UseWorkgroupUiRequiredForFunctionKeyOption, MsgBoxStyle.Exclamation);
             return false;

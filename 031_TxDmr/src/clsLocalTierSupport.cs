@@ -45,7 +45,15 @@ namespace TxDmr
         private clsTrunkedNetworks _trunkedNetworks = new clsTrunkedNetworks();
         private clsTrunkedChannels _trunkedChannels = new clsTrunkedChannels();
         private clsAcquisition _acquisition = new clsAcquisition();
-        private T8200.clsGps _gps = new T8200.clsGps();
+        private T8200.clsGps _gps;
+
+        /// <summary>
+        /// The GPS settings share the tier's alpha label helper.
+        /// </summary>
+        public clsLocalTierSupport()
+        {
+            _gps = new T8200.clsGps(_alphaLabels);
+        }
         private T8200.clsCIB _cibTable = new T8200.clsCIB();
         private T8200.clsData _data = new T8200.clsData();
         private T8200.clsSerialPortSettings _serialPortSettings = new T8200.clsSerialPortSettings();

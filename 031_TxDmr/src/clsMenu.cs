@@ -18,9 +18,9 @@ namespace TxDmr
         /// whether a change arrives by record or by id. The state-change check runs only after the
         /// per-item rules pass, so a refused change never reaches it.
         /// </summary>
-        public bool ValidateMenuItem(Types.Itier tier, string menuUiid, int recordNumber, XpaCore.dsdbm_enable_t newValue)
+        public bool ValidateMenuItem(Types.Itier tier, string menuUiid, int recordNumber, dsdbm_enable_t newValue)
         {
-            XpaCore.uichwm_menuActionId_t id = GetActionId(tier.CurrentProvider, menuUiid, recordNumber);
+            uichwm_menuActionId_t id = GetActionId(tier.CurrentProvider, menuUiid, recordNumber);
             Types.IdbItem menuStructureItem = GetMenuStructureItem(tier.CurrentProvider, menuUiid);
 
             if (!ValidateMenuItem(tier, id, newValue))
@@ -30,17 +30,17 @@ namespace TxDmr
 
             // Only the enabled state counts as true here. Any other dsdbm_enable_t value is passed
             // on as a disable.
-            return ValidateMenuItemStateChange(tier, menuStructureItem, id, newValue == XpaCore.dsdbm_enable_t.dsdbm_ENABLED);
+            return ValidateMenuItemStateChange(tier, menuStructureItem, id, newValue == dsdbm_enable_t.DSDBM_ENABLED);
         }
 
         /// <summary>
         /// Rules run in a fixed order and the first failure returns at once, so at most one message
         /// is shown for each refused change.
         /// </summary>
-        public override bool ValidateMenuItem(Types.Itier tier, XpaCore.uichwm_menuActionId_t menuId, XpaCore.dsdbm_enable_t newValue)
+        public override bool ValidateMenuItem(Types.Itier tier, uichwm_menuActionId_t menuId, dsdbm_enable_t newValue)
         {
             //Validate Bluetooth Menu
-            if (!TierSupport.gobjLocalTier.Bluetooth.ValidateEnableBluetoothMenu(tier.Messenger, tier.CurrentTierInfo.TierName, newValue, menuId))
+            if (!TierSupport.gobjLocalTier.Bluetooth.ValidateEnableBluetoothMenu(tier.Messenger, tier.CurrentTierInfo.TierName, newValue == dsdbm_enable_t.DSDBM_ENABLED, menuId))
             {
                 return false;
             }
@@ -48,7 +48,7 @@ namespace TxDmr
             // Channel display cannot be removed from the menu while both channel display and the
             // scanning icon are switched on in the head item. Enabling it is never blocked by this
             // rule.
-            if (newValue == XpaCore.dsdbm_enable_t.dsdbm_DISABLED && menuId == XpaCore.uichwm_menuActionId_t.uichwm_MPT_DISPLAY_CHANNEL)
+            if (newValue == dsdbm_enable_t.DSDBM_DISABLED && menuId == uichwm_menuActionId_t.uichwm_MPT_DISPLAY_CHANNEL)
             {
 
                 // The head item is looked up by a fixed index rather than an enum, so it depends
@@ -68,12 +68,12 @@ namespace TxDmr
             // The five workgroup menu actions can only be turned on when the zone and workgroup
             // interface is in use. Turning them off is always allowed. The single pipe is a
             // non-short-circuit OR of bools and gives the same result as the double pipe here.
-            if (!uiIsUsingZonesAndWorkgroups && newValue == XpaCore.dsdbm_enable_t.dsdbm_ENABLED &&
-                (menuId == XpaCore.uichwm_menuActionId_t.uichwm_WORKGROUP_DISPLAYED |
-                 menuId == XpaCore.uichwm_menuActionId_t.uichwm_WORKGROUP_HISTORY |
-                 menuId == XpaCore.uichwm_menuActionId_t.uichwm_SCROLL_WORKGROUP_LISTS |
-                 menuId == XpaCore.uichwm_menuActionId_t.uichwm_WORKGROUP_SETUP |
-                 menuId == XpaCore.uichwm_menuActionId_t.uichwm_MY_WORKGROUPS))
+            if (!uiIsUsingZonesAndWorkgroups && newValue == dsdbm_enable_t.DSDBM_ENABLED &&
+                (menuId == uichwm_menuActionId_t.uichwm_WORKGROUP_DISPLAYED |
+                 menuId == uichwm_menuActionId_t.uichwm_WORKGROUP_HISTORY |
+                 menuId == uichwm_menuActionId_t.uichwm_SCROLL_WORKGROUP_LISTS |
+                 menuId == uichwm_menuActionId_t.uichwm_WORKGROUP_SETUP |
+                 menuId == uichwm_menuActionId_t.uichwm_MY_WORKGROUPS))
             {
                 tier.Messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.UseWorkgroupUiRequiredForMenuItem, MsgBoxStyle.Information);
                 return false;
@@ -81,7 +81,7 @@ namespace TxDmr
 
             // The helper on the radio unit id decides, and shows any message itself; this method
             // only passes its refusal on.
-            if (newValue == XpaCore.dsdbm_enable_t.dsdbm_ENABLED && menuId == XpaCore.uichwm_menuActionId_t.uichwm_DMR_REGISTER_ALL_SERVICE && !TierSupport.gobjLocalTier.RadioUnitId.ValidateSubscribeAllMenuItemChecked(tier))
+            if (newValue == dsdbm_enable_t.DSDBM_ENABLED && menuId == uichwm_menuActionId_t.uichwm_DMR_REGISTER_ALL_SERVICE && !TierSupport.gobjLocalTier.RadioUnitId.ValidateSubscribeAllMenuItemChecked(tier))
             {
                 return false;
             }
@@ -96,7 +96,7 @@ namespace TxDmr
         /// </summary>
         public bool IsScanningEnableableViaMenu(Types.Iprovider provider)
         {
-            return TierSupport.gobjLocalTier.MenuEdit.IsMenuActionEnabled(provider, XpaCore.dsdbm_items_head.dsdbm_USER_INTERFACE_USER_ZONE_SYSTEM, 2, XpaCore.uichwm_menuActionId_t.uichwm_SCAN_ENABLE, XpaCore.uichwm_menuActionId_t.uichwm_MY_WORKGROUPS);
+            return TierSupport.gobjLocalTier.MenuEdit.IsMenuActionEnabled(provider, dsdbm_items_head.DSDBM_MENU_STRUCTURE_TRUNKED, 2, uichwm_menuActionId_t.uichwm_SCAN_ENABLE, uichwm_menuActionId_t.uichwm_MY_WORKGROUPS);
         }
 
         #region Custom Menu/Pop Up Labels
@@ -110,10 +110,10 @@ namespace TxDmr
             // Each custom label method reads its text from the head user interface item and writes
             // it into the matching menu label slot. The three field names select the defined flag,
             // the label id and the string columns of that menu table.
-            string newMenuString = tier.CurrentProvider.HeadPartition.Items[(int)XpaCore.dsdbm_items_head.dsdbm_USER_INTERFACE].Fields["DSDBM_CUSTOM_SET_ZONE_MENU_LABEL"].get_ValueString();
+            string newMenuString = tier.CurrentProvider.HeadPartition.Items[(int)dsdbm_items_head.DSDBM_UI].Fields["DSDBM_CUSTOM_SET_ZONE_MENU_LABEL"].get_ValueString();
 
-            base.SetCustomMenuLabel(tier, XpaCore.dsdbm_items_head.dsdbm_USER_INTERFACE_USER_ZONE_SYSTEM,
-                "DSDBM_TRUNKED_CUSTOM_MENU_LABEL_DEFINED", "DSDBM_TRUNKED_MENU_LABEL_ID", "DSDBM_TRUNKED_MENU_STRING", XpaCore.uichwm_menuLabelId_t.uichwm_TRUNKED_SET_ZONE, newMenuString);
+            base.SetCustomMenuLabel(tier, dsdbm_items_head.DSDBM_MENU_STRUCTURE_TRUNKED,
+                "DSDBM_TRUNKED_CUSTOM_MENU_LABEL_DEFINED", "DSDBM_TRUNKED_MENU_LABEL_ID", "DSDBM_TRUNKED_MENU_STRING", uichwm_menuLabelId_t.uichwm_TRUNKED_SET_ZONE, newMenuString);
         }
 
         /// <summary>
@@ -122,10 +122,10 @@ namespace TxDmr
         /// <param name="tier"></param>
         public virtual void SetCustomSetWorkgroupMenuString(Types.Itier tier)
         {
-            string newMenuString = tier.CurrentProvider.HeadPartition.Items[(int)XpaCore.dsdbm_items_head.dsdbm_USER_INTERFACE].Fields["DSDBM_CUSTOM_SET_WORKGROUP_MENU_LABEL"].get_ValueString();
+            string newMenuString = tier.CurrentProvider.HeadPartition.Items[(int)dsdbm_items_head.DSDBM_UI].Fields["DSDBM_CUSTOM_SET_WORKGROUP_MENU_LABEL"].get_ValueString();
 
-            base.SetCustomMenuLabel(tier, XpaCore.dsdbm_items_head.dsdbm_USER_INTERFACE_USER_ZONE_SYSTEM,
-                "DSDBM_TRUNKED_CUSTOM_MENU_LABEL_DEFINED", "DSDBM_TRUNKED_MENU_LABEL_ID", "DSDBM_TRUNKED_MENU_STRING", XpaCore.uichwm_menuLabelId_t.uichwm_SET_WORKGROUP, newMenuString);
+            base.SetCustomMenuLabel(tier, dsdbm_items_head.DSDBM_MENU_STRUCTURE_TRUNKED,
+                "DSDBM_TRUNKED_CUSTOM_MENU_LABEL_DEFINED", "DSDBM_TRUNKED_MENU_LABEL_ID", "DSDBM_TRUNKED_MENU_STRING", uichwm_menuLabelId_t.uichwm_SET_WORKGROUP, newMenuString);
 
         }
 
@@ -136,12 +136,12 @@ namespace TxDmr
         public virtual void SetCustomSendToWorkgroupMenuString(Types.Itier tier)
         {
             //Popup menus
-            string newMenuString = tier.CurrentProvider.HeadPartition.Items[(int)XpaCore.dsdbm_items_head.dsdbm_USER_INTERFACE].Fields["DSDBM_CUSTOM_SEND_TO_WORKGROUP_MENU_LABEL"].get_ValueString();
+            string newMenuString = tier.CurrentProvider.HeadPartition.Items[(int)dsdbm_items_head.DSDBM_UI].Fields["DSDBM_CUSTOM_SEND_TO_WORKGROUP_MENU_LABEL"].get_ValueString();
 
             // Send to workgroup lives in the popup menu, so it uses the popup item and the popup
             // column names, not the trunked ones used by the other labels.
-            base.SetCustomMenuLabel(tier, XpaCore.dsdbm_items_head.dsdbm_USER_INTERFACE_USER_ZONE_SYSTEM_POPUP,
-                "DSDBM_POPUP_CUSTOM_MENU_LABEL_DEFINED", "DSDBM_POPUP_MENU_LABEL_ID", "DSDBM_POPUP_MENU_STRING", XpaCore.uichwm_menuLabelId_t.uichwm_POPUP_SEND_TO_WORKGROUP, newMenuString);
+            base.SetCustomMenuLabel(tier, dsdbm_items_head.DSDBM_MENU_STRUCTURE_TRUNKED,
+                "DSDBM_POPUP_CUSTOM_MENU_LABEL_DEFINED", "DSDBM_POPUP_MENU_LABEL_ID", "DSDBM_POPUP_MENU_STRING", uichwm_menuLabelId_t.uichwm_POPUP_SEND_TO_WORKGROUP, newMenuString);
         }
 
 
@@ -151,12 +151,12 @@ namespace TxDmr
         /// <param name="tier"></param>
         public virtual void SetCustomMyWorkgroupsMenuString(Types.Itier tier)
         {
-            Types.IdbItem item = tier.CurrentProvider.HeadPartition.Items[(int)XpaCore.dsdbm_items_head.dsdbm_USER_INTERFACE];
+            Types.IdbItem item = tier.CurrentProvider.HeadPartition.Items[(int)dsdbm_items_head.DSDBM_UI];
 
             string newMenuString = item.Fields["DSDBM_CUSTOM_WORKGROUPS_MENU_LABEL_MY_WORKGROUPS"].get_ValueString();
 
-            base.SetCustomMenuLabel(tier, XpaCore.dsdbm_items_head.dsdbm_USER_INTERFACE_USER_ZONE_SYSTEM, "DSDBM_TRUNKED_CUSTOM_MENU_LABEL_DEFINED",
-                "DSDBM_TRUNKED_MENU_LABEL_ID", "DSDBM_TRUNKED_MENU_STRING", XpaCore.uichwm_menuLabelId_t.uichwm_TRUNKED_MY_WORKGROUPS, newMenuString);
+            base.SetCustomMenuLabel(tier, dsdbm_items_head.DSDBM_MENU_STRUCTURE_TRUNKED, "DSDBM_TRUNKED_CUSTOM_MENU_LABEL_DEFINED",
+                "DSDBM_TRUNKED_MENU_LABEL_ID", "DSDBM_TRUNKED_MENU_STRING", uichwm_menuLabelId_t.uichwm_TRUNKED_MY_WORKGROUPS, newMenuString);
         }
 
         /// <summary>
@@ -165,11 +165,11 @@ namespace TxDmr
         /// <param name="tier"></param>
         public virtual void SetCustomWorkgroupSetupMenuString(Types.Itier tier)
         {
-            Types.IdbItem item = tier.CurrentProvider.HeadPartition.Items[(int)XpaCore.dsdbm_items_head.dsdbm_USER_INTERFACE];
+            Types.IdbItem item = tier.CurrentProvider.HeadPartition.Items[(int)dsdbm_items_head.DSDBM_UI];
             string newMenuString = item.Fields["DSDBM_CUSTOM_WORKGROUPS_MENU_LABEL_WORKGROUP_SETUP"].get_ValueString();
 
-            base.SetCustomMenuLabel(tier, XpaCore.dsdbm_items_head.dsdbm_USER_INTERFACE_USER_ZONE_SYSTEM,
-                "DSDBM_TRUNKED_CUSTOM_MENU_LABEL_DEFINED", "DSDBM_TRUNKED_MENU_LABEL_ID", "DSDBM_TRUNKED_MENU_STRING", XpaCore.uichwm_menuLabelId_t.uichwm_TRUNKED_WORKGROUP_SETUP, newMenuString);
+            base.SetCustomMenuLabel(tier, dsdbm_items_head.DSDBM_MENU_STRUCTURE_TRUNKED,
+                "DSDBM_TRUNKED_CUSTOM_MENU_LABEL_DEFINED", "DSDBM_TRUNKED_MENU_LABEL_ID", "DSDBM_TRUNKED_MENU_STRING", uichwm_menuLabelId_t.uichwm_TRUNKED_WORKGROUP_SETUP, newMenuString);
         }
 
         #endregion
@@ -182,10 +182,10 @@ namespace TxDmr
         /// </summary>
         public virtual void BackwardsCompatiblityDb114To115(Types.Iprovider provider)
         {
-            if (IsMenuItemEnabledInRaw(provider, XpaCore.uichwm_menuLabelId_t.uichwm_GPS_INFO))
+            if (IsMenuItemEnabledInRaw(provider, uichwm_menuLabelId_t.uichwm_GPS_INFO))
             {
-                AddSubMenuItem(provider, XpaCore.uichwm_menuActionId_t.uichwm_TOP_MENU, XpaCore.uichwm_menuActionId_t.uichwm_TOP_MENU, "Location Svs", XpaCore.uichwm_menuActionId_t.uichwm_CFG_ITEM_151, XpaCore.uichwm_menuLabelId_t.uichwm_CFG_ITEM_151);
-                AddSubMenuItem(provider, XpaCore.uichwm_menuActionId_t.uichwm_TOP_MENU, XpaCore.uichwm_menuActionId_t.uichwm_CFG_ITEM_151, "GPS info", XpaCore.uichwm_menuActionId_t.uichwm_GPS_INFO, XpaCore.uichwm_menuLabelId_t.uichwm_GPS_INFO);
+                AddSubMenuItem(provider, uichwm_menuActionId_t.uichwm_TOP_MENU, uichwm_menuActionId_t.uichwm_TOP_MENU, "Location Svs", uichwm_menuActionId_t.uichwm_CFG_ITEM_151, uichwm_menuLabelId_t.uichwm_CFG_ITEM_151);
+                AddSubMenuItem(provider, uichwm_menuActionId_t.uichwm_TOP_MENU, uichwm_menuActionId_t.uichwm_CFG_ITEM_151, "GPS info", uichwm_menuActionId_t.uichwm_GPS_INFO, uichwm_menuLabelId_t.uichwm_GPS_INFO);
             }
         }
 
@@ -195,9 +195,9 @@ namespace TxDmr
         /// </summary>
         public virtual void BackwardsCompatiblityDb115To114(Types.Iprovider provider)
         {
-            if (IsMenuItemEnabledInRaw(provider, XpaCore.uichwm_menuLabelId_t.uichwm_GPS_INFO))
+            if (IsMenuItemEnabledInRaw(provider, uichwm_menuLabelId_t.uichwm_GPS_INFO))
             {
-                AddSubMenuItem(provider, XpaCore.uichwm_menuActionId_t.uichwm_TOP_MENU, XpaCore.uichwm_menuActionId_t.uichwm_TOP_MENU, "GPS info", XpaCore.uichwm_menuActionId_t.uichwm_GPS_INFO, XpaCore.uichwm_menuLabelId_t.uichwm_GPS_INFO);
+                AddSubMenuItem(provider, uichwm_menuActionId_t.uichwm_TOP_MENU, uichwm_menuActionId_t.uichwm_TOP_MENU, "GPS info", uichwm_menuActionId_t.uichwm_GPS_INFO, uichwm_menuLabelId_t.uichwm_GPS_INFO);
             }
         }
         #endregion

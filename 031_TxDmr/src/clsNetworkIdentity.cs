@@ -24,10 +24,10 @@ namespace TxDmr
 		/// </summary>
 		public void OnAddDmrNetworkIdRecord(Iprovider objProvider)
 		{
-			int lngCurrentMPTNetwork = objProvider.Items[1107].Fields["DSDBM_CURRENT_MPT_NETWORK_ID"].ValueLong[1]; // DSDBM_MPT_MISC.DSDBM_CURRENT_MPT_NETWORK_ID
-			int lngCurrentNetworkID = objProvider.Items[103].Fields["DSDBM_MPT_NETWORK_IDENTITY_NETWORK_ID"].ValueLong[lngCurrentMPTNetwork]; // DSDBM_MPT_NETWORK_IDENTITY.DSDBM_MPT_NETWORK_IDENTITY_NETWORK_ID
+			int lngCurrentMPTNetwork = objProvider.Items[1107].Fields["DSDBM_CURRENT_MPT_NETWORK_ID"].get_ValueLong(1); // DSDBM_MPT_MISC.DSDBM_CURRENT_MPT_NETWORK_ID
+			int lngCurrentNetworkID = objProvider.Items[103].Fields["DSDBM_MPT_NETWORK_IDENTITY_NETWORK_ID"].get_ValueLong(lngCurrentMPTNetwork); // DSDBM_MPT_NETWORK_IDENTITY.DSDBM_MPT_NETWORK_IDENTITY_NETWORK_ID
 			var networkIdCopy1 = objProvider.Items[2001].Fields["DSDBM_DMR_NIC_NETWORK_ID"]; // DSDBM_DMR_NETWORK_IDENTITY_CODES.DSDBM_DMR_NIC_NETWORK_ID
-			networkIdCopy1.ValueLong[networkIdCopy1.RecordCount] = lngCurrentNetworkID;
+			networkIdCopy1.set_ValueLong(networkIdCopy1.RecordCount, lngCurrentNetworkID);
 			
 			AddNextAvailableNetwork(objProvider);
 			
@@ -36,7 +36,7 @@ namespace TxDmr
 
 			var uid = objProvider.Items[2001]
 				.Fields["DSDBM_DMR_NETWORK_IDENTITY_CODES_UID"];
-			uid.ValueLong[uid.RecordCount] = FindNextAvailableDmrNicUid(objProvider);
+			uid.set_ValueLong(uid.RecordCount, FindNextAvailableDmrNicUid(objProvider));
 		}
 
 		/// <summary>
@@ -110,7 +110,7 @@ namespace TxDmr
 				return;
 			}
 
-			int lngMPTSelectedNetwork = objProvider.Items[106].Fields["DSDBM_MPT_NETWORK_IDTRACKER"].ValueLong[1]; // DSDBM_MPT_IDTRACKER.DSDBM_MPT_NETWORK_IDTRACKER
+			int lngMPTSelectedNetwork = objProvider.Items[106].Fields["DSDBM_MPT_NETWORK_IDTRACKER"].get_ValueLong(1); // DSDBM_MPT_IDTRACKER.DSDBM_MPT_NETWORK_IDTRACKER
 			IdbItem rawItem = objProvider.Items[163];
 			IdbItem itmVirtual = objProvider.Items[2001];
 			
@@ -140,16 +140,16 @@ namespace TxDmr
 
 			switch((dsdbm_dmrNetworkModel_t)lngNewValue)
 			{
-			case dsdbm_dmrNetworkModel_t.DMR_MODEL_TIER_II_UNLIMITED_LA:
+			case dsdbm_dmrNetworkModel_t.DSDBM_TINY:
 				ValidateNetworkModelRet = ValidateBoth(objTier, 3, 511, lngNewValue, lngRecordNr);
 				break;
-			case dsdbm_dmrNetworkModel_t.DMR_MODEL_TIER_III_UNLIMITED_LA:
+			case dsdbm_dmrNetworkModel_t.DSDBM_SMALL:
 				ValidateNetworkModelRet = ValidateBoth(objTier, 5, 127, lngNewValue, lngRecordNr);
 				break;
-			case dsdbm_dmrNetworkModel_t.DMR_MODEL_TIER_II_15_NIC:// DMR Tier 2, up to 15 NIC, any LA
+			case dsdbm_dmrNetworkModel_t.DSDBM_LARGE:// DMR Tier 2, up to 15 NIC, any LA
 				ValidateNetworkModelRet = ValidateBoth(objTier, 8, 15, lngNewValue, lngRecordNr);
 				break;
-			case dsdbm_dmrNetworkModel_t.DMR_MODEL_TIER_III_3_NIC:// DMR Tier 3, up to 3 NIC, any LA
+			case dsdbm_dmrNetworkModel_t.DSDBM_HUGE:// DMR Tier 3, up to 3 NIC, any LA
 				ValidateNetworkModelRet = ValidateBoth(objTier, 10, 3, lngNewValue, lngRecordNr);
 				break;
 			}
@@ -163,19 +163,19 @@ namespace TxDmr
 			{
 				Iprovider provider = objTier.CurrentProvider;
 				
-				int lngUid = provider.Items[2001].Fields["DSDBM_DMR_NETWORK_IDENTITY_CODES_UID"].ValueLong[lngRecordNr];
-				int lngRawRecordNumber = provider.Items[2001].FindMatch("DSDBM_DMR_NETWORK_IDENTITY_CODES_UID", lngUid);
+				int lngUid = provider.Items[2001].Fields["DSDBM_DMR_NETWORK_IDENTITY_CODES_UID"].get_ValueLong(lngRecordNr);
+				int lngRawRecordNumber = provider.Items[2001].FindMatch("DSDBM_DMR_NETWORK_IDENTITY_CODES_UID", lngUid, MatchType.mtFirst);
 
 				// refresh the virtual acquisition data from raw
 				TierSupport.gobjLocalTier.Acquisition.UpdateVirtualAcquisitionDataFromRaw(objTier.CurrentProvider, lngUid);
 				// Stores the record number that FindMatch returns for this uid, so the acquisition
 				// checks that follow can use it.
-				provider.Items[1107].Fields["DSDBM_CURRENT_DMR_NIC_ID"].ValueLong[1] = lngRawRecordNumber;
+				provider.Items[1107].Fields["DSDBM_CURRENT_DMR_NIC_ID"].set_ValueLong(1, lngRawRecordNumber);
 				
 				for (int i = 1; i <= provider.Items[2003].RecordCount; i++)
 				{
 					int fieldLength = provider.Items[2003]
-						.Fields["DSDBM_DMR_SITE_PREF_FIELD_LENGTH"].ValueLong[i];
+						.Fields["DSDBM_DMR_SITE_PREF_FIELD_LENGTH"].get_ValueLong(i);
 					
 					// Every site preference and acquisition auth code must still be valid under
 					// the new model. The first failure returns at once, so the nav label is not
@@ -195,7 +195,7 @@ namespace TxDmr
 
 				for (int i = 1; i <= provider.Items[2002].RecordCount; i++)
 				{
-					int codeValue = provider.Items[2002].Fields["DSDBM_DMR_ACQ_AUTH_CODE"].ValueLong[i];
+					int codeValue = provider.Items[2002].Fields["DSDBM_DMR_ACQ_AUTH_CODE"].get_ValueLong(i);
 					
 					ValidateNetworkModelRet = TierSupport.gobjLocalTier.Acquisition.ValidateAcquisitionAuthCode(objTier, 
 					                                                                                            "DSDBM_DMR_ACQ_AUTH_CODE", codeValue, i, lngNewValue, -1, "DMR Model");
@@ -225,37 +225,37 @@ namespace TxDmr
 
 			IdbItem itmVirtual = objTier.CurrentProvider.Items[2001];
 			
-			switch((dsdbm_dmrNetworkModel_t)itmVirtual.Fields["DSDBM_DMR_MODEL"].ValueLong[lngRecordNr])
+			switch((dsdbm_dmrNetworkModel_t)itmVirtual.Fields["DSDBM_DMR_MODEL"].get_ValueLong(lngRecordNr))
 			{
-			case dsdbm_dmrNetworkModel_t.DMR_MODEL_TIER_II_UNLIMITED_LA:
+			case dsdbm_dmrNetworkModel_t.DSDBM_TINY:
 				ValidateNetworkLARet = ValidateMaximum(objTier, strUIID, 3, lngNewValue);
 				break;
-			case dsdbm_dmrNetworkModel_t.DMR_MODEL_TIER_III_UNLIMITED_LA:
+			case dsdbm_dmrNetworkModel_t.DSDBM_SMALL:
 				ValidateNetworkLARet = ValidateMaximum(objTier, strUIID, 5, lngNewValue);
 				break;
-			case dsdbm_dmrNetworkModel_t.DMR_MODEL_TIER_II_15_NIC:// DMR Tier 2, up to 15 NIC, any LA
+			case dsdbm_dmrNetworkModel_t.DSDBM_LARGE:// DMR Tier 2, up to 15 NIC, any LA
 				ValidateNetworkLARet = ValidateMaximum(objTier, strUIID, 8, lngNewValue);
 				break;
-			case dsdbm_dmrNetworkModel_t.DMR_MODEL_TIER_III_3_NIC:// DMR Tier 3, up to 3 NIC, any LA
+			case dsdbm_dmrNetworkModel_t.DSDBM_HUGE:// DMR Tier 3, up to 3 NIC, any LA
 				ValidateNetworkLARet = ValidateMaximum(objTier, strUIID, 10, lngNewValue);
 				break;
 			}
 
 			if(ValidateNetworkLARet)
 			{
-				int lngUid = objTier.CurrentProvider.Items[2001].Fields["DSDBM_DMR_NETWORK_IDENTITY_CODES_UID"].ValueLong[lngRecordNr];
+				int lngUid = objTier.CurrentProvider.Items[2001].Fields["DSDBM_DMR_NETWORK_IDENTITY_CODES_UID"].get_ValueLong(lngRecordNr);
 				int lngRawRecordNumber = objTier.CurrentProvider.Items[2001]
-					.FindMatch("DSDBM_DMR_NETWORK_IDENTITY_CODES_UID", lngUid);
+					.FindMatch("DSDBM_DMR_NETWORK_IDENTITY_CODES_UID", lngUid, MatchType.mtFirst);
 
 				// refresh the virtual acquisition data from raw
 				TierSupport.gobjLocalTier.Acquisition.UpdateVirtualAcquisitionDataFromRaw(objTier.CurrentProvider, lngUid);
-				objTier.CurrentProvider.Items[1107].Fields["DSDBM_CURRENT_DMR_NIC_ID"].ValueLong[1] = lngRawRecordNumber;
+				objTier.CurrentProvider.Items[1107].Fields["DSDBM_CURRENT_DMR_NIC_ID"].set_ValueLong(1, lngRawRecordNumber);
 				
 				//check that acquisition auth codes don't conflict with the new value assigned here
 				for (int i = 1; i <= objTier.CurrentProvider.Items[2002].RecordCount; i++)
 				{
 					int codeValue = objTier.CurrentProvider.Items[2002]
-						.Fields["DSDBM_DMR_ACQ_AUTH_CODE"].ValueLong[i];
+						.Fields["DSDBM_DMR_ACQ_AUTH_CODE"].get_ValueLong(i);
 					
 					ValidateNetworkLARet = TierSupport.gobjLocalTier.Acquisition.ValidateAcquisitionAuthCode(objTier, 
 					                                                                                            "DSDBM_DMR_ACQ_AUTH_CODE", codeValue, i, -1, lngNewValue, "DMR LA");
@@ -280,18 +280,18 @@ namespace TxDmr
 			
 			IdbItem itmVirtual = objTier.CurrentProvider.Items[2001];
 
-			switch((dsdbm_dmrNetworkModel_t)itmVirtual.Fields["DSDBM_DMR_MODEL"].ValueLong[lngRecordNr])
+			switch((dsdbm_dmrNetworkModel_t)itmVirtual.Fields["DSDBM_DMR_MODEL"].get_ValueLong(lngRecordNr))
 			{
-			case dsdbm_dmrNetworkModel_t.DMR_MODEL_TIER_II_UNLIMITED_LA:
+			case dsdbm_dmrNetworkModel_t.DSDBM_TINY:
 				ValidateNetworkIdentityCodeRet = ValidateMaximum(objTier, strUIID, 511, lngNewValue);
 				break;
-			case dsdbm_dmrNetworkModel_t.DMR_MODEL_TIER_III_UNLIMITED_LA:
+			case dsdbm_dmrNetworkModel_t.DSDBM_SMALL:
 				ValidateNetworkIdentityCodeRet = ValidateMaximum(objTier, strUIID, 127, lngNewValue);
 				break;
-			case dsdbm_dmrNetworkModel_t.DMR_MODEL_TIER_II_15_NIC:// DMR Tier 2, up to 15 NIC, any LA
+			case dsdbm_dmrNetworkModel_t.DSDBM_LARGE:// DMR Tier 2, up to 15 NIC, any LA
 				ValidateNetworkIdentityCodeRet = ValidateMaximum(objTier, strUIID, 15, lngNewValue);
 				break;
-			case dsdbm_dmrNetworkModel_t.DMR_MODEL_TIER_III_3_NIC:// DMR Tier 3, up to 3 NIC, any LA
+			case dsdbm_dmrNetworkModel_t.DSDBM_HUGE:// DMR Tier 3, up to 3 NIC, any LA
 				ValidateNetworkIdentityCodeRet = ValidateMaximum(objTier, strUIID, 3, lngNewValue);
 				break;
 			}
@@ -320,8 +320,8 @@ namespace TxDmr
 			
 			IdbItem itmVirtual = objTier.CurrentProvider.Items[2001];
 			
-			int lngLocalLa = itmVirtual.Fields["DSDBM_DMR_LA"].ValueLong[lngRecordNr];
-			int lngLocalNicCode = itmVirtual.Fields["DSDBM_DMR_NETWORK_IDENTITY_CODE"].ValueLong[lngRecordNr];
+			int lngLocalLa = itmVirtual.Fields["DSDBM_DMR_LA"].get_ValueLong(lngRecordNr);
+			int lngLocalNicCode = itmVirtual.Fields["DSDBM_DMR_NETWORK_IDENTITY_CODE"].get_ValueLong(lngRecordNr);
 			
 			ValidateLaAndNic = ValidateMaximum(objTier, "DSDBM_DMR_LA", lngMaxLa, lngLocalLa, true, lngRecordNr);
 			
@@ -334,7 +334,7 @@ namespace TxDmr
 			
 			if (!ValidateLaAndNic)
 			{
-				itmVirtual.Fields["DSDBM_DMR_LA"].ValueLong[lngRecordNr] = lngLocalLa;
+				itmVirtual.Fields["DSDBM_DMR_LA"].set_ValueLong(lngRecordNr, lngLocalLa);
 				return false;
 			}
 			
@@ -395,11 +395,11 @@ namespace TxDmr
 				{
 					string strNewModel = strUIID == "DSDBM_DMR_MODEL" && i == lngRecordNr
 	                    ? lngNewValue.ToString()
-	                    : networkIdentityCodes.Fields["DSDBM_DMR_MODEL"].ValueLong[i].ToString();
+	                    : networkIdentityCodes.Fields["DSDBM_DMR_MODEL"].get_ValueLong(i).ToString();
 
 					string strNewNIC = strUIID == "DSDBM_DMR_NETWORK_IDENTITY_CODE" && i == lngRecordNr
 	                    ? lngNewValue.ToString()
-	                    : networkIdentityCodes.Fields["DSDBM_DMR_NETWORK_IDENTITY_CODE"].ValueLong[i].ToString();
+	                    : networkIdentityCodes.Fields["DSDBM_DMR_NETWORK_IDENTITY_CODE"].get_ValueLong(i).ToString();
 
 					strIndexes.Add(strNewModel + "-" + strNewNIC);
 				}
@@ -421,14 +421,14 @@ namespace TxDmr
 	private void AddNextAvailableNetwork(Iprovider provider)
 	{
 		IdbItem networkIdentityCodes = provider.Items[2001];
-		int defaultModel = networkIdentityCodes.Fields["DSDBM_DMR_MODEL"].ValueLong[networkIdentityCodes.RecordCount];
+		int defaultModel = networkIdentityCodes.Fields["DSDBM_DMR_MODEL"].get_ValueLong(networkIdentityCodes.RecordCount);
 		IdbField networkIdentityCode = networkIdentityCodes.Fields["DSDBM_DMR_NETWORK_IDENTITY_CODE"];
 
 		// get all configured NICs for the matching model
 		var nics = from recordNumber in networkIdentityCodes.RecordNumbers
 			where recordNumber != networkIdentityCodes.RecordCount 
-			      && networkIdentityCodes.Fields["DSDBM_DMR_MODEL"].ValueLong[recordNumber] == defaultModel
-			select networkIdentityCode.ValueLong[recordNumber];
+			      && networkIdentityCodes.Fields["DSDBM_DMR_MODEL"].get_ValueLong(recordNumber) == defaultModel
+			select networkIdentityCode.get_ValueLong(recordNumber);
 
 		// calculate which NICs are free
 		int minimumNic = Convert.ToInt32(networkIdentityCode.Min);
@@ -438,7 +438,7 @@ namespace TxDmr
 
 		var everythingWhichIsNotConfigured = allNics.Except(nics);
 
-		networkIdentityCode.ValueLong[networkIdentityCodes.RecordCount] = everythingWhichIsNotConfigured.First();
+		networkIdentityCode.set_ValueLong(networkIdentityCodes.RecordCount, everythingWhichIsNotConfigured.First());
 	}
 
 	/// <summary>
@@ -451,7 +451,7 @@ namespace TxDmr
 		string localModel = string.Empty;
 		int constModel = uiid == "DSDBM_DMR_MODEL"
                     ? newValue
-                    : item.Fields["DSDBM_DMR_MODEL"].ValueLong[recordNumber];
+                    : item.Fields["DSDBM_DMR_MODEL"].get_ValueLong(recordNumber);
 
 		// get the model from the combo
 		string[] comboIndex = item.Fields["DSDBM_DMR_MODEL"].ComboIndexArray.ToArray();
@@ -469,10 +469,9 @@ namespace TxDmr
 		
 		string localNIC = uiid == "DSDBM_DMR_NETWORK_IDENTITY_CODE"
                     ? newValue.ToString()
-                    : item.Fields["DSDBM_DMR_NETWORK_IDENTITY_CODE"].ValueLong[recordNumber].ToString();
+                    : item.Fields["DSDBM_DMR_NETWORK_IDENTITY_CODE"].get_ValueLong(recordNumber).ToString();
 
-		item.Fields["DSDBM_DMR_NIC_NAV_LABEL"].ValueString[recordNumber] =
-			localModel + " - " + localNIC;
+		item.Fields["DSDBM_DMR_NIC_NAV_LABEL"].set_ValueString(recordNumber, localModel + " - " + localNIC);
 	}
 	}
 }

@@ -12,7 +12,7 @@ namespace TxDmr {
         public bool GroupCallFieldsEnabled(Types.Iprovider provider, Types.Itier delegateTier, string uiid, int recordNumber) {
             // Networks that do not use the MPT1327 fleet scheme defer to the delegate validator's
             // normal enabled state for the field.
-            if (provider.Items[Criteria.DmrNetworksItemNumber].Fields["DSDBM_MPT_DIALLING_SCHEME"].ValueLong[recordNumber] != (int) dsdbm_diallingScheme_t.DSDBM_UIMPDM_MPT1327_FLEET) {
+            if (provider.Items[Criteria.DmrNetworksItemNumber].Fields["DSDBM_MPT_DIALLING_SCHEME"].get_ValueLong(recordNumber) != (int) dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_MPT1327) {
                 return delegateTier.Validator.GetEnabledStatebyUIID(uiid, recordNumber);
             }
             Range<int> range = GetGroupRangeForNetwork(provider, recordNumber);
@@ -24,16 +24,16 @@ namespace TxDmr {
         }
 
         public Range<int> GetIndiviualRangeForNetwork(Types.Iprovider provider, int recordNumber) {
-            int mpt1327Prefix = provider.Items[Criteria.DmrNetworksItemNumber].Fields["DSDBM_MPT_FLEET_NUMBER_PREFIX"].ValueLong[recordNumber];
+            int mpt1327Prefix = provider.Items[Criteria.DmrNetworksItemNumber].Fields["DSDBM_MPT_FLEET_NUMBER_PREFIX"].get_ValueLong(recordNumber);
             Types.IdbItem item = provider.Items[Criteria.DmrMptFleetMapItemNumber];
             // Fleet map records are 1-based. The first record whose prefix span covers the network
             // prefix wins, so overlapping spans resolve in record order.
             for (int rec = 1; rec <= item.RecordCount; rec++) {
-                int prefixStart = item.Fields["DSDBM_MPT1327_PREFIX_START"].ValueLong[rec];
-                int prefixStop = item.Fields["DSDBM_MPT1327_PREFIX_STOP"].ValueLong[rec];
+                int prefixStart = item.Fields["DSDBM_MPT1327_PREFIX_START"].get_ValueLong(rec);
+                int prefixStop = item.Fields["DSDBM_MPT1327_PREFIX_STOP"].get_ValueLong(rec);
                 if (prefixStart <= mpt1327Prefix && prefixStop >= mpt1327Prefix) {
-                    int minimum = item.Fields["DSDBM_MPT1327_IND_LOW"].ValueLong[rec];
-                    int maximum = item.Fields["DSDBM_MPT1327_IND_HIGH"].ValueLong[rec];
+                    int minimum = item.Fields["DSDBM_MPT1327_IND_LOW"].get_ValueLong(rec);
+                    int maximum = item.Fields["DSDBM_MPT1327_IND_HIGH"].get_ValueLong(rec);
                     return new Range<int>(minimum, maximum);
                 }
             }
@@ -43,14 +43,14 @@ namespace TxDmr {
         }
 
         public Range<int> GetGroupRangeForNetwork(Types.Iprovider provider, int recordNumber) {
-            int mpt1327Prefix = provider.Items[Criteria.DmrNetworksItemNumber].Fields["DSDBM_MPT_FLEET_NUMBER_PREFIX"].ValueLong[recordNumber];
+            int mpt1327Prefix = provider.Items[Criteria.DmrNetworksItemNumber].Fields["DSDBM_MPT_FLEET_NUMBER_PREFIX"].get_ValueLong(recordNumber);
             Types.IdbItem item = provider.Items[Criteria.DmrMptFleetMapItemNumber];
             for (int rec = 1; rec <= item.RecordCount; rec++) {
-                int prefixStart = item.Fields["DSDBM_MPT1327_PREFIX_START"].ValueLong[rec];
-                int prefixStop = item.Fields["DSDBM_MPT1327_PREFIX_STOP"].ValueLong[rec];
+                int prefixStart = item.Fields["DSDBM_MPT1327_PREFIX_START"].get_ValueLong(rec);
+                int prefixStop = item.Fields["DSDBM_MPT1327_PREFIX_STOP"].get_ValueLong(rec);
                 if (prefixStart <= mpt1327Prefix && prefixStop >= mpt1327Prefix) {
-                    string minimum = item.Fields["DSDBM_VIRTUAL_MPT1327_GRP_LOW"].ValueString[rec];
-                    string maximum = item.Fields["DSDBM_VIRTUAL_MPT1327_GRP_HIGH"].ValueString[rec];
+                    string minimum = item.Fields["DSDBM_VIRTUAL_MPT1327_GRP_LOW"].get_ValueString(rec);
+                    string maximum = item.Fields["DSDBM_VIRTUAL_MPT1327_GRP_HIGH"].get_ValueString(rec);
                     // An empty low value stands for a fleet with no group range and is returned as
                     // 0..0, which callers treat as "groups disabled". A non-empty value that is
                     // not numeric makes int.Parse throw.
@@ -72,12 +72,12 @@ namespace TxDmr {
         }
 
         private bool ValidationCallLimit(Types.Itier tier, Types.Itier delegateTier, string uiid, string otherUiid, int value, int recordNumber, Func<Range<int>> getRange) {
-            if (TierSupport.gobjLocalTier.FleetIdentity.GetDiallingScheme(tier.CurrentProvider, recordNumber) == dsdbm_diallingScheme_t.DSDBM_UIMPDM_MPT1327_FLEET) {
+            if (TierSupport.gobjLocalTier.FleetIdentity.GetDiallingScheme(tier.CurrentProvider, recordNumber) == dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_MPT1327) {
                 Range<int> range = getRange();
                 // Zero is always accepted as "not set"; only a non-zero value is checked against
                 // the fleet range before the general field validation runs.
                 if (value != 0 && !range.Includes(value)) {
-                    int prefix = tier.CurrentProvider.Items[Criteria.DmrNetworksItemNumber].Fields["DSDBM_MPT_FLEET_NUMBER_PREFIX"].ValueLong[recordNumber];
+                    int prefix = tier.CurrentProvider.Items[Criteria.DmrNetworksItemNumber].Fields["DSDBM_MPT_FLEET_NUMBER_PREFIX"].get_ValueLong(recordNumber);
                     tier.Messenger.MsgBox(string.Format(TerminalSupportSoftwareResources.Properties.Resources.The_Tk0_MustLieWithinTheApplicableFleetRangeForTheSpecifiedPrefix, tier.Messenger.GetFieldLabel(uiid), range.Min, range.Max, prefix), MsgBoxStyle.Exclamation);
                     return false;
                 }
@@ -94,16 +94,16 @@ namespace TxDmr {
             if (permittedIndividualRange == null) { return false; }
             Types.IdbItem restrictCallsItem = provider.Items[Criteria.DmrRestrictsItemNumber];
             bool isChanged = false;
-            int restrictCallsUnitStart = restrictCallsItem.Fields["DSDBM_MPT_INDIVIDUAL_CALL_MIN_UI"].ValueLong[networkRecordNumber];
+            int restrictCallsUnitStart = restrictCallsItem.Fields["DSDBM_MPT_INDIVIDUAL_CALL_MIN_UI"].get_ValueLong(networkRecordNumber);
             // Zero means no limit is set and is kept. Any other value outside the fleet range
             // moves to the range bound on the same side.
             if (restrictCallsUnitStart != 0 && !permittedIndividualRange.Includes(restrictCallsUnitStart)) {
-                restrictCallsItem.Fields["DSDBM_MPT_INDIVIDUAL_CALL_MIN_UI"].ValueLong[networkRecordNumber] = permittedIndividualRange.Min;
+                restrictCallsItem.Fields["DSDBM_MPT_INDIVIDUAL_CALL_MIN_UI"].set_ValueLong(networkRecordNumber, permittedIndividualRange.Min);
                 isChanged = true;
             }
-            int restrictCallsUnitEnding = restrictCallsItem.Fields["DSDBM_MPT_INDIVIDUAL_CALL_MAX_UI"].ValueLong[networkRecordNumber];
+            int restrictCallsUnitEnding = restrictCallsItem.Fields["DSDBM_MPT_INDIVIDUAL_CALL_MAX_UI"].get_ValueLong(networkRecordNumber);
             if (restrictCallsUnitEnding != 0 && !permittedIndividualRange.Includes(restrictCallsUnitEnding)) {
-                restrictCallsItem.Fields["DSDBM_MPT_INDIVIDUAL_CALL_MAX_UI"].ValueLong[networkRecordNumber] = permittedIndividualRange.Max;
+                restrictCallsItem.Fields["DSDBM_MPT_INDIVIDUAL_CALL_MAX_UI"].set_ValueLong(networkRecordNumber, permittedIndividualRange.Max);
                 isChanged = true;
             }
             return isChanged;
@@ -113,27 +113,27 @@ namespace TxDmr {
             Range<int> permittedGroupRange = GetGroupRangeForNetwork(provider, networkRecordNumber);
             if (permittedGroupRange == null) { return false; }
             Types.IdbItem restrictCallsItem = provider.Items[Criteria.DmrRestrictsItemNumber];
-            int restrictCallsUnitStart = restrictCallsItem.Fields["DSDBM_MPT_GROUP_CALL_MIN_UI"].ValueLong[networkRecordNumber];
-            int restrictCallsUnitEnding = restrictCallsItem.Fields["DSDBM_MPT_GROUP_CALL_MAX_UI"].ValueLong[networkRecordNumber];
+            int restrictCallsUnitStart = restrictCallsItem.Fields["DSDBM_MPT_GROUP_CALL_MIN_UI"].get_ValueLong(networkRecordNumber);
+            int restrictCallsUnitEnding = restrictCallsItem.Fields["DSDBM_MPT_GROUP_CALL_MAX_UI"].get_ValueLong(networkRecordNumber);
             // A zero at either end means the group restriction is unset, so it is left alone,
             // unlike the individual range, where each end is checked on its own.
             if (restrictCallsUnitStart == 0 || restrictCallsUnitEnding == 0) { return false; }
             // A 0..0 permitted range means the fleet defines no group numbers, so both ends of a
             // set restriction are cleared to zero rather than clamped.
             if (permittedGroupRange.Min == 0 && permittedGroupRange.Max == 0) {
-                restrictCallsItem.Fields["DSDBM_MPT_GROUP_CALL_MIN_UI"].ValueLong[networkRecordNumber] = 0;
-                restrictCallsItem.Fields["DSDBM_MPT_GROUP_CALL_MAX_UI"].ValueLong[networkRecordNumber] = 0;
+                restrictCallsItem.Fields["DSDBM_MPT_GROUP_CALL_MIN_UI"].set_ValueLong(networkRecordNumber, 0);
+                restrictCallsItem.Fields["DSDBM_MPT_GROUP_CALL_MAX_UI"].set_ValueLong(networkRecordNumber, 0);
                 return true;
             }
             bool isChanged = false;
             // Each end is clamped on its own to the nearest permitted bound. For example, with a
             // permitted range of 200..299 and a restriction of 150..350, the result is 200..299.
             if (!permittedGroupRange.Includes(restrictCallsUnitStart)) {
-                restrictCallsItem.Fields["DSDBM_MPT_GROUP_CALL_MIN_UI"].ValueLong[networkRecordNumber] = permittedGroupRange.Min;
+                restrictCallsItem.Fields["DSDBM_MPT_GROUP_CALL_MIN_UI"].set_ValueLong(networkRecordNumber, permittedGroupRange.Min);
                 isChanged = true;
             }
             if (!permittedGroupRange.Includes(restrictCallsUnitEnding)) {
-                restrictCallsItem.Fields["DSDBM_MPT_GROUP_CALL_MAX_UI"].ValueLong[networkRecordNumber] = permittedGroupRange.Max;
+                restrictCallsItem.Fields["DSDBM_MPT_GROUP_CALL_MAX_UI"].set_ValueLong(networkRecordNumber, permittedGroupRange.Max);
                 isChanged = true;
             }
             return isChanged;
@@ -145,8 +145,8 @@ namespace TxDmr {
         /// changed.
         /// </summary>
         public void UpdateRestrictCallRanges(Types.Itier tier) {
-            int currentMptNetwork = tier.CurrentProvider.Items[Criteria.CurrentNetworkSelectorItemNumber].Fields["DSDBM_CURRENT_MPT_NETWORK_ID"].ValueLong[1];
-            if (TierSupport.gobjLocalTier.FleetIdentity.GetDiallingScheme(tier.CurrentProvider, currentMptNetwork) != dsdbm_diallingScheme_t.DSDBM_UIMPDM_MPT1327_FLEET) {
+            int currentMptNetwork = tier.CurrentProvider.Items[Criteria.CurrentNetworkSelectorItemNumber].Fields["DSDBM_CURRENT_MPT_NETWORK_ID"].get_ValueLong(1);
+            if (TierSupport.gobjLocalTier.FleetIdentity.GetDiallingScheme(tier.CurrentProvider, currentMptNetwork) != dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_MPT1327) {
                 return;
             }
             bool hasUpdatedIndividualRange = UpdateRestrictCallIndividualRange(tier.CurrentProvider, currentMptNetwork);
@@ -160,16 +160,16 @@ namespace TxDmr {
         public bool FinalValidateMpt1327GroupNumbers(Types.Itier tier) {
             Types.Iprovider provider = tier.CurrentProvider;
             //All NetworkRecords that have dialling scheme = MPT1327
-            int[] recNos = provider.Items[Criteria.DmrNetworksItemNumber].Fields["DSDBM_MPT_DIALLING_SCHEME"].FindMatchesLong((int)dsdbm_diallingScheme_t.DSDBM_UIMPDM_MPT1327_FLEET);
+            int[] recNos = provider.Items[Criteria.DmrNetworksItemNumber].Fields["DSDBM_MPT_DIALLING_SCHEME"].FindMatchesLong((int)dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_MPT1327);
             foreach (int rec in recNos) {
                 //All fleetsIds that are referenced from the networks that have dialling scheme = MPT1327
-                int fleetId = provider.Items[Criteria.DmrNetworksItemNumber].Fields["DSDBM_MPT_FLEET_ID_NETWORK_ID"].ValueLong[rec];
+                int fleetId = provider.Items[Criteria.DmrNetworksItemNumber].Fields["DSDBM_MPT_FLEET_ID_NETWORK_ID"].get_ValueLong(rec);
                 int[] recs = provider.Items[Criteria.DmrSubscriptionsItemNumber].Fields["DSDBM_MPT_GROUPS_NETWORK_ID"].FindMatchesLong(fleetId);
                 foreach (int trec in recs) {
                     //All group numbers that belong to that fleet id.
                     Types.IdbItem groupNumbersItem = provider.Items[Criteria.DmrSubscriptionsItemNumber];
-                    int prefix = groupNumbersItem.Fields["DSDBM_MPT_GROUP_PREFIX_UI"].ValueLong[trec];
-                    int ident = groupNumbersItem.Fields["DSDBM_MPT_GROUP_IDENT_UI"].ValueLong[trec];
+                    int prefix = groupNumbersItem.Fields["DSDBM_MPT_GROUP_PREFIX_UI"].get_ValueLong(trec);
+                    int ident = groupNumbersItem.Fields["DSDBM_MPT_GROUP_IDENT_UI"].get_ValueLong(trec);
                     // A group with prefix 0 and ident 0 is treated as not yet defined and is never
                     // checked against the fleets.
                     if (IsAnUndefinedMpt1327GroupCall(prefix, ident)) { continue; }
@@ -198,19 +198,19 @@ namespace TxDmr {
 
         public bool FormValidateMpt1327GroupNumbers(Types.Itier tier) {
             Types.Iprovider provider = tier.CurrentProvider;
-            int currentMptNetwork = provider.Items[Criteria.CurrentNetworkSelectorItemNumber].Fields["DSDBM_CURRENT_MPT_NETWORK_ID"].ValueLong[1]; ;
+            int currentMptNetwork = provider.Items[Criteria.CurrentNetworkSelectorItemNumber].Fields["DSDBM_CURRENT_MPT_NETWORK_ID"].get_ValueLong(1); ;
             //All fleetsIds that is referenced from the current network
-            int fleetId = provider.Items[Criteria.DmrNetworksItemNumber].Fields["DSDBM_MPT_FLEET_ID_NETWORK_ID"].ValueLong[currentMptNetwork]; ;
+            int fleetId = provider.Items[Criteria.DmrNetworksItemNumber].Fields["DSDBM_MPT_FLEET_ID_NETWORK_ID"].get_ValueLong(currentMptNetwork); ;
             // The fleet id is read before this scheme check but is only used once the scheme is
             // MPT1327 fleet.
-            if (provider.get_Field("DSDBM_MPT_DIALLING_SCHEME").ValueLong[currentMptNetwork] != (int)dsdbm_diallingScheme_t.DSDBM_UIMPDM_MPT1327_FLEET) {
+            if (provider.get_Field("DSDBM_MPT_DIALLING_SCHEME").get_ValueLong(currentMptNetwork) != (int)dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_MPT1327) {
                 return true;
             }
             Types.IdbItem groupNoItem = provider.Items[Criteria.DmrZonesItemNumber];
             for (int rec = 1; rec <= groupNoItem.RecordCount; rec++) {
                 //All group numbers of the group form.
-                int prefix = groupNoItem.Fields["DSDBM_MPT_GROUP_PREFIX_UI"].ValueLong[rec];
-                int ident = groupNoItem.Fields["DSDBM_MPT_GROUP_IDENT_UI"].ValueLong[rec];
+                int prefix = groupNoItem.Fields["DSDBM_MPT_GROUP_PREFIX_UI"].get_ValueLong(rec);
+                int ident = groupNoItem.Fields["DSDBM_MPT_GROUP_IDENT_UI"].get_ValueLong(rec);
                 if (IsAnUndefinedMpt1327GroupCall(prefix, ident)) { continue; }
                 //calling IsGroupPrefixAndIdentInMPT1327Fleet gets a flag indicating if that group number is in any of the defined mpt1327 fleets.
                 if (!TierSupport.gobjLocalTier.FleetIdentity.IsGroupPrefixAndIdentInMPT1327Fleet(tier.CurrentProvider, dsdbm_items_main.DSDBM_ITEMS_dmr_zonegroups, fleetId, prefix, ident, false)) {
@@ -232,9 +232,9 @@ namespace TxDmr {
             // The general field validation runs first, so a value it rejects never reaches the
             // fleet range check.
             if (!delegateTier.Validator.ValidatingByUIID(uiid, ref value, recordNumber)) { return false; }
-            if (TierSupport.gobjLocalTier.TrunkedNetworks.GetCurrentDiallingScheme(tier.CurrentProvider) != dsdbm_diallingScheme_t.DSDBM_UIMPDM_MPT1327_FLEET) { return true; }
+            if (TierSupport.gobjLocalTier.TrunkedNetworks.GetCurrentDiallingScheme(tier.CurrentProvider) != dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_MPT1327) { return true; }
             int prefix = Convert.ToInt32(value);
-            int ident = tier.CurrentProvider.get_Field("DSDBM_MPT_GROUP_IDENT_UI").ValueLong[recordNumber];
+            int ident = tier.CurrentProvider.get_Field("DSDBM_MPT_GROUP_IDENT_UI").get_ValueLong(recordNumber);
             if (IsAnUndefinedMpt1327GroupCall(prefix, ident)) {
                 return true;
             }
@@ -267,15 +267,15 @@ namespace TxDmr {
             Types.IdbItem groupMembershipOnTrunkedZoneItem = tier.CurrentProvider.Items[Criteria.DmrZoneSubscriptionsItemNumber];
             Types.IdbField groupSelectAttributeField = groupMembershipOnTrunkedZoneItem.Fields["DSDBM_GROUP_MEMBERSHIP_GROUP_SELECT_ATTRIBUTES"];
 
-            if (groupSelectAttributeField.ValueLong[recordNumber] == (int)dsdbm_groupSelectAttributes_t.DSDBM_MPT_NEVER && newValue == (int)dsdbm_mptGroupIsSubscribed_t.DSDBM_MPT_UNSUBSCRIBED) {
+            if (groupSelectAttributeField.get_ValueLong(recordNumber) == (int)dsdbm_groupSelect_t.DSDBM_GROUP_SELECT_PERMANENT && newValue == (int)dsdbm_mptGroupIsSubscribed_t.DSDBM_MPT_UNSUBSCRIBED) {
                 tier.Messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.SubscribedCannotBeUnsubscribedIfPermanent, MsgBoxStyle.Exclamation);
                 return false;
             }
             if (newValue == (int)dsdbm_mptGroupIsSubscribed_t.DSDBM_MPT_SELECTED_WITH_PRIORITY) {
                 // The same stored attribute value is compared here as a group select value, a
                 // different enum from the one used in the permanent check above.
-                dsdbm_groupSelect_t groupSelectValue = (dsdbm_groupSelect_t)groupSelectAttributeField.ValueLong[recordNumber];
-                if (groupSelectValue == dsdbm_groupSelect_t.DSDBM_MPT_SCAN) {
+                dsdbm_groupSelect_t groupSelectValue = (dsdbm_groupSelect_t)groupSelectAttributeField.get_ValueLong(recordNumber);
+                if (groupSelectValue == dsdbm_groupSelect_t.DSDBM_GROUP_SELECT_SCAN) {
                     tier.Messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.SubscribedWithPriorityNotAllowedForScanGroups, MsgBoxStyle.Exclamation);
                     return false;
                 }
@@ -303,19 +303,19 @@ namespace TxDmr {
                 // Outside the row-zero zone, an assignment flagged as replacing its workgroup is
                 // matched on its own assignment name instead of its workgroup name.
                 Func<string, int, string, bool> isAssignmentInWorkgroup = (workgroupName, assignmentRecord, zone) =>
-                    workgroupName.Equals(matrixElementReplaceWorkgroupNameField.ValueLong[assignmentRecord] == 1 && zone != TierSupport.gobjLocalTier.DmrZones.DimensionNameRowZero(tier.CurrentProvider)
-                        ? matrixAssignmentField.ValueString[assignmentRecord]
-                        : virtualMatrixAssigmentWorkgroupNameField.ValueString[assignmentRecord]);
+                    workgroupName.Equals(matrixElementReplaceWorkgroupNameField.get_ValueLong(assignmentRecord) == 1 && zone != TierSupport.gobjLocalTier.DmrZones.DimensionNameRowZero(tier.CurrentProvider)
+                        ? matrixAssignmentField.get_ValueString(assignmentRecord)
+                        : virtualMatrixAssigmentWorkgroupNameField.get_ValueString(assignmentRecord));
 
 
                 var subscriptionType = (dsdbm_mptGroupIsSubscribed_t)newValue;
-                string zoneName = groupMembershipOnTrunkedZoneItem.Fields["DSDBM_GROUP_MEMBERSHIP_ZONE_NAME"].ValueString[recordNumber];
-                string subscriptionWorkgroupName = groupMembershipOnTrunkedZoneItem.Fields["DSDBM_GROUP_MEMBERSHIP_WORKGROUP_NAME"].ValueString[recordNumber];
+                string zoneName = groupMembershipOnTrunkedZoneItem.Fields["DSDBM_GROUP_MEMBERSHIP_ZONE_NAME"].get_ValueString(recordNumber);
+                string subscriptionWorkgroupName = groupMembershipOnTrunkedZoneItem.Fields["DSDBM_GROUP_MEMBERSHIP_WORKGROUP_NAME"].get_ValueString(recordNumber);
                 IEnumerable<int> possibleAssignments = null;
 
-                possibleAssignments = assignmentsItem.RecordNumbers.Where(assignmentRecord => isAssignmentInZone(zoneName, virtualMatrixAssignmentZoneNameField.ValueString[assignmentRecord]) &&
+                possibleAssignments = assignmentsItem.RecordNumbers.Where(assignmentRecord => isAssignmentInZone(zoneName, virtualMatrixAssignmentZoneNameField.get_ValueString(assignmentRecord)) &&
                                                                                               isAssignmentInWorkgroup(subscriptionWorkgroupName, assignmentRecord, zoneName) &&
-                                                                                              TierSupport.gobjLocalTier.DmrWorkgroups.AssignmentTypesAllowedForZoneSubscriptions(subscriptionType).Contains((uimpdm_matrixElementType_t)matrixElementTypeField.ValueLong[assignmentRecord]));
+                                                                                              TierSupport.gobjLocalTier.DmrWorkgroups.AssignmentTypesAllowedForZoneSubscriptions(subscriptionType).Contains((uimpdm_matrixElementType_t)matrixElementTypeField.get_ValueLong(assignmentRecord)));
                 // Check if the potential assignments (by type) exist inside the selected workgroup
                 if (possibleAssignments.Count() == 0) {
                     tier.Messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.YouCanNotSelectSubscribedBecauseWorkgroup_Tk0_HasNoGroupAssignments, MsgBoxStyle.Exclamation, subscriptionWorkgroupName);
@@ -330,8 +330,8 @@ namespace TxDmr {
             Types.IdbItem restricts = provider.Items[Criteria.RestrictsIemNumber];
             // Editing is enabled only when zone and workgroup mode is on (global record 1) and the
             // network allows users to edit groups.
-            return restricts.Fields["DSDBM_MPT_USE_ZONE_WORKGROUP_UI"].ValueLong[1] == 1 &&
-                   zoneSubscriptions.Fields["DSDBM_MPT_USER_GROUP_EDIT"].ValueLong[recordNr] == 1;
+            return restricts.Fields["DSDBM_MPT_USE_ZONE_WORKGROUP_UI"].get_ValueLong(1) == 1 &&
+                   zoneSubscriptions.Fields["DSDBM_MPT_USER_GROUP_EDIT"].get_ValueLong(recordNr) == 1;
         }
 
         public bool PostAddProcessingGroupMembership(Types.Iprovider provider) {
@@ -339,14 +339,14 @@ namespace TxDmr {
             // The new membership is assumed to be the last record. First() throws if there are no
             // scan group combo items.
             int recordNumber = groupMembership.RecordCount;
-            groupMembership.Fields["DSDBM_DMR_GROUP_SCAN_GROUP_NAME"].ValueString[recordNumber] = TierSupport.gobjLocalTier.DmrWorkgroupSubscriptions.GetScanGroupComboItems(provider).First();
+            groupMembership.Fields["DSDBM_DMR_GROUP_SCAN_GROUP_NAME"].set_ValueString(recordNumber, TierSupport.gobjLocalTier.DmrWorkgroupSubscriptions.GetScanGroupComboItems(provider).First());
             // False is always returned after the default scan group is set.
             return false;
         }
 
         public virtual bool ValidateChangeGroupSubscriptionState(Types.Itier tier, int recordNr, int newValue) {
             Types.IdbField permanentGroupField = tier.CurrentProvider.Items[Criteria.DmrZoneSubscriptionsItemNumber].Fields["DSDBM_GROUP_MEMBERSHIP_GROUP_SELECT_ATTRIBUTES"];
-            return ValidateChangeSubscriptionState(tier, recordNr, permanentGroupField.ValueLong[recordNr] == (int)dsdbm_groupSelectAttributes_t.DSDBM_MPT_NEVER, newValue);
+            return ValidateChangeSubscriptionState(tier, recordNr, permanentGroupField.get_ValueLong(recordNr) == (int)dsdbm_groupSelect_t.DSDBM_GROUP_SELECT_PERMANENT, newValue);
         }
 
         public bool ValidateChangeSubscriptionState(Types.Itier tier, int recordNumber, bool groupIsPermanent, int newValue) {
@@ -359,12 +359,12 @@ namespace TxDmr {
             // This is a deferred query, so it is evaluated again at each Any() and foreach; the
             // records it yields are the ones holding priority at that moment, and each is demoted
             // to plain selected below.
-            var containsPriority = zoneSubscriptions.RecordNumbers.Where(subscriptionRecord => zoneSubscriptions.Fields["DSDBM_MPT_GROUP_IS_SUBSCRIBED"].ValueLong[subscriptionRecord] == (int)dsdbm_mptGroupIsSubscribed_t.DSDBM_MPT_SELECTED_WITH_PRIORITY);
+            var containsPriority = zoneSubscriptions.RecordNumbers.Where(subscriptionRecord => zoneSubscriptions.Fields["DSDBM_MPT_GROUP_IS_SUBSCRIBED"].get_ValueLong(subscriptionRecord) == (int)dsdbm_mptGroupIsSubscribed_t.DSDBM_MPT_SELECTED_WITH_PRIORITY);
             Types.IdbItem restricts = tier.CurrentProvider.Items[Criteria.DmrRestrictsItemNumber];
             // Both flags are read before anything is written, so the Yes/No prompt reflects the
             // state before this change and each field is reset only when it held priority.
-            bool containsHomePriority = restricts.Fields["DSDBM_DMR_STARTUP_GROUP_SUBSCRIBED"].ValueLong[currentMptNetwork] == (int)dsdbm_mptGroupIsSubscribed_t.DSDBM_MPT_SELECTED_WITH_PRIORITY;
-            bool containsStartupPriority = restricts.Fields["DSDBM_DMR_HOME_GROUP_SUBSCRIBED"].ValueLong[currentMptNetwork] == (int)dsdbm_mptGroupIsSubscribed_t.DSDBM_MPT_SELECTED_WITH_PRIORITY;
+            bool containsHomePriority = restricts.Fields["DSDBM_DMR_STARTUP_GROUP_SUBSCRIBED"].get_ValueLong(currentMptNetwork) == (int)dsdbm_mptGroupIsSubscribed_t.DSDBM_MPT_SELECTED_WITH_PRIORITY;
+            bool containsStartupPriority = restricts.Fields["DSDBM_DMR_HOME_GROUP_SUBSCRIBED"].get_ValueLong(currentMptNetwork) == (int)dsdbm_mptGroupIsSubscribed_t.DSDBM_MPT_SELECTED_WITH_PRIORITY;
             if (containsPriority.Any() || containsHomePriority || containsStartupPriority) {
                 // Answering No rejects the new value and leaves every existing priority setting
                 // untouched; any other answer goes on to demote them.
@@ -374,15 +374,15 @@ namespace TxDmr {
             }
             if (containsPriority.Any()) {
                 foreach (var subscribedRecord in containsPriority) {
-                    zoneSubscriptions.Fields["DSDBM_MPT_GROUP_IS_SUBSCRIBED"].ValueLong[subscribedRecord] = (int)dsdbm_mptGroupIsSubscribed_t.DSDBM_MPT_SELECTED;
+                    zoneSubscriptions.Fields["DSDBM_MPT_GROUP_IS_SUBSCRIBED"].set_ValueLong(subscribedRecord, (int)dsdbm_mptGroupIsSubscribed_t.DSDBM_MPT_SELECTED);
                 }
             }
 
             if (containsHomePriority) {
-                restricts.Fields["DSDBM_DMR_STARTUP_GROUP_SUBSCRIBED"].ValueLong[currentMptNetwork] = (int)dsdbm_mptGroupIsSubscribed_t.DSDBM_MPT_SELECTED;
+                restricts.Fields["DSDBM_DMR_STARTUP_GROUP_SUBSCRIBED"].set_ValueLong(currentMptNetwork, (int)dsdbm_mptGroupIsSubscribed_t.DSDBM_MPT_SELECTED);
             }
             if (containsStartupPriority) {
-                restricts.Fields["DSDBM_DMR_HOME_GROUP_SUBSCRIBED"].ValueLong[currentMptNetwork] = (int)dsdbm_mptGroupIsSubscribed_t.DSDBM_MPT_SELECTED;
+                restricts.Fields["DSDBM_DMR_HOME_GROUP_SUBSCRIBED"].set_ValueLong(currentMptNetwork, (int)dsdbm_mptGroupIsSubscribed_t.DSDBM_MPT_SELECTED);
             }
             return true;
         }
@@ -390,8 +390,8 @@ namespace TxDmr {
         public virtual bool ShouldGroupSelectBeEnabled(Types.Iprovider provider, int recordNumber) {
             Types.IdbItem zoneSubscriptions = provider.Items[Criteria.DmrZonesItemNumber];
             Types.IdbField groupSelectField = zoneSubscriptions.Fields["DSDBM_MPT_GROUP_SELECT"];
-            dsdbm_groupSelect_t groupSelect = (dsdbm_groupSelect_t)groupSelectField.ValueLong[recordNumber];
-            return groupSelect == dsdbm_groupSelect_t.DSDBM_MPT_SCAN || groupSelect == dsdbm_groupSelect_t.DSDBM_MPT_TARGET_ONLY;
+            dsdbm_groupSelect_t groupSelect = (dsdbm_groupSelect_t)groupSelectField.get_ValueLong(recordNumber);
+            return groupSelect == dsdbm_groupSelect_t.DSDBM_GROUP_SELECT_SCAN || groupSelect == dsdbm_groupSelect_t.DSDBM_GROUP_SELECT_SELECTABLE_AND_SCAN;
         }
 
         public void UpdateSubscribedStateWhenGroupSelectAttrubutesChanged(Types.Itier tier, int recordNumber) {
@@ -400,9 +400,9 @@ namespace TxDmr {
             Types.IdbField subscribeStateField = groupMembershipOnTrunkedZoneItem.Fields["DSDBM_MPT_GROUP_IS_SUBSCRIBED"];
             // Moving a group to the ALWAYS attribute drops any priority subscription straight to
             // unsubscribed, not to plain selected.
-            if (groupSelectAttributeField.ValueLong[recordNumber] == (int)dsdbm_groupSelectAttributes_t.DSDBM_MPT_ALWAYS
-                && subscribeStateField.ValueLong[recordNumber] == (int)dsdbm_mptGroupIsSubscribed_t.DSDBM_MPT_SELECTED_WITH_PRIORITY) {
-                subscribeStateField.ValueLong[recordNumber] = (int)dsdbm_mptGroupIsSubscribed_t.DSDBM_MPT_UNSUBSCRIBED;
+            if (groupSelectAttributeField.get_ValueLong(recordNumber) == (int)dsdbm_groupSelect_t.DSDBM_GROUP_SELECT_SCAN
+                && subscribeStateField.get_ValueLong(recordNumber) == (int)dsdbm_mptGroupIsSubscribed_t.DSDBM_MPT_SELECTED_WITH_PRIORITY) {
+                subscribeStateField.set_ValueLong(recordNumber, (int)dsdbm_mptGroupIsSubscribed_t.DSDBM_MPT_UNSUBSCRIBED);
             }
         }
         #endregion
@@ -416,7 +416,7 @@ namespace TxDmr {
             // Records are walked using the destination's record numbers, so the source must have
             // at least as many restrict records as the destination.
             foreach (int record in destinationRestrictsItem.RecordNumbers) {
-                destinationRestictsField.ValueLong[record] = sourceRestictsField.ValueLong[record];
+                destinationRestictsField.set_ValueLong(record, sourceRestictsField.get_ValueLong(record));
             }
         }
 
@@ -431,7 +431,7 @@ namespace TxDmr {
             Types.IdbField destinationRestictsField = destinationRestrictsItem.Fields["DSDBM_MPT_USER_GROUP_PRIORITY"];
             Types.IdbField sourceRestictsField = sourceRestrictsItem.Fields["DSDBM_MPT_USER_GROUP_OVERRIDE"];
             foreach (int record in destinationRestrictsItem.RecordNumbers) {
-                destinationRestictsField.ValueLong[record] = sourceRestictsField.ValueLong[record];
+                destinationRestictsField.set_ValueLong(record, sourceRestictsField.get_ValueLong(record));
             }
         }
 
@@ -439,24 +439,24 @@ namespace TxDmr {
             Types.IdbItem workgroupMatrixItem = provider.Items[Criteria.DmrWorkgroupsItemNumber];
             // Only hiding a workgroup has an effect. Unhiding leaves the startup and home settings
             // as they are.
-            if (workgroupMatrixItem.Fields["DSDBM_WORKGROUP_HIDDEN"].ValueLong[recordNumber] == 0) { return; }
-            string workgroupName = workgroupMatrixItem.Fields["DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME"].ValueString[recordNumber];
+            if (workgroupMatrixItem.Fields["DSDBM_WORKGROUP_HIDDEN"].get_ValueLong(recordNumber) == 0) { return; }
+            string workgroupName = workgroupMatrixItem.Fields["DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME"].get_ValueString(recordNumber);
             int currentMptNetwork = ((XpaCore.CommonTier.MptDmrTrunking.MptDmrTrunkedNetworks)TierSupport.gobjLocalTier.TrunkedNetworks).GetCurrentNetworkRecordNumber(provider);
             Types.IdbItem restrictsItem = provider.Items[Criteria.DmrRestrictsItemNumber];
             Types.IdbField startupWorkgroupField = restrictsItem.Fields["DSDBM_DMR_STARTUP_WORKGROUP_NAME"];
             Types.IdbField startupZoneField = restrictsItem.Fields["DSDBM_DMR_STARTUP_ZONE_NAME"];
-            if (startupWorkgroupField.ValueString[currentMptNetwork] == workgroupName) {
+            if (startupWorkgroupField.get_ValueString(currentMptNetwork) == workgroupName) {
                 // The startup workgroup and zone are cleared to empty, while home is reset to the
                 // field defaults. Each pair is cleared together, so a zone never remains without
                 // its workgroup.
-                startupWorkgroupField.ValueString[currentMptNetwork] = string.Empty;
-                startupZoneField.ValueString[currentMptNetwork] = string.Empty;
+                startupWorkgroupField.set_ValueString(currentMptNetwork, string.Empty);
+                startupZoneField.set_ValueString(currentMptNetwork, string.Empty);
             }
             Types.IdbField homeWorkgroupField = restrictsItem.Fields["DSDBM_DMR_HOME_WORKGROUP_NAME"];
             Types.IdbField homeZoneField = restrictsItem.Fields["DSDBM_DMR_HOME_ZONE_NAME"];
-            if (homeWorkgroupField.ValueString[currentMptNetwork] == workgroupName) {
-                homeWorkgroupField.ValueString[currentMptNetwork] = homeWorkgroupField.DefaultValueString;
-                homeZoneField.ValueString[currentMptNetwork] = homeZoneField.DefaultValueString;
+            if (homeWorkgroupField.get_ValueString(currentMptNetwork) == workgroupName) {
+                homeWorkgroupField.set_ValueString(currentMptNetwork, homeWorkgroupField.DefaultValueString);
+                homeZoneField.set_ValueString(currentMptNetwork, homeZoneField.DefaultValueString);
             }
         }
 
@@ -466,15 +466,15 @@ namespace TxDmr {
         /// </summary>
         private IEnumerable<int> GetSelectableSubscriptions(Types.Iprovider provider, int networkId) {
             var subscriptionsItem = provider.Items[Criteria.DmrSubscriptionsItemNumber];
-            return subscriptionsItem.RecordNumbers.Where(record => subscriptionsItem.Fields["DSDBM_MPT_GROUPS_NETWORK_ID"].ValueLong[record] == networkId)
-                                                    .Where(record => subscriptionsItem.Fields["DSDBM_MPT_GROUP_SELECT"].ValueLong[record] == (int)dsdbm_groupSelect_t.DSDBM_MPT_PAGE ||
-                                                                     subscriptionsItem.Fields["DSDBM_MPT_GROUP_SELECT"].ValueLong[record] == (int)dsdbm_groupSelect_t.DSDBM_MPT_TARGET_ONLY);
+            return subscriptionsItem.RecordNumbers.Where(record => subscriptionsItem.Fields["DSDBM_MPT_GROUPS_NETWORK_ID"].get_ValueLong(record) == networkId)
+                                                    .Where(record => subscriptionsItem.Fields["DSDBM_MPT_GROUP_SELECT"].get_ValueLong(record) == (int)dsdbm_groupSelect_t.DSDBM_GROUP_SELECT_SELECTABLE ||
+                                                                     subscriptionsItem.Fields["DSDBM_MPT_GROUP_SELECT"].get_ValueLong(record) == (int)dsdbm_groupSelect_t.DSDBM_GROUP_SELECT_SELECTABLE_AND_SCAN);
         }
 
         public virtual bool ValidateSubscribeAllMenuItemChecked(Types.Itier tier) {
             var networkNumbersItem = tier.CurrentProvider.Items[Criteria.TrunkedNetworkMapItemNumber];
             foreach (int recordNumber in networkNumbersItem.RecordNumbers) {
-                int networkId = networkNumbersItem.Fields["DSDBM_MPT_NETWORK_IDTRACKER"].ValueLong[recordNumber];
+                int networkId = networkNumbersItem.Fields["DSDBM_MPT_NETWORK_IDTRACKER"].get_ValueLong(recordNumber);
                 // The limit is read once per network, but it depends only on the global zone and
                 // workgroup setting, so it is the same for every network.
                 int limit = GetSubscribedGroupLimit(tier.CurrentProvider);
@@ -492,7 +492,7 @@ namespace TxDmr {
         /// </summary>
         private int GetSubscribedGroupLimit(Types.Iprovider provider) {
             Types.IdbItem restricts = provider.Items[Criteria.RestrictsIemNumber];
-            bool useZoneAndWorkgroups = restricts.Fields["DSDBM_MPT_USE_ZONE_WORKGROUP_UI"].ValueLong[1] == 1;
+            bool useZoneAndWorkgroups = restricts.Fields["DSDBM_MPT_USE_ZONE_WORKGROUP_UI"].get_ValueLong(1) == 1;
             if (!useZoneAndWorkgroups) {
                 return 15;
             }
@@ -504,7 +504,7 @@ namespace TxDmr {
         public virtual bool ValidateSubscriptionCountForAllNetworks(Types.Itier tier) {
             var networkNumbersItem = tier.CurrentProvider.Items[Criteria.TrunkedNetworkMapItemNumber];
             foreach (int recordNumber in networkNumbersItem.RecordNumbers) {
-                int networkId = networkNumbersItem.Fields["DSDBM_MPT_NETWORK_IDTRACKER"].ValueLong[recordNumber];
+                int networkId = networkNumbersItem.Fields["DSDBM_MPT_NETWORK_IDTRACKER"].get_ValueLong(recordNumber);
                 if (!ValidateSubscriptionCountForNetwork(tier, networkId)) { return false; }
             }
             return true;
@@ -519,19 +519,19 @@ namespace TxDmr {
             int limit = GetSubscribedGroupLimit(tier.CurrentProvider);
             var unSubscribedNonFallsbackList = GetSelectableSubscriptions(tier.CurrentProvider, networkId);
             // The selectable count is only limited while the subscribe-all menu item is enabled.
-            bool subscribeAllMenuIsChecked = TierSupport.gobjLocalTier.MenuEdit.IsMenuItemEnabled(tier.CurrentProvider, dsdbm_items_head.DSDBM_ITEMS_headTrunkTracking, uichwm_menuActionId_t.UIM_MPT_MENU_SUBSCRIBEALL);
+            bool subscribeAllMenuIsChecked = TierSupport.gobjLocalTier.MenuEdit.IsMenuItemEnabled(tier.CurrentProvider, dsdbm_items_head.DSDBM_MENU_STRUCTURE_TRUNKED, uichwm_menuActionId_t.UIM_MPT_MENU_SUBSCRIBEALL);
             if (subscribeAllMenuIsChecked && unSubscribedNonFallsbackList.Count() > limit) {
                 tier.Messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.MaximumOf_SelectableSubscriptionsWhenSubscribeAllMenuIsChecked, MsgBoxStyle.Exclamation, limit.ToString());
                 return false;
             }
             Types.IdbItem restricts = tier.CurrentProvider.Items[Criteria.RestrictsIemNumber];
-            bool useZoneAndWorkgroups = restricts.Fields["DSDBM_MPT_USE_ZONE_WORKGROUP_UI"].ValueLong[1] == 1;
+            bool useZoneAndWorkgroups = restricts.Fields["DSDBM_MPT_USE_ZONE_WORKGROUP_UI"].get_ValueLong(1) == 1;
             if (useZoneAndWorkgroups) {
                 var subscriptionsItem = tier.CurrentProvider.Items[Criteria.DmrSubscriptionsItemNumber];
                 // In zone and workgroup mode, only the selectable groups that are also subscribed,
                 // with or without priority, count toward the limit.
-                var subscriptionsWithFallback = unSubscribedNonFallsbackList.Where(record => subscriptionsItem.Fields["DSDBM_MPT_GROUP_IS_SUBSCRIBED"].ValueLong[record] == (int)dsdbm_mptGroupIsSubscribed_t.DSDBM_MPT_SELECTED ||
-                                                                                             subscriptionsItem.Fields["DSDBM_MPT_GROUP_IS_SUBSCRIBED"].ValueLong[record] == (int)dsdbm_mptGroupIsSubscribed_t.DSDBM_MPT_SELECTED_WITH_PRIORITY);
+                var subscriptionsWithFallback = unSubscribedNonFallsbackList.Where(record => subscriptionsItem.Fields["DSDBM_MPT_GROUP_IS_SUBSCRIBED"].get_ValueLong(record) == (int)dsdbm_mptGroupIsSubscribed_t.DSDBM_MPT_SELECTED ||
+                                                                                             subscriptionsItem.Fields["DSDBM_MPT_GROUP_IS_SUBSCRIBED"].get_ValueLong(record) == (int)dsdbm_mptGroupIsSubscribed_t.DSDBM_MPT_SELECTED_WITH_PRIORITY);
                 if (subscriptionsWithFallback.Count() > limit) {
                     tier.Messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.AMaximumOf_SubscribedAndSelectableSubscriptionsAllowedForNetwork_, MsgBoxStyle.Exclamation, limit.ToString(), networkId.ToString());
                     return false;
@@ -545,15 +545,15 @@ namespace TxDmr {
             var subscriptionsItem = tier.CurrentProvider.Items[Criteria.DmrSubscriptionsItemNumber];
             // Scan and target-only groups of the network are counted per scan group number; each
             // scan group may hold at most the same limit.
-            var scanningGroups = subscriptionsItem.RecordNumbers.Where(record => subscriptionsItem.Fields["DSDBM_MPT_GROUPS_NETWORK_ID"].ValueLong[record] == networkId)
-                                                                .Where(record => subscriptionsItem.Fields["DSDBM_MPT_GROUP_SELECT"].ValueLong[record] == (int)dsdbm_groupSelect_t.DSDBM_MPT_SCAN ||
-                                                                                 subscriptionsItem.Fields["DSDBM_MPT_GROUP_SELECT"].ValueLong[record] == (int)dsdbm_groupSelect_t.DSDBM_MPT_TARGET_ONLY);
+            var scanningGroups = subscriptionsItem.RecordNumbers.Where(record => subscriptionsItem.Fields["DSDBM_MPT_GROUPS_NETWORK_ID"].get_ValueLong(record) == networkId)
+                                                                .Where(record => subscriptionsItem.Fields["DSDBM_MPT_GROUP_SELECT"].get_ValueLong(record) == (int)dsdbm_groupSelect_t.DSDBM_GROUP_SELECT_SCAN ||
+                                                                                 subscriptionsItem.Fields["DSDBM_MPT_GROUP_SELECT"].get_ValueLong(record) == (int)dsdbm_groupSelect_t.DSDBM_GROUP_SELECT_SELECTABLE_AND_SCAN);
             var scanGroupsItem = tier.CurrentProvider.Items[Criteria.DmrScanNumbersItemNumber];
             foreach (int record in scanGroupsItem.RecordNumbers) {
-                int scanGroupNumber = scanGroupsItem.Fields["DSDBM_MPT_GROUP_SCAN_VALUE"].ValueLong[record];
+                int scanGroupNumber = scanGroupsItem.Fields["DSDBM_MPT_GROUP_SCAN_VALUE"].get_ValueLong(record);
                 // This counts records whose scan group equals the scan value exactly. For example,
                 // with a limit of 15, a 16th matching group fails.
-                var recordsGreaterEqualScanValue = scanningGroups.Where(rec => subscriptionsItem.Fields["DSDBM_MPT_GROUP_SCAN_GROUP"].ValueLong[rec] == scanGroupNumber);
+                var recordsGreaterEqualScanValue = scanningGroups.Where(rec => subscriptionsItem.Fields["DSDBM_MPT_GROUP_SCAN_GROUP"].get_ValueLong(rec) == scanGroupNumber);
                 int limit = GetSubscribedGroupLimit(tier.CurrentProvider);
                 if (recordsGreaterEqualScanValue.Count() > limit) {
                     tier.Messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.TooManySubscriptionsInScanGroup, MsgBoxStyle.Exclamation, limit.ToString(), networkId.ToString());

@@ -222,7 +222,7 @@ namespace TxDmr
             object[] values = new object[] { networkId, profileId};
             // FindMatch returns 0 when nothing matches, so any other value means the profile is in
             // use.
-            if (trunkedChannelBlocks.FindMatch(fields, values, MatchType.VirEq) != 0)
+            if (trunkedChannelBlocks.FindMatch(fields, values, MatchType.mtFirst) != 0)
             {
                 var strMsg = TerminalSupportSoftwareResources.Properties.Resources.ThisProfileIsBeingUsedByOneOrMoreChannelsAndCannotBeDeleted;
                 tier.Messenger.MsgBox(strMsg, MsgBoxStyle.Exclamation);
@@ -279,7 +279,7 @@ namespace TxDmr
                     "DSDBM_MPT_TRK_RX_SUBAUDIBLE_TYPE", "DSDBM_MPT_TRK_TX_SUBAUDIBLE_INDEX",
                     "DSDBM_MPT_TRK_RX_SUBAUDIBLE_INDEX" };
 
-                    int[] values = new int[] { curEtsiId ,
+                    object[] values = new object[] { curEtsiId ,
                         srcTrunkedBlock.Fields["DSDBM_MPT_TRK_BANDWIDTH"].get_ValueLong(blockRec) ,
                         srcTrunkedBlock.Fields["DSDBM_MPT_TRK_TX_SUBAUDIBLE_TYPE"].get_ValueLong(blockRec) ,
                         srcTrunkedBlock.Fields["DSDBM_MPT_TRK_RX_SUBAUDIBLE_TYPE"].get_ValueLong(blockRec) ,
@@ -295,7 +295,7 @@ namespace TxDmr
                 else //does not exist already
                 {
                     fieldNames = new string[] { "DSDBM_MPT_TRK_PROFILES_NETWORK_ID" };
-                    values = new int[] { curEtsiId };
+                    values = new object[] { curEtsiId };
 
                     if (destProfile.FindMatches(fieldNames, values, ref recNrs)) //does even some entries exist already
                     {

@@ -441,7 +441,7 @@ namespace TxDmr
 
                 string[] names = new string[] { "DSDBM_MPT_TRK_PROFILES_NETWORK_ID", "DSDBM_MPT_TRK_PROFILE_ID" };
 
-                int recordNum = trunkedProfiles.FindMatch(names, new object[] { networkId, trunkProfileId });
+                int recordNum = trunkedProfiles.FindMatch(names, new object[] { networkId, trunkProfileId }, MatchType.mtFirst);
 
                 if (recordNum != 0)
                 {

@@ -347,13 +347,13 @@ namespace TxDmr
 
             int[] intEmptyRecords = null;
             int[] intValue = new int[2];
-            intValue[0] = (int)dsdbm_dmrNetworkType_t.DMRNETWORKTYPE_DMR;
-            intValue[1] = (int)dsdbm_dmrNetworkType_t.DMRNETWORKTYPE_DMR_MPT;
+            intValue[0] = (int)dsdbm_dmrNetworkType_t.DSDBM_DMR_TRUNKED;
+            intValue[1] = (int)dsdbm_dmrNetworkType_t.DSDBM_DUAL_MODE;
 
             blnNetworkExists = false;
             // This is true when any network is of type DMR or DMR_MPT. The empty-record output is
             // not used.
-            if (objProvider.Items[(int)dsdbm_items_main.DSDBM_MPT_NETWORKS].GetMatchingValuesListLong("DSDBM_TRUNKED_NETWORK_TYPE", ref intValue, ref intEmptyRecords))
+            if (objProvider.Items[(int)dsdbm_items_main.DSDBM_MPT_NETWORKS].GetMatchingValuesListLong("DSDBM_TRUNKED_NETWORK_TYPE", intValue, ref intEmptyRecords))
             {
                 blnNetworkExists = true;
             }
@@ -372,7 +372,7 @@ namespace TxDmr
             // Call options are indexed here by the network's record number, so the two items are
             // assumed to have the same record order.
             IdbItem mptCallOptions = objProvider.Items[130];
-            var dmrOnlyRecords = mptNetworks.RecordNumbers.Where(record => mptNetworks.Fields["DSDBM_TRUNKED_NETWORK_TYPE"].get_ValueLong(record) == (int)dsdbm_dmrNetworkType_t.DMRNETWORKTYPE_DMR && mptCallOptions.Fields["DSDBM_MPT_DATA_CALLS"].get_ValueLong(record) == 1);
+            var dmrOnlyRecords = mptNetworks.RecordNumbers.Where(record => mptNetworks.Fields["DSDBM_TRUNKED_NETWORK_TYPE"].get_ValueLong(record) == (int)dsdbm_dmrNetworkType_t.DSDBM_DMR_TRUNKED && mptCallOptions.Fields["DSDBM_MPT_DATA_CALLS"].get_ValueLong(record) == 1);
             return dmrOnlyRecords.Any();
         }
 
@@ -385,9 +385,9 @@ namespace TxDmr
         {
             int[] intEmptyRecords = null;
             // Pure DMR networks do not count here; only DMR_MPT and TRUNKED types are matched.
-            int[] intValue = new int[] {(int)dsdbm_dmrNetworkType_t.DMRNETWORKTYPE_DMR_MPT, (int)dsdbm_dmrNetworkType_t.DMRNETWORKTYPE_TRUNKED };
+            int[] intValue = new int[] {(int)dsdbm_dmrNetworkType_t.DSDBM_DUAL_MODE, (int)dsdbm_dmrNetworkType_t.DSDBM_MPT };
 
-            if (provider.Items[(int)dsdbm_items_main.DSDBM_MPT_NETWORKS].GetMatchingValuesListLong("DSDBM_TRUNKED_NETWORK_TYPE", ref intValue, ref intEmptyRecords))
+            if (provider.Items[(int)dsdbm_items_main.DSDBM_MPT_NETWORKS].GetMatchingValuesListLong("DSDBM_TRUNKED_NETWORK_TYPE", intValue, ref intEmptyRecords))
                 return true;
 
             return false;
@@ -508,8 +508,8 @@ namespace TxDmr
 
             // The noise blanker can only be reported as enabled for DMR and DMR_MPT networks; any
             // other type returns false.
-            if (networkType != dsdbm_dmrNetworkType_t.DMRNETWORKTYPE_DMR &&
-                    networkType != dsdbm_dmrNetworkType_t.DMRNETWORKTYPE_DMR_MPT)
+            if (networkType != dsdbm_dmrNetworkType_t.DSDBM_DMR_TRUNKED &&
+                    networkType != dsdbm_dmrNetworkType_t.DSDBM_DUAL_MODE)
                 return false;
 
             return TierSupport.gobjLocalTier.NoiseBlanker.GetNoiseBlankerEnabledState(provider);
@@ -524,7 +524,7 @@ namespace TxDmr
             int networkId = (int)mptDmrNetworkIdentity.Fields["DSDBM_DMR_NETWORK_IDENTITY_NETWORK_ID"].get_ValueLong(recordNumber);
             dsdbm_dmrNetworkType_t networkType = GetNetworkType(provider, networkId, "DSDBM_MPT_NETWORK_IDTRACKER");
             // Voice headers are available for every network type except pure trunked.
-            return (networkType != dsdbm_dmrNetworkType_t.DMRNETWORKTYPE_TRUNKED);
+            return (networkType != dsdbm_dmrNetworkType_t.DSDBM_MPT);
         }
 
         public void OnNetworkTypeChanged(Iprovider provider, int recordNumber)
@@ -536,14 +536,14 @@ namespace TxDmr
 
             // Switching a network to trunked resets voice headers and crypto for that record to
             // their defaults. Encryption processing is then run with the state ENABLED.
-            if (networkType == dsdbm_dmrNetworkType_t.DMRNETWORKTYPE_TRUNKED)
+            if (networkType == dsdbm_dmrNetworkType_t.DSDBM_MPT)
             {
                 IdbField txVoiceHeaders = mptDmrNetworkIdentity.Fields["DSDBM_DMR_TX_VOICE_HEADERS"];
                 txVoiceHeaders.set_ValueLong(recordNumber, txVoiceHeaders.DefaultValueLong);
                 provider.Items[(int)dsdbm_items_main.DSDBM_DMR_CRYPTO].ResetToDefault(recordNumber, "DSDBM_DMR_CRYPTO_NETWORK_ID");
-                TierSupport.gobjLocalTier.DmrEncryption.OnEncryptionStateChanged(provider, recordNumber, dsdbm_enable_t.ENABLED);
+                TierSupport.gobjLocalTier.DmrEncryption.OnEncryptionStateChanged(provider, recordNumber, dsdbm_enable_t.DSDBM_ENABLED);
             }
-            else if (networkType == dsdbm_dmrNetworkType_t.DMRNETWORKTYPE_DMR)
+            else if (networkType == dsdbm_dmrNetworkType_t.DSDBM_DMR_TRUNKED)
             {
                 IdbItem mptDmrCallOptions = provider.Items[(int)dsdbm_items_main.DSDBM_DMR_CALL_OPTIONS];
 

@@ -2,6 +2,7 @@ using System.Collections.Generic;
 using Garteno.XpaPublicInterface;
 using Types;
 using T8200;
+using T9000;
 using System;
 
 namespace TxDmr
@@ -39,7 +40,7 @@ namespace TxDmr
         /// <param name="destProvider">the current up to date provider, which is the exact clone of a card as it exists on the current radio</param>
         /// <param name="blnLastBackwardsCompatibilityCall">just a helper flag to ease up core version compatibility (can be ignored for the most part. </param>
         /// <returns></returns>
-        public bool BackwardsCompatibility(Itier objTier, string SourceKey,
+        public bool RunBackwardsCompatibility(Itier objTier, string SourceKey,
                           Iprovider SourceProvider, string DestKey,
                           Iprovider destProvider, bool blnLastBackwardsCompatibilityCall)
         {
@@ -209,10 +210,10 @@ namespace TxDmr
         public void GetFrequencyRanges(ref int Band, ref int RxMin, ref int RxMax, ref int TxMin, ref int TxMax, ref String Divisor)
         {
             // Band is passed by ref but never assigned here, so the caller's value is unchanged.
-            ChanBandLimits limits = mod9000BandLimits.GetBandLimitsByBandEnum(Band);
+            T9000.ChanBandLimits limits = mod9000BandLimits.GetBandLimitsByBandEnum(Band);
 
             // Get a clone of the appropriate ChanBandLimits class and copy the limits into the output variables.
-            ChanBandLimits xpaChanBandLimit = limits.Clone();
+            T9000.ChanBandLimits xpaChanBandLimit = limits.Clone();
             // Rx and Tx are given identical limits, both taken from the single FreqMin/FreqMax
             // pair of the band.
             RxMin = xpaChanBandLimit.FreqMin;

@@ -4,13 +4,6 @@ using System.Linq;
 using Types;
 using XpaCore;
 using XpaCore.CommonTier;
-using XpaCore.CommonTier.ChannelProfile;
-using XpaCore.CommonTier.MenuChoicesAssignments;
-using XpaCore.CommonTier.MenuEdit;
-using XpaCore.CommonTier.ProgBinary;
-using XpaCore.CommonTier.WorkgroupProfile;
-using XpaCore.TxDmrTier;
-using XpaCore.TxDmrTier.DBM;
 using TerminalSupportSoftwareResources.Properties;
 using Microsoft.VisualBasic.CompilerServices;
 using Microsoft.VisualBasic;
@@ -272,10 +265,10 @@ namespace TxDmr
             return _delegateTier.Validator.EnterFocusByUIID(uiid, value, recordNumber);
         }
 
-        public bool ExecuteByTriggerID(string triggerID, int recordNumber)
+        public bool ExecuteByTriggerID(string triggerID, int recordNumber, params object[] arguments)
         {
             // If the base tier handles the trigger, the local trigger table is not run.
-            return _delegateTier.Validator.ExecuteByTriggerID(triggerID, recordNumber) || modvalTxDmrTrigger.ExecuteByTriggerID(_primaryTier.CurrentProvider, _primaryTier.Messenger, recordNumber, triggerID);
+            return _delegateTier.Validator.ExecuteByTriggerID(triggerID, recordNumber, arguments) || modvalTxDmrTrigger.ExecuteByTriggerID(_primaryTier.CurrentProvider, _primaryTier.Messenger, recordNumber, triggerID);
         }
 
         public bool ExitFocusByUIID(string uiid, object value, int recordNumber)
@@ -530,6 +523,19 @@ namespace TxDmr
                     break;
                 }
             }
+        }
+
+        /// <summary>
+        /// The screens' grids take their room from the delegate.
+        /// </summary>
+        public int HowManyRowsCanBeAddedToGrid(string gridId)
+        {
+            return _delegateTier.Validator.HowManyRowsCanBeAddedToGrid(gridId);
+        }
+
+        public void AddSideEffect(Action sideEffect)
+        {
+            _validator.AddSideEffect(sideEffect);
         }
 
         public Ivalidator Validator

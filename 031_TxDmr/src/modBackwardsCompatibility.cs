@@ -111,7 +111,7 @@ namespace TxDmr
                     CorrectT99ElementCounts(destProvider, 4);
 
                     //US26021 - need a validation point, as backlighting level scroll key remains enabled on downgrade, but has no functionality
-                    if (TierSupport.gobjLocalTier.KeySettings.IsFunctionSet(objTier, (int)XpaCore.pcapps_mptFunctionKey_t.BacklightingLevel))
+                    if (TierSupport.gobjLocalTier.KeySettings.IsFunctionSet(objTier, (int)XpaCore.pcapps_mptFunctionKey_t.PCAPPS_MPT_FK_BACKLIGHT_LEVEL))
                     {
                         strMessageBody = Resources.BacklightingLevelFunctionKeyNotSupported;
 						objTier.Messenger.MsgBox(strMessageBody, MsgBoxStyle.Exclamation);
@@ -148,7 +148,7 @@ namespace TxDmr
                     //US26053
                     //Prevent the transfer if any MPT fleet uses
                     //the four byte fleet id dialling scheme
-                    foundRecord = destProvider.Items[(int)dsdbm_items_main.dsdbm_MPT_FLEET_SUBSET_SCAN].Fields["DSDBM_MPT_DIALLING_SCHEME"].FindLong((int)XpaCore.pctcmm_mptFleetDiallingScheme_t.Mpt1343FourByteFleetId);
+                    foundRecord = destProvider.Items[(int)dsdbm_items_main.dsdbm_MPT_FLEET_SUBSET_SCAN].Fields["DSDBM_MPT_DIALLING_SCHEME"].FindLong((int)SchemaValues.Mpt1343FourByteFleetId);
                     // The move is refused if any fleet uses the four-byte fleet id dialling
                     // scheme. Only the first matching record is reported.
                     if (foundRecord != -1)
@@ -168,8 +168,8 @@ namespace TxDmr
                     // Zone B/C keys must be cleared before
                     // downgrading, as the older build does not handle
                     // being in that state very well.
-                    if (TierSupport.gobjLocalTier.KeySettings.IsFunctionSet(objTier, (int)XpaCore.pcapps_mptFunctionKey_t.IncrementZoneBC) ||
-                        TierSupport.gobjLocalTier.KeySettings.IsFunctionSet(objTier, (int)XpaCore.pcapps_mptFunctionKey_t.DecrementZoneBC))
+                    if (TierSupport.gobjLocalTier.KeySettings.IsFunctionSet(objTier, (int)XpaCore.pcapps_mptFunctionKey_t.PCAPPS_MPT_FK_INCREMENT_ZONE) ||
+                        TierSupport.gobjLocalTier.KeySettings.IsFunctionSet(objTier, (int)XpaCore.pcapps_mptFunctionKey_t.PCAPPS_MPT_FK_DECREMENT_ZONE))
                     {
                         strMessageBody = Resources.IncrementDecrementZoneBCValidationMessage;
 
@@ -189,9 +189,9 @@ namespace TxDmr
 
                     // The older build cannot use these scanning keys, scroll key entries or the
                     // home group soft key, so each one blocks the move.
-                    if (TierSupport.gobjLocalTier.KeySettings.IsFunctionSet(objTier, (int)XpaCore.pcapps_mptFunctionKey_t.ScanningToggleHomeGroup) ||
-                        TierSupport.gobjLocalTier.KeySettings.IsFunctionSet(objTier, (int)XpaCore.pcapps_mptFunctionKey_t.EnableScanning) ||
-                        TierSupport.gobjLocalTier.KeySettings.IsFunctionSet(objTier, (int)XpaCore.pcapps_mptFunctionKey_t.DisableScanning))
+                    if (TierSupport.gobjLocalTier.KeySettings.IsFunctionSet(objTier, (int)XpaCore.pcapps_mptFunctionKey_t.PCAPPS_MPT_FK_HOMEGROUP_TOGGLE) ||
+                        TierSupport.gobjLocalTier.KeySettings.IsFunctionSet(objTier, (int)XpaCore.pcapps_mptFunctionKey_t.PCAPPS_MPT_FK_SCANNING_TOGGLE) ||
+                        TierSupport.gobjLocalTier.KeySettings.IsFunctionSet(objTier, (int)SchemaValues.DisableScanning))
                     {
                         strMessageBody = Resources.ScanningToggleHomegroupBCValidationMessage;
 						objTier.Messenger.MsgBox(strMessageBody, MsgBoxStyle.Exclamation);
@@ -217,15 +217,15 @@ namespace TxDmr
                     // This check only informs the user. It uses MsgBoxStyle.Information and does
                     // not refuse the move, unlike the other checks in this case.
                     if (TierSupport.gobjLocalTier.MenuEdit.IsMenuActionEnabled(objTier.CurrentProvider,
-                            XpaCore.dsdbm_items_head.TRUNKING_PRESETS_WORKGROUP, 2, uichwm_menuActionId_t.SetWorkgroupSet,
+                            dsdbm_items_head.DSDBM_MENU_STRUCTURE_TRUNKED, 2, uichwm_menuActionId_t.SetWorkgroupSet,
                             uichwm_menuActionId_t.GoToZone) 
                         ||
                         TierSupport.gobjLocalTier.MenuEdit.IsMenuActionEnabled(objTier.CurrentProvider,
-                            XpaCore.dsdbm_items_head.TRUNKING_PRESETS_WORKGROUP, 2, uichwm_menuActionId_t.SetWorkgroupSet,
+                            dsdbm_items_head.DSDBM_MENU_STRUCTURE_TRUNKED, 2, uichwm_menuActionId_t.SetWorkgroupSet,
                             uichwm_menuActionId_t.GoToAlphaLabel) 
                         ||
                         TierSupport.gobjLocalTier.MenuEdit.IsMenuActionEnabled(objTier.CurrentProvider,
-                            XpaCore.dsdbm_items_head.TRUNKING_PRESETS_WORKGROUP, 2, uichwm_menuActionId_t.SetWorkgroupSet,
+                            dsdbm_items_head.DSDBM_MENU_STRUCTURE_TRUNKED, 2, uichwm_menuActionId_t.SetWorkgroupSet,
                             uichwm_menuActionId_t.GoToAlphaLabelOrZone))
                         
                     {
@@ -350,7 +350,7 @@ namespace TxDmr
 
                 case "TM9300.0051->TM9300.0052":
                 case "TP9300.0051->TP9300.0052":
-                    TierSupport.gobjLocalTier.LoneWorker.BackwardsCompatabilityDb51ToDB52(destProvider);
+                    TierSupport.gobjLocalTier.LoneWorker.BackwardsCompatibilityDb51ToDB52(destProvider);
                     blnTransferComplete = true;
                     break;
 
@@ -470,7 +470,7 @@ namespace TxDmr
 
                     // The move is blocked while the diagnostics TTO toggle key is assigned in MPT
                     // trunked mode.
-                    if (!TierSupport.gobjLocalTier.KeySettings.ValidateFunctionKeyNotAssigned(objTier.CurrentProvider, objTier.Messenger, (int)XpaCore.pcapps_mptFunctionKey_t.DiagnosticsTtoToggle, XpaCore.rdclcm_uiOpMode_t.MptTrunked))
+                    if (!TierSupport.gobjLocalTier.KeySettings.ValidateFunctionKeyNotAssigned(objTier.CurrentProvider, objTier.Messenger, (pcapps_functionKey_t)SchemaValues.DiagnosticsTtoToggle))
                     {
                         return false;
                     }
@@ -624,7 +624,7 @@ namespace TxDmr
                 case "TM9300.0111->TM9300.0110":
                 case "TP9300.0111->TP9300.0110":
 
-                    if (!TierSupport.gobjLocalTier.KeySettings.ValidateFunctionKeyNotAssigned(objTier.CurrentProvider, objTier.Messenger, (int)XpaCore.pcapps_mptFunctionKey_t.InitiateConventionalTagEmergency, XpaCore.rdclcm_uiOpMode_t.Conventional))
+                    if (!TierSupport.gobjLocalTier.KeySettings.ValidateFunctionKeyNotAssigned(objTier.CurrentProvider, objTier.Messenger, (pcapps_functionKey_t)SchemaValues.InitiateConventionalTagEmergency))
                     {
                         return false;
                     }
@@ -726,7 +726,7 @@ namespace TxDmr
                 // DMR-8261
                 case "TM9300.0117->TM9300.0116":
                 case "TP9300.0117->TP9300.0116":
-                    if (!TierSupport.gobjLocalTier.KeySettings.ValidateFunctionKeyNotAssigned(objTier.CurrentProvider, objTier.Messenger, (int)XpaCore.pcapps_mptFunctionKey_t.SendConventionalTagSilent, XpaCore.rdclcm_uiOpMode_t.Conventional))
+                    if (!TierSupport.gobjLocalTier.KeySettings.ValidateFunctionKeyNotAssigned(objTier.CurrentProvider, objTier.Messenger, (pcapps_functionKey_t)SchemaValues.SendConventionalTagSilent))
                     {
                         return false;
                     }
@@ -739,7 +739,7 @@ namespace TxDmr
                 case "TP9300.0118->TP9300.0117":
 
                     // This overload takes the function key enum directly, with no operating mode.
-                    if (!TierSupport.gobjLocalTier.KeySettings.ValidateFunctionKeyNotAssigned(objTier.CurrentProvider, objTier.Messenger, XpaCore.pcapps_mptFunctionKey_t.ImmediateStatusReportTrigger))
+                    if (!TierSupport.gobjLocalTier.KeySettings.ValidateFunctionKeyNotAssigned(objTier.CurrentProvider, objTier.Messenger, (pcapps_functionKey_t)SchemaValues.ImmediateStatusReportTrigger))
                     {
                         return false;
                     }
@@ -1027,19 +1027,19 @@ namespace TxDmr
 
             //set all MDC network signalling types to use the default ani list.
             if (provider.Items[(int)dsdbm_items_main.dsdbm_NETWORK_IDENTITY].FindMatchesLong("SignallingType",
-                                                                                   (int)XpaCore.CommonTier.Networks.mptSigType.tpstMdc,
+                                                                                   (int)cpcvnw_networkType_t.CPCVNW_MDC1200_NETWORK,
                                                                                    ref recordMatches))
             {
                 // Every MDC network is pointed at the id of that single remaining list set.
                 int newAniListSetId = provider.Items[(int)dsdbm_items_main.dsdbm_MDC_ANI_LIST_SET].Fields["DSDBM_MDC_ANI_LIST_SET_ID"].get_ValueLong(1);
 
                 provider.Items[(int)dsdbm_items_main.dsdbm_NETWORK_IDENTITY].UpdateRecordsLong("DSDBM_NETWORK_MDC_ANI_LIST_ID",
-                                                                                                     ref recordMatches,
+                                                                                                     recordMatches,
                                                                                                      newAniListSetId);
 
                 // The list pointer is reset to 0 so that it matches the single default list.
                 provider.Items[(int)dsdbm_items_main.dsdbm_NETWORK_IDENTITY].UpdateRecordsLong("DSDBM_NETWORK_MDC_ANI_LIST_POINTER",
-                                                                                                     ref recordMatches,
+                                                                                                     recordMatches,
                                                                                                      0);
             }
         }

@@ -116,7 +116,7 @@ namespace TxDmr
                         // return false.
                         if (delegateTier.ProviderOwner.PostAddProcessing(provider, gridId))
                         {
-                            TierSupport.gobjLocalTier.TrunkedSelectors.AssignNewComboValuesIfRequired(tier, iohp_portable16WayAssignment_t.TxDmAsn_MPT_PRESET_CALL);
+                            TierSupport.gobjLocalTier.TrunkedSelectors.AssignNewComboValuesIfRequired(tier, iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_PRESETS);
                             return true;
                         }
 
@@ -151,7 +151,7 @@ namespace TxDmr
 
                         delegateTier.ProviderOwner.PostAddProcessing(provider, "ANILists");
 
-                        cTier31_MDC1200Signalling tier31MDC1200Signalling =
+                        MDC1200 tier31MDC1200Signalling =
                             TierSupport.gobjLocalTier.MDC1200;
                         tier31MDC1200Signalling.PostAddProcessingMDC1200SignallingSystem(provider);
 
@@ -284,7 +284,7 @@ namespace TxDmr
                         // reassigned against the updated zone list.
                         TierSupport.gobjLocalTier.Matrix.PostInsertProcessingNewZone(provider, recordNr);
 
-                        TierSupport.gobjLocalTier.TrunkedSelectors.AssignNewComboValuesIfRequired(tier, iohp_portable16WayAssignment_t.TxDmAsn_ZONE );
+                        TierSupport.gobjLocalTier.TrunkedSelectors.AssignNewComboValuesIfRequired(tier, iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_ZONES );
                     }
                     return true;
                     #endregion
@@ -295,7 +295,7 @@ namespace TxDmr
                     {
                         TierSupport.gobjLocalTier.Matrix.PostInsertProcessingNewWorkgroup(provider, recordNr);
 
-                        TierSupport.gobjLocalTier.TrunkedSelectors.AssignNewComboValuesIfRequired(tier, iohp_portable16WayAssignment_t.TxDmAsn_WORKGROUP );
+                        TierSupport.gobjLocalTier.TrunkedSelectors.AssignNewComboValuesIfRequired(tier, iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_WORKGROUPS );
                     }
                     return true;
                     #endregion

@@ -31,16 +31,16 @@ namespace TxDmr
                     TierSupport.gobjLocalTier.Acquisition.UpdateAcquisitionDataOnUi(provider, tier.Messenger);
                     return true;
                 case "MptPresetCalls":
-                    TierSupport.gobjLocalTier.TrunkedSelectors.AssignNewComboValuesIfRequired(tier, iohp_portable16WayAssignment_t.TxDmAsn_MPT_PRESET_CALL);
+                    TierSupport.gobjLocalTier.TrunkedSelectors.AssignNewComboValuesIfRequired(tier, iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_PRESETS);
                     return true;
                 case "Matrix.Assignment":
-                    TierSupport.gobjLocalTier.TrunkedSelectors.AssignNewComboValuesIfRequired(tier, iohp_portable16WayAssignment_t.TxDmAsn_ASSIGNNET);
+                    TierSupport.gobjLocalTier.TrunkedSelectors.AssignNewComboValuesIfRequired(tier, iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_ZONES_AND_WORKGROUPS);
                     return true;
                 case "Matrix.Zone":
-                    TierSupport.gobjLocalTier.TrunkedSelectors.AssignNewComboValuesIfRequired(tier, iohp_portable16WayAssignment_t.TxDmAsn_ZONE);
+                    TierSupport.gobjLocalTier.TrunkedSelectors.AssignNewComboValuesIfRequired(tier, iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_ZONES);
                     return true;
                     case "Matrix.Workgroup":
-                    TierSupport.gobjLocalTier.TrunkedSelectors.AssignNewComboValuesIfRequired(tier, iohp_portable16WayAssignment_t.TxDmAsn_WORKGROUP);
+                    TierSupport.gobjLocalTier.TrunkedSelectors.AssignNewComboValuesIfRequired(tier, iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_WORKGROUPS);
                         return true;
                 case "WirelessHeadsetDevices":
                     {
@@ -53,7 +53,7 @@ namespace TxDmr
                     // a second time.
                     delegateTier.ProviderOwner.PostDeleteProcessing(provider, gridId, uiid, deletedRecordNumber);
 
-                    cTier31_MDC1200Signalling tier31MDC1200Signalling =
+                    MDC1200 tier31MDC1200Signalling =
                         TierSupport.gobjLocalTier.MDC1200;
                     tier31MDC1200Signalling.PostDeleteMDC1200SignallingSystem(tier);
 

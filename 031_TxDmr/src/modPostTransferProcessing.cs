@@ -29,7 +29,7 @@ namespace TxDmr
             destProvider.Items[39].Fields["Databaseversion"].ResetToDefault(1);   // 0x08
             destDb.Items[39].Fields["Databaseversion"].ResetToDefault(1);   // 0x08
 
-            CommonTier.PostTransferProcessing.ResetSchemaName(destProvider);
+            XpaCore.CommonTier.PostTransferProcessing.ResetSchemaName(destProvider);
 
             // Any record in item 110 of a TM8200 source triggers an information message, shown
             // before the transfer-specific handling below.
@@ -160,9 +160,9 @@ namespace TxDmr
             // These steps run for every transfer, whatever the result of the switch.
             TierSupport.gobjLocalTier.KeySettings.KeySettingsPostTransferProcessing(sourceTierInfo.TierName, destTierInfo.TierName, destProvider);
 
-            ((CommonTier.Menu)TierSupport.gobjLocalTier.MenuEdit).TransferCommonVirtualMenuItems(sourceProvider.HeadPartition.Items[1002], destDb.Items[1002], destTier);
+            ((XpaCore.CommonTier.Menu)TierSupport.gobjLocalTier.MenuEdit).TransferCommonVirtualMenuItems(sourceProvider.HeadPartition.Items[1002], destDb.Items[1002], destTier);
 
-            ((CommonTier.Menu)TierSupport.gobjLocalTier.MenuEdit).TransferCommonVirtualMenuItems(sourceProvider.HeadPartition.Items[1001], destDb.Items[1001], destTier);
+            ((XpaCore.CommonTier.Menu)TierSupport.gobjLocalTier.MenuEdit).TransferCommonVirtualMenuItems(sourceProvider.HeadPartition.Items[1001], destDb.Items[1001], destTier);
             
             return result;
         }

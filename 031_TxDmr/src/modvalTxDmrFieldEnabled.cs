@@ -1,28 +1,8 @@
-using Constants;
-using Garteno.TierConfiguration;
-using Garteno.Xpaprogrammer.Radio;
 using Types;
 using XpaCore;
 using XpaCore.CommonTier;
 using XpaCore.CommonTier.MptDmrTrunking;
-using XpaCore.RecordReaders;
-using XpaCore.TsData;
-using XpaCore.TsData.IOImageHandlers;
-using XpaCore.TsData.IOHP;
-using XpaCore.Types;
 using static XpaCore.CommonGlobals;
-using static XpaCore.CommonTier.TierCommonSupport;
-using static XpaCore.CommonTier.TierSupport;
-using static XpaCore.ConstantsValidationFields;
-using static XpaCore.Constantsiohp;
-using static XpaCore.GlobalSupport.LanguageStringsGlobalSupport;
-using static XpaCore.GlobalSupport.TypeValidationUtilities;
-using XpaCore.Misc;
-using XpaCore.CommonTier.ValidationRulesSupport.SupportModules;
-using XpaCore.GlobalSupport;
-using XpaCore.CommonTier.ValidationRulesSupport;
-using XpaCore.CommonTier.ConventionalSupport;
-using XpaCore.CommonTier.ValidationRulesSupport.Radios;
 
 #nullable disable
 
@@ -83,7 +63,7 @@ namespace TxDmr
                     case "DSDBM_DMR_DIAG_PAI_SERIAL_PORT_BAUD_RATE":
                         // Reads the flag with no record number, so the same value applies whatever
                         // recordNr is passed in.
-                        if (tier.CurrentProvider.Items[140].Fields["DSDBM_MPT_DIAGNOSTICS_PAI"].ValueLong() == 1)
+                        if (tier.CurrentProvider.Items[140].Fields["DSDBM_MPT_DIAGNOSTICS_PAI"].get_ValueLong() == 1)
                         {
                             return TierSupport.gobjLocalTier.TrunkedNetworks.DmrNetworkExists(tier.CurrentProvider);
                         }
@@ -97,8 +77,8 @@ namespace TxDmr
                         // default rule is evaluated first and short-circuits, so the network type
                         // only matters when the default allows the field.
                         return delegateTier.Validator.GetEnabledStatebyUIID(uiid, recordNr) 
-                            && (networkType == (iohp_portableTrunkingProtocol_t)NetworkTypes.MptTrunked 
-                                || networkType == (iohp_portableTrunkingProtocol_t)NetworkTypes.DMR
+                            && (networkType == (dsdbm_dmrNetworkType_t)NetworkTypes.MptTrunked 
+                                || networkType == (dsdbm_dmrNetworkType_t)NetworkTypes.DMR
                                 );
                     case "DSDBM_DMR_NOISE_BLANKER":
                         return TierSupport.gobjLocalTier.TrunkedNetworks.GetNoiseBlankerEnabledState(tier.CurrentProvider);
@@ -124,8 +104,8 @@ namespace TxDmr
                         // These MPT signalling and registration fields depend only on the network
                         // type and ignore the default rule: enabled for MPT trunked or DMR,
                         // disabled for anything else.
-                        return networkType == (iohp_portableTrunkingProtocol_t)NetworkTypes.MptTrunked
-                                || networkType == (iohp_portableTrunkingProtocol_t)NetworkTypes.DMR;
+                        return networkType == (dsdbm_dmrNetworkType_t)NetworkTypes.MptTrunked
+                                || networkType == (dsdbm_dmrNetworkType_t)NetworkTypes.DMR;
                     case "GRDDMRNETWORKID":
                     case "GRDDMRACQAUTH":
                     case "GRDDMRSITEPREF":
@@ -139,14 +119,14 @@ namespace TxDmr
                     case "DSDBM_DMR_GROUP_AFFILIATION_RETRY_ATTEMPTS":
                         // DMR-only fields. An MPT trunked network disables them even though MPT
                         // fields above stay enabled.
-                        return networkType == (iohp_portableTrunkingProtocol_t)NetworkTypes.DMR;
+                        return networkType == (dsdbm_dmrNetworkType_t)NetworkTypes.DMR;
                     case "DSDBM_OUTGOING_TEXT_FORMAT":
                         // Outgoing text format needs an MPT or DMR network and also the per-record
                         // "can make SDM calls" flag in item 125 equal to 1. The network test comes
                         // first, so the flag is read only for those network types.
-                        return (networkType == (iohp_portableTrunkingProtocol_t)NetworkTypes.MptTrunked
-                                || networkType == (iohp_portableTrunkingProtocol_t)NetworkTypes.DMR)
-                                && tier.CurrentProvider.Items[125].Fields["DSDBM_MPT_CAN_MAKE_SDM_CALLS"].ValueLong(recordNr) == 1;
+                        return (networkType == (dsdbm_dmrNetworkType_t)NetworkTypes.MptTrunked
+                                || networkType == (dsdbm_dmrNetworkType_t)NetworkTypes.DMR)
+                                && tier.CurrentProvider.Items[125].Fields["DSDBM_MPT_CAN_MAKE_SDM_CALLS"].get_ValueLong(recordNr) == 1;
                     case "DSDBM_GPS_SUPPLEMENTARY_DATA_INDIVIDUAL_VOICE":
                     case "DSDBM_GPS_SUPPLEMENTARY_DATA_GROUP_VOICE":
                     case "DSDBM_GPS_SUPPLEMENTARY_DATA_DISPATCHER_CALL":
@@ -158,15 +138,15 @@ namespace TxDmr
                     case "DSDBM_MPT_BASIC_REGROUP":
                         // Basic regroup is enabled for every network type except conventional,
                         // including types the other cases treat as neither MPT nor DMR.
-                        return networkType != (iohp_portableTrunkingProtocol_t)NetworkTypes.Conventional;
+                        return networkType != (dsdbm_dmrNetworkType_t)NetworkTypes.Conventional;
                     case "DSDBM_MPT_TRK_RX_CHAN_SPACE_UI":
                     case "DSDBM_MPT_TRK_TX_CHAN_SPACE_UI":
                         return TierSupport.gobjLocalTier.TrunkedChannels.SpacingFieldEnableState(tier, recordNr);
                     case "DSDBM_MPT_HUNT_ON_EXPIRY_NE_NR":
                     case "DSDBM_MPT_NOKIA_TIMESHARED_SUPPORT":
                         return delegateTier.Validator.GetEnabledStatebyUIID(uiid, recordNr)
-                            && (networkType == (iohp_portableTrunkingProtocol_t)NetworkTypes.MptTrunked
-                                || networkType == (iohp_portableTrunkingProtocol_t)NetworkTypes.DMR);
+                            && (networkType == (dsdbm_dmrNetworkType_t)NetworkTypes.MptTrunked
+                                || networkType == (dsdbm_dmrNetworkType_t)NetworkTypes.DMR);
                     case "DSDBM_MPT_JOIN_BUSY_GROUP":
                     case "DSDBM_MPT_IC_INTER_PREFIX_GROUP_CALL_IDENT":
                     case "DSDBM_MPT_ABBREVIATED_DIALLING":
@@ -178,14 +158,14 @@ namespace TxDmr
                     case "DSDBM_MPT_DTMF_DIALLING_SPECIAL_TONE_PERIOD":
                     case "DSDBM_MPT_DTMF_DIALLING_INTERTONE_GAP_PERIOD":
                         return delegateTier.Validator.GetEnabledStatebyUIID(uiid, recordNr) 
-                            && (networkType == (iohp_portableTrunkingProtocol_t)NetworkTypes.MptTrunked
-                                || networkType == (iohp_portableTrunkingProtocol_t)NetworkTypes.DMR);
+                            && (networkType == (dsdbm_dmrNetworkType_t)NetworkTypes.MptTrunked
+                                || networkType == (dsdbm_dmrNetworkType_t)NetworkTypes.DMR);
                     case "DSDBM_EMERG_CYCLING_CANCEL_ON_PTT":
                         // Cancel-on-PTT applies only when emergency is enabled (1) for this record
                         // and a cycling type other than 0 is chosen. Either condition alone is not
                         // enough.
-                        return (tier.CurrentProvider.Field("EmergencyEnabled").ValueLong(recordNr) == 1
-                                && tier.CurrentProvider.Field("EmCyclingType").ValueLong(recordNr) != 0);
+                        return (tier.CurrentProvider.get_Field("EmergencyEnabled").get_ValueLong(recordNr) == 1
+                                && tier.CurrentProvider.get_Field("EmCyclingType").get_ValueLong(recordNr) != 0);
                     case "DSDBM_MPT_GROUP_CALL_MIN_UI":
                     case "DSDBM_MPT_GROUP_CALL_MAX_UI":
                         return TierSupport.gobjLocalTier.RadioUnitId.GroupCallFieldsEnabled(tier.CurrentProvider, delegateTier, uiid, recordNr);
@@ -214,16 +194,16 @@ namespace TxDmr
                     case "DSDBM_16WAY_SELECTOR_OPERATION_TRUNKED":
                         // Option and operation fields are enabled for any assignment type except
                         // NONE. The filter field below needs FILTERED exactly.
-                        return TierSupport.gobjLocalTier.TrunkedSelectors.Get16WayAssignmentType(tier.CurrentProvider) != iohp_portable16WayAssignment_t.NONE;
+                        return TierSupport.gobjLocalTier.TrunkedSelectors.Get16WayAssignmentType(tier.CurrentProvider) != iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_DISABLED;
                     case "DSDBM_16_WAY_OPTION_FILTER_TRUNKED":
-                        return TierSupport.gobjLocalTier.TrunkedSelectors.Get16WayAssignmentType(tier.CurrentProvider) == iohp_portable16WayAssignment_t.FILTERED;
+                        return TierSupport.gobjLocalTier.TrunkedSelectors.Get16WayAssignmentType(tier.CurrentProvider) == iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_ZONES_AND_WORKGROUPS;
                     case "DSDBM_STARTUP_ON_CHANNEL_OR_GROUP":
                         return TierSupport.gobjLocalTier.Startup.ShouldStartupChannelGroupBeEnabled(tier, recordNr);
                     case "DSDBM_3WAY_KEYTYPE":
                         // On a portable radio whose trunked 3-way selector assignment in item 2009
                         // is 2, the key type is disabled. Every other combination uses the default
                         // rule.
-                        if (IsPortable(tier) && tier.CurrentProvider.Items[2009].Fields["DSDBM_3WAY_SELECTOR_ASSIGNMENT_TRUNKED"].ValueLong() == 2)
+                        if (IsPortable(tier) && tier.CurrentProvider.Items[2009].Fields["DSDBM_3WAY_SELECTOR_ASSIGNMENT_TRUNKED"].get_ValueLong() == 2)
                         {
                             return false;
                         }
@@ -255,7 +235,7 @@ namespace TxDmr
                         // Always enabled on non-portable radios. On portables they are disabled
                         // only when the 16-way assignment is DENSE.
                         return (!IsPortable(tier))
-                                || (TierSupport.gobjLocalTier.TrunkedSelectors.Get16WayAssignmentType(tier.CurrentProvider) != iohp_portable16WayAssignment_t.DENSE);
+                                || (TierSupport.gobjLocalTier.TrunkedSelectors.Get16WayAssignmentType(tier.CurrentProvider) != iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_CHANNELS);
                     case "GROUPMEMBERSHIPWORKGROUPASSIGNMENTS":
                     case "DSDBM_MPT_USER_GROUP_EDIT":
                     case "DSDBM_MPT_HOMEZONE_TYPE_USER_SELECTABLE":
@@ -283,14 +263,14 @@ namespace TxDmr
                     case "DSDBM_MPT_LAST_DIALLED_CALL_DISPLAY_TIME":
                         // Display time is enabled for any setting except NONE. The PTT option
                         // below needs SHOW exactly.
-                        return (TierSupport.gobjLocalTier.MptDmrIdleDisplay.DisplayLastDialledCallSetting(tier.CurrentProvider) != dsdbm_displayLastDialledCall_t.NONE);
+                        return (TierSupport.gobjLocalTier.MptDmrIdleDisplay.DisplayLastDialledCallSetting(tier.CurrentProvider) != dsdbm_displayLastDialledCall_t.DSDBM_DISPLAY_NEVER);
                     case "DSDBM_MPT_PTT_LAST_DIALLED_CALL":
-                        return (TierSupport.gobjLocalTier.MptDmrIdleDisplay.DisplayLastDialledCallSetting(tier.CurrentProvider) == dsdbm_displayLastDialledCall_t.SHOW);
+                        return (TierSupport.gobjLocalTier.MptDmrIdleDisplay.DisplayLastDialledCallSetting(tier.CurrentProvider) == dsdbm_displayLastDialledCall_t.DSDBM_DISPLAY_IMMEDIATELY);
                     case "DSDBM_MPT_LAST_INCOMING_CALL_DISPLAY_TIME":
                     case "DSDBM_MPT_PTT_LAST_INCOMING_CALL":
                         // Both incoming-call fields follow this record's "display last incoming
                         // call" flag, enabled only when it is 1.
-                        return tier.CurrentProvider.Field("DSDBM_MPT_DISPLAY_LAST_INCOMING_CALL").ValueLong(recordNr) == 1;
+                        return tier.CurrentProvider.get_Field("DSDBM_MPT_DISPLAY_LAST_INCOMING_CALL").get_ValueLong(recordNr) == 1;
                     case "DSDBM_MPT_MANDOWN_DIAL_STRING":
                         return TierSupport.gobjLocalTier.LoneWorker.IsLoneworkerDialStringEnabled(tier.CurrentProvider);
                     case "DSDBM_MANDOWN_ERROR_RETRY_PERIOD":
@@ -333,7 +313,7 @@ namespace TxDmr
                         // is fixed to it.
                         return (TierSupport.gobjLocalTier.TrunkedUserInterface.UseWorkgroupUI(tier.CurrentProvider) && !TierSupport.gobjLocalTier.DmrWorkgroups.IsEmergencyWorkgroupSet(tier.CurrentProvider, recordNr));
                     case "DSDBM_MDC_TONE_BLANKING_ENABLED_UI":
-                        return tier.CurrentProvider.Field("DSDBM_NETWORK_MDC_DECODE_ENABLED_UI").ValueLong(recordNr) == 1;
+                        return tier.CurrentProvider.get_Field("DSDBM_NETWORK_MDC_DECODE_ENABLED_UI").get_ValueLong(recordNr) == 1;
                     case "DSDBM_GROUP_MEMBERSHIP_GROUP_SCAN_GROUP":
                         return TierSupport.gobjLocalTier.DmrWorkgroupSubscriptions.ShouldGroupSelectBeEnabled(tier.CurrentProvider, recordNr);
                     case "DSDBM_DMR_GROUP_SCAN_GROUP_NAME":
@@ -348,8 +328,8 @@ namespace TxDmr
                     case "DSDBM_DMR_IMPOLITE_TX_PSTN_PABX_CALLS":
                         // Impolite transmit fields are enabled only for conventional and P25
                         // conventional network types, the opposite of the MPT and DMR rules above.
-                        return (networkType == (iohp_portableTrunkingProtocol_t)NetworkTypes.Conventional
-                            || networkType == (iohp_portableTrunkingProtocol_t)NetworkTypes.P25Conventional);
+                        return (networkType == (dsdbm_dmrNetworkType_t)NetworkTypes.Conventional
+                            || networkType == (dsdbm_dmrNetworkType_t)NetworkTypes.P25Conventional);
                     case "DSDBM_MPT_EMERGENCY_CALLS_ARE_SOS":
                         return TierSupport.gobjLocalTier.Emergency.IsMptDmrEmergencyEnabled(tier.CurrentProvider, recordNr);
                     case "DSDBM_MPT_PRIME_EMERGENCY_ADDRESS_NUM":

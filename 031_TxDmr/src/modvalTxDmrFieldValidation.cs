@@ -126,7 +126,7 @@ namespace TxDmr
             case "DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_DIAL_STRING":
                // A dial string is syntax-checked only when the assignment is a talkgroup dial
                // string. For any other assignment type the text is accepted without checks.
-               if (TierSupport.gobjLocalTier.DmrAssignments.GetAssignmentType(tier.CurrentProvider, recordNr) == uimpdm_matrixElementType_t.UIMPDM_METYPE_TALKGROUP_DIAL_STRING)
+               if (TierSupport.gobjLocalTier.DmrAssignments.GetAssignmentType(tier.CurrentProvider, recordNr) == uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_DIAL_STRING)
                {
                   return TierSupport.gobjLocalTier.DialStrings.Validate(tier.Messenger, Convert.ToString(value), false, false);
                }
@@ -165,7 +165,7 @@ namespace TxDmr
             case "DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_CROSS_MAPPING_ZONE":
                // Only workgroup cross-mapping assignments restrict this zone to the combo's listed
                // values. Every other assignment type accepts any zone.
-               if (TierSupport.gobjLocalTier.DmrAssignments.GetAssignmentType(tier.CurrentProvider, recordNr) == uimpdm_matrixElementType_t.UIMPDM_METYPE_WORKGROUP_CROSS_MAPPING)
+               if (TierSupport.gobjLocalTier.DmrAssignments.GetAssignmentType(tier.CurrentProvider, recordNr) == uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_NETWORK)
                {
                   if (!ValidateIdTrackerValue( tier,  uiid,  value,  recordNr)) return false;
                }
@@ -194,8 +194,8 @@ namespace TxDmr
                    // value and change nothing.
                    switch (assignmentDataType)
                    {
-                         case uimpdm_matrixElementType_t.UIMPDM_METYPE_CONV_WORKGROUP_CROSS_MAPPING:
-                        case uimpdm_matrixElementType_t.UIMPDM_METYPE_CROSS_MAPPED_WORKGROUP_IDENTIFIER:
+                         case uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_CONVENTIONAL_CHANNEL:
+                        case uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_CONVENTIONAL_GROUP:
                         if (!ValidateIdTrackerValue(tier, uiid, value, recordNr)) return false;
 
                         TierSupport.gobjLocalTier.Matrix.OnChangeConventionalZone(tier.CurrentProvider, recordNr, assignmentDataType, Convert.ToInt32(value));
@@ -252,21 +252,21 @@ namespace TxDmr
             case "DSDBM_16_WAY_OPTION_TRUNKED":
                // Changing the option sets the selector assignment mode to SELECT_1 whatever value
                // was chosen, and the edit is always accepted.
-               TierSupport.gobjLocalTier.TrunkedSelectors.SetSelectorAssignmentMode(tier.CurrentProvider, pcapps_chanListTypeSelect_t.PCAPPS_CHAN_LIST_TYPE_SELECT_1);
+               TierSupport.gobjLocalTier.TrunkedSelectors.SetSelectorAssignmentMode(tier.CurrentProvider, pcapps_chanListTypeSelect_t.PCAPPS_CHAN_LIST_MANUAL);
                return true;
             case "DSDBM_16_WAY_OPTION_FILTER_TRUNKED":
                // The mode switches to SELECT_1 only when the first workgroup could be assigned. If
                // not, the case breaks and the edit is rejected.
                if (TierSupport.gobjLocalTier.TrunkedSelectors.AssignFirstWorkgroup(tier.CurrentProvider, Convert.ToString(value), recordNr))
                {
-                  TierSupport.gobjLocalTier.TrunkedSelectors.SetSelectorAssignmentMode(tier.CurrentProvider, pcapps_chanListTypeSelect_t.PCAPPS_CHAN_LIST_TYPE_SELECT_1);
+                  TierSupport.gobjLocalTier.TrunkedSelectors.SetSelectorAssignmentMode(tier.CurrentProvider, pcapps_chanListTypeSelect_t.PCAPPS_CHAN_LIST_MANUAL);
                   return true;
                }
                break;
             case "DSDBM_MPT_DMR_16_WAY_SELECTOR_TYPE_TRUNKED":
                // Only a switch to AUTO triggers the auto-assignment of the first 16 positions.
                // Other selector types are accepted with no side effect.
-               if ((pcapps_chanListTypeSelect_t)value == pcapps_chanListTypeSelect_t.PCAPPS_CHAN_LIST_TYPE_SELECT_AUTO)
+               if ((pcapps_chanListTypeSelect_t)value == pcapps_chanListTypeSelect_t.PCAPPS_CHAN_LIST_AUTO_FIRST_16)
                {
                   TierSupport.gobjLocalTier.TrunkedSelectors.OnChangeToAutoAssignFirst16(tier);
                }
@@ -329,7 +329,7 @@ namespace TxDmr
             {
                  // Network and workgroup values are limited to the combo list only for workgroup
                  // cross-mapping assignments.
-                 if (TierSupport.gobjLocalTier.DmrAssignments.GetAssignmentType(tier.CurrentProvider, recordNr) == uimpdm_matrixElementType_t.UIMPDM_METYPE_WORKGROUP_CROSS_MAPPING)
+                 if (TierSupport.gobjLocalTier.DmrAssignments.GetAssignmentType(tier.CurrentProvider, recordNr) == uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_NETWORK)
                  {
                     return ValidateIdTrackerValue(tier, uiid, value, recordNr);
                  }
@@ -338,8 +338,8 @@ namespace TxDmr
              case "DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_CONVENTIONAL_CHANNEL_OR_GROUP":
                  switch (TierSupport.gobjLocalTier.DmrAssignments.GetAssignmentType(tier.CurrentProvider, recordNr))
                  {
-                        case uimpdm_matrixElementType_t.UIMPDM_METYPE_CONV_WORKGROUP_CROSS_MAPPING:
-                        case uimpdm_matrixElementType_t.UIMPDM_METYPE_CROSS_MAPPED_WORKGROUP_IDENTIFIER:
+                        case uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_CONVENTIONAL_CHANNEL:
+                        case uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_CONVENTIONAL_GROUP:
                         return ValidateIdTrackerValue(tier, uiid, value, recordNr);
                  }
                  return true;

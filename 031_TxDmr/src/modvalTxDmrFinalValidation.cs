@@ -1,7 +1,5 @@
 using T8200;
 using Types;
-using db8200 = XpaCore.db8200;
-using crt = XpaCore.CRT;
 using TerminalSupportSoftwareResources;
 using Microsoft.VisualBasic;
 using XpaCore;

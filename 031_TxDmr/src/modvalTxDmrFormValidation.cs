@@ -135,7 +135,7 @@ namespace TxDmr
                     if (!delegateTier.Validator.FormValidationByFormName(formName, closingForm, false))
                         return false;
 
-                    TierSupport.gobjLocalTier.TrunkedSelectors.AssignNewComboValuesIfRequired(tier, XpaCore.iohp_portable16WayAssignment_t.iohp_portableTrunked);
+                    TierSupport.gobjLocalTier.TrunkedSelectors.AssignNewComboValuesIfRequired(tier, XpaCore.iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_PRESETS);
                     return true;
 
                 case "USRCTLDMRMDC1200":

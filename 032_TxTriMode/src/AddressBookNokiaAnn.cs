@@ -5,6 +5,8 @@ using TerminalSupportSoftwareResources;
 using Garteno.Utilities;
 using Types;
 using XpaCore;
+using Garteno.DataSchema;
+using dsdbm_items_main = XpaCore.dsdbm_items_main;
 using XpaCore.CommonTier.MptDmrTrunking;
 
 namespace TxTriMode
@@ -30,7 +32,7 @@ namespace TxTriMode
 			// Item 1801 holds the MPT address book entries; the entry's network ID is looked up
 			// there and mapped to a record number in the MPT trunked networks table.
 			var mptEntries = provider.Items[MptAddressBookEntriesItemIndex];
-			var entryNetworkID = mptEntries.Fields["DSDBM_ADDRESS_BOOK_MPT_ENTRY_NETWORK_ID"].ValueLong[recordNumber];
+			var entryNetworkID = mptEntries.Fields["DSDBM_ADDRESS_BOOK_MPT_ENTRY_NETWORK_ID"].get_ValueLong(recordNumber);
 			return TierSupport.gobjLocalTier.MptTrunkedNetworks.GetNetworkRecordNumber(provider, entryNetworkID);
 		}
 
@@ -77,8 +79,8 @@ namespace TxTriMode
 			var mptEntries = tier.CurrentProvider.Items[MptAddressBookEntriesItemIndex];
 			// The entry type decides which fleet validator runs: individuals and groups have
 			// different fleet rules.
-			var parentRadioIdentType = (dsdbm_mptAddressBookEntry_t)mptEntries.Fields["DSDBM_ADDRESS_BOOK_MPT_ENTRY_TYPE"].ValueLong[recordNumber];
-			if(parentRadioIdentType == dsdbm_mptAddressBookEntry_t.DSDBM_ADDRESS_BOOK_MPT_ENTRY_INDIVIDUAL)
+			var parentRadioIdentType = (dsdbm_mptAddressBookEntry_t)mptEntries.Fields["DSDBM_ADDRESS_BOOK_MPT_ENTRY_TYPE"].get_ValueLong(recordNumber);
+			if(parentRadioIdentType == dsdbm_mptAddressBookEntry_t.DSDBM_ENTRY_INDIVIDUAL)
 			{
 				var radioOptionsItem = tier.CurrentProvider.Items[(int)dsdbm_items_main.DSDBM_RADIO_OPTIONS];
 				// Convert.ToInt32 throws on a non-numeric string, so the text is expected to be
@@ -87,7 +89,7 @@ namespace TxTriMode
 					"DSDBM_ADDRESS_BOOK_MPT_ANN_LEAD", "DSDBM_ADDRESS_BOOK_MPT_ANN_PREFIX", "DSDBM_ADDRESS_BOOK_MPT_ANN_UIID", recordNumberOfNetworkRecord,
 					recordNumber, true);
 			}
-			else if(parentRadioIdentType == dsdbm_mptAddressBookEntry_t.DSDBM_ADDRESS_BOOK_MPT_ENTRY_GROUP)
+			else if(parentRadioIdentType == dsdbm_mptAddressBookEntry_t.DSDBM_ENTRY_GROUP)
 			{
 				return TierSupport.gobjLocalTier.Ann.ValidateANNFleet(tier, newValue, "DSDBM_ADDRESS_BOOK_MPT_ANN_LEAD",
 					"DSDBM_ADDRESS_BOOK_MPT_ANN_PREFIX", "DSDBM_ADDRESS_BOOK_MPT_ANN_UIID", recordNumber, dsdbm_items_main.DSDBM_RADIO_OPTIONS, recordNumberOfNetworkRecord);
@@ -108,10 +110,10 @@ namespace TxTriMode
 		{
 			var recordNumberOfNetworkRecord = GetEntryMptNetworkRecordNumber(tier.CurrentProvider, recordNumber);
 			var mptEntries = tier.CurrentProvider.Items[MptAddressBookEntriesItemIndex];
-			var parentRadioIdentType = mptEntries.Fields["DSDBM_ADDRESS_BOOK_MPT_ENTRY_TYPE"].ValueLong[recordNumber];
+			var parentRadioIdentType = mptEntries.Fields["DSDBM_ADDRESS_BOOK_MPT_ENTRY_TYPE"].get_ValueLong(recordNumber);
 			// Despite its name, this flag is true only for group entries, and it is passed to the
 			// validator as such.
-			var isIndividual = parentRadioIdentType == (int)dsdbm_mptAddressBookEntry_t.DSDBM_ADDRESS_BOOK_MPT_ENTRY_GROUP;
+			var isIndividual = parentRadioIdentType == (int)dsdbm_mptAddressBookEntry_t.DSDBM_ENTRY_GROUP;
 			var radioOptionsItem = tier.CurrentProvider.Items[(int)dsdbm_items_main.DSDBM_RADIO_OPTIONS];
 			return TierSupport.gobjLocalTier.Ann.ValidateANNUnitID(tier, radioOptionsItem, newValue, "DSDBM_ADDRESS_BOOK_MPT_ANN_PREFIX",
 				"DSDBM_ADDRESS_BOOK_MPT_ANN_FLEET", mptEntries, recordNumberOfNetworkRecord, recordNumber, isIndividual);
@@ -130,11 +132,11 @@ namespace TxTriMode
 			// get address book data
 			var mptEntries = tier.CurrentProvider.Items[(int)mptEntriesItem];
 			// get network ident
-			var mptNetworkId = mptEntries.Fields["DSDBM_ADDRESS_BOOK_MPT_ENTRY_NETWORK_ID"].ValueLong[recordNumber];
+			var mptNetworkId = mptEntries.Fields["DSDBM_ADDRESS_BOOK_MPT_ENTRY_NETWORK_ID"].get_ValueLong(recordNumber);
 			// Only individual and group entries are checked below; every other entry type passes.
-			var parentRadioIdentType = (dsdbm_mptAddressBookEntry_t)mptEntries.Fields["DSDBM_ADDRESS_BOOK_MPT_ENTRY_TYPE"].ValueLong[recordNumber];
-			var nonManualPrefix = mptEntries.Fields["DSDBM_ADDRESS_BOOK_MPT_PREFIX"].ValueLong[recordNumber];
-			var nonManualFleetOrGroup = mptEntries.Fields["DSDBM_ADDRESS_BOOK_MPT_IDENT"].ValueLong[recordNumber];
+			var parentRadioIdentType = (dsdbm_mptAddressBookEntry_t)mptEntries.Fields["DSDBM_ADDRESS_BOOK_MPT_ENTRY_TYPE"].get_ValueLong(recordNumber);
+			var nonManualPrefix = mptEntries.Fields["DSDBM_ADDRESS_BOOK_MPT_PREFIX"].get_ValueLong(recordNumber);
+			var nonManualFleetOrGroup = mptEntries.Fields["DSDBM_ADDRESS_BOOK_MPT_IDENT"].get_ValueLong(recordNumber);
 
 			// The dialling scheme comes from the entry's network, not from the entry, so one
 			// address book can mix schemes.
@@ -144,17 +146,17 @@ namespace TxTriMode
 			{
 				// A nonzero stored prefix or ident marks a manual entry; only entries with both
 				// zero are checked against their ANN settings.
-				if ((parentRadioIdentType == dsdbm_mptAddressBookEntry_t.DSDBM_ADDRESS_BOOK_MPT_ENTRY_INDIVIDUAL) ||
-					(parentRadioIdentType == dsdbm_mptAddressBookEntry_t.DSDBM_ADDRESS_BOOK_MPT_ENTRY_GROUP))
+				if ((parentRadioIdentType == dsdbm_mptAddressBookEntry_t.DSDBM_ENTRY_INDIVIDUAL) ||
+					(parentRadioIdentType == dsdbm_mptAddressBookEntry_t.DSDBM_ENTRY_GROUP))
 				{
 					//if prefix and ident are 0, then this entry is using ANN settings
 					if((nonManualPrefix == 0) && (nonManualFleetOrGroup == 0))
 					{
 						// If the diallingScheme is ANN
-						var annLead = mptEntries.Fields["DSDBM_ADDRESS_BOOK_MPT_ANN_LEAD"].ValueLong[recordNumber];
-						var annPrefix = mptEntries.Fields["DSDBM_ADDRESS_BOOK_MPT_ANN_PREFIX"].ValueString[recordNumber];
-						var annFleet = mptEntries.Fields["DSDBM_ADDRESS_BOOK_MPT_ANN_FLEET"].ValueString[recordNumber];
-						var annUnitID = mptEntries.Fields["DSDBM_ADDRESS_BOOK_MPT_ANN_UIID"].ValueLong[recordNumber];
+						var annLead = mptEntries.Fields["DSDBM_ADDRESS_BOOK_MPT_ANN_LEAD"].get_ValueLong(recordNumber);
+						var annPrefix = mptEntries.Fields["DSDBM_ADDRESS_BOOK_MPT_ANN_PREFIX"].get_ValueString(recordNumber);
+						var annFleet = mptEntries.Fields["DSDBM_ADDRESS_BOOK_MPT_ANN_FLEET"].get_ValueString(recordNumber);
+						var annUnitID = mptEntries.Fields["DSDBM_ADDRESS_BOOK_MPT_ANN_UIID"].get_ValueLong(recordNumber);
 						var networkLabel = TierSupport.gobjLocalTier.MptTrunkedNetworks.GetNetworkLabelForMessage(tier.CurrentProvider, networkRecordNum);
 						// The network ID and label go into the message so the user can tell which
 						// network's Nokia settings failed.
@@ -163,7 +165,7 @@ namespace TxTriMode
 						// either is not numeric. The last argument is true for groups.
 						var result = TierSupport.gobjLocalTier.Ann.ValidateNokiaEntry(tier, networkRecordNum, annLead, Convert.ToInt32( annPrefix),
 							Convert.ToInt32(annFleet), annUnitID,
-							(parentRadioIdentType == dsdbm_mptAddressBookEntry_t.DSDBM_ADDRESS_BOOK_MPT_ENTRY_GROUP));
+							(parentRadioIdentType == dsdbm_mptAddressBookEntry_t.DSDBM_ENTRY_GROUP));
 						// The network-specific heading is placed on a line above the validator's
 						// own message.
 						if (!result.Successful)

@@ -3,6 +3,7 @@ using Microsoft.VisualBasic;
 
 using Types;
 using XpaCore;
+using Garteno.DataSchema;
 using XpaCore.CommonTier;
 
 namespace TxTriMode
@@ -21,20 +22,20 @@ namespace TxTriMode
 		{
      		switch (newValue)
 			{
-				case (int) XpaCore.uicmpa_pbAction_t.PBACTION_COMBO_KEYS_PA_SPEAKER_STATUS_TOGGLE:
+				case (int) pcapps_functionKey_t.PCAPPS_FK_PA_SPEAKER_TOGGLE:
                     // Only one function key may carry the PA speaker status toggle. A second
                     // assignment is refused with a message before any PA speaker checks run.
-                    if (IsFunctionAssignedToKey(tier.CurrentProvider, newValue, uiid))
+                    if (IsFunctionAssignedToKey(tier.CurrentProvider, (pcapps_functionKey_t)newValue))
 					{
                         tier.Messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.YouCanNotAssignPaSpeakerStatusToggleToMoreThanOneFunctionKey, MsgBoxStyle.Exclamation);
 						return false;
 					}
 					return TierSupport.gobjLocalTier.PASpeaker.ValidateEnablePASpeakerFunctionKey(tier, uiid);
-				case (int) uicmpa_pbAction_t.PBACTION_COMBO_KEYS_EMERGENCY_DURESS:
+				case (int) pcapps_functionKey_t.PCAPPS_FK_EMERGENCY_DURESS:
 					// The emergency/duress check depends on the key's mode. MPT/DMR trunked keys
 					// need the feature on at least one network, and other keys need it on at least
 					// one P25 trunked profile.
-					if (IsMptOrDmrTrunkedFunctionKey(uiid))
+					if (!IsConventionalOrP25FunctionKey(uiid))
 					{
 						return TierSupport.gobjLocalTier.Emergency.ValidateEmergencyAndDuressAreEnabledOnAtLeastOneNetwork(tier);
 					}
@@ -65,14 +66,14 @@ namespace TxTriMode
         {
             switch (oldAction)
             {
-                case (int )uicmpa_pbAction_t.PBACTION_COMBO_KEYS_PA_SPEAKER_STATUS_TOGGLE:
+                case (int )pcapps_functionKey_t.PCAPPS_FK_PA_SPEAKER_TOGGLE:
                     TierSupport.gobjLocalTier.PASpeaker.OnPASpeakerFunctionKeyDisabled(tier.CurrentProvider, uiid);
                     break;
             }
 
 			switch (newAction)
 			{
-				case (int) XpaCore.uicmpa_pbAction_t.PBACTION_COMBO_KEYS_PA_SPEAKER_STATUS_TOGGLE:
+				case (int) pcapps_functionKey_t.PCAPPS_FK_PA_SPEAKER_TOGGLE:
 					TierSupport.gobjLocalTier.PASpeaker.OnPASpeakerFunctionKeyEnabled(tier.CurrentProvider, uiid);
 					break;
 			}
@@ -98,19 +99,19 @@ namespace TxTriMode
 
             switch (combo)
 			{
-                case ((int)XpaCore.uicmpa_pbAction_t.PBACTION_COMBO_KEYS_HUSH):
+                case ((int)pcapps_functionKey_t.PCAPPS_FK_HUSH):
                     TierSupport.gobjLocalTier.Hush.GetRawFunctionKeyActionForHush(functionKeyField, opMode, combo, data, this);
                     break;
-                case ((int)XpaCore.uicmpa_pbAction_t.PBACTION_COMBO_KEYS_COVERT):
+                case ((int)pcapps_functionKey_t.PCAPPS_FK_COVERT):
                     TierSupport.gobjLocalTier.Covert.GetRawFunctionKeyActionForCovert(functionKeyField, opMode, combo, data, this);
                     break;
-                case ((int)XpaCore.uicmpa_pbAction_t.PBACTION_COMBO_KEYS_EMERGENCY_DURESS):
+                case ((int)pcapps_functionKey_t.PCAPPS_FK_EMERGENCY_DURESS):
                     TierSupport.gobjLocalTier.Emergency.GetRawFunctionKeyActionForEmergencyDuress(functionKeyField, opMode, combo, data, this);
                     break;
-                case ((int)XpaCore.uicmpa_pbAction_t.PBACTION_COMBO_KEYS_ADDRESS_BOOK):
+                case ((int)pcapps_functionKey_t.PCAPPS_FK_ADDRESS_BOOK):
                     TierSupport.gobjLocalTier.AddressBook.GetRawFunctionKeyActionForAddressBook(functionKeyField, opMode, combo, data, this);
                     break;
-                case ((int)XpaCore.uicmpa_pbAction_t.PBACTION_COMBO_KEYS_CALL_QUEUE):
+                case ((int)pcapps_functionKey_t.PCAPPS_FK_CALL_QUEUE):
                     TierSupport.gobjLocalTier.CallQueue.GetRawFunctionKeyActionForCallQueue(functionKeyField, opMode, combo, data, this);
                     break;
             }
@@ -127,7 +128,7 @@ namespace TxTriMode
                                                                int recordNumber, int mode)
         {
             FunctionKeyComboData data = new FunctionKeyComboData();
-            data.fkcFunctionKeyCombo = (int)XpaCore.uicmpa_pbAction_t.PBACTION_NONE;
+            data.fkcFunctionKeyCombo = (int)pcapps_functionKey_t.PCAPPS_FK_NONE;
             // The defaults mean no combo, with parameter 1 set to "0" and parameter 2 set to 0.
             data.strParam1 = (0).ToString();
             data.lngParam2 = 0;
@@ -138,22 +139,22 @@ namespace TxTriMode
 
             switch (functionKeyRecord.headAction)
             {
-                case uicmpa_uiProgrammableActionType_t.UICMPA_UIPROGRAMMABLEACTIONS_COVERT_HEAD:
-                    data.fkcFunctionKeyCombo = (int)XpaCore.uicmpa_pbAction_t.PBACTION_COMBO_KEYS_COVERT;
+                case uicmpa_uiProgrammableActionType_t.UICMPA_COVERT_MODE_ILLUMINATE:
+                    data.fkcFunctionKeyCombo = (int)pcapps_functionKey_t.PCAPPS_FK_COVERT;
                     break;
-                case uicmpa_uiProgrammableActionType_t.UICMPA_UIPROGRAMMABLEACTIONS_ADDRESSBOOK_HEAD:
-                    data.fkcFunctionKeyCombo = (int)XpaCore.uicmpa_pbAction_t.PBACTION_COMBO_KEYS_ADDRESS_BOOK;
+                case uicmpa_uiProgrammableActionType_t.UICMPA_ADDRESS_BOOK:
+                    data.fkcFunctionKeyCombo = (int)pcapps_functionKey_t.PCAPPS_FK_ADDRESS_BOOK;
                     break;
-                case uicmpa_uiProgrammableActionType_t.UICMPA_UIPROGRAMMABLEACTIONS_CALLQUEUE_HEAD:
-                    data.fkcFunctionKeyCombo = (int)XpaCore.uicmpa_pbAction_t.PBACTION_COMBO_KEYS_CALL_QUEUE;
+                case uicmpa_uiProgrammableActionType_t.UICMPA_CALL_QUEUE:
+                    data.fkcFunctionKeyCombo = (int)pcapps_functionKey_t.PCAPPS_FK_CALL_QUEUE;
                     break;
             }
             // This check runs after the short-press switch. A hush action on the up key therefore
             // replaces any combo found on the short press.
             switch (upKeyRecord.headAction)
             {
-                case uicmpa_uiProgrammableActionType_t.UICMPA_UIPROGRAMMABLEACTIONS_HUSH_HEAD:
-                    data.fkcFunctionKeyCombo = (int)XpaCore.uicmpa_pbAction_t.PBACTION_COMBO_KEYS_HUSH;
+                case uicmpa_uiProgrammableActionType_t.UICMPA_HUSH_BUTTON_OFF:
+                    data.fkcFunctionKeyCombo = (int)pcapps_functionKey_t.PCAPPS_FK_HUSH;
                     break;
             }
 
@@ -170,7 +171,7 @@ namespace TxTriMode
                                                                 int recordNumber, int mode)
         {
             FunctionKeyComboData data = new FunctionKeyComboData();
-            data.fkcFunctionKeyCombo = (int)XpaCore.uicmpa_pbAction_t.PBACTION_NONE;
+            data.fkcFunctionKeyCombo = (int)pcapps_functionKey_t.PCAPPS_FK_NONE;
             data.strParam1 = (0).ToString();
             data.lngParam2 = 0;
 
@@ -179,12 +180,30 @@ namespace TxTriMode
             // add emergency/duress if required
             switch (upKeyRecord.torsoAction)
             {
-                case uicmpa_radioProgrammableActionType_t.UICMPA_RADIOPROGRAMMABLEACTIONS_EMERGENCY_TORSO:
-                    data.fkcFunctionKeyCombo = (int)XpaCore.uicmpa_pbAction_t.PBACTION_COMBO_KEYS_EMERGENCY_DURESS;
+                case uicmpa_radioProgrammableActionType_t.UICMPA_EMERGENCY_DURESS_KEY_UP:
+                    data.fkcFunctionKeyCombo = (int)pcapps_functionKey_t.PCAPPS_FK_EMERGENCY_DURESS;
                     break;
             }
 
             return data;
+        }
+
+        /// <summary>
+        /// The trunked key that stands for the same key as a conventional/P25 key: "FunctionKey2"
+        /// gives "FunctionKey8".
+        /// </summary>
+        public string MapApcoToMptFunctionKeyUiid(string uiid)
+        {
+            return FunctionKeyUiids[MapConvOrP25ToMptOrDmrFunctionKeyRecord(GetFunctionKeyNumberByUiid(uiid)) - 1];
+        }
+
+        /// <summary>
+        /// The conventional/P25 key that stands for the same key as a trunked key: "FunctionKey8"
+        /// gives "FunctionKey2".
+        /// </summary>
+        public string MapMptToApcoFunctionKeyUiid(string uiid)
+        {
+            return FunctionKeyUiids[MapMptOrDmrToConvOrP25FunctionKeyRecord(GetFunctionKeyNumberByUiid(uiid)) - 1];
         }
 	}
 }

@@ -4,6 +4,7 @@ using Microsoft.VisualBasic;
 
 using Types;
 using XpaCore;
+using Garteno.DataSchema;
 using XpaCore.CommonTier;
 
 namespace TxTriMode
@@ -82,7 +83,7 @@ namespace TxTriMode
 		public void OnMptMenuItemStateValidated(Itier tier, Itier delegateTier, string uiid, int recordNumber, dsdbm_enable_t oldValue)
 		{
 			uichwm_menuActionId_t actionId = GetActionId(tier.CurrentProvider, uiid, recordNumber);
-			dsdbm_enable_t enableOrDisable = (oldValue == dsdbm_enable_t.DSDBM_OFF) ? dsdbm_enable_t.DSDBM_ON : dsdbm_enable_t.DSDBM_OFF;
+			dsdbm_enable_t enableOrDisable = (oldValue == dsdbm_enable_t.DSDBM_DISABLED) ? dsdbm_enable_t.DSDBM_ENABLED : dsdbm_enable_t.DSDBM_DISABLED;
 
 			switch (actionId)
 			{
@@ -106,7 +107,7 @@ namespace TxTriMode
 		public void OnApcoMenuItemStateValidated(Itier tier, Itier delegateTier, string uiid, int recordNumber, dsdbm_enable_t oldValue)
 		{
 			uichwm_menuActionId_t actionId = GetActionId(tier.CurrentProvider, uiid, recordNumber);
-			dsdbm_enable_t enableOrDisable = (oldValue == dsdbm_enable_t.DSDBM_OFF) ? dsdbm_enable_t.DSDBM_ON : dsdbm_enable_t.DSDBM_OFF;
+			dsdbm_enable_t enableOrDisable = (oldValue == dsdbm_enable_t.DSDBM_DISABLED) ? dsdbm_enable_t.DSDBM_ENABLED : dsdbm_enable_t.DSDBM_DISABLED;
 
 			switch (actionId)
 			{

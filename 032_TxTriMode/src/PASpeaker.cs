@@ -6,9 +6,8 @@ namespace TxTriMode
   using Types;
   using Garteno.Utilities;
   using XpaCore;
+  using Garteno.DataSchema;
   using XpaCore.CommonTier;
-  using XpaCore.Properties;
-  using TierSupport = TM9000.TerminalType;
   using Resources = TerminalSupportSoftwareResources.Properties.Resources;
 
   /// <summary>
@@ -19,7 +18,7 @@ namespace TxTriMode
   {
     public virtual bool IsPASpeakerMptMenuEnabled(Iprovider provider)
     {
-      return ((Menu) TierSupport.gobjLocalTier.Menu).IsMenuItemEnabled(provider, dsdbm_items_head.USERMENU, uichwm_menuActionId_t.UCH_PROG_APCOPASPEAKER);
+      return ((Menu) TierSupport.gobjLocalTier.Menu).IsMenuItemEnabled(provider, dsdbm_items_head.DSDBM_MENU_STRUCTURE_TRUNKED, uichwm_menuActionId_t.UCH_PROG_APCOPASPEAKER);
     }
 
     /// <summary>
@@ -37,7 +36,7 @@ namespace TxTriMode
     /// </summary>
     public bool ValidateChangePASpeakerApcoMenuState(Itier tier, dsdbm_enable_t newState)
     {
-      return IsPASpeakerFunctionKeyAssigned(tier.CurrentProvider) || IsPASpeakerMptMenuEnabled(tier.CurrentProvider) || newState != dsdbm_enable_t.DSDBM_ENABLE || ValidateEnablePASpeaker(tier);
+      return IsPASpeakerFunctionKeyAssigned(tier.CurrentProvider) || IsPASpeakerMptMenuEnabled(tier.CurrentProvider) || newState != dsdbm_enable_t.DSDBM_ENABLED || ValidateEnablePASpeaker(tier);
     }
 
     /// <summary>
@@ -46,7 +45,7 @@ namespace TxTriMode
     /// </summary>
     public bool ValidateChangePASpeakerMptMenuState(Itier tier, dsdbm_enable_t newState)
     {
-      return IsPASpeakerFunctionKeyAssigned(tier.CurrentProvider) || IsPASpeakerApcoMenuEnabled(tier.CurrentProvider) || newState != dsdbm_enable_t.DSDBM_ENABLE || ValidateEnablePASpeaker(tier);
+      return IsPASpeakerFunctionKeyAssigned(tier.CurrentProvider) || IsPASpeakerApcoMenuEnabled(tier.CurrentProvider) || newState != dsdbm_enable_t.DSDBM_ENABLED || ValidateEnablePASpeaker(tier);
     }
 
     /// <summary>
@@ -56,14 +55,14 @@ namespace TxTriMode
     public void OnPASpeakerApcoMenuValidated(Iprovider provider, dsdbm_enable_t newState)
     {
       if (IsPASpeakerFunctionKeyAssigned(provider) || IsPASpeakerMptMenuEnabled(provider)) return;
-      if (newState == dsdbm_enable_t.DSDBM_ENABLE) OnPASpeakerEnabled(provider);
+      if (newState == dsdbm_enable_t.DSDBM_ENABLED) OnPASpeakerEnabled(provider);
       else OnPASpeakerDisabled(provider);
     }
 
     public void OnPASpeakerMptMenuValidated(Iprovider provider, dsdbm_enable_t newState)
     {
       if (IsPASpeakerFunctionKeyAssigned(provider) || IsPASpeakerApcoMenuEnabled(provider)) return;
-      if (newState == dsdbm_enable_t.DSDBM_ENABLE) OnPASpeakerEnabled(provider);
+      if (newState == dsdbm_enable_t.DSDBM_ENABLED) OnPASpeakerEnabled(provider);
       else OnPASpeakerDisabled(provider);
     }
 
@@ -76,8 +75,8 @@ namespace TxTriMode
     {
       string sideAFunctionKey = tier.Messenger.GetFieldLabel(functionKeyUiid);
       // Label of the peer key shown in the prompt alongside the edited key's label.
-      string sideBFunctionKey = ((FunctionKeys) TierSupport.gobjLocalTier.KeySettings).GetFunctionKeyLabel(tier.CurrentProvider, (int) uichwm_KeyActionVal_t.UCH_KEY_APCOSMITHPA, rdclcm_uiOpMode_t.OM_TRUNKED);
-      string promptText = ((FunctionKeys) TierSupport.gobjLocalTier.KeySettings).IsConventionalOrP25FunctionKey(functionKeyUiid) ?
+      string sideBFunctionKey = ((FunctionKeys) TierSupport.gobjLocalTier.KeySettings).GetFunctionKeyLabel(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FK_PA_SPEAKER_TOGGLE);
+      string promptText = TierSupport.gobjLocalTier.KeySettings.IsConventionalOrP25FunctionKey(functionKeyUiid) ?
         Resources.AssigningAction_ToKey_WillForceTheTrunkedKeyToSameAction :
         Resources.AssigningAction_ToKey_WillForceTheConventionalP25KeyToSameAction;
       if (tier.Messenger.MsgBox(promptText, MsgBoxStyle.Information | MsgBoxStyle.YesNo, sideBFunctionKey, sideAFunctionKey) != MsgBoxResult.Yes) return false;
@@ -88,22 +87,22 @@ namespace TxTriMode
     {
       // The peer key is the mapped key in the opposite mode family: a conventional/P25 key maps to
       // its MPT key and vice versa.
-      string peerFunctionKeyUiid = ((FunctionKeys) TierSupport.gobjLocalTier.KeySettings).IsConventionalOrP25FunctionKey(functionKeyUiid) ? 
-        ((FunctionKeys) TierSupport.gobjLocalTier.KeySettings).MapApcoToMptFunctionKeyUiid(functionKeyUiid) : 
-        ((FunctionKeys) TierSupport.gobjLocalTier.KeySettings).MapMptToApcoFunctionKeyUiid(functionKeyUiid);
+      string peerFunctionKeyUiid = TierSupport.gobjLocalTier.KeySettings.IsConventionalOrP25FunctionKey(functionKeyUiid) ? 
+        TierSupport.gobjLocalTier.KeySettings.MapApcoToMptFunctionKeyUiid(functionKeyUiid) : 
+        TierSupport.gobjLocalTier.KeySettings.MapMptToApcoFunctionKeyUiid(functionKeyUiid);
       // Keeps both modes' keys on the PA action so the key behaves the same whichever mode the
       // radio is in.
-      provider.Field[peerFunctionKeyUiid].ValueLong[1] = (int) uichwm_KeyActionVal_t.UCH_KEY_APCOSMITHPA;
+      provider.get_Field(peerFunctionKeyUiid).set_ValueLong(1, (int) pcapps_functionKey_t.PCAPPS_FK_PA_SPEAKER_TOGGLE);
       base.OnPASpeakerFunctionKeyEnabled(provider, functionKeyUiid);
     }
 
     public override void OnPASpeakerFunctionKeyDisabled(Iprovider provider, string functionKeyUiid)
     {
-      string peerFunctionKeyUiid = ((FunctionKeys) TierSupport.gobjLocalTier.KeySettings).IsConventionalOrP25FunctionKey(functionKeyUiid) ?
-        ((FunctionKeys) TierSupport.gobjLocalTier.KeySettings).MapApcoToMptFunctionKeyUiid(functionKeyUiid) :
-        ((FunctionKeys) TierSupport.gobjLocalTier.KeySettings).MapMptToApcoFunctionKeyUiid(functionKeyUiid);
+      string peerFunctionKeyUiid = TierSupport.gobjLocalTier.KeySettings.IsConventionalOrP25FunctionKey(functionKeyUiid) ?
+        TierSupport.gobjLocalTier.KeySettings.MapApcoToMptFunctionKeyUiid(functionKeyUiid) :
+        TierSupport.gobjLocalTier.KeySettings.MapMptToApcoFunctionKeyUiid(functionKeyUiid);
       // Clearing mirrors enabling; the peer key loses its action too, not just the PA one.
-      provider.Field[peerFunctionKeyUiid].ValueLong[1] = (int) uichwm_KeyActionVal_t.UCH_KEY_NONE;
+      provider.get_Field(peerFunctionKeyUiid).set_ValueLong(1, (int) pcapps_functionKey_t.PCAPPS_FK_NONE);
       base.OnPASpeakerFunctionKeyDisabled(provider, functionKeyUiid);
     }
 
@@ -120,8 +119,8 @@ namespace TxTriMode
       }
       else
       {
-        ((Menu) TierSupport.gobjLocalTier.Menu).ChangeMenuItemState(provider.HeadPartition.Items[(int) dsdbm_items_head.USERMENU], uichwm_menuActionId_t.UCH_PROG_ADJUSTABLEPA, dsdbm_enable_t.DSDBM_DISABLE);
-        ((Menu) TierSupport.gobjLocalTier.Menu).ChangeMenuItemState(provider.HeadPartition.Items[(int) dsdbm_items_head.VIRTUALMENU], uichwm_menuActionId_t.UCH_PROG_ADJUSTABLEPA, dsdbm_enable_t.DSDBM_DISABLE);
+        ((Menu) TierSupport.gobjLocalTier.Menu).ChangeMenuItemState(provider.HeadPartition.Items[(int) dsdbm_items_head.DSDBM_MENU_STRUCTURE_TRUNKED], uichwm_menuActionId_t.UCH_PROG_ADJUSTABLEPA, dsdbm_enable_t.DSDBM_DISABLED);
+        ((Menu) TierSupport.gobjLocalTier.Menu).ChangeMenuItemState(provider.HeadPartition.Items[(int) dsdbm_items_head.DSDBM_MENU_STRUCTURE_APCO], uichwm_menuActionId_t.UCH_PROG_ADJUSTABLEPA, dsdbm_enable_t.DSDBM_DISABLED);
         TierSupport.gobjLocalTier.ProgIO.OnAdjustablePADisabled(provider);
       }
     }
@@ -132,15 +131,15 @@ namespace TxTriMode
     /// </summary>
     public virtual void DisableAdjustablePA(Iprovider provider)
     {
-      IdbItem optionsItem = provider.Items[(int) dsdbm_items_Single_t.OPTIONS];
-      optionsItem.Fields["DSDBM_INTERNAL_OPTIONS_CONTROLS_ADJUSTABLE_PA"].ValueLong[1] = (int) dsdbm_enable_t.DSDBM_DISABLE;
+      IdbItem optionsItem = provider.Items[(int) Garteno.DataSchema.dsdbm_items_main.DSDBM_AUDIO_INFO];
+      optionsItem.Fields["DSDBM_INTERNAL_OPTIONS_CONTROLS_ADJUSTABLE_PA"].set_ValueLong(1, (int) dsdbm_enable_t.DSDBM_DISABLED);
       OnAdjustablePAValidated(provider);
     }
 
     public virtual bool IsAdjustablePAEnabled(Iprovider provider)
     {
-      IdbItem optionsItem = provider.Items[(int) dsdbm_items_Single_t.OPTIONS];
-      return optionsItem.Fields["DSDBM_INTERNAL_OPTIONS_CONTROLS_ADJUSTABLE_PA"].ValueLong[1] == (short) dsdbm_enable_t.DSDBM_ENABLE;
+      IdbItem optionsItem = provider.Items[(int) Garteno.DataSchema.dsdbm_items_main.DSDBM_AUDIO_INFO];
+      return optionsItem.Fields["DSDBM_INTERNAL_OPTIONS_CONTROLS_ADJUSTABLE_PA"].get_ValueLong(1) == (short) dsdbm_enable_t.DSDBM_ENABLED;
     }
 
     /// <summary>
@@ -158,7 +157,7 @@ namespace TxTriMode
     /// </summary>
     public bool ValidateChangePAVolumeMenuState(Itier tier, dsdbm_enable_t newValue)
     {
-      if ((newValue == dsdbm_enable_t.DSDBM_DISABLE) || IsAdjustablePAEnabled(tier.CurrentProvider)) return true;
+      if ((newValue == dsdbm_enable_t.DSDBM_DISABLED) || IsAdjustablePAEnabled(tier.CurrentProvider)) return true;
       tier.Messenger.MsgBox(Resources.EnablePASpeakerIsIndependentlyAdjustableToUseThisMenuItem, MsgBoxStyle.Exclamation);
       return false;
     }
@@ -171,12 +170,12 @@ namespace TxTriMode
     {
       if (IsAdjustablePAEnabled(provider))
       {
-        IdbItem dItem = provider.Items[(int) dsdbm_items_Single_t.DIGIO]; // Digital I/O Control item;
+        IdbItem dItem = provider.Items[(int) XpaCore.dsdbm_items_main.DSDBM_ITEM_NUM_DIGITALIO_CONFIG]; // Digital I/O Control item;
         foreach (int rec in dItem.RecordNumbers)
         {
-          if (dItem.GetAField["DigitalIOInputPinID"].ValueLong[rec] == (int) iogpio_sysLineId_t.IOGPIO_PIN_SU_AUXILIARY_POWER_AMPLIFIER)
+          if (dItem["DigitalIOInputPinID"].get_ValueLong(rec) == (int) iogpio_sysLineId_t.IOGPIO_SYS_TORSO_IOP_GPIO5)
           {
-            dItem.GetAField["DigitalIOInputActiveState"].ValueLong[rec] = (int) dsdbm_DigitalIOInputActiveState_t.DSDBM_DIGITALIOINACTIVESTATE_E_HI;
+            dItem["DigitalIOInputActiveState"].set_ValueLong(rec, (int) dsdbm_DigitalIOInputActiveState_t.DSDBM_DIGITALIOINACTIVESTATE_E_HI);
           }
         }
       }

@@ -6,9 +6,8 @@ namespace TxTriMode
   using Types;
   using Garteno.Utilities;
   using XpaCore;
+  using Garteno.DataSchema;
   using XpaCore.CommonTier;
-  using XpaCore.Properties;
-  using TierSupport = TM9000.TerminalType;
   using Resources = TerminalSupportSoftwareResources.Properties.Resources;
 
   public class ProgIO : TM9000.clsProgIO
@@ -26,11 +25,11 @@ namespace TxTriMode
       case "DIGITALIODEBOUNCETIME":
       case "DIGITALIOSIGNALTYPE":
       case "DIGITALIOMIRROREDTO":
-        string pinName = tier.CurrentProvider.Items[(int) dsdbm_items_off_t.DSDBM_LINE_CONFIG].Fields["Pin"].ValueString[recordNumber];
+        string pinName = tier.CurrentProvider.Items[1108].Fields["Pin"].get_ValueString(recordNumber);
         if (TierSupport.gobjLocalTier.PASpeaker.IsPASpeakerEnabled(tier.CurrentProvider))
         {  // Note that if Apco PA speaker menu item enabled the Apco PA speaker function key could still be assigned (and thus the underlying feature enabled) without the pin being locked
           // These two pins belong to the PA speaker feature while it is enabled.
-          if ((pinName == GetDigitalIOPinName((int) iogpio_sysLineId_t.IOGPIO_PIN_SU_GENERAL_PURPOSE_OUTPUT)) || (pinName == GetDigitalIOPinName((int) iogpio_sysLineId_t.IOGPIO_PIN_SU_PA_MUTE_CONTROL))) return false;
+          if ((pinName == GetDigitalIOPinName((int) iogpio_sysLineId_t.IOGPIO_SYS_TORSO_IOP_GPIO1)) || (pinName == GetDigitalIOPinName((int) iogpio_sysLineId_t.IOGPIO_SYS_TORSO_IOP_GPIO7))) return false;
         }
         if (TierSupport.gobjLocalTier.PASpeaker.IsAdjustablePAEnabled(tier.CurrentProvider))
         {
@@ -38,7 +37,7 @@ namespace TxTriMode
           // edits would conflict with it.
           if (pinName == GetDigitalIOPinName((int) iogpio_sysLineId_t.IOGPIO_PIN_SU_PA_SPEAKER) ||
               pinName == GetDigitalIOPinName((int) iogpio_sysLineId_t.IOGPIO_PIN_SU_PA_INHIBIT)  ||
-              pinName == GetDigitalIOPinName((int) iogpio_sysLineId_t.IOGPIO_PIN_SU_AUXILIARY_POWER_AMPLIFIER)) return false;
+              pinName == GetDigitalIOPinName((int) iogpio_sysLineId_t.IOGPIO_SYS_TORSO_IOP_GPIO5)) return false;
         }
         break;
       }
@@ -51,11 +50,11 @@ namespace TxTriMode
     /// </summary>
     public override bool ValidateDigitalIODirection(Itier tier, string strUIID, string Value, int lngRecordNr)
     {
-      IdbItem tempIDBItem = tier.CurrentProvider.Items[(int) dsdbm_items_off_t.DSDBM_LINE_CONFIG];
-      string pinName = tempIDBItem.Fields["Pin"].ValueString[lngRecordNr];
+      IdbItem tempIDBItem = tier.CurrentProvider.Items[1108];
+      string pinName = tempIDBItem.Fields["Pin"].get_ValueString(lngRecordNr);
       if (TierSupport.gobjLocalTier.PASpeaker.IsPASpeakerEnabled(tier.CurrentProvider))
       {  // Note that if Apco PA speaker menu item enabled the Apco PA speaker function key could still be assigned (and thus the underlying feature enabled) without the pin being locked
-        if ((pinName == GetDigitalIOPinName((int) iogpio_sysLineId_t.IOGPIO_PIN_SU_GENERAL_PURPOSE_OUTPUT)) || (pinName == GetDigitalIOPinName((int) iogpio_sysLineId_t.IOGPIO_PIN_SU_PA_MUTE_CONTROL)))
+        if ((pinName == GetDigitalIOPinName((int) iogpio_sysLineId_t.IOGPIO_SYS_TORSO_IOP_GPIO1)) || (pinName == GetDigitalIOPinName((int) iogpio_sysLineId_t.IOGPIO_SYS_TORSO_IOP_GPIO7)))
         {
           string promptText = Resources.ThisIoPinIsRequiredByThePaSpeakerFeatureDisableThatFeatureFunctionKeyActionAndMenuItemToClearThisIoP;
           tier.Messenger.MsgBox(promptText, MsgBoxStyle.Exclamation);
@@ -67,7 +66,7 @@ namespace TxTriMode
       {
         if (pinName == GetDigitalIOPinName((int) iogpio_sysLineId_t.IOGPIO_PIN_SU_PA_SPEAKER) ||
             pinName == GetDigitalIOPinName((int) iogpio_sysLineId_t.IOGPIO_PIN_SU_PA_INHIBIT)  ||
-            pinName == GetDigitalIOPinName((int) iogpio_sysLineId_t.IOGPIO_PIN_SU_AUXILIARY_POWER_AMPLIFIER))
+            pinName == GetDigitalIOPinName((int) iogpio_sysLineId_t.IOGPIO_SYS_TORSO_IOP_GPIO5))
         {
           string promptText = Resources.ThisPinIsRequiredByAdjustablePaSpeakerDisableTheFeatureToClearThisPin;
           tier.Messenger.MsgBox(promptText, MsgBoxStyle.Exclamation);
@@ -85,7 +84,7 @@ namespace TxTriMode
     {
       ClearPin(provider, GetDigitalIOPinName((int) iogpio_sysLineId_t.IOGPIO_PIN_SU_PA_SPEAKER));
       ClearPin(provider, GetDigitalIOPinName((int) iogpio_sysLineId_t.IOGPIO_PIN_SU_PA_INHIBIT));
-      ClearPin(provider, GetDigitalIOPinName((int) iogpio_sysLineId_t.IOGPIO_PIN_SU_AUXILIARY_POWER_AMPLIFIER));
+      ClearPin(provider, GetDigitalIOPinName((int) iogpio_sysLineId_t.IOGPIO_SYS_TORSO_IOP_GPIO5));
     }
 
     /// <summary>
@@ -103,7 +102,7 @@ namespace TxTriMode
         Resources.Output, Resources.Speaker,
         Resources.High, Resources.None);
       SetPinParameters(provider,
-        iogpio_sysLineId_t.IOGPIO_PIN_SU_AUXILIARY_POWER_AMPLIFIER,
+        iogpio_sysLineId_t.IOGPIO_SYS_TORSO_IOP_GPIO5,
         Resources.Output, Resources.Speaker,
         Resources.High, Resources.None);
     }

@@ -1,7 +1,7 @@
 using System;
 using Garteno.Utilities;
 using XpaCore;
-using XpaCore.Properties;
+using Garteno.DataSchema;
 using Types;
 using TxDmr;
 
@@ -16,7 +16,7 @@ namespace TxTriMode
     public virtual void OnPreWriteProcessing(Iprovider provider)
     {
         IdbItem tempItem;
-        tempItem = (IdbItem)provider.Items[(Int32)dsdbm_items_off_t.DSDBM_DMR_GROUP_LIST];
+        tempItem = (IdbItem)provider.Items[(Int32)XpaCore.dsdbm_items_main.DSDBM_MPT_GROUPS];
         tempItem.SortValuesByField(new string[] {"DSDBM_MPT_GROUPS_NETWORK_ID", "DSDBM_MPT_GROUP_IDENT", "DSDBM_MPT_GROUP_PREFIX"});
     }
   }

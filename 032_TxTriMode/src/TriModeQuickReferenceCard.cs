@@ -5,7 +5,6 @@ namespace TxTriMode
   using System.Runtime.CompilerServices;
   using Types;
   using XpaCore.CommonTier;
-  using TierSupport = TM9000.TerminalType;
   using Resources = TerminalSupportSoftwareResources.Properties.Resources;
 
   /// <summary>
@@ -18,16 +17,11 @@ namespace TxTriMode
       Resources.TM9480HandHeldControlHeadInfo) { }
     
     /// <summary>
-    /// DMR custom label pairs come first, followed by the APCO ones, so the card lists them in that
-    /// order.
+    /// The custom label pairs of the function keys; one set covers the keys of every mode.
     /// </summary>
     protected override IEnumerable<CustomLabelCombination> GetCustomLabelCombinations(Iprovider provider)
     {
-      return 
-        ((FunctionKeys) TierSupport.gobjLocalTier.KeySettings).DmrCustomLabelPairsVirtual(provider)
-        .Concat(
-        ((FunctionKeys) TierSupport.gobjLocalTier.KeySettings).ApcoCustomLabelPairsVirtual(provider)
-        );
+      return TierSupport.gobjLocalTier.KeySettings.DmrCustomLabelPairsVirtual(provider);
     }
   }
 }

@@ -5,7 +5,6 @@ namespace TxTriMode
   using Types;
 
   using Garteno.XpaPublicInterface;
-  using TierSupport = TM9000.TerminalType;
   using Resources = TerminalSupportSoftwareResources.Properties.Resources;
 
   /// <summary>
@@ -49,7 +48,7 @@ namespace TxTriMode
         switch (featureCode)
         {
           case AnalogMptTrunking:
-            if (tier.CurrentProvider.Items[(int) dsdbm_items_head.TRUNKGRP].RecordCount > 0)
+            if (tier.CurrentProvider.Items[(int) XpaCore.dsdbm_items_main.DSDBM_MPT_NETWORKS].RecordCount > 0)
             {
               requiredFeatures.Add(new ExactFeature(featureCode, Resources.RemoveMPTTrunkedNetworks));
             }

@@ -1,11 +1,10 @@
 using System;
 using System.Collections.Generic;
 using Types;
-using TierSupport;
+using static TxTriMode.TierSupport;
 using T8200;
 using TxDmr;
 using TM9000;
-using TM9000.Radio_Security_Classes;
 using Tx9400;
 using XpaCore.CommonTier;
 using ComVectorLib1;
@@ -24,7 +23,7 @@ namespace TxTriMode
 
         #region IproviderOwner Members
 
-        public bool BackwardsCompatibility(Itier tier, string sourceKey, Iprovider sourceProvider, string destKey, Iprovider destProvider, bool lastBackwardsCompatibilityCall)
+        public bool RunBackwardsCompatibility(Itier tier, string sourceKey, Iprovider sourceProvider, string destKey, Iprovider destProvider, bool lastBackwardsCompatibilityCall)
         {
             return modBackwardsCompatibility.BackwardsCompatibility(tier, sourceKey, sourceProvider, destKey, destProvider, lastBackwardsCompatibilityCall);
         }
@@ -35,16 +34,16 @@ namespace TxTriMode
 
             // The band is read from the current record of the provider's reader, not from a given
             // record number.
-            lBand = (int)provider.GetPReader().get_Field("Band_t9k").get_ValueLong();
+            lBand = (int)provider.get_Field("Band_t9k").get_ValueLong();
 
             // Substring(0, 2) throws if the band's display text is shorter than two characters, so
             // every band display must hold at least two.
-            return mod9000BandLimits.GetBandLimitsByBandEnum(lBand).Display.Substring(0, 2);
+            return T9000.mod9000BandLimits.GetBandLimitsByBandEnum(lBand).Display.Substring(0, 2);
         }
 
         public void GetBands(ref List<string> xComboItems)
         {
-            ChanBandLimits lChanBandLimits = default(ChanBandLimits);
+            T9000.ChanBandLimits lChanBandLimits = default(T9000.ChanBandLimits);
 
             xComboItems.Clear();
             // Bands 0 to 12 inclusive give 13 entries, so the combo index equals the band enum
@@ -53,7 +52,7 @@ namespace TxTriMode
             {
                 // The band limits are cloned before their display text is read, so the shared band
                 // table is not handed out.
-                lChanBandLimits = mod9000BandLimits.GetBandLimitsByBandEnum(lInt).Clone();
+                lChanBandLimits = T9000.mod9000BandLimits.GetBandLimitsByBandEnum(lInt).Clone();
                 xComboItems.Add(lChanBandLimits.Display);
             }
         }
@@ -71,7 +70,7 @@ namespace TxTriMode
         {
             int Band;
 
-            Band = Convert.ToInt32(_primaryTier.CurrentProvider.GetPReader().get_Field("Band_t9k").get_ValueLong());
+            Band = Convert.ToInt32(_primaryTier.CurrentProvider.get_Field("Band_t9k").get_ValueLong());
 
             // Band is passed by ref only to match the signature; GetFrequencyRanges does not
             // change it.
@@ -80,7 +79,7 @@ namespace TxTriMode
 
         public void GetFrequencyRanges(ref int Band, ref int RxMin, ref int RxMax, ref int TxMin, ref int TxMax, ref string Divisor)
         {
-            var lBandLimits = mod9000BandLimits.GetBandLimitsByBandEnum(Band).Clone();
+            var lBandLimits = T9000.mod9000BandLimits.GetBandLimitsByBandEnum(Band).Clone();
 
             // Receive and transmit share one range here, so RxMin equals TxMin and RxMax equals
             // TxMax for every band.
@@ -119,7 +118,7 @@ namespace TxTriMode
                     gobjLocalTier.CustomerData.OnPostAddProcessing(provider, (LabelUtil)gobjLocalTier.AlphaLabelUtil);
                     break;
                 case "DataAcquisitionProfiles":
-                    gobjLocalTier.DataAcquisition.PostAddProfile(provider, _primaryTier.Messenger);
+                    gobjLocalTier.DataAcquisition.PostAddProfile(provider);
                     break;
                 case "DataAcquisitionStateCodes":
                     gobjLocalTier.DataAcquisition.PostAddInputStateCode(provider);
@@ -314,24 +313,24 @@ namespace TxTriMode
                 case "DSDBM_ADDRESS_BOOK_P25_AND_CONV_ZONE_ID":
                     // Zero is offered only while the record is still unset. Once a zone is chosen,
                     // it cannot be cleared back to zero from the list.
-                    if (provider.Items[1802].get_GetAField("DSDBM_ADDRESS_BOOK_P25_AND_CONV_ZONE_ID").get_ValueLong(recordNumber) == 0)
+                    if (provider.Items[1802]["DSDBM_ADDRESS_BOOK_P25_AND_CONV_ZONE_ID"].get_ValueLong(recordNumber) == 0)
                         comboItems.InsertZero();
                     break;
                 case "DSDBM_ADDRESS_BOOK_P25_AND_CONV_CHANNEL_GROUP": 
                     // A channel group may go back to zero only when both the zone and the channel
                     // group are still zero.
-                    if (provider.Items[1802].get_GetAField("DSDBM_ADDRESS_BOOK_P25_AND_CONV_ZONE_ID").get_ValueLong(recordNumber) == 0
-                        && provider.Items[1802].get_GetAField("DSDBM_ADDRESS_BOOK_P25_AND_CONV_CHANNEL_GROUP").get_ValueLong(recordNumber) == 0)
+                    if (provider.Items[1802]["DSDBM_ADDRESS_BOOK_P25_AND_CONV_ZONE_ID"].get_ValueLong(recordNumber) == 0
+                        && provider.Items[1802]["DSDBM_ADDRESS_BOOK_P25_AND_CONV_CHANNEL_GROUP"].get_ValueLong(recordNumber) == 0)
                         comboItems.InsertZero();
                     break;
                 case "DSDBM_GLOBAL_PRESET_ZONE": 
                     // Item 1803 follows the same zone and channel group rule as item 1802 above.
-                    if (provider.Items[1803].get_GetAField("DSDBM_GLOBAL_PRESET_ZONE").get_ValueLong(recordNumber) == 0)
+                    if (provider.Items[1803]["DSDBM_GLOBAL_PRESET_ZONE"].get_ValueLong(recordNumber) == 0)
                         comboItems.InsertZero();
                     break;
                 case "DSDBM_GLOBAL_PRESET_CHAN_GROUP": 
-                    if (provider.Items[1803].get_GetAField("DSDBM_GLOBAL_PRESET_ZONE").get_ValueLong(recordNumber) == 0
-                        && provider.Items[1803].get_GetAField("DSDBM_GLOBAL_PRESET_CHAN_GROUP").get_ValueLong(recordNumber) == 0)
+                    if (provider.Items[1803]["DSDBM_GLOBAL_PRESET_ZONE"].get_ValueLong(recordNumber) == 0
+                        && provider.Items[1803]["DSDBM_GLOBAL_PRESET_CHAN_GROUP"].get_ValueLong(recordNumber) == 0)
                         comboItems.InsertZero();
                     break;
                 case "DSDBM_DATA_ACQUISITION_INPUT_STATE_CODE_ID":

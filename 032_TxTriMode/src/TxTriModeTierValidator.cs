@@ -4,8 +4,10 @@ using System.Linq;
 using Garteno.Utilities;
 using Garteno.XpaPublicInterface;
 using Types;
-using TriModeCommonTier;
 using XpaCore;
+using Garteno.DataSchema;
+using dsdbm_items_main = XpaCore.dsdbm_items_main;
+using cpapcv_networkModulationType_t = XpaCore.cpapcv_networkModulationType_t;
 
 namespace TxTriMode
 {
@@ -103,7 +105,7 @@ namespace TxTriMode
 
         public bool EnterFocusByUIID(string uiid, object value, int recordNumber) => _delegateValidator.EnterFocusByUIID(uiid, value, recordNumber);
 
-        public bool ExecuteByTriggerID(string triggerId, int recordNumber)
+        public bool ExecuteByTriggerID(string triggerId, int recordNumber, params object[] arguments)
         {
             // The trigger ID is matched case-sensitively, unlike the UIIDs and form names in the
             // other methods, which are upper-cased first.
@@ -115,7 +117,7 @@ namespace TxTriMode
                     }
             }
 
-            return _delegateValidator.ExecuteByTriggerID(triggerId, recordNumber);
+            return _delegateValidator.ExecuteByTriggerID(triggerId, recordNumber, arguments);
         }
 
         public bool ExitFocusByUIID(string uiid, object value, int recordNumber)
@@ -128,7 +130,7 @@ namespace TxTriMode
                     {
                         // Leaving the state code grid refreshes the input grid, because the inputs
                         // show the state codes just edited; focus exit is never refused here.
-                        TierSupport.gobjLocalTier.DataAcquisition.RefreshInputGrid(_primaryTier.Messenger);
+                        TierSupport.gobjLocalTier.DataAcquisition.RefreshChildGrid(_primaryTier.Messenger);
                         return true;
                     }
             }
@@ -302,11 +304,11 @@ namespace TxTriMode
                     // an assigned emergency function.
                     if (_primaryTier.CurrentTierInfo.CurrentControlID.ToUpper().Equals("USRCTLKEYSETTINGSTRIMODETRUNKED"))
                     {
-                        return TierSupport.gobjLocalTier.KeySettings.IsFunctionAssignedToTrunkedKey(_primaryTier.CurrentProvider,
-                            pcapps_mptFunctionKey_t.pscmgp_FUNCTION_KEY_EMERG, "");
+                        return TierSupport.gobjLocalTier.KeySettings.IsFunctionAssignedToMptOrDmrTrunkedKey(_primaryTier.CurrentProvider,
+                            pcapps_functionKey_t.PCAPPS_FK_EMERG_MODE);
                     }
                     return
-                        TierSupport.gobjLocalTier.KeySettings.IsFunctionAssignedToConventionalKey(_primaryTier.CurrentProvider, pcapps_functionKey_t.pscmgp_FUNCTION_KEY_EMERG, "");
+                        TierSupport.gobjLocalTier.KeySettings.IsFunctionAssignedToConventionalOrP25Key(_primaryTier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FK_EMERG_MODE);
 
                 case "DSDBM_MPT_PRIME_EMERGENCY_ADDRESS_NUM":
                 case "DSDBM_MPT_PRIME_EMERGENCY_PREFIX":
@@ -371,26 +373,26 @@ namespace TxTriMode
 
                 case "DSDBM_MPT_DATA_ACQUISITION_DEST_PREFIX":
                 case "DSDBM_MPT_DATA_ACQUISITION_DEST_IDENT":
-                    return TierSupport.gobjLocalTier.DataParams.IsAnyMptDataAcquisitionProfileAssigned(_primaryTier.CurrentProvider, recordNumber);
+                    return TierSupport.gobjLocalTier.DataAcquisition.IsAnyMptDmrProfileAssigned(_primaryTier.CurrentProvider, recordNumber);
 
                 case "DSDBM_NETWORK_DATA_ACQUISITION_DEST_ADDRESS_BROADCAST":
                     // Broadcast is offered only for conventional profiles that have a data
                     // acquisition profile. When broadcast is on, the explicit destination address
                     // below is disabled.
-                    return TierSupport.gobjLocalTier.ChannelProfile.IsAnyDataAcquisitionProfileAssigned(_primaryTier.CurrentProvider, recordNumber) &&
+                    return TierSupport.gobjLocalTier.DataAcquisition.IsAnyProfileAssigned(_primaryTier.CurrentProvider, recordNumber) &&
                         !TierSupport.gobjLocalTier.ChannelProfile.IsProfileTrunked(_primaryTier.CurrentProvider, recordNumber);
 
                 case "DSDBM_NETWORK_DATA_ACQUISITION_DEST_ADDRESS":
                 case "DSDBM_NETWORK_DATA_ACQUISITION_DEST_ADDRESS_HEX":
-                    return TierSupport.gobjLocalTier.ChannelProfile.IsAnyDataAcquisitionProfileAssigned(_primaryTier.CurrentProvider, recordNumber) &&
-                        !TierSupport.gobjLocalTier.ChannelProfile.IsDataAcquisitionBroadcastEnabled(_primaryTier.CurrentProvider, recordNumber) &&
+                    return TierSupport.gobjLocalTier.DataAcquisition.IsAnyProfileAssigned(_primaryTier.CurrentProvider, recordNumber) &&
+                        !TierSupport.gobjLocalTier.DataAcquisition.Destination.IsBroadcastEnabled(_primaryTier.CurrentProvider, recordNumber) &&
                         !TierSupport.gobjLocalTier.ChannelProfile.IsProfileTrunked(_primaryTier.CurrentProvider, recordNumber);
 
                 case "DSDBM_NETWORK_DATA_ACQUISITION_SEND_OVER_UDP_IP":
                     // UDP/IP sending is offered only for trunked profiles, the reverse of the
                     // destination address rules above. Its address and port fields further need
                     // UDP/IP turned on.
-                    return TierSupport.gobjLocalTier.ChannelProfile.IsAnyDataAcquisitionProfileAssigned(_primaryTier.CurrentProvider, recordNumber) &&
+                    return TierSupport.gobjLocalTier.DataAcquisition.IsAnyProfileAssigned(_primaryTier.CurrentProvider, recordNumber) &&
                         TierSupport.gobjLocalTier.ChannelProfile.IsProfileTrunked(_primaryTier.CurrentProvider, recordNumber);
 
                 case "DSDBM_NETWORK_DATA_ACQUISITION_UDP_IP_DEST_ADDRESS_NUM1":
@@ -398,8 +400,8 @@ namespace TxTriMode
                 case "DSDBM_NETWORK_DATA_ACQUISITION_UDP_IP_DEST_ADDRESS_NUM3":
                 case "DSDBM_NETWORK_DATA_ACQUISITION_UDP_IP_DEST_ADDRESS_NUM4":
                 case "DSDBM_NETWORK_DATA_ACQUISITION_UDP_IP_DEST_UDP_PORT":
-                    return TierSupport.gobjLocalTier.ChannelProfile.IsAnyDataAcquisitionProfileAssigned(_primaryTier.CurrentProvider, recordNumber) &&
-                        TierSupport.gobjLocalTier.ChannelProfile.IsDataAcquisitionUdpIpEnabled(_primaryTier.CurrentProvider, recordNumber) &&
+                    return TierSupport.gobjLocalTier.DataAcquisition.IsAnyProfileAssigned(_primaryTier.CurrentProvider, recordNumber) &&
+                        TierSupport.gobjLocalTier.DataAcquisition.Destination.IsUdpIpEnabled(_primaryTier.CurrentProvider, recordNumber) &&
                         TierSupport.gobjLocalTier.ChannelProfile.IsProfileTrunked(_primaryTier.CurrentProvider, recordNumber);
 
             }
@@ -494,7 +496,7 @@ namespace TxTriMode
                     return false;
 
                 case "DSDBM_ADDRESS_BOOK_MPT_DIAL_STRING":
-                    return TierSupport.gobjLocalTier.DialStrings.Validate(_primaryTier.Messenger, Convert.ToString(value));
+                    return TierSupport.gobjLocalTier.DialStrings.Validate(_primaryTier.Messenger, Convert.ToString(value), false, false);
 
                 case "DSDBM_MPT_EMERGENCY_DIAL_STRING":
                 case "DSDBM_MPT_DURESS_DIAL_STRING":
@@ -513,7 +515,7 @@ namespace TxTriMode
 
                 case "DSDBM_ADDRESS_BOOK_ROLE_LABEL_VIRTUAL":
                     return
-                        TierSupport.gobjLocalTier.AlphaLabelUtil.IsLabelUnique(_primaryTier, dsdbm_items_main.dsdbm_rolesTable, uiid,
+                        TierSupport.gobjLocalTier.AlphaLabelUtil.IsLabelUnique(_primaryTier, (Garteno.DataSchema.dsdbm_items_main)dsdbm_items_main.dsdbm_rolesTable, uiid,
                                                                  value.ToString(), recordNumber);
 
                 case "DSDBM_ADDRESS_BOOK_MPT_1343_PREFIX_VIRTUAL":
@@ -523,7 +525,7 @@ namespace TxTriMode
                                                                               recordNumber, TierSupport.gobjLocalTier.FleetIdentity))
                     {
                         return TierSupport.gobjLocalTier.AddressBookEntry.ValidateMpt1343Prefix(_primaryTier.CurrentProvider, _primaryTier.Messenger, Convert.ToInt32(value),
-                                                                  recordNumber);
+                                                                  recordNumber, TierSupport.gobjLocalTier.MptTrunkedNetworks);
                     }
                     return false;
 
@@ -534,7 +536,7 @@ namespace TxTriMode
                                                                               recordNumber, TierSupport.gobjLocalTier.FleetIdentity))
                     {
                         return TierSupport.gobjLocalTier.AddressBookEntry.ValidateMpt1343Fleet(_primaryTier.CurrentProvider, _primaryTier.Messenger, Convert.ToInt32(value),
-                                                                 recordNumber);
+                                                                 recordNumber, TierSupport.gobjLocalTier.MptTrunkedNetworks);
                     }
                     return false;
 
@@ -615,18 +617,18 @@ namespace TxTriMode
                     return TierSupport.gobjLocalTier.Emergency.ValidateMptEmergencyDuressKeyCancelTiming(_primaryTier.CurrentProvider, _primaryTier.Messenger, Convert.ToInt32(value));
 
                 case "DSDBM_CUSTOMER_DATA_LABEL":
-                    return TierSupport.gobjLocalTier.AlphaLabelUtil.IsLabelUnique(_primaryTier, dsdbm_items_main.dsdbm_customerData, uiid, value.ToString(), recordNumber);
+                    return TierSupport.gobjLocalTier.AlphaLabelUtil.IsLabelUnique(_primaryTier, (Garteno.DataSchema.dsdbm_items_main)dsdbm_items_main.dsdbm_customerData, uiid, value.ToString(), recordNumber);
 
                 case "DSDBM_EMERGENCY_DIAL_STRING":
                 case "DSDBM_DURESS_DIAL_STRING":
                 case "DSDBM_LONEWORKER_DIAL_STRING":
-                    return TierSupport.gobjLocalTier.Emergency.ValidateEmergencyDialString(_primaryTier.CurrentProvider, _primaryTier.Messenger, Convert.ToString(value));
+                    return TierSupport.gobjLocalTier.Emergency.ValidateEmergencyDialString(_primaryTier.CurrentProvider, _primaryTier.Messenger, uiid, Convert.ToString(value));
 
                 case "DSDBM_USER_EMERGENCY_DIAL_SEQUENCE":
                     return TierSupport.gobjLocalTier.Emergency.ValidateUserEmergencyDialSequence(_primaryTier.Messenger, Convert.ToString(value));
 
                 case "DSDBM_DATA_ACQUISITION_PROFILE_LABEL_VIRTUAL":
-                    return TierSupport.gobjLocalTier.AlphaLabelUtil.IsLabelUnique(_primaryTier, dsdbm_items_main.dsdbm_dataAcquisitionStateCodeProfilesTable, uiid, value.ToString(),
+                    return TierSupport.gobjLocalTier.AlphaLabelUtil.IsLabelUnique(_primaryTier, (Garteno.DataSchema.dsdbm_items_main)dsdbm_items_main.dsdbm_dataAcquisitionStateCodeProfilesTable, uiid, value.ToString(),
                         recordNumber);
 
                 case "DSDBM_DATA_ACQUISITION_INPUT_STATE_CODE_ID":
@@ -643,6 +645,10 @@ namespace TxTriMode
 
             return _delegateValidator.ValidatingByUIID(uiid, ref value, recordNumber);
         }
+
+        public int HowManyRowsCanBeAddedToGrid(string gridId) => _delegateValidator.HowManyRowsCanBeAddedToGrid(gridId);
+
+        public void AddSideEffect(Action sideEffect) => _validator.AddSideEffect(sideEffect);
 
         public Ivalidator Validator { get { return _validator; } set { _validator = value; } }
 
@@ -815,15 +821,15 @@ namespace TxTriMode
                     break;
 
                 case "DSDBM_NETWORK_DATA_ACQUISITION_DEST_ADDRESS_BROADCAST":
-                    TierSupport.gobjLocalTier.ChannelProfile.DataAcquisitionBroadcastValidated(_primaryTier.CurrentProvider, recordNumber);
+                    TierSupport.gobjLocalTier.DataAcquisition.Destination.BroadcastValidated(_primaryTier.CurrentProvider, recordNumber);
                     break;
 
                 case "DSDBM_NETWORK_DATA_ACQUISITION_DEST_ADDRESS":
-                    TierSupport.gobjLocalTier.ChannelProfile.DataAcquisitionDestAddressValidated(_primaryTier.CurrentProvider, recordNumber);
+                    TierSupport.gobjLocalTier.DataAcquisition.Destination.DestAddressValidated(_primaryTier.CurrentProvider, recordNumber);
                     break;                
                     
                 case "DSDBM_NETWORK_DATA_ACQUISITION_DEST_ADDRESS_HEX":
-                    TierSupport.gobjLocalTier.ChannelProfile.DataAcquisitionDestAddressHexValidated(_primaryTier.CurrentProvider, recordNumber);
+                    TierSupport.gobjLocalTier.DataAcquisition.Destination.DestAddressHexValidated(_primaryTier.CurrentProvider, recordNumber);
                     break;
                 default:
                     _delegateTier.Validator.FieldValidated(uiid, oldValue, recordNumber);

@@ -1,10 +1,8 @@
 using Types;
 using XpaCore;
+using Garteno.DataSchema;
 using XpaCore.CommonTier;
 using XpaCore.CommonTier.UserInterface;
-using XpaCore.CommonTier.RadioFacade;
-using XpaCore.SecurityComms;
-using XpaCore.PAProprietary;
 
 namespace TxTriMode
 {
@@ -17,14 +15,16 @@ namespace TxTriMode
 	{
 		/// <summary>
 		/// The constructor runs after every field initializer. That is why the alpha-label,
-		/// IP-address, data-params and channel-profile instances it passes already exist here.
+		/// IP-address, key-settings and menu instances it passes already exist here.
 		/// </summary>
 		public clsLocalTierSupport()
 		{
-			// DataAcquisition is given the instances held at construction time. Replacing
-			// AlphaLabelUtil, IPAddressUtil, DataParams or ChannelProfile later through their
-			// setters leaves DataAcquisition still using the earlier objects.
-			_dataAcquisition = new DataAcquisition(_alphaLabelUtil, _ipAddressUtil, _dataParams, _channelProfile);
+			// DataAcquisition, Clock and LocationServices are given the instances held at
+			// construction time. Replacing AlphaLabelUtil, IPAddressUtil, KeySettings or Menu later
+			// through their setters leaves them still using the earlier objects.
+			_dataAcquisition = new DataAcquisition(_alphaLabelUtil, new DataAcquisitionDestination(_ipAddressUtil));
+			_clock = new XpaCore.CommonTier.UserInterface.Clock(_keySettings, _menu, _alphaLabelUtil);
+			_locationServices = new XpaCore.CommonTier.LocationServices(_alphaLabelUtil);
 		}
 
 		/// <summary>
@@ -213,7 +213,7 @@ namespace TxTriMode
             }
         }
 
-        private XpaCore.CommonTier.UserInterface.Clock _clock = new XpaCore.CommonTier.UserInterface.Clock();
+        private XpaCore.CommonTier.UserInterface.Clock _clock;
         public XpaCore.CommonTier.UserInterface.Clock Clock
         {
             get
@@ -425,7 +425,7 @@ namespace TxTriMode
             }
         }
 
-        private XpaCore.CommonTier.LocationServices _locationServices = new XpaCore.CommonTier.LocationServices();
+        private XpaCore.CommonTier.LocationServices _locationServices;
         public XpaCore.CommonTier.LocationServices LocationServices
         {
             get

@@ -4,6 +4,8 @@ using T8200;
 
 using Types;
 using XpaCore;
+using Garteno.DataSchema;
+using dsdbm_items_main = XpaCore.dsdbm_items_main;
 using XpaCore.CommonTier;
 
 namespace TxTriMode
@@ -45,7 +47,7 @@ namespace TxTriMode
                 {
                     // Item 39 is where this layout keeps the Databaseversion field, and the value
                     // goes in array index 1.
-                    partition.Items[39].Fields["Databaseversion"].ValueLong[1] = destLayout;
+                    partition.Items[39].Fields["Databaseversion"].set_ValueLong(1, destLayout);
                 }
             }
 
@@ -59,7 +61,7 @@ namespace TxTriMode
                     // Downgrade refusals check that keys the older layout lacks are unassigned,
                     // and the validators report to the user through the messenger. These checks
                     // read tier.CurrentProvider rather than sourceProvider.
-                    if (!TierSupport.gobjLocalTier.KeySettings.ValidateFunctionKeyNotAssigned(tier.CurrentProvider, tier.Messenger, (int)dsdbm_functionKeys_t.DSDBM_MKEY_2_KEY, (XpaCore.rdclcm_uiOpMode_t)0) || !TierSupport.gobjLocalTier.KeySettings.ValidateFunctionKeyNotAssigned(tier.CurrentProvider, tier.Messenger, (int)dsdbm_functionKeys_t.DSDBM_MKEY_3_KEY, (XpaCore.rdclcm_uiOpMode_t)0) || !TierSupport.gobjLocalTier.KeySettings.ValidateFunctionKeyNotAssigned(tier.CurrentProvider, tier.Messenger, (int)dsdbm_functionKeys_t.DSDBM_MKEY_4_KEY, (XpaCore.rdclcm_uiOpMode_t)2))
+                    if (!TierSupport.gobjLocalTier.KeySettings.ValidateFunctionKeyNotAssigned(tier.CurrentProvider, tier.Messenger, (pcapps_functionKey_t)dsdbm_functionKeys_t.DSDBM_MKEY_2_KEY) || !TierSupport.gobjLocalTier.KeySettings.ValidateFunctionKeyNotAssigned(tier.CurrentProvider, tier.Messenger, (pcapps_functionKey_t)dsdbm_functionKeys_t.DSDBM_MKEY_3_KEY) || !TierSupport.gobjLocalTier.KeySettings.ValidateFunctionKeyNotAssigned(tier.CurrentProvider, tier.Messenger, (pcapps_functionKey_t)dsdbm_functionKeys_t.DSDBM_MKEY_4_KEY))
                     {
                         return false;
                     }
@@ -101,7 +103,7 @@ namespace TxTriMode
                     {
                         return false;
                     }
-                    if (!TierSupport.gobjLocalTier.KeySettings.ValidateFunctionKeyNotAssigned(tier.CurrentProvider, tier.Messenger, (int)dsdbm_functionKeys_t.DSDBM_THREE_FUNCTION_ONE_KEY, (XpaCore.rdclcm_uiOpMode_t)0))
+                    if (!TierSupport.gobjLocalTier.KeySettings.ValidateFunctionKeyNotAssigned(tier.CurrentProvider, tier.Messenger, (pcapps_functionKey_t)dsdbm_functionKeys_t.DSDBM_THREE_FUNCTION_ONE_KEY))
                     {
                         return false;
                     }
@@ -131,7 +133,7 @@ namespace TxTriMode
                     break;
                 case "TM9480.0014->TM9480.0013":
                 case "TP9480.0014->TP9480.0013":
-                    if (!TierSupport.gobjLocalTier.KeySettings.ValidateFunctionKeyNotAssigned(tier.CurrentProvider, tier.Messenger, (int)dsdbm_functionKeys_t.DSDBM_FOUR_BUTTON_KEYPAD_BACKLIGHT, (XpaCore.rdclcm_uiOpMode_t)2))
+                    if (!TierSupport.gobjLocalTier.KeySettings.ValidateFunctionKeyNotAssigned(tier.CurrentProvider, tier.Messenger, (pcapps_functionKey_t)dsdbm_functionKeys_t.DSDBM_FOUR_BUTTON_KEYPAD_BACKLIGHT))
                     {
                         return false;
                     }
@@ -174,9 +176,7 @@ namespace TxTriMode
                     break;
                 case "TM9480.0022->TM9480.0021":
                 case "TP9480.0022->TP9480.0021":
-                    // This call uses the pcapps key enum overload and no op mode, unlike the other
-                    // key checks. The enum support check reads the current provider, not the
-                    // source.
+                    // The enum support check reads the current provider, not the source.
                     if (!TierSupport.gobjLocalTier.KeySettings.ValidateFunctionKeyNotAssigned(tier.CurrentProvider, tier.Messenger, pcapps_functionKey_t.PCAPPS_FOUR_BUTTON_KEYPAD_VOLUME) || !TierSupport.gobjLocalTier.BackwardsCompatibility.EnsureEnumValuesSupported(tier.CurrentProvider, destProvider, tier.Messenger, "DSDBM_CALL_QUEUING"))
                     {
                         return false;
@@ -211,7 +211,7 @@ namespace TxTriMode
                     // The refusal checks run before any write. The manual response state is read
                     // from the destination menu before the location reporting downgrade consumes
                     // it.
-                    TierSupport.gobjLocalTier.LocationServices.BackwardsCompatibilitySetGartenoSdmAvl(sourceProvider, destProvider, TierSupport.gobjLocalTier.ChannelProfile);
+                    TierSupport.gobjLocalTier.LocationServices.BackwardsCompatibilitySetGartenoSdmAvl(tier.CurrentProvider, sourceProvider, destProvider, TierSupport.gobjLocalTier.ChannelProfile);
                     bool backCompatManualResponse = TierSupport.gobjLocalTier.Menu.IsMenuItemEnabledInRaw(destProvider, uichwm_menuActionId_t.uiCHWM_MAID_LOCN_MANUAL);
                     TierSupport.gobjLocalTier.LocationServices.BackwardsCompatibilityDowngradeLocationReportingForManualResponse(destProvider, backCompatManualResponse);
                     break;
@@ -240,7 +240,7 @@ namespace TxTriMode
                     break;
                 case "TM9480.0027->TM9480.0026":
                 case "TP9480.0027->TP9480.0026":
-                    if (!TierSupport.gobjLocalTier.Tones.CanAudibleIndicatorsBeConvertedBackwards(tier.CurrentProvider, tier.Messenger) || !TierSupport.gobjLocalTier.KeySettings.ValidateFunctionKeyNotAssigned(tier.CurrentProvider, tier.Messenger, (int)dsdbm_functionKeys_t.DSDBM_FOUR_BUTTON_STATUS, (XpaCore.rdclcm_uiOpMode_t)0))
+                    if (!TierSupport.gobjLocalTier.Tones.CanAudibleIndicatorsBeConvertedBackwards(tier.CurrentProvider, tier.Messenger) || !TierSupport.gobjLocalTier.KeySettings.ValidateFunctionKeyNotAssigned(tier.CurrentProvider, tier.Messenger, (pcapps_functionKey_t)dsdbm_functionKeys_t.DSDBM_FOUR_BUTTON_STATUS))
                     {
                         return false;
                     }
@@ -311,7 +311,7 @@ namespace TxTriMode
                     break;
                 case "TM9480.0034->TM9480.0033":
                     // Only TM has a 0034 to 0033 check; TP has no listed downgrade from 0034.
-                    if (!TierSupport.gobjLocalTier.KeySettings.ValidateFunctionKeyNotAssigned(tier.CurrentProvider, tier.Messenger, (int)dsdbm_functionKeys_t.DSDBM_MKEY_3_KEY, (XpaCore.rdclcm_uiOpMode_t)0))
+                    if (!TierSupport.gobjLocalTier.KeySettings.ValidateFunctionKeyNotAssigned(tier.CurrentProvider, tier.Messenger, (pcapps_functionKey_t)dsdbm_functionKeys_t.DSDBM_MKEY_3_KEY))
                     {
                         return false;
                     }

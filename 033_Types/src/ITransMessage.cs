@@ -14,7 +14,7 @@ namespace Types
         /// <summary>
         /// Shows prompt with the given buttons and icon; args fill its {n} placeholders.
         /// </summary>
-        MsgBoxResult MsgBox(string prompt, MsgBoxStyle buttons = MsgBoxStyle.OkOnly, params object[] args);
+        MsgBoxResult MsgBox(string prompt, MsgBoxStyle buttons, params object[] args);
 
         /// <summary>
         /// False while messages are suppressed.
@@ -79,10 +79,10 @@ namespace Types
         Itier CreateTier(string tierName);
 
         /// <summary>
-        /// Sends one command to the radio in test mode. Returns the radio's reply, or null when
-        /// the command failed (after showing errorMessage, if given).
+        /// Sends one command to the radio in test mode. Returns the radio's reply split into its
+        /// values, or null when the command failed (after showing errorMessage, if given).
         /// </summary>
-        string PhoenixCommand(int command, string parameters, string errorMessage = "");
+        string[] PhoenixCommand(int command, string parameters = "", string errorMessage = "");
 
         /// <summary>
         /// Sends the commands in order; false when one of them fails.

@@ -59,7 +59,7 @@ namespace XpaCore
 
         #region Product type identification
 
-        private static readonly string[] CalTiers = { "TPA", "TMA STD", "TMA HP", "TMA TB", "TMA HP TB", "TMB", "TPD", "TMB HP", "TMB TB" };
+        private static readonly string[] CalTiers = { "TPA", "TMA STD", "TMA HP", "TMA TB", "TMA HP TB", "TMB", "TPD", "TMB HP", "TMB TB", "TPD IS 01", "TPD IS 02" };
         private static readonly string[] ProgTiers = { "TM8100", "TM8200", "TM9300", "TP9300", "TB7100 Rx", "TB7100 Tx", "TM9000", "TP9000", "TM9400", "TP9400", "TM9480", "TP9480" };
 
         /// <summary>
@@ -93,7 +93,7 @@ namespace XpaCore
         {
             switch (tierName)
             {
-                case "TPA": case "TPD": case "TP9300": case "TP9000": case "TP9400": case "TP9480":
+                case "TPA": case "TPD": case "TPD IS 01": case "TPD IS 02": case "TP9300": case "TP9000": case "TP9400": case "TP9480":
                     return false;
                 case "TMA STD": case "TMA HP": case "TMA TB": case "TMA HP TB": case "TMB": case "TMB HP": case "TMB TB":
                 case "TM8200": case "TM9000": case "TM9300": case "TM9400": case "TM9480":
@@ -206,7 +206,7 @@ namespace XpaCore
         /// </summary>
         public static bool IsDigitalProduct(string tierName)
         {
-            return TierIn(tierName, "TMB", "TMB HP", "TMB TB", "TPD");
+            return TierIn(tierName, "TMB", "TMB HP", "TMB TB", "TPD", "TPD IS 01", "TPD IS 02");
         }
 
         /// <summary>

@@ -48,6 +48,17 @@ namespace XpaCore
 
             message.AddDetail(detail); 
         }
+
+        /// <summary>
+        /// A category with its header alone, no detail.
+        /// </summary>
+        public void AddMessage(int itemNumber, string category)
+        {
+            if (!_messages.ContainsKey(category))
+            {
+                _messages.Add(category, new CleanupCategory(itemNumber, category));
+            }
+        }
         
         public bool HasWorkTodo
         {

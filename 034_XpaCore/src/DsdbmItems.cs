@@ -38,10 +38,10 @@ namespace XpaCore
         public const int IP_FILTER_SET = 236;
         public const int NETWORK_PARAMETERS = 200;
         public const int CURRENT_NAT_LIST = 1107;
-        public const int DsdbmRadioSettings = 20001;
+        public const int DsdbmRadioSettings = 148;
         public const int DsdbmGpsSettings = 20002;
-        public const int DsdbmKeySettings = 20003;
-        public const int DsdbmMptParameters = 20004;
+        public const int DsdbmKeySettings = 69;
+        public const int DsdbmMptParameters = 125;
         public const int DsdbmProfileGps = 20005;
         public const int DsdbmPreMptMenuTabsHead = 20006;
         public const int DsdbmPreMptMenuGpsEdit = 20007;

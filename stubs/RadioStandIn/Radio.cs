@@ -1,6 +1,6 @@
 // Part of the radio stand-in (see Program.cs): the radio terminal itself, its login handshake,
 // resets, power cycles and line rate. In upgrade mode it hands the line to UpgradeApplication, in
-// programming mode to ProgrammingMode.
+// programming mode to ProgrammingMode, in test mode to TestMode.
 using System;
 using System.Collections.Generic;
 using System.Linq;
@@ -12,8 +12,8 @@ namespace RadioStandIn
     /// <summary>
     /// A radio with its memory devices. In its normal (application) mode it answers '^' with a reset
     /// and its login prompt 'v', '!' (or '&amp;@*' for unprotected mode) with its hardware id and
-    /// '*', then '?' and Radio Ready as its upgrade application starts, and '#' with the prompt '&gt;'
-    /// of its programming mode.
+    /// '*', then '?' and Radio Ready as its upgrade application starts, '#' with the prompt '&gt;'
+    /// of its programming mode, and '%' with the prompt '-' of its test mode.
     /// </summary>
     internal sealed class Radio
     {
@@ -88,6 +88,9 @@ namespace RadioStandIn
         /// <summary>Set while the radio is in programming mode.</summary>
         private ProgrammingMode ProgrammingMode { get; set; }
 
+        /// <summary>Set while the radio is in test mode.</summary>
+        private TestMode TestMode { get; set; }
+
         /// <summary>
         /// What the radio tells of itself in item 0 of its programming mode, a line each: the
         /// hardware identification string, the software (a 9-character code and the version), the
@@ -120,6 +123,10 @@ namespace RadioStandIn
                     else if (ProgrammingMode != null)
                     {
                         ProgrammingMode.ServeCommand();
+                    }
+                    else if (TestMode != null)
+                    {
+                        TestMode.ServeCommand();
                     }
                     else
                     {
@@ -161,6 +168,11 @@ namespace RadioStandIn
                     ProgrammingMode = new ProgrammingMode(this);
                     Send(new[] { (byte) '>' });
                     break;
+                case '%':
+                    Log("test mode");
+                    TestMode = new TestMode(this);
+                    Send(new[] { (byte) '-' });
+                    break;
             }
         }
 
@@ -182,6 +194,7 @@ namespace RadioStandIn
             Log("restart");
             UpgradeApplication = null;
             ProgrammingMode = null;
+            TestMode = null;
             BaudRate = 19200;
             Thread.Sleep(RestartTime);
             _powerCycleRequested = false;

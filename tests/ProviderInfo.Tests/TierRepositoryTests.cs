@@ -40,13 +40,14 @@ namespace ProviderInfo.Tests
             Assert.True(repository.ReadProviders());
 
             Assert.Equal("CmdLineAll", repository.ProductKey);
-            Assert.Equal(new[] { "TM8100", "TM8200", "TM9000" }, repository.Select(t => t.TierName).OrderBy(n => n));
-            Assert.Equal(new[] { "1" }, repository.GetDBVersionPathForTier("TM8200"));
+            Assert.Equal(new[] { "TM8100", "TM8200", "TM9000", "TM9300", "TM9400", "TM9480", "TMA HP", "TMA HP TB", "TMA STD", "TMA TB", "TMB", "TMB HP", "TMB TB",
+                "TP9000", "TP9300", "TP9400", "TP9480", "TPA", "TPD", "TPD IS 01", "TPD IS 02" }, repository.Select(t => t.TierName).OrderBy(n => n, StringComparer.Ordinal));
+            Assert.Equal(new[] { "0001" }, repository.GetDBVersionPathForTier("TM8200"));
 
             ItierInfo tm8200 = repository.get_TierInfo("TM8200");
             Assert.Equal("m82p", tm8200.Extension);
             Assert.Same(tm8200, repository.TierInfoBySchemaName("TM8200"));
-            Assert.Equal(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "TM8200_1.dat"), tm8200.CurrentVersion.SchemaFile);
+            Assert.Equal(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "TM8200_0001.dat"), tm8200.CurrentVersion.SchemaFile);
             Assert.Contains(tm8200.SoftwareFeatures, f => f.FeatureCode == 1 && f.ID == "TRUNKING");
             Assert.Equal("Channels", tm8200.FormsCollection["usrctlChannels"].MenuItem);
             Assert.Equal("Global Features", tm8200.FormCategoryTooltips["Global Features"]);

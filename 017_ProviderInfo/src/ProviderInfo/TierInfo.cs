@@ -72,6 +72,11 @@ namespace ProviderInfo
 
         public string SchemaName { get; internal set; }
 
+        /// <summary>
+        /// The assembly-qualified name of the tier's class (the tiers table's CLASS column).
+        /// </summary>
+        public string TierClass { get; internal set; }
+
         #endregion
 
         #region Internal Properties

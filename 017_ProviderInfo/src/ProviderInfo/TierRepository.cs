@@ -287,6 +287,10 @@ namespace ProviderInfo
                                 newTier.SchemaName = rowData[cursorCol];
                                 break;
 
+                            case "CLASS":
+                                newTier.TierClass = rowData[cursorCol];
+                                break;
+
                             default:
                                 break;
                         }

@@ -3,6 +3,7 @@ using XpaCore;
 using Types;
 using Microsoft.VisualBasic;
 using TerminalSupportSoftwareResources;
+using Properties = TerminalSupportSoftwareResources.Properties;
 
 namespace Tiers.CalTmaTpa
 {

@@ -6,6 +6,7 @@ using Types;
 using Garteno.CalibrationParametersReader;
 using Garteno.Utilities;
 using XpaCore;
+using TerminalSupportSoftwareResources;
 
 namespace Tiers.CalTmaTpa
 {

@@ -1,6 +1,7 @@
 using System;
 using System.Threading;
 using TerminalSupportSoftwareResources;
+using Properties = TerminalSupportSoftwareResources.Properties;
 using Types;
 using Microsoft.VisualBasic;
 

@@ -17,8 +17,8 @@ namespace Tiers.CalTmaTpa
         public static void GetBandFromFrequencyLimits(ICalTier tier)
         {
             ChanBandLimits bandLimits = new ChanBandLimits();
-            int BottomBandFrequency = tier.CurrentProvider.PartitionReader.Items[(int)dsdbm_items.DSDBM_CALIBRATION]["DB_BOTTOM_BAND_FREQUENCY"].get_ValueLong(1);
-            int TopBandFrequency = tier.CurrentProvider.PartitionReader.Items[(int)dsdbm_items.DSDBM_CALIBRATION]["DB_TOP_BAND_FREQUENCY"].get_ValueLong(1);
+            int BottomBandFrequency = tier.CurrentProvider.Items[(int)dsdbm_items.DSDBM_CALIBRATION]["DB_BOTTOM_BAND_FREQUENCY"].get_ValueLong(1);
+            int TopBandFrequency = tier.CurrentProvider.Items[(int)dsdbm_items.DSDBM_CALIBRATION]["DB_TOP_BAND_FREQUENCY"].get_ValueLong(1);
 
             // A zero in either limit means the calibration partition was never filled, so a range
             // lookup is not attempted.
@@ -29,12 +29,12 @@ namespace Tiers.CalTmaTpa
 
             // The stored band type is later read back as a combo box position by
             // SetCalibrationDefaultValues.
-            tier.CurrentProvider.PartitionReader.get_Field("Band_t9k_cal").set_ValueLong(1, bandLimits.BandType);
+            tier.CurrentProvider.get_Field("Band_t9k_cal").set_ValueLong(1, bandLimits.BandType);
         }
 
         public static void CopyFieldToFieldValueWithinItem(Iprovider provider, dsdbm_items itemNumber, string sourceFieldName, string destinationFieldName)
         {
-            IdbItem item = provider.PartitionReader.Items[(int)itemNumber];
+            IdbItem item = provider.Items[(int)itemNumber];
 
             if (item[sourceFieldName].VectorType == VType.VT_I4 && item[destinationFieldName].VectorType == VType.VT_I4)
                 item[destinationFieldName].set_ValueLong(1, item[sourceFieldName].get_ValueLong(1));
@@ -49,8 +49,8 @@ namespace Tiers.CalTmaTpa
 
         public static void GetCalibrationVirtualsFromRawField(Iprovider provider, int recordNumber, bool setToDefaultIfZero, dsdbm_items sourceItemNumber, string sourceFieldName, dsdbm_items destinationItemNumber, string destinationFieldPrefix, params string[] destinationFieldSuffixes)
         {
-            IdbItem destinationItem = provider.PartitionReader.Items[(int)destinationItemNumber];
-            IdbField sourceField = provider.PartitionReader.Items[(int)sourceItemNumber][sourceFieldName];
+            IdbItem destinationItem = provider.Items[(int)destinationItemNumber];
+            IdbField sourceField = provider.Items[(int)sourceItemNumber][sourceFieldName];
 
             // Records are numbered from 1. Records are added until recordNumber exists, so the
             // writes below do not address a missing record.
@@ -103,8 +103,8 @@ namespace Tiers.CalTmaTpa
 
         public static void SetCalibrationRawFromVirtualFields(Iprovider provider, int recordNumber, dsdbm_items destinationItemNumber, string destinationFieldName, dsdbm_items sourceItemNumber, string sourceFieldPrefix, params string[] sourceFieldSuffixes)
         {
-            IdbItem sourceItem = provider.PartitionReader.Items[(int)sourceItemNumber];
-            IdbField destinationField = provider.PartitionReader.Items[(int)destinationItemNumber][destinationFieldName];
+            IdbItem sourceItem = provider.Items[(int)sourceItemNumber];
+            IdbField destinationField = provider.Items[(int)destinationItemNumber][destinationFieldName];
 
             // This is the reverse of GetCalibrationVirtualsFromRawField: the suffix order here
             // sets the order of elements in the raw list.
@@ -154,8 +154,8 @@ namespace Tiers.CalTmaTpa
 
         public static void GetCalibrationVirtualFieldRecordsFromRawVectorField(Iprovider provider, dsdbm_items sourceItemNumber, string sourceFieldName, dsdbm_items destinationItemNumber, string destinationFieldName)
         {
-            IdbField sourceField = provider.PartitionReader.Items[(int)sourceItemNumber][sourceFieldName];
-            IdbItem destinationItem = provider.PartitionReader.Items[(int)destinationItemNumber];
+            IdbField sourceField = provider.Items[(int)sourceItemNumber][sourceFieldName];
+            IdbItem destinationItem = provider.Items[(int)destinationItemNumber];
             IdbField destinationField = destinationItem[destinationFieldName];
 
             if (sourceField.VectorType == VType.VT_ARRAY_R8)
@@ -201,9 +201,9 @@ namespace Tiers.CalTmaTpa
 
         public static void SetCalibrationRawVectorFromVirtualFieldRecords(Iprovider provider, dsdbm_items destinationItemNumber, string destinationFieldName, dsdbm_items sourceItemNumber, string sourceFieldName)
         {
-            IdbItem sourceItem = provider.PartitionReader.Items[(int)sourceItemNumber];
+            IdbItem sourceItem = provider.Items[(int)sourceItemNumber];
             IdbField sourceField = sourceItem[sourceFieldName];
-            IdbField destinationField = provider.PartitionReader.Items[(int)destinationItemNumber][destinationFieldName];
+            IdbField destinationField = provider.Items[(int)destinationItemNumber][destinationFieldName];
 
             if (destinationField.VectorType == VType.VT_ARRAY_I4)
             {
@@ -259,12 +259,12 @@ namespace Tiers.CalTmaTpa
             // The fifth slot repeats the high level, so all five entries are filled. Each entry is
             // round(sqrt(level) * 1000). For example a level of 4 gives 2000.
             dblPwrLevelSqrt.Add(Convert.ToInt32(Math.Sqrt(Convert.ToDouble(cplTxPowerControlTargets["HiPowerLevelF4"])) * 1000));    // There are 5 power levels, historically the first was under powered so a radio does not exist that markets a 5 setting power option. For this reason, we dupicate the top power level as the bottom supported power level.
-            tier.CurrentProvider.PartitionReader.Items[(int)dsdbm_items.DSDBM_DSP_TX_CONTROL]["DB_POWER_LEVELSQRT"].set_ValueNumList(1, dblPwrLevelSqrt);
+            tier.CurrentProvider.Items[(int)dsdbm_items.DSDBM_DSP_TX_CONTROL]["DB_POWER_LEVELSQRT"].set_ValueNumList(1, dblPwrLevelSqrt);
         }
 
         public static void GetVCXOOffsetCalPts(Iprovider provider, int recordNr)  // This calculates the signed integer value for the frequency test points that are used by the servocal
         {   // We ensure that the cal points are valid for a range of -512 to +765Hz offsets limited by the 13 bits.
-            IdbItem item = provider.PartitionReader.Items[(int)dsdbm_items.DSDBM_CALIBRATION];
+            IdbItem item = provider.Items[(int)dsdbm_items.DSDBM_CALIBRATION];
             VLong cplVCXOFreqCalPts = item["DB_VCXO_OFFSET_CAL_PTS"].get_ValueNumList(recordNr);
 
             for (int i = 0; i <= 4; i++)
@@ -282,11 +282,11 @@ namespace Tiers.CalTmaTpa
         {
             // This signed integer value for the temperature and voltage factors that are used by the servocal.
             // We ensure that the factors are valid for a range of -204.8 to 204.7 limited by the 12 bits.
-            VLong ILSP_RSSI_GAINS = provider.PartitionReader.Items[(int)dsdbm_items.DSDBS_RSP]["DB_RSSI_DELTA_GAIN_VALUES"].get_ValueNumList(1);
+            VLong ILSP_RSSI_GAINS = provider.Items[(int)dsdbm_items.DSDBS_RSP]["DB_RSSI_DELTA_GAIN_VALUES"].get_ValueNumList(1);
 
             if (ILSP_RSSI_GAINS.Count > 0)
             {
-                IdbItem item = provider.PartitionReader.Items[(int)dsdbm_items.DSDBS_DELTA_GAIN_TBL];
+                IdbItem item = provider.Items[(int)dsdbm_items.DSDBS_DELTA_GAIN_TBL];
                 while (item.RecordCount < item.MaxRecords)
                     item.AddRecord();
                 IdbField field = item["CAL_RSSI_DELTA_GAIN_VALUES"];
@@ -306,7 +306,7 @@ namespace Tiers.CalTmaTpa
         public static void SetRSSIDeltaGainValues(Iprovider provider)
         {
             VLong RSSIGains = new VLong();
-            IdbField rawDeltaGainValues = provider.PartitionReader.Items[(int)dsdbm_items.DSDBS_DELTA_GAIN_TBL]["CAL_RSSI_DELTA_GAIN_VALUES"];
+            IdbField rawDeltaGainValues = provider.Items[(int)dsdbm_items.DSDBS_DELTA_GAIN_TBL]["CAL_RSSI_DELTA_GAIN_VALUES"];
             int noOfCalPoints = rawDeltaGainValues.RecordCount;
             RSSIGains.Capacity = noOfCalPoints;
 
@@ -319,18 +319,18 @@ namespace Tiers.CalTmaTpa
                 RSSIGains.Add(calibratedFactor);
             }
 
-            provider.PartitionReader.Items[(int)dsdbm_items.DSDBS_RSP]["DB_RSSI_DELTA_GAIN_VALUES"].set_ValueNumList(1, RSSIGains);
+            provider.Items[(int)dsdbm_items.DSDBS_RSP]["DB_RSSI_DELTA_GAIN_VALUES"].set_ValueNumList(1, RSSIGains);
         }
 
         public static void GetAGCDeltaGainVals(Iprovider provider)
         {
             // This returns the signed integer value for the AGC switching factors that are used by tune and align.
             // We ensure that the factors are valid for a range of -204.8 to 204.7 limited by the 12 bits.
-            VLong ILSP_AGCGAIN_SWITCHING = provider.PartitionReader.Items[(int)dsdbm_items.DSDBS_RSP]["DB_AGC_DELTA_GAIN_VALUES"].get_ValueNumList(1);
+            VLong ILSP_AGCGAIN_SWITCHING = provider.Items[(int)dsdbm_items.DSDBS_RSP]["DB_AGC_DELTA_GAIN_VALUES"].get_ValueNumList(1);
 
             if (ILSP_AGCGAIN_SWITCHING.Count != 0)
             {
-                IdbItem item = provider.PartitionReader.Items[(int)dsdbm_items.DSDBS_AGCDELTA_GAIN_TBL];
+                IdbItem item = provider.Items[(int)dsdbm_items.DSDBS_AGCDELTA_GAIN_TBL];
                 while (item.RecordCount < item.MaxRecords)
                     item.AddRecord();
 
@@ -347,7 +347,7 @@ namespace Tiers.CalTmaTpa
         public static void SetAGCDeltaGainValues(Iprovider provider)
         {
             VLong ILSP_AGCGAIN_SWITCHING = new VLong();
-            IdbField temp = provider.PartitionReader.Items[(int)dsdbm_items.DSDBS_AGCDELTA_GAIN_TBL]["CAL_AGC_DELTA_GAIN_VALUES"];
+            IdbField temp = provider.Items[(int)dsdbm_items.DSDBS_AGCDELTA_GAIN_TBL]["CAL_AGC_DELTA_GAIN_VALUES"];
             int intSwitchingFactor;
             int noOfCalPoints = temp.RecordCount;
             ILSP_AGCGAIN_SWITCHING.Capacity = noOfCalPoints;
@@ -366,12 +366,12 @@ namespace Tiers.CalTmaTpa
                 ILSP_AGCGAIN_SWITCHING.Add(intSwitchingFactor);
             }
 
-            provider.PartitionReader.Items[(int)dsdbm_items.DSDBS_RSP]["DB_AGC_DELTA_GAIN_VALUES"].set_ValueNumList(1, ILSP_AGCGAIN_SWITCHING);
+            provider.Items[(int)dsdbm_items.DSDBS_RSP]["DB_AGC_DELTA_GAIN_VALUES"].set_ValueNumList(1, ILSP_AGCGAIN_SWITCHING);
         }
 
         public static void GetDeviationDefaults(ICalTier tier)
         {
-            IdbItem item = tier.CurrentProvider.PartitionReader.Items[(int)dsdbm_items.DSDBM_DSP_BW_SYSTEM_DEVIATIONS];
+            IdbItem item = tier.CurrentProvider.Items[(int)dsdbm_items.DSDBM_DSP_BW_SYSTEM_DEVIATIONS];
             
             // Defaults load only when record 1 of the scaler is 0, which is treated as an unset
             // table. A nonzero table is left as it is.
@@ -390,7 +390,7 @@ namespace Tiers.CalTmaTpa
 
         public static void GetRSSIReceiverGainFactor(Iprovider provider)
         {
-            IdbItem item = provider.PartitionReader.Items[(int)dsdbm_items.DSDBS_RSP];
+            IdbItem item = provider.Items[(int)dsdbm_items.DSDBS_RSP];
             int ILSP_RX_GAIN_FACTOR = item["DB_RSSI_RECEIVER_GAIN_FACTOR"].get_ValueLong(1);
             double dblRxGainFactor = ILSP_RX_GAIN_FACTOR / 10.0;
             item["RSSIReceiverGainFactor"].set_ValueString(1, dblRxGainFactor.ToString());
@@ -398,7 +398,7 @@ namespace Tiers.CalTmaTpa
 
         public static void SetRSSIReceiverGainFactor(Iprovider provider)
         {
-            IdbItem item = provider.PartitionReader.Items[(int)dsdbm_items.DSDBS_RSP];
+            IdbItem item = provider.Items[(int)dsdbm_items.DSDBS_RSP];
             string rxGainFactorString = item["RSSIReceiverGainFactor"].get_ValueString(1);
 
             // A non-numeric entry is ignored silently, leaving the raw factor unchanged.
@@ -417,8 +417,8 @@ namespace Tiers.CalTmaTpa
             // The raw value scales to hundredths of the display unit at 18260 per unit. For
             // example a raw 18260 gives 100 and 9130 gives 50. Convert.ToInt32 rounds to even at
             // .5.
-            int rawValue = Convert.ToInt32(provider.PartitionReader.get_Field(sourceFieldName).get_ValueLong(recordNumber) * 100 / 18260.0);
-            provider.PartitionReader.get_Field(destinationFieldName).set_ValueLong(recordNumber, rawValue);
+            int rawValue = Convert.ToInt32(provider.get_Field(sourceFieldName).get_ValueLong(recordNumber) * 100 / 18260.0);
+            provider.get_Field(destinationFieldName).set_ValueLong(recordNumber, rawValue);
         }
 
         public static void SetTxDeviation18260(Iprovider provider, string sourceFieldName, int recordNumber)
@@ -426,29 +426,29 @@ namespace Tiers.CalTmaTpa
             string destinationFieldName = sourceFieldName.Replace("CAL_", "DB_");
             // This is the inverse of GetTxDeviation18260: a display value of 100 gives 18260 raw.
             // A round trip can drift by one step, because both directions round.
-            int rawValue = Convert.ToInt32(18260.0 * (provider.PartitionReader.get_Field(sourceFieldName).get_ValueLong(recordNumber) / 100.0));
-            provider.PartitionReader.get_Field(destinationFieldName).set_ValueLong(recordNumber, rawValue);
+            int rawValue = Convert.ToInt32(18260.0 * (provider.get_Field(sourceFieldName).get_ValueLong(recordNumber) / 100.0));
+            provider.get_Field(destinationFieldName).set_ValueLong(recordNumber, rawValue);
         }
 
         public static void GetTxDeviation9130(Iprovider provider, string destinationFieldName, int recordNumber)
         {   // Convert the raw iLSP value to a 1 decimal place deviation value
             string sourceFieldName = destinationFieldName.Replace("CAL_", "DB_");
             // Same as the 18260 conversion but at 9130 per unit: a raw 9130 gives 100.
-            int rawValue = Convert.ToInt32(provider.PartitionReader.get_Field(sourceFieldName).get_ValueLong(recordNumber) * 100 / 9130.0);
-            provider.PartitionReader.get_Field(destinationFieldName).set_ValueLong(recordNumber, rawValue);
+            int rawValue = Convert.ToInt32(provider.get_Field(sourceFieldName).get_ValueLong(recordNumber) * 100 / 9130.0);
+            provider.get_Field(destinationFieldName).set_ValueLong(recordNumber, rawValue);
         }
 
         public static void SetTxDeviation9130(Iprovider provider, string sourceFieldName, int recordNumber)
         {   // Convert the 1 decimal place deviation value to the raw and store in the calibration table.
             string destinationFieldName = sourceFieldName.Replace("CAL_", "DB_");
             // Inverse of GetTxDeviation9130: a display value of 50 gives 4565 raw.
-            int rawValue = Convert.ToInt32(9130.0 * (provider.PartitionReader.get_Field(sourceFieldName).get_ValueLong(recordNumber) / 100.0));
-            provider.PartitionReader.get_Field(destinationFieldName).set_ValueLong(recordNumber, rawValue);
+            int rawValue = Convert.ToInt32(9130.0 * (provider.get_Field(sourceFieldName).get_ValueLong(recordNumber) / 100.0));
+            provider.get_Field(destinationFieldName).set_ValueLong(recordNumber, rawValue);
         }
 
         public static void SetFFSKSyncWord(Iprovider provider)
         {
-            IdbItem item = provider.PartitionReader.Items[(int)dsdbm_items.DSDBS_FFSK_SETTINGS];
+            IdbItem item = provider.Items[(int)dsdbm_items.DSDBS_FFSK_SETTINGS];
             // The display field holds hex text, and the raw field holds the integer form of it.
             int numeric = CommonGlobals.ConvertHexToNumericInteger(item["CAL_FFSK_SYNC_WORD"].get_ValueString(1));
             item["DB_FFSK_SYNC_WORD"].set_ValueLong(1, numeric);
@@ -456,14 +456,14 @@ namespace Tiers.CalTmaTpa
 
         public static void GetFFSKSyncWord(Iprovider provider)
         {
-            IdbItem item = provider.PartitionReader.Items[(int)dsdbm_items.DSDBS_FFSK_SETTINGS];
+            IdbItem item = provider.Items[(int)dsdbm_items.DSDBS_FFSK_SETTINGS];
             string hex = CommonGlobals.ConvertNumericToHex(item["DB_FFSK_SYNC_WORD"].get_ValueLong(1), true);
             item["CAL_FFSK_SYNC_WORD"].set_ValueString(1, hex);
         }
 
         public static void GetRSSIPinSwitchGainFactor(Iprovider provider)
         {
-            IdbItem item = provider.PartitionReader.Items[(int)dsdbm_items.DSDBS_RSP];
+            IdbItem item = provider.Items[(int)dsdbm_items.DSDBS_RSP];
             // The raw value is read as a double here, but the setter writes it as a long, in
             // tenths.
             double RSSIPinSwitchGainFactor = item["DB_RSSI_PIN_SWITCH_GAIN_FACTOR"].get_ValueDouble(1) / 10.0;
@@ -472,7 +472,7 @@ namespace Tiers.CalTmaTpa
 
         public static void SetRSSIPinSwitchGainFactor(Iprovider provider)
         {
-            IdbItem item = provider.PartitionReader.Items[(int)dsdbm_items.DSDBS_RSP];
+            IdbItem item = provider.Items[(int)dsdbm_items.DSDBS_RSP];
             string dblPSG = item["RSSIPinSwitchGainFactor"].get_ValueString(1).Replace(".", CommonGlobals.DecimalSymbol());
             int intPSG = Convert.ToInt32(Convert.ToDouble(dblPSG) * 10);
             item["DB_RSSI_PIN_SWITCH_GAIN_FACTOR"].set_ValueLong(1, intPSG);
@@ -480,7 +480,7 @@ namespace Tiers.CalTmaTpa
 
         public static void SetTxDriverBias(Iprovider provider, int recordNumber)
         {
-            IdbItem item = provider.PartitionReader.Items[(int)dsdbm_items.DSDBM_DSP_TX_CONTROL];
+            IdbItem item = provider.Items[(int)dsdbm_items.DSDBM_DSP_TX_CONTROL];
             // High-power products keep the bias in the MAX limit field, and all others in F0.
             string rawFieldName = (CommonGlobals.IsHighPowerProduct(provider.TierKey)) ? ("DB_TX_DRIVER_BIAS_LIMIT_MAX") : ("DB_TX_DRIVER_BIAS_LIMIT_F0");
             item["TxDriverBias"].set_ValueLong(recordNumber, item[rawFieldName].get_ValueLong(recordNumber));
@@ -488,7 +488,7 @@ namespace Tiers.CalTmaTpa
 
         public static void GetTxDriverBias(Iprovider provider, int recordNumber)
         {
-            IdbItem item = provider.PartitionReader.Items[(int)dsdbm_items.DSDBM_DSP_TX_CONTROL];
+            IdbItem item = provider.Items[(int)dsdbm_items.DSDBM_DSP_TX_CONTROL];
             IdbField txDriverBiasValue = item["TxDriverBias"];
 
             // A value of -1 is shown as 0.
@@ -502,7 +502,7 @@ namespace Tiers.CalTmaTpa
 
         public static void SetCalibrationDefaultValues(ICalTier tier)
         {
-            string bandDescription = tier.BandLimits.GetBandLimitsByComboBoxPosition(tier.CurrentProvider.PartitionReader.get_Field("Band_t9k_cal").get_ValueLong(1)).Code;
+            string bandDescription = tier.BandLimits.GetBandLimitsByComboBoxPosition(tier.CurrentProvider.get_Field("Band_t9k_cal").get_ValueLong(1)).Code;
             // 9999 stands for an unknown hardware revision when there is no radio data to use.
             short hardwareRevision = 9999;
             string radioOption = "0";
@@ -524,7 +524,7 @@ namespace Tiers.CalTmaTpa
             // Must use default values.
             if (String.IsNullOrEmpty(bandDescription))
             {   // We go and get the default H5 data.
-                bandDescription = tier.BandLimits.GetBandLimitsByComboBoxPosition(tier.CurrentProvider.PartitionReader.get_Field("Band_t9k_cal").get_ValueLong(1)).Code;
+                bandDescription = tier.BandLimits.GetBandLimitsByComboBoxPosition(tier.CurrentProvider.get_Field("Band_t9k_cal").get_ValueLong(1)).Code;
                 hardwareRevisionString = "9999";
                 hardwareID = tier.GetDefaultHardwareId(); // Find the HWID string for this hardware so we can reference the correct field in the cal params file.
             }
@@ -536,7 +536,7 @@ namespace Tiers.CalTmaTpa
         private static void SetCalibrationValuesForSuppliedRadioInformation(ICalTier tier, string bandDescription, short hardwareRevision, string radioOption, string hardwareID)
         {   // Use the radio information to find calibration values in the cal params file and use them to overwrite values in the radio database.
             Iprovider provider = tier.CurrentProvider;
-            IdbItem CALPartition = provider.PartitionReader.Items[(int)dsdbm_items.DSDBM_CALIBRATION];
+            IdbItem CALPartition = provider.Items[(int)dsdbm_items.DSDBM_CALIBRATION];
             // A zero first VCO sanity value marks a database that has never been calibrated. It is
             // sampled before any writes, because this method later overwrites that field.
             bool calibrationPointsEmpty = CALPartition["DB_KVCO_SANITY_CHECK_VALS_1"].get_ValueLong(1) == 0;
@@ -566,7 +566,7 @@ namespace Tiers.CalTmaTpa
 
             if (digitalTier)
             {   // Ensure values are correct for NF2 so that the etch integrity checks (if enabled) pass correctly.
-                IdbItem vcomSettings = provider.PartitionReader.Items[(int)dsdbm_items.DSDBSEXT_VCOM_SETTINGS];
+                IdbItem vcomSettings = provider.Items[(int)dsdbm_items.DSDBSEXT_VCOM_SETTINGS];
                 vcomSettings["DSDBM_FCL_FREQ"].set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["FCLFreq"]));
                 vcomSettings["DSDBM_DDS_OFFSET"].set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["DDSOffset"]));
                 vcomSettings["DSDBM_REFERENCE_DIVIDER"].set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["ReferenceDivider"]));
@@ -583,16 +583,16 @@ namespace Tiers.CalTmaTpa
             if (digitalTier)
             {
                 CALPartition["DB_FE_AGC_SWITCHING_ENABLED"].set_ValueLong(1, 0);    // Don't support this in digital
-                provider.PartitionReader.get_Field("DB_NON_BIRDIE_CHANNEL_DACVALUE").set_ValueLong(1, 0);       // Don't support this in digital
-                provider.PartitionReader.get_Field("DB_BIRDIE_CHANNEL_DACVALUE").set_ValueLong(1, 0);           // Don't support this in digital
+                provider.get_Field("DB_NON_BIRDIE_CHANNEL_DACVALUE").set_ValueLong(1, 0);       // Don't support this in digital
+                provider.get_Field("DB_BIRDIE_CHANNEL_DACVALUE").set_ValueLong(1, 0);           // Don't support this in digital
             }
             else
             {
                 fieldsToUpdate = tier.CalParameters.GetTable(bandDescription, hardwareID, hardwareRevision, "FrontEndGainSwitching", radioOption, false);
                 CALPartition["DB_FE_AGC_SWITCHING_ENABLED"].set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["Enabled"]));
                 fieldsToUpdate = tier.CalParameters.GetTable(bandDescription, hardwareID, hardwareRevision, "BirdieCalibrationValues", radioOption, false);
-                provider.PartitionReader.get_Field("DB_NON_BIRDIE_CHANNEL_DACVALUE").set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["NonBirdieChannelDACValue"]));
-                provider.PartitionReader.get_Field("DB_BIRDIE_CHANNEL_DACVALUE").set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["BirdieChannelDACValue"]));
+                provider.get_Field("DB_NON_BIRDIE_CHANNEL_DACVALUE").set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["NonBirdieChannelDACValue"]));
+                provider.get_Field("DB_BIRDIE_CHANNEL_DACVALUE").set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["BirdieChannelDACValue"]));
             }
 
             // In factory mode, existing calibration points are kept unless the database is empty.
@@ -602,12 +602,12 @@ namespace Tiers.CalTmaTpa
                 if (portableCalTier)
                 {   // Portables dont support VSWR.
                     // VSWR is forced to 0 for portables, whatever the parameter file holds.
-                    provider.PartitionReader.Items[(int)dsdbm_items.DSDBM_DSP_TX_CONTROL]["DB_REVERSE_POWER_VSWR"].set_ValueLong(1, 0);  // Setting the values here to a none zero values causes problems later on.
+                    provider.Items[(int)dsdbm_items.DSDBM_DSP_TX_CONTROL]["DB_REVERSE_POWER_VSWR"].set_ValueLong(1, 0);  // Setting the values here to a none zero values causes problems later on.
                 }
                 else
                 {
                     fieldsToUpdate = tier.CalParameters.GetTable(bandDescription, hardwareID, hardwareRevision, "DetectorConstant", radioOption, false);
-                    provider.PartitionReader.Items[(int)dsdbm_items.DSDBM_DSP_TX_CONTROL]["DB_REVERSE_POWER_VSWR"].set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["ReversePowerVSWR"]));
+                    provider.Items[(int)dsdbm_items.DSDBM_DSP_TX_CONTROL]["DB_REVERSE_POWER_VSWR"].set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["ReversePowerVSWR"]));
                 }
 
                 fieldsToUpdate = tier.CalParameters.GetTable(bandDescription, hardwareID, hardwareRevision, "cvXscVCXOSanityCheckVals", radioOption, false);
@@ -645,11 +645,11 @@ namespace Tiers.CalTmaTpa
                 CALPartition["DB_VCO_FREQ_CAL_PTS_8"].set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["F8"]));
 
                 fieldsToUpdate = tier.CalParameters.GetTable(bandDescription, hardwareID, hardwareRevision, "ctfTxTestFreqs", radioOption, false);
-                provider.PartitionReader.get_Field("DB_SET_OF_FREQUENCY_CAL_PTSa").set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["F0"]));
-                provider.PartitionReader.get_Field("DB_SET_OF_FREQUENCY_CAL_PTSb").set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["F1"]));
-                provider.PartitionReader.get_Field("DB_SET_OF_FREQUENCY_CAL_PTSc").set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["F2"]));
-                provider.PartitionReader.get_Field("DB_SET_OF_FREQUENCY_CAL_PTSd").set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["F3"]));
-                provider.PartitionReader.get_Field("DB_SET_OF_FREQUENCY_CAL_PTSe").set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["F4"]));
+                provider.get_Field("DB_SET_OF_FREQUENCY_CAL_PTSa").set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["F0"]));
+                provider.get_Field("DB_SET_OF_FREQUENCY_CAL_PTSb").set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["F1"]));
+                provider.get_Field("DB_SET_OF_FREQUENCY_CAL_PTSc").set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["F2"]));
+                provider.get_Field("DB_SET_OF_FREQUENCY_CAL_PTSd").set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["F3"]));
+                provider.get_Field("DB_SET_OF_FREQUENCY_CAL_PTSe").set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["F4"]));
             }
 
             // The fields in this block are set only on an empty database, so calibrated values are
@@ -660,24 +660,24 @@ namespace Tiers.CalTmaTpa
                 // four forward power points.
                 if (portableCalTier || !digitalTier) // Ports don't support power cal and NB dont't support the setting of forward power calibration points.
                 {
-                    provider.PartitionReader.get_Field("DB_FORWARD_POWER_CAL_PTS_0").set_ValueLong(1, 0);
-                    provider.PartitionReader.get_Field("DB_FORWARD_POWER_CAL_PTS_1").set_ValueLong(1, 0);
-                    provider.PartitionReader.get_Field("DB_FORWARD_POWER_CAL_PTS_2").set_ValueLong(1, 0);
-                    provider.PartitionReader.get_Field("DB_FORWARD_POWER_CAL_PTS_3").set_ValueLong(1, 0);
+                    provider.get_Field("DB_FORWARD_POWER_CAL_PTS_0").set_ValueLong(1, 0);
+                    provider.get_Field("DB_FORWARD_POWER_CAL_PTS_1").set_ValueLong(1, 0);
+                    provider.get_Field("DB_FORWARD_POWER_CAL_PTS_2").set_ValueLong(1, 0);
+                    provider.get_Field("DB_FORWARD_POWER_CAL_PTS_3").set_ValueLong(1, 0);
                 }
                 else
                 {
                     fieldsToUpdate = tier.CalParameters.GetTable(bandDescription, hardwareID, hardwareRevision, "DB_FORWARD_POWER_CAL_PTS", radioOption, false);
-                    provider.PartitionReader.get_Field("DB_FORWARD_POWER_CAL_PTS_0").set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["PH_fL"]));
-                    provider.PartitionReader.get_Field("DB_FORWARD_POWER_CAL_PTS_1").set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["PVL_fL"]));
-                    provider.PartitionReader.get_Field("DB_FORWARD_POWER_CAL_PTS_2").set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["PH_fH"]));
-                    provider.PartitionReader.get_Field("DB_FORWARD_POWER_CAL_PTS_3").set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["PL_fH"]));
+                    provider.get_Field("DB_FORWARD_POWER_CAL_PTS_0").set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["PH_fL"]));
+                    provider.get_Field("DB_FORWARD_POWER_CAL_PTS_1").set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["PVL_fL"]));
+                    provider.get_Field("DB_FORWARD_POWER_CAL_PTS_2").set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["PH_fH"]));
+                    provider.get_Field("DB_FORWARD_POWER_CAL_PTS_3").set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["PL_fH"]));
                 }
 
                 if (digitalTier)
                 {
                     fieldsToUpdate = tier.CalParameters.GetTable(bandDescription, hardwareID, hardwareRevision, "RSSIReceiverGainFactor", radioOption, false);
-                    IdbItem item2 = tier.CurrentProvider.PartitionReader.Items[(int)dsdbm_items.DSDBS_RSP];
+                    IdbItem item2 = tier.CurrentProvider.Items[(int)dsdbm_items.DSDBS_RSP];
                     // The raw table value is in tenths and is stored as display text.
                     // SetRSSIReceiverGainFactor turns it back into raw form.
                     item2["RSSIReceiverGainFactor"].set_ValueString(1, (Convert.ToInt32(fieldsToUpdate["DB_RSSI_RECEIVER_GAIN_FACTOR"]) / 10.0).ToString());
@@ -685,27 +685,27 @@ namespace Tiers.CalTmaTpa
                     fieldsToUpdate = tier.CalParameters.GetTable(bandDescription, hardwareID, hardwareRevision, "DefaultFETuningBPFSettings", radioOption, false);
                     // The BPF defaults go into records 1 to 5 of a single field, which is filled
                     // record by record.
-                    provider.PartitionReader.get_Field("CAL_RX_FE_TUNE_BPFSETTINGS").set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["F0Default"]));
-                    provider.PartitionReader.get_Field("CAL_RX_FE_TUNE_BPFSETTINGS").set_ValueLong(2, Convert.ToInt32(fieldsToUpdate["F1Default"]));
-                    provider.PartitionReader.get_Field("CAL_RX_FE_TUNE_BPFSETTINGS").set_ValueLong(3, Convert.ToInt32(fieldsToUpdate["F2Default"]));
-                    provider.PartitionReader.get_Field("CAL_RX_FE_TUNE_BPFSETTINGS").set_ValueLong(4, Convert.ToInt32(fieldsToUpdate["F3Default"]));
-                    provider.PartitionReader.get_Field("CAL_RX_FE_TUNE_BPFSETTINGS").set_ValueLong(5, Convert.ToInt32(fieldsToUpdate["F4Default"]));
+                    provider.get_Field("CAL_RX_FE_TUNE_BPFSETTINGS").set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["F0Default"]));
+                    provider.get_Field("CAL_RX_FE_TUNE_BPFSETTINGS").set_ValueLong(2, Convert.ToInt32(fieldsToUpdate["F1Default"]));
+                    provider.get_Field("CAL_RX_FE_TUNE_BPFSETTINGS").set_ValueLong(3, Convert.ToInt32(fieldsToUpdate["F2Default"]));
+                    provider.get_Field("CAL_RX_FE_TUNE_BPFSETTINGS").set_ValueLong(4, Convert.ToInt32(fieldsToUpdate["F3Default"]));
+                    provider.get_Field("CAL_RX_FE_TUNE_BPFSETTINGS").set_ValueLong(5, Convert.ToInt32(fieldsToUpdate["F4Default"]));
 
                     fieldsToUpdate = tier.CalParameters.GetTable(bandDescription, hardwareID, hardwareRevision, "Noise_Mute_Cal_Points", radioOption, false);
-                    provider.PartitionReader.get_Field("DB_MUTE_NOISE_CAL_PTS_a").set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["Mute_SINAD_NB_Country"]));
-                    provider.PartitionReader.get_Field("DB_MUTE_NOISE_CAL_PTS_b").set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["Mute_SINAD_NB_Hard"]));
-                    provider.PartitionReader.get_Field("DB_MUTE_NOISE_CAL_PTS_c").set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["Mute_SINAD_MB_Country"]));
-                    provider.PartitionReader.get_Field("DB_MUTE_NOISE_CAL_PTS_d").set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["Mute_SINAD_MB_Hard"]));
-                    provider.PartitionReader.get_Field("DB_MUTE_NOISE_CAL_PTS_e").set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["Mute_SINAD_WB_Country"]));
-                    provider.PartitionReader.get_Field("DB_MUTE_NOISE_CAL_PTS_f").set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["Mute_SINAD_WB_Hard"]));
+                    provider.get_Field("DB_MUTE_NOISE_CAL_PTS_a").set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["Mute_SINAD_NB_Country"]));
+                    provider.get_Field("DB_MUTE_NOISE_CAL_PTS_b").set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["Mute_SINAD_NB_Hard"]));
+                    provider.get_Field("DB_MUTE_NOISE_CAL_PTS_c").set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["Mute_SINAD_MB_Country"]));
+                    provider.get_Field("DB_MUTE_NOISE_CAL_PTS_d").set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["Mute_SINAD_MB_Hard"]));
+                    provider.get_Field("DB_MUTE_NOISE_CAL_PTS_e").set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["Mute_SINAD_WB_Country"]));
+                    provider.get_Field("DB_MUTE_NOISE_CAL_PTS_f").set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["Mute_SINAD_WB_Hard"]));
 
                     fieldsToUpdate = tier.CalParameters.GetTable(bandDescription, hardwareID, hardwareRevision, "Noise_Mute_Default_Cal_Thresholds", radioOption, false);
-                    provider.PartitionReader.get_Field("CAL_MUTE_NOISE_READINGS").set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["Mute_Default_Noise_Threshold_NB_Country"]));
-                    provider.PartitionReader.get_Field("CAL_MUTE_NOISE_READINGS").set_ValueLong(2, Convert.ToInt32(fieldsToUpdate["Mute_Default_Noise_Threshold_NB_Hard"]));
-                    provider.PartitionReader.get_Field("CAL_MUTE_NOISE_READINGS").set_ValueLong(3, Convert.ToInt32(fieldsToUpdate["Mute_Default_Noise_Threshold_MB_Country"]));
-                    provider.PartitionReader.get_Field("CAL_MUTE_NOISE_READINGS").set_ValueLong(4, Convert.ToInt32(fieldsToUpdate["Mute_Default_Noise_Threshold_MB_Hard"]));
-                    provider.PartitionReader.get_Field("CAL_MUTE_NOISE_READINGS").set_ValueLong(5, Convert.ToInt32(fieldsToUpdate["Mute_Default_Noise_Threshold_WB_Country"]));
-                    provider.PartitionReader.get_Field("CAL_MUTE_NOISE_READINGS").set_ValueLong(6, Convert.ToInt32(fieldsToUpdate["Mute_Default_Noise_Threshold_WB_Hard"]));
+                    provider.get_Field("CAL_MUTE_NOISE_READINGS").set_ValueLong(1, Convert.ToInt32(fieldsToUpdate["Mute_Default_Noise_Threshold_NB_Country"]));
+                    provider.get_Field("CAL_MUTE_NOISE_READINGS").set_ValueLong(2, Convert.ToInt32(fieldsToUpdate["Mute_Default_Noise_Threshold_NB_Hard"]));
+                    provider.get_Field("CAL_MUTE_NOISE_READINGS").set_ValueLong(3, Convert.ToInt32(fieldsToUpdate["Mute_Default_Noise_Threshold_MB_Country"]));
+                    provider.get_Field("CAL_MUTE_NOISE_READINGS").set_ValueLong(4, Convert.ToInt32(fieldsToUpdate["Mute_Default_Noise_Threshold_MB_Hard"]));
+                    provider.get_Field("CAL_MUTE_NOISE_READINGS").set_ValueLong(5, Convert.ToInt32(fieldsToUpdate["Mute_Default_Noise_Threshold_WB_Country"]));
+                    provider.get_Field("CAL_MUTE_NOISE_READINGS").set_ValueLong(6, Convert.ToInt32(fieldsToUpdate["Mute_Default_Noise_Threshold_WB_Hard"]));
                 }
             }
         }

@@ -18,7 +18,7 @@ namespace Tiers.CalTmaTpa
 				comboItems.Add("Undefined");
 			}
 
-			var mappingId = provider.Field(uiid).MappingID;
+			var mappingId = provider.get_Field(uiid).MappingID;
 
 			if (mappingId != -1)
 			{

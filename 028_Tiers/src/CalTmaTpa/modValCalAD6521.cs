@@ -37,7 +37,7 @@ namespace Tiers.CalTmaTpa
 
 			// Readings are compared with this value times 1000, so the entered reference and the
 			// radio reading must be in matching units.
-			dblExpectedVoltage = Convert.ToDouble(tier.CurrentProvider.Field(UIID_FRMCARDIFF_TXT_AD6521_VSUPPLY_REF).ValueString(1));
+			dblExpectedVoltage = Convert.ToDouble(tier.CurrentProvider.get_Field(UIID_FRMCARDIFF_TXT_AD6521_VSUPPLY_REF).get_ValueString(1));
 
 			var retMessages = tier.Messenger.PhoenixCommand(45, Convert.ToString(0), "");
 			if (retMessages == null)
@@ -110,7 +110,7 @@ namespace Tiers.CalTmaTpa
 
 			// The offset is stored only after the check passes. On every failure path the stored
 			// field is left unchanged.
-			tier.CurrentProvider.Items[(int) dsdbm_items.CAL_AD6521_TX_AF_DATA][UIID_CAL_AD6521_VOLTAGE_REFERENCE_OFFSET].ValueLong(1, intAD6521RefCalOffset);
+			tier.CurrentProvider.Items[(int) dsdbm_items.CAL_AD6521_TX_AF_DATA][UIID_CAL_AD6521_VOLTAGE_REFERENCE_OFFSET].set_ValueLong(1, intAD6521RefCalOffset);
 			
 			//' Print message showing success
 			tier.Messenger.MsgBox(Resources.cal_Ad6521VoltageReferenceCalibrationComplete, MsgBoxStyle.Information);
@@ -122,7 +122,7 @@ namespace Tiers.CalTmaTpa
 
 			// The default reference depends only on the tier name.
 			string defVal = tier.CurrentTierInfo.TierName == "TPA" ? "7.5" : "13.8";
-			tier.CurrentProvider.Field(UIID_FRMCARDIFF_TXT_AD6521_VSUPPLY_REF).ValueString(1, defVal);
+			tier.CurrentProvider.get_Field(UIID_FRMCARDIFF_TXT_AD6521_VSUPPLY_REF).set_ValueString(1, defVal);
 		}
 	}
 }

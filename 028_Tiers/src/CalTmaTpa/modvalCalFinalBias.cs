@@ -54,10 +54,10 @@ namespace Tiers.CalTmaTpa
 
 			var objTierDb = objTier.CurrentProvider;
 			
-			intBiasLevel = objTierDb.Field(strUIID3).ValueLong(1);
-			objTierDb.Field(strUIID1).ValueLong(1, intBiasLevel);
+			intBiasLevel = objTierDb.get_Field(strUIID3).get_ValueLong(1);
+			objTierDb.get_Field(strUIID1).set_ValueLong(1, intBiasLevel);
 
-			objTierDb.Field(strUIIDSlider).ValueLong(1, intBiasLevel);
+			objTierDb.get_Field(strUIIDSlider).set_ValueLong(1, intBiasLevel);
 		}
 
 
@@ -73,7 +73,7 @@ namespace Tiers.CalTmaTpa
 
 		public static void SetStandbyCurrent(ICalTier tier, short intBiasNum)
 		{
-			var intSetValue = tier.CurrentProvider.Field("Bias" + Convert.ToString(intBiasNum) + "StandbyCurrent").ValueLong(1);
+			var intSetValue = tier.CurrentProvider.get_Field("Bias" + Convert.ToString(intBiasNum) + "StandbyCurrent").get_ValueLong(1);
 			Dictionary<string, string> filterOffsets = null;
 
 			// When the connected radio has no offset table, the target currents are left
@@ -82,10 +82,10 @@ namespace Tiers.CalTmaTpa
 
 			if (filterOffsets != null)
 			{
-				tier.CurrentProvider.Field("Bias" + Convert.ToString(intBiasNum) + "TargetCurrentA").ValueLong(1, intSetValue + Convert.ToInt32(filterOffsets["VeryLoPowerOffset"]));
-				tier.CurrentProvider.Field("Bias" + Convert.ToString(intBiasNum) + "TargetCurrentB").ValueLong(1, intSetValue + Convert.ToInt32(filterOffsets["LoPowerOffset"]));
-				tier.CurrentProvider.Field("Bias" + Convert.ToString(intBiasNum) + "TargetCurrentC").ValueLong(1, intSetValue + Convert.ToInt32(filterOffsets["MedPowerOffset"]));
-				tier.CurrentProvider.Field("Bias" + Convert.ToString(intBiasNum) + "TargetCurrentD").ValueLong(1, intSetValue + Convert.ToInt32(filterOffsets["HiPowerOffset"]));
+				tier.CurrentProvider.get_Field("Bias" + Convert.ToString(intBiasNum) + "TargetCurrentA").set_ValueLong(1, intSetValue + Convert.ToInt32(filterOffsets["VeryLoPowerOffset"]));
+				tier.CurrentProvider.get_Field("Bias" + Convert.ToString(intBiasNum) + "TargetCurrentB").set_ValueLong(1, intSetValue + Convert.ToInt32(filterOffsets["LoPowerOffset"]));
+				tier.CurrentProvider.get_Field("Bias" + Convert.ToString(intBiasNum) + "TargetCurrentC").set_ValueLong(1, intSetValue + Convert.ToInt32(filterOffsets["MedPowerOffset"]));
+				tier.CurrentProvider.get_Field("Bias" + Convert.ToString(intBiasNum) + "TargetCurrentD").set_ValueLong(1, intSetValue + Convert.ToInt32(filterOffsets["HiPowerOffset"]));
 			}
 		}
 
@@ -114,19 +114,19 @@ namespace Tiers.CalTmaTpa
 			// InitialiseDAC.
 			strUIID2 = Strings.Right(strUIIDSlider, 1).ToLowerInvariant();
 			strUIID3 = UIID_DB_BIAS + strVal2 + strUIID2;
-			objTierDb.Field(strUIID3).ValueLong(1, Convert.ToInt32(Value));
+			objTierDb.get_Field(strUIID3).set_ValueLong(1, Convert.ToInt32(Value));
 
 			// Level a also sets b and c, and level d also sets e. A later edit of b, c or e
 			// overwrites only that one value.
 			if (strUIID2 == "a")
 			{
-				objTierDb.Field(UIID_DB_BIAS + strVal2 + "b").ValueLong(1, Convert.ToInt32(Value));
-				objTierDb.Field(UIID_DB_BIAS + strVal2 + "c").ValueLong(1, Convert.ToInt32(Value));
+				objTierDb.get_Field(UIID_DB_BIAS + strVal2 + "b").set_ValueLong(1, Convert.ToInt32(Value));
+				objTierDb.get_Field(UIID_DB_BIAS + strVal2 + "c").set_ValueLong(1, Convert.ToInt32(Value));
 			}
 			else if (strUIID2 == "d")
 			{
 				{
-					objTierDb.Field(UIID_DB_BIAS + strVal2 + "e").ValueLong(1, Convert.ToInt32(Value));
+					objTierDb.get_Field(UIID_DB_BIAS + strVal2 + "e").set_ValueLong(1, Convert.ToInt32(Value));
 				}
 			}
 
@@ -144,7 +144,7 @@ namespace Tiers.CalTmaTpa
 
 			// This reads the slider field, which this method does not change. When it is 0, a zero
 			// is sent before the new value.
-			if (objTierDb.Field(strUIIDSlider).ValueLong(1) == 0)
+			if (objTierDb.get_Field(strUIIDSlider).get_ValueLong(1) == 0)
 			{
 				objTier.Messenger.PhoenixSliderCommand(strUIIDSlider, intCardiffOption, "0");
 			}

@@ -1,6 +1,5 @@
 using System;
 using System.Collections.Generic;
-using Garteno.TierProtocol;
 using Types;
 using XpaCore;
 using TerminalSupportSoftwareResources;

@@ -1,6 +1,5 @@
 using System;
 using Microsoft.VisualBasic;
-using Garteno.TierProtocol;
 using Types;
 using XpaCore;
 using ComVectorLib1;

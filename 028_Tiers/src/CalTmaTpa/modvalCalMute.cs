@@ -1,7 +1,6 @@
 using System;
 using System.Collections.Generic;
 using Microsoft.VisualBasic;
-using Garteno.TierProtocol;
 using Types;
 using XpaCore;
 

@@ -321,7 +321,7 @@ namespace Tiers.CalTmaTpa
             // Physically change the checkboxes
             for (intIndex = 0; intIndex <= 4; intIndex++)
             {
-                objProvider.get_Field("TxPwrCheckBoxF" + Convert.ToString(intIndex)).set_ValueLong(1, Convert.ToInt32((intCheckBoxNumber == intIndex) ? dsdbm_enable_t.dsdbm_enable_enable : dsdbm_enable_t.dsdbm_enable_disable));
+                objProvider.get_Field("TxPwrCheckBoxF" + Convert.ToString(intIndex)).set_ValueLong(1, Convert.ToInt32((intCheckBoxNumber == intIndex) ? Garteno.DataSchema.dsdbm_enable_t.DSDBM_ENABLED : Garteno.DataSchema.dsdbm_enable_t.DSDBM_DISABLED));
             }
 
             // Update the fields (edit/select) that are tied to the power control test frequency table

@@ -79,9 +79,9 @@ namespace Tiers.CalTmaTpa
 
             // Copies the stored DAC value into both the current display field and the slider, so
             // all three start from the same value.
-            intFieldValue = objTier.CurrentProvider[strDBBiasFieldUIID].ValueLong[1];
-            objTier.CurrentProvider[strDBCurrentFieldUIID].ValueLong[1] = intFieldValue;
-            objTier.CurrentProvider[strUIIDSlider].ValueLong[1] = intFieldValue;
+            intFieldValue = objTier.CurrentProvider.get_Field(strDBBiasFieldUIID).get_ValueLong(1);
+            objTier.CurrentProvider.get_Field(strDBCurrentFieldUIID).set_ValueLong(1, intFieldValue);
+            objTier.CurrentProvider.get_Field(strUIIDSlider).set_ValueLong(1, intFieldValue);
         }
 
         /// <summary>
@@ -90,16 +90,16 @@ namespace Tiers.CalTmaTpa
         /// </summary>
         public static void SetStandbyCurrent(ICalTier tier, Int16 intBiasNum)
         {
-            int intBias1StandbyCurrentA = tier.CurrentProvider["Bias" + Convert.ToString(intBiasNum) + "StandbyCurrent"].ValueLong[1];
+            int intBias1StandbyCurrentA = tier.CurrentProvider.get_Field("Bias" + Convert.ToString(intBiasNum) + "StandbyCurrent").get_ValueLong(1);
             Dictionary<string, string> calOffsets = null;
             calOffsets = tier.CalParameters.GetTableForConnectedRadio(tier, "cfbFinalBiasOffsets");
             // If the radio has no offset table, the existing targets are kept. Only modes A, C and
             // D are set here.
             if (calOffsets != null)
             {
-                tier.CurrentProvider["Bias" + Convert.ToString(intBiasNum) + "TargetCurrentA"].ValueLong[1] = intBias1StandbyCurrentA + Convert.ToInt32(calOffsets["VeryLoPowerOffset"]);
-                tier.CurrentProvider["Bias" + Convert.ToString(intBiasNum) + "TargetCurrentC"].ValueLong[1] = intBias1StandbyCurrentA + Convert.ToInt32(calOffsets["MedPowerOffset"]);
-                tier.CurrentProvider["Bias" + Convert.ToString(intBiasNum) + "TargetCurrentD"].ValueLong[1] = intBias1StandbyCurrentA + Convert.ToInt32(calOffsets["HiPowerOffset"]);
+                tier.CurrentProvider.get_Field("Bias" + Convert.ToString(intBiasNum) + "TargetCurrentA").set_ValueLong(1, intBias1StandbyCurrentA + Convert.ToInt32(calOffsets["VeryLoPowerOffset"]));
+                tier.CurrentProvider.get_Field("Bias" + Convert.ToString(intBiasNum) + "TargetCurrentC").set_ValueLong(1, intBias1StandbyCurrentA + Convert.ToInt32(calOffsets["MedPowerOffset"]));
+                tier.CurrentProvider.get_Field("Bias" + Convert.ToString(intBiasNum) + "TargetCurrentD").set_ValueLong(1, intBias1StandbyCurrentA + Convert.ToInt32(calOffsets["HiPowerOffset"]));
             }
         }
 
@@ -114,17 +114,17 @@ namespace Tiers.CalTmaTpa
             strCalMode = Strings.Right(strUIIDSlider, 1).ToLowerInvariant();
             UIID_DB_BIAS_A = UIID_DB_BIAS + strBiasNum + strCalMode;
 
-            objTier.CurrentProvider[UIID_DB_BIAS_A].ValueLong[1] = Convert.ToInt32(Value);
+            objTier.CurrentProvider.get_Field(UIID_DB_BIAS_A).set_ValueLong(1, Convert.ToInt32(Value));
 
             // Mode c also writes the b field, and mode d also writes the e field, so the modes
             // without their own slider store the same DAC value.
             switch (strCalMode)
             {
                 case "c":
-                    objTier.CurrentProvider[UIID_DB_BIAS + strBiasNum + "b"].ValueLong[1] = Convert.ToInt32(Value);
+                    objTier.CurrentProvider.get_Field(UIID_DB_BIAS + strBiasNum + "b").set_ValueLong(1, Convert.ToInt32(Value));
                     break;
                 case "d":
-                    objTier.CurrentProvider[UIID_DB_BIAS + strBiasNum + "e"].ValueLong[1] = Convert.ToInt32(Value);
+                    objTier.CurrentProvider.get_Field(UIID_DB_BIAS + strBiasNum + "e").set_ValueLong(1, Convert.ToInt32(Value));
                     break;
             }
 
@@ -139,7 +139,7 @@ namespace Tiers.CalTmaTpa
             }
 
             // The zero check reads the slider's stored value before this move is sent.
-            if (objTier.CurrentProvider[strUIIDSlider].ValueLong[1] == 0)
+            if (objTier.CurrentProvider.get_Field(strUIIDSlider).get_ValueLong(1) == 0)
             {
                 //If slider moves for the first time then step from zero to initial value
                 objTier.Messenger.PhoenixSliderCommand(strUIIDSlider, intRadioCalMode, "0");

@@ -1,7 +1,7 @@
 using System;
 using System.Windows.Forms;
 using Tiers;
-using Tiers.Types;
+using Types;
 using Tiers.CalTmaTpa;
 using TerminalSupportSoftwareResources;
 

@@ -24,7 +24,7 @@ namespace Tiers.CalTmbTpd
 
             // Load Reference Voltage Calibration Value
             var fieldToCal = tier.CurrentProvider.Items[MDBMReaderId.PcaField]["DSDBM_ADC_OFFSET"];
-            var vSupplyRef = Convert.ToDouble(tier.CurrentProvider.Items[MDBMReaderId.PcaField]["DSDBM_PCA_FIELD_ADC_VSUPPLY_REF"].ValueString[1]);
+            var vSupplyRef = Convert.ToDouble(tier.CurrentProvider.Items[MDBMReaderId.PcaField]["DSDBM_PCA_FIELD_ADC_VSUPPLY_REF"].get_ValueString(1));
             // The offset is zeroed first so the raw reading holds no earlier correction.
             if (tier.Messenger.PhoenixCommand(44, "0") == null) return;
             strResponse = tier.Messenger.PhoenixCommand(46);
@@ -55,7 +55,7 @@ namespace Tiers.CalTmbTpd
 
             // The offset is written to the field only after both checks pass; on failure the radio
             // keeps the trial offset that was sent.
-            fieldToCal.ValueLong[1] = intADCCalValue;
+            fieldToCal.set_ValueLong(1, intADCCalValue);
             tier.Messenger.MsgBox(cal_AdcVoltageReferenceCalibrationComplete, MsgBoxStyle.Information);
 
         }
@@ -65,7 +65,7 @@ namespace Tiers.CalTmbTpd
         /// </summary>
         public IEnumerable<string> Instructions(ICalTier tier)
         {
-            var moduleSupplyVoltage = tier.CurrentProvider.Items[MDBMReaderId.PcaField].Fields["DSDBM_PCA_FIELD_ADC_VSUPPLY_REF"].ValueString[1];
+            var moduleSupplyVoltage = tier.CurrentProvider.Items[MDBMReaderId.PcaField].Fields["DSDBM_PCA_FIELD_ADC_VSUPPLY_REF"].get_ValueString(1);
             return new string[] { string.Format(cal_EnsureTheVoltageSupplyToTheRadioIsNear_Tk0_V10PercentMeasureTheExactVoltageAtTheRadioTerminalsWi, moduleSupplyVoltage, CommonGlobals.DecimalSymbol()), cal_ClickTheSetButton, cal_FromTheToolbarClickAcceptGreenTickButtonToSaveChangesOrRejectRedArrowToCancel };
         }
     }

@@ -34,9 +34,9 @@ namespace Tiers.CalTmbTpd
             strDBBiasFieldUIID = UIID_DB_BIAS + strBiasNum + strCalMode.ToLowerInvariant();
 
             var tierProvider = tier.CurrentProvider;
-            intFieldValue = tierProvider[strDBBiasFieldUIID].ValueLong[1];
-            tierProvider[strDBCurrentFieldUIID].ValueLong[1] = intFieldValue;
-            tierProvider[sliderUIID].ValueLong[1] = intFieldValue;
+            intFieldValue = tierProvider.get_Field(strDBBiasFieldUIID).get_ValueLong(1);
+            tierProvider.get_Field(strDBCurrentFieldUIID).set_ValueLong(1, intFieldValue);
+            tierProvider.get_Field(sliderUIID).set_ValueLong(1, intFieldValue);
         }
         /// <summary>
         /// Unlike the other variant, a missing offset table or a non-numeric offset throws instead
@@ -45,12 +45,12 @@ namespace Tiers.CalTmbTpd
         public void SetStandbyCurrent(ICalTier tier, int biasNum)
         {
             var tierProvider = tier.CurrentProvider;
-            int bias1StandbyCurrentA = tierProvider["Bias" + biasNum.ToString() + "StandbyCurrent"].ValueLong[1];
+            int bias1StandbyCurrentA = tierProvider.get_Field("Bias" + biasNum.ToString() + "StandbyCurrent").get_ValueLong(1);
             var calOffsets = tier.CalParameters.GetTableForConnectedRadio(tier, "cfbFinalBiasOffsets");
-            tierProvider["Bias" + biasNum +"TargetCurrentA"].ValueLong[1] = bias1StandbyCurrentA + int.Parse(calOffsets["VeryLoPowerOffset"]);
-            tierProvider["Bias" + biasNum +"TargetCurrentB"].ValueLong[1] = bias1StandbyCurrentA + int.Parse(calOffsets["LoPowerOffset"]);
-            tierProvider["Bias" + biasNum +"TargetCurrentC"].ValueLong[1] = bias1StandbyCurrentA + int.Parse(calOffsets["MedPowerOffset"]);
-            tierProvider["Bias" + biasNum +"TargetCurrentD"].ValueLong[1] = bias1StandbyCurrentA + int.Parse(calOffsets["HiPowerOffset"]);
+            tierProvider.get_Field("Bias" + biasNum +"TargetCurrentA").set_ValueLong(1, bias1StandbyCurrentA + int.Parse(calOffsets["VeryLoPowerOffset"]));
+            tierProvider.get_Field("Bias" + biasNum +"TargetCurrentB").set_ValueLong(1, bias1StandbyCurrentA + int.Parse(calOffsets["LoPowerOffset"]));
+            tierProvider.get_Field("Bias" + biasNum +"TargetCurrentC").set_ValueLong(1, bias1StandbyCurrentA + int.Parse(calOffsets["MedPowerOffset"]));
+            tierProvider.get_Field("Bias" + biasNum +"TargetCurrentD").set_ValueLong(1, bias1StandbyCurrentA + int.Parse(calOffsets["HiPowerOffset"]));
         }
         public void SendDACToRadio(ICalTier tier, string sliderUIID, object value)
         {
@@ -64,18 +64,18 @@ namespace Tiers.CalTmbTpd
             UIID_DB_BIAS_A = UIID_DB_BIAS + strBiasNum + strCalMode;
 
             var tierProvider = tier.CurrentProvider;
-            tierProvider[UIID_DB_BIAS_A].ValueLong[1] = Convert.ToInt32(value);
+            tierProvider.get_Field(UIID_DB_BIAS_A).set_ValueLong(1, Convert.ToInt32(value));
 
             // Slider a also fills modes b and c, and slider d also fills e, so the five stored
             // modes come from two sliders.
             if (strCalMode == "a")
             {
-                tierProvider[UIID_DB_BIAS + strBiasNum + "b"].ValueLong[1] = Convert.ToInt32(value);
-                tierProvider[UIID_DB_BIAS + strBiasNum + "c"].ValueLong[1] = Convert.ToInt32(value);
+                tierProvider.get_Field(UIID_DB_BIAS + strBiasNum + "b").set_ValueLong(1, Convert.ToInt32(value));
+                tierProvider.get_Field(UIID_DB_BIAS + strBiasNum + "c").set_ValueLong(1, Convert.ToInt32(value));
             }
             else if (strCalMode == "d")
             {
-                tierProvider[UIID_DB_BIAS + strBiasNum + "e"].ValueLong[1] = Convert.ToInt32(value);
+                tierProvider.get_Field(UIID_DB_BIAS + strBiasNum + "e").set_ValueLong(1, Convert.ToInt32(value));
             }
 
             if (strBiasNum == "1")
@@ -89,7 +89,7 @@ namespace Tiers.CalTmbTpd
 
             // When the slider starts at zero, the radio is stepped to 0 before the new value is
             // sent.
-            if (tierProvider[sliderUIID].ValueLong[1] == 0)
+            if (tierProvider.get_Field(sliderUIID).get_ValueLong(1) == 0)
             {
                 //If slider moves for the first time then step from zero to initial value
                 tier.Messenger.PhoenixSliderCommand(sliderUIID, intRadioCalMode, "0");

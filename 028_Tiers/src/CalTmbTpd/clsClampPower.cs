@@ -38,20 +38,20 @@ namespace Tiers.CalTmbTpd
 
             if (_finalBias2Present)
             {
-                if (System.Convert.ToInt32(clampPowerItem["DB_FINAL_BIAS1a"].ValueLong[1]) == 0 ||
-                    System.Convert.ToInt32(clampPowerItem["DB_FINAL_BIAS1d"].ValueLong[1]) == 0 ||
-                    System.Convert.ToInt32(clampPowerItem["DB_FINAL_BIAS2a"].ValueLong[1]) == 0 ||
-                    System.Convert.ToInt32(clampPowerItem["DB_FINAL_BIAS2d"].ValueLong[1]) == 0 ||
-                    System.Convert.ToInt32(clampPowerItem["DB_TX_DRIVER_BIAS_LIMIT_MAX"].ValueLong[1]) == 0)
+                if (System.Convert.ToInt32(clampPowerItem["DB_FINAL_BIAS1a"].get_ValueLong(1)) == 0 ||
+                    System.Convert.ToInt32(clampPowerItem["DB_FINAL_BIAS1d"].get_ValueLong(1)) == 0 ||
+                    System.Convert.ToInt32(clampPowerItem["DB_FINAL_BIAS2a"].get_ValueLong(1)) == 0 ||
+                    System.Convert.ToInt32(clampPowerItem["DB_FINAL_BIAS2d"].get_ValueLong(1)) == 0 ||
+                    System.Convert.ToInt32(clampPowerItem["DB_TX_DRIVER_BIAS_LIMIT_MAX"].get_ValueLong(1)) == 0)
                 {
                     tier.Messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.TxDriverBiasFinalBias1AndFinalBias2TestsMustBePerformedPriorToTheClampPowerTest, MsgBoxStyle.Exclamation);
                 }
             }
             else
             {
-                if (System.Convert.ToInt32(clampPowerItem["DB_FINAL_BIAS1a"].ValueLong[1]) == 0 ||
-                    System.Convert.ToInt32(clampPowerItem["DB_FINAL_BIAS1d"].ValueLong[1]) == 0 ||
-                    System.Convert.ToInt32(clampPowerItem["DB_TX_DRIVER_BIAS_LIMIT_MAX"].ValueLong[1]) == 0)
+                if (System.Convert.ToInt32(clampPowerItem["DB_FINAL_BIAS1a"].get_ValueLong(1)) == 0 ||
+                    System.Convert.ToInt32(clampPowerItem["DB_FINAL_BIAS1d"].get_ValueLong(1)) == 0 ||
+                    System.Convert.ToInt32(clampPowerItem["DB_TX_DRIVER_BIAS_LIMIT_MAX"].get_ValueLong(1)) == 0)
                 {
                     tier.Messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.TxDriverBiasAndFinalBias1TestsMustBePerformedPriorToTheClampPowerTest, MsgBoxStyle.Exclamation);
                 }
@@ -78,9 +78,9 @@ namespace Tiers.CalTmbTpd
             // Pre-load the structures so later stuff works
             for (int i = 1; i <= 5; i++)
             {
-                provider.Field["DB_TX_DRIVER_BIAS_LIMIT_F" + (i - 1) + "_CUR_VAL"].ValueLong[1] = Convert.ToInt32(provider.Field["DB_TX_DRIVER_BIAS_LIMIT_F" + (i - 1)].ValueLong[1]);
-                provider.Field["TxDriverBias" + (i - 1)].ValueLong[1] = Convert.ToInt32(tier.CurrentProvider.Field["DB_TX_DRIVER_BIAS_LIMIT_F" + (i - 1)].ValueLong[1]);
-                provider.Field["HPM_CLAMP_TARGET_POWER_F" + (i - 1)].ValueString[1] = targetFreq["MaxPowerLevelF" + (i - 1)] + " W";
+                provider.get_Field("DB_TX_DRIVER_BIAS_LIMIT_F" + (i - 1) + "_CUR_VAL").set_ValueLong(1, Convert.ToInt32(provider.get_Field("DB_TX_DRIVER_BIAS_LIMIT_F" + (i - 1)).get_ValueLong(1)));
+                provider.get_Field("TxDriverBias" + (i - 1)).set_ValueLong(1, Convert.ToInt32(tier.CurrentProvider.get_Field("DB_TX_DRIVER_BIAS_LIMIT_F" + (i - 1)).get_ValueLong(1)));
+                provider.get_Field("HPM_CLAMP_TARGET_POWER_F" + (i - 1)).set_ValueString(1, targetFreq["MaxPowerLevelF" + (i - 1)] + " W");
             }
 
             _receiveMode = true;
@@ -106,7 +106,7 @@ namespace Tiers.CalTmbTpd
                 return;
             }
 
-            Int32 bias1TargetLevel = provider.Field["DB_FINAL_BIAS1e"].ValueLong[1];
+            Int32 bias1TargetLevel = provider.get_Field("DB_FINAL_BIAS1e").get_ValueLong(1);
             if (tier.Messenger.PhoenixCommand((int)PhoenixCommands.TMBTPD_SET_FINAL_BIAS1_TARGET_LEVEL, bias1TargetLevel.ToString()) == null)
             {
                 return;
@@ -114,7 +114,7 @@ namespace Tiers.CalTmbTpd
 
             if (_finalBias2Present)
             {
-                Int32 bias2TargetLevel = provider.Field["DB_FINAL_BIAS2e"].ValueLong[1];
+                Int32 bias2TargetLevel = provider.get_Field("DB_FINAL_BIAS2e").get_ValueLong(1);
                 if (tier.Messenger.PhoenixCommand((int)PhoenixCommands.TMBTPD_SET_FINAL_BIAS2_TARGET_LEVEL, bias2TargetLevel.ToString()) == null)
                 {
                     return;
@@ -152,10 +152,10 @@ namespace Tiers.CalTmbTpd
         /// <returns></returns>
         public bool SendDACToRadio(ICalTier tier, ref object value, String fieldUIID)
         {
-            int maxValue = tier.CurrentProvider.Items[(int)eItemNumber.CalTMBTPD_HPM_Clamp_Power][fieldUIID].ValueLong[1];
+            int maxValue = tier.CurrentProvider.Items[(int)eItemNumber.CalTMBTPD_HPM_Clamp_Power][fieldUIID].get_ValueLong(1);
 
             // Cap to the maximum value
-            int maxOverall = tier.CurrentProvider.Items[(int)eItemNumber.CalTMBTPD_HPM_Clamp_Power].Fields["DB_TX_DRIVER_BIAS_LIMIT_MAX"].ValueLong[1];
+            int maxOverall = tier.CurrentProvider.Items[(int)eItemNumber.CalTMBTPD_HPM_Clamp_Power].Fields["DB_TX_DRIVER_BIAS_LIMIT_MAX"].get_ValueLong(1);
 
             // Capped only when the value exceeds both the field's stored value and the overall
             // maximum, and it is capped to the overall maximum. For example, with a field value of
@@ -176,7 +176,7 @@ namespace Tiers.CalTmbTpd
 
             // Stores the value before any radio command, so the field holds it even if a later
             // command fails.
-            tier.CurrentProvider.Field["DB_TX_DRIVER_BIAS_LIMIT_F" + (_currentSlider - 1)].ValueLong[1] = Convert.ToInt32(value);
+            tier.CurrentProvider.get_Field("DB_TX_DRIVER_BIAS_LIMIT_F" + (_currentSlider - 1)).set_ValueLong(1, Convert.ToInt32(value));
 
             // Exit receive mode to prevent latency problems.
             if (_receiveMode)

@@ -1,7 +1,7 @@
 using System;
 using Microsoft.VisualBasic;
 using Garteno.DataSchema;
-using Tiers.Types;
+using Types;
 
 using ComVectorLib1;
 
@@ -14,7 +14,7 @@ namespace Tiers.CalTmbTpd
         /// TPD tiers. Any other key pair copies nothing but still gets the version stamp, and the
         /// result is always true.
         /// </summary>
-        public static bool BackwardsCompatibility(Tiers.Types.Itier tier, string sourceKey, Tiers.Types.Iprovider sourceProvider, string destKey, Tiers.Types.Iprovider destProvider, bool lastBackwardsCompatibilityCall)
+        public static bool BackwardsCompatibility(Types.Itier tier, string sourceKey, Types.Iprovider sourceProvider, string destKey, Types.Iprovider destProvider, bool lastBackwardsCompatibilityCall)
         {
             bool returnValue = true;
             // Stamps the destination version from the last four characters of destKey, e.g.
@@ -41,11 +41,11 @@ namespace Tiers.CalTmbTpd
         /// Rescales the four transmit temperature thresholds with the inverse of the 0007-to-0006
         /// formula: 0006 value 257.4 gives (257.4 - 455.4) / -1.98 = 100.
         /// </summary>
-        static void Database0006To0007(Tiers.Types.Iprovider sourceProvider, Tiers.Types.Iprovider destProvider)
+        static void Database0006To0007(Types.Iprovider sourceProvider, Types.Iprovider destProvider)
         {
             VLong TempVect = null;
 
-            Tiers.Types.IdbItem PCAPPS_PARAMETERS = sourceProvider.Items[41];
+            Types.IdbItem PCAPPS_PARAMETERS = sourceProvider.Items[41];
             TempVect = PCAPPS_PARAMETERS["DB_TX_TEMP_THRESHOLDS"].get_ValueNumList(1);
             for (int index = 0; index <= 3; index++)
             {
@@ -66,11 +66,11 @@ namespace Tiers.CalTmbTpd
         /// Applies -1.98 * x + 455.4, e.g. 100 becomes 257.4, which Convert.ToInt32 rounds to 257.
         /// Because of that rounding a round trip may come back one unit off.
         /// </summary>
-        static void Database0007To0006(Tiers.Types.Iprovider sourceProvider, Tiers.Types.Iprovider destProvider)
+        static void Database0007To0006(Types.Iprovider sourceProvider, Types.Iprovider destProvider)
         {
             VLong TempVect = null;
 
-            Tiers.Types.IdbItem PCAPPS_PARAMETERS = sourceProvider.Items[41];
+            Types.IdbItem PCAPPS_PARAMETERS = sourceProvider.Items[41];
             TempVect = PCAPPS_PARAMETERS["DB_TX_TEMP_THRESHOLDS"].get_ValueNumList(1);
             for (int index = 0; index <= 3; index++)
             {

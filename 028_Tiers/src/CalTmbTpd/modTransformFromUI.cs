@@ -1,6 +1,6 @@
 using Tiers;
 
-using Tiers.Types;
+using Types;
 
 using Garteno.DataSchema;
 
@@ -12,7 +12,7 @@ namespace Tiers.CalTmbTpd
         /// No mapping IDs are handled, so this always returns false and the caller does normal data
         /// handling.
         /// </summary>
-        public static bool TransformFromUI(Tiers.Types.Itier tier, Tiers.Types.Iprovider provider, Tiers.Types.IdbField field, int recordNumber)
+        public static bool TransformFromUI(Types.Itier tier, Types.Iprovider provider, Types.IdbField field, int recordNumber)
         {
             switch (field.MappingID)
             {

@@ -1,5 +1,5 @@
 using Tiers;
-using Tiers.Types;
+using Types;
 
 using Garteno.DataSchema;
 
@@ -11,7 +11,7 @@ namespace Tiers.CalTmbTpd
         /// No mapping IDs are handled, so this always returns false and the caller does normal data
         /// handling.
         /// </summary>
-        public static bool TransformToUI(Tiers.Types.Itier tier, Tiers.Types.Iprovider provider, Tiers.Types.IdbField field, int recordNumber)
+        public static bool TransformToUI(Types.Itier tier, Types.Iprovider provider, Types.IdbField field, int recordNumber)
         {
             switch (field.MappingID)
             {

@@ -1,6 +1,6 @@
 using System;
 
-using Tiers.Types;
+using Types;
 using Tiers;
 using System.Windows.Forms;
 

@@ -1,5 +1,5 @@
 using Tiers;
-using Tiers.Types;
+using Types;
 
 namespace Tiers.CalTmbTpd
 {

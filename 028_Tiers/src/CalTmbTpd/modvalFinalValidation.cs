@@ -2,7 +2,7 @@ using System.Windows.Forms;
 using Microsoft.VisualBasic;
 
 using Tiers;
-using Tiers.Types;
+using Types;
 using TerminalSupportSoftwareResources.Properties;
 
 namespace Tiers.CalTmbTpd

@@ -1,7 +1,7 @@
 using System;
 
 using Tiers;
-using Tiers.Types;
+using Types;
 
 
 namespace Tiers.CalTmbTpd

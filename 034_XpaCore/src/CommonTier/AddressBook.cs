@@ -13,6 +13,17 @@ namespace XpaCore.CommonTier
     public class AddressBook:ImportBase
     {
         /// <summary>
+        /// Maps a function key to the control head's address book action on its short press
+        /// (slot 2 of functionKeyData, which needs at least 3 entries).
+        /// </summary>
+        public virtual void GetRawFunctionKeyActionForAddressBook(IdbField functionKeyField, rdclcm_uiOpMode_t opMode, int uiAction, FunctionKeyRawData[] functionKeyData, FunctionKeys functionKey)
+        {
+            functionKeyData[2].actionType = rdclcm_proxyActionType_t.UICMPA_CONTROL_HEAD;
+            functionKeyData[2].headAction = uicmpa_uiProgrammableActionType_t.UICMPA_ADDRESS_BOOK;
+            functionKeyData[2].Label = functionKey.FunctionKeyComboLabels(functionKeyField, opMode)[uiAction];
+        }
+
+        /// <summary>
         /// Sheet columns before this index are not imported as field data.
         /// </summary>
         private const int _firstDataColumn = 2;

@@ -261,6 +261,22 @@ namespace XpaCore.CommonTier
             return true;
         }
 
+        /// <summary>
+        /// Maps a function key to the radio's Bluetooth connect and disconnect actions, as the PTT
+        /// keys map theirs: slot 0 is connect and slot 1 is disconnect, both with the key's label,
+        /// and functionKeyData needs at least 2 entries.
+        /// </summary>
+        public virtual void GetFunctionKeyActionsFromVirtual(IdbField functionKeyField, rdclcm_uiOpMode_t opMode, int uiAction, FunctionKeyRawData[] functionKeyData, FunctionKeys functionKey)
+        {
+            functionKeyData[1].actionType = rdclcm_proxyActionType_t.ACTION_TYPE_TORSO;
+            functionKeyData[1].torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_BLUETOOTH_DISCONNECT;
+            functionKeyData[1].Label = functionKey.FunctionKeyComboLabels(functionKeyField, opMode)[uiAction];
+
+            functionKeyData[0].actionType = rdclcm_proxyActionType_t.ACTION_TYPE_TORSO;
+            functionKeyData[0].torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_BLUETOOTH_CONNECT;
+            functionKeyData[0].Label = functionKey.FunctionKeyComboLabels(functionKeyField, opMode)[uiAction];
+        }
+
         public virtual void ResetAllBluetoothOptions(Iprovider provider)
         {
             // Both items are emptied, then one profile record is added back, because the code here

@@ -17,6 +17,22 @@ namespace XpaCore.CommonTier
     /// </summary>
     public class Emergency
     {
+        /// <summary>
+        /// Maps a function key to the radio's emergency/duress key actions: slot 0 is the key going
+        /// down and slot 1 the key coming up, both with the key's label, and functionKeyData needs
+        /// at least 2 entries.
+        /// </summary>
+        public virtual void GetRawFunctionKeyActionForEmergencyDuress(IdbField functionKeyField, rdclcm_uiOpMode_t opMode, int uiAction, FunctionKeyRawData[] functionKeyData, FunctionKeys functionKey)
+        {
+            functionKeyData[1].actionType = rdclcm_proxyActionType_t.ACTION_TYPE_TORSO;
+            functionKeyData[1].torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_EMERGENCY_DURESS_KEY_UP;
+            functionKeyData[1].Label = functionKey.FunctionKeyComboLabels(functionKeyField, opMode)[uiAction];
+
+            functionKeyData[0].actionType = rdclcm_proxyActionType_t.ACTION_TYPE_TORSO;
+            functionKeyData[0].torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_EMERGENCY_DURESS_KEY_DOWN;
+            functionKeyData[0].Label = functionKey.FunctionKeyComboLabels(functionKeyField, opMode)[uiAction];
+        }
+
         public virtual bool IsEmergencyEnabled(Iprovider provider, int recordNumber)
         {
             return provider.Items[(int)Xpadbm_t.XPADBM_CALLOUT].Fields["EmergencyEnabled"].get_ValueLong(recordNumber) == 1;

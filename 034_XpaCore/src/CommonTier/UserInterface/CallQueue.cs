@@ -10,6 +10,17 @@ namespace XpaCore.CommonTier.UserInterface
   public class CallQueue
   {
     /// <summary>
+    /// Maps a function key to the control head's call queue action on its short press (slot 2 of
+    /// functionKeyData, which needs at least 3 entries).
+    /// </summary>
+    public virtual void GetRawFunctionKeyActionForCallQueue(IdbField functionKeyField, rdclcm_uiOpMode_t opMode, int uiAction, FunctionKeyRawData[] functionKeyData, FunctionKeys functionKey)
+    {
+      functionKeyData[2].actionType = rdclcm_proxyActionType_t.UICMPA_CONTROL_HEAD;
+      functionKeyData[2].headAction = uicmpa_uiProgrammableActionType_t.UICMPA_CALL_QUEUE;
+      functionKeyData[2].Label = functionKey.FunctionKeyComboLabels(functionKeyField, opMode)[uiAction];
+    }
+
+    /// <summary>
     /// Updates the idle display call queue flags
     /// </summary>
     public virtual void UpdateIdleDisplayCallQueueFlags(Iprovider provider, FunctionKeys functionKeys, Menu menu)

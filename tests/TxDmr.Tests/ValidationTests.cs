@@ -1,0 +1,28 @@
+using TerminalSupportSoftwareResources.Properties;
+using Garteno.DataSchema;
+using Types;
+using Xunit;
+
+namespace TxDmr.Tests
+{
+    /// <summary>
+    /// Field validation through the TM9300 tier's validator, as the screens call it.
+    /// </summary>
+    public class ValidationTests
+    {
+        [Fact]
+        public void FieldValidation_RefusesANetworkIdentityCodeAboveTheMaximumOfTheNetworkModel()
+        {
+            var host = new Host();
+            Itier tier = host.Start("TM9300");
+            // A network identity of the huge network model, which allows codes up to 3.
+            tier.CurrentProvider.Items[2001].AddRecord();
+            tier.CurrentProvider.Items[2001].Fields["DSDBM_DMR_MODEL"].set_ValueLong(1, (int)dsdbm_dmrNetworkModel_t.DSDBM_HUGE);
+
+            object code = 4;
+            Assert.False(tier.Validator.ValidatingByUIID("DSDBM_DMR_NETWORK_IDENTITY_CODE", ref code, 1));
+
+            Assert.Equal(string.Format(Resources.The_Tk0_CannotBeGreaterThan_Tk1_ForTheChosen_Tk2_Value, Resources.DmrNetworkCode, 3, "DMR Model"), Assert.Single(host.Prompts));
+        }
+    }
+}
