@@ -976,6 +976,25 @@ namespace DataProvider
 			return functionReturnValue;
 		}
 
+		/// <summary>
+		/// The header of a data file (Radio, Date, Tier, DBVer, HWVer, Build, PartitionMap, Band,
+		/// Password: the SHA-1 of the file's password, empty when it has none); null when the file
+		/// is not a data file.
+		/// </summary>
+		public static IDictionary<string, string> ReadFileHeader(string filename)
+		{
+			return modReadWrite.ReadHeader(filename);
+		}
+
+		/// <summary>
+		/// The lines of a section that a data file carries beside its partitions (the fleet data);
+		/// null when it has none.
+		/// </summary>
+		public static string[] ReadFileSection(string filename, string title)
+		{
+			return modReadWrite.ReadSection(filename, title);
+		}
+
 		// Implements Iprovider.SetCurrentPartition
 
 		public bool SetCurrentPartition(int lngDeviceType, int lngPartition)

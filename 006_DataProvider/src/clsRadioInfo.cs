@@ -11,6 +11,7 @@ namespace DataProvider
     /// Holds what one interrogation decoded; the tier name depends on RectifyConfigData being
     /// called after the database versions are set.
     /// </summary>
+    [Serializable]
     public class clsRadioInfo : IRadioInfo
     {
         private bool _isProgTier;

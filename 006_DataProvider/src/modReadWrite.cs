@@ -157,6 +157,56 @@ namespace DataProvider
 		}
 
 		/// <summary>
+		/// The header of a data file, each label (without its '=') to its value; null when the file
+		/// is not a data file.
+		/// </summary>
+		public static Dictionary<string, string> ReadHeader(string filename)
+		{
+			string[] lines = File.ReadAllText(filename).Split(new[] { NewLine, "\n" }, StringSplitOptions.None);
+			int header = Array.IndexOf(lines, modProjectConstants.cCOMMENTSEP);
+			if (header < 0 || lines[0] != modProjectConstants.cRADIOLABEL_PHX ||
+				!lines.Take(header).Any(l => l.StartsWith(modProjectConstants.cDBVERLABEL)))
+			{
+				return null;
+			}
+			var values = new Dictionary<string, string>();
+			foreach (string line in lines.Take(header).Where(l => l.Contains("=")))
+			{
+				string label = line.Substring(0, line.IndexOf('='));
+				if (!values.ContainsKey(label))
+				{
+					values.Add(label, line.Substring(label.Length + 1));
+				}
+			}
+			return values;
+		}
+
+		/// <summary>
+		/// The lines of the section of a data file with the given title (as "Fleet Data"); null when
+		/// the file has none.
+		/// </summary>
+		public static string[] ReadSection(string filename, string title)
+		{
+			string[] lines = File.ReadAllText(filename).Split(new[] { NewLine, "\n" }, StringSplitOptions.None);
+			int header = Array.IndexOf(lines, modProjectConstants.cCOMMENTSEP);
+			int line = header < 0 ? 0 : Array.IndexOf(lines, modProjectConstants.cCOMMENTSEP, header + 1) + 1;
+			while (line > 0 && line + 1 < lines.Length && lines[line + 1] == modProjectConstants.cDATASEP)
+			{
+				int end = Array.IndexOf(lines, modProjectConstants.cCOMMENTSEP, line + 2);
+				if (end < 0)
+				{
+					return null;
+				}
+				if (lines[line] == title)
+				{
+					return lines.Skip(line + 2).Take(end - line - 2).ToArray();
+				}
+				line = end + 1;
+			}
+			return null;
+		}
+
+		/// <summary>
 		/// Takes the packets of the partition's items, item 1 first for the record counts of the
 		/// others; items the schema does not know are passed over.
 		/// </summary>

@@ -138,11 +138,12 @@ Public Class cT9000TierValidator
     End Function
 
     Private Function ItierValidator_RunFinalValidation() As Boolean Implements ItierValidator.RunFinalValidation
-        Return False
+        Return ChannelsFinalValidation(_primaryTier) AndAlso FunctionKeysFinalValidation(_primaryTier)
     End Function
 
     Private Function ItierValidator_RunPreProgramValidation(ByVal targetProvider As IProviderReader(Of IPartitionReader), ByVal targetRadioInfo As IRadioInfo) As Boolean Implements Types.ItierValidator.RunPreProgramValidation
-        Return False
+        ' The TM8100 has no checks of its own before programming.
+        Return True
     End Function
     Public Function GetRequiredFeatures() As IEnumerable(Of IFeature) Implements ItierValidator.GetRequiredFeatures
         Return Nothing

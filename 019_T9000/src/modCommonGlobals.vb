@@ -62,7 +62,7 @@ Module modCommonGlobals
 
         Select Case tierName
             Case "TPD", "TMA STD", "TMA HP", "TPA", "TMA TB", "TMA HP TB", "TMB", "TMB HP", "TMB TB", _
-            "TP9300", "TM8200", "TM9300"
+            "TP9300", "TM8100", "TM8200", "TM9300"
                 Return False
             ' True for both phases. IsApcoPhase1Tier and IsApcoPhase2Tier split exactly this set
             ' between them, so the three lists must change together.
@@ -82,7 +82,7 @@ Module modCommonGlobals
 
         Select Case tierName
             Case "TPD", "TMA STD", "TMA HP", "TPA", "TMA TB", "TMA HP TB", "TMB", "TMB HP", "TMB TB", _
-            "TP9300", "TM8200", "TM9300", "TM9400", "TP9400", "TM9480", "TP9480"
+            "TP9300", "TM8100", "TM8200", "TM9300", "TM9400", "TP9400", "TM9480", "TP9480"
                 Return False
             Case "TM9000", "TP9000"
                 Return True
@@ -97,7 +97,7 @@ Module modCommonGlobals
     Public Function IsApcoPhase2Tier(tierName As String) As Boolean
         Select Case tierName
             Case "TPD", "TMA STD", "TMA HP", "TPA", "TMA TB", "TMA HP TB", "TMB", "TMB HP", "TMB TB", _
-"TP9300", "TM8200", "TM9300", "TM9000", "TP9000"
+"TP9300", "TM8100", "TM8200", "TM9300", "TM9000", "TP9000"
                 Return False
             Case "TM9400", "TP9400", "TM9480", "TP9480"
                 Return True

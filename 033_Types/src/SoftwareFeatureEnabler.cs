@@ -1,4 +1,6 @@
 using System;
+using Garteno.XpaPublicInterface;
+using TerminalSupportSoftwareResources.Properties;
 
 namespace Types
 {
@@ -6,6 +8,7 @@ namespace Types
     /// A software feature a tier can enable, as its manifest lists it (FEATURE, DESCRIPTION and
     /// CODE columns).
     /// </summary>
+    [Serializable]
     public class SoftwareFeatureEnabler
     {
         public SoftwareFeatureEnabler(string description, string id, int featureCode)
@@ -20,6 +23,71 @@ namespace Types
         public string ID { get; private set; }
 
         public int FeatureCode { get; private set; }
+
+        /// <summary>
+        /// A feature licence from the six values of a licence key. The key's format is not part of
+        /// this program, so no licence code is made from them: the key is refused.
+        /// </summary>
+        public SoftwareFeatureEnabler(params string[] licenceKey)
+        {
+            throw new SoftwareFeatureEnablerException(Resources.SFE_InvalidLicenceKey);
+        }
+
+        /// <summary>
+        /// The licence code, in binary, that enables the feature in the radio.
+        /// </summary>
+        public string FeatureLicenceCodeBinary { get; private set; }
+
+        /// <summary>
+        /// The sequence number of the feature's licence; 0 where no licence was read.
+        /// </summary>
+        public int SequenceNumber { get; set; }
+
+        /// <summary>
+        /// The feature licence code (FLC) in its key form (22 characters); empty where none is known.
+        /// </summary>
+        public string FeatureLicenceCode { get; set; } = string.Empty;
+
+        /// <summary>
+        /// The radio's device that holds the licence.
+        /// </summary>
+        public int DeviceId { get; set; }
+
+        /// <summary>
+        /// A licence with an odd sequence number enables the feature.
+        /// </summary>
+        public bool Enabled
+        {
+            get { return SequenceNumber % 2 == 1; }
+        }
+
+        /// <summary>
+        /// The licence code as the key file and the key boxes show it.
+        /// </summary>
+        public string FormatedKey
+        {
+            get { return FeatureLicenceCode; }
+        }
+
+        /// <summary>
+        /// The licence key of a licence code in binary. The key's format is not part of this program,
+        /// so no key is made.
+        /// </summary>
+        public static string ConvertToKey(string featureLicenceCodeBinary)
+        {
+            throw new NotSupportedException("The licence key format is not known to this program.");
+        }
+
+        /// <summary>
+        /// Takes what the radio reported for the feature: its code, its licence code in binary and the
+        /// device that holds it. The key form of the code and its sequence number stay unread (see
+        /// ConvertToKey and SFESequenceNumberOf).
+        /// </summary>
+        public void AddRadioData(string[] radioData)
+        {
+            FeatureLicenceCodeBinary = radioData.Length > 1 ? radioData[1] : string.Empty;
+            DeviceId = radioData.Length > 2 ? Convert.ToInt32(radioData[2]) : 0;
+        }
 
         /// <summary>
         /// The sequence number that a feature licence code (FLC) read from a radio carries; an odd

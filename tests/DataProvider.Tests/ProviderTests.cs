@@ -26,7 +26,7 @@ namespace DataProvider.Tests
         {
             var provider = TM8100.Provider(_messenger, TM8100.DataFile);
             Assert.Equal("Channel 2", provider.get_Field("DSDBM_CHANNEL_LABEL").get_ValueString(2));
-            provider.get_Field("RxFreq_t9k").set_ValueLong(2, 451000000);
+            provider.get_Field("ChannelRxFreq").set_ValueLong(2, 451000000);
             provider.AddRecordByUIID("DSDBM_CHANNEL_LABEL");
             provider.get_Field("DSDBM_CHANNEL_LABEL").set_ValueString(3, "Depot");
 
@@ -34,7 +34,7 @@ namespace DataProvider.Tests
             Assert.True(provider.SaveFile(file, "TM8100", "1", "", "", "H6", "Workshop", ""));
 
             var read = TM8100.Provider(_messenger, file);
-            Assert.Equal(451000000, read.get_Field("RxFreq_t9k").get_ValueLong(2));
+            Assert.Equal(451000000, read.get_Field("ChannelRxFreq").get_ValueLong(2));
             Assert.Equal(new[] { "Channel 1", "Channel 2", "Depot" }, Enumerable.Range(1, 3).Select(r => read.get_Field("DSDBM_CHANNEL_LABEL").get_ValueString(r)));
             Assert.Equal(3, read.Items[5].RecordCount);
             Assert.Empty(_messenger.Messages);

@@ -37,7 +37,7 @@ namespace DataProvider.Tests
                 var second = TM8100.Provider(messenger, string.Empty);
                 Assert.True(interrogation.RequestReadRadio(second), string.Join("; ", messenger.Messages));
                 Assert.Equal("Depot", second.get_Field("DSDBM_CHANNEL_LABEL").get_ValueString(2));
-                Assert.Equal(450125000, second.get_Field("RxFreq_t9k").get_ValueLong(2));
+                Assert.Equal(450125000, second.get_Field("ChannelRxFreq").get_ValueLong(2));
                 Assert.Equal(12345678, second.SerialNumber);
                 Assert.Empty(messenger.Messages);
             }

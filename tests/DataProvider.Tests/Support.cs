@@ -100,9 +100,9 @@ namespace DataProvider.Tests
             {
                 var version = new Dictionary<string, object>
                 {
-                    ["get_Version"] = "1",
+                    ["get_Version"] = "0001",
                     ["get_ParentVersion"] = string.Empty,
-                    ["get_SchemaFile"] = Path.Combine(DataFolder, "TM8100_1.dat"),
+                    ["get_SchemaFile"] = Path.Combine(DataFolder, "TM8100_0001.dat"),
                 };
                 return new ProxyGenerator().CreateInterfaceProxyWithoutTarget<IversionInfo>(new Answers(version));
             }
@@ -116,7 +116,7 @@ namespace DataProvider.Tests
         /// <summary>A provider of the TM8100 tier, with the schema and, unless none is given, a file read.</summary>
         public static clsProvider Provider(Messenger messenger, string file, string password = "")
         {
-            var provider = new clsProvider { TierKey = "TM8100.1" };
+            var provider = new clsProvider { TierKey = "TM8100.0001" };
             provider.Initialise(messenger.Object);
             Assert.True(provider.ReadFile(Version, file, "en", password), string.Join(Environment.NewLine, messenger.Messages));
             return provider;

@@ -1,0 +1,47 @@
+Imports System.IO
+Imports Garteno.Utilities
+Imports Xunit
+Imports Resources = TerminalSupportSoftwareResources.Properties.Resources
+
+Public Class FileTests
+
+    Private Shared ReadOnly DataFile As String = Path.Combine(DataFolder, "TM8100.m8p")
+
+    <Fact>
+    Public Sub AFileOfAnotherTierLoadsInItsTierWhenTheHostAgrees()
+        Using host As New Host("TM8200")
+            Dim t = host.Transformer
+            host.ChangeTier = False
+            Assert.False(t.RequestReadFile(DataFile, "TM8100", "1", ""))
+            Assert.Equal("TM8200", t.TierName)
+
+            host.ChangeTier = True
+            Assert.True(t.RequestReadFile(DataFile, "TM8100", "1", ""), String.Join("|", host.Messages))
+            Assert.Equal("TM8100", t.TierName)
+            Assert.Equal(DataFile, t.TierDataFile)
+            Assert.Equal("Channel 2", t.GetValueByUIID("DSDBM_CHANNEL_LABEL", 2))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub APasswordProtectedFileOpensOnlyWithItsPassword()
+        Using host As New Host("TM8100")
+            Dim t = host.Transformer
+            Dim file = TempFile("m8p")
+            Assert.True(t.SaveFile(file, "", "", "open sesame", False, False))
+            Dim tierName = "", version = "", errorText = "", unused = ""
+            Dim isProtected As Boolean
+            Assert.True(t.GetFileHeader(file, unused, tierName, version, unused, unused, errorText, isProtected, False))
+            Assert.Equal({"TM8100", "0001"}, {tierName, version})
+            Assert.True(isProtected)
+
+            Assert.False(t.RequestReadFile(file, tierName, version, "wrong"))
+            Assert.Equal(Resources.IncorrectPassword, host.Messages.Single())
+            ' Without a password the host is asked for it.
+            AddHandler host.Engine.RequestInput, Sub(sender, e) e.Response = "open sesame"
+            Assert.True(t.RequestReadFile(file, tierName, version, ""))
+            Assert.Equal(file, t.TierDataFile)
+        End Using
+    End Sub
+
+End Class
