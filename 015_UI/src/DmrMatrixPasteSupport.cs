@@ -266,7 +266,7 @@ namespace UI
                     return false;
                 }
 
-                var result = dsdbm_enable_t.dsdbm_enable_default;
+                var result = dsdbm_enable_t.DSDBM_DISABLED;
                 // TryParse also accepts numeric strings and undefined numbers. IsDefined limits
                 // the result to real dsdbm_enable_t members.
                 if (Enum.TryParse(value, out result) && Enum.IsDefined(typeof(dsdbm_enable_t), result))
@@ -343,7 +343,7 @@ namespace UI
             // always parses.
             if (this.IsCellAttribute(columnIndex, rowIndex))
             {
-                return dsdbm_enable_t.dsdbm_enable_switch_off.ToString();
+                return dsdbm_enable_t.DSDBM_DISABLED.ToString();
             }
 
             if (this.IsCellDeadArea(rowIndex, columnIndex))
@@ -444,9 +444,9 @@ namespace UI
         {
             var currentStatus = Convert.ToInt32(modProjectGlobals.TransformerInterface.GetValueByUIID(_bandUiids[rowIndex], columnIndex));
             // Only a stored 1 counts as on, so any other stored value toggles to on.
-            var setValue = currentStatus == 1 ? dsdbm_enable_t.dsdbm_enable_switch_off : dsdbm_enable_t.dsdbm_enable_switch_on;
+            var setValue = currentStatus == 1 ? dsdbm_enable_t.DSDBM_DISABLED : dsdbm_enable_t.DSDBM_ENABLED;
             var name = ((ITransMessage)modProjectGlobals.TransformerInterface).GetFieldLabel(_bandUiids[rowIndex]);
-            UserLog.LogSetValue(name, columnIndex, setValue == dsdbm_enable_t.dsdbm_enable_switch_on ? "Checked" : "Unchecked");
+            UserLog.LogSetValue(name, columnIndex, setValue == dsdbm_enable_t.DSDBM_ENABLED ? "Checked" : "Unchecked");
             return SetAttributeCellValue(columnIndex, rowIndex, setValue);
         }
 
@@ -491,7 +491,7 @@ namespace UI
             MatrixAssignmentMapping result = null;
             switch (type)
             {
-                case uimpdm_matrixElementType_t.uimpdm_matrixElementType_individual:
+                case uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_INDIVIDUAL:
                     int mpt1343Number =
                        Convert.ToInt32(
                             modProjectGlobals.TransformerInterface.GetValueByUIID("DSDBM_VIRTUAL_MATRIX_MPT1343_NUMBER", recordNumber));
@@ -504,7 +504,7 @@ namespace UI
                     result = new IndividualMatrixAssignmentMapping(name, replaceWorkgroupName, prefix, ident,
                         mpt1343Number);
                     break;
-                case uimpdm_matrixElementType_t.uimpdm_matrixElementType_dialString:
+                case uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_DIAL_STRING:
                     {
                         string dialString =
                             Convert.ToString(modProjectGlobals.TransformerInterface.GetValueByUIID(
@@ -512,7 +512,7 @@ namespace UI
                         result = new DialStringMatrixAssignmentMapping(name, replaceWorkgroupName, dialString);
                         break;
                     }
-                case uimpdm_matrixElementType_t.uimpdm_matrixElementType_matrix:
+                case uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_NETWORK:
                     int network =
                         Convert.ToInt32(
                             modProjectGlobals.TransformerInterface.GetValueByUIID(
@@ -529,7 +529,7 @@ namespace UI
                             recordNumber));
                     result = new NetworkMatrixAssignmentMapping(name, replaceWorkgroupName, network, workgroupName, zone);
                     break;
-                case uimpdm_matrixElementType_t.uimpdm_matrixElementType_channel:
+                case uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_CONVENTIONAL_CHANNEL:
                     {
                         int zoneRecord =
                             Convert.ToInt32(modProjectGlobals.TransformerInterface.GetValueByUIID("DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_CONVENTIONAL_ZONE",
@@ -540,7 +540,7 @@ namespace UI
                             group);
                         break;
                     }
-                case uimpdm_matrixElementType_t.uimpdm_matrixElementType_talkgroup:
+                case uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_GROUP:
                     {
                         int prefixGroup =
                             Convert.ToInt32(
@@ -555,12 +555,12 @@ namespace UI
                                 modProjectGlobals.TransformerInterface.GetValueByUIID("DSDBM_VIRTUAL_MATRIX_MPT1343_NUMBER",
                                     recordNumber));
                         var rcgaGroup = (dsdbm_enable_t)modProjectGlobals.TransformerInterface.GetValueByUIID("DSDBM_MATRIX_ELEMENT_RCGA", recordNumber) ==
-                                        dsdbm_enable_t.dsdbm_enable_switch_on;
+                                        dsdbm_enable_t.DSDBM_ENABLED;
                         result = new GroupMatrixAssignmentMapping(name, replaceWorkgroupName, prefixGroup, identGroup,
                             mpt1343NumberGroup, rcgaGroup);
                         break;
                     }
-                case uimpdm_matrixElementType_t.uimpdm_matrixElementType_conventionalGroup:
+                case uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_CONVENTIONAL_GROUP:
                     {
                         int zoneRecordConventional =
                             Convert.ToInt32(modProjectGlobals.TransformerInterface.GetValueByUIID("DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_CONVENTIONAL_ZONE",
@@ -619,8 +619,8 @@ namespace UI
 
             // The flag is stored as the numeric value of the enum member, not as a bool.
             dsdbm_enable_t replaceWorkgroupName = assignmentMapping.ReplaceWorkgroupName
-                ? dsdbm_enable_t.dsdbm_enable_switch_on
-                : dsdbm_enable_t.dsdbm_enable_switch_off;
+                ? dsdbm_enable_t.DSDBM_ENABLED
+                : dsdbm_enable_t.DSDBM_DISABLED;
 
             Pair<string, object>[] uimpdmPairs =
             {

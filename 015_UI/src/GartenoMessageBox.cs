@@ -63,7 +63,7 @@ namespace UI
                     case GartenoMessageBoxStyle.Information:
                         messageBox.SetupInformation();
                         break;
-                    case GartenoMessageBoxStyle.QuestionInformation:
+                    case GartenoMessageBoxStyle.Question:
                         messageBox.SetupQuestion(SystemIcons.Information);
                         break;
                     case GartenoMessageBoxStyle.QuestionExclamation:

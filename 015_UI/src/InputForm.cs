@@ -4,7 +4,6 @@ using System.Security;
 using Microsoft.VisualBasic;
 using Microsoft.VisualBasic.CompilerServices;
 using XpaCore;
-using Garteno.XpaPublicInterface.Configurations;
 using Transformer;
 using Garteno.DataSchema;
 

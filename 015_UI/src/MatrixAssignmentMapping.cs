@@ -138,34 +138,34 @@ namespace UI
         /// <returns></returns>
         private static uimpdm_matrixElementType_t GetTypeFromString(string typeString)
         {
-            if (typeString == Resources.ResourceManager.GetString(Enum.GetName(typeof(uimpdm_matrixElementType_t), uimpdm_matrixElementType_t.groupMatrixElement)))
+            if (typeString == Resources.ResourceManager.GetString(Enum.GetName(typeof(uimpdm_matrixElementType_t), uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_GROUP)))
             {
-                return uimpdm_matrixElementType_t.groupMatrixElement;
+                return uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_GROUP;
             }
 
-            if (typeString == Resources.ResourceManager.GetString(Enum.GetName(typeof(uimpdm_matrixElementType_t), uimpdm_matrixElementType_t.defaultKnobMatrixElement)))
+            if (typeString == Resources.ResourceManager.GetString(Enum.GetName(typeof(uimpdm_matrixElementType_t), uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_INDIVIDUAL)))
             {
-                return uimpdm_matrixElementType_t.defaultKnobMatrixElement;
+                return uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_INDIVIDUAL;
             }
 
-            if (typeString == Resources.ResourceManager.GetString(Enum.GetName(typeof(uimpdm_matrixElementType_t), uimpdm_matrixElementType_t.direct116MatrixElement)))
+            if (typeString == Resources.ResourceManager.GetString(Enum.GetName(typeof(uimpdm_matrixElementType_t), uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_DIAL_STRING)))
             {
-                return uimpdm_matrixElementType_t.direct116MatrixElement;
+                return uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_DIAL_STRING;
             }
 
-            if (typeString == Resources.ResourceManager.GetString(Enum.GetName(typeof(uimpdm_matrixElementType_t), uimpdm_matrixElementType_t.interfaceMatrixElement)))
+            if (typeString == Resources.ResourceManager.GetString(Enum.GetName(typeof(uimpdm_matrixElementType_t), uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_CONVENTIONAL_CHANNEL)))
             {
-                return uimpdm_matrixElementType_t.interfaceMatrixElement;
+                return uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_CONVENTIONAL_CHANNEL;
             }
 
-            if (typeString == Resources.ResourceManager.GetString(Enum.GetName(typeof(uimpdm_matrixElementType_t), uimpdm_matrixElementType_t.radioMatrixElement)))
+            if (typeString == Resources.ResourceManager.GetString(Enum.GetName(typeof(uimpdm_matrixElementType_t), uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_CONVENTIONAL_GROUP)))
             {
-                return uimpdm_matrixElementType_t.radioMatrixElement;
+                return uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_CONVENTIONAL_GROUP;
             }
 
-            if (typeString == Resources.ResourceManager.GetString(Enum.GetName(typeof(uimpdm_matrixElementType_t), uimpdm_matrixElementType_t.dtrsMatrixElement)))
+            if (typeString == Resources.ResourceManager.GetString(Enum.GetName(typeof(uimpdm_matrixElementType_t), uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_NETWORK)))
             {
-                return uimpdm_matrixElementType_t.dtrsMatrixElement;
+                return uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_NETWORK;
             }
 
             // Only the six types listed above can be read back; any other text throws here.
@@ -272,7 +272,7 @@ namespace UI
 
                 switch (assignmentType)
                 {
-                    case uimpdm_matrixElementType_t.defaultKnobMatrixElement:
+                    case uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_INDIVIDUAL:
                         if (values.Count() < 3 + 2)
                         {
                             return null;
@@ -283,7 +283,7 @@ namespace UI
                         // crossed.
                         return new IndividualMatrixAssignmentMapping(name, replaceWorkgroupName, Convert.ToInt32(values[4]), Convert.ToInt32(values[5]), Convert.ToInt32(values[3]));
 
-                    case uimpdm_matrixElementType_t.direct116MatrixElement:
+                    case uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_DIAL_STRING:
                         if (values.Count() < 3 + 1)
                         {
                             return null;
@@ -291,7 +291,7 @@ namespace UI
 
                         return new DialStringMatrixAssignmentMapping(name, replaceWorkgroupName, values[3]);
 
-                    case uimpdm_matrixElementType_t.dtrsMatrixElement:
+                    case uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_NETWORK:
                         if (values.Count() < 3 + 3)
                         {
                             return null;
@@ -299,7 +299,7 @@ namespace UI
 
                         return new NetworkMatrixAssignmentMapping(name, replaceWorkgroupName, Convert.ToInt32(values[3]), values[4], values[5]);
 
-                    case uimpdm_matrixElementType_t.groupMatrixElement:
+                    case uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_GROUP:
                         if (values.Count() < 3 + 2)
                         {
                             return null;
@@ -319,14 +319,14 @@ namespace UI
                         // values[5] ident.
                         return new GroupMatrixAssignmentMapping(name, replaceWorkgroupName, Convert.ToInt32(values[4]), Convert.ToInt32(values[5]), Convert.ToInt32(values[3]), radioControlledGroupAffiliation);
 
-                    case uimpdm_matrixElementType_t.interfaceMatrixElement:
+                    case uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_CONVENTIONAL_CHANNEL:
                         if (values.Count() < 3 + 2)
                         {
                             return null;
                         }
 
                         return new ConventionalChannelMatrixAssignmentMapping(name, replaceWorkgroupName, Convert.ToInt32(values[3]), Convert.ToInt32(values[4]));
-                    case uimpdm_matrixElementType_t.radioMatrixElement:
+                    case uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_CONVENTIONAL_GROUP:
                         if (values.Count() < 3 + 2)
                         {
                             return null;
@@ -509,7 +509,7 @@ namespace UI
     {
         public ConventionalChannelMatrixAssignmentMapping(string name, bool replaceWorkgroupName, int zone, int channel)
             : base(name, replaceWorkgroupName, zone, channel,
-                uimpdm_matrixElementType_t.interfaceMatrixElement)
+                uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_CONVENTIONAL_CHANNEL)
         {
         }
     }
@@ -521,7 +521,7 @@ namespace UI
     {
         public ConventionalGroupMatrixAssignmentMapping(string name, bool replaceWorkgroupName, int zone, int channel)
             : base(name, replaceWorkgroupName, zone, channel,
-                uimpdm_matrixElementType_t.radioMatrixElement)
+                uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_CONVENTIONAL_GROUP)
         {
         }
     }
@@ -547,7 +547,7 @@ namespace UI
         }
 
         public DialStringMatrixAssignmentMapping(string name, bool replaceWorkgroupName, string dialString)
-            : base(name, replaceWorkgroupName, uimpdm_matrixElementType_t.direct116MatrixElement)
+            : base(name, replaceWorkgroupName, uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_DIAL_STRING)
         {
             _dialString = dialString;
         }
@@ -564,7 +564,7 @@ namespace UI
         /// <param name="prefix">The prefix.</param>
         /// <param name="ident">The ident.</param>
         /// <param name="num">The num.</param>
-        public GroupMatrixAssignmentMapping(string name, bool replaceWorkgroupName, int prefix, int ident, int num, bool radioControlledGroupAffliation) : base(name, replaceWorkgroupName, uimpdm_matrixElementType_t.groupMatrixElement)
+        public GroupMatrixAssignmentMapping(string name, bool replaceWorkgroupName, int prefix, int ident, int num, bool radioControlledGroupAffliation) : base(name, replaceWorkgroupName, uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_GROUP)
         {
             _prefix = prefix;
             _ident = ident;
@@ -617,7 +617,7 @@ namespace UI
         /// <param name="prefix">The prefix.</param>
         /// <param name="ident">The ident.</param>
         /// <param name="num">The num.</param>
-        public IndividualMatrixAssignmentMapping(string name, bool replaceWorkgroupName, int prefix, int ident, int num) : base(name, replaceWorkgroupName, uimpdm_matrixElementType_t.defaultKnobMatrixElement)
+        public IndividualMatrixAssignmentMapping(string name, bool replaceWorkgroupName, int prefix, int ident, int num) : base(name, replaceWorkgroupName, uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_INDIVIDUAL)
         {
             _prefix = prefix;
             _ident = ident;
@@ -667,7 +667,7 @@ namespace UI
         /// <param name="networkId">The network.</param>
         /// <param name="workgroupName">Name of the matrix workgroup.</param>
         /// <param name="zoneName">Name of the matrix zone.</param>
-        public NetworkMatrixAssignmentMapping(string name, bool replaceWorkgroupName, int networkId, string workgroupName, string zoneName) : base(name, replaceWorkgroupName, uimpdm_matrixElementType_t.dtrsMatrixElement)
+        public NetworkMatrixAssignmentMapping(string name, bool replaceWorkgroupName, int networkId, string workgroupName, string zoneName) : base(name, replaceWorkgroupName, uimpdm_matrixElementType_t.UIMPDM_MATRIX_ELEMENT_NETWORK)
         {
             this._network = networkId;
             this._matrixWorkgroupName = workgroupName;

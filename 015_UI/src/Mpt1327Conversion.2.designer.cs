@@ -1,12 +1,9 @@
-using DataLayer;
-using DataLayerSupport;
 using System;
 using System.Data;
 using System.Windows.Forms;
-using Garteno.Transformer;
+using Transformer;
 using Garteno.Utilities;
 using Garteno.DataSchema;
-using UiSupport;
 namespace UI
 {
 	[Microsoft.VisualBasic.CompilerServices.DesignerGenerated()]
@@ -24,7 +21,7 @@ namespace UI
 			switch (diallingScheme)
 			{
 				// show MPT1343 parameters only
-				case dsdbm_diallingScheme_t.dsdbm_MPT1343:
+				case dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_MPT1343:
 					_mpt1343Frame.Visible = true;
 
 					_mpt1343Frame.Top = _nokiaAnnFrame.Top;
@@ -32,7 +29,7 @@ namespace UI
 					break;
 				
 				//show Nokia/Ascom parameters only
-				case dsdbm_diallingScheme_t.dsdbm_NokiaAnn:
+				case dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_NOKIA_ANN:
 					_nokiaAnnFrame.Visible = true;
 					this.Height = this.Height - _mpt1343Frame.Height;
 					break;

@@ -4,14 +4,6 @@ using System.ComponentModel;
 using System.Drawing;
 using System.Diagnostics;
 using System.Windows.Forms;
-using Garteno.GartenoPublicInterface;
-using ResourcesStrings = TerminalSupportSoftwareResources.TerminalSupportSoftwareInfo;
-using GartenoSoftware.GartenoPublicInterface.GeneralComms;
-using GartenoSoftware.GartenoPublicInterface.RadioComms;
-using GartenoSoftware.GartenoPublicInterface.Windows;
-using UsrConvertors;
-using GartenoSoftware.GartenoPublicInterface.Sound;
-using TRTConstants;
 
 namespace UI
 {

@@ -3,7 +3,6 @@ using System.Windows.Forms;
 using Microsoft.VisualBasic;
 using Microsoft.VisualBasic.CompilerServices;
 using static Microsoft.VisualBasic.Constants;
-using Garteno.XpaPublicInterface.Configurations;
 using Transformer;
 using Garteno.VoiceAnnunciation;
 using XpaCore;

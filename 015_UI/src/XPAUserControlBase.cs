@@ -14,6 +14,17 @@ namespace UI
         private IContainer components;
         internal ctlFormEnabler CtlFormEnabler1;
 
+        /// <summary>
+        /// The navigator streams of a page whose groups, group members and systems each have a
+        /// navigator (the numbers its 9400 twin gives).
+        /// </summary>
+        public static class EnumNavigatorStream
+        {
+            public const int Group = 0;
+            public const int Match = 1;
+            public const int System = 2;
+        }
+
         #region Construction/Destruction
         /// <summary>
         /// Constructor.
@@ -64,9 +75,19 @@ namespace UI
         /// <summary>
         /// The controls contained in the form.
         /// </summary>
-        Control.ControlCollection Iusrfrm.Controls
+        Control.ControlCollection Transformer.Iusrfrm.Controls
         {
             get { return this.Controls; }
+        }
+
+        Transformer.Ifield Transformer.Iusrfrm.ActiveFieldControl
+        {
+            get { return ActiveFieldControl; }
+        }
+
+        Transformer.Ienabler Transformer.Iusrfrm.Enabler()
+        {
+            return Enabler();
         }
         #endregion
 

@@ -37,6 +37,11 @@ namespace UI
         }
 
         /// <summary>
+        /// The password the last file read was opened with; empty where it had none.
+        /// </summary>
+        public string Password { get; private set; } = string.Empty;
+
+        /// <summary>
         /// Requests that the tier be saved.
         /// If the filename is already known, it is passed in the strFilePath variable.
         /// </summary>
@@ -469,6 +474,7 @@ namespace UI
             {
                 return;
             }
+            Password = strMbVersion;
             objTransformer.RequestReadFile(strFileSpec, strMobileName, strBoardType, strMbVersion);
         }
 

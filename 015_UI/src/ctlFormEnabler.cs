@@ -503,8 +503,8 @@ namespace UI
                         value = modProjectGlobals.TransformerInterface.GetValueByUIID(field.GetUIID(), field.GetRecordNr());
 
                         // A non-numeric value, such as "Undefined", shows the checkbox as
-                        // dsdbm_disabled rather than passing text to a checkbox.
-                        field.SetValue(XpaCore.CommonGlobals.IsNumeric(value) ? value : dsdbm_enable_t.dsdbm_disabled);
+                        // DSDBM_DISABLED rather than passing text to a checkbox.
+                        field.SetValue(XpaCore.CommonGlobals.IsNumeric(value) ? value : dsdbm_enable_t.DSDBM_DISABLED);
 
                         //Enable/Disable/Invisible
                         if (value != null && value.ToString() != "Undefined")
@@ -720,7 +720,7 @@ namespace UI
                     break;
 
                 case "fldCalInstructions":
-                    var calInstructions = (fldCalInstructions)item.Field;
+                    var calInstructions = (ICalInstructions)item.Field;
                     calInstructions.Instructions = modProjectGlobals.TransformerInterface.GetInstructions(calInstructions.InstructionSetId);
                     break;
 
@@ -847,7 +847,7 @@ namespace UI
                         // passed on.
                         if (Strings.InStr(lst, uiid, CompareMethod.Binary) != 0)
                         {
-                            tree.set_UiidEnabled(uiid, enabled);
+                            tree.set_UiidProperty(uiid, enabled);
                         }
                         tree = null;
                         break;
@@ -927,9 +927,9 @@ namespace UI
                                                   }
                                               }
                                           }
-                                          else if (oCtrl is fldTreeField)
+                                          else if (oCtrl is Itree)
                                           {
-                                              oTree = (fldTreeField)oCtrl;
+                                              oTree = (Itree)oCtrl;
 
                                               if (Strings.InStr(oTree.UiidList, uiid, CompareMethod.Binary) != 0)
                                               {

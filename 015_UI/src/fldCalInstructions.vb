@@ -24,22 +24,22 @@ Friend Class fldCalInstructions
         RaiseDisplayUiidEvent(sender, eventArgs)
     End Sub
 
-    Friend Overrides Function Ifield_GetEditOperations() As eEditFlags
+    Public Overrides Function GetEditOperations() As eEditFlags
         If Me.TextBox1.SelectionLength > 0 Then
             Return eEditFlags.eCOPY
         End If
         Return eEditFlags.eNONE
     End Function
 
-    Friend Overrides Sub Ifield_Copy()
+    Public Overrides Sub Copy()
         TextBox1.Copy()
     End Sub
 
-    Friend Overrides Sub Ifield_SelectAll()
+    Public Overrides Sub SelectAll()
         Me.TextBox1.SelectAll()
     End Sub
     
-    <Browsable(False)> ReadOnly Property InstructionSetId() As String
+    <Browsable(False)> ReadOnly Property InstructionSetId() As String Implements ICalInstructions.InstructionSetId
         Get
             Return ID
         End Get

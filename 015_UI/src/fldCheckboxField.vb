@@ -5,10 +5,13 @@ Namespace UI
 <ToolboxItem(True)> _
 Partial Friend Class fldCheckboxField
     Inherits fldFleetProBaseField
-    Implements IXMLReportable
+    Implements IXMLReportable, ICaption, ILabelWidth, IEnabled
+
+    Private blnIsVisible As Boolean
+    Private m_NavigatorStream As Integer
 
     ''' <summary>
-    ''' Set before InitializeComponent so Ifield_GetVisible reads True from the start. Clicks on the
+    ''' Set before InitializeComponent so GetVisible reads True from the start. Clicks on the
     ''' empty panel area are bound through MyBase, which is a non-virtual call, so they reach the
     ''' base handler and skip the Ctrl-toggle logic of the override below.
     ''' </summary>
@@ -50,25 +53,25 @@ Partial Friend Class fldCheckboxField
     End Sub
 
 
-    Friend Overrides Sub Ifield_Copy()
+    Public Overrides Sub Copy()
         SmartClipboard.SetText(Me.Value.ToString())
     End Sub
 
     ''' <summary>
     ''' Cut copies only, because a checkbox cannot be emptied. The value is left unchanged.
     ''' </summary>
-    Friend Overrides Sub Ifield_Cut()
+    Public Overrides Sub Cut()
         SmartClipboard.SetText(Me.Value.ToString())
     End Sub
 
-    Friend Overrides Sub Ifield_Delete()
+    Public Overrides Sub Delete()
         'Do Nothing
     End Sub
 
     ''' <summary>
     ''' Paste is offered only for "0" or "1", the two strings Copy produces from Value.
     ''' </summary>
-    Friend Overrides Function Ifield_GetEditOperations() As eEditFlags
+    Public Overrides Function GetEditOperations() As eEditFlags
         Dim EditOperation As eEditFlags
         EditOperation = eEditFlags.eCOPY
         If Clipboard.GetText = "0" Or Clipboard.GetText = "1" Then
@@ -77,14 +80,14 @@ Partial Friend Class fldCheckboxField
         Return EditOperation
     End Function
 
-    Friend Overrides Function Ifield_GetNavigatorStream() As Integer
+    Public Overrides Function GetNavigatorStream() As Integer
         Return m_NavigatorStream
     End Function
 
     ''' <summary>
     ''' Any clipboard text other than "0" or "1" is ignored without error.
     ''' </summary>
-    Friend Overrides Sub Ifield_Paste()
+    Public Overrides Sub Paste()
         Dim szClipboard As String
         szClipboard = Clipboard.GetText
         If szClipboard = "0" Or szClipboard = "1" Then
@@ -93,26 +96,34 @@ Partial Friend Class fldCheckboxField
     End Sub
 
     <DebuggerStepThrough()> _
-    Friend Overrides Function Ifield_GetVisible() As Boolean
+    Public Overrides Function GetVisible() As Boolean
         Return blnIsVisible
     End Function
 
-    Friend Overrides Sub Ifield_SetDisabled()
+    Public Overrides Sub SetDisabled()
         Check1.Visible = True
         blnIsVisible = True
         Check1.Enabled = False
         Me.TabStop = False
     End Sub
 
-    Friend Overrides Function Ifield_GetEnabled() As Boolean
+    Public Overrides Sub SetEnabled()
+        Check1.Visible = True
+        blnIsVisible = True
+        Check1.Enabled = True
+        Me.TabStop = True
+        GetUIIDNotFound = False
+    End Sub
+
+    Public Overrides Function GetEnabled() As Boolean
         Return Check1.Enabled
     End Function
 
-    Friend Overrides Function Ifield_GetValue() As Object
+    Public Overrides Function GetValue() As Object
         Return Value
     End Function
 
-    Friend Overrides Function Ifield_GetTextValue() As String
+    Public Overrides Function GetTextValue() As String
         If (Not Check1.Checked) Then
             Return "Unchecked"
         Else
@@ -121,13 +132,13 @@ Partial Friend Class fldCheckboxField
     End Function
 
 
-    Friend Overrides Sub Ifield_SetFocus()
+    Public Overrides Sub SetFocus()
         If (Check1.Visible) Then
             Check1.Focus()
         End If
     End Sub
 
-    Friend Overrides Sub Ifield_SetInvisible()
+    Public Overrides Sub SetInvisible()
         Check1.Visible = False
         blnIsVisible = False
         Me.TabStop = False
@@ -138,13 +149,13 @@ Partial Friend Class fldCheckboxField
     ''' The Short conversion runs before the lambda, so a non-numeric value throws to the caller.
     ''' Any nonzero value checks the box.
     ''' </summary>
-    Friend Overrides Sub Ifield_SetValue(ByRef newValue As Object)
+    Public Overrides Sub SetValue(ByVal newValue As Object)
         Dim shortValue As Short = CType(newValue, Short)
         Me.InvokeIfRequired(Sub() Value = shortValue)
     End Sub
 
-    Friend Overrides Sub Ifield_UIIDNotFound()
-        MyBase.Ifield_UIIDNotFound()
+    Public Overrides Sub UIIDNotFound()
+        MyBase.UIIDNotFound()
         ' The strike-through is applied only when running from the IDE on stream 0.
         If XpaCore.CommonGlobals.IsExecutingFromIDE = True And NavigatorStream = 0 Then
             Check1.Font = New Font(Check1.Font.FontFamily, Check1.Font.Size, FontStyle.Strikeout)

@@ -6,7 +6,6 @@ using System.Text;
 using System.Windows.Forms;
 using Microsoft.VisualBasic;
 using Garteno.DataSchema;
-using Properties = TerminalSupportSoftwareResources.Properties;
 using XpaCore;
 
 namespace UI {
@@ -55,20 +54,20 @@ namespace UI {
 
 		public fldDmrMatrix() {
 			this.InitializeComponent();
-			this._resizeButton.Text = Properties.Resources.Resize;
-			this._findButton.Text = Properties.Resources.Find;
+			this._resizeButton.Text = TerminalSupportSoftwareResources.Properties.Resources.Resize;
+			this._findButton.Text = TerminalSupportSoftwareResources.Properties.Resources.Find;
 
-			this._editToolStripMenuItem.Text = Properties.Resources.Edit;
-			this._deleteToolStripMenuItem.Text = Properties.Resources.Delete;
-			this._cutToolStripMenuItem.Text = Properties.Resources.Cut;
-			this._copyToolStripMenuItem.Text = Properties.Resources.Copy;
-			this._pasteToolStripMenuItem.Text = Properties.Resources.Paste;
-			this._insertColumnBeforeToolStripMenuItem.Text = Properties.Resources.InsertColumnBefore;
-			this._insertColumnAfterToolStripMenuItem.Text = Properties.Resources.InsertColumnAfter;
-			this._insertRowAfterToolStripMenuItem.Text = Properties.Resources.InsertRowAfter;
-			this._insertRowBeforeToolStripMenuItem.Text = Properties.Resources.InsertRowBefore;
-			this._deleteColumnsToolStripMenuItem.Text = Properties.Resources.DeleteSelectedColumns;
-			this._deleteRowsToolStripMenuItem.Text = Properties.Resources.DeleteSelectedRows;
+			this._editToolStripMenuItem.Text = TerminalSupportSoftwareResources.Properties.Resources.Edit;
+			this._deleteToolStripMenuItem.Text = TerminalSupportSoftwareResources.Properties.Resources.Delete;
+			this._cutToolStripMenuItem.Text = TerminalSupportSoftwareResources.Properties.Resources.Cut;
+			this._copyToolStripMenuItem.Text = TerminalSupportSoftwareResources.Properties.Resources.Copy;
+			this._pasteToolStripMenuItem.Text = TerminalSupportSoftwareResources.Properties.Resources.Paste;
+			this._insertColumnBeforeToolStripMenuItem.Text = TerminalSupportSoftwareResources.Properties.Resources.InsertColumnBefore;
+			this._insertColumnAfterToolStripMenuItem.Text = TerminalSupportSoftwareResources.Properties.Resources.InsertColumnAfter;
+			this._insertRowAfterToolStripMenuItem.Text = TerminalSupportSoftwareResources.Properties.Resources.InsertRowAfter;
+			this._insertRowBeforeToolStripMenuItem.Text = TerminalSupportSoftwareResources.Properties.Resources.InsertRowBefore;
+			this._deleteColumnsToolStripMenuItem.Text = TerminalSupportSoftwareResources.Properties.Resources.DeleteSelectedColumns;
+			this._deleteRowsToolStripMenuItem.Text = TerminalSupportSoftwareResources.Properties.Resources.DeleteSelectedRows;
 
 
 
@@ -173,8 +172,8 @@ namespace UI {
 						zoneName = modProjectGlobals.TransformerInterface.GetValueByUIID("DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_ZONE_NAME", recordNumber).ToString();
 
 						// Set our masked values for workgroup and zone name...
-						modProjectGlobals.TransformerInterface.SetValueByUIID("DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_WORKGROUP_NAME", "(" + Properties.Resources.MultipleSelect + ")", recordNumber, true, false, false);
-						modProjectGlobals.TransformerInterface.SetValueByUIID("DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_ZONE_NAME", "(" + Properties.Resources.MultipleSelect + ")", recordNumber, true, false, false);
+						modProjectGlobals.TransformerInterface.SetValueByUIID("DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_WORKGROUP_NAME", "(" + TerminalSupportSoftwareResources.Properties.Resources.MultipleSelect + ")", recordNumber, true, false, false);
+						modProjectGlobals.TransformerInterface.SetValueByUIID("DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_ZONE_NAME", "(" + TerminalSupportSoftwareResources.Properties.Resources.MultipleSelect + ")", recordNumber, true, false, false);
 					}
 
 					// The dialog finds the assignment it should edit through this global.
@@ -185,7 +184,7 @@ namespace UI {
 					var result = DialogResult.None;
 
 					using (var editMatrixElementForm = new frmSubForm()) {
-						editMatrixElementForm.Text = Properties.Resources.Assignment;
+						editMatrixElementForm.Text = TerminalSupportSoftwareResources.Properties.Resources.Assignment;
 						editMatrixElementForm.Tag = "usrctlAssignmentPopup";
 						editMatrixElementForm.ShowDeleteButton = true;
 						result = editMatrixElementForm.OpenSubForm(recordNumber, "DSDBM_MATRIX_ELEMENT_TYPE");
@@ -259,7 +258,7 @@ namespace UI {
 		private DataGridViewColumn CreateNewColumn() {
 			// Each column reads its band flags from the band UIID for the row, using the column
 			// index as the workgroup record number.
-			var newColumn = new MixedGridCheckBoxColumn((row, column) => (dsdbm_enable_t)modProjectGlobals.TransformerInterface.GetValueByUIID(BandUiids[row], column) == dsdbm_enable_t.EN_ENABLE);
+			var newColumn = new MixedGridCheckBoxColumn((row, column) => (dsdbm_enable_t)modProjectGlobals.TransformerInterface.GetValueByUIID(BandUiids[row], column) == dsdbm_enable_t.DSDBM_ENABLED);
 			newColumn.FillWeight = 50;
 			return newColumn;
 		}
@@ -317,7 +316,7 @@ namespace UI {
 			// Example: 4 band rows and RowCount 1004 gives 1000 zones, which is already at
 			// MaxRows.
 			if ((this._dataGridView.RowCount - BandUiids.Count()) >= MaxRows) {
-				modProjectGlobals.TransformerInterface.OnMsgBox(string.Format(Properties.Resources.NoZonesCanBeAddedAlreadyAtMaximumOf_Tk0_, MaxRows), MsgBoxStyle.Exclamation);
+				modProjectGlobals.TransformerInterface.OnMsgBox(string.Format(TerminalSupportSoftwareResources.Properties.Resources.NoZonesCanBeAddedAlreadyAtMaximumOf_Tk0_, MaxRows), MsgBoxStyle.Exclamation);
 				return false;
 			}
 			return true;
@@ -325,7 +324,7 @@ namespace UI {
 
 		public Boolean ValidateAddColumn() {
 			if ((this._dataGridView.ColumnCount - 1) >= MaxColumns) {
-				modProjectGlobals.TransformerInterface.OnMsgBox(string.Format(Properties.Resources.NoWorkgroupsCanBeAddedAlreadyAtMaximumOf_Tk0_, MaxColumns), MsgBoxStyle.Exclamation);
+				modProjectGlobals.TransformerInterface.OnMsgBox(string.Format(TerminalSupportSoftwareResources.Properties.Resources.NoWorkgroupsCanBeAddedAlreadyAtMaximumOf_Tk0_, MaxColumns), MsgBoxStyle.Exclamation);
 				return false;
 			}
 			return true;
@@ -552,11 +551,11 @@ namespace UI {
 					// The user is asked only when something will be removed. Growing the matrix
 					// needs no confirmation.
 					if (rowDiff < 0 & colDiff < 0) {
-						msg = string.Format(Properties.Resources.ActionWillRemove_Tk0_ZonesAnd_Tk1_WorkGroupsQuery, Math.Abs(rowDiff), Math.Abs(colDiff));
+						msg = string.Format(TerminalSupportSoftwareResources.Properties.Resources.ActionWillRemove_Tk0_ZonesAnd_Tk1_WorkGroupsQuery, Math.Abs(rowDiff), Math.Abs(colDiff));
 					} else if (rowDiff < 0) {
-						msg = string.Format(Properties.Resources.ActionWillRemove_Tk0_ZonesQuery, Math.Abs(rowDiff));
+						msg = string.Format(TerminalSupportSoftwareResources.Properties.Resources.ActionWillRemove_Tk0_ZonesQuery, Math.Abs(rowDiff));
 					} else if (colDiff < 0) {
-						msg = string.Format(Properties.Resources.ActionWillRemove_Tk0_WorkgroupsQuery, Math.Abs(colDiff));
+						msg = string.Format(TerminalSupportSoftwareResources.Properties.Resources.ActionWillRemove_Tk0_WorkgroupsQuery, Math.Abs(colDiff));
 					}
 
 					if (!string.IsNullOrEmpty(msg)) {
@@ -755,7 +754,7 @@ namespace UI {
 			for (var row = selectedRows.First(); row <= selectedRows.Last(); row++) {
 				for (var col = selectedColumns.First(); col <= selectedColumns.Last(); col++) {
 					if (!this._dataGridView.Rows[row].Cells[col].Selected) {
-						modProjectGlobals.TransformerInterface.OnMsgBox(Properties.Resources.CommandCannotBeUsedOnMultipleSelections, MsgBoxStyle.Exclamation);
+						modProjectGlobals.TransformerInterface.OnMsgBox(TerminalSupportSoftwareResources.Properties.Resources.CommandCannotBeUsedOnMultipleSelections, MsgBoxStyle.Exclamation);
 						return;
 					}
 				}
@@ -821,7 +820,7 @@ namespace UI {
 
 			// Check whether any part of the paste data will end up outside of the grid...
 			if (row + cells.GetLength(0) > this._dataGridView.RowCount || column + cells.GetLength(1) > this._dataGridView.ColumnCount) {
-				modProjectGlobals.TransformerInterface.OnMsgBox(Properties.Resources.CannotPasteDataWillNotFitInMatrix, MsgBoxStyle.Exclamation);
+				modProjectGlobals.TransformerInterface.OnMsgBox(TerminalSupportSoftwareResources.Properties.Resources.CannotPasteDataWillNotFitInMatrix, MsgBoxStyle.Exclamation);
 
 				return;
 			}
@@ -888,7 +887,7 @@ namespace UI {
 				first = true;
 				for (var col = selectedColumns.First(); col <= selectedColumns.Last(); col++) {
 					if (!this._dataGridView.Rows[row].Cells[col].Selected) {
-						modProjectGlobals.TransformerInterface.OnMsgBox(Properties.Resources.CommandCannotBeUsedOnMultipleSelections, MsgBoxStyle.Exclamation);
+						modProjectGlobals.TransformerInterface.OnMsgBox(TerminalSupportSoftwareResources.Properties.Resources.CommandCannotBeUsedOnMultipleSelections, MsgBoxStyle.Exclamation);
 						return string.Empty;
 					}
 
@@ -1026,7 +1025,7 @@ namespace UI {
 			return from record in Enumerable.Range(1, modProjectGlobals.TransformerInterface.GetRecordCountByUIID("DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_ZONE_NAME"))
 					 select new { assignmentRecord = record, description = this._dmrPasteSupport.GetAssignmentDescription(record) }
 					 into c
-					 where c.description.ContainsIgnoreCase(text)
+					 where CommonGlobals.ContainsIgnoreCase(c.description, text)
 					 select new { c, zoneName = Convert.ToString(modProjectGlobals.TransformerInterface.GetValueByUIID("DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_ZONE_NAME", c.assignmentRecord)) }
 					 into c
 					 select new { c, workgroupName = Convert.ToString(modProjectGlobals.TransformerInterface.GetValueByUIID("DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_WORKGROUP_NAME", c.c.assignmentRecord)) }

@@ -18,7 +18,6 @@ namespace UI
     using Garteno.Utilities;
 
     using UI.XpaGrid;
-    using UI.XpaGrid.Extensions;
 
     using XpaCore;
 
@@ -2094,7 +2093,7 @@ namespace UI
                                 currentRow = selectRow;
                             }
 
-                            base.SetSelectedRow(currentRow);
+                            this.SetSelectedRow(currentRow);
                         }
                         else
                         {
@@ -2139,6 +2138,47 @@ namespace UI
         {
             this._fieldsToHide = fields;
             this.PopulateGridDetailsFromFieldString();
+        }
+
+        /// <summary>
+        /// Fields holds one line per field with up to six "|"-separated values; each line becomes a
+        /// GridField of FieldList, and those that HideColumns does not name are the visible ones.
+        /// </summary>
+        public void PopulateGridDetailsFromFieldString()
+        {
+            string fieldString = this._fields;
+
+            // A single-line value is reshaped into lines before the split. The loop needs the
+            // piece count minus one to be a non-zero multiple of 5. For example, with 11 pieces,
+            // "0" and a newline are appended to piece 5, and "0" is appended to piece 10.
+            // Lines end in CR LF in the pages' strings; a lone LF ends one too.
+            if (Strings.InStr(1, fieldString, "\n") == 0)
+            {
+                string[] pieces = CommonGlobals.SplitString(fieldString, "|");
+
+                int i = 5;
+                while (i != pieces.Length - 1)
+                {
+                    pieces[i] = string.Concat(pieces[i], "0", "\n");
+                    i += 5;
+                }
+                pieces[i] = string.Concat(pieces[i], "0");
+                fieldString = string.Join("|", pieces);
+            }
+
+            this.EnableFieldListUpdates(false);
+            this.FieldList.Clear();
+            foreach (var line in CommonGlobals.SplitString(fieldString, "\n"))
+            {
+                var field = new GridField(line.TrimEnd('\r'));
+                field.Hidden = this._fieldsToHide != null && this._fieldsToHide.Contains(field.Uiid);
+                this.FieldList.Add(field);
+            }
+            this.EnableFieldListUpdates(true);
+
+            this.VisibleFields = this.FieldList.Where(f => !f.Hidden).ToArray();
+
+            this.grid.Columns.Clear();
         }
 
         [DebuggerStepThrough()]

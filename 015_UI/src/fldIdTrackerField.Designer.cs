@@ -112,7 +112,7 @@ namespace UI
 			Types.ComboItems comboItems = new Types.ComboItems();
 
 			Types.ComboItems comboBoxItems = GetComboItems();
-			if (comboBoxItems.ContainsKey(newValueString))
+			if (comboBoxItems != null && comboBoxItems.ContainsKey(newValueString))
 				comboItems.Insert(0, newValueString, comboBoxItems.GetValue(newValueString));
 			else
 				comboItems.Insert(0, newValueString, newValueString);

@@ -214,6 +214,12 @@ namespace UI
                         sldSelector.TickFrequency = 1;
                     }
                 }
+                // The new range takes the slider's value into it, as the framework's slider does
+                // on Windows (Mono's leaves it where it was).
+                if (sldSelector.Value < sldSelector.Minimum)
+                {
+                    sldSelector.Value = sldSelector.Minimum;
+                }
                 // Clamps the current position into the new count. Reading Position returns the
                 // slider value, which the new range may already have adjusted.
                 Position = Position <= _numberRecords ? Position : _numberRecords;
@@ -388,7 +394,7 @@ namespace UI
         }
         //implement Inavigator interface
         [Browsable(false), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)]
-        int Inavigator.Position
+        int Transformer.Inavigator.Position
         {
             get
             {

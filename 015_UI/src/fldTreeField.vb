@@ -108,20 +108,20 @@ Friend Class fldTreeField
     Private Sub cmdDeselectAll_Click() Handles cmdDeselectAll.Click
         ' Silent mode covers the whole bulk change and is then set to False, not restored to its
         ' prior value.
-        frmMain.SilentMode = True
+        modProjectGlobals.frmMain.SilentMode = True
         SetAllItemsState(False)
-        frmMain.SilentMode = False
+        modProjectGlobals.frmMain.SilentMode = False
     End Sub
     Private Sub cmdSelectAll_Click() Handles cmdSelectAll.Click
-        frmMain.SilentMode = True
+        modProjectGlobals.frmMain.SilentMode = True
         SetAllItemsState(True)
-        frmMain.SilentMode = False
+        modProjectGlobals.frmMain.SilentMode = False
     End Sub
-    Friend Overrides Function Ifield_GetEnabled() As Boolean
+    Public Overrides Function GetEnabled() As Boolean
         Return TreeView1.Enabled
     End Function
 
-    Friend Overrides Function Ifield_GetName() As String
+    Public Overrides Function GetName() As String
         Return String.Empty
     End Function
 
@@ -129,18 +129,18 @@ Friend Class fldTreeField
     ''' Tag holds the record number. With no selection this returns 1, the record ReadNodes starts
     ''' from by default.
     ''' </summary>
-    Friend Overrides Function Ifield_GetRecordNr() As Integer
+    Public Overrides Function GetRecordNr() As Integer
         If Not TreeView1.SelectedNode Is Nothing Then
             Return TreeView1.SelectedNode.Tag
         End If
         Return 1
     End Function
 
-    Friend Overrides Function Ifield_GetUIID() As String
+    Public Overrides Function GetUIID() As String
         Return mstrCheckBoxUiid
     End Function
 
-    Friend Overrides Function Ifield_GetValue() As Object
+    Public Overrides Function GetValue() As Object
         Return Convert.ToInt32(GetSelectedNode().Checked)
     End Function
     ''' <summary>
@@ -153,11 +153,11 @@ Friend Class fldTreeField
 
         Return TreeView1.TopNode
     End Function
-    Friend Overrides Function Ifield_GetVisible() As Boolean
+    Public Overrides Function GetVisible() As Boolean
         Return TreeView1.Visible
     End Function
 
-    Friend Overrides Sub Ifield_SetDisabled()
+    Public Overrides Sub SetDisabled()
         With TreeView1
             .Visible = True
             .Enabled = False
@@ -165,7 +165,7 @@ Friend Class fldTreeField
         TabStop = False
     End Sub
 
-    Friend Overrides Sub Ifield_SetEnabled()
+    Public Overrides Sub SetEnabled()
         With TreeView1
             .Visible = True
             .Enabled = True
@@ -173,7 +173,7 @@ Friend Class fldTreeField
         TabStop = True
     End Sub
 
-    Friend Overrides Sub Ifield_SetFocus()
+    Public Overrides Sub SetFocus()
         With TreeView1
             If .Visible And .Enabled Then
                 .Focus()
@@ -181,7 +181,7 @@ Friend Class fldTreeField
         End With
     End Sub
 
-    Friend Overrides Sub Ifield_SetInvisible()
+    Public Overrides Sub SetInvisible()
         With TreeView1
             .Visible = False
             .Enabled = False
@@ -189,17 +189,17 @@ Friend Class fldTreeField
         TabStop = False
     End Sub
 
-    Friend Overrides Sub Ifield_SetName(ByRef Name As String)
+    Public Overrides Sub SetName(ByVal newName As String)
     End Sub
 
-    Friend Overrides Sub Ifield_SetRecordNumber(ByRef lngNewRecordNumber As Integer)
+    Public Overrides Sub SetRecordNumber(ByVal newRecordNumber As Integer)
     End Sub
 
-    Friend Overrides Sub Ifield_SetUIID(ByRef UIID As String)
+    Public Overrides Sub SetUIID(ByVal uiid As String)
 
     End Sub
 
-    Friend Overrides Sub Ifield_SetValue(ByRef Value As Object)
+    Public Overrides Sub SetValue(ByVal Value As Object)
         Dim newCheck As Boolean = Convert.ToBoolean(Value)
         Dim tempCheck As Boolean = TreeView1.SelectedNode.Checked
         Me.InvokeIfRequired(Sub() TreeView1.SelectedNode.Checked = newCheck)
@@ -209,8 +209,8 @@ Friend Class fldTreeField
         CascadeToggle(TreeView1.SelectedNode, tempCheck)
     End Sub
 
-    Friend Overrides Sub Ifield_UIIDNotFound()
-        MyBase.Ifield_UIIDNotFound()
+    Public Overrides Sub UIIDNotFound()
+        MyBase.UIIDNotFound()
     End Sub
 
 #End Region
@@ -225,6 +225,7 @@ Friend Class fldTreeField
 
     Private Sub LoadTree() Implements Itree.LoadTree
         TreeView1.Nodes.Clear()
+        _allNodes.Clear()
 
         TreeView1.Enabled = False
         ReadNodes()
@@ -335,13 +336,13 @@ Friend Class fldTreeField
             End If
         Next
 
-        ' After the children are processed, the parent's record is recomputed: ED_NO if every
-        ' child is unchecked, otherwise ED_YES.
+        ' After the children are processed, the parent's record is recomputed: DSDBM_DISABLED if every
+        ' child is unchecked, otherwise DSDBM_ENABLED.
         If node.Nodes.Count Then
             If AllChildrenAreUnChecked(node) Then
-                TransformerInterface.SetValueByUIID(mstrCheckBoxUiid, dsdbm_enable_t.ED_NO, CInt(node.Tag), False, False, True)
+                TransformerInterface.SetValueByUIID(mstrCheckBoxUiid, dsdbm_enable_t.DSDBM_DISABLED, CInt(node.Tag), False, False, True)
             Else
-                TransformerInterface.SetValueByUIID(mstrCheckBoxUiid, dsdbm_enable_t.ED_YES, CInt(node.Tag), False, False, True)
+                TransformerInterface.SetValueByUIID(mstrCheckBoxUiid, dsdbm_enable_t.DSDBM_ENABLED, CInt(node.Tag), False, False, True)
             End If
         End If
     End Sub
@@ -351,11 +352,11 @@ Friend Class fldTreeField
         Dim boolState As Boolean
 
         If args.Action = TreeViewAction.ByKeyboard Or args.Action = TreeViewAction.ByMouse Then
-            blnSilentMode = frmMain.SilentMode
+            blnSilentMode = modProjectGlobals.frmMain.SilentMode
             ' For a node with children, silent mode is set and each validation prompt is collected
             ' by ValidationMessageHandler instead of being shown one by one.
             If args.Node.Nodes.Count Then
-                frmMain.SilentMode = True
+                modProjectGlobals.frmMain.SilentMode = True
             End If
             _childValMessages.Clear()
             AddHandler TransformerInterface.MsgBox, AddressOf ValidationMessageHandler
@@ -378,7 +379,7 @@ Friend Class fldTreeField
             RemoveHandler TransformerInterface.MsgBox, AddressOf ValidationMessageHandler
 
             If args.Node.Nodes.Count Then
-                frmMain.SilentMode = blnSilentMode
+                modProjectGlobals.frmMain.SilentMode = blnSilentMode
                 Dim message = TerminalSupportSoftwareResources.Properties.Resources.CouldNotChangeStateOfThisItemDueToChildrensValidations
                 ' The set drops duplicates, so three children failing with the same prompt count
                 ' as one message and that prompt is shown verbatim. Two or more distinct prompts
@@ -401,12 +402,12 @@ Friend Class fldTreeField
     ''' </summary>
     Private Sub CascadeToggle(ByVal node As TreeNode, ByVal initialState As Boolean)
         Dim targetState As dsdbm_enable_t
-        targetState = If(node.Checked, dsdbm_enable_t.ED_YES, dsdbm_enable_t.ED_NO)
+        targetState = If(node.Checked, dsdbm_enable_t.DSDBM_ENABLED, dsdbm_enable_t.DSDBM_DISABLED)
 
         SetChildItemState(node, targetState)
         If initialState <> node.Checked Then
             If node.Checked Then
-                SetParentItemState(node, dsdbm_enable_t.ED_YES)
+                SetParentItemState(node, dsdbm_enable_t.DSDBM_ENABLED)
             Else
                 UncheckUneededAncestors(node)
             End If
@@ -424,7 +425,7 @@ Friend Class fldTreeField
         While Not currentNode Is Nothing
             If AllChildrenAreUnChecked(currentNode) Then
                 'uncheck node
-                If TransformerInterface.SetValueByUIID(mstrCheckBoxUiid, dsdbm_enable_t.ED_NO, CInt(currentNode.Tag), False, False, True) Then
+                If TransformerInterface.SetValueByUIID(mstrCheckBoxUiid, dsdbm_enable_t.DSDBM_DISABLED, CInt(currentNode.Tag), False, False, True) Then
                     currentNode.Checked = False
                 End If
                 currentNode = currentNode.Parent
@@ -441,7 +442,7 @@ Friend Class fldTreeField
         Dim oParent As TreeNode = node.Parent
         While Not oParent Is Nothing
             If TransformerInterface.SetValueByUIID(mstrCheckBoxUiid, checked, CInt(oParent.Tag), False, False, True) Then
-                oParent.Checked = (checked = dsdbm_enable_t.ED_YES)
+                oParent.Checked = (checked = dsdbm_enable_t.DSDBM_ENABLED)
             End If
             oParent = oParent.Parent
 
@@ -490,7 +491,7 @@ Friend Class fldTreeField
             newChild = TreeView1.Nodes.Add(strNodeKey, strLabel)
         End If
 
-        ' Each record number may appear once. Dictionary.Add throws ArgumentException on a repeat.
+        ' Each record number may appear once in a tree. Dictionary.Add throws ArgumentException on a repeat.
         _allNodes.Add(lngRec, newChild)
         newChild.Tag = lngRec
         newChild.Checked = checked
@@ -505,7 +506,7 @@ Friend Class fldTreeField
     ''' </summary>
     Private Sub SetAllItemsState(ByVal enabled As Boolean)
         Dim state As dsdbm_enable_t
-        state = If(enabled, dsdbm_enable_t.ED_YES, dsdbm_enable_t.ED_NO)
+        state = If(enabled, dsdbm_enable_t.DSDBM_ENABLED, dsdbm_enable_t.DSDBM_DISABLED)
 
         Dim oNode As TreeNode
         For Each oNode In TreeView1.Nodes
@@ -517,7 +518,7 @@ Friend Class fldTreeField
     End Sub
 #End Region
 
-    ReadOnly Property ProcessChildren() As Boolean
+    ReadOnly Property ProcessChildren() As Boolean Implements IXMLReportable.ProcessChildren
         Get
             Return False
         End Get
@@ -526,7 +527,7 @@ Friend Class fldTreeField
     Public Function ToXml(ByVal serializer As FormToXml, ByVal parentNode As System.Xml.XmlNode, ByVal currentNavigatorStream As Integer, ByVal forcePrint As Boolean) As System.Xml.XmlNode Implements IXMLReportable.ToXml
 
         ' For another navigator stream nothing is added and the parent is returned unchanged.
-        If currentNavigatorStream <> Me.Ifield_GetNavigatorStream Then
+        If currentNavigatorStream <> Me.GetNavigatorStream Then
             Return parentNode
         End If
 

@@ -12,8 +12,6 @@ using Garteno.VoiceAnnunciation;
 using TerminalSupportSoftwareResources.Properties;
 using Types;
 using XpaCore;
-using Transformer.WF.ProjectUI;
-using Transformer.WF;
 using System.Globalization;
 using Settings = UI.Properties.Settings;
 

@@ -221,14 +221,14 @@ namespace UI
             string strCurrentEnabler = string.Empty;
             using (Form frmForm = new Form() )
             {
-                Assembly thisExe = Assembly.GetExecutingAssembly();
+                Assembly thisExe = Assembly.GetEntryAssembly();
                 string moduleName = Path.GetFileNameWithoutExtension(thisExe.ManifestModule.ToString());
                 string typeName = currentUserControl.Key;
                 UserLog.LogInfo("Printing '{0}'.", currentUserControl.Value);
 
-                // The type is resolved by name from the tree node's Name, prefixed with this
-                // assembly's module name; a node whose Name does not match a UserControl type in
-                // this assembly yields null.
+                // The type is resolved by name from the tree node's Name, prefixed with the program's
+                // module name (the pages stand in the program, UI.exe); a node whose Name does not match a UserControl type in
+                // it yields null.
                 using (UserControl uControl = thisExe.CreateInstance(moduleName + "." + typeName) as UserControl)
                 {
                     if (uControl == null)

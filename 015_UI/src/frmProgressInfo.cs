@@ -10,6 +10,7 @@ using Garteno.Utilities;
 using Transformer;
 using Types;
 using XpaCore;
+using dsdbm_items_main = XpaCore.dsdbm_items_main;
 
 namespace UI {
     public partial class frmProgressInfo {

@@ -7,7 +7,6 @@ using System.Linq;
 using System.Windows.Forms;
 using Microsoft.VisualBasic;
 using Microsoft.VisualBasic.CompilerServices;
-using Garteno.Utilities.TypeConversion;
 using Types;
 
 // ReSharper disable once CheckNamespace

@@ -79,6 +79,34 @@ namespace UI
             // StartupPath.
             return Path.Combine(Application.StartupPath, strHelpFile);
         }
+
+        /// <summary>
+        /// The tier names, as the manifest's tiers table gives them (an underscore there is a space).
+        /// </summary>
+        private static class Constants
+        {
+            public const string cTM8100 = "TM8100";
+            public const string cTM8200 = "TM8200";
+            public const string cTM9000 = "TM9000";
+            public const string cTP9000 = "TP9000";
+            public const string cTM9300 = "TM9300";
+            public const string cTP9300 = "TP9300";
+            public const string cTM9400 = "TM9400";
+            public const string cTP9400 = "TP9400";
+            public const string cTM9480 = "TM9480";
+            public const string cTP9480 = "TP9480";
+            public const string cTPA = CommonConstants.cCAL_TPA;
+            public const string cTMASTD = CommonConstants.cCAL_TMA_STD;
+            public const string cTMAHP = CommonConstants.cCAL_TMA_HP;
+            public const string cTMATB = CommonConstants.cCAL_TMA_TB;
+            public const string cTMAHPTB = CommonConstants.cCAL_TMA_HP_TB;
+            public const string cTMB = CommonConstants.cCAL_TMB;
+            public const string cTPD = CommonConstants.cCAL_TPD;
+            public const string cTMBHP = CommonConstants.cCAL_TMB_HP;
+            public const string cTMBTB = CommonConstants.cCAL_TMB_TB;
+            public const string cTPDIS01 = CommonConstants.cCAL_TPD_IS_01;
+            public const string cTPDIS02 = CommonConstants.cCAL_TPD_IS_02;
+        }
     }
     
 }

@@ -8,7 +8,7 @@ using System.Diagnostics.CodeAnalysis;
 namespace UI
 {
     [global::Microsoft.VisualBasic.CompilerServices.DesignerGenerated()]
-    class usrctl16WaySelector : global::XpaCore.XPAUserControlBase
+    class usrctl16WaySelector : UI.XPAUserControlBase
     {
 
         //UserControl overrides dispose to clean up the component list.

@@ -1,14 +1,11 @@
-using DataLayer;
-using DataLayerSupport;
 using System.Data;
 using System.Drawing;
 using System.Diagnostics;
 using System.Text;
 using System.Windows.Forms;
-using Garteno.Transformer;
+using Transformer;
 using Garteno.Utilities;
 using Garteno.DataSchema;
-using UiSupport;
 
 namespace UI
 {

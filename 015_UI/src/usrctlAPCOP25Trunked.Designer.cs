@@ -1,11 +1,10 @@
 using System;
-using Garteno.DataSchema.UI;
 using System.Text;
 
 namespace UI
 {
 	[global::Microsoft.VisualBasic.CompilerServices.DesignerGenerated()]
-	class usrctlAPCOP25Trunked : Garteno.XpaPublicInterface.XPAUserControlBase
+	class usrctlAPCOP25Trunked : UI.XPAUserControlBase
 	{
 		[global::System.Diagnostics.DebuggerNonUserCode()]
 		public usrctlAPCOP25Trunked()

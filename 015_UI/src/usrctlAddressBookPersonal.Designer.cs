@@ -14,7 +14,7 @@ namespace UI
 
         private void usrctlAddressBookPersonal_Load(object sender, System.EventArgs e)
         {
-            int numRecords = modProjectGlobals.TransformerInterface.GetRecordCountByItem(Garteno.DataSchema.dsdbm_items_main.dsdbm_AddressBookPersonalEntryName_c);
+            int numRecords = modProjectGlobals.TransformerInterface.GetRecordCountByItem(Garteno.DataSchema.dsdbm_items_main.DSDBM_ADDRESS_BOOK_PERSONAL);
             int totalConfigured = 0;
             for (int currRecord = 1; currRecord <= numRecords; currRecord++)
             {
@@ -29,7 +29,9 @@ namespace UI
 
         private void cmdProgram_Click(object sender, System.EventArgs e)
         {
-            if (modProjectGlobals.TransformerInterface.OnMsgBox(global::TerminalSupportSoftwareResources.Properties.Resources.PersonalAddressBookProgramConfirm, Microsoft.VisualBasic.MsgBoxStyle.YesNo | Microsoft.VisualBasic.MsgBoxStyle.Information) == Microsoft.VisualBasic.MsgBoxResult.Yes)
+            Microsoft.VisualBasic.MsgBoxResult answer = 0;
+            modProjectGlobals.TransformerInterface.OnMsgBox(global::TerminalSupportSoftwareResources.Properties.Resources.PersonalAddressBookProgramConfirm, Microsoft.VisualBasic.MsgBoxStyle.YesNo | Microsoft.VisualBasic.MsgBoxStyle.Information, ref answer);
+            if (answer == Microsoft.VisualBasic.MsgBoxResult.Yes)
             {
                 modProjectGlobals.frmMain.StartProgressDialog(eInterrogationType.eProgramPersonalAddressBook);
             }

@@ -4,7 +4,7 @@ namespace UI
     ///Converted User Control
     ///</summary>
     [global::Microsoft.VisualBasic.CompilerServices.DesignerGenerated()]
-    internal class usrctlCchListsAPCO : global::XpaCore.XPAUserControlBase
+    internal class usrctlCchListsAPCO : UI.XPAUserControlBase
     {
         
         private global::System.ComponentModel.IContainer components;

@@ -2,7 +2,6 @@ using System.Windows.Forms;
 using System.Drawing;
 using System.Diagnostics;
 using Garteno.XpaPublicInterface;
-using Garteno.Utilities.ExceptionHandling;
 using Garteno.VoiceAnnunciation;
 using System;
 using System.Text;

@@ -78,7 +78,7 @@ namespace UI
             this.fldPageNavigator1.GuideUIID = "SignalSystemId_t9k";
             this.fldPageNavigator1.NumberRecords = 0;
             this.fldPageNavigator1.Name = "fldPageNavigator1";
-            this.fldPageNavigator1.NavigatorStream = attNavigatorStreamEnum.NorthAmerica;
+            this.fldPageNavigator1.NavigatorStream = 1;
             this.fldPageNavigator1.Position = 0;
             this.fldPageNavigator1.PositionStorageUIID = "CurrentSelcallNumber";
             this.fldPageNavigator1.SubNavigator = "";

@@ -1,7 +1,5 @@
 using System.Drawing;
 using System.Windows.Forms;
-using Garteno.XpaUtilities.TSSConstants;
-using Garteno.XpaUtilities.XPA.UIComponents;
 namespace UI
 {
 	[global::Microsoft.VisualBasic.CompilerServices.DesignerGenerated]

@@ -1,6 +1,4 @@
 using System.Windows.Forms;
-using Garteno.XpaUtilities.TSSConstants;
-using Garteno.XpaUtilities.XPA.UIComponents;
 namespace UI
 {
 	[global::Microsoft.VisualBasic.CompilerServices.DesignerGenerated]

@@ -1,7 +1,7 @@
 namespace UI
 {
     [global::Microsoft.VisualBasic.CompilerServices.DesignerGenerated()]
-    class usrctlDMRRadioUnitID : XpaCore.XPAUserControlBase
+    class usrctlDMRRadioUnitID : UI.XPAUserControlBase
     {
         public usrctlDMRRadioUnitID()
         {
@@ -42,45 +42,45 @@ namespace UI
                 private void InitializeComponent()
                 {
                     System.ComponentModel.ComponentResourceManager resources = new System.ComponentModel.ComponentResourceManager(typeof(usrctlDMRRadioUnitID));
-                    this.fldFrame1 = new Garteno.TransformV2.WinformControls.fldFrame();
-                    this.fldGridField1 = new Garteno.TransformV2.WinformControls.fldGridField();
-                    this.fldPageNavigator1 = new Garteno.TransformV2.WinformControls.fldPageNavigator();
-                    this.Frame4 = new Garteno.TransformV2.WinformControls.fldFrame();
-                    this.DSDBM_MPT_INDIVIDUAL_CALL_MAX_UI = new Garteno.TransformV2.WinformControls.fldTextField();
-                    this.DSDBM_MPT_INDIVIDUAL_CALL_MIN_UI = new Garteno.TransformV2.WinformControls.fldTextField();
-                    this.DSDBM_MPT_GROUP_CALL_MIN_UI = new Garteno.TransformV2.WinformControls.fldTextField();
-                    this.DSDBM_MPT_GROUP_CALL_MAX_UI = new Garteno.TransformV2.WinformControls.fldTextField();
+                    this.fldFrame1 = new UI.fldFrame();
+                    this.fldGridField1 = new UI.fldGridField();
+                    this.fldPageNavigator1 = new UI.fldPageNavigator();
+                    this.Frame4 = new UI.fldFrame();
+                    this.DSDBM_MPT_INDIVIDUAL_CALL_MAX_UI = new UI.fldTextField();
+                    this.DSDBM_MPT_INDIVIDUAL_CALL_MIN_UI = new UI.fldTextField();
+                    this.DSDBM_MPT_GROUP_CALL_MIN_UI = new UI.fldTextField();
+                    this.DSDBM_MPT_GROUP_CALL_MAX_UI = new UI.fldTextField();
                     this.TabControl1 = new System.Windows.Forms.TabControl();
                     this.TabPage1 = new System.Windows.Forms.TabPage();
                     this.TableLayoutPanel2 = new System.Windows.Forms.TableLayoutPanel();
                     this.SubscriptionOptions = new System.Windows.Forms.GroupBox();
-                    this.DSDBM_MPT_HOMEGROUP_TOGGLE_LEAVES_CURRENT_GROUP_SUBSCRIBED = new Garteno.TransformV2.WinformControls.fldCheckboxField();
-                    this.DSDBM_MPT_USER_GROUP_OVERRIDE = new Garteno.TransformV2.WinformControls.fldCheckboxField();
-                    this.FldCheckboxField1 = new Garteno.TransformV2.WinformControls.fldCheckboxField();
-                    this.DSDBM_MPT_HOMEZONE_TYPE_USER_SELECTABLE = new Garteno.TransformV2.WinformControls.fldCheckboxField();
-                    this.DSDBM_MPT_SUBSCRIBE_NEW_ENTRIES = new Garteno.TransformV2.WinformControls.fldCheckboxField();
-                    this.DSDBM_MPT_USER_GROUP_EDIT = new Garteno.TransformV2.WinformControls.fldCheckboxField();
-                    this.Frame1 = new Garteno.TransformV2.WinformControls.fldFrame();
+                    this.DSDBM_MPT_HOMEGROUP_TOGGLE_LEAVES_CURRENT_GROUP_SUBSCRIBED = new UI.fldCheckboxField();
+                    this.DSDBM_MPT_USER_GROUP_OVERRIDE = new UI.fldCheckboxField();
+                    this.FldCheckboxField1 = new UI.fldCheckboxField();
+                    this.DSDBM_MPT_HOMEZONE_TYPE_USER_SELECTABLE = new UI.fldCheckboxField();
+                    this.DSDBM_MPT_SUBSCRIBE_NEW_ENTRIES = new UI.fldCheckboxField();
+                    this.DSDBM_MPT_USER_GROUP_EDIT = new UI.fldCheckboxField();
+                    this.Frame1 = new UI.fldFrame();
                     this.TableLayoutPanel1 = new System.Windows.Forms.TableLayoutPanel();
-                    this.txtANNuid = new Garteno.TransformV2.WinformControls.fldTextField();
-                    this.txtANNFleet = new Garteno.TransformV2.WinformControls.fldTextField();
-                    this.txtANNPrefix = new Garteno.TransformV2.WinformControls.fldTextField();
-                    this.DSDBM_MPT_ALIAS = new Garteno.TransformV2.WinformControls.fldTextField();
-                    this.DSDBM_MPT_RADIO_ALIAS_USER_CONFIGURABLE = new Garteno.TransformV2.WinformControls.fldCheckboxField();
-                    this.txtANNLead = new Garteno.TransformV2.WinformControls.fldTextField();
-                    this.DSDBM_MPT_RADIO_UNIT_ID_UI = new Garteno.TransformV2.WinformControls.fldTextField();
+                    this.txtANNuid = new UI.fldTextField();
+                    this.txtANNFleet = new UI.fldTextField();
+                    this.txtANNPrefix = new UI.fldTextField();
+                    this.DSDBM_MPT_ALIAS = new UI.fldTextField();
+                    this.DSDBM_MPT_RADIO_ALIAS_USER_CONFIGURABLE = new UI.fldCheckboxField();
+                    this.txtANNLead = new UI.fldTextField();
+                    this.DSDBM_MPT_RADIO_UNIT_ID_UI = new UI.fldTextField();
                     this.TabPage2 = new System.Windows.Forms.TabPage();
                     this.Home = new System.Windows.Forms.GroupBox();
-                    this.DSDBM_DMR_HOME_GROUP_SUBSCRIBED = new Garteno.TransformV2.WinformControls.fldComboField();
-                    this.DSDBM_DMR_HOME_WORKGROUP_NAME = new Garteno.TransformV2.WinformControls.fldIdTrackerFieldLegacy();
-                    this.DSDBM_DMR_HOME_ZONE_NAME = new Garteno.TransformV2.WinformControls.fldIdTrackerFieldLegacy();
+                    this.DSDBM_DMR_HOME_GROUP_SUBSCRIBED = new UI.fldComboField();
+                    this.DSDBM_DMR_HOME_WORKGROUP_NAME = new UI.fldIdTrackerFieldLegacy();
+                    this.DSDBM_DMR_HOME_ZONE_NAME = new UI.fldIdTrackerFieldLegacy();
                     this.Startup = new System.Windows.Forms.GroupBox();
-                    this.DSDBM_DMR_STARTUP_GROUP_SUBSCRIBED = new Garteno.TransformV2.WinformControls.fldComboField();
-                    this.DSDBM_DMR_STARTUP_WORKGROUP_NAME = new Garteno.TransformV2.WinformControls.fldIdTrackerFieldLegacy();
-                    this.DSDBM_DMR_STARTUP_ZONE_NAME = new Garteno.TransformV2.WinformControls.fldIdTrackerFieldLegacy();
-                    this.FldGridField2 = new Garteno.TransformV2.WinformControls.fldGridField();
+                    this.DSDBM_DMR_STARTUP_GROUP_SUBSCRIBED = new UI.fldComboField();
+                    this.DSDBM_DMR_STARTUP_WORKGROUP_NAME = new UI.fldIdTrackerFieldLegacy();
+                    this.DSDBM_DMR_STARTUP_ZONE_NAME = new UI.fldIdTrackerFieldLegacy();
+                    this.FldGridField2 = new UI.fldGridField();
                     this.TabPage3 = new System.Windows.Forms.TabPage();
-                    this.grdGroupMembership = new Garteno.TransformV2.WinformControls.fldGridField();
+                    this.grdGroupMembership = new UI.fldGridField();
                     this.fldFrame1.SuspendLayout();
                     this.Frame4.SuspendLayout();
                     this.TabControl1.SuspendLayout();
@@ -533,45 +533,45 @@ namespace UI
                 }
                 #endregion
 
-        private Garteno.TransformV2.WinformControls.fldFrame fldFrame1;
-        private Garteno.TransformV2.WinformControls.fldGridField fldGridField1;
-        private Garteno.TransformV2.WinformControls.fldPageNavigator fldPageNavigator1;
-        private Garteno.TransformV2.WinformControls.fldFrame Frame4;
-        private Garteno.TransformV2.WinformControls.fldTextField DSDBM_MPT_INDIVIDUAL_CALL_MAX_UI;
-        private Garteno.TransformV2.WinformControls.fldTextField DSDBM_MPT_INDIVIDUAL_CALL_MIN_UI;
-        private Garteno.TransformV2.WinformControls.fldTextField DSDBM_MPT_GROUP_CALL_MIN_UI;
-        private Garteno.TransformV2.WinformControls.fldTextField DSDBM_MPT_GROUP_CALL_MAX_UI;
-        private Garteno.TransformV2.WinformControls.fldFrame Frame1;
-        private Garteno.TransformV2.WinformControls.fldTextField txtANNPrefix;
-        private Garteno.TransformV2.WinformControls.fldTextField DSDBM_MPT_RADIO_UNIT_ID_UI;
-        private Garteno.TransformV2.WinformControls.fldTextField txtANNLead;
-        private Garteno.TransformV2.WinformControls.fldTextField txtANNFleet;
-        private Garteno.TransformV2.WinformControls.fldTextField txtANNuid;
+        private UI.fldFrame fldFrame1;
+        private UI.fldGridField fldGridField1;
+        private UI.fldPageNavigator fldPageNavigator1;
+        private UI.fldFrame Frame4;
+        private UI.fldTextField DSDBM_MPT_INDIVIDUAL_CALL_MAX_UI;
+        private UI.fldTextField DSDBM_MPT_INDIVIDUAL_CALL_MIN_UI;
+        private UI.fldTextField DSDBM_MPT_GROUP_CALL_MIN_UI;
+        private UI.fldTextField DSDBM_MPT_GROUP_CALL_MAX_UI;
+        private UI.fldFrame Frame1;
+        private UI.fldTextField txtANNPrefix;
+        private UI.fldTextField DSDBM_MPT_RADIO_UNIT_ID_UI;
+        private UI.fldTextField txtANNLead;
+        private UI.fldTextField txtANNFleet;
+        private UI.fldTextField txtANNuid;
         internal System.Windows.Forms.TabControl TabControl1;
         internal System.Windows.Forms.TabPage TabPage1;
-        private Garteno.TransformV2.WinformControls.fldCheckboxField FldCheckboxField1;
+        private UI.fldCheckboxField FldCheckboxField1;
         internal System.Windows.Forms.TabPage TabPage2;
-        private Garteno.TransformV2.WinformControls.fldCheckboxField DSDBM_MPT_HOMEZONE_TYPE_USER_SELECTABLE;
-        private Garteno.TransformV2.WinformControls.fldCheckboxField DSDBM_MPT_SUBSCRIBE_NEW_ENTRIES;
-        private Garteno.TransformV2.WinformControls.fldCheckboxField DSDBM_MPT_USER_GROUP_EDIT;
+        private UI.fldCheckboxField DSDBM_MPT_HOMEZONE_TYPE_USER_SELECTABLE;
+        private UI.fldCheckboxField DSDBM_MPT_SUBSCRIBE_NEW_ENTRIES;
+        private UI.fldCheckboxField DSDBM_MPT_USER_GROUP_EDIT;
         internal System.Windows.Forms.GroupBox SubscriptionOptions;
-        private Garteno.TransformV2.WinformControls.fldGridField FldGridField2;
+        private UI.fldGridField FldGridField2;
         internal System.Windows.Forms.TabPage TabPage3;
-        private Garteno.TransformV2.WinformControls.fldGridField grdGroupMembership;
+        private UI.fldGridField grdGroupMembership;
         internal System.Windows.Forms.GroupBox Home;
-        internal Garteno.TransformV2.WinformControls.fldIdTrackerFieldLegacy DSDBM_DMR_HOME_WORKGROUP_NAME;
-        internal Garteno.TransformV2.WinformControls.fldIdTrackerFieldLegacy DSDBM_DMR_HOME_ZONE_NAME;
+        internal UI.fldIdTrackerFieldLegacy DSDBM_DMR_HOME_WORKGROUP_NAME;
+        internal UI.fldIdTrackerFieldLegacy DSDBM_DMR_HOME_ZONE_NAME;
         internal System.Windows.Forms.GroupBox Startup;
-        internal Garteno.TransformV2.WinformControls.fldIdTrackerFieldLegacy DSDBM_DMR_STARTUP_WORKGROUP_NAME;
-        internal Garteno.TransformV2.WinformControls.fldIdTrackerFieldLegacy DSDBM_DMR_STARTUP_ZONE_NAME;
+        internal UI.fldIdTrackerFieldLegacy DSDBM_DMR_STARTUP_WORKGROUP_NAME;
+        internal UI.fldIdTrackerFieldLegacy DSDBM_DMR_STARTUP_ZONE_NAME;
 
-        private Garteno.TransformV2.WinformControls.fldCheckboxField DSDBM_MPT_USER_GROUP_OVERRIDE;
-        internal Garteno.TransformV2.WinformControls.fldComboField DSDBM_DMR_HOME_GROUP_SUBSCRIBED;
-        internal Garteno.TransformV2.WinformControls.fldComboField DSDBM_DMR_STARTUP_GROUP_SUBSCRIBED;
-        private Garteno.TransformV2.WinformControls.fldCheckboxField DSDBM_MPT_HOMEGROUP_TOGGLE_LEAVES_CURRENT_GROUP_SUBSCRIBED;
-        private Garteno.TransformV2.WinformControls.fldTextField DSDBM_MPT_ALIAS;
+        private UI.fldCheckboxField DSDBM_MPT_USER_GROUP_OVERRIDE;
+        internal UI.fldComboField DSDBM_DMR_HOME_GROUP_SUBSCRIBED;
+        internal UI.fldComboField DSDBM_DMR_STARTUP_GROUP_SUBSCRIBED;
+        private UI.fldCheckboxField DSDBM_MPT_HOMEGROUP_TOGGLE_LEAVES_CURRENT_GROUP_SUBSCRIBED;
+        private UI.fldTextField DSDBM_MPT_ALIAS;
         internal System.Windows.Forms.TableLayoutPanel TableLayoutPanel2;
         internal System.Windows.Forms.TableLayoutPanel TableLayoutPanel1;
-        private Garteno.TransformV2.WinformControls.fldCheckboxField DSDBM_MPT_RADIO_ALIAS_USER_CONFIGURABLE;
+        private UI.fldCheckboxField DSDBM_MPT_RADIO_ALIAS_USER_CONFIGURABLE;
     }
 }

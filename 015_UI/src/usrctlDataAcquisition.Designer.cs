@@ -1,8 +1,6 @@
 using System.Data;
 using System.Drawing;
 using System.Windows.Forms;
-using Garteno.XpaUtilities.TSSConstants;
-using Garteno.XpaUtilities.XPA.UIComponents;
 namespace UI
 {
 	[global::Microsoft.VisualBasic.CompilerServices.DesignerGenerated]

@@ -1,6 +1,5 @@
 namespace UI {
     using System;
-    using XpaComponents;
 
     [Microsoft.VisualBasic.CompilerServices.DesignerGenerated()]
     internal partial class usrctlDmrEncryption : XPAUserControlBase

@@ -3,7 +3,6 @@ namespace UI {
     using System.Diagnostics.CodeAnalysis;
     using System.Windows.Forms;
     using Microsoft.VisualBasic;
-    using XpaComponents;
 
     internal partial class usrctlDmrEncryptionKeys : XPAUserControlBase
     {

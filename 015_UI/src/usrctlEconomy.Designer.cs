@@ -6,7 +6,7 @@ using System.Diagnostics.CodeAnalysis;
 namespace UI
 {
     [global::Microsoft.VisualBasic.CompilerServices.DesignerGenerated()]
-    class usrctlEconomy : global::XpaCore.XPAUserControlBase
+    class usrctlEconomy : UI.XPAUserControlBase
     {
 
         //UserControl overrides dispose to clean up the component list.

@@ -15,6 +15,9 @@ Partial Class usrctlKeySettingsTriModePortable
         End Try
     End Sub
 
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
 
     'NOTE: The following procedure is required by the Component Designer
     'It can be modified using the Component Designer.

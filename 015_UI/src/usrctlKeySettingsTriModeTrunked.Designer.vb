@@ -14,6 +14,9 @@ Partial Friend Class usrctlKeySettingsTriModeTrunked
             MyBase.Dispose(disposing)
         End Try
     End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
     Private WithEvents fraFunctionKeys As fldFrame
 
     Private WithEvents FunctionKey6 As fldComboField

@@ -1,7 +1,6 @@
 using System;
 using System.Collections.Generic;
 using System.Text;
-using GartenoSoftware.XmlGenerator.LocationReport;
 using Garteno.Utilities;
 using System.Windows.Forms;
 

@@ -1,4 +1,3 @@
-using CommonEditingControls;
 namespace UI
 {
 	[global::Microsoft.VisualBasic.CompilerServices.DesignerGenerated()]
@@ -72,29 +71,29 @@ namespace UI
 		private void InitializeComponent()
 		{
 			System.ComponentModel.ComponentResourceManager resources = new System.ComponentModel.ComponentResourceManager(typeof(usrctlLocationReportTriggers));
-			this._frameAutoReporting = new CommonEditingControls.fldFrame();
-			this.DSDBM_GPS_AUTO_REPORT_DELTA_BEARING_THRESHOLD = new CommonEditingControls.fldTextField();
-			this.DSDBM_GPS_AUTO_REPORT_DELTA_ALTITUDE_THRESHOLD = new CommonEditingControls.fldTextField();
-			this.DSDBM_GPS_AUTO_REPORT_PERIODIC_INTERVAL_RANDOMISATION = new CommonEditingControls.fldCheckboxField();
-			this.DSDBM_GPS_AUTO_PERIODIC_REPORT_INTERVAL = new CommonEditingControls.fldTextField();
-			this.DSDBM_GPS_ALLOW_AUTO_REPORT_WITHOUT_FIX = new CommonEditingControls.fldCheckboxField();
-			this.DSDBM_GPS_AUTO_REPORT_SUPPRESSION_TIME = new CommonEditingControls.fldTextField();
-			this._frameBasic = new CommonEditingControls.fldFrame();
-			this.DSDBM_GPS_REPORT_TRIGGERS_PROFILE_LABEL = new CommonEditingControls.fldTextField();
-			this.DSDBM_GPS_SEND_REQUIRED_ON_EMERGENCY_CALLOUT = new CommonEditingControls.fldCheckboxField();
-			this.DSDBM_GPS_LOCATION_SERVICES_SEND_ON_PTT_BEHAVIOR = new CommonEditingControls.fldComboField();
-			this._frameAutoStateReporting = new CommonEditingControls.fldFrame();
-			this.DSDBM_GPS_AUTO_REPORT_SEND_WHEN_GPS_FIX_FIRST_LOST = new CommonEditingControls.fldCheckboxField();
-			this.DSDBM_GPS_AUTO_REPORT_SEND_ON_CHANNEL_OR_NETWORK_CHANGE = new CommonEditingControls.fldCheckboxField();
-			this.DSDBM_GPS_AUTO_REPORT_SEND_ON_STARTUP = new CommonEditingControls.fldCheckboxField();
-			this._frameAutoDistanceSpeedReporting = new CommonEditingControls.fldFrame();
-			this.AutoDistanceSpeedThresholds = new CommonEditingControls.fldGridField();
-			this.DSDBM_GPS_AUTO_REPORT_STATIONARY_CONDITION_TIME_THRESHOLD = new CommonEditingControls.fldTextField();
-			this._reportTriggersNavigator = new CommonEditingControls.fldPageNavigator();
-			this._frameGlobal = new CommonEditingControls.fldFrame();
-			this.FldCheckboxField2 = new CommonEditingControls.fldCheckboxField();
-			this.DSDBM_GPS_AUTO_REPORT_SEND_ON_RADIO_CHECK = new CommonEditingControls.fldCheckboxField();
-			this.DSDBM_GPS_AUTO_REPORT_SEND_ON_STATUS_REQUEST = new CommonEditingControls.fldCheckboxField();
+			this._frameAutoReporting = new UI.fldFrame();
+			this.DSDBM_GPS_AUTO_REPORT_DELTA_BEARING_THRESHOLD = new UI.fldTextField();
+			this.DSDBM_GPS_AUTO_REPORT_DELTA_ALTITUDE_THRESHOLD = new UI.fldTextField();
+			this.DSDBM_GPS_AUTO_REPORT_PERIODIC_INTERVAL_RANDOMISATION = new UI.fldCheckboxField();
+			this.DSDBM_GPS_AUTO_PERIODIC_REPORT_INTERVAL = new UI.fldTextField();
+			this.DSDBM_GPS_ALLOW_AUTO_REPORT_WITHOUT_FIX = new UI.fldCheckboxField();
+			this.DSDBM_GPS_AUTO_REPORT_SUPPRESSION_TIME = new UI.fldTextField();
+			this._frameBasic = new UI.fldFrame();
+			this.DSDBM_GPS_REPORT_TRIGGERS_PROFILE_LABEL = new UI.fldTextField();
+			this.DSDBM_GPS_SEND_REQUIRED_ON_EMERGENCY_CALLOUT = new UI.fldCheckboxField();
+			this.DSDBM_GPS_LOCATION_SERVICES_SEND_ON_PTT_BEHAVIOR = new UI.fldComboField();
+			this._frameAutoStateReporting = new UI.fldFrame();
+			this.DSDBM_GPS_AUTO_REPORT_SEND_WHEN_GPS_FIX_FIRST_LOST = new UI.fldCheckboxField();
+			this.DSDBM_GPS_AUTO_REPORT_SEND_ON_CHANNEL_OR_NETWORK_CHANGE = new UI.fldCheckboxField();
+			this.DSDBM_GPS_AUTO_REPORT_SEND_ON_STARTUP = new UI.fldCheckboxField();
+			this._frameAutoDistanceSpeedReporting = new UI.fldFrame();
+			this.AutoDistanceSpeedThresholds = new UI.fldGridField();
+			this.DSDBM_GPS_AUTO_REPORT_STATIONARY_CONDITION_TIME_THRESHOLD = new UI.fldTextField();
+			this._reportTriggersNavigator = new UI.fldPageNavigator();
+			this._frameGlobal = new UI.fldFrame();
+			this.FldCheckboxField2 = new UI.fldCheckboxField();
+			this.DSDBM_GPS_AUTO_REPORT_SEND_ON_RADIO_CHECK = new UI.fldCheckboxField();
+			this.DSDBM_GPS_AUTO_REPORT_SEND_ON_STATUS_REQUEST = new UI.fldCheckboxField();
 			this._frameAutoReporting.SuspendLayout();
 			this._frameBasic.SuspendLayout();
 			this._frameAutoStateReporting.SuspendLayout();

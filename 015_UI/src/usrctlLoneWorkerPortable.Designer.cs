@@ -7,7 +7,7 @@ using System.Diagnostics.CodeAnalysis;
 namespace UI
 {
     [global::Microsoft.VisualBasic.CompilerServices.DesignerGenerated()]
-    class usrctlLoneWorkerPortable : global::XpaCore.XPAUserControlBase
+    class usrctlLoneWorkerPortable : UI.XPAUserControlBase
     {
 
         //UserControl overrides dispose to clean up the component list.

@@ -1,12 +1,9 @@
-using DataLayer;
-using DataLayerSupport;
 using System.Drawing;
 using System.Diagnostics;
 using System.Windows.Forms;
-using Garteno.Transformer;
+using Transformer;
 using Garteno.Utilities;
 using Garteno.DataSchema;
-using UiSupport;
 
 namespace UI {
 	[Microsoft.VisualBasic.CompilerServices.DesignerGenerated()]

@@ -1,6 +1,5 @@
 using Garteno.Utilities;
 using Garteno.DataSchema;
-using UiSupport;
 namespace UI
 {
 	// This user control displays the zone data of the MT, including the "Home Zone",

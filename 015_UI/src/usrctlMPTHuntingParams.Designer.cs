@@ -1,6 +1,5 @@
 using System;
 using Microsoft.VisualBasic;
-using UI.Registration;
 
 namespace UI
 {
@@ -47,21 +46,21 @@ namespace UI
         private void InitializeComponent()
         {
             System.ComponentModel.ComponentResourceManager resources = new System.ComponentModel.ComponentResourceManager(typeof(usrctlMPTHuntingParams));
-            this.fldPageNavigator1 = new Registration.fldPageNavigator();
-            this.fraParameters = new Registration.fldFrame();
-            this.DSDBM_MPT_REREGISTER_ON_POWERON = new Registration.fldCheckboxField();
-            this.DSDBM_MPT_HUNT_ON_EXPIRY_NE_NR = new Registration.fldComboField();
-            this.DSDBM_MPT_VOTE_NOW_NUMBER_OF_SAMPLES = new Registration.fldTextField();
-            this.DSDBM_MPT_VOTE_NOW = new Registration.fldComboField();
-            this.txtVoteNowAdviceMargin = new Registration.fldTextField();
-            this.chkNokiaTSChannelSupport = new Registration.fldCheckboxField();
-            this.chkBackgroundHunt = new Registration.fldCheckboxField();
-            this.chkSiteSelectAndResumingHunt = new Registration.fldCheckboxField();
-            this.chkComprehensiveHunt = new Registration.fldCheckboxField();
-            this.fraNonApplicableChannels = new Registration.fldFrame();
-            this.grdApplicableChannels = new Registration.fldGridField();
-            this.fraNormalHuntChannels = new Registration.fldFrame();
-            this.fldGridField1 = new Registration.fldGridField();
+            this.fldPageNavigator1 = new UI.fldPageNavigator();
+            this.fraParameters = new UI.fldFrame();
+            this.DSDBM_MPT_REREGISTER_ON_POWERON = new UI.fldCheckboxField();
+            this.DSDBM_MPT_HUNT_ON_EXPIRY_NE_NR = new UI.fldComboField();
+            this.DSDBM_MPT_VOTE_NOW_NUMBER_OF_SAMPLES = new UI.fldTextField();
+            this.DSDBM_MPT_VOTE_NOW = new UI.fldComboField();
+            this.txtVoteNowAdviceMargin = new UI.fldTextField();
+            this.chkNokiaTSChannelSupport = new UI.fldCheckboxField();
+            this.chkBackgroundHunt = new UI.fldCheckboxField();
+            this.chkSiteSelectAndResumingHunt = new UI.fldCheckboxField();
+            this.chkComprehensiveHunt = new UI.fldCheckboxField();
+            this.fraNonApplicableChannels = new UI.fldFrame();
+            this.grdApplicableChannels = new UI.fldGridField();
+            this.fraNormalHuntChannels = new UI.fldFrame();
+            this.fldGridField1 = new UI.fldGridField();
             this.TableLayoutPanel1 = new System.Windows.Forms.TableLayoutPanel();
             this.fraParameters.SuspendLayout();
             this.fraNonApplicableChannels.SuspendLayout();
@@ -273,21 +272,21 @@ namespace UI
         #endregion
 
         #region "Private declarations"
-        private Registration.fldPageNavigator fldPageNavigator1;
-        private Registration.fldFrame fraParameters;
-        private Registration.fldCheckboxField DSDBM_MPT_REREGISTER_ON_POWERON;
-        private Registration.fldComboField DSDBM_MPT_HUNT_ON_EXPIRY_NE_NR;
-        private Registration.fldTextField DSDBM_MPT_VOTE_NOW_NUMBER_OF_SAMPLES;
-        private Registration.fldComboField DSDBM_MPT_VOTE_NOW;
-        private Registration.fldTextField txtVoteNowAdviceMargin;
-        private Registration.fldCheckboxField chkNokiaTSChannelSupport;
-        private Registration.fldCheckboxField chkBackgroundHunt;
-        private Registration.fldCheckboxField chkSiteSelectAndResumingHunt;
-        private Registration.fldCheckboxField chkComprehensiveHunt;
-        private Registration.fldFrame fraNonApplicableChannels;
-        private Registration.fldGridField grdApplicableChannels;
-        private Registration.fldFrame fraNormalHuntChannels;
-        private Registration.fldGridField fldGridField1;
+        private UI.fldPageNavigator fldPageNavigator1;
+        private UI.fldFrame fraParameters;
+        private UI.fldCheckboxField DSDBM_MPT_REREGISTER_ON_POWERON;
+        private UI.fldComboField DSDBM_MPT_HUNT_ON_EXPIRY_NE_NR;
+        private UI.fldTextField DSDBM_MPT_VOTE_NOW_NUMBER_OF_SAMPLES;
+        private UI.fldComboField DSDBM_MPT_VOTE_NOW;
+        private UI.fldTextField txtVoteNowAdviceMargin;
+        private UI.fldCheckboxField chkNokiaTSChannelSupport;
+        private UI.fldCheckboxField chkBackgroundHunt;
+        private UI.fldCheckboxField chkSiteSelectAndResumingHunt;
+        private UI.fldCheckboxField chkComprehensiveHunt;
+        private UI.fldFrame fraNonApplicableChannels;
+        private UI.fldGridField grdApplicableChannels;
+        private UI.fldFrame fraNormalHuntChannels;
+        private UI.fldGridField fldGridField1;
         internal System.Windows.Forms.TableLayoutPanel TableLayoutPanel1;
         #endregion
 

@@ -1,4 +1,3 @@
-using UI.TreeControls;
 
 namespace UI
 {

@@ -5,7 +5,6 @@ using System.Diagnostics;
 using System.Drawing;
 using System.Windows.Forms;
 using Garteno.DataSchema;
-using GartenoPttUtilities;
 using XpaCore;
 
 using Garteno.Utilities;

@@ -13,7 +13,6 @@ using Transformer;
 
 using XpaCore;
 
-using XPA;
 
 namespace UI
 {

@@ -123,7 +123,7 @@ namespace UI
             this.cboActionParamEmergencyMode.ID = "ActionParamEmergencyMode";
             this.cboActionParamEmergencyMode.LabelWidthFactor = 0.37;
             this.cboActionParamEmergencyMode.Name = "cboActionParamEmergencyMode";
-            this.cboActionParamEmergencyMode.NavigatorStream = ((XpaCore.NavigatorStreamType)(0));
+            this.cboActionParamEmergencyMode.NavigatorStream = 0;
             // 
             // cboActionParamMuteAudioOutput
             // 
@@ -134,7 +134,7 @@ namespace UI
             this.cboActionParamMuteAudioOutput.ID = "ActionParamMuteAudioOutput";
             this.cboActionParamMuteAudioOutput.LabelWidthFactor = 0.37;
             this.cboActionParamMuteAudioOutput.Name = "cboActionParamMuteAudioOutput";
-            this.cboActionParamMuteAudioOutput.NavigatorStream = ((XpaCore.NavigatorStreamType)(0));
+            this.cboActionParamMuteAudioOutput.NavigatorStream = 0;
             // 
             // cboActionParamToggleMuteExternalAudio
             // 
@@ -145,7 +145,7 @@ namespace UI
             this.cboActionParamToggleMuteExternalAudio.ID = "ActionParamToggleMuteExternalAudio";
             this.cboActionParamToggleMuteExternalAudio.LabelWidthFactor = 0.37;
             this.cboActionParamToggleMuteExternalAudio.Name = "cboActionParamToggleMuteExternalAudio";
-            this.cboActionParamToggleMuteExternalAudio.NavigatorStream = ((XpaCore.NavigatorStreamType)(0));
+            this.cboActionParamToggleMuteExternalAudio.NavigatorStream = 0;
             // 
             // DSDBM_PRESET_ZONE_ID
             // 
@@ -156,7 +156,7 @@ namespace UI
             this.DSDBM_PRESET_ZONE_ID.ID = "DSDBM_PRESET_ZONE_ID";
             this.DSDBM_PRESET_ZONE_ID.LabelWidthFactor = 0.37;
             this.DSDBM_PRESET_ZONE_ID.Name = "DSDBM_PRESET_ZONE_ID";
-            this.DSDBM_PRESET_ZONE_ID.NavigatorStream = ((XpaCore.NavigatorStreamType)(0));
+            this.DSDBM_PRESET_ZONE_ID.NavigatorStream = 0;
             // 
             // DSDBM_HOME_ZONE_ID
             // 
@@ -167,7 +167,7 @@ namespace UI
             this.DSDBM_HOME_ZONE_ID.ID = "DSDBM_HOME_ZONE_ID";
             this.DSDBM_HOME_ZONE_ID.LabelWidthFactor = 0.37;
             this.DSDBM_HOME_ZONE_ID.Name = "DSDBM_HOME_ZONE_ID";
-            this.DSDBM_HOME_ZONE_ID.NavigatorStream = ((XpaCore.NavigatorStreamType)(0));
+            this.DSDBM_HOME_ZONE_ID.NavigatorStream = 0;
             // 
             // DSDBM_HOME_CHANNEL_NR
             // 
@@ -178,7 +178,7 @@ namespace UI
             this.DSDBM_HOME_CHANNEL_NR.ID = "DSDBM_HOME_CHANNEL_NR";
             this.DSDBM_HOME_CHANNEL_NR.LabelWidthFactor = 0.37;
             this.DSDBM_HOME_CHANNEL_NR.Name = "DSDBM_HOME_CHANNEL_NR";
-            this.DSDBM_HOME_CHANNEL_NR.NavigatorStream = ((XpaCore.NavigatorStreamType)(0));
+            this.DSDBM_HOME_CHANNEL_NR.NavigatorStream = 0;
             // 
             // cboActionParamUnMuteAudioOutput
             // 
@@ -189,7 +189,7 @@ namespace UI
             this.cboActionParamUnMuteAudioOutput.ID = "ActionParamUnMuteAudioOutput";
             this.cboActionParamUnMuteAudioOutput.LabelWidthFactor = 0.37;
             this.cboActionParamUnMuteAudioOutput.Name = "cboActionParamUnMuteAudioOutput";
-            this.cboActionParamUnMuteAudioOutput.NavigatorStream = ((XpaCore.NavigatorStreamType)(0));
+            this.cboActionParamUnMuteAudioOutput.NavigatorStream = 0;
             // 
             // DSDBM_PRESET_CHANNEL_NR
             // 
@@ -200,7 +200,7 @@ namespace UI
             this.DSDBM_PRESET_CHANNEL_NR.ID = "DSDBM_PRESET_CHANNEL_NR";
             this.DSDBM_PRESET_CHANNEL_NR.LabelWidthFactor = 0.37;
             this.DSDBM_PRESET_CHANNEL_NR.Name = "DSDBM_PRESET_CHANNEL_NR";
-            this.DSDBM_PRESET_CHANNEL_NR.NavigatorStream = ((XpaCore.NavigatorStreamType)(0));
+            this.DSDBM_PRESET_CHANNEL_NR.NavigatorStream = 0;
             // 
             // fldDigitalIO
             // 
@@ -267,7 +267,7 @@ namespace UI
             this.fldFrontPanelChannelSelectionLockout.ID = "FrontPanelChannelSelectionLockout";
             this.fldFrontPanelChannelSelectionLockout.LabelWidthFactor = 0.7;
             this.fldFrontPanelChannelSelectionLockout.Name = "fldFrontPanelChannelSelectionLockout";
-            this.fldFrontPanelChannelSelectionLockout.NavigatorStream = ((XpaCore.NavigatorStreamType)(0));
+            this.fldFrontPanelChannelSelectionLockout.NavigatorStream = 0;
             this.fldFrontPanelChannelSelectionLockout.Value = System.Convert.ToInt16(0);
             // 
             // usrctlProgIOApcoMobile

@@ -6,7 +6,7 @@ using System.Diagnostics.CodeAnalysis;
 namespace UI
 {
     [global::Microsoft.VisualBasic.CompilerServices.DesignerGenerated()]
-    class usrctlProgIOPortable : global::XpaCore.XPAUserControlBase
+    class usrctlProgIOPortable : UI.XPAUserControlBase
     {
 
         //UserControl overrides dispose to clean up the component list.

@@ -1,6 +1,6 @@
 using System;
 using Garteno.DataSchema;
-using Garteno.Transformer;
+using Transformer;
 using Garteno.Utilities;
 
 namespace UI

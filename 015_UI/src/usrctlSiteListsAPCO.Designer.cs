@@ -5,11 +5,6 @@ using System.Windows.Forms;
 using System.Drawing;
 
 
-using GartenoControls;
-using XPAProtocolLib;
-using ProtocolTypes;
-using XPAStatus;
-using XPAPublicInterface;
 
 namespace UI
 {
@@ -59,12 +54,12 @@ namespace UI
 		[System.Diagnostics.DebuggerStepThrough()]private void InitializeComponent()
 		{
             System.ComponentModel.ComponentResourceManager resources = new System.ComponentModel.ComponentResourceManager(typeof(usrctlSiteListsAPCO));
-            this.fldFrame1 = new GartenoControls.fldFrame();
-            this.grdSiteLists = new GartenoControls.fldGridField();
-            this.fldFrame2 = new GartenoControls.fldFrame();
-            this.grdSiteIDs = new GartenoControls.fldGridField();
-            this.CurrentSitelListNavigator = new GartenoControls.fldPageNavigator();
-            this.DSDBM_APCO_GLOBAL_SITE_ID_DISPLAY_FORMAT = new GartenoControls.fldCheckboxField();
+            this.fldFrame1 = new UI.fldFrame();
+            this.grdSiteLists = new UI.fldGridField();
+            this.fldFrame2 = new UI.fldFrame();
+            this.grdSiteIDs = new UI.fldGridField();
+            this.CurrentSitelListNavigator = new UI.fldPageNavigator();
+            this.DSDBM_APCO_GLOBAL_SITE_ID_DISPLAY_FORMAT = new UI.fldCheckboxField();
             this.TableLayoutPanel1 = new System.Windows.Forms.TableLayoutPanel();
             this.fldFrame1.SuspendLayout();
             this.fldFrame2.SuspendLayout();

@@ -5,11 +5,6 @@ using System.Windows.Forms;
 using System.Drawing;
 
 
-using GartenoControls;
-using XPAProtocolLib;
-using ProtocolTypes;
-using XPAStatus;
-using XPAPublicInterface;
 
 namespace UI
 {
@@ -52,17 +47,17 @@ namespace UI
         [System.Diagnostics.DebuggerStepThrough()]private void InitializeComponent()
         {
             System.ComponentModel.ComponentResourceManager resources = new System.ComponentModel.ComponentResourceManager(typeof(usrctlSpecificationsAPCO));
-            this.fldFrame2 = new GartenoControls.fldFrame();
-            this.fldComboField1 = new GartenoControls.fldComboField();
-            this.fldSerialNumber = new GartenoControls.fldTextField();
-            this.fraMultiTorso = new GartenoControls.fldFrame();
-            this.DSDBM_SPECS_TORSO_NAME = new GartenoControls.fldTextField();
-            this.DSDBM_SPECS_PERMIT_REPEATER_OPERATIONS = new GartenoControls.fldCheckboxField();
-            this.fldFrame1 = new GartenoControls.fldFrame();
-            this.DSDBM_SPECS_ALLOW_UNINHIBIT_VIA_PROGRAMMING = new GartenoControls.fldCheckboxField();
-            this.DSDBM_SPECS_ALLOW_PROG_MODE_WHEN_INHIBITED = new GartenoControls.fldCheckboxField();
-            this.DSDBM_ENABLE_110W_BOOSTER = new GartenoControls.fldCheckboxField();
-            this.DSDBM_GLOBAL_STANDARDS_COMPLIANCE = new GartenoControls.fldComboField();
+            this.fldFrame2 = new UI.fldFrame();
+            this.fldComboField1 = new UI.fldComboField();
+            this.fldSerialNumber = new UI.fldTextField();
+            this.fraMultiTorso = new UI.fldFrame();
+            this.DSDBM_SPECS_TORSO_NAME = new UI.fldTextField();
+            this.DSDBM_SPECS_PERMIT_REPEATER_OPERATIONS = new UI.fldCheckboxField();
+            this.fldFrame1 = new UI.fldFrame();
+            this.DSDBM_SPECS_ALLOW_UNINHIBIT_VIA_PROGRAMMING = new UI.fldCheckboxField();
+            this.DSDBM_SPECS_ALLOW_PROG_MODE_WHEN_INHIBITED = new UI.fldCheckboxField();
+            this.DSDBM_ENABLE_110W_BOOSTER = new UI.fldCheckboxField();
+            this.DSDBM_GLOBAL_STANDARDS_COMPLIANCE = new UI.fldComboField();
             this.fldFrame2.SuspendLayout();
             this.fraMultiTorso.SuspendLayout();
             this.fldFrame1.SuspendLayout();

@@ -1,14 +1,8 @@
-using State;
-using Constants;
-using Events;
-using Utilities;
 using System;
 using System.Drawing;
 using System.Diagnostics;
 using System.Diagnostics.CodeAnalysis;
 using System.Windows.Forms;
-using Error_Handler;
-using log4net;
 using UI;
 
 namespace UI

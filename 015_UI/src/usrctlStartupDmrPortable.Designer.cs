@@ -3,7 +3,7 @@
 namespace UI
 {
 	[global::Microsoft.VisualBasic.CompilerServices.DesignerGenerated()]
-	internal class usrctlStartupDmrPortable : XpaBroker.UserControls.XPAUserControlBase
+	internal class usrctlStartupDmrPortable : UI.XPAUserControlBase
 	{
 
 		[System.Diagnostics.DebuggerNonUserCode()]
@@ -33,27 +33,27 @@ namespace UI
 		private void InitializeComponent()
 		{
 			System.ComponentModel.ComponentResourceManager resources = new System.ComponentModel.ComponentResourceManager(typeof(usrctlStartupDmrPortable));
-			this.fraSecurityPIN = new Larch.fldFrame();
-			this.fldDSDBM_SECURITY_PIN4 = new Larch.fldComboField();
-			this.fldDSDBM_SECURITY_PIN3 = new Larch.fldComboField();
-			this.fldDSDBM_SECURITY_PIN2 = new Larch.fldComboField();
-			this.fldDSDBM_SECURITY_PIN1 = new Larch.fldComboField();
-			this.fldDSDBM_SECURITY_LOCK_SETTING = new Larch.fldCheckboxField();
-			this.frmSetup = new Larch.fldFrame();
-			this.DSDBM_POWERUP_MESSAGE_LINE3 = new Larch.fldTextField();
-			this.fldDSDBM_CLOCK_SHIFTER_ENABLED = new Larch.fldCheckboxField();
-			this.fldAutoPowerDownTimer = new Larch.fldTextField();
-			this.cboStartupMode = new Larch.fldComboField();
-			this.txtDSDBM_POWERUP_MESSAGE_LINE1 = new Larch.fldTextField();
-			this.txtDSDBM_POWERUP_MESSAGE_LINE2 = new Larch.fldTextField();
-			this.chkStartupInLowPowerMode = new Larch.fldCheckboxField();
-			this.fldPowerOnMode = new Larch.fldComboField();
-			this.fldLowPowerLevelMeans = new Larch.fldComboField();
-			this.fldResetOnError = new Larch.fldCheckboxField();
-			this._StartupOptionsframe = new Larch.fldFrame();
-			this.fldIdTrackerField1 = new Larch.fldIdTrackerFieldLegacy();
-			this.fldIdTrackerField2 = new Larch.fldIdTrackerFieldLegacy();
-			this.DSDBM_STARTUP_ON_CHANNEL_OR_GROUP = new Larch.fldComboField();
+			this.fraSecurityPIN = new UI.fldFrame();
+			this.fldDSDBM_SECURITY_PIN4 = new UI.fldComboField();
+			this.fldDSDBM_SECURITY_PIN3 = new UI.fldComboField();
+			this.fldDSDBM_SECURITY_PIN2 = new UI.fldComboField();
+			this.fldDSDBM_SECURITY_PIN1 = new UI.fldComboField();
+			this.fldDSDBM_SECURITY_LOCK_SETTING = new UI.fldCheckboxField();
+			this.frmSetup = new UI.fldFrame();
+			this.DSDBM_POWERUP_MESSAGE_LINE3 = new UI.fldTextField();
+			this.fldDSDBM_CLOCK_SHIFTER_ENABLED = new UI.fldCheckboxField();
+			this.fldAutoPowerDownTimer = new UI.fldTextField();
+			this.cboStartupMode = new UI.fldComboField();
+			this.txtDSDBM_POWERUP_MESSAGE_LINE1 = new UI.fldTextField();
+			this.txtDSDBM_POWERUP_MESSAGE_LINE2 = new UI.fldTextField();
+			this.chkStartupInLowPowerMode = new UI.fldCheckboxField();
+			this.fldPowerOnMode = new UI.fldComboField();
+			this.fldLowPowerLevelMeans = new UI.fldComboField();
+			this.fldResetOnError = new UI.fldCheckboxField();
+			this._StartupOptionsframe = new UI.fldFrame();
+			this.fldIdTrackerField1 = new UI.fldIdTrackerFieldLegacy();
+			this.fldIdTrackerField2 = new UI.fldIdTrackerFieldLegacy();
+			this.DSDBM_STARTUP_ON_CHANNEL_OR_GROUP = new UI.fldComboField();
 			this.fraSecurityPIN.SuspendLayout();
 			this.frmSetup.SuspendLayout();
 			this._StartupOptionsframe.SuspendLayout();
@@ -312,26 +312,26 @@ namespace UI
 			this._StartupOptionsframe.ResumeLayout(false);
 			this.ResumeLayout(false);
 		}
-		private Larch.fldFrame fraSecurityPIN;
-		private Larch.fldComboField fldDSDBM_SECURITY_PIN4;
-		private Larch.fldComboField fldDSDBM_SECURITY_PIN3;
-		private Larch.fldComboField fldDSDBM_SECURITY_PIN2;
-		private Larch.fldComboField fldDSDBM_SECURITY_PIN1;
-		private Larch.fldCheckboxField fldDSDBM_SECURITY_LOCK_SETTING;
-		private Larch.fldFrame frmSetup;
-		private Larch.fldCheckboxField fldDSDBM_CLOCK_SHIFTER_ENABLED;
-		private Larch.fldTextField fldAutoPowerDownTimer;
-		private Larch.fldComboField cboStartupMode;
-		private Larch.fldTextField txtDSDBM_POWERUP_MESSAGE_LINE1;
-		private Larch.fldTextField txtDSDBM_POWERUP_MESSAGE_LINE2;
-		private Larch.fldCheckboxField chkStartupInLowPowerMode;
-		private Larch.fldComboField fldPowerOnMode;
-		private Larch.fldComboField fldLowPowerLevelMeans;
-		private Larch.fldCheckboxField fldResetOnError;
-		internal Larch.fldFrame _StartupOptionsframe;
-		private Larch.fldComboField DSDBM_STARTUP_ON_CHANNEL_OR_GROUP;
-		private Larch.fldIdTrackerFieldLegacy fldIdTrackerField1;
-		private Larch.fldIdTrackerFieldLegacy fldIdTrackerField2;
-		private Larch.fldTextField DSDBM_POWERUP_MESSAGE_LINE3;
+		private UI.fldFrame fraSecurityPIN;
+		private UI.fldComboField fldDSDBM_SECURITY_PIN4;
+		private UI.fldComboField fldDSDBM_SECURITY_PIN3;
+		private UI.fldComboField fldDSDBM_SECURITY_PIN2;
+		private UI.fldComboField fldDSDBM_SECURITY_PIN1;
+		private UI.fldCheckboxField fldDSDBM_SECURITY_LOCK_SETTING;
+		private UI.fldFrame frmSetup;
+		private UI.fldCheckboxField fldDSDBM_CLOCK_SHIFTER_ENABLED;
+		private UI.fldTextField fldAutoPowerDownTimer;
+		private UI.fldComboField cboStartupMode;
+		private UI.fldTextField txtDSDBM_POWERUP_MESSAGE_LINE1;
+		private UI.fldTextField txtDSDBM_POWERUP_MESSAGE_LINE2;
+		private UI.fldCheckboxField chkStartupInLowPowerMode;
+		private UI.fldComboField fldPowerOnMode;
+		private UI.fldComboField fldLowPowerLevelMeans;
+		private UI.fldCheckboxField fldResetOnError;
+		internal UI.fldFrame _StartupOptionsframe;
+		private UI.fldComboField DSDBM_STARTUP_ON_CHANNEL_OR_GROUP;
+		private UI.fldIdTrackerFieldLegacy fldIdTrackerField1;
+		private UI.fldIdTrackerFieldLegacy fldIdTrackerField2;
+		private UI.fldTextField DSDBM_POWERUP_MESSAGE_LINE3;
 	}
 }

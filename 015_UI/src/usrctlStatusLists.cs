@@ -1,4 +1,4 @@
-using Garteno.Transformer;
+using Transformer;
 using System.Windows.Forms;
 using Microsoft.VisualBasic;
 

@@ -1,4 +1,3 @@
-using dsdbm.data;
 using Microsoft.VisualBasic.CompilerServices;
 using System.ComponentModel;
 using System.Diagnostics;
@@ -48,11 +47,11 @@ namespace UI
 		private void InitializeComponent()
 		{
             System.ComponentModel.ComponentResourceManager resources = new System.ComponentModel.ComponentResourceManager(typeof(usrctlTalkGroups));
-            this.fldFrame1 = new dsdbm.data.fldFrame();
-            this.grdTalkgroupSets = new dsdbm.data.fldGridField();
-            this.fldFrame2 = new dsdbm.data.fldFrame();
-            this.grdTalkGroups = new dsdbm.data.fldGridField();
-            this.CurrentTalkgroupSetNavigator = new dsdbm.data.fldPageNavigator();
+            this.fldFrame1 = new UI.fldFrame();
+            this.grdTalkgroupSets = new UI.fldGridField();
+            this.fldFrame2 = new UI.fldFrame();
+            this.grdTalkGroups = new UI.fldGridField();
+            this.CurrentTalkgroupSetNavigator = new UI.fldPageNavigator();
             this.SplitContainer1 = new System.Windows.Forms.SplitContainer();
             this.fldFrame1.SuspendLayout();
             this.fldFrame2.SuspendLayout();
@@ -115,7 +114,7 @@ namespace UI
             this.CurrentTalkgroupSetNavigator.GridID = "TalkgroupSets";
             this.CurrentTalkgroupSetNavigator.GuideUIID = "DSDBM_TALKGROUP_SET_VFIELD_LABEL";
             this.CurrentTalkgroupSetNavigator.Name = "CurrentTalkgroupSetNavigator";
-            this.CurrentTalkgroupSetNavigator.NavigatorStream = ((uint)(1u));
+            this.CurrentTalkgroupSetNavigator.NavigatorStream = 1;
             this.CurrentTalkgroupSetNavigator.PositionStorageUIID = "DSDBM_CURRENT_TALKGROUP_SET_RECORD";
             // 
             // SplitContainer1

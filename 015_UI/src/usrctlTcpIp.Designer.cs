@@ -5,7 +5,6 @@ namespace UI
     using System.Diagnostics;
     using System.Drawing;
     using System.Windows.Forms;
-    using XpaCoreUI;
     
     #pragma warning disable 1591
     
@@ -13,7 +12,7 @@ namespace UI
     ///WARNING: Any manual changes made to this file will be lost when it is regenerated.
     ///</summary>
     [Microsoft.VisualBasic.CompilerServices.DesignerGenerated()]
-    internal partial class usrctlTcpIp : XpaCore.XPAUserControlBase
+    internal partial class usrctlTcpIp : UI.XPAUserControlBase
     {
         
         //UserControl overrides dispose to clean up the component list.
@@ -40,25 +39,25 @@ namespace UI
             System.ComponentModel.ComponentResourceManager resources = new System.ComponentModel.ComponentResourceManager(typeof(usrctlTcpIp));
             this.TabControl = new System.Windows.Forms.TabControl();
             this._tabData = new System.Windows.Forms.TabPage();
-            this._frameOther = new XpaCoreUI.fldFrame();
-            this.FldCheckboxField1 = new XpaCoreUI.fldCheckboxField();
-            this._frameSerial = new XpaCoreUI.fldFrame();
-            this.DSDBM_PPP_SERIAL_PORT_BAUD_RATE = new XpaCoreUI.fldComboField();
-            this.DSDBM_PPP_SERIAL_PORT = new XpaCoreUI.fldComboField();
-            this.DSDBM_PPP_SERIAL_PORT_ENABLED = new XpaCoreUI.fldCheckboxField();
-            this.DSDBM_PPP_SERIAL_PORT_FLOW_CONTROL = new XpaCoreUI.fldComboField();
-            this._framePppData = new XpaCoreUI.fldFrame();
-            this.DSDBM_PPP_LCP_ECHO_RATE = new XpaCoreUI.fldTextField();
-            this.DSDBM_PPP_TRU_PROFILE_ID = new XpaCoreUI.fldIdTrackerField();
-            this.DSDBM_VIRTUAL_NETWORK_MDT_IP_ADDRESS_NUM1 = new XpaCoreUI.fldIpAddressField();
-            this.DSDBM_NETWORK_PPP_IP_ADDRESS_NUM1 = new XpaCoreUI.fldIpAddressField();
+            this._frameOther = new UI.fldFrame();
+            this.FldCheckboxField1 = new UI.fldCheckboxField();
+            this._frameSerial = new UI.fldFrame();
+            this.DSDBM_PPP_SERIAL_PORT_BAUD_RATE = new UI.fldComboField();
+            this.DSDBM_PPP_SERIAL_PORT = new UI.fldComboField();
+            this.DSDBM_PPP_SERIAL_PORT_ENABLED = new UI.fldCheckboxField();
+            this.DSDBM_PPP_SERIAL_PORT_FLOW_CONTROL = new UI.fldComboField();
+            this._framePppData = new UI.fldFrame();
+            this.DSDBM_PPP_LCP_ECHO_RATE = new UI.fldTextField();
+            this.DSDBM_PPP_TRU_PROFILE_ID = new UI.fldIdTrackerField();
+            this.DSDBM_VIRTUAL_NETWORK_MDT_IP_ADDRESS_NUM1 = new UI.fldIpAddressField();
+            this.DSDBM_NETWORK_PPP_IP_ADDRESS_NUM1 = new UI.fldIpAddressField();
             this._tabNatLists = new System.Windows.Forms.TabPage();
             this.TableLayoutPanel1 = new System.Windows.Forms.TableLayoutPanel();
-            this.fldFrameNATLists = new XpaCoreUI.fldFrame();
-            this.grdNATLists = new XpaCoreUI.fldGridField();
-            this.NATEntries = new XpaCoreUI.fldFrame();
-            this.grdNATEntries = new XpaCoreUI.fldGridField();
-            this.CurrentNATListNavigator = new XpaCoreUI.fldPageNavigator();
+            this.fldFrameNATLists = new UI.fldFrame();
+            this.grdNATLists = new UI.fldGridField();
+            this.NATEntries = new UI.fldFrame();
+            this.grdNATEntries = new UI.fldGridField();
+            this.CurrentNATListNavigator = new UI.fldPageNavigator();
             this.TabControl.SuspendLayout();
             this._tabData.SuspendLayout();
             this._frameOther.SuspendLayout();
@@ -310,16 +309,16 @@ namespace UI
         
         private TabControl TabControl;
         private TabPage _tabData;
-        private XpaCoreUI.fldFrame _frameSerial;
-        private XpaCoreUI.fldComboField DSDBM_PPP_SERIAL_PORT_BAUD_RATE;
-        private XpaCoreUI.fldComboField DSDBM_PPP_SERIAL_PORT;
-        private XpaCoreUI.fldCheckboxField DSDBM_PPP_SERIAL_PORT_ENABLED;
-        private XpaCoreUI.fldComboField DSDBM_PPP_SERIAL_PORT_FLOW_CONTROL;
-        private XpaCoreUI.fldFrame _framePppData;
+        private UI.fldFrame _frameSerial;
+        private UI.fldComboField DSDBM_PPP_SERIAL_PORT_BAUD_RATE;
+        private UI.fldComboField DSDBM_PPP_SERIAL_PORT;
+        private UI.fldCheckboxField DSDBM_PPP_SERIAL_PORT_ENABLED;
+        private UI.fldComboField DSDBM_PPP_SERIAL_PORT_FLOW_CONTROL;
+        private UI.fldFrame _framePppData;
         private TabPage _tabNatLists;
-        private XpaCoreUI.fldFrame fldFrameNATLists;
-        internal XpaCoreUI.fldIpAddressField DSDBM_VIRTUAL_NETWORK_MDT_IP_ADDRESS_NUM1;
-        internal XpaCoreUI.fldIpAddressField DSDBM_NETWORK_PPP_IP_ADDRESS_NUM1;
+        private UI.fldFrame fldFrameNATLists;
+        internal UI.fldIpAddressField DSDBM_VIRTUAL_NETWORK_MDT_IP_ADDRESS_NUM1;
+        internal UI.fldIpAddressField DSDBM_NETWORK_PPP_IP_ADDRESS_NUM1;
         private fldGridField grdNATLists;
         internal TableLayoutPanel TableLayoutPanel1;
         private fldFrame NATEntries;

@@ -1,4 +1,3 @@
- using XPA2.MasterDatabase;
 
 namespace UI
 {

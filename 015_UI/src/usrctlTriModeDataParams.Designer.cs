@@ -1,7 +1,6 @@
 #define CODE_ANALYSIS
 using System;
 using System.Windows.Forms;
-using XpaDataSets = DSDBM;
 
 namespace UI
 {
@@ -105,7 +104,7 @@ namespace UI
             this.fldPageNavigator1.GuideUIID = "DSDBM_MPT_NETWORK_LABEL";
 			this.fldPageNavigator1.NumberRecords = 0;
 			this.fldPageNavigator1.Name = "fldPageNavigator1";
-			this.fldPageNavigator1.NavigatorStream = (int)XpaDataSets.ACTUALNAV.DSDBM_MPT_NETWORKS;
+			this.fldPageNavigator1.NavigatorStream = 1;
 			this.fldPageNavigator1.Position = 0;
 			this.fldPageNavigator1.PositionStorageUIID = "DSDBM_CURRENT_MPT_NETWORK_ID";
 			this.fldPageNavigator1.SubNavigator = "";
@@ -137,7 +136,7 @@ namespace UI
 			this.fldTextField2.ID = "DSDBM_MPT_TGG_TIMER";
 			this.fldTextField2.LabelWidthFactor = 0.75;
 			this.fldTextField2.Name = "fldTextField2";
-			this.fldTextField2.NavigatorStream = (int)XpaDataSets.ACTUALNAV.DSDBM_MPT_NETWORKS;
+			this.fldTextField2.NavigatorStream = 1;
 			this.fldTextField2.ReadOnly = false;
 			//
 			//DSDBM_MPT_TGI_TIMER
@@ -148,7 +147,7 @@ namespace UI
 			this.DSDBM_MPT_TGI_TIMER.ID = "DSDBM_MPT_TGI_TIMER";
 			this.DSDBM_MPT_TGI_TIMER.LabelWidthFactor = 0.75;
 			this.DSDBM_MPT_TGI_TIMER.Name = "DSDBM_MPT_TGI_TIMER";
-			this.DSDBM_MPT_TGI_TIMER.NavigatorStream = (int)XpaDataSets.ACTUALNAV.DSDBM_MPT_NETWORKS;
+			this.DSDBM_MPT_TGI_TIMER.NavigatorStream = 1;
 			this.DSDBM_MPT_TGI_TIMER.ReadOnly = false;
 			//
 			//fldCheckboxField1
@@ -160,7 +159,7 @@ namespace UI
 			this.fldCheckboxField1.ID = "DSDBM_MPT_CAN_MAKE_SDM_CALLS";
 			this.fldCheckboxField1.LabelWidthFactor = 0.75;
 			this.fldCheckboxField1.Name = "fldCheckboxField1";
-			this.fldCheckboxField1.NavigatorStream = (int)XpaDataSets.ACTUALNAV.DSDBM_MPT_NETWORKS;
+			this.fldCheckboxField1.NavigatorStream = 1;
 			this.fldCheckboxField1.Value = Convert.ToInt16(0);
 			//
 			//fldCheckboxField2
@@ -172,7 +171,7 @@ namespace UI
 			this.fldCheckboxField2.ID = "DSDBM_MPT_TDP";
 			this.fldCheckboxField2.LabelWidthFactor = 0.7;
 			this.fldCheckboxField2.Name = "fldCheckboxField2";
-			this.fldCheckboxField2.NavigatorStream = (int)XpaDataSets.ACTUALNAV.DSDBM_MPT_NETWORKS;
+			this.fldCheckboxField2.NavigatorStream = 1;
 			this.fldCheckboxField2.Value = Convert.ToInt16(0);
 			//
 			//fldTextField3
@@ -183,7 +182,7 @@ namespace UI
 			this.fldTextField3.ID = "DSDBM_MPT_NUMBER_OF_TPD_RETRIES";
 			this.fldTextField3.LabelWidthFactor = 0.7;
 			this.fldTextField3.Name = "fldTextField3";
-			this.fldTextField3.NavigatorStream = (int)XpaDataSets.ACTUALNAV.DSDBM_MPT_NETWORKS;
+			this.fldTextField3.NavigatorStream = 1;
 			this.fldTextField3.ReadOnly = false;
 			//
 			//fldComboField1
@@ -195,7 +194,7 @@ namespace UI
 			this.fldComboField1.ID = "DSDBM_MPT_LEAD_IN_TONE";
 			this.fldComboField1.LabelWidthFactor = 0.7;
 			this.fldComboField1.Name = "fldComboField1";
-			this.fldComboField1.NavigatorStream = (int)XpaDataSets.ACTUALNAV.DSDBM_MPT_NETWORKS;
+			this.fldComboField1.NavigatorStream = 1;
 			//
 			//fldComboField2
 			//
@@ -206,7 +205,7 @@ namespace UI
 			this.fldComboField2.ID = "DSDBM_MPT_LEAD_OUT_TONE";
 			this.fldComboField2.LabelWidthFactor = 0.7;
 			this.fldComboField2.Name = "fldComboField2";
-			this.fldComboField2.NavigatorStream = (int)XpaDataSets.ACTUALNAV.DSDBM_MPT_NETWORKS;
+			this.fldComboField2.NavigatorStream = 1;
 			//
 			//fldTextField4
 			//
@@ -216,7 +215,7 @@ namespace UI
 			this.fldTextField4.ID = "DSDBM_MPT_NETWORK_SYND_SEQUENCE_HEX";
 			this.fldTextField4.LabelWidthFactor = 0.7;
 			this.fldTextField4.Name = "fldTextField4";
-			this.fldTextField4.NavigatorStream = (int)XpaDataSets.ACTUALNAV.DSDBM_MPT_NETWORKS;
+			this.fldTextField4.NavigatorStream = 1;
 			this.fldTextField4.ReadOnly = false;
 			//
 			//fldTextField5
@@ -227,7 +226,7 @@ namespace UI
 			this.fldTextField5.ID = "DSDBM_MPT_DCI_TIMER";
 			this.fldTextField5.LabelWidthFactor = 0.7;
 			this.fldTextField5.Name = "fldTextField5";
-			this.fldTextField5.NavigatorStream = (int)XpaDataSets.ACTUALNAV.DSDBM_MPT_NETWORKS;
+			this.fldTextField5.NavigatorStream = 1;
 			this.fldTextField5.ReadOnly = false;
 			//
 			//fldTextField6
@@ -238,7 +237,7 @@ namespace UI
 			this.fldTextField6.ID = "DSDBM_MPT_AWAIT_TIMER";
 			this.fldTextField6.LabelWidthFactor = 0.7;
 			this.fldTextField6.Name = "fldTextField6";
-			this.fldTextField6.NavigatorStream = (int)XpaDataSets.ACTUALNAV.DSDBM_MPT_NETWORKS;
+			this.fldTextField6.NavigatorStream = 1;
 			this.fldTextField6.ReadOnly = false;
 			//
 			//fldTextField7
@@ -249,7 +248,7 @@ namespace UI
 			this.fldTextField7.ID = "DSDBM_MPT_BWAIT_TIMER";
 			this.fldTextField7.LabelWidthFactor = 0.7;
 			this.fldTextField7.Name = "fldTextField7";
-			this.fldTextField7.NavigatorStream = (int)XpaDataSets.ACTUALNAV.DSDBM_MPT_NETWORKS;
+			this.fldTextField7.NavigatorStream = 1;
 			this.fldTextField7.ReadOnly = false;
 			//
 			//fldComboField3
@@ -261,7 +260,7 @@ namespace UI
 			this.fldComboField3.ID = "DSDBM_MPT_WAIT_ACK";
 			this.fldComboField3.LabelWidthFactor = 0.7;
 			this.fldComboField3.Name = "fldComboField3";
-			this.fldComboField3.NavigatorStream = (int)XpaDataSets.ACTUALNAV.DSDBM_MPT_NETWORKS;
+			this.fldComboField3.NavigatorStream = 1;
 			//
 			//TabControl
 			//
@@ -326,7 +325,7 @@ namespace UI
 			this.DSDBM_MPT_AVL_MESSAGE_TYPE.ID = "DSDBM_MPT_AVL_MESSAGE_TYPE";
 			this.DSDBM_MPT_AVL_MESSAGE_TYPE.LabelWidthFactor = 0.55;
 			this.DSDBM_MPT_AVL_MESSAGE_TYPE.Name = "DSDBM_MPT_AVL_MESSAGE_TYPE";
-			this.DSDBM_MPT_AVL_MESSAGE_TYPE.NavigatorStream = (int)XpaDataSets.ACTUALNAV.DSDBM_MPT_NETWORKS;
+			this.DSDBM_MPT_AVL_MESSAGE_TYPE.NavigatorStream = 1;
 			//
 			//DSDBM_MPT_AVL_NPD_POLL
 			//
@@ -337,7 +336,7 @@ namespace UI
 			this.DSDBM_MPT_AVL_NPD_POLL.ID = "DSDBM_MPT_AVL_NPD_POLL";
 			this.DSDBM_MPT_AVL_NPD_POLL.LabelWidthFactor = 0.55;
 			this.DSDBM_MPT_AVL_NPD_POLL.Name = "DSDBM_MPT_AVL_NPD_POLL";
-			this.DSDBM_MPT_AVL_NPD_POLL.NavigatorStream = (int)XpaDataSets.ACTUALNAV.DSDBM_MPT_NETWORKS;
+			this.DSDBM_MPT_AVL_NPD_POLL.NavigatorStream = 1;
 			this.DSDBM_MPT_AVL_NPD_POLL.Value = Convert.ToInt16(0);
 			//
 			//DSDBM_MPT_AVL_STATUS_VALUE
@@ -348,7 +347,7 @@ namespace UI
 			this.DSDBM_MPT_AVL_STATUS_VALUE.ID = "DSDBM_MPT_AVL_STATUS_VALUE";
 			this.DSDBM_MPT_AVL_STATUS_VALUE.LabelWidthFactor = 0.55;
 			this.DSDBM_MPT_AVL_STATUS_VALUE.Name = "DSDBM_MPT_AVL_STATUS_VALUE";
-			this.DSDBM_MPT_AVL_STATUS_VALUE.NavigatorStream = (int)XpaDataSets.ACTUALNAV.DSDBM_MPT_NETWORKS;
+			this.DSDBM_MPT_AVL_STATUS_VALUE.NavigatorStream = 1;
 			this.DSDBM_MPT_AVL_STATUS_VALUE.ReadOnly = false;
 			//
 			//DSDBM_MPT_AVL_STATUS_POLL
@@ -360,7 +359,7 @@ namespace UI
 			this.DSDBM_MPT_AVL_STATUS_POLL.ID = "DSDBM_MPT_AVL_STATUS_POLL";
 			this.DSDBM_MPT_AVL_STATUS_POLL.LabelWidthFactor = 0.55;
 			this.DSDBM_MPT_AVL_STATUS_POLL.Name = "DSDBM_MPT_AVL_STATUS_POLL";
-			this.DSDBM_MPT_AVL_STATUS_POLL.NavigatorStream = (int)XpaDataSets.ACTUALNAV.DSDBM_MPT_NETWORKS;
+			this.DSDBM_MPT_AVL_STATUS_POLL.NavigatorStream = 1;
 			this.DSDBM_MPT_AVL_STATUS_POLL.Value = Convert.ToInt16(0);
 			//
 			//DSDBM_MPT_NPD_FOR_AVL_ONLY
@@ -372,7 +371,7 @@ namespace UI
 			this.DSDBM_MPT_NPD_FOR_AVL_ONLY.ID = "DSDBM_MPT_NPD_FOR_AVL_ONLY";
 			this.DSDBM_MPT_NPD_FOR_AVL_ONLY.LabelWidthFactor = 0.55;
 			this.DSDBM_MPT_NPD_FOR_AVL_ONLY.Name = "DSDBM_MPT_NPD_FOR_AVL_ONLY";
-			this.DSDBM_MPT_NPD_FOR_AVL_ONLY.NavigatorStream = (int)XpaDataSets.ACTUALNAV.DSDBM_MPT_NETWORKS;
+			this.DSDBM_MPT_NPD_FOR_AVL_ONLY.NavigatorStream = 1;
 			this.DSDBM_MPT_NPD_FOR_AVL_ONLY.Value = Convert.ToInt16(0);
 			//
 			//frameCommon
@@ -394,7 +393,7 @@ namespace UI
 			this.DSDBM_MPT_AVL_STARTUP_MESSAGE.ID = "DSDBM_MPT_AVL_STARTUP_MESSAGE_PREFIX|DSDBM_MPT_AVL_STARTUP_MESSAGE_IDENT";
 			this.DSDBM_MPT_AVL_STARTUP_MESSAGE.LabelWidthFactor = 0.55;
 			this.DSDBM_MPT_AVL_STARTUP_MESSAGE.Name = "DSDBM_MPT_AVL_STARTUP_MESSAGE";
-			this.DSDBM_MPT_AVL_STARTUP_MESSAGE.NavigatorStream = (int)XpaDataSets.ACTUALNAV.DSDBM_MPT_NETWORKS;
+			this.DSDBM_MPT_AVL_STARTUP_MESSAGE.NavigatorStream = 1;
 			//
 			//DSDBM_MPT_AVL_SRC
 			//
@@ -402,7 +401,7 @@ namespace UI
 			this.DSDBM_MPT_AVL_SRC.ID = "DSDBM_MPT_AVL_SRC_PREFIX|DSDBM_MPT_AVL_SRC_IDENT";
 			this.DSDBM_MPT_AVL_SRC.LabelWidthFactor = 0.55;
 			this.DSDBM_MPT_AVL_SRC.Name = "DSDBM_MPT_AVL_SRC";
-			this.DSDBM_MPT_AVL_SRC.NavigatorStream = (int)XpaDataSets.ACTUALNAV.DSDBM_MPT_NETWORKS;
+			this.DSDBM_MPT_AVL_SRC.NavigatorStream = 1;
 			//
 			//DSDBM_MPT_AVL
 			//
@@ -410,7 +409,7 @@ namespace UI
 			this.DSDBM_MPT_AVL.ID = "DSDBM_MPT_AVL_PREFIX|DSDBM_MPT_AVL_IDENT";
 			this.DSDBM_MPT_AVL.LabelWidthFactor = 0.55;
 			this.DSDBM_MPT_AVL.Name = "DSDBM_MPT_AVL";
-			this.DSDBM_MPT_AVL.NavigatorStream = (int)XpaDataSets.ACTUALNAV.DSDBM_MPT_NETWORKS;
+			this.DSDBM_MPT_AVL.NavigatorStream = 1;
 			//
 			//DSDBM_MPT_REPORT_TRIGGER_PROFILE_ID
 			//
@@ -421,7 +420,7 @@ namespace UI
 			this.DSDBM_MPT_REPORT_TRIGGER_PROFILE_ID.ID = "DSDBM_MPT_REPORT_TRIGGER_PROFILE_ID";
 			this.DSDBM_MPT_REPORT_TRIGGER_PROFILE_ID.LabelWidthFactor = 0.55;
 			this.DSDBM_MPT_REPORT_TRIGGER_PROFILE_ID.Name = "DSDBM_MPT_REPORT_TRIGGER_PROFILE_ID";
-			this.DSDBM_MPT_REPORT_TRIGGER_PROFILE_ID.NavigatorStream = (int)XpaDataSets.ACTUALNAV.DSDBM_MPT_NETWORKS;
+			this.DSDBM_MPT_REPORT_TRIGGER_PROFILE_ID.NavigatorStream = 1;
 			//
 			//DSDBM_MPT_AVL_SDM_POLL
 			//
@@ -432,7 +431,7 @@ namespace UI
 			this.DSDBM_MPT_AVL_SDM_POLL.ID = "DSDBM_MPT_AVL_SDM_POLL";
 			this.DSDBM_MPT_AVL_SDM_POLL.LabelWidthFactor = 0.55;
 			this.DSDBM_MPT_AVL_SDM_POLL.Name = "DSDBM_MPT_AVL_SDM_POLL";
-			this.DSDBM_MPT_AVL_SDM_POLL.NavigatorStream = (int)XpaDataSets.ACTUALNAV.DSDBM_MPT_NETWORKS;
+			this.DSDBM_MPT_AVL_SDM_POLL.NavigatorStream = 1;
 			this.DSDBM_MPT_AVL_SDM_POLL.Value = Convert.ToInt16(0);
 			//
 			//DSDBM_MPT_GPS_RETRY_ATTEMPTS
@@ -443,7 +442,7 @@ namespace UI
 			this.DSDBM_MPT_GPS_RETRY_ATTEMPTS.ID = "DSDBM_MPT_GPS_RETRY_ATTEMPTS";
 			this.DSDBM_MPT_GPS_RETRY_ATTEMPTS.LabelWidthFactor = 0.55;
 			this.DSDBM_MPT_GPS_RETRY_ATTEMPTS.Name = "DSDBM_MPT_GPS_RETRY_ATTEMPTS";
-			this.DSDBM_MPT_GPS_RETRY_ATTEMPTS.NavigatorStream = (int)XpaDataSets.ACTUALNAV.DSDBM_MPT_NETWORKS;
+			this.DSDBM_MPT_GPS_RETRY_ATTEMPTS.NavigatorStream = 1;
 			this.DSDBM_MPT_GPS_RETRY_ATTEMPTS.ReadOnly = false;
 			//
 			//DSDBM_MPT_GPS_ERROR_RETRY_PERIOD
@@ -454,7 +453,7 @@ namespace UI
 			this.DSDBM_MPT_GPS_ERROR_RETRY_PERIOD.ID = "DSDBM_MPT_GPS_ERROR_RETRY_PERIOD";
 			this.DSDBM_MPT_GPS_ERROR_RETRY_PERIOD.LabelWidthFactor = 0.55;
 			this.DSDBM_MPT_GPS_ERROR_RETRY_PERIOD.Name = "DSDBM_MPT_GPS_ERROR_RETRY_PERIOD";
-			this.DSDBM_MPT_GPS_ERROR_RETRY_PERIOD.NavigatorStream = (int)XpaDataSets.ACTUALNAV.DSDBM_MPT_NETWORKS;
+			this.DSDBM_MPT_GPS_ERROR_RETRY_PERIOD.NavigatorStream = 1;
 			this.DSDBM_MPT_GPS_ERROR_RETRY_PERIOD.ReadOnly = false;
 			//
 			//_dataAcqTab
@@ -478,7 +477,7 @@ namespace UI
 			this.DSDBM_MPT_DATA_ACQUISITION_DEST.ID = "DSDBM_MPT_DATA_ACQUISITION_DEST_PREFIX|DSDBM_MPT_DATA_ACQUISITION_DEST_IDENT";
 			this.DSDBM_MPT_DATA_ACQUISITION_DEST.LabelWidthFactor = 0.65;
 			this.DSDBM_MPT_DATA_ACQUISITION_DEST.Name = "DSDBM_MPT_DATA_ACQUISITION_DEST";
-			this.DSDBM_MPT_DATA_ACQUISITION_DEST.NavigatorStream = (int)XpaDataSets.ACTUALNAV.DSDBM_MPT_NETWORKS;
+			this.DSDBM_MPT_DATA_ACQUISITION_DEST.NavigatorStream = 1;
 			//
 			//DSDBM_MPT_DATA_ACQUISITION_PROFILE_ID
 			//
@@ -489,7 +488,7 @@ namespace UI
 			this.DSDBM_MPT_DATA_ACQUISITION_PROFILE_ID.ID = "DSDBM_MPT_DATA_ACQUISITION_PROFILE_ID";
 			this.DSDBM_MPT_DATA_ACQUISITION_PROFILE_ID.LabelWidthFactor = 0.65;
 			this.DSDBM_MPT_DATA_ACQUISITION_PROFILE_ID.Name = "DSDBM_MPT_DATA_ACQUISITION_PROFILE_ID";
-			this.DSDBM_MPT_DATA_ACQUISITION_PROFILE_ID.NavigatorStream = (int)XpaDataSets.ACTUALNAV.DSDBM_MPT_NETWORKS;
+			this.DSDBM_MPT_DATA_ACQUISITION_PROFILE_ID.NavigatorStream = 1;
 			//
 			//usrctlTriModeDataParams
 			//

@@ -14,6 +14,9 @@ Partial Friend Class usrctlUIPreferencesPortable
             MyBase.Dispose(disposing)
         End Try
     End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
     Private WithEvents TabControl As System.Windows.Forms.TabControl
     Private WithEvents TabPage0 As System.Windows.Forms.TabPage
     Private WithEvents fldFrame5 As fldFrame

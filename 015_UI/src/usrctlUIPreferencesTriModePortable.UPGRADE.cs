@@ -1,6 +1,6 @@
 namespace UI {
     [Microsoft.VisualBasic.CompilerServices.DesignerGenerated()]
-    internal class usrctlUIPreferencesTriModePortable : Garteno.Utilities.UserControls.XPAUserControlBase {
+    internal class usrctlUIPreferencesTriModePortable : UI.XPAUserControlBase {
         private System.ComponentModel.IContainer components;
         
         private void usrctlUIPreferencesTriModePortable_Load(object sender, System.EventArgs e) {

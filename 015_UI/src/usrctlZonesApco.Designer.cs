@@ -8,7 +8,7 @@ using System.Diagnostics.CodeAnalysis;
 namespace UI
 {
     [global::Microsoft.VisualBasic.CompilerServices.DesignerGenerated()]
-    class usrctlZonesApco : global::XpaCore.XPAUserControlBase
+    class usrctlZonesApco : UI.XPAUserControlBase
     {
         private void ImportButtonClick(object sender, EventArgs e)
         {

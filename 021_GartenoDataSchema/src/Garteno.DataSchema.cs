@@ -31,6 +31,12 @@ namespace Garteno.DataSchema {
         DSDBM_DIALLING_SCHEME_REGIONET43 = 3,
 
         DSDBM_DIALLING_SCHEME_PRESETS = 4,
+
+        /// <summary>
+        /// The 1-wire scheme that the MPT1327 address field names; the tree gives it no value, so it
+        /// takes the next one.
+        /// </summary>
+        DSDBM_DIALLING_SCHEME_1_WIRE = 6,
     }
     
     public enum dsdbm_displayLastDialledCall_t : int {

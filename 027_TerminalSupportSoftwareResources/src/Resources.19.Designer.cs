@@ -8,6 +8,132 @@ namespace TerminalSupportSoftwareResources.Properties {
     // with the /str option, or rebuild your VS project.
     public partial class Resources {
         
+        public static string MainWindow_File {
+            get {
+                return ResourceManager.GetString("MainWindow_File", resourceCulture);
+            }
+        }
+        
+        public static string MainWindow_New {
+            get {
+                return ResourceManager.GetString("MainWindow_New", resourceCulture);
+            }
+        }
+        
+        public static string MainWindow_Open {
+            get {
+                return ResourceManager.GetString("MainWindow_Open", resourceCulture);
+            }
+        }
+        
+        public static string MainWindow_RecentFiles {
+            get {
+                return ResourceManager.GetString("MainWindow_RecentFiles", resourceCulture);
+            }
+        }
+        
+        public static string MainWindow_Exit {
+            get {
+                return ResourceManager.GetString("MainWindow_Exit", resourceCulture);
+            }
+        }
+        
+        public static string MainWindow_Records {
+            get {
+                return ResourceManager.GetString("MainWindow_Records", resourceCulture);
+            }
+        }
+        
+        public static string MainWindow_Add {
+            get {
+                return ResourceManager.GetString("MainWindow_Add", resourceCulture);
+            }
+        }
+        
+        public static string MainWindow_Radio {
+            get {
+                return ResourceManager.GetString("MainWindow_Radio", resourceCulture);
+            }
+        }
+        
+        public static string MainWindow_InterrogateRadio {
+            get {
+                return ResourceManager.GetString("MainWindow_InterrogateRadio", resourceCulture);
+            }
+        }
+        
+        public static string MainWindow_ReadRadio {
+            get {
+                return ResourceManager.GetString("MainWindow_ReadRadio", resourceCulture);
+            }
+        }
+        
+        public static string MainWindow_Page {
+            get {
+                return ResourceManager.GetString("MainWindow_Page", resourceCulture);
+            }
+        }
+        
+        public static string MainWindow_Validate {
+            get {
+                return ResourceManager.GetString("MainWindow_Validate", resourceCulture);
+            }
+        }
+        
+        public static string MainWindow_PreviousPage {
+            get {
+                return ResourceManager.GetString("MainWindow_PreviousPage", resourceCulture);
+            }
+        }
+        
+        public static string MainWindow_NextPage {
+            get {
+                return ResourceManager.GetString("MainWindow_NextPage", resourceCulture);
+            }
+        }
+        
+        public static string MainWindow_Tools {
+            get {
+                return ResourceManager.GetString("MainWindow_Tools", resourceCulture);
+            }
+        }
+        
+        public static string MainWindow_Preferences {
+            get {
+                return ResourceManager.GetString("MainWindow_Preferences", resourceCulture);
+            }
+        }
+        
+        public static string MainWindow_SoftwareFeatures {
+            get {
+                return ResourceManager.GetString("MainWindow_SoftwareFeatures", resourceCulture);
+            }
+        }
+        
+        public static string MainWindow_TrunkingKeys {
+            get {
+                return ResourceManager.GetString("MainWindow_TrunkingKeys", resourceCulture);
+            }
+        }
+        
+        public static string MainWindow_FleetConfiguration {
+            get {
+                return ResourceManager.GetString("MainWindow_FleetConfiguration", resourceCulture);
+            }
+        }
+        
+        public static string MainWindow_Help {
+            get {
+                return ResourceManager.GetString("MainWindow_Help", resourceCulture);
+            }
+        }
+        
+        public static string MainWindow_HelpContents {
+            get {
+                return ResourceManager.GetString("MainWindow_HelpContents", resourceCulture);
+            }
+        }
+        
         public static string YouCanNotChangeTheProfileThisChannelBelongsToBecauseItIsBeingUsedAsAnEmergencyDedicatedChannel {
             get {
                 return ResourceManager.GetString("YouCanNotChangeTheProfileThisChannelBelongsToBecauseItIsBeingUsedAsAnEmergency" +

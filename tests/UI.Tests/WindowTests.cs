@@ -1,0 +1,120 @@
+using System;
+using System.Linq;
+using System.Windows.Forms;
+using GartenoUpgradeApplicationFacade.Tests;
+using Xunit;
+using Resources = TerminalSupportSoftwareResources.Properties.Resources;
+
+namespace UI.Tests
+{
+    /// <summary>
+    /// The main window's jobs, through its menus, tree, pages and dialogs as a user drives them.
+    /// </summary>
+    public class WindowTests : MainWindow
+    {
+        [Fact]
+        public void TheTreeOfTheTM8100FileListsItsPagesAndAPageShowsItsValues()
+        {
+            Open(InFolder("TM8100.m8p"));
+
+            Assert.Equal(InFolder("TM8100.m8p"), Transformer.TierDataFile);
+            var pages = Pages.Nodes.Cast<TreeNode>().SelectMany(c => c.Nodes.Cast<TreeNode>()).Select(n => n.Name);
+            Assert.Equal(Transformer.FormsCollection.Keys, pages);
+            Assert.Equal("usrctlSpecifications", Window.LoadedUsrControl.GetType().Name);
+            var band = Field<Transformer.Ifield>("Band_t9k");
+            Assert.Equal(Convert.ToString(Transformer.GetValueByUIID("Band_t9k", 1)), Convert.ToString(band.GetValue()));
+
+            Command(Resources.MainWindow_NextPage);
+            Assert.Equal("usrctlStartupMobile", Window.LoadedUsrControl.GetType().Name);
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
+        public void AChangeSavedWithAPasswordIsThereWhenTheFileIsOpenedAgain()
+        {
+            Open(InFolder("TM8100.m8p"));
+            ShowPage("usrctlUIPreferences");
+            Edit(Dialogs.All<TextBox>(Field<Control>("fldBacklightDuration")).Single(), "9");
+            var file = InFolder("Protected.m8p");
+            Answers.Then(d => Press(d, Resources.OK));
+            Answers.Then(d => Dialogs.Enter(d, "secret"));
+            Answers.Then(d => Dialogs.Enter(d, "secret"));
+            Answers.Then(d => Dialogs.Enter(d, file));
+            Command(Resources.SaveAs);
+
+            string name = null, tier = null, version = null, calibration = null, schema = null, error = null;
+            bool protectedFile = false;
+            Assert.True(Transformer.GetFileHeader(file, ref name, ref tier, ref version, ref calibration, ref schema, ref error, ref protectedFile, true));
+            Assert.True(protectedFile);
+            Assert.Equal(file, Transformer.TierDataFile);
+
+            Command(Resources.MainWindow_New);
+            Assert.Equal(string.Empty, Transformer.TierDataFile);
+            Assert.Equal("TM8100", Transformer.TierName);
+
+            Open(file, d => Dialogs.Enter(d, "secret"));
+            Assert.Equal(file, Transformer.TierDataFile);
+            Assert.Equal("9", Convert.ToString(Transformer.GetValueByUIID("BacklightDuration", 1)));
+            Assert.True(Answers.AllAnswered);
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
+        public void AFieldEditedOnAPageReachesTheEngineAndARefusedValueIsNot()
+        {
+            Open(InFolder("TM8100.m8p"));
+            ShowPage("usrctlUIPreferences");
+            var duration = Dialogs.All<TextBox>(Field<Control>("fldBacklightDuration")).Single();
+
+            Edit(duration, "5");
+            Assert.Equal("5", Convert.ToString(Transformer.GetValueByUIID("BacklightDuration", 1)));
+
+            Window.SilentMode = true;
+            Edit(duration, "70000");
+            Assert.Equal("5", Convert.ToString(Transformer.GetValueByUIID("BacklightDuration", 1)));
+        }
+
+        [Fact]
+        public void AGridRecordIsAddedAndDeleted()
+        {
+            Open(InFolder("TM8100.m8p"));
+            ShowPage("usrctlControlStatus");
+            int records = Transformer.GetRecordCountByUIID("ControlStatusValue");
+            var grid = Dialogs.All<DataGridView>(Field<Control>("ControlStatusGrid")).Single();
+
+            Command(Resources.MainWindow_Add);
+            Assert.Equal(records + 1, Transformer.GetRecordCountByUIID("ControlStatusValue"));
+            Assert.Equal(records + 1, grid.RowCount);
+
+            grid.ClearSelection();
+            grid.Rows[records].Selected = true;
+            Window.SilentMode = true;
+            Command(Resources.Navigation_Delete, Resources.MainWindow_Records);
+            Assert.Equal(records, Transformer.GetRecordCountByUIID("ControlStatusValue"));
+            Assert.Equal(records, grid.RowCount);
+        }
+
+        [Fact]
+        public void TheStandInIsProgrammedAndRead()
+        {
+            Open(InFolder("TM8100.m8p"));
+            ShowPage("usrctlUIPreferences");
+            Edit(Dialogs.All<TextBox>(Field<Control>("fldBacklightDuration")).Single(), "7");
+            using (var radio = new GartenoUpgradeApplicationFacade.Tests.RadioStandIn(false))
+            {
+                Transformer.SaveSetting("CommPort", radio.Port);
+                Answers.Then(progress => { });
+                Command(Resources.ProgramRadio);
+
+                Answers.Then(d => Press(d, "OK"));
+                Command(Resources.MainWindow_New);
+                Assert.Equal("0", Convert.ToString(Transformer.GetValueByUIID("BacklightDuration", 1)));
+                Answers.Then(progress => { });
+                Command(Resources.MainWindow_ReadRadio);
+                Assert.Equal("7", Convert.ToString(Transformer.GetValueByUIID("BacklightDuration", 1)));
+                Assert.True(Answers.AllAnswered);
+                Assert.Empty(Answers.Unexpected);
+            }
+        }
+    }
+}
