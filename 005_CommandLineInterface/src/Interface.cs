@@ -132,7 +132,7 @@ namespace CommandLineInterface
                     }
 
                     // Tasks run only while no earlier step has recorded a failure.
-                    if (_exitCode == ExitCode.Success)
+                    if (_exitCode == ExitCode.NoProblem)
                     {
                         ValidationResult result = RunTasks();
                         if (!result.Successful)

@@ -249,7 +249,7 @@ namespace CommandLineInterface
                                 // The single value is passed to the validation task unchanged.
                                 tasks.Add(new FormValidationTask(args[i + 1]));
                             }
-                            else RaiseError("T - Transfer", "No target tier was given.");
+                            else RaiseError("F - Form validation", "No user control was given.");
                             break;
                         case "N":
                             NoReset = true;

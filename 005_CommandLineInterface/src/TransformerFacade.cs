@@ -512,7 +512,7 @@ namespace CommandLineInterface
             // Pending edits are committed first so the radio is programmed with the current
             // in-memory values.
             _transformer.Commit(String.Empty, null);
-            if(_transformer.RequestProgramRadio(new XpaCore.ProgrammingParameters(this.ResetAfterReadingOrProgramming, (IEnumerable<dsdbm_items_main>)null)))
+            if(_transformer.RequestProgramRadio(new XpaCore.ProgrammingParameters(this.ResetAfterReadingOrProgramming, (IEnumerable<XpaCore.dsdbm_items_main>)null)))
             {
                 this.DoStatusUpdate("Finished programming radio");
             }

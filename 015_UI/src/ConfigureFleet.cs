@@ -124,9 +124,10 @@ namespace UI
 
         private void _closeButton_Clicked(object sender, EventArgs e)
         {
-            // Hiding keeps the instance and its settings for reuse. Shown will not fire again on a
-            // later Show.
-            Hide();
+            // Ends the dialog, keeping the instance and its settings for reuse (a modal form is
+            // only hidden); Shown will not fire again on a later Show. Hide() would leave the
+            // owner disabled under Mono.
+            DialogResult = DialogResult.Cancel;
         }
 
         private void _generateButton_Clicked(object sender, EventArgs e)

@@ -14,6 +14,7 @@ namespace UI
         private ToolStripMenuItem mnuFileSave;
         private ToolStripMenuItem mnuFileSaveAs;
         private ToolStripMenuItem mnuFilePrint;
+        private ToolStripMenuItem mnuFileQuickRefCard;
         private ToolStripMenuItem mnuFileRecent;
         private ToolStripMenuItem mnuFileExit;
         private ToolStripMenuItem mnuEdit;
@@ -41,6 +42,7 @@ namespace UI
         private ToolStripMenuItem mnuToolsPreferences;
         private ToolStripMenuItem mnuToolsSoftwareFeatures;
         private ToolStripMenuItem mnuToolsTrunkingKeys;
+        private ToolStripMenuItem mnuToolsDatabase;
         private ToolStripMenuItem mnuToolsFleet;
         private ToolStripMenuItem mnuHelp;
         private ToolStripMenuItem mnuHelpContents;
@@ -92,10 +94,11 @@ namespace UI
             mnuFileSave = MenuItem(Resources.Save, Images.Save, FileSave_Click, Keys.Control | Keys.S);
             mnuFileSaveAs = MenuItem(Resources.SaveAs, null, FileSaveAs_Click, Keys.None);
             mnuFilePrint = MenuItem(Resources.Print, Images.Print, FilePrint_Click, Keys.Control | Keys.P);
+            mnuFileQuickRefCard = MenuItem(Resources.SaveQuickReferenceCardAs, null, FileQuickRefCard_Click, Keys.None);
             mnuFileRecent = MenuItem(Resources.MainWindow_RecentFiles, null, null, Keys.None);
             mnuFileExit = MenuItem(Resources.MainWindow_Exit, Images.ExitApp, FileExit_Click, Keys.None);
             mnuFile = new ToolStripMenuItem(Resources.MainWindow_File, null, mnuFileNew, mnuFileOpen, mnuFileSave, mnuFileSaveAs,
-                new ToolStripSeparator(), mnuFilePrint, new ToolStripSeparator(), mnuFileRecent, new ToolStripSeparator(), mnuFileExit);
+                new ToolStripSeparator(), mnuFilePrint, mnuFileQuickRefCard, new ToolStripSeparator(), mnuFileRecent, new ToolStripSeparator(), mnuFileExit);
             mnuFile.DropDownOpening += File_DropDownOpening;
 
             mnuEditUndo = MenuItem(Resources.ControlContextMenu_Undo, Images.Undo, EditUndo_Click, Keys.None);
@@ -128,9 +131,10 @@ namespace UI
             mnuToolsPreferences = MenuItem(Resources.MainWindow_Preferences, Images.Settings, ToolsPreferences_Click, Keys.None);
             mnuToolsSoftwareFeatures = MenuItem(Resources.MainWindow_SoftwareFeatures, null, ToolsSoftwareFeatures_Click, Keys.None);
             mnuToolsTrunkingKeys = MenuItem(Resources.MainWindow_TrunkingKeys, null, ToolsTrunkingKeys_Click, Keys.None);
+            mnuToolsDatabase = MenuItem(Resources.MainWindow_Database, null, ToolsDatabase_Click, Keys.None);
             mnuToolsFleet = MenuItem(Resources.MainWindow_FleetConfiguration, null, ToolsFleet_Click, Keys.None);
             mnuTools = new ToolStripMenuItem(Resources.MainWindow_Tools, null, mnuToolsPreferences, mnuToolsSoftwareFeatures,
-                mnuToolsTrunkingKeys, mnuToolsFleet);
+                mnuToolsTrunkingKeys, mnuToolsDatabase, mnuToolsFleet);
 
             mnuHelpContents = MenuItem(Resources.MainWindow_HelpContents, Images.Help, HelpContents_Click, Keys.F1);
             mnuHelp = new ToolStripMenuItem(Resources.MainWindow_Help, null, new ToolStripItem[] { mnuHelpContents });

@@ -270,6 +270,10 @@ namespace UI
             try
             {
                 UnloadPage();
+                if (!Engine.PermissionToOpenFormByFormName(key, title))
+                {
+                    return;
+                }
                 Frame1.Text = title;
                 var page = PageFactory(key);
                 page.Dock = DockStyle.Fill;
@@ -394,7 +398,7 @@ namespace UI
             {
                 edit = field.GetEditOperations();
             }
-            Enable(hasTier, mnuFileNew, mnuFileSave, mnuFileSaveAs, mnuFilePrint, mnuRadioRead, mnuRadioProgram, mnuRecordAdd,
+            Enable(hasTier, mnuFileNew, mnuFileSave, mnuFileSaveAs, mnuFilePrint, mnuFileQuickRefCard, mnuRadioRead, mnuRadioProgram, mnuRecordAdd,
                 mnuRecordInsert, mnuRecordRepeat, mnuRecordDelete);
             Enable(field != null, mnuEditUndo, mnuEditSelectAll);
             Enable((edit & eEditFlags.eCUT) != 0, mnuEditCut);
@@ -563,6 +567,24 @@ namespace UI
             using (var print = new frmPrint(Engine.TierName, selected, tvwPages.Nodes))
             {
                 print.ShowDialog(this);
+            }
+        }
+
+        /// <summary>
+        /// The tier's quick reference card, saved as a PDF where the user picks.
+        /// </summary>
+        private void FileQuickRefCard_Click(object sender, EventArgs e)
+        {
+            if (!LeavePage())
+            {
+                return;
+            }
+            using (var save = new SaveFileDialog { Title = Resources.SaveQuickReferenceCardAs, Filter = Resources.QuickReferenceCardSaveFilter })
+            {
+                if (save.ShowDialog(this) == DialogResult.OK && !Engine.GenerateQuickRefCard(save.FileName))
+                {
+                    modMsgbox.MsgBoxEx(Resources.UnableToCreateQuickReferenceCard, MsgBoxStyle.Exclamation);
+                }
             }
         }
 
@@ -800,6 +822,17 @@ namespace UI
             using (var keys = new frmTrunkingKeys())
             {
                 keys.ShowDialog(this);
+            }
+        }
+
+        /// <summary>
+        /// The database window on the tier's data; the pages show what it changed.
+        /// </summary>
+        private void ToolsDatabase_Click(object sender, EventArgs e)
+        {
+            if (LeavePage() && Engine.ShowDatabaseForm(this))
+            {
+                RefreshTier();
             }
         }
 

@@ -186,9 +186,10 @@ namespace UI
             AnnunciationFileFinder.PrimarySearchDir = Settings.Default.CustomVASearchDir;
             //A bit hacky; we have name of the language, but, we need to know it's corresponding ISO code to be able to save it to the work file.
             var newLanguage = (CultureInfo) cboLanguage.SelectedItem;
-            // The culture Name, such as "de-DE", is what gets stored; it is written only when it
-            // differs from the saved value.
-            if (newLanguage.Name != ((ITransMessage)modProjectGlobals.TransformerInterface).GetSetting("ISOLanguage"))
+            // The culture Name, such as "de-DE", is what gets stored; it is written only when one is
+            // chosen (the list holds the translations beside the program, maybe none) and it differs
+            // from the saved value.
+            if (newLanguage != null && newLanguage.Name != ((ITransMessage)modProjectGlobals.TransformerInterface).GetSetting("ISOLanguage"))
             {
                 modProjectGlobals.TransformerInterface.SaveSetting("ISOLanguage", newLanguage.Name);
             }

@@ -221,15 +221,12 @@ namespace UI
             string strCurrentEnabler = string.Empty;
             using (Form frmForm = new Form() )
             {
-                Assembly thisExe = Assembly.GetEntryAssembly();
-                string moduleName = Path.GetFileNameWithoutExtension(thisExe.ManifestModule.ToString());
                 string typeName = currentUserControl.Key;
                 UserLog.LogInfo("Printing '{0}'.", currentUserControl.Value);
 
-                // The type is resolved by name from the tree node's Name, prefixed with the program's
-                // module name (the pages stand in the program, UI.exe); a node whose Name does not match a UserControl type in
-                // it yields null.
-                using (UserControl uControl = thisExe.CreateInstance(moduleName + "." + typeName) as UserControl)
+                // The page is made by the tree node's Name, as the main window makes its pages (they
+                // stand in the program and in its VB library).
+                using (UserControl uControl = modProjectGlobals.frmMain.PageFactory(typeName))
                 {
                     if (uControl == null)
                     {
@@ -346,7 +343,7 @@ namespace UI
                 }
                 GenerateDocument(xmlFile, styleSheetFileName);
                 
-                var currentDirectory = Application.StartupPath;
+                var currentDirectory = AppDomain.CurrentDomain.BaseDirectory;
                 // The stylesheet and CSS are copied beside the temp XML because the generated
                 // header references them by bare file name, resolved relative to the XML file.
                 File.Copy(Path.Combine(currentDirectory, "Printing", "report.css"), Path.Combine(Path.GetTempPath(), "report.css"), true);

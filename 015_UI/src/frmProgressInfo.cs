@@ -279,9 +279,10 @@ namespace UI {
                     ProgressBarStart(0, TerminalSupportSoftwareResources.Properties.Resources.Info_RadioInterrogationCaption);
                     _transformer.RequestProgramRadio(new ProgrammingParameters(true));
                     break;
+                case eInterrogationType.eSFEReadFLC:
                 case eInterrogationType.eReadFLC:
                     ProgressBarStart(0, TerminalSupportSoftwareResources.Properties.Resources.Info_ReadingRadioCaption);
-                    // Result is set only by this job.
+                    // Result is set only by the licence reads.
                     _result = _transformer.ReadFLC(ref _radioModel, ref _radioSerialNumber, ref _featureCodeResults);
                     break;
                 case eInterrogationType.eWriteFLC:

@@ -22,8 +22,8 @@ namespace UI
         // (not implemented using the framework's ResourceManager!).
         public static IEnumerable<CultureInfo> SupportedCultures()
         {
-            var folders = Directory.GetDirectories(Application.StartupPath);
-            CultureInfo[] allCultures = CultureInfo.GetCultures(CultureTypes.InstalledWin32Cultures);
+            var folders = Directory.GetDirectories(AppDomain.CurrentDomain.BaseDirectory);
+            CultureInfo[] allCultures = CultureInfo.GetCultures(CultureTypes.AllCultures);
             IList<CultureInfo> foundCultures = new List<CultureInfo>();
 
             foreach (var folder in folders)
@@ -35,7 +35,7 @@ namespace UI
                 if (currentDirectory.Length == 2)
                 {
                     // A two-letter folder such as "fr" becomes "fr-FR", and is kept only if that
-                    // culture is installed.
+                    // culture exists.
                     currentDirectory += "-" + currentDirectory.ToUpperInvariant();
                 }
                 if (Array.Exists(allCultures, info => info.Name == currentDirectory))

@@ -107,7 +107,7 @@ namespace UI
         private void LayoutCorrectGroupBox()
         {
             Garteno.DataSchema.dsdbm_p25AddressBookEntry_t selectedValue;
-            selectedValue = (Garteno.DataSchema.dsdbm_p25AddressBookEntry_t)int.Parse(FldComboField1.GetValue().ToString());
+            selectedValue = (Garteno.DataSchema.dsdbm_p25AddressBookEntry_t)Convert.ToInt32(FldComboField1.GetValue());
             this.SuspendLayout();
             grpChannelOrGroup.Visible = selectedValue == Garteno.DataSchema.dsdbm_p25AddressBookEntry_t.dsdbm_AddressBook_P25_CONV_ENTRY_Individual_c | selectedValue == Garteno.DataSchema.dsdbm_p25AddressBookEntry_t.dsdbm_AddressBook_P25_CONV_ENTRY_Group_c;
             grpTalkgroup.Visible = selectedValue == Garteno.DataSchema.dsdbm_p25AddressBookEntry_t.dsdbm_AddressBook_P25_CONV_ENTRY_Talkgroup_c;

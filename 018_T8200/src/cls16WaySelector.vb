@@ -79,7 +79,7 @@ Public Class cls16WaySelector
         Dim groupItem As IdbItem
         With tier.CurrentProvider
             groupItem = .Items(16)
-            If .Items.Exists("DSDBM_16_WAY_SELECTOR_TYPE") Then
+            If .DoesFieldExist("DSDBM_16_WAY_SELECTOR_TYPE") Then
                 ' The selector type is read at the current zone's record. When the field is
                 ' absent, the zone is treated as automatic.
                 selectorType = .Field("DSDBM_16_WAY_SELECTOR_TYPE").ValueLong(.Field("CURRENTZONENR").ValueLong(1))
@@ -690,7 +690,7 @@ Public Class cls16WaySelector
             .UpdateUIOnFieldChange = False
 
             Try
-                If .Items.Exists("DSDBM_16_WAY_SELECTOR_TYPE") Then
+                If .DoesFieldExist("DSDBM_16_WAY_SELECTOR_TYPE") Then
                     selectorType = .Field("DSDBM_16_WAY_SELECTOR_TYPE").ValueLong(currentZoneRecNumber)
                 Else
                     selectorType = 0

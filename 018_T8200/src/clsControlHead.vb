@@ -724,7 +724,7 @@ Friend Class clsControlHead
 				strKey = "1099.FunctionKey" & lngLoop
 				' Keys that do not exist under item 1099 are skipped instead of read. A value of
 				' 34 on any existing key returns True.
-				If .Items.Exists(strKey) Then
+				If .DoesFieldExist(strKey) Then
 					If .Field(strKey).ValueLong(1) = 34 Then
 						Return True
 					End If

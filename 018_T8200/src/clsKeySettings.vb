@@ -477,7 +477,7 @@ Public Class clsKeySettings
          '--- Set up Fn Key Array ---
          For I As Integer = 1 To lngNumRecs
             strFnKeyID = "FunctionKey" & I
-            If .Items.Exists(strFnKeyID) Then
+            If .DoesFieldExist(strFnKeyID) Then
                lngFKRec(I) = .Field(strFnKeyID).ValueLong(1)
             End If
          Next
@@ -947,7 +947,7 @@ Public Class clsKeySettings
          strZoneField = "FK" & lngKeyNumber & "Parameter1"
          strGroupField = "FK" & lngKeyNumber & "Parameter2"
 
-         If .Items.Exists("1099." & strFunctionKey) Then
+         If .DoesFieldExist("1099." & strFunctionKey) Then
 
             lngFnKeyValue = .Field("1099." & strFunctionKey).ValueLong(1)
 

@@ -103,7 +103,7 @@ Friend Class clsMPTNetworks
                     fldNIC_NetworkId.ValueLong(lngRecordLoop) -= 1  'Subtract one because of the IdTracker thing -- provider adds 1, for whatever reason.
                 Next lngRecordLoop
 
-                fldSelectedFields(INIT_INDEX) = itmNetworkLabel.Fields("DSDBM_MPT_NIC_NETWORK_ID")
+                fldSelectedFields(0) = itmNetworkLabel.Fields("DSDBM_MPT_NIC_NETWORK_ID")
                 ' Sorting by network id keeps each network's identity codes together in the
                 ' written table.
                 .SortValuesByField(fldSelectedFields, -1)

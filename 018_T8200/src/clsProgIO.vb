@@ -391,7 +391,7 @@ Friend Class clsProgIO
             ' Names with no matching item are skipped, and the first value of 31 ends the search.
             For intloop = 1 To .Items(15).RecordCount
                 strVarToTest = "FunctionKey" & intloop
-                If (.Items.Exists(strVarToTest)) Then
+                If (.DoesFieldExist(strVarToTest)) Then
                     If (.Field(strVarToTest).ValueLong(1) = 31) Then
                         blnBoolCheck1 = True
                         Exit For

@@ -256,7 +256,7 @@ Module modvalT8200FieldEnabled
                 Return gobjLocalTier.ScanGroups.GetEnabledStartupGroup(objTier, lngRecordNr)
             Case "EMCYCLINGANI"
                 'K0337 Passing record number - this gets called when multiple records exist
-                Return gobjLocalTier.Networks.CyclingAniEnabled(objTier, lngRecordNr, "", "(Missing Value)" & vbVerticalTab & vbFormFeed)
+                Return gobjLocalTier.Networks.CyclingAniEnabled(objTier, lngRecordNr)
             Case "DSDBM_PROG_GROUP_ENABLED"
                 ' Both operands are evaluated because And does not short-circuit, so the group
                 ' type is read even for a record number below 1.

@@ -136,9 +136,9 @@ Module modvalSelcall
 
                 Dim descriptor(0) As IdbField
                 descriptor(0) = pPro.Field("SignalSystemId_t9k")
-                .Items("SignalSystemId_t9k").SortValuesByField(descriptor, -1)
+                .Items.GetItemByUiid("SignalSystemId_t9k").SortValuesByField(descriptor, -1)
                 descriptor(0) = pPro.Field("ToneSigSystemID")
-                .Items("ToneSigSystemID").SortValuesByField(descriptor, -1)
+                .Items.GetItemByUiid("ToneSigSystemID").SortValuesByField(descriptor, -1)
                 ReDim descriptor(1)
                 ' Free-format bursts are ordered by system, then sequence. Fixed-format bursts are
                 ' ordered by system, burst type, then burst ID.

@@ -116,6 +116,12 @@ namespace TerminalSupportSoftwareResources.Properties {
             }
         }
         
+        public static string MainWindow_Database {
+            get {
+                return ResourceManager.GetString("MainWindow_Database", resourceCulture);
+            }
+        }
+        
         public static string MainWindow_FleetConfiguration {
             get {
                 return ResourceManager.GetString("MainWindow_FleetConfiguration", resourceCulture);

@@ -62,6 +62,14 @@ namespace Types
         }
 
         /// <summary>
+        /// Whether the feature is enabled, as the features dialog's grid shows it.
+        /// </summary>
+        public string EnabledText
+        {
+            get { return Enabled ? Resources.SFE_Activated : Resources.SFE_Deactivated; }
+        }
+
+        /// <summary>
         /// The licence code as the key file and the key boxes show it.
         /// </summary>
         public string FormatedKey

@@ -64,9 +64,14 @@ namespace XpaCore
 
         /// <summary>
         /// True when name is one of trueNames; false for any other known tier; an unknown name throws.
+        /// A tier key ("TMA HP.0001", as callers pass provider.TierKey) stands for its tier's name.
         /// </summary>
         private static bool TierIn(string name, params string[] trueNames)
         {
+            if (name != null && name.IndexOf('.') > 0)
+            {
+                name = name.Substring(0, name.IndexOf('.'));
+            }
             if (trueNames.Contains(name))
             {
                 return true;

@@ -58,6 +58,7 @@ Friend Class FleetPro
         GroupName = String.Empty
         GroupNameColumn = String.Empty
         IsMultiGroupSpreadSheet = False
+        XpaCore.CommonGlobals.IsFleetProInContext = InFleetConfigurationMode
     End Sub
 
     Public Function GetWorkSheets(path As String) As IEnumerable(Of String) Implements IFleetPro.GetWorkSheets
@@ -78,6 +79,7 @@ Friend Class FleetPro
         _data = data
         _spreadsheet = path
         Me.WorksheetName = worksheetName
+        XpaCore.CommonGlobals.IsFleetProInContext = InFleetConfigurationMode
         Dim headers = Enumerable.Range(0, data.GetLength(1)).Select(Function(c) data(0, c)).Where(Function(h) Not String.IsNullOrEmpty(h)).ToList()
         For Each column In _columns.Values.Cast(Of FleetColumn)()
             column.Missing = Not headers.Contains(column.Name, StringComparer.OrdinalIgnoreCase)
@@ -168,7 +170,8 @@ Friend Class FleetPro
     End Function
 
     ''' <summary>
-    ''' Saves a data file for each radio of the worksheet, its values set, into folder.
+    ''' Saves a data file for each radio of the worksheet, its values set, into folder; the host
+    ''' is told of the row that fails.
     ''' </summary>
     Friend Function GenerateFiles(folder As String, save As Func(Of String, Boolean)) As Boolean
         If Not InFleetConfigurationMode Then
@@ -176,7 +179,11 @@ Friend Class FleetPro
         End If
         Directory.CreateDirectory(folder)
         Dim extension = DirectCast(_engine, Itransformer).DataFileExtension()
-        Return ForEachRadio(Function(serial) New ValidationResult(save(Path.Combine(folder, serial & "." & extension)))).Successful
+        Dim result = ForEachRadio(Function(serial) New ValidationResult(save(Path.Combine(folder, serial & "." & extension))))
+        If Not result.Successful Then
+            DirectCast(_engine, Itransformer).OnMsgBox(result.ErrorMessage, MsgBoxStyle.Exclamation)
+        End If
+        Return result.Successful
     End Function
 
     Private Function ForEachRadio(action As Func(Of String, ValidationResult)) As ValidationResult
@@ -190,11 +197,16 @@ Friend Class FleetPro
         Dim engine = DirectCast(_engine, Itransformer)
         For row = 1 To _data.GetLength(0) - 1
             engine.Commit()
-            Dim result = engine.SetValues(RowValues(row))
+            Dim values = RowValues(row)
+            Dim result = engine.SetValues(values)
             If result.Successful Then
                 result = action(_data(row, serialColumn))
             End If
             engine.Rollback(String.Empty)
+            ' The host shows the values the rollback put back.
+            For Each uiid In values.SelectMany(Function(pair) pair.First.Uiids)
+                DirectCast(_engine, ITransMessage).UpdateUIField(uiid.Uiid, uiid.RecordNumber, engine.GetValueByUIID(uiid.Uiid, uiid.RecordNumber))
+            Next
             If Not result.Successful Then
                 Return ValidationResult.Failure(String.Format("{0}: {1}", _data(row, serialColumn), result.ErrorMessage))
             End If
@@ -276,6 +288,7 @@ Friend Class FleetPro
         Next
         _spreadsheet = fleet.@Spreadsheet
         WorksheetName = fleet.@Worksheet
+        XpaCore.CommonGlobals.IsFleetProInContext = InFleetConfigurationMode
         If File.Exists(_spreadsheet) Then
             SetSpreadsheet(_spreadsheet, WorksheetName)
         End If

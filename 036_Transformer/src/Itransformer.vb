@@ -64,6 +64,7 @@ Public Interface Itransformer
     ''' </summary>
     Function SaveFile(fileName As String, comments As String, databaseVersion As String, password As String,
                       generateFleetFiles As Boolean, overwrite As Boolean) As Boolean
+    Function GenerateQuickRefCard(fileName As String, Optional tierDeviceId As Integer = 0) As Boolean
 
     Sub Commit(Optional formName As String = "", Optional sender As Object = Nothing)
     Sub Rollback(formName As String)
@@ -125,6 +126,7 @@ Public Interface Itransformer
 
     Function FormValidationByFormName(userControlName As String, Optional formName As String = "", Optional closingForm As Boolean = True,
                                       Optional isParentNavigatorChange As Boolean = False) As Boolean
+    Function PermissionToOpenFormByFormName(userControlName As String, Optional formName As String = "") As Boolean
     Function FinalValidation() As Boolean
     Function ExecuteTrigger(triggerId As String, recordNumber As Integer, ParamArray arguments As Object()) As Boolean
     Sub BeginExecuteTrigger(triggerId As String, recordNumber As Integer, arguments As Object())
@@ -155,7 +157,7 @@ Public Interface Itransformer
 #Region "Feature licences and trunking keys"
 
     ReadOnly Property SfeProcessor As SfeProcessor
-    Function GetSoftwareFeatures(fromRadio As Boolean) As IEnumerable(Of SoftwareFeatureEnabler)
+    Function GetSoftwareFeatures(forRadioData As Boolean) As IEnumerable(Of SoftwareFeatureEnabler)
     Function EnableFeature(featureLicenceCodeBinary As String, serialNumber As Integer, ByRef deviceId As Integer) As ValidationResult
     Function DisableFeature(hexFeatureCode As String, ByRef featureLicenceCode As String, deviceId As Integer) As ValidationResult
     Function GetEnableFeatureCommand(featureLicenceCode As String) As String
@@ -163,6 +165,7 @@ Public Interface Itransformer
     Function HaveDuplicateKeysBeenDetected() As Boolean
     Function IsLockedOutTrunkingKeyAttached() As Boolean
     Function GetTrunkingKeyRestrictions(keySerialNumber As Long, uiid As String) As DataTable
+    Function ShowDatabaseForm(parentForm As Object) As Boolean
     ReadOnly Property FleetPro As IFleetPro
 
 #End Region

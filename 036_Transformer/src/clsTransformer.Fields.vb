@@ -107,6 +107,8 @@ Partial Public Class clsTransformer
         If bNormaliseForEntrySetting AndAlso TypeOf value Is String Then
             value = DirectCast(value, String).Trim()
         End If
+        ' A check box gives its value as a Short; the tiers' validators unbox an Integer (or its enum).
+        If TypeOf value Is Short Then value = CInt(value)
         Dim oldValue = GetValueByUIID(uiid, recordNumber)
         Dim display = mblnDisplayMessages
         mblnDisplayMessages = display AndAlso displayErrorMessage
@@ -293,8 +295,7 @@ Partial Public Class clsTransformer
 #Region "Labels and bounds"
 
     Public Function GetFieldLabel(uiid As String) As String Implements Itransformer.GetFieldLabel, ITransMessage.GetFieldLabel
-        Dim label = GetLabelByUIID(uiid)
-        Return If(String.IsNullOrEmpty(label), uiid, label)
+        Return GetLabelByUIID(uiid)
     End Function
 
     Private Function GetLabelByUIID(uiid As String) As String Implements Itransformer.GetLabelByUIID

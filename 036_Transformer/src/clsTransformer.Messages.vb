@@ -246,6 +246,11 @@ Partial Public Class clsTransformer
             End If
             Return Nothing
         End If
+        ' The reply ends with the test mode's prompt, CR then "-": the values stand before it.
+        Dim promptAt = reply.LastIndexOf(vbCr & "-", StringComparison.Ordinal)
+        If promptAt >= 0 Then
+            reply = reply.Substring(0, promptAt)
+        End If
         Return If(reply.Length = 0, New String() {}, reply.Split(","c).Select(Function(value) value.Trim()).ToArray())
     End Function
 

@@ -112,7 +112,9 @@ Partial Public Class clsTransformer
     End Function
 
     ''' <summary>
-    ''' The radio's data at its database version, read into a provider of the engine's tier.
+    ''' The radio's data at its database version, read into a provider of the engine's tier. The
+    ''' items the radio does not hold (the derived ones, which the read empties) start with their
+    ''' initial records, as those a data file does not hold do.
     ''' </summary>
     Private Function ReadRadioData(radioVersion As String, reset As Boolean) As Iprovider
         Dim version As IversionInfo
@@ -125,7 +127,17 @@ Partial Public Class clsTransformer
         Dim provider = NewProvider(TierName, version, String.Empty, String.Empty)
         Dim read = provider IsNot Nothing AndAlso Interrogation.RequestReadRadio(provider, reset)
         CurrentProvider.Initialise(Me)
-        Return If(read, provider, Nothing)
+        If Not read Then
+            Return Nothing
+        End If
+        For Each partition As IdbPartition In provider.colPartitions
+            For Each item As IdbItem In partition.Items
+                Do While item.Derived AndAlso item.RecordCount < item.InitialRecords
+                    item.AddRecord()
+                Loop
+            Next
+        Next
+        Return provider
     End Function
 
     Private mstrRadioVersion As String = String.Empty
@@ -283,17 +295,6 @@ Partial Public Class clsTransformer
         End If
         radioModel = info.RadioModel
         Return Interrogation.ReadFLC(FeatureCodes(), featureCodeResults, False, False, CurrentProvider, serialNumber)
-    End Function
-
-    ''' <summary>
-    ''' The tier's features; fromRadio, only those the radio holds an enabling licence for.
-    ''' </summary>
-    Private Function GetSoftwareFeatures(fromRadio As Boolean) As IEnumerable(Of SoftwareFeatureEnabler) Implements Itransformer.GetSoftwareFeatures
-        If Not fromRadio Then
-            Return TierFeatures().ToList()
-        End If
-        Dim serialNumber As Integer
-        Return EnabledFeatures(serialNumber)
     End Function
 
     ''' <summary>

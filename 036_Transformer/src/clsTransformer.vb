@@ -60,7 +60,6 @@ Partial Public Class clsTransformer
     Private mblnDisplayMessages As Boolean = True
     Private mblnFactoryMode As Boolean
     Private mshtFactoryLevel As Short
-    Private mstrSysKeyFileDirectory As String = String.Empty
     Private ReadOnly mobjFleetPro As FleetPro
     Private ReadOnly mobjSfeProcessor As SfeProcessor
 
@@ -413,10 +412,10 @@ Partial Public Class clsTransformer
 
     Private Property SysKeyFileDirectory As String Implements Itransformer.SysKeyFileDirectory
         Get
-            Return mstrSysKeyFileDirectory
+            Return GetSetting("SysKeyFileDirectory")
         End Get
         Set(value As String)
-            mstrSysKeyFileDirectory = If(value, String.Empty)
+            SaveSetting("SysKeyFileDirectory", If(value, String.Empty))
         End Set
     End Property
 

@@ -7,7 +7,8 @@ using System.Linq;
 namespace RadioStandIn
 {
     /// <summary>
-    /// Partition 0 (calibration) and partition 1 (the main database), each item's data as it was
+    /// Partition 0 (calibration), partition 1 (the main database) and partition 2 (a portable's
+    /// head, empty until programmed), each item's data as it was
     /// written. Values are packed least significant bit first. Items 1 and 2 describe the others:
     /// item 1 a record of 40 bits an item (item 16 bits, record count 16, number of fields 8),
     /// item 2 a record of 56 bits a field (item 16, field index 8, data type 8, bits 8 (of an
@@ -26,6 +27,7 @@ namespace RadioStandIn
         public ConfigurationDatabase(uint serialNumber, ushort databaseVersion)
         {
             _partitions[0] = new Dictionary<int, byte[]>();
+            _partitions[2] = new Dictionary<int, byte[]>();
             var itemTable = new BitWriter();
             var fieldTable = new BitWriter();
             foreach (var item in new[] { new[] { 34, 32 }, new[] { 39, 16 } })

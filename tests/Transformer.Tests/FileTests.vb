@@ -23,6 +23,32 @@ Public Class FileTests
         End Using
     End Sub
 
+    <Theory>
+    <InlineData("TM8200")>
+    <InlineData("TM9000")>
+    <InlineData("TP9000")>
+    Public Sub ANewFileOfATierIsSavedAndOpenedAgain(tierName As String)
+        Using host As New Host(tierName)
+            Dim t = host.Transformer
+            Dim file = TempFile("dat")
+            Assert.True(t.SetValueByUIID("DSDBM_CHANNEL_LABEL", "Depot", 1, False))
+            Assert.True(t.SaveFile(file, "", "", "", False, False), String.Join("|", host.Messages))
+            Assert.True(t.RequestTierChange(tierName, False, True))
+            Assert.True(t.RequestReadFile(file, tierName, t.TierVersion, ""), String.Join("|", host.Messages))
+            Assert.Equal("Depot", t.GetValueByUIID("DSDBM_CHANNEL_LABEL", 1))
+        End Using
+    End Sub
+
+    <Theory>
+    <InlineData("TM9300")>
+    <InlineData("TP9300")>
+    Public Sub ANewFileOfADmrTierStartsWithItsDefaults(tierName As String)
+        Using host As New Host(tierName)
+            Assert.Equal(tierName, host.Transformer.TierName)
+            Assert.Equal(1, host.Transformer.GetRecordCountByUIID("DSDBM_CHANNEL_LABEL"))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub APasswordProtectedFileOpensOnlyWithItsPassword()
         Using host As New Host("TM8100")

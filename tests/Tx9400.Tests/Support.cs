@@ -87,6 +87,10 @@ namespace Tx9400.Tests
         public bool get_DisplayMessages() { return true; }
         public bool get_IsAlphaBuild() { return false; }
         public string GetFieldLabel(string uiid) { return uiid; }
+        public string get_UIVersion() { return "1.0.0.0"; }
+        // The radio: none read yet, so no tier and no control head.
+        public string get_TierName() { return string.Empty; }
+        public string get_ControlHead() { return string.Empty; }
 
         /// <summary>
         /// Calls go to the host's method of the same name and parameters; any other fails the test.

@@ -63,6 +63,7 @@ namespace TxTriMode.Tests
             {
                 case "get_TierName": return "TM9480";
                 case "get_BuildDate": return new DateTime(2014, 6, 1);
+                case "get_ControlHead": return string.Empty;
             }
             return Fake.NotCalled(n);
         });

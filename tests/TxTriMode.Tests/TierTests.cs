@@ -31,5 +31,27 @@ namespace TxTriMode.Tests
             Assert.IsType<T8200.clsT8200Tier>(tier.TierByMappingID(650));
             Assert.IsType<T9000.clsT9000Tier>(tier.TierByMappingID(550));
         }
+
+        /// <summary>
+        /// File New: the default configuration through the whole chain's post-read processing.
+        /// </summary>
+        [Theory]
+        [InlineData("TM9480")]
+        [InlineData("TP9480")]
+        public void PostReadProcessing_ADefaultFileNeedsNoRepair(string tierName)
+        {
+            var host = new Host();
+            Itier tier = Host.CreateTier(tierName);
+            Assert.True(tier.Initialize(tierName, null, host.Messenger, new ProviderInfo.TierRepository(), false, tierName));
+            var provider = new DataProvider.clsProvider { TierKey = tierName + ".0001" };
+            provider.Initialise(host.Messenger);
+            Assert.True(provider.ReadFile(tier.CurrentTierInfo.CurrentVersion, string.Empty, "en", string.Empty));
+            tier.CurrentTierInfo.CurrentVersion.Provider = provider;
+
+            tier.ProviderOwner.PostReadProcessing(provider, tierName);
+
+            Assert.Empty(host.TodoLists);
+            Assert.Empty(host.Prompts);
+        }
     }
 }

@@ -1,0 +1,144 @@
+using System;
+using System.Diagnostics;
+using System.IO;
+using System.Linq;
+using System.Windows.Forms;
+using GartenoUpgradeApplicationFacade.Tests;
+using Types;
+using Xunit;
+using Resources = TerminalSupportSoftwareResources.Properties.Resources;
+
+namespace UI.Tests
+{
+    /// <summary>
+    /// The calibration pages, from a calibration file opened in the main window, on the radio
+    /// stand-in as a calibration model.
+    /// </summary>
+    public class CalibrationTests : MainWindow
+    {
+        /// <summary>
+        /// The radio stand-in started as the model of a hardware identification string.
+        /// </summary>
+        private sealed class Radio : IDisposable
+        {
+            private readonly Process _process;
+
+            public Radio(string his)
+            {
+                var program = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "RadioStandIn.exe");
+                _process = Process.Start(new ProcessStartInfo("mono", "\"" + program + "\" --his \"" + his + "\"")
+                {
+                    UseShellExecute = false,
+                    RedirectStandardInput = true,
+                    RedirectStandardOutput = true
+                });
+                Port = _process.StandardOutput.ReadLine();
+            }
+
+            public string Port { get; private set; }
+
+            public void Dispose()
+            {
+                _process.Kill();
+                _process.WaitForExit();
+                _process.Dispose();
+            }
+        }
+
+        /// <summary>
+        /// A new TMA STD calibration file, saved by the engine as the command line makes one, opened
+        /// with File, Open.
+        /// </summary>
+        private void OpenCalibrationFile()
+        {
+            Assert.True(Transformer.RequestTierChange("TMA STD", false, true));
+            Assert.True(Transformer.SaveFile(InFolder("New.tmac"), string.Empty, Transformer.TierVersion, string.Empty, false, false));
+            File.Copy(InFolder("New.tmac"), InFolder("Radio.tmac"));
+            Open(InFolder("Radio.tmac"));
+        }
+
+        /// <summary>
+        /// Radio, Interrogate on the radio: the engine moves to the radio's calibration tier.
+        /// </summary>
+        private void Interrogate(Radio radio)
+        {
+            Transformer.SaveSetting("CommPort", radio.Port);
+            Answers.Then(progress =>
+            {
+                Ui.WaitFor(() => !Ui.Field<System.Threading.Thread>(progress, "_workerThread").IsAlive);
+                progress.DialogResult = DialogResult.Cancel;
+            });
+            Command(Resources.MainWindow_InterrogateRadio);
+        }
+
+        /// <summary>
+        /// The radio back in its normal mode, as leaving the calibration pages puts it (the radio
+        /// state is the program's, kept for the next radio).
+        /// </summary>
+        private void LeaveTestMode(Radio radio)
+        {
+            Assert.True(((ITransMessage)Engine).ChangePhoenixRadioState(ePhoenix_Radio_State.ePhoenix_Radio_State_Target, radio.Port, true));
+        }
+
+        [Fact]
+        public void ACalibrationPageOpensTheRadioInTestModeShowsItsInstructionsAndStoresWhatItsTriggerMeasures()
+        {
+            OpenCalibrationFile();
+            using (var radio = new Radio("TMBB12-H500 0000"))
+            {
+                Interrogate(radio);
+                Assert.Equal("TMB", Transformer.TierName);
+
+                ShowPage("usrctlDigitalCalADC");
+                Assert.Equal(ePhoenix_Radio_State.ePhoenix_Radio_State_Control, ((ITransMessage)Engine).PhoenixRadioState);
+                var instructions = Dialogs.All<TextBox>(Field<Control>("FldCalInstructions1")).Single();
+                Assert.Equal("1) " + Transformer.GetInstructions("DSDBM_PCA_FIELD_ADC_INSTRUCTIONS").First(), instructions.Text);
+
+                // The radio reads 13.57 V of the bench's 13.8 V supply until it is given the offset.
+                Edit(Dialogs.All<TextBox>(Field<Control>("DSDBM_PCA_FIELD_ADC_VSUPPLY_REF")).Single(), "13.8");
+                Answers.Then(d => Press(d, "OK"));
+                Dialogs.All<Button>(Field<Control>("CalibrateAdcReference")).Single().PerformClick();
+                Application.DoEvents();
+                Assert.Equal("230", Convert.ToString(Transformer.GetValueByUIID("DSDBM_ADC_OFFSET", 1)));
+                Assert.Equal("230", Dialogs.All<TextBox>(Field<Control>("DSDBM_ADC_OFFSET")).Single().Text);
+                Assert.True(Answers.AllAnswered);
+                Assert.Empty(Answers.Unexpected);
+                LeaveTestMode(radio);
+            }
+        }
+
+        [Fact]
+        public void ATMBPageThatTheTMBTierDoesNotHandleIsCalibratedByTheTMATier()
+        {
+            OpenCalibrationFile();
+            using (var radio = new Radio("TMBB12-H500 0000"))
+            {
+                Interrogate(radio);
+                ShowPage("usrctlCalTCXO");
+                Assert.Equal(ePhoenix_Radio_State.ePhoenix_Radio_State_Control, ((ITransMessage)Engine).PhoenixRadioState);
+
+                Answers.Then(d => Press(d, "OK"));
+                Dialogs.All<Button>(Field<Control>("CalibrateTCXO")).Single().PerformClick();
+                Application.DoEvents();
+                Assert.Equal("26000", Convert.ToString(Transformer.GetValueByUIID("CAL_TX_TCXO", 1)));
+                Assert.Equal("26000", Dialogs.All<TextBox>(Field<Control>("CAL_TX_TCXO")).Single().Text);
+                Assert.True(Answers.AllAnswered);
+                Assert.Empty(Answers.Unexpected);
+                LeaveTestMode(radio);
+            }
+        }
+
+        [Fact]
+        public void ACalibrationPageDoesNotOpenWhenTheRadioDoesNotAnswer()
+        {
+            OpenCalibrationFile();
+            Transformer.SaveSetting("CommPort", InFolder("NoRadio"));
+            Answers.Then(d => Press(d, "OK"));
+            ShowPage("usrctlCalTCXO");
+
+            Assert.Null(Window.LoadedUsrControl);
+            Assert.True(Answers.AllAnswered);
+            Assert.Empty(Answers.Unexpected);
+        }
+    }
+}
