@@ -244,7 +244,7 @@ namespace XpaCore
         DSDBM_DMR_CALL_OPTIONS = 168,
         dsdbm_DMR_CALL_OPTIONS = 168,
         dsdbm_trunked_workgroup_table_update = 170,
-        DSDBM_VIRTUAL_MATRIX_WORKGROUPS = 170,
+        DSDBM_VIRTUAL_MATRIX_WORKGROUPS = 20341,
         DSDBM_WORKGROUPS = 170,
         DSDBM_DMR_MATRIX = 171,
         DSDBM_ITEM_NUMBER_MPT_DMR_MATRIX_ASSIGNMENT = 171,

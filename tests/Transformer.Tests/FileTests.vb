@@ -27,6 +27,8 @@ Public Class FileTests
     <InlineData("TM8200")>
     <InlineData("TM9000")>
     <InlineData("TP9000")>
+    <InlineData("TM9300")>
+    <InlineData("TP9300")>
     Public Sub ANewFileOfATierIsSavedAndOpenedAgain(tierName As String)
         Using host As New Host(tierName)
             Dim t = host.Transformer
@@ -46,6 +48,11 @@ Public Class FileTests
         Using host As New Host(tierName)
             Assert.Equal(tierName, host.Transformer.TierName)
             Assert.Equal(1, host.Transformer.GetRecordCountByUIID("DSDBM_CHANNEL_LABEL"))
+            ' The network's pages show their fields for the network the file starts with.
+            For Each uiid In {"DSDBM_DMR_NOISE_BLANKER", "DSDBM_DMR_TX_VOICE_HEADERS", "DSDBM_DMR_IMPOLITE_TX_GROUP_CALLS", "DSDBM_MPT_USER_GROUP_EDIT", "DSDBM_MPT_ALLI_CALLS"}
+                Assert.Equal(0, CInt(host.Transformer.GetValueByUIID(uiid, 1)))
+            Next
+            host.Transformer.GetEnabledDisabledByUIID("DSDBM_DMR_TX_VOICE_HEADERS", 1)
         End Using
     End Sub
 
