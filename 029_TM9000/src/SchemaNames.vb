@@ -926,7 +926,7 @@ Friend Module OtherGenerationMembers
     Public Const DB220_3WAY_SCANNING As Garteno.DataSchema.dsdbm_items_head = CType(220, Garteno.DataSchema.dsdbm_items_head)
     Public Const DB230_CHANNEL_CONVENTIONAL As Garteno.DataSchema.dsdbm_items_head = CType(230, Garteno.DataSchema.dsdbm_items_head)
     Public Const DSDBM_3WAY_SELECTOR As Garteno.DataSchema.dsdbm_items_head = CType(220, Garteno.DataSchema.dsdbm_items_head)
-    Public Const DSDBM_APCO_MENU As Garteno.DataSchema.dsdbm_items_head = CType(30209, Garteno.DataSchema.dsdbm_items_head)
+    Public Const DSDBM_APCO_MENU As Garteno.DataSchema.dsdbm_items_head = Garteno.DataSchema.dsdbm_items_head.DSDBM_MENU_STRUCTURE_APCO
     Public Const DSDBM_ITEM_16WAY_SELECTOR_MODE As Garteno.DataSchema.dsdbm_items_head = CType(30210, Garteno.DataSchema.dsdbm_items_head)
     Public Const DSDBM_ITEM_16WAY_ZONES As Garteno.DataSchema.dsdbm_items_head = CType(30211, Garteno.DataSchema.dsdbm_items_head)
     Public Const DSDBM_ITEM_2_TONE As Garteno.DataSchema.dsdbm_items_head = CType(30212, Garteno.DataSchema.dsdbm_items_head)

@@ -40,6 +40,19 @@ namespace DataProvider.Tests
             Assert.Empty(_messenger.Messages);
         }
 
+        /// <summary>
+        /// The channel page's check boxes (hidden channel, programmable signalling) hold a value
+        /// for every channel of the data file.
+        /// </summary>
+        [Fact]
+        public void EveryChannelHoldsTheChannelPagesCheckBoxes()
+        {
+            var provider = TM8100.Provider(_messenger, TM8100.DataFile);
+            int channels = provider.get_Field("DSDBM_CHANNEL_LABEL").RecordCount;
+            Assert.Equal(channels, provider.get_Field("HiddenChannel").RecordCount);
+            Assert.Equal(channels, provider.get_Field("DSDBM_CHANNEL_PROG_SIGNALLING_ENABLED").RecordCount);
+        }
+
         [Fact]
         public void CopiesToAnotherProviderCommitsAndRollsBack()
         {

@@ -64,4 +64,30 @@ Public Class ValidationTests
         Assert.Equal(String.Format(Resources.FunctionKeys_Tk0_And_Tk1_HaveBothBeenSetToBackgroundinzoneOrTalkgroupScanGroupsOnlyOneFunctionKeyCan, 1, 2), host.Prompts.Single())
     End Sub
 
+    ''' <summary>
+    ''' A new file of the shipped TM9000 schema holds a radio menu (item 1004) whose first record
+    ''' closes its ring, and the tier validates a change of that record's check box.
+    ''' </summary>
+    <Fact>
+    Public Sub MenuValidation_ANewFileHasARadioMenuThatTheTierValidates()
+        Dim host As New TM9000Host()
+        Dim version = Make(Of IversionInfo)(Function(n, a)
+                                                Select Case n
+                                                    Case "get_Version" : Return "0001"
+                                                    Case "get_ParentVersion" : Return String.Empty
+                                                    Case "get_SchemaFile" : Return IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data", "TM9000_0001.dat")
+                                                End Select
+                                                Return NotCalled(n)
+                                            End Function)
+        Dim data As New DataProvider.clsProvider With {.TierKey = "TM9000.0001"}
+        data.Initialise(host.Messenger)
+        Assert.True(data.ReadFile(version, String.Empty, "en", String.Empty))
+        Dim provider As Iprovider = data
+        Dim tier = TM9000.Tier(provider, host)
+
+        Assert.Equal(1, provider.Field("DSDBM_APCO_MENU_NEXT").ValueLong(1))
+        Dim disabled As Object = 0
+        Assert.True(tier.Validator.ValidatingByUIID("DSDBM_APCO_MENU_ENABLED", disabled, 1))
+    End Sub
+
 End Class
