@@ -6,9 +6,6 @@ using System.Reflection;
 using Castle.DynamicProxy;
 using Types;
 
-// One test at a time: the tests share static state (the engine's radio link, the X display, the user log).
-[assembly: Xunit.CollectionBehavior(DisableTestParallelization = true)]
-
 namespace XpaCore.Tests
 {
     /// <summary>
