@@ -59,7 +59,7 @@ namespace UI
             this.DSDBM_OVERRIDE_CAL_SCAN_THRESHOLDS.Location = new System.Drawing.Point(8, 18);
             this.DSDBM_OVERRIDE_CAL_SCAN_THRESHOLDS.Name = "DSDBM_OVERRIDE_CAL_SCAN_THRESHOLDS";
             this.DSDBM_OVERRIDE_CAL_SCAN_THRESHOLDS.NavigatorStream = 0;
-            this.DSDBM_OVERRIDE_CAL_SCAN_THRESHOLDS.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_OVERRIDE_CAL_SCAN_THRESHOLDS.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_SCAN_THRESHOLD_HARD
             // 
@@ -70,7 +70,7 @@ namespace UI
             this.DSDBM_SCAN_THRESHOLD_HARD.Name = "DSDBM_SCAN_THRESHOLD_HARD";
             this.DSDBM_SCAN_THRESHOLD_HARD.NavigatorStream = 0;
             this.DSDBM_SCAN_THRESHOLD_HARD.ReadOnly = false;
-            this.DSDBM_SCAN_THRESHOLD_HARD.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_SCAN_THRESHOLD_HARD.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_SCAN_THRESHOLD_CITY
             // 
@@ -81,7 +81,7 @@ namespace UI
             this.DSDBM_SCAN_THRESHOLD_CITY.Name = "DSDBM_SCAN_THRESHOLD_CITY";
             this.DSDBM_SCAN_THRESHOLD_CITY.NavigatorStream = 0;
             this.DSDBM_SCAN_THRESHOLD_CITY.ReadOnly = false;
-            this.DSDBM_SCAN_THRESHOLD_CITY.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_SCAN_THRESHOLD_CITY.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_SCAN_THRESHOLD_COUNTRY
             // 
@@ -92,7 +92,7 @@ namespace UI
             this.DSDBM_SCAN_THRESHOLD_COUNTRY.Name = "DSDBM_SCAN_THRESHOLD_COUNTRY";
             this.DSDBM_SCAN_THRESHOLD_COUNTRY.NavigatorStream = 0;
             this.DSDBM_SCAN_THRESHOLD_COUNTRY.ReadOnly = false;
-            this.DSDBM_SCAN_THRESHOLD_COUNTRY.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_SCAN_THRESHOLD_COUNTRY.Size = new System.Drawing.Size(390, 24);
             // 
             // fraMixedModeScanThresholds
             // 

@@ -73,7 +73,7 @@ namespace UI
             this.DSDBM_CUSTOM_REPEATER_LABEL.Name = "DSDBM_CUSTOM_REPEATER_LABEL";
             this.DSDBM_CUSTOM_REPEATER_LABEL.NavigatorStream = 0;
             this.DSDBM_CUSTOM_REPEATER_LABEL.ReadOnly = false;
-            this.DSDBM_CUSTOM_REPEATER_LABEL.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_CUSTOM_REPEATER_LABEL.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_CUSTOM_REPEATER_TOGGLE_MENU_LABEL
             // 
@@ -84,7 +84,7 @@ namespace UI
             this.DSDBM_CUSTOM_REPEATER_TOGGLE_MENU_LABEL.Name = "DSDBM_CUSTOM_REPEATER_TOGGLE_MENU_LABEL";
             this.DSDBM_CUSTOM_REPEATER_TOGGLE_MENU_LABEL.NavigatorStream = 0;
             this.DSDBM_CUSTOM_REPEATER_TOGGLE_MENU_LABEL.ReadOnly = false;
-            this.DSDBM_CUSTOM_REPEATER_TOGGLE_MENU_LABEL.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_CUSTOM_REPEATER_TOGGLE_MENU_LABEL.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_CUSTOM_REPEATER_SOFT_KEY_LABEL
             // 
@@ -95,7 +95,7 @@ namespace UI
             this.DSDBM_CUSTOM_REPEATER_SOFT_KEY_LABEL.Name = "DSDBM_CUSTOM_REPEATER_SOFT_KEY_LABEL";
             this.DSDBM_CUSTOM_REPEATER_SOFT_KEY_LABEL.NavigatorStream = 0;
             this.DSDBM_CUSTOM_REPEATER_SOFT_KEY_LABEL.ReadOnly = false;
-            this.DSDBM_CUSTOM_REPEATER_SOFT_KEY_LABEL.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_CUSTOM_REPEATER_SOFT_KEY_LABEL.Size = new System.Drawing.Size(390, 24);
             // 
             // fraRepeaterLabels
             // 
@@ -117,7 +117,7 @@ namespace UI
             this.DSDBM_CUSTOM_REPEATER_ACTIVATED_INFO_STRING.Name = "DSDBM_CUSTOM_REPEATER_ACTIVATED_INFO_STRING";
             this.DSDBM_CUSTOM_REPEATER_ACTIVATED_INFO_STRING.NavigatorStream = 0;
             this.DSDBM_CUSTOM_REPEATER_ACTIVATED_INFO_STRING.ReadOnly = false;
-            this.DSDBM_CUSTOM_REPEATER_ACTIVATED_INFO_STRING.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_CUSTOM_REPEATER_ACTIVATED_INFO_STRING.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_CUSTOM_REPEATER_DEACTIVATED_INFO_STRING
             // 
@@ -128,7 +128,7 @@ namespace UI
             this.DSDBM_CUSTOM_REPEATER_DEACTIVATED_INFO_STRING.Name = "DSDBM_CUSTOM_REPEATER_DEACTIVATED_INFO_STRING";
             this.DSDBM_CUSTOM_REPEATER_DEACTIVATED_INFO_STRING.NavigatorStream = 0;
             this.DSDBM_CUSTOM_REPEATER_DEACTIVATED_INFO_STRING.ReadOnly = false;
-            this.DSDBM_CUSTOM_REPEATER_DEACTIVATED_INFO_STRING.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_CUSTOM_REPEATER_DEACTIVATED_INFO_STRING.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_CUSTOM_REPEATER_ONLY_INFO_STRING
             // 
@@ -139,7 +139,7 @@ namespace UI
             this.DSDBM_CUSTOM_REPEATER_ONLY_INFO_STRING.Name = "DSDBM_CUSTOM_REPEATER_ONLY_INFO_STRING";
             this.DSDBM_CUSTOM_REPEATER_ONLY_INFO_STRING.NavigatorStream = 0;
             this.DSDBM_CUSTOM_REPEATER_ONLY_INFO_STRING.ReadOnly = false;
-            this.DSDBM_CUSTOM_REPEATER_ONLY_INFO_STRING.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_CUSTOM_REPEATER_ONLY_INFO_STRING.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_CUSTOM_REPEATER_DENIED_INFO_STRING
             // 
@@ -150,7 +150,7 @@ namespace UI
             this.DSDBM_CUSTOM_REPEATER_DENIED_INFO_STRING.Name = "DSDBM_CUSTOM_REPEATER_DENIED_INFO_STRING";
             this.DSDBM_CUSTOM_REPEATER_DENIED_INFO_STRING.NavigatorStream = 0;
             this.DSDBM_CUSTOM_REPEATER_DENIED_INFO_STRING.ReadOnly = false;
-            this.DSDBM_CUSTOM_REPEATER_DENIED_INFO_STRING.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_CUSTOM_REPEATER_DENIED_INFO_STRING.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_CUSTOM_REPEATER_DETECTED_INFO_STRING
             // 
@@ -161,7 +161,7 @@ namespace UI
             this.DSDBM_CUSTOM_REPEATER_DETECTED_INFO_STRING.Name = "DSDBM_CUSTOM_REPEATER_DETECTED_INFO_STRING";
             this.DSDBM_CUSTOM_REPEATER_DETECTED_INFO_STRING.NavigatorStream = 0;
             this.DSDBM_CUSTOM_REPEATER_DETECTED_INFO_STRING.ReadOnly = false;
-            this.DSDBM_CUSTOM_REPEATER_DETECTED_INFO_STRING.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_CUSTOM_REPEATER_DETECTED_INFO_STRING.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_CUSTOM_REPEATER_STANDBY_INFO_STRING
             // 
@@ -172,7 +172,7 @@ namespace UI
             this.DSDBM_CUSTOM_REPEATER_STANDBY_INFO_STRING.Name = "DSDBM_CUSTOM_REPEATER_STANDBY_INFO_STRING";
             this.DSDBM_CUSTOM_REPEATER_STANDBY_INFO_STRING.NavigatorStream = 0;
             this.DSDBM_CUSTOM_REPEATER_STANDBY_INFO_STRING.ReadOnly = false;
-            this.DSDBM_CUSTOM_REPEATER_STANDBY_INFO_STRING.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_CUSTOM_REPEATER_STANDBY_INFO_STRING.Size = new System.Drawing.Size(390, 24);
             // 
             // fraRepeaterInformationStrings
             // 

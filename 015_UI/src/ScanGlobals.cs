@@ -54,7 +54,7 @@ namespace UI
             this.DSDBM_GLOBAL_SCANNING_THRESHOLD.Name = "DSDBM_GLOBAL_SCANNING_THRESHOLD";
             this.DSDBM_GLOBAL_SCANNING_THRESHOLD.NavigatorStream = 0;
             this.DSDBM_GLOBAL_SCANNING_THRESHOLD.ReadOnly = false;
-            this.DSDBM_GLOBAL_SCANNING_THRESHOLD.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_GLOBAL_SCANNING_THRESHOLD.Size = new System.Drawing.Size(390, 24);
             // 
             // fraScanningThreshold
             // 

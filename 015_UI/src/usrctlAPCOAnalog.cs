@@ -321,7 +321,7 @@ namespace UI
             this.SignallingType.Location = new System.Drawing.Point(8, 18);
             this.SignallingType.Name = "SignallingType";
             this.SignallingType.NavigatorStream = 1;
-            this.SignallingType.Size = new System.Drawing.Size(390, 22);
+            this.SignallingType.Size = new System.Drawing.Size(390, 24);
             // 
             // fraSignallingType
             // 
@@ -341,7 +341,7 @@ namespace UI
             this.DCSLeadOutDelay.Name = "DCSLeadOutDelay";
             this.DCSLeadOutDelay.NavigatorStream = 1;
             this.DCSLeadOutDelay.ReadOnly = false;
-            this.DCSLeadOutDelay.Size = new System.Drawing.Size(390, 22);
+            this.DCSLeadOutDelay.Size = new System.Drawing.Size(390, 24);
             // 
             // DCSStopToneDuration
             // 
@@ -352,7 +352,7 @@ namespace UI
             this.DCSStopToneDuration.Name = "DCSStopToneDuration";
             this.DCSStopToneDuration.NavigatorStream = 1;
             this.DCSStopToneDuration.ReadOnly = false;
-            this.DCSStopToneDuration.Size = new System.Drawing.Size(390, 22);
+            this.DCSStopToneDuration.Size = new System.Drawing.Size(390, 24);
             // 
             // ReverseToneBurstDuration_t9k
             // 
@@ -363,7 +363,7 @@ namespace UI
             this.ReverseToneBurstDuration_t9k.Name = "ReverseToneBurstDuration_t9k";
             this.ReverseToneBurstDuration_t9k.NavigatorStream = 1;
             this.ReverseToneBurstDuration_t9k.ReadOnly = false;
-            this.ReverseToneBurstDuration_t9k.Size = new System.Drawing.Size(390, 22);
+            this.ReverseToneBurstDuration_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // CTCSSLeadOutDelay
             // 
@@ -374,7 +374,7 @@ namespace UI
             this.CTCSSLeadOutDelay.Name = "CTCSSLeadOutDelay";
             this.CTCSSLeadOutDelay.NavigatorStream = 1;
             this.CTCSSLeadOutDelay.ReadOnly = false;
-            this.CTCSSLeadOutDelay.Size = new System.Drawing.Size(390, 22);
+            this.CTCSSLeadOutDelay.Size = new System.Drawing.Size(390, 24);
             // 
             // RTBPhaseShift
             // 
@@ -384,7 +384,7 @@ namespace UI
             this.RTBPhaseShift.Location = new System.Drawing.Point(8, 122);
             this.RTBPhaseShift.Name = "RTBPhaseShift";
             this.RTBPhaseShift.NavigatorStream = 1;
-            this.RTBPhaseShift.Size = new System.Drawing.Size(390, 22);
+            this.RTBPhaseShift.Size = new System.Drawing.Size(390, 24);
             // 
             // SubaudValidate_t9k
             // 
@@ -394,7 +394,7 @@ namespace UI
             this.SubaudValidate_t9k.Location = new System.Drawing.Point(8, 148);
             this.SubaudValidate_t9k.Name = "SubaudValidate_t9k";
             this.SubaudValidate_t9k.NavigatorStream = 1;
-            this.SubaudValidate_t9k.Size = new System.Drawing.Size(390, 22);
+            this.SubaudValidate_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // SubaudFilter_t9k
             // 
@@ -404,7 +404,7 @@ namespace UI
             this.SubaudFilter_t9k.Location = new System.Drawing.Point(8, 174);
             this.SubaudFilter_t9k.Name = "SubaudFilter_t9k";
             this.SubaudFilter_t9k.NavigatorStream = 1;
-            this.SubaudFilter_t9k.Size = new System.Drawing.Size(390, 22);
+            this.SubaudFilter_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // SubaudInvalidConfDelay_t9k
             // 
@@ -415,7 +415,7 @@ namespace UI
             this.SubaudInvalidConfDelay_t9k.Name = "SubaudInvalidConfDelay_t9k";
             this.SubaudInvalidConfDelay_t9k.NavigatorStream = 1;
             this.SubaudInvalidConfDelay_t9k.ReadOnly = false;
-            this.SubaudInvalidConfDelay_t9k.Size = new System.Drawing.Size(390, 22);
+            this.SubaudInvalidConfDelay_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // fraLeadOut
             // 
@@ -441,7 +441,7 @@ namespace UI
             this.NetworkPreemphasiseSignalling_t9k.Location = new System.Drawing.Point(8, 18);
             this.NetworkPreemphasiseSignalling_t9k.Name = "NetworkPreemphasiseSignalling_t9k";
             this.NetworkPreemphasiseSignalling_t9k.NavigatorStream = 1;
-            this.NetworkPreemphasiseSignalling_t9k.Size = new System.Drawing.Size(390, 22);
+            this.NetworkPreemphasiseSignalling_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // ToneBlankingTimer
             // 
@@ -451,7 +451,7 @@ namespace UI
             this.ToneBlankingTimer.Location = new System.Drawing.Point(8, 44);
             this.ToneBlankingTimer.Name = "ToneBlankingTimer";
             this.ToneBlankingTimer.NavigatorStream = 1;
-            this.ToneBlankingTimer.Size = new System.Drawing.Size(390, 22);
+            this.ToneBlankingTimer.Size = new System.Drawing.Size(390, 24);
             // 
             // ToneBlankingDeactivationTimer
             // 
@@ -462,7 +462,7 @@ namespace UI
             this.ToneBlankingDeactivationTimer.Name = "ToneBlankingDeactivationTimer";
             this.ToneBlankingDeactivationTimer.NavigatorStream = 1;
             this.ToneBlankingDeactivationTimer.ReadOnly = false;
-            this.ToneBlankingDeactivationTimer.Size = new System.Drawing.Size(390, 22);
+            this.ToneBlankingDeactivationTimer.Size = new System.Drawing.Size(390, 24);
             // 
             // NetworkToneBlanking
             // 
@@ -473,7 +473,7 @@ namespace UI
             this.NetworkToneBlanking.Name = "NetworkToneBlanking";
             this.NetworkToneBlanking.NavigatorStream = 1;
             this.NetworkToneBlanking.ReadOnly = false;
-            this.NetworkToneBlanking.Size = new System.Drawing.Size(390, 22);
+            this.NetworkToneBlanking.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_NETWORK_DEFERRED_CALLING_TIMEOUT
             // 
@@ -484,7 +484,7 @@ namespace UI
             this.DSDBM_NETWORK_DEFERRED_CALLING_TIMEOUT.Name = "DSDBM_NETWORK_DEFERRED_CALLING_TIMEOUT";
             this.DSDBM_NETWORK_DEFERRED_CALLING_TIMEOUT.NavigatorStream = 1;
             this.DSDBM_NETWORK_DEFERRED_CALLING_TIMEOUT.ReadOnly = false;
-            this.DSDBM_NETWORK_DEFERRED_CALLING_TIMEOUT.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_NETWORK_DEFERRED_CALLING_TIMEOUT.Size = new System.Drawing.Size(390, 24);
             // 
             // DeferredCalling_t9k
             // 
@@ -494,7 +494,7 @@ namespace UI
             this.DeferredCalling_t9k.Location = new System.Drawing.Point(8, 148);
             this.DeferredCalling_t9k.Name = "DeferredCalling_t9k";
             this.DeferredCalling_t9k.NavigatorStream = 1;
-            this.DeferredCalling_t9k.Size = new System.Drawing.Size(390, 22);
+            this.DeferredCalling_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_NETWORK_DISPLAY_INCOMING_ANI
             // 
@@ -504,7 +504,7 @@ namespace UI
             this.DSDBM_NETWORK_DISPLAY_INCOMING_ANI.Location = new System.Drawing.Point(8, 174);
             this.DSDBM_NETWORK_DISPLAY_INCOMING_ANI.Name = "DSDBM_NETWORK_DISPLAY_INCOMING_ANI";
             this.DSDBM_NETWORK_DISPLAY_INCOMING_ANI.NavigatorStream = 1;
-            this.DSDBM_NETWORK_DISPLAY_INCOMING_ANI.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_NETWORK_DISPLAY_INCOMING_ANI.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_NETWORK_DISPLAY_CALLER_ID
             // 
@@ -514,7 +514,7 @@ namespace UI
             this.DSDBM_NETWORK_DISPLAY_CALLER_ID.Location = new System.Drawing.Point(8, 200);
             this.DSDBM_NETWORK_DISPLAY_CALLER_ID.Name = "DSDBM_NETWORK_DISPLAY_CALLER_ID";
             this.DSDBM_NETWORK_DISPLAY_CALLER_ID.NavigatorStream = 1;
-            this.DSDBM_NETWORK_DISPLAY_CALLER_ID.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_NETWORK_DISPLAY_CALLER_ID.Size = new System.Drawing.Size(390, 24);
             // 
             // SelcallRMRAcknowledge
             // 
@@ -524,7 +524,7 @@ namespace UI
             this.SelcallRMRAcknowledge.Location = new System.Drawing.Point(410, 18);
             this.SelcallRMRAcknowledge.Name = "SelcallRMRAcknowledge";
             this.SelcallRMRAcknowledge.NavigatorStream = 1;
-            this.SelcallRMRAcknowledge.Size = new System.Drawing.Size(390, 22);
+            this.SelcallRMRAcknowledge.Size = new System.Drawing.Size(390, 24);
             // 
             // SelcallRMRAlert
             // 
@@ -534,7 +534,7 @@ namespace UI
             this.SelcallRMRAlert.Location = new System.Drawing.Point(410, 44);
             this.SelcallRMRAlert.Name = "SelcallRMRAlert";
             this.SelcallRMRAlert.NavigatorStream = 1;
-            this.SelcallRMRAlert.Size = new System.Drawing.Size(390, 22);
+            this.SelcallRMRAlert.Size = new System.Drawing.Size(390, 24);
             // 
             // SelcallRMRCallClear
             // 
@@ -544,7 +544,7 @@ namespace UI
             this.SelcallRMRCallClear.Location = new System.Drawing.Point(410, 70);
             this.SelcallRMRCallClear.Name = "SelcallRMRCallClear";
             this.SelcallRMRCallClear.NavigatorStream = 1;
-            this.SelcallRMRCallClear.Size = new System.Drawing.Size(390, 22);
+            this.SelcallRMRCallClear.Size = new System.Drawing.Size(390, 24);
             // 
             // ExpectAck
             // 
@@ -554,7 +554,7 @@ namespace UI
             this.ExpectAck.Location = new System.Drawing.Point(410, 96);
             this.ExpectAck.Name = "ExpectAck";
             this.ExpectAck.NavigatorStream = 1;
-            this.ExpectAck.Size = new System.Drawing.Size(390, 22);
+            this.ExpectAck.Size = new System.Drawing.Size(390, 24);
             // 
             // NoAckRetryNumber
             // 
@@ -565,7 +565,7 @@ namespace UI
             this.NoAckRetryNumber.Name = "NoAckRetryNumber";
             this.NoAckRetryNumber.NavigatorStream = 1;
             this.NoAckRetryNumber.ReadOnly = false;
-            this.NoAckRetryNumber.Size = new System.Drawing.Size(390, 22);
+            this.NoAckRetryNumber.Size = new System.Drawing.Size(390, 24);
             // 
             // WaitForAckTime
             // 
@@ -576,7 +576,7 @@ namespace UI
             this.WaitForAckTime.Name = "WaitForAckTime";
             this.WaitForAckTime.NavigatorStream = 1;
             this.WaitForAckTime.ReadOnly = false;
-            this.WaitForAckTime.Size = new System.Drawing.Size(390, 22);
+            this.WaitForAckTime.Size = new System.Drawing.Size(390, 24);
             // 
             // AutoAckType
             // 
@@ -586,7 +586,7 @@ namespace UI
             this.AutoAckType.Location = new System.Drawing.Point(410, 174);
             this.AutoAckType.Name = "AutoAckType";
             this.AutoAckType.NavigatorStream = 1;
-            this.AutoAckType.Size = new System.Drawing.Size(390, 22);
+            this.AutoAckType.Size = new System.Drawing.Size(390, 24);
             // 
             // AutoAckDelay
             // 
@@ -597,7 +597,7 @@ namespace UI
             this.AutoAckDelay.Name = "AutoAckDelay";
             this.AutoAckDelay.NavigatorStream = 1;
             this.AutoAckDelay.ReadOnly = false;
-            this.AutoAckDelay.Size = new System.Drawing.Size(390, 22);
+            this.AutoAckDelay.Size = new System.Drawing.Size(390, 24);
             // 
             // fraToneBlanking
             // 
@@ -631,7 +631,7 @@ namespace UI
             this.CallMute.Location = new System.Drawing.Point(8, 18);
             this.CallMute.Name = "CallMute";
             this.CallMute.NavigatorStream = 1;
-            this.CallMute.Size = new System.Drawing.Size(390, 22);
+            this.CallMute.Size = new System.Drawing.Size(390, 24);
             // 
             // InhibitPTTWhenCallInactive_t9k
             // 
@@ -641,7 +641,7 @@ namespace UI
             this.InhibitPTTWhenCallInactive_t9k.Location = new System.Drawing.Point(8, 44);
             this.InhibitPTTWhenCallInactive_t9k.Name = "InhibitPTTWhenCallInactive_t9k";
             this.InhibitPTTWhenCallInactive_t9k.NavigatorStream = 1;
-            this.InhibitPTTWhenCallInactive_t9k.Size = new System.Drawing.Size(390, 22);
+            this.InhibitPTTWhenCallInactive_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // InhibitEPTT1WhenCallInactive_t9k
             // 
@@ -651,7 +651,7 @@ namespace UI
             this.InhibitEPTT1WhenCallInactive_t9k.Location = new System.Drawing.Point(8, 70);
             this.InhibitEPTT1WhenCallInactive_t9k.Name = "InhibitEPTT1WhenCallInactive_t9k";
             this.InhibitEPTT1WhenCallInactive_t9k.NavigatorStream = 1;
-            this.InhibitEPTT1WhenCallInactive_t9k.Size = new System.Drawing.Size(390, 22);
+            this.InhibitEPTT1WhenCallInactive_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // IncludePTTSignallingWithPTT_t9k
             // 
@@ -661,7 +661,7 @@ namespace UI
             this.IncludePTTSignallingWithPTT_t9k.Location = new System.Drawing.Point(8, 96);
             this.IncludePTTSignallingWithPTT_t9k.Name = "IncludePTTSignallingWithPTT_t9k";
             this.IncludePTTSignallingWithPTT_t9k.NavigatorStream = 1;
-            this.IncludePTTSignallingWithPTT_t9k.Size = new System.Drawing.Size(390, 22);
+            this.IncludePTTSignallingWithPTT_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // IncludePTTSignallingWithEPTT1_t9k
             // 
@@ -671,7 +671,7 @@ namespace UI
             this.IncludePTTSignallingWithEPTT1_t9k.Location = new System.Drawing.Point(8, 122);
             this.IncludePTTSignallingWithEPTT1_t9k.Name = "IncludePTTSignallingWithEPTT1_t9k";
             this.IncludePTTSignallingWithEPTT1_t9k.NavigatorStream = 1;
-            this.IncludePTTSignallingWithEPTT1_t9k.Size = new System.Drawing.Size(390, 22);
+            this.IncludePTTSignallingWithEPTT1_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // ANISuppressionTime_t9k
             // 
@@ -682,7 +682,7 @@ namespace UI
             this.ANISuppressionTime_t9k.Name = "ANISuppressionTime_t9k";
             this.ANISuppressionTime_t9k.NavigatorStream = 1;
             this.ANISuppressionTime_t9k.ReadOnly = false;
-            this.ANISuppressionTime_t9k.Size = new System.Drawing.Size(390, 22);
+            this.ANISuppressionTime_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_NETWORK_AUDIBLE_SIDETONES
             // 
@@ -692,7 +692,7 @@ namespace UI
             this.DSDBM_NETWORK_AUDIBLE_SIDETONES.Location = new System.Drawing.Point(8, 174);
             this.DSDBM_NETWORK_AUDIBLE_SIDETONES.Name = "DSDBM_NETWORK_AUDIBLE_SIDETONES";
             this.DSDBM_NETWORK_AUDIBLE_SIDETONES.NavigatorStream = 1;
-            this.DSDBM_NETWORK_AUDIBLE_SIDETONES.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_NETWORK_AUDIBLE_SIDETONES.Size = new System.Drawing.Size(390, 24);
             // 
             // AutoOverBeepFrequency
             // 
@@ -703,7 +703,7 @@ namespace UI
             this.AutoOverBeepFrequency.Name = "AutoOverBeepFrequency";
             this.AutoOverBeepFrequency.NavigatorStream = 1;
             this.AutoOverBeepFrequency.ReadOnly = false;
-            this.AutoOverBeepFrequency.Size = new System.Drawing.Size(390, 22);
+            this.AutoOverBeepFrequency.Size = new System.Drawing.Size(390, 24);
             // 
             // SignallingOnPTTRelease_t9k
             // 
@@ -713,7 +713,7 @@ namespace UI
             this.SignallingOnPTTRelease_t9k.Location = new System.Drawing.Point(8, 226);
             this.SignallingOnPTTRelease_t9k.Name = "SignallingOnPTTRelease_t9k";
             this.SignallingOnPTTRelease_t9k.NavigatorStream = 1;
-            this.SignallingOnPTTRelease_t9k.Size = new System.Drawing.Size(390, 22);
+            this.SignallingOnPTTRelease_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // SuppressPTTPressWhenBusy_t9k
             // 
@@ -723,7 +723,7 @@ namespace UI
             this.SuppressPTTPressWhenBusy_t9k.Location = new System.Drawing.Point(8, 252);
             this.SuppressPTTPressWhenBusy_t9k.Name = "SuppressPTTPressWhenBusy_t9k";
             this.SuppressPTTPressWhenBusy_t9k.NavigatorStream = 1;
-            this.SuppressPTTPressWhenBusy_t9k.Size = new System.Drawing.Size(390, 22);
+            this.SuppressPTTPressWhenBusy_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // SignallingOnPTTPress_t9k
             // 
@@ -733,7 +733,7 @@ namespace UI
             this.SignallingOnPTTPress_t9k.Location = new System.Drawing.Point(8, 278);
             this.SignallingOnPTTPress_t9k.Name = "SignallingOnPTTPress_t9k";
             this.SignallingOnPTTPress_t9k.NavigatorStream = 1;
-            this.SignallingOnPTTPress_t9k.Size = new System.Drawing.Size(390, 22);
+            this.SignallingOnPTTPress_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // fraSignalling
             // 
@@ -762,7 +762,7 @@ namespace UI
             this.DSDBM_DTMF_NETWORK_CALL_DIALLING_TYPE.Location = new System.Drawing.Point(8, 18);
             this.DSDBM_DTMF_NETWORK_CALL_DIALLING_TYPE.Name = "DSDBM_DTMF_NETWORK_CALL_DIALLING_TYPE";
             this.DSDBM_DTMF_NETWORK_CALL_DIALLING_TYPE.NavigatorStream = 1;
-            this.DSDBM_DTMF_NETWORK_CALL_DIALLING_TYPE.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_DTMF_NETWORK_CALL_DIALLING_TYPE.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_DTMF_NETWORK_INTERTONE_TX_HOLD_TIME
             // 
@@ -773,7 +773,7 @@ namespace UI
             this.DSDBM_DTMF_NETWORK_INTERTONE_TX_HOLD_TIME.Name = "DSDBM_DTMF_NETWORK_INTERTONE_TX_HOLD_TIME";
             this.DSDBM_DTMF_NETWORK_INTERTONE_TX_HOLD_TIME.NavigatorStream = 1;
             this.DSDBM_DTMF_NETWORK_INTERTONE_TX_HOLD_TIME.ReadOnly = false;
-            this.DSDBM_DTMF_NETWORK_INTERTONE_TX_HOLD_TIME.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_DTMF_NETWORK_INTERTONE_TX_HOLD_TIME.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_DTMF_NETWORK_CALL_DIALLING_ENABLED
             // 
@@ -783,7 +783,7 @@ namespace UI
             this.DSDBM_DTMF_NETWORK_CALL_DIALLING_ENABLED.Location = new System.Drawing.Point(8, 70);
             this.DSDBM_DTMF_NETWORK_CALL_DIALLING_ENABLED.Name = "DSDBM_DTMF_NETWORK_CALL_DIALLING_ENABLED";
             this.DSDBM_DTMF_NETWORK_CALL_DIALLING_ENABLED.NavigatorStream = 1;
-            this.DSDBM_DTMF_NETWORK_CALL_DIALLING_ENABLED.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_DTMF_NETWORK_CALL_DIALLING_ENABLED.Size = new System.Drawing.Size(390, 24);
             // 
             // DTMFAniSequence8200
             // 
@@ -794,7 +794,7 @@ namespace UI
             this.DTMFAniSequence8200.Name = "DTMFAniSequence8200";
             this.DTMFAniSequence8200.NavigatorStream = 1;
             this.DTMFAniSequence8200.ReadOnly = false;
-            this.DTMFAniSequence8200.Size = new System.Drawing.Size(390, 22);
+            this.DTMFAniSequence8200.Size = new System.Drawing.Size(390, 24);
             // 
             // DTMFEmergencySequence
             // 
@@ -805,7 +805,7 @@ namespace UI
             this.DTMFEmergencySequence.Name = "DTMFEmergencySequence";
             this.DTMFEmergencySequence.NavigatorStream = 1;
             this.DTMFEmergencySequence.ReadOnly = false;
-            this.DTMFEmergencySequence.Size = new System.Drawing.Size(390, 22);
+            this.DTMFEmergencySequence.Size = new System.Drawing.Size(390, 24);
             // 
             // DTMFFirstTonePeriodMultiplier
             // 
@@ -816,7 +816,7 @@ namespace UI
             this.DTMFFirstTonePeriodMultiplier.Name = "DTMFFirstTonePeriodMultiplier";
             this.DTMFFirstTonePeriodMultiplier.NavigatorStream = 1;
             this.DTMFFirstTonePeriodMultiplier.ReadOnly = false;
-            this.DTMFFirstTonePeriodMultiplier.Size = new System.Drawing.Size(390, 22);
+            this.DTMFFirstTonePeriodMultiplier.Size = new System.Drawing.Size(390, 24);
             // 
             // DTMFLeadOutDelay
             // 
@@ -827,7 +827,7 @@ namespace UI
             this.DTMFLeadOutDelay.Name = "DTMFLeadOutDelay";
             this.DTMFLeadOutDelay.NavigatorStream = 1;
             this.DTMFLeadOutDelay.ReadOnly = false;
-            this.DTMFLeadOutDelay.Size = new System.Drawing.Size(390, 22);
+            this.DTMFLeadOutDelay.Size = new System.Drawing.Size(390, 24);
             // 
             // DTMFLeadInDelay
             // 
@@ -838,7 +838,7 @@ namespace UI
             this.DTMFLeadInDelay.Name = "DTMFLeadInDelay";
             this.DTMFLeadInDelay.NavigatorStream = 1;
             this.DTMFLeadInDelay.ReadOnly = false;
-            this.DTMFLeadInDelay.Size = new System.Drawing.Size(390, 22);
+            this.DTMFLeadInDelay.Size = new System.Drawing.Size(390, 24);
             // 
             // DTMFIntertoneGap
             // 
@@ -849,7 +849,7 @@ namespace UI
             this.DTMFIntertoneGap.Name = "DTMFIntertoneGap";
             this.DTMFIntertoneGap.NavigatorStream = 1;
             this.DTMFIntertoneGap.ReadOnly = false;
-            this.DTMFIntertoneGap.Size = new System.Drawing.Size(390, 22);
+            this.DTMFIntertoneGap.Size = new System.Drawing.Size(390, 24);
             // 
             // DTMFSpecialTonePeriod
             // 
@@ -860,7 +860,7 @@ namespace UI
             this.DTMFSpecialTonePeriod.Name = "DTMFSpecialTonePeriod";
             this.DTMFSpecialTonePeriod.NavigatorStream = 1;
             this.DTMFSpecialTonePeriod.ReadOnly = false;
-            this.DTMFSpecialTonePeriod.Size = new System.Drawing.Size(390, 22);
+            this.DTMFSpecialTonePeriod.Size = new System.Drawing.Size(390, 24);
             // 
             // DTMFStandardTonePeriod
             // 
@@ -871,7 +871,7 @@ namespace UI
             this.DTMFStandardTonePeriod.Name = "DTMFStandardTonePeriod";
             this.DTMFStandardTonePeriod.NavigatorStream = 1;
             this.DTMFStandardTonePeriod.ReadOnly = false;
-            this.DTMFStandardTonePeriod.Size = new System.Drawing.Size(390, 22);
+            this.DTMFStandardTonePeriod.Size = new System.Drawing.Size(390, 24);
             // 
             // fraDtmf
             // 
@@ -901,7 +901,7 @@ namespace UI
             this.DSDBM_MDC1200_LEAD_OUT_DELAY.Name = "DSDBM_MDC1200_LEAD_OUT_DELAY";
             this.DSDBM_MDC1200_LEAD_OUT_DELAY.NavigatorStream = 1;
             this.DSDBM_MDC1200_LEAD_OUT_DELAY.ReadOnly = false;
-            this.DSDBM_MDC1200_LEAD_OUT_DELAY.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_MDC1200_LEAD_OUT_DELAY.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_MDC1200_LEAD_IN_DELAY
             // 
@@ -912,7 +912,7 @@ namespace UI
             this.DSDBM_MDC1200_LEAD_IN_DELAY.Name = "DSDBM_MDC1200_LEAD_IN_DELAY";
             this.DSDBM_MDC1200_LEAD_IN_DELAY.NavigatorStream = 1;
             this.DSDBM_MDC1200_LEAD_IN_DELAY.ReadOnly = false;
-            this.DSDBM_MDC1200_LEAD_IN_DELAY.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_MDC1200_LEAD_IN_DELAY.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_MDC1200_RADIO_ID_HEX
             // 
@@ -923,7 +923,7 @@ namespace UI
             this.DSDBM_MDC1200_RADIO_ID_HEX.Name = "DSDBM_MDC1200_RADIO_ID_HEX";
             this.DSDBM_MDC1200_RADIO_ID_HEX.NavigatorStream = 1;
             this.DSDBM_MDC1200_RADIO_ID_HEX.ReadOnly = false;
-            this.DSDBM_MDC1200_RADIO_ID_HEX.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_MDC1200_RADIO_ID_HEX.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_NETWORK_ANILIST_LABEL
             // 
@@ -933,7 +933,7 @@ namespace UI
             this.DSDBM_NETWORK_ANILIST_LABEL.Location = new System.Drawing.Point(8, 96);
             this.DSDBM_NETWORK_ANILIST_LABEL.Name = "DSDBM_NETWORK_ANILIST_LABEL";
             this.DSDBM_NETWORK_ANILIST_LABEL.NavigatorStream = 1;
-            this.DSDBM_NETWORK_ANILIST_LABEL.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_NETWORK_ANILIST_LABEL.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_NETWORK_MDC_DECODE_ENABLED
             // 
@@ -943,7 +943,7 @@ namespace UI
             this.DSDBM_NETWORK_MDC_DECODE_ENABLED.Location = new System.Drawing.Point(8, 122);
             this.DSDBM_NETWORK_MDC_DECODE_ENABLED.Name = "DSDBM_NETWORK_MDC_DECODE_ENABLED";
             this.DSDBM_NETWORK_MDC_DECODE_ENABLED.NavigatorStream = 1;
-            this.DSDBM_NETWORK_MDC_DECODE_ENABLED.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_NETWORK_MDC_DECODE_ENABLED.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_MDC_TONE_BLANKING_ENABLED
             // 
@@ -953,7 +953,7 @@ namespace UI
             this.DSDBM_MDC_TONE_BLANKING_ENABLED.Location = new System.Drawing.Point(8, 148);
             this.DSDBM_MDC_TONE_BLANKING_ENABLED.Name = "DSDBM_MDC_TONE_BLANKING_ENABLED";
             this.DSDBM_MDC_TONE_BLANKING_ENABLED.NavigatorStream = 1;
-            this.DSDBM_MDC_TONE_BLANKING_ENABLED.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_MDC_TONE_BLANKING_ENABLED.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_MDC1200_UNINHIBIT_ENABLE
             // 
@@ -963,7 +963,7 @@ namespace UI
             this.DSDBM_MDC1200_UNINHIBIT_ENABLE.Location = new System.Drawing.Point(8, 174);
             this.DSDBM_MDC1200_UNINHIBIT_ENABLE.Name = "DSDBM_MDC1200_UNINHIBIT_ENABLE";
             this.DSDBM_MDC1200_UNINHIBIT_ENABLE.NavigatorStream = 1;
-            this.DSDBM_MDC1200_UNINHIBIT_ENABLE.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_MDC1200_UNINHIBIT_ENABLE.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_MDC1200_INHIBIT_ENABLE
             // 
@@ -973,7 +973,7 @@ namespace UI
             this.DSDBM_MDC1200_INHIBIT_ENABLE.Location = new System.Drawing.Point(8, 200);
             this.DSDBM_MDC1200_INHIBIT_ENABLE.Name = "DSDBM_MDC1200_INHIBIT_ENABLE";
             this.DSDBM_MDC1200_INHIBIT_ENABLE.NavigatorStream = 1;
-            this.DSDBM_MDC1200_INHIBIT_ENABLE.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_MDC1200_INHIBIT_ENABLE.Size = new System.Drawing.Size(390, 24);
             // 
             // fraMdc1200Lead
             // 
@@ -1000,7 +1000,7 @@ namespace UI
             this.T99CustomToneD_t9k.Name = "T99CustomToneD_t9k";
             this.T99CustomToneD_t9k.NavigatorStream = 1;
             this.T99CustomToneD_t9k.ReadOnly = false;
-            this.T99CustomToneD_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99CustomToneD_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99CustomToneC_t9k
             // 
@@ -1011,7 +1011,7 @@ namespace UI
             this.T99CustomToneC_t9k.Name = "T99CustomToneC_t9k";
             this.T99CustomToneC_t9k.NavigatorStream = 1;
             this.T99CustomToneC_t9k.ReadOnly = false;
-            this.T99CustomToneC_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99CustomToneC_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99CustomToneB_t9k
             // 
@@ -1022,7 +1022,7 @@ namespace UI
             this.T99CustomToneB_t9k.Name = "T99CustomToneB_t9k";
             this.T99CustomToneB_t9k.NavigatorStream = 1;
             this.T99CustomToneB_t9k.ReadOnly = false;
-            this.T99CustomToneB_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99CustomToneB_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99CustomToneA_t9k
             // 
@@ -1033,7 +1033,7 @@ namespace UI
             this.T99CustomToneA_t9k.Name = "T99CustomToneA_t9k";
             this.T99CustomToneA_t9k.NavigatorStream = 1;
             this.T99CustomToneA_t9k.ReadOnly = false;
-            this.T99CustomToneA_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99CustomToneA_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99ToneA_t9k
             // 
@@ -1043,7 +1043,7 @@ namespace UI
             this.T99ToneA_t9k.Location = new System.Drawing.Point(8, 122);
             this.T99ToneA_t9k.Name = "T99ToneA_t9k";
             this.T99ToneA_t9k.NavigatorStream = 1;
-            this.T99ToneA_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99ToneA_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99ToneB_t9k
             // 
@@ -1053,7 +1053,7 @@ namespace UI
             this.T99ToneB_t9k.Location = new System.Drawing.Point(8, 148);
             this.T99ToneB_t9k.Name = "T99ToneB_t9k";
             this.T99ToneB_t9k.NavigatorStream = 1;
-            this.T99ToneB_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99ToneB_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99ToneC_t9k
             // 
@@ -1063,7 +1063,7 @@ namespace UI
             this.T99ToneC_t9k.Location = new System.Drawing.Point(8, 174);
             this.T99ToneC_t9k.Name = "T99ToneC_t9k";
             this.T99ToneC_t9k.NavigatorStream = 1;
-            this.T99ToneC_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99ToneC_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99ToneD_t9k
             // 
@@ -1073,7 +1073,7 @@ namespace UI
             this.T99ToneD_t9k.Location = new System.Drawing.Point(8, 200);
             this.T99ToneD_t9k.Name = "T99ToneD_t9k";
             this.T99ToneD_t9k.NavigatorStream = 1;
-            this.T99ToneD_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99ToneD_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // fraTone1
             // 
@@ -1100,7 +1100,7 @@ namespace UI
             this.T99CustomToneD2_t9k.Name = "T99CustomToneD2_t9k";
             this.T99CustomToneD2_t9k.NavigatorStream = 1;
             this.T99CustomToneD2_t9k.ReadOnly = false;
-            this.T99CustomToneD2_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99CustomToneD2_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99CustomToneC2_t9k
             // 
@@ -1111,7 +1111,7 @@ namespace UI
             this.T99CustomToneC2_t9k.Name = "T99CustomToneC2_t9k";
             this.T99CustomToneC2_t9k.NavigatorStream = 1;
             this.T99CustomToneC2_t9k.ReadOnly = false;
-            this.T99CustomToneC2_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99CustomToneC2_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99CustomToneB2_t9k
             // 
@@ -1122,7 +1122,7 @@ namespace UI
             this.T99CustomToneB2_t9k.Name = "T99CustomToneB2_t9k";
             this.T99CustomToneB2_t9k.NavigatorStream = 1;
             this.T99CustomToneB2_t9k.ReadOnly = false;
-            this.T99CustomToneB2_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99CustomToneB2_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99CustomToneA2_t9k
             // 
@@ -1133,7 +1133,7 @@ namespace UI
             this.T99CustomToneA2_t9k.Name = "T99CustomToneA2_t9k";
             this.T99CustomToneA2_t9k.NavigatorStream = 1;
             this.T99CustomToneA2_t9k.ReadOnly = false;
-            this.T99CustomToneA2_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99CustomToneA2_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99ToneA2_t9k
             // 
@@ -1143,7 +1143,7 @@ namespace UI
             this.T99ToneA2_t9k.Location = new System.Drawing.Point(8, 122);
             this.T99ToneA2_t9k.Name = "T99ToneA2_t9k";
             this.T99ToneA2_t9k.NavigatorStream = 1;
-            this.T99ToneA2_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99ToneA2_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99ToneB2_t9k
             // 
@@ -1153,7 +1153,7 @@ namespace UI
             this.T99ToneB2_t9k.Location = new System.Drawing.Point(8, 148);
             this.T99ToneB2_t9k.Name = "T99ToneB2_t9k";
             this.T99ToneB2_t9k.NavigatorStream = 1;
-            this.T99ToneB2_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99ToneB2_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99ToneC2_t9k
             // 
@@ -1163,7 +1163,7 @@ namespace UI
             this.T99ToneC2_t9k.Location = new System.Drawing.Point(8, 174);
             this.T99ToneC2_t9k.Name = "T99ToneC2_t9k";
             this.T99ToneC2_t9k.NavigatorStream = 1;
-            this.T99ToneC2_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99ToneC2_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99ToneD2_t9k
             // 
@@ -1173,7 +1173,7 @@ namespace UI
             this.T99ToneD2_t9k.Location = new System.Drawing.Point(8, 200);
             this.T99ToneD2_t9k.Name = "T99ToneD2_t9k";
             this.T99ToneD2_t9k.NavigatorStream = 1;
-            this.T99ToneD2_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99ToneD2_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // fraTone2
             // 
@@ -1200,7 +1200,7 @@ namespace UI
             this.T99CustomToneD3_t9k.Name = "T99CustomToneD3_t9k";
             this.T99CustomToneD3_t9k.NavigatorStream = 1;
             this.T99CustomToneD3_t9k.ReadOnly = false;
-            this.T99CustomToneD3_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99CustomToneD3_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99CustomToneC3_t9k
             // 
@@ -1211,7 +1211,7 @@ namespace UI
             this.T99CustomToneC3_t9k.Name = "T99CustomToneC3_t9k";
             this.T99CustomToneC3_t9k.NavigatorStream = 1;
             this.T99CustomToneC3_t9k.ReadOnly = false;
-            this.T99CustomToneC3_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99CustomToneC3_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99CustomToneB3_t9k
             // 
@@ -1222,7 +1222,7 @@ namespace UI
             this.T99CustomToneB3_t9k.Name = "T99CustomToneB3_t9k";
             this.T99CustomToneB3_t9k.NavigatorStream = 1;
             this.T99CustomToneB3_t9k.ReadOnly = false;
-            this.T99CustomToneB3_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99CustomToneB3_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99CustomToneA3_t9k
             // 
@@ -1233,7 +1233,7 @@ namespace UI
             this.T99CustomToneA3_t9k.Name = "T99CustomToneA3_t9k";
             this.T99CustomToneA3_t9k.NavigatorStream = 1;
             this.T99CustomToneA3_t9k.ReadOnly = false;
-            this.T99CustomToneA3_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99CustomToneA3_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99ToneA3_t9k
             // 
@@ -1243,7 +1243,7 @@ namespace UI
             this.T99ToneA3_t9k.Location = new System.Drawing.Point(8, 122);
             this.T99ToneA3_t9k.Name = "T99ToneA3_t9k";
             this.T99ToneA3_t9k.NavigatorStream = 1;
-            this.T99ToneA3_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99ToneA3_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99ToneB3_t9k
             // 
@@ -1253,7 +1253,7 @@ namespace UI
             this.T99ToneB3_t9k.Location = new System.Drawing.Point(8, 148);
             this.T99ToneB3_t9k.Name = "T99ToneB3_t9k";
             this.T99ToneB3_t9k.NavigatorStream = 1;
-            this.T99ToneB3_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99ToneB3_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99ToneC3_t9k
             // 
@@ -1263,7 +1263,7 @@ namespace UI
             this.T99ToneC3_t9k.Location = new System.Drawing.Point(8, 174);
             this.T99ToneC3_t9k.Name = "T99ToneC3_t9k";
             this.T99ToneC3_t9k.NavigatorStream = 1;
-            this.T99ToneC3_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99ToneC3_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99ToneD3_t9k
             // 
@@ -1273,7 +1273,7 @@ namespace UI
             this.T99ToneD3_t9k.Location = new System.Drawing.Point(8, 200);
             this.T99ToneD3_t9k.Name = "T99ToneD3_t9k";
             this.T99ToneD3_t9k.NavigatorStream = 1;
-            this.T99ToneD3_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99ToneD3_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // fraTone3
             // 
@@ -1300,7 +1300,7 @@ namespace UI
             this.T99CustomToneD4_t9k.Name = "T99CustomToneD4_t9k";
             this.T99CustomToneD4_t9k.NavigatorStream = 1;
             this.T99CustomToneD4_t9k.ReadOnly = false;
-            this.T99CustomToneD4_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99CustomToneD4_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99CustomToneC4_t9k
             // 
@@ -1311,7 +1311,7 @@ namespace UI
             this.T99CustomToneC4_t9k.Name = "T99CustomToneC4_t9k";
             this.T99CustomToneC4_t9k.NavigatorStream = 1;
             this.T99CustomToneC4_t9k.ReadOnly = false;
-            this.T99CustomToneC4_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99CustomToneC4_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99CustomToneB4_t9k
             // 
@@ -1322,7 +1322,7 @@ namespace UI
             this.T99CustomToneB4_t9k.Name = "T99CustomToneB4_t9k";
             this.T99CustomToneB4_t9k.NavigatorStream = 1;
             this.T99CustomToneB4_t9k.ReadOnly = false;
-            this.T99CustomToneB4_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99CustomToneB4_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99CustomToneA4_t9k
             // 
@@ -1333,7 +1333,7 @@ namespace UI
             this.T99CustomToneA4_t9k.Name = "T99CustomToneA4_t9k";
             this.T99CustomToneA4_t9k.NavigatorStream = 1;
             this.T99CustomToneA4_t9k.ReadOnly = false;
-            this.T99CustomToneA4_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99CustomToneA4_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99ToneA4_t9k
             // 
@@ -1343,7 +1343,7 @@ namespace UI
             this.T99ToneA4_t9k.Location = new System.Drawing.Point(8, 122);
             this.T99ToneA4_t9k.Name = "T99ToneA4_t9k";
             this.T99ToneA4_t9k.NavigatorStream = 1;
-            this.T99ToneA4_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99ToneA4_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99ToneB4_t9k
             // 
@@ -1353,7 +1353,7 @@ namespace UI
             this.T99ToneB4_t9k.Location = new System.Drawing.Point(8, 148);
             this.T99ToneB4_t9k.Name = "T99ToneB4_t9k";
             this.T99ToneB4_t9k.NavigatorStream = 1;
-            this.T99ToneB4_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99ToneB4_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99ToneC4_t9k
             // 
@@ -1363,7 +1363,7 @@ namespace UI
             this.T99ToneC4_t9k.Location = new System.Drawing.Point(8, 174);
             this.T99ToneC4_t9k.Name = "T99ToneC4_t9k";
             this.T99ToneC4_t9k.NavigatorStream = 1;
-            this.T99ToneC4_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99ToneC4_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99ToneD4_t9k
             // 
@@ -1373,7 +1373,7 @@ namespace UI
             this.T99ToneD4_t9k.Location = new System.Drawing.Point(8, 200);
             this.T99ToneD4_t9k.Name = "T99ToneD4_t9k";
             this.T99ToneD4_t9k.NavigatorStream = 1;
-            this.T99ToneD4_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99ToneD4_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // fraTone4
             // 
@@ -1399,7 +1399,7 @@ namespace UI
             this.T99TableFormat_t9k.Location = new System.Drawing.Point(8, 18);
             this.T99TableFormat_t9k.Name = "T99TableFormat_t9k";
             this.T99TableFormat_t9k.NavigatorStream = 1;
-            this.T99TableFormat_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99TableFormat_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99MaxAllCallTonePeriod_t9k
             // 
@@ -1410,7 +1410,7 @@ namespace UI
             this.T99MaxAllCallTonePeriod_t9k.Name = "T99MaxAllCallTonePeriod_t9k";
             this.T99MaxAllCallTonePeriod_t9k.NavigatorStream = 1;
             this.T99MaxAllCallTonePeriod_t9k.ReadOnly = false;
-            this.T99MaxAllCallTonePeriod_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99MaxAllCallTonePeriod_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99MinAllCallTonePeriod_t9k
             // 
@@ -1421,7 +1421,7 @@ namespace UI
             this.T99MinAllCallTonePeriod_t9k.Name = "T99MinAllCallTonePeriod_t9k";
             this.T99MinAllCallTonePeriod_t9k.NavigatorStream = 1;
             this.T99MinAllCallTonePeriod_t9k.ReadOnly = false;
-            this.T99MinAllCallTonePeriod_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99MinAllCallTonePeriod_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99MaxSecondTonePeriod_t9k
             // 
@@ -1432,7 +1432,7 @@ namespace UI
             this.T99MaxSecondTonePeriod_t9k.Name = "T99MaxSecondTonePeriod_t9k";
             this.T99MaxSecondTonePeriod_t9k.NavigatorStream = 1;
             this.T99MaxSecondTonePeriod_t9k.ReadOnly = false;
-            this.T99MaxSecondTonePeriod_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99MaxSecondTonePeriod_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99MinSecondTonePeriod_t9k
             // 
@@ -1443,7 +1443,7 @@ namespace UI
             this.T99MinSecondTonePeriod_t9k.Name = "T99MinSecondTonePeriod_t9k";
             this.T99MinSecondTonePeriod_t9k.NavigatorStream = 1;
             this.T99MinSecondTonePeriod_t9k.ReadOnly = false;
-            this.T99MinSecondTonePeriod_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99MinSecondTonePeriod_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99MaxGapPeriod_t9k
             // 
@@ -1454,7 +1454,7 @@ namespace UI
             this.T99MaxGapPeriod_t9k.Name = "T99MaxGapPeriod_t9k";
             this.T99MaxGapPeriod_t9k.NavigatorStream = 1;
             this.T99MaxGapPeriod_t9k.ReadOnly = false;
-            this.T99MaxGapPeriod_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99MaxGapPeriod_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99MinGapPeriod_t9k
             // 
@@ -1465,7 +1465,7 @@ namespace UI
             this.T99MinGapPeriod_t9k.Name = "T99MinGapPeriod_t9k";
             this.T99MinGapPeriod_t9k.NavigatorStream = 1;
             this.T99MinGapPeriod_t9k.ReadOnly = false;
-            this.T99MinGapPeriod_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99MinGapPeriod_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99MaxFirstTonePeriod_t9k
             // 
@@ -1476,7 +1476,7 @@ namespace UI
             this.T99MaxFirstTonePeriod_t9k.Name = "T99MaxFirstTonePeriod_t9k";
             this.T99MaxFirstTonePeriod_t9k.NavigatorStream = 1;
             this.T99MaxFirstTonePeriod_t9k.ReadOnly = false;
-            this.T99MaxFirstTonePeriod_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99MaxFirstTonePeriod_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99MinFirstTonePeriod_t9k
             // 
@@ -1487,7 +1487,7 @@ namespace UI
             this.T99MinFirstTonePeriod_t9k.Name = "T99MinFirstTonePeriod_t9k";
             this.T99MinFirstTonePeriod_t9k.NavigatorStream = 1;
             this.T99MinFirstTonePeriod_t9k.ReadOnly = false;
-            this.T99MinFirstTonePeriod_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99MinFirstTonePeriod_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99Custom_t9k
             // 
@@ -1497,7 +1497,7 @@ namespace UI
             this.T99Custom_t9k.Location = new System.Drawing.Point(8, 252);
             this.T99Custom_t9k.Name = "T99Custom_t9k";
             this.T99Custom_t9k.NavigatorStream = 1;
-            this.T99Custom_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99Custom_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // fraT99
             // 

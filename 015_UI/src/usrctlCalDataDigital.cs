@@ -175,7 +175,7 @@ namespace UI
             this.DB_FINAL_BIAS1a.Name = "DB_FINAL_BIAS1a";
             this.DB_FINAL_BIAS1a.NavigatorStream = 0;
             this.DB_FINAL_BIAS1a.ReadOnly = false;
-            this.DB_FINAL_BIAS1a.Size = new System.Drawing.Size(390, 22);
+            this.DB_FINAL_BIAS1a.Size = new System.Drawing.Size(390, 24);
             // 
             // DB_FINAL_BIAS1b
             // 
@@ -186,7 +186,7 @@ namespace UI
             this.DB_FINAL_BIAS1b.Name = "DB_FINAL_BIAS1b";
             this.DB_FINAL_BIAS1b.NavigatorStream = 0;
             this.DB_FINAL_BIAS1b.ReadOnly = false;
-            this.DB_FINAL_BIAS1b.Size = new System.Drawing.Size(390, 22);
+            this.DB_FINAL_BIAS1b.Size = new System.Drawing.Size(390, 24);
             // 
             // DB_FINAL_BIAS1c
             // 
@@ -197,7 +197,7 @@ namespace UI
             this.DB_FINAL_BIAS1c.Name = "DB_FINAL_BIAS1c";
             this.DB_FINAL_BIAS1c.NavigatorStream = 0;
             this.DB_FINAL_BIAS1c.ReadOnly = false;
-            this.DB_FINAL_BIAS1c.Size = new System.Drawing.Size(390, 22);
+            this.DB_FINAL_BIAS1c.Size = new System.Drawing.Size(390, 24);
             // 
             // DB_FINAL_BIAS1d
             // 
@@ -208,7 +208,7 @@ namespace UI
             this.DB_FINAL_BIAS1d.Name = "DB_FINAL_BIAS1d";
             this.DB_FINAL_BIAS1d.NavigatorStream = 0;
             this.DB_FINAL_BIAS1d.ReadOnly = false;
-            this.DB_FINAL_BIAS1d.Size = new System.Drawing.Size(390, 22);
+            this.DB_FINAL_BIAS1d.Size = new System.Drawing.Size(390, 24);
             // 
             // DB_FINAL_BIAS1e
             // 
@@ -219,7 +219,7 @@ namespace UI
             this.DB_FINAL_BIAS1e.Name = "DB_FINAL_BIAS1e";
             this.DB_FINAL_BIAS1e.NavigatorStream = 0;
             this.DB_FINAL_BIAS1e.ReadOnly = false;
-            this.DB_FINAL_BIAS1e.Size = new System.Drawing.Size(390, 22);
+            this.DB_FINAL_BIAS1e.Size = new System.Drawing.Size(390, 24);
             // 
             // DB_FINAL_BIAS2a
             // 
@@ -230,7 +230,7 @@ namespace UI
             this.DB_FINAL_BIAS2a.Name = "DB_FINAL_BIAS2a";
             this.DB_FINAL_BIAS2a.NavigatorStream = 0;
             this.DB_FINAL_BIAS2a.ReadOnly = false;
-            this.DB_FINAL_BIAS2a.Size = new System.Drawing.Size(390, 22);
+            this.DB_FINAL_BIAS2a.Size = new System.Drawing.Size(390, 24);
             // 
             // DB_FINAL_BIAS2b
             // 
@@ -241,7 +241,7 @@ namespace UI
             this.DB_FINAL_BIAS2b.Name = "DB_FINAL_BIAS2b";
             this.DB_FINAL_BIAS2b.NavigatorStream = 0;
             this.DB_FINAL_BIAS2b.ReadOnly = false;
-            this.DB_FINAL_BIAS2b.Size = new System.Drawing.Size(390, 22);
+            this.DB_FINAL_BIAS2b.Size = new System.Drawing.Size(390, 24);
             // 
             // DB_FINAL_BIAS2c
             // 
@@ -252,7 +252,7 @@ namespace UI
             this.DB_FINAL_BIAS2c.Name = "DB_FINAL_BIAS2c";
             this.DB_FINAL_BIAS2c.NavigatorStream = 0;
             this.DB_FINAL_BIAS2c.ReadOnly = false;
-            this.DB_FINAL_BIAS2c.Size = new System.Drawing.Size(390, 22);
+            this.DB_FINAL_BIAS2c.Size = new System.Drawing.Size(390, 24);
             // 
             // DB_FINAL_BIAS2d
             // 
@@ -263,7 +263,7 @@ namespace UI
             this.DB_FINAL_BIAS2d.Name = "DB_FINAL_BIAS2d";
             this.DB_FINAL_BIAS2d.NavigatorStream = 0;
             this.DB_FINAL_BIAS2d.ReadOnly = false;
-            this.DB_FINAL_BIAS2d.Size = new System.Drawing.Size(390, 22);
+            this.DB_FINAL_BIAS2d.Size = new System.Drawing.Size(390, 24);
             // 
             // DB_FINAL_BIAS2e
             // 
@@ -274,7 +274,7 @@ namespace UI
             this.DB_FINAL_BIAS2e.Name = "DB_FINAL_BIAS2e";
             this.DB_FINAL_BIAS2e.NavigatorStream = 0;
             this.DB_FINAL_BIAS2e.ReadOnly = false;
-            this.DB_FINAL_BIAS2e.Size = new System.Drawing.Size(390, 22);
+            this.DB_FINAL_BIAS2e.Size = new System.Drawing.Size(390, 24);
             // 
             // DB_TX_DRIVER_BIAS_LIMIT_F0
             // 
@@ -285,7 +285,7 @@ namespace UI
             this.DB_TX_DRIVER_BIAS_LIMIT_F0.Name = "DB_TX_DRIVER_BIAS_LIMIT_F0";
             this.DB_TX_DRIVER_BIAS_LIMIT_F0.NavigatorStream = 0;
             this.DB_TX_DRIVER_BIAS_LIMIT_F0.ReadOnly = false;
-            this.DB_TX_DRIVER_BIAS_LIMIT_F0.Size = new System.Drawing.Size(390, 22);
+            this.DB_TX_DRIVER_BIAS_LIMIT_F0.Size = new System.Drawing.Size(390, 24);
             // 
             // DB_TX_DRIVER_BIAS_LIMIT_F1
             // 
@@ -296,7 +296,7 @@ namespace UI
             this.DB_TX_DRIVER_BIAS_LIMIT_F1.Name = "DB_TX_DRIVER_BIAS_LIMIT_F1";
             this.DB_TX_DRIVER_BIAS_LIMIT_F1.NavigatorStream = 0;
             this.DB_TX_DRIVER_BIAS_LIMIT_F1.ReadOnly = false;
-            this.DB_TX_DRIVER_BIAS_LIMIT_F1.Size = new System.Drawing.Size(390, 22);
+            this.DB_TX_DRIVER_BIAS_LIMIT_F1.Size = new System.Drawing.Size(390, 24);
             // 
             // DB_TX_DRIVER_BIAS_LIMIT_F2
             // 
@@ -307,7 +307,7 @@ namespace UI
             this.DB_TX_DRIVER_BIAS_LIMIT_F2.Name = "DB_TX_DRIVER_BIAS_LIMIT_F2";
             this.DB_TX_DRIVER_BIAS_LIMIT_F2.NavigatorStream = 0;
             this.DB_TX_DRIVER_BIAS_LIMIT_F2.ReadOnly = false;
-            this.DB_TX_DRIVER_BIAS_LIMIT_F2.Size = new System.Drawing.Size(390, 22);
+            this.DB_TX_DRIVER_BIAS_LIMIT_F2.Size = new System.Drawing.Size(390, 24);
             // 
             // DB_TX_DRIVER_BIAS_LIMIT_F3
             // 
@@ -318,7 +318,7 @@ namespace UI
             this.DB_TX_DRIVER_BIAS_LIMIT_F3.Name = "DB_TX_DRIVER_BIAS_LIMIT_F3";
             this.DB_TX_DRIVER_BIAS_LIMIT_F3.NavigatorStream = 0;
             this.DB_TX_DRIVER_BIAS_LIMIT_F3.ReadOnly = false;
-            this.DB_TX_DRIVER_BIAS_LIMIT_F3.Size = new System.Drawing.Size(390, 22);
+            this.DB_TX_DRIVER_BIAS_LIMIT_F3.Size = new System.Drawing.Size(390, 24);
             // 
             // DB_TX_DRIVER_BIAS_LIMIT_F4
             // 
@@ -329,7 +329,7 @@ namespace UI
             this.DB_TX_DRIVER_BIAS_LIMIT_F4.Name = "DB_TX_DRIVER_BIAS_LIMIT_F4";
             this.DB_TX_DRIVER_BIAS_LIMIT_F4.NavigatorStream = 0;
             this.DB_TX_DRIVER_BIAS_LIMIT_F4.ReadOnly = false;
-            this.DB_TX_DRIVER_BIAS_LIMIT_F4.Size = new System.Drawing.Size(390, 22);
+            this.DB_TX_DRIVER_BIAS_LIMIT_F4.Size = new System.Drawing.Size(390, 24);
             // 
             // DB_TX_DRIVER_BIAS_LIMIT_MAX
             // 
@@ -340,7 +340,7 @@ namespace UI
             this.DB_TX_DRIVER_BIAS_LIMIT_MAX.Name = "DB_TX_DRIVER_BIAS_LIMIT_MAX";
             this.DB_TX_DRIVER_BIAS_LIMIT_MAX.NavigatorStream = 0;
             this.DB_TX_DRIVER_BIAS_LIMIT_MAX.ReadOnly = false;
-            this.DB_TX_DRIVER_BIAS_LIMIT_MAX.Size = new System.Drawing.Size(390, 22);
+            this.DB_TX_DRIVER_BIAS_LIMIT_MAX.Size = new System.Drawing.Size(390, 24);
             // 
             // fraTransmitter
             // 
@@ -375,7 +375,7 @@ namespace UI
             this.DB_SET_OF_FREQUENCY_CAL_PTSa.Name = "DB_SET_OF_FREQUENCY_CAL_PTSa";
             this.DB_SET_OF_FREQUENCY_CAL_PTSa.NavigatorStream = 0;
             this.DB_SET_OF_FREQUENCY_CAL_PTSa.ReadOnly = false;
-            this.DB_SET_OF_FREQUENCY_CAL_PTSa.Size = new System.Drawing.Size(390, 22);
+            this.DB_SET_OF_FREQUENCY_CAL_PTSa.Size = new System.Drawing.Size(390, 24);
             // 
             // DB_SET_OF_FREQUENCY_CAL_PTSb
             // 
@@ -386,7 +386,7 @@ namespace UI
             this.DB_SET_OF_FREQUENCY_CAL_PTSb.Name = "DB_SET_OF_FREQUENCY_CAL_PTSb";
             this.DB_SET_OF_FREQUENCY_CAL_PTSb.NavigatorStream = 0;
             this.DB_SET_OF_FREQUENCY_CAL_PTSb.ReadOnly = false;
-            this.DB_SET_OF_FREQUENCY_CAL_PTSb.Size = new System.Drawing.Size(390, 22);
+            this.DB_SET_OF_FREQUENCY_CAL_PTSb.Size = new System.Drawing.Size(390, 24);
             // 
             // DB_SET_OF_FREQUENCY_CAL_PTSc
             // 
@@ -397,7 +397,7 @@ namespace UI
             this.DB_SET_OF_FREQUENCY_CAL_PTSc.Name = "DB_SET_OF_FREQUENCY_CAL_PTSc";
             this.DB_SET_OF_FREQUENCY_CAL_PTSc.NavigatorStream = 0;
             this.DB_SET_OF_FREQUENCY_CAL_PTSc.ReadOnly = false;
-            this.DB_SET_OF_FREQUENCY_CAL_PTSc.Size = new System.Drawing.Size(390, 22);
+            this.DB_SET_OF_FREQUENCY_CAL_PTSc.Size = new System.Drawing.Size(390, 24);
             // 
             // DB_SET_OF_FREQUENCY_CAL_PTSd
             // 
@@ -408,7 +408,7 @@ namespace UI
             this.DB_SET_OF_FREQUENCY_CAL_PTSd.Name = "DB_SET_OF_FREQUENCY_CAL_PTSd";
             this.DB_SET_OF_FREQUENCY_CAL_PTSd.NavigatorStream = 0;
             this.DB_SET_OF_FREQUENCY_CAL_PTSd.ReadOnly = false;
-            this.DB_SET_OF_FREQUENCY_CAL_PTSd.Size = new System.Drawing.Size(390, 22);
+            this.DB_SET_OF_FREQUENCY_CAL_PTSd.Size = new System.Drawing.Size(390, 24);
             // 
             // DB_SET_OF_FREQUENCY_CAL_PTSe
             // 
@@ -419,7 +419,7 @@ namespace UI
             this.DB_SET_OF_FREQUENCY_CAL_PTSe.Name = "DB_SET_OF_FREQUENCY_CAL_PTSe";
             this.DB_SET_OF_FREQUENCY_CAL_PTSe.NavigatorStream = 0;
             this.DB_SET_OF_FREQUENCY_CAL_PTSe.ReadOnly = false;
-            this.DB_SET_OF_FREQUENCY_CAL_PTSe.Size = new System.Drawing.Size(390, 22);
+            this.DB_SET_OF_FREQUENCY_CAL_PTSe.Size = new System.Drawing.Size(390, 24);
             // 
             // DB_FORWARD_POWER_CAL_PTS_0
             // 
@@ -430,7 +430,7 @@ namespace UI
             this.DB_FORWARD_POWER_CAL_PTS_0.Name = "DB_FORWARD_POWER_CAL_PTS_0";
             this.DB_FORWARD_POWER_CAL_PTS_0.NavigatorStream = 0;
             this.DB_FORWARD_POWER_CAL_PTS_0.ReadOnly = false;
-            this.DB_FORWARD_POWER_CAL_PTS_0.Size = new System.Drawing.Size(390, 22);
+            this.DB_FORWARD_POWER_CAL_PTS_0.Size = new System.Drawing.Size(390, 24);
             // 
             // DB_FORWARD_POWER_CAL_PTS_1
             // 
@@ -441,7 +441,7 @@ namespace UI
             this.DB_FORWARD_POWER_CAL_PTS_1.Name = "DB_FORWARD_POWER_CAL_PTS_1";
             this.DB_FORWARD_POWER_CAL_PTS_1.NavigatorStream = 0;
             this.DB_FORWARD_POWER_CAL_PTS_1.ReadOnly = false;
-            this.DB_FORWARD_POWER_CAL_PTS_1.Size = new System.Drawing.Size(390, 22);
+            this.DB_FORWARD_POWER_CAL_PTS_1.Size = new System.Drawing.Size(390, 24);
             // 
             // DB_FORWARD_POWER_CAL_PTS_2
             // 
@@ -452,7 +452,7 @@ namespace UI
             this.DB_FORWARD_POWER_CAL_PTS_2.Name = "DB_FORWARD_POWER_CAL_PTS_2";
             this.DB_FORWARD_POWER_CAL_PTS_2.NavigatorStream = 0;
             this.DB_FORWARD_POWER_CAL_PTS_2.ReadOnly = false;
-            this.DB_FORWARD_POWER_CAL_PTS_2.Size = new System.Drawing.Size(390, 22);
+            this.DB_FORWARD_POWER_CAL_PTS_2.Size = new System.Drawing.Size(390, 24);
             // 
             // DB_FORWARD_POWER_CAL_PTS_3
             // 
@@ -463,7 +463,7 @@ namespace UI
             this.DB_FORWARD_POWER_CAL_PTS_3.Name = "DB_FORWARD_POWER_CAL_PTS_3";
             this.DB_FORWARD_POWER_CAL_PTS_3.NavigatorStream = 0;
             this.DB_FORWARD_POWER_CAL_PTS_3.ReadOnly = false;
-            this.DB_FORWARD_POWER_CAL_PTS_3.Size = new System.Drawing.Size(390, 22);
+            this.DB_FORWARD_POWER_CAL_PTS_3.Size = new System.Drawing.Size(390, 24);
             // 
             // fraPower
             // 
@@ -491,7 +491,7 @@ namespace UI
             this.CAL_TX_TCXO.Name = "CAL_TX_TCXO";
             this.CAL_TX_TCXO.NavigatorStream = 0;
             this.CAL_TX_TCXO.ReadOnly = false;
-            this.CAL_TX_TCXO.Size = new System.Drawing.Size(390, 22);
+            this.CAL_TX_TCXO.Size = new System.Drawing.Size(390, 24);
             // 
             // CAL_RX_TCXO
             // 
@@ -502,7 +502,7 @@ namespace UI
             this.CAL_RX_TCXO.Name = "CAL_RX_TCXO";
             this.CAL_RX_TCXO.NavigatorStream = 0;
             this.CAL_RX_TCXO.ReadOnly = false;
-            this.CAL_RX_TCXO.Size = new System.Drawing.Size(390, 22);
+            this.CAL_RX_TCXO.Size = new System.Drawing.Size(390, 24);
             // 
             // DB_CALIBRATED_M3_NUMERATOR
             // 
@@ -513,7 +513,7 @@ namespace UI
             this.DB_CALIBRATED_M3_NUMERATOR.Name = "DB_CALIBRATED_M3_NUMERATOR";
             this.DB_CALIBRATED_M3_NUMERATOR.NavigatorStream = 0;
             this.DB_CALIBRATED_M3_NUMERATOR.ReadOnly = false;
-            this.DB_CALIBRATED_M3_NUMERATOR.Size = new System.Drawing.Size(390, 22);
+            this.DB_CALIBRATED_M3_NUMERATOR.Size = new System.Drawing.Size(390, 24);
             // 
             // DB_KVCO_SANITY_CHECK_VALS_1
             // 
@@ -524,7 +524,7 @@ namespace UI
             this.DB_KVCO_SANITY_CHECK_VALS_1.Name = "DB_KVCO_SANITY_CHECK_VALS_1";
             this.DB_KVCO_SANITY_CHECK_VALS_1.NavigatorStream = 0;
             this.DB_KVCO_SANITY_CHECK_VALS_1.ReadOnly = false;
-            this.DB_KVCO_SANITY_CHECK_VALS_1.Size = new System.Drawing.Size(390, 22);
+            this.DB_KVCO_SANITY_CHECK_VALS_1.Size = new System.Drawing.Size(390, 24);
             // 
             // DB_KVCO_SANITY_CHECK_VALS_2
             // 
@@ -535,7 +535,7 @@ namespace UI
             this.DB_KVCO_SANITY_CHECK_VALS_2.Name = "DB_KVCO_SANITY_CHECK_VALS_2";
             this.DB_KVCO_SANITY_CHECK_VALS_2.NavigatorStream = 0;
             this.DB_KVCO_SANITY_CHECK_VALS_2.ReadOnly = false;
-            this.DB_KVCO_SANITY_CHECK_VALS_2.Size = new System.Drawing.Size(390, 22);
+            this.DB_KVCO_SANITY_CHECK_VALS_2.Size = new System.Drawing.Size(390, 24);
             // 
             // DB_KVCO_SANITY_CHECK_VALS_3
             // 
@@ -546,7 +546,7 @@ namespace UI
             this.DB_KVCO_SANITY_CHECK_VALS_3.Name = "DB_KVCO_SANITY_CHECK_VALS_3";
             this.DB_KVCO_SANITY_CHECK_VALS_3.NavigatorStream = 0;
             this.DB_KVCO_SANITY_CHECK_VALS_3.ReadOnly = false;
-            this.DB_KVCO_SANITY_CHECK_VALS_3.Size = new System.Drawing.Size(390, 22);
+            this.DB_KVCO_SANITY_CHECK_VALS_3.Size = new System.Drawing.Size(390, 24);
             // 
             // DB_KVCO_SANITY_CHECK_VALS_4
             // 
@@ -557,7 +557,7 @@ namespace UI
             this.DB_KVCO_SANITY_CHECK_VALS_4.Name = "DB_KVCO_SANITY_CHECK_VALS_4";
             this.DB_KVCO_SANITY_CHECK_VALS_4.NavigatorStream = 0;
             this.DB_KVCO_SANITY_CHECK_VALS_4.ReadOnly = false;
-            this.DB_KVCO_SANITY_CHECK_VALS_4.Size = new System.Drawing.Size(390, 22);
+            this.DB_KVCO_SANITY_CHECK_VALS_4.Size = new System.Drawing.Size(390, 24);
             // 
             // DB_KVCO_SANITY_CHECK_VALS_5
             // 
@@ -568,7 +568,7 @@ namespace UI
             this.DB_KVCO_SANITY_CHECK_VALS_5.Name = "DB_KVCO_SANITY_CHECK_VALS_5";
             this.DB_KVCO_SANITY_CHECK_VALS_5.NavigatorStream = 0;
             this.DB_KVCO_SANITY_CHECK_VALS_5.ReadOnly = false;
-            this.DB_KVCO_SANITY_CHECK_VALS_5.Size = new System.Drawing.Size(390, 22);
+            this.DB_KVCO_SANITY_CHECK_VALS_5.Size = new System.Drawing.Size(390, 24);
             // 
             // DB_KVCO_SANITY_CHECK_VALS_6
             // 
@@ -579,7 +579,7 @@ namespace UI
             this.DB_KVCO_SANITY_CHECK_VALS_6.Name = "DB_KVCO_SANITY_CHECK_VALS_6";
             this.DB_KVCO_SANITY_CHECK_VALS_6.NavigatorStream = 0;
             this.DB_KVCO_SANITY_CHECK_VALS_6.ReadOnly = false;
-            this.DB_KVCO_SANITY_CHECK_VALS_6.Size = new System.Drawing.Size(390, 22);
+            this.DB_KVCO_SANITY_CHECK_VALS_6.Size = new System.Drawing.Size(390, 24);
             // 
             // DB_KVCO_SANITY_CHECK_VALS_7
             // 
@@ -590,7 +590,7 @@ namespace UI
             this.DB_KVCO_SANITY_CHECK_VALS_7.Name = "DB_KVCO_SANITY_CHECK_VALS_7";
             this.DB_KVCO_SANITY_CHECK_VALS_7.NavigatorStream = 0;
             this.DB_KVCO_SANITY_CHECK_VALS_7.ReadOnly = false;
-            this.DB_KVCO_SANITY_CHECK_VALS_7.Size = new System.Drawing.Size(390, 22);
+            this.DB_KVCO_SANITY_CHECK_VALS_7.Size = new System.Drawing.Size(390, 24);
             // 
             // DB_KVCO_SANITY_CHECK_VALS_8
             // 
@@ -601,7 +601,7 @@ namespace UI
             this.DB_KVCO_SANITY_CHECK_VALS_8.Name = "DB_KVCO_SANITY_CHECK_VALS_8";
             this.DB_KVCO_SANITY_CHECK_VALS_8.NavigatorStream = 0;
             this.DB_KVCO_SANITY_CHECK_VALS_8.ReadOnly = false;
-            this.DB_KVCO_SANITY_CHECK_VALS_8.Size = new System.Drawing.Size(390, 22);
+            this.DB_KVCO_SANITY_CHECK_VALS_8.Size = new System.Drawing.Size(390, 24);
             // 
             // fraFrequencyGeneration
             // 
@@ -631,7 +631,7 @@ namespace UI
             this.DB_MUTE_NOISE_CAL_PTS_a.Name = "DB_MUTE_NOISE_CAL_PTS_a";
             this.DB_MUTE_NOISE_CAL_PTS_a.NavigatorStream = 0;
             this.DB_MUTE_NOISE_CAL_PTS_a.ReadOnly = false;
-            this.DB_MUTE_NOISE_CAL_PTS_a.Size = new System.Drawing.Size(390, 22);
+            this.DB_MUTE_NOISE_CAL_PTS_a.Size = new System.Drawing.Size(390, 24);
             // 
             // DB_MUTE_NOISE_CAL_PTS_b
             // 
@@ -642,7 +642,7 @@ namespace UI
             this.DB_MUTE_NOISE_CAL_PTS_b.Name = "DB_MUTE_NOISE_CAL_PTS_b";
             this.DB_MUTE_NOISE_CAL_PTS_b.NavigatorStream = 0;
             this.DB_MUTE_NOISE_CAL_PTS_b.ReadOnly = false;
-            this.DB_MUTE_NOISE_CAL_PTS_b.Size = new System.Drawing.Size(390, 22);
+            this.DB_MUTE_NOISE_CAL_PTS_b.Size = new System.Drawing.Size(390, 24);
             // 
             // DB_MUTE_NOISE_CAL_PTS_c
             // 
@@ -653,7 +653,7 @@ namespace UI
             this.DB_MUTE_NOISE_CAL_PTS_c.Name = "DB_MUTE_NOISE_CAL_PTS_c";
             this.DB_MUTE_NOISE_CAL_PTS_c.NavigatorStream = 0;
             this.DB_MUTE_NOISE_CAL_PTS_c.ReadOnly = false;
-            this.DB_MUTE_NOISE_CAL_PTS_c.Size = new System.Drawing.Size(390, 22);
+            this.DB_MUTE_NOISE_CAL_PTS_c.Size = new System.Drawing.Size(390, 24);
             // 
             // DB_MUTE_NOISE_CAL_PTS_d
             // 
@@ -664,7 +664,7 @@ namespace UI
             this.DB_MUTE_NOISE_CAL_PTS_d.Name = "DB_MUTE_NOISE_CAL_PTS_d";
             this.DB_MUTE_NOISE_CAL_PTS_d.NavigatorStream = 0;
             this.DB_MUTE_NOISE_CAL_PTS_d.ReadOnly = false;
-            this.DB_MUTE_NOISE_CAL_PTS_d.Size = new System.Drawing.Size(390, 22);
+            this.DB_MUTE_NOISE_CAL_PTS_d.Size = new System.Drawing.Size(390, 24);
             // 
             // DB_MUTE_NOISE_CAL_PTS_e
             // 
@@ -675,7 +675,7 @@ namespace UI
             this.DB_MUTE_NOISE_CAL_PTS_e.Name = "DB_MUTE_NOISE_CAL_PTS_e";
             this.DB_MUTE_NOISE_CAL_PTS_e.NavigatorStream = 0;
             this.DB_MUTE_NOISE_CAL_PTS_e.ReadOnly = false;
-            this.DB_MUTE_NOISE_CAL_PTS_e.Size = new System.Drawing.Size(390, 22);
+            this.DB_MUTE_NOISE_CAL_PTS_e.Size = new System.Drawing.Size(390, 24);
             // 
             // DB_MUTE_NOISE_CAL_PTS_f
             // 
@@ -686,7 +686,7 @@ namespace UI
             this.DB_MUTE_NOISE_CAL_PTS_f.Name = "DB_MUTE_NOISE_CAL_PTS_f";
             this.DB_MUTE_NOISE_CAL_PTS_f.NavigatorStream = 0;
             this.DB_MUTE_NOISE_CAL_PTS_f.ReadOnly = false;
-            this.DB_MUTE_NOISE_CAL_PTS_f.Size = new System.Drawing.Size(390, 22);
+            this.DB_MUTE_NOISE_CAL_PTS_f.Size = new System.Drawing.Size(390, 24);
             // 
             // SQUELCH_HISTERESIS_NARROW_BAND
             // 
@@ -697,7 +697,7 @@ namespace UI
             this.SQUELCH_HISTERESIS_NARROW_BAND.Name = "SQUELCH_HISTERESIS_NARROW_BAND";
             this.SQUELCH_HISTERESIS_NARROW_BAND.NavigatorStream = 0;
             this.SQUELCH_HISTERESIS_NARROW_BAND.ReadOnly = false;
-            this.SQUELCH_HISTERESIS_NARROW_BAND.Size = new System.Drawing.Size(390, 22);
+            this.SQUELCH_HISTERESIS_NARROW_BAND.Size = new System.Drawing.Size(390, 24);
             // 
             // SQUELCH_HISTERESIS_MEDIUM_BAND
             // 
@@ -708,7 +708,7 @@ namespace UI
             this.SQUELCH_HISTERESIS_MEDIUM_BAND.Name = "SQUELCH_HISTERESIS_MEDIUM_BAND";
             this.SQUELCH_HISTERESIS_MEDIUM_BAND.NavigatorStream = 0;
             this.SQUELCH_HISTERESIS_MEDIUM_BAND.ReadOnly = false;
-            this.SQUELCH_HISTERESIS_MEDIUM_BAND.Size = new System.Drawing.Size(390, 22);
+            this.SQUELCH_HISTERESIS_MEDIUM_BAND.Size = new System.Drawing.Size(390, 24);
             // 
             // SQUELCH_HISTERESIS_WIDE_BAND
             // 
@@ -719,7 +719,7 @@ namespace UI
             this.SQUELCH_HISTERESIS_WIDE_BAND.Name = "SQUELCH_HISTERESIS_WIDE_BAND";
             this.SQUELCH_HISTERESIS_WIDE_BAND.NavigatorStream = 0;
             this.SQUELCH_HISTERESIS_WIDE_BAND.ReadOnly = false;
-            this.SQUELCH_HISTERESIS_WIDE_BAND.Size = new System.Drawing.Size(390, 22);
+            this.SQUELCH_HISTERESIS_WIDE_BAND.Size = new System.Drawing.Size(390, 24);
             // 
             // fraReceiver
             // 
@@ -747,7 +747,7 @@ namespace UI
             this.DSDBM_ADC_OFFSET.Name = "DSDBM_ADC_OFFSET";
             this.DSDBM_ADC_OFFSET.NavigatorStream = 0;
             this.DSDBM_ADC_OFFSET.ReadOnly = false;
-            this.DSDBM_ADC_OFFSET.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_ADC_OFFSET.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_PCA_FIELD_ADC_VSUPPLY_REF
             // 
@@ -758,7 +758,7 @@ namespace UI
             this.DSDBM_PCA_FIELD_ADC_VSUPPLY_REF.Name = "DSDBM_PCA_FIELD_ADC_VSUPPLY_REF";
             this.DSDBM_PCA_FIELD_ADC_VSUPPLY_REF.NavigatorStream = 0;
             this.DSDBM_PCA_FIELD_ADC_VSUPPLY_REF.ReadOnly = false;
-            this.DSDBM_PCA_FIELD_ADC_VSUPPLY_REF.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_PCA_FIELD_ADC_VSUPPLY_REF.Size = new System.Drawing.Size(390, 24);
             // 
             // fraAdc
             // 

@@ -87,7 +87,7 @@ namespace UI
             this.HPM_CLAMP_TARGET_POWER_F0.Name = "HPM_CLAMP_TARGET_POWER_F0";
             this.HPM_CLAMP_TARGET_POWER_F0.NavigatorStream = 0;
             this.HPM_CLAMP_TARGET_POWER_F0.ReadOnly = true;
-            this.HPM_CLAMP_TARGET_POWER_F0.Size = new System.Drawing.Size(390, 22);
+            this.HPM_CLAMP_TARGET_POWER_F0.Size = new System.Drawing.Size(346, 24);
             // 
             // HPM_CLAMP_TARGET_POWER_F1
             // 
@@ -98,7 +98,7 @@ namespace UI
             this.HPM_CLAMP_TARGET_POWER_F1.Name = "HPM_CLAMP_TARGET_POWER_F1";
             this.HPM_CLAMP_TARGET_POWER_F1.NavigatorStream = 0;
             this.HPM_CLAMP_TARGET_POWER_F1.ReadOnly = true;
-            this.HPM_CLAMP_TARGET_POWER_F1.Size = new System.Drawing.Size(390, 22);
+            this.HPM_CLAMP_TARGET_POWER_F1.Size = new System.Drawing.Size(346, 24);
             // 
             // HPM_CLAMP_TARGET_POWER_F2
             // 
@@ -109,7 +109,7 @@ namespace UI
             this.HPM_CLAMP_TARGET_POWER_F2.Name = "HPM_CLAMP_TARGET_POWER_F2";
             this.HPM_CLAMP_TARGET_POWER_F2.NavigatorStream = 0;
             this.HPM_CLAMP_TARGET_POWER_F2.ReadOnly = true;
-            this.HPM_CLAMP_TARGET_POWER_F2.Size = new System.Drawing.Size(390, 22);
+            this.HPM_CLAMP_TARGET_POWER_F2.Size = new System.Drawing.Size(346, 24);
             // 
             // HPM_CLAMP_TARGET_POWER_F3
             // 
@@ -120,7 +120,7 @@ namespace UI
             this.HPM_CLAMP_TARGET_POWER_F3.Name = "HPM_CLAMP_TARGET_POWER_F3";
             this.HPM_CLAMP_TARGET_POWER_F3.NavigatorStream = 0;
             this.HPM_CLAMP_TARGET_POWER_F3.ReadOnly = true;
-            this.HPM_CLAMP_TARGET_POWER_F3.Size = new System.Drawing.Size(390, 22);
+            this.HPM_CLAMP_TARGET_POWER_F3.Size = new System.Drawing.Size(346, 24);
             // 
             // HPM_CLAMP_TARGET_POWER_F4
             // 
@@ -131,7 +131,7 @@ namespace UI
             this.HPM_CLAMP_TARGET_POWER_F4.Name = "HPM_CLAMP_TARGET_POWER_F4";
             this.HPM_CLAMP_TARGET_POWER_F4.NavigatorStream = 0;
             this.HPM_CLAMP_TARGET_POWER_F4.ReadOnly = true;
-            this.HPM_CLAMP_TARGET_POWER_F4.Size = new System.Drawing.Size(390, 22);
+            this.HPM_CLAMP_TARGET_POWER_F4.Size = new System.Drawing.Size(346, 24);
             // 
             // TxDriverBias0
             // 
@@ -139,105 +139,105 @@ namespace UI
             this.TxDriverBias0.Location = new System.Drawing.Point(8, 148);
             this.TxDriverBias0.Name = "TxDriverBias0";
             this.TxDriverBias0.NavigatorStream = 0;
-            this.TxDriverBias0.Size = new System.Drawing.Size(390, 45);
+            this.TxDriverBias0.Size = new System.Drawing.Size(346, 45);
             // 
             // TxDriverBias1
             // 
             this.TxDriverBias1.ID = "TxDriverBias1";
-            this.TxDriverBias1.Location = new System.Drawing.Point(8, 174);
+            this.TxDriverBias1.Location = new System.Drawing.Point(8, 195);
             this.TxDriverBias1.Name = "TxDriverBias1";
             this.TxDriverBias1.NavigatorStream = 0;
-            this.TxDriverBias1.Size = new System.Drawing.Size(390, 45);
+            this.TxDriverBias1.Size = new System.Drawing.Size(346, 45);
             // 
             // TxDriverBias2
             // 
             this.TxDriverBias2.ID = "TxDriverBias2";
-            this.TxDriverBias2.Location = new System.Drawing.Point(8, 200);
+            this.TxDriverBias2.Location = new System.Drawing.Point(8, 242);
             this.TxDriverBias2.Name = "TxDriverBias2";
             this.TxDriverBias2.NavigatorStream = 0;
-            this.TxDriverBias2.Size = new System.Drawing.Size(390, 45);
+            this.TxDriverBias2.Size = new System.Drawing.Size(346, 45);
             // 
             // TxDriverBias3
             // 
             this.TxDriverBias3.ID = "TxDriverBias3";
-            this.TxDriverBias3.Location = new System.Drawing.Point(410, 18);
+            this.TxDriverBias3.Location = new System.Drawing.Point(8, 289);
             this.TxDriverBias3.Name = "TxDriverBias3";
             this.TxDriverBias3.NavigatorStream = 0;
-            this.TxDriverBias3.Size = new System.Drawing.Size(390, 45);
+            this.TxDriverBias3.Size = new System.Drawing.Size(346, 45);
             // 
             // TxDriverBias4
             // 
             this.TxDriverBias4.ID = "TxDriverBias4";
-            this.TxDriverBias4.Location = new System.Drawing.Point(410, 44);
+            this.TxDriverBias4.Location = new System.Drawing.Point(8, 336);
             this.TxDriverBias4.Name = "TxDriverBias4";
             this.TxDriverBias4.NavigatorStream = 0;
-            this.TxDriverBias4.Size = new System.Drawing.Size(390, 45);
+            this.TxDriverBias4.Size = new System.Drawing.Size(346, 45);
             // 
             // DB_TX_DRIVER_BIAS_LIMIT_F0_CUR_VAL
             // 
             this.DB_TX_DRIVER_BIAS_LIMIT_F0_CUR_VAL.Caption = "DB TX driver bias limit F0 cur val";
             this.DB_TX_DRIVER_BIAS_LIMIT_F0_CUR_VAL.ID = "DB_TX_DRIVER_BIAS_LIMIT_F0_CUR_VAL";
             this.DB_TX_DRIVER_BIAS_LIMIT_F0_CUR_VAL.LabelWidthFactor = 0.6;
-            this.DB_TX_DRIVER_BIAS_LIMIT_F0_CUR_VAL.Location = new System.Drawing.Point(410, 70);
+            this.DB_TX_DRIVER_BIAS_LIMIT_F0_CUR_VAL.Location = new System.Drawing.Point(8, 383);
             this.DB_TX_DRIVER_BIAS_LIMIT_F0_CUR_VAL.Name = "DB_TX_DRIVER_BIAS_LIMIT_F0_CUR_VAL";
             this.DB_TX_DRIVER_BIAS_LIMIT_F0_CUR_VAL.NavigatorStream = 0;
             this.DB_TX_DRIVER_BIAS_LIMIT_F0_CUR_VAL.ReadOnly = true;
-            this.DB_TX_DRIVER_BIAS_LIMIT_F0_CUR_VAL.Size = new System.Drawing.Size(390, 22);
+            this.DB_TX_DRIVER_BIAS_LIMIT_F0_CUR_VAL.Size = new System.Drawing.Size(346, 24);
             // 
             // DB_TX_DRIVER_BIAS_LIMIT_F1_CUR_VAL
             // 
             this.DB_TX_DRIVER_BIAS_LIMIT_F1_CUR_VAL.Caption = "DB TX driver bias limit F1 cur val";
             this.DB_TX_DRIVER_BIAS_LIMIT_F1_CUR_VAL.ID = "DB_TX_DRIVER_BIAS_LIMIT_F1_CUR_VAL";
             this.DB_TX_DRIVER_BIAS_LIMIT_F1_CUR_VAL.LabelWidthFactor = 0.6;
-            this.DB_TX_DRIVER_BIAS_LIMIT_F1_CUR_VAL.Location = new System.Drawing.Point(410, 96);
+            this.DB_TX_DRIVER_BIAS_LIMIT_F1_CUR_VAL.Location = new System.Drawing.Point(8, 409);
             this.DB_TX_DRIVER_BIAS_LIMIT_F1_CUR_VAL.Name = "DB_TX_DRIVER_BIAS_LIMIT_F1_CUR_VAL";
             this.DB_TX_DRIVER_BIAS_LIMIT_F1_CUR_VAL.NavigatorStream = 0;
             this.DB_TX_DRIVER_BIAS_LIMIT_F1_CUR_VAL.ReadOnly = true;
-            this.DB_TX_DRIVER_BIAS_LIMIT_F1_CUR_VAL.Size = new System.Drawing.Size(390, 22);
+            this.DB_TX_DRIVER_BIAS_LIMIT_F1_CUR_VAL.Size = new System.Drawing.Size(346, 24);
             // 
             // DB_TX_DRIVER_BIAS_LIMIT_F2_CUR_VAL
             // 
             this.DB_TX_DRIVER_BIAS_LIMIT_F2_CUR_VAL.Caption = "DB TX driver bias limit F2 cur val";
             this.DB_TX_DRIVER_BIAS_LIMIT_F2_CUR_VAL.ID = "DB_TX_DRIVER_BIAS_LIMIT_F2_CUR_VAL";
             this.DB_TX_DRIVER_BIAS_LIMIT_F2_CUR_VAL.LabelWidthFactor = 0.6;
-            this.DB_TX_DRIVER_BIAS_LIMIT_F2_CUR_VAL.Location = new System.Drawing.Point(410, 122);
+            this.DB_TX_DRIVER_BIAS_LIMIT_F2_CUR_VAL.Location = new System.Drawing.Point(8, 435);
             this.DB_TX_DRIVER_BIAS_LIMIT_F2_CUR_VAL.Name = "DB_TX_DRIVER_BIAS_LIMIT_F2_CUR_VAL";
             this.DB_TX_DRIVER_BIAS_LIMIT_F2_CUR_VAL.NavigatorStream = 0;
             this.DB_TX_DRIVER_BIAS_LIMIT_F2_CUR_VAL.ReadOnly = true;
-            this.DB_TX_DRIVER_BIAS_LIMIT_F2_CUR_VAL.Size = new System.Drawing.Size(390, 22);
+            this.DB_TX_DRIVER_BIAS_LIMIT_F2_CUR_VAL.Size = new System.Drawing.Size(346, 24);
             // 
             // DB_TX_DRIVER_BIAS_LIMIT_F3_CUR_VAL
             // 
             this.DB_TX_DRIVER_BIAS_LIMIT_F3_CUR_VAL.Caption = "DB TX driver bias limit F3 cur val";
             this.DB_TX_DRIVER_BIAS_LIMIT_F3_CUR_VAL.ID = "DB_TX_DRIVER_BIAS_LIMIT_F3_CUR_VAL";
             this.DB_TX_DRIVER_BIAS_LIMIT_F3_CUR_VAL.LabelWidthFactor = 0.6;
-            this.DB_TX_DRIVER_BIAS_LIMIT_F3_CUR_VAL.Location = new System.Drawing.Point(410, 148);
+            this.DB_TX_DRIVER_BIAS_LIMIT_F3_CUR_VAL.Location = new System.Drawing.Point(8, 461);
             this.DB_TX_DRIVER_BIAS_LIMIT_F3_CUR_VAL.Name = "DB_TX_DRIVER_BIAS_LIMIT_F3_CUR_VAL";
             this.DB_TX_DRIVER_BIAS_LIMIT_F3_CUR_VAL.NavigatorStream = 0;
             this.DB_TX_DRIVER_BIAS_LIMIT_F3_CUR_VAL.ReadOnly = true;
-            this.DB_TX_DRIVER_BIAS_LIMIT_F3_CUR_VAL.Size = new System.Drawing.Size(390, 22);
+            this.DB_TX_DRIVER_BIAS_LIMIT_F3_CUR_VAL.Size = new System.Drawing.Size(346, 24);
             // 
             // DB_TX_DRIVER_BIAS_LIMIT_F4_CUR_VAL
             // 
             this.DB_TX_DRIVER_BIAS_LIMIT_F4_CUR_VAL.Caption = "DB TX driver bias limit F4 cur val";
             this.DB_TX_DRIVER_BIAS_LIMIT_F4_CUR_VAL.ID = "DB_TX_DRIVER_BIAS_LIMIT_F4_CUR_VAL";
             this.DB_TX_DRIVER_BIAS_LIMIT_F4_CUR_VAL.LabelWidthFactor = 0.6;
-            this.DB_TX_DRIVER_BIAS_LIMIT_F4_CUR_VAL.Location = new System.Drawing.Point(410, 174);
+            this.DB_TX_DRIVER_BIAS_LIMIT_F4_CUR_VAL.Location = new System.Drawing.Point(8, 487);
             this.DB_TX_DRIVER_BIAS_LIMIT_F4_CUR_VAL.Name = "DB_TX_DRIVER_BIAS_LIMIT_F4_CUR_VAL";
             this.DB_TX_DRIVER_BIAS_LIMIT_F4_CUR_VAL.NavigatorStream = 0;
             this.DB_TX_DRIVER_BIAS_LIMIT_F4_CUR_VAL.ReadOnly = true;
-            this.DB_TX_DRIVER_BIAS_LIMIT_F4_CUR_VAL.Size = new System.Drawing.Size(390, 22);
+            this.DB_TX_DRIVER_BIAS_LIMIT_F4_CUR_VAL.Size = new System.Drawing.Size(346, 24);
             // 
             // DB_TX_DRIVER_BIAS_LIMIT_MAX
             // 
             this.DB_TX_DRIVER_BIAS_LIMIT_MAX.Caption = "DB TX driver bias limit max";
             this.DB_TX_DRIVER_BIAS_LIMIT_MAX.ID = "DB_TX_DRIVER_BIAS_LIMIT_MAX";
             this.DB_TX_DRIVER_BIAS_LIMIT_MAX.LabelWidthFactor = 0.6;
-            this.DB_TX_DRIVER_BIAS_LIMIT_MAX.Location = new System.Drawing.Point(410, 200);
+            this.DB_TX_DRIVER_BIAS_LIMIT_MAX.Location = new System.Drawing.Point(8, 513);
             this.DB_TX_DRIVER_BIAS_LIMIT_MAX.Name = "DB_TX_DRIVER_BIAS_LIMIT_MAX";
             this.DB_TX_DRIVER_BIAS_LIMIT_MAX.NavigatorStream = 0;
             this.DB_TX_DRIVER_BIAS_LIMIT_MAX.ReadOnly = true;
-            this.DB_TX_DRIVER_BIAS_LIMIT_MAX.Size = new System.Drawing.Size(390, 22);
+            this.DB_TX_DRIVER_BIAS_LIMIT_MAX.Size = new System.Drawing.Size(346, 24);
             // 
             // fraClampPower
             // 
@@ -259,16 +259,16 @@ namespace UI
             this.fraClampPower.Controls.Add(this.DB_TX_DRIVER_BIAS_LIMIT_MAX);
             this.fraClampPower.Location = new System.Drawing.Point(8, 6);
             this.fraClampPower.Name = "fraClampPower";
-            this.fraClampPower.Size = new System.Drawing.Size(808, 253);
+            this.fraClampPower.Size = new System.Drawing.Size(362, 545);
             this.fraClampPower.TabStop = false;
             this.fraClampPower.Text = "Clamp power";
             // 
             // FldCalInstructions1
             // 
             this.FldCalInstructions1.ID = "HPMCLAMPPOWER_INSTRUCTIONS";
-            this.FldCalInstructions1.Location = new System.Drawing.Point(422, 6);
+            this.FldCalInstructions1.Location = new System.Drawing.Point(380, 6);
             this.FldCalInstructions1.Name = "FldCalInstructions1";
-            this.FldCalInstructions1.Size = new System.Drawing.Size(420, 320);
+            this.FldCalInstructions1.Size = new System.Drawing.Size(515, 345);
             // 
             // usrctlCalHPMClampPower
             // 
@@ -276,7 +276,7 @@ namespace UI
             this.Controls.Add(this.FldCalInstructions1);
             this.AutoScroll = true;
             this.Name = "usrctlCalHPMClampPower";
-            this.Size = new System.Drawing.Size(848, 334);
+            this.Size = new System.Drawing.Size(900, 557);
             this.Controls.SetChildIndex(this.fraClampPower, 0);
             this.Controls.SetChildIndex(this.FldCalInstructions1, 0);
             this.fraClampPower.ResumeLayout(false);

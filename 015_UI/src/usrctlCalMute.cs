@@ -77,7 +77,7 @@ namespace UI
             this.MuteTestFreq.Name = "MuteTestFreq";
             this.MuteTestFreq.NavigatorStream = 0;
             this.MuteTestFreq.ReadOnly = false;
-            this.MuteTestFreq.Size = new System.Drawing.Size(390, 22);
+            this.MuteTestFreq.Size = new System.Drawing.Size(346, 24);
             // 
             // DB_MUTE_NOISE_CAL_PTS_a
             // 
@@ -88,7 +88,7 @@ namespace UI
             this.DB_MUTE_NOISE_CAL_PTS_a.Name = "DB_MUTE_NOISE_CAL_PTS_a";
             this.DB_MUTE_NOISE_CAL_PTS_a.NavigatorStream = 0;
             this.DB_MUTE_NOISE_CAL_PTS_a.ReadOnly = false;
-            this.DB_MUTE_NOISE_CAL_PTS_a.Size = new System.Drawing.Size(390, 22);
+            this.DB_MUTE_NOISE_CAL_PTS_a.Size = new System.Drawing.Size(346, 24);
             // 
             // DB_MUTE_NOISE_CAL_PTS_b
             // 
@@ -99,7 +99,7 @@ namespace UI
             this.DB_MUTE_NOISE_CAL_PTS_b.Name = "DB_MUTE_NOISE_CAL_PTS_b";
             this.DB_MUTE_NOISE_CAL_PTS_b.NavigatorStream = 0;
             this.DB_MUTE_NOISE_CAL_PTS_b.ReadOnly = false;
-            this.DB_MUTE_NOISE_CAL_PTS_b.Size = new System.Drawing.Size(390, 22);
+            this.DB_MUTE_NOISE_CAL_PTS_b.Size = new System.Drawing.Size(346, 24);
             // 
             // DB_MUTE_NOISE_CAL_PTS_c
             // 
@@ -110,7 +110,7 @@ namespace UI
             this.DB_MUTE_NOISE_CAL_PTS_c.Name = "DB_MUTE_NOISE_CAL_PTS_c";
             this.DB_MUTE_NOISE_CAL_PTS_c.NavigatorStream = 0;
             this.DB_MUTE_NOISE_CAL_PTS_c.ReadOnly = false;
-            this.DB_MUTE_NOISE_CAL_PTS_c.Size = new System.Drawing.Size(390, 22);
+            this.DB_MUTE_NOISE_CAL_PTS_c.Size = new System.Drawing.Size(346, 24);
             // 
             // DB_MUTE_NOISE_CAL_PTS_d
             // 
@@ -121,7 +121,7 @@ namespace UI
             this.DB_MUTE_NOISE_CAL_PTS_d.Name = "DB_MUTE_NOISE_CAL_PTS_d";
             this.DB_MUTE_NOISE_CAL_PTS_d.NavigatorStream = 0;
             this.DB_MUTE_NOISE_CAL_PTS_d.ReadOnly = false;
-            this.DB_MUTE_NOISE_CAL_PTS_d.Size = new System.Drawing.Size(390, 22);
+            this.DB_MUTE_NOISE_CAL_PTS_d.Size = new System.Drawing.Size(346, 24);
             // 
             // DB_MUTE_NOISE_CAL_PTS_e
             // 
@@ -132,7 +132,7 @@ namespace UI
             this.DB_MUTE_NOISE_CAL_PTS_e.Name = "DB_MUTE_NOISE_CAL_PTS_e";
             this.DB_MUTE_NOISE_CAL_PTS_e.NavigatorStream = 0;
             this.DB_MUTE_NOISE_CAL_PTS_e.ReadOnly = false;
-            this.DB_MUTE_NOISE_CAL_PTS_e.Size = new System.Drawing.Size(390, 22);
+            this.DB_MUTE_NOISE_CAL_PTS_e.Size = new System.Drawing.Size(346, 24);
             // 
             // DB_MUTE_NOISE_CAL_PTS_f
             // 
@@ -143,7 +143,7 @@ namespace UI
             this.DB_MUTE_NOISE_CAL_PTS_f.Name = "DB_MUTE_NOISE_CAL_PTS_f";
             this.DB_MUTE_NOISE_CAL_PTS_f.NavigatorStream = 0;
             this.DB_MUTE_NOISE_CAL_PTS_f.ReadOnly = false;
-            this.DB_MUTE_NOISE_CAL_PTS_f.Size = new System.Drawing.Size(390, 22);
+            this.DB_MUTE_NOISE_CAL_PTS_f.Size = new System.Drawing.Size(346, 24);
             // 
             // CAL_SQUELCH_HISTERESIS_NARROW_BAND
             // 
@@ -154,7 +154,7 @@ namespace UI
             this.CAL_SQUELCH_HISTERESIS_NARROW_BAND.Name = "CAL_SQUELCH_HISTERESIS_NARROW_BAND";
             this.CAL_SQUELCH_HISTERESIS_NARROW_BAND.NavigatorStream = 0;
             this.CAL_SQUELCH_HISTERESIS_NARROW_BAND.ReadOnly = false;
-            this.CAL_SQUELCH_HISTERESIS_NARROW_BAND.Size = new System.Drawing.Size(390, 22);
+            this.CAL_SQUELCH_HISTERESIS_NARROW_BAND.Size = new System.Drawing.Size(346, 24);
             // 
             // CAL_SQUELCH_HISTERESIS_MEDIUM_BAND
             // 
@@ -165,7 +165,7 @@ namespace UI
             this.CAL_SQUELCH_HISTERESIS_MEDIUM_BAND.Name = "CAL_SQUELCH_HISTERESIS_MEDIUM_BAND";
             this.CAL_SQUELCH_HISTERESIS_MEDIUM_BAND.NavigatorStream = 0;
             this.CAL_SQUELCH_HISTERESIS_MEDIUM_BAND.ReadOnly = false;
-            this.CAL_SQUELCH_HISTERESIS_MEDIUM_BAND.Size = new System.Drawing.Size(390, 22);
+            this.CAL_SQUELCH_HISTERESIS_MEDIUM_BAND.Size = new System.Drawing.Size(346, 24);
             // 
             // CAL_SQUELCH_HISTERESIS_WIDE_BAND
             // 
@@ -176,7 +176,7 @@ namespace UI
             this.CAL_SQUELCH_HISTERESIS_WIDE_BAND.Name = "CAL_SQUELCH_HISTERESIS_WIDE_BAND";
             this.CAL_SQUELCH_HISTERESIS_WIDE_BAND.NavigatorStream = 0;
             this.CAL_SQUELCH_HISTERESIS_WIDE_BAND.ReadOnly = false;
-            this.CAL_SQUELCH_HISTERESIS_WIDE_BAND.Size = new System.Drawing.Size(390, 22);
+            this.CAL_SQUELCH_HISTERESIS_WIDE_BAND.Size = new System.Drawing.Size(346, 24);
             // 
             // fraMute
             // 
@@ -192,7 +192,7 @@ namespace UI
             this.fraMute.Controls.Add(this.CAL_SQUELCH_HISTERESIS_WIDE_BAND);
             this.fraMute.Location = new System.Drawing.Point(8, 6);
             this.fraMute.Name = "fraMute";
-            this.fraMute.Size = new System.Drawing.Size(406, 282);
+            this.fraMute.Size = new System.Drawing.Size(362, 284);
             this.fraMute.TabStop = false;
             this.fraMute.Text = "Mute";
             // 
@@ -200,7 +200,7 @@ namespace UI
             // 
             this.CalibrateMute.ID = "CalibrateMute";
             this.CalibrateMute.Caption = "Calibrate";
-            this.CalibrateMute.Location = new System.Drawing.Point(422, 6);
+            this.CalibrateMute.Location = new System.Drawing.Point(380, 6);
             this.CalibrateMute.Name = "CalibrateMute";
             this.CalibrateMute.NavigatorStream = 0;
             this.CalibrateMute.Size = new System.Drawing.Size(160, 28);
@@ -208,9 +208,9 @@ namespace UI
             // FldCalInstructions1
             // 
             this.FldCalInstructions1.ID = "MUTE_INSTRUCTIONS";
-            this.FldCalInstructions1.Location = new System.Drawing.Point(422, 42);
+            this.FldCalInstructions1.Location = new System.Drawing.Point(380, 42);
             this.FldCalInstructions1.Name = "FldCalInstructions1";
-            this.FldCalInstructions1.Size = new System.Drawing.Size(420, 320);
+            this.FldCalInstructions1.Size = new System.Drawing.Size(515, 345);
             // 
             // usrctlCalMute
             // 
@@ -219,7 +219,7 @@ namespace UI
             this.Controls.Add(this.FldCalInstructions1);
             this.AutoScroll = true;
             this.Name = "usrctlCalMute";
-            this.Size = new System.Drawing.Size(848, 370);
+            this.Size = new System.Drawing.Size(900, 393);
             this.Controls.SetChildIndex(this.fraMute, 0);
             this.Controls.SetChildIndex(this.CalibrateMute, 0);
             this.Controls.SetChildIndex(this.FldCalInstructions1, 0);

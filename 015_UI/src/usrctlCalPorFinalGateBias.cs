@@ -77,7 +77,7 @@ namespace UI
             this.Bias1StandbyCurrent.Name = "Bias1StandbyCurrent";
             this.Bias1StandbyCurrent.NavigatorStream = 0;
             this.Bias1StandbyCurrent.ReadOnly = false;
-            this.Bias1StandbyCurrent.Size = new System.Drawing.Size(390, 22);
+            this.Bias1StandbyCurrent.Size = new System.Drawing.Size(346, 24);
             // 
             // Bias1TargetCurrentA
             // 
@@ -88,7 +88,7 @@ namespace UI
             this.Bias1TargetCurrentA.Name = "Bias1TargetCurrentA";
             this.Bias1TargetCurrentA.NavigatorStream = 0;
             this.Bias1TargetCurrentA.ReadOnly = true;
-            this.Bias1TargetCurrentA.Size = new System.Drawing.Size(390, 22);
+            this.Bias1TargetCurrentA.Size = new System.Drawing.Size(346, 24);
             // 
             // Bias1DACSliderA
             // 
@@ -97,80 +97,80 @@ namespace UI
             this.Bias1DACSliderA.Location = new System.Drawing.Point(8, 70);
             this.Bias1DACSliderA.Name = "Bias1DACSliderA";
             this.Bias1DACSliderA.NavigatorStream = 0;
-            this.Bias1DACSliderA.Size = new System.Drawing.Size(390, 45);
+            this.Bias1DACSliderA.Size = new System.Drawing.Size(346, 45);
             // 
             // Bias1CurrentValueA
             // 
             this.Bias1CurrentValueA.Caption = "Bias1 current value A";
             this.Bias1CurrentValueA.ID = "Bias1CurrentValueA";
             this.Bias1CurrentValueA.LabelWidthFactor = 0.6;
-            this.Bias1CurrentValueA.Location = new System.Drawing.Point(8, 96);
+            this.Bias1CurrentValueA.Location = new System.Drawing.Point(8, 117);
             this.Bias1CurrentValueA.Name = "Bias1CurrentValueA";
             this.Bias1CurrentValueA.NavigatorStream = 0;
             this.Bias1CurrentValueA.ReadOnly = true;
-            this.Bias1CurrentValueA.Size = new System.Drawing.Size(390, 22);
+            this.Bias1CurrentValueA.Size = new System.Drawing.Size(346, 24);
             // 
             // Bias1TargetCurrentC
             // 
             this.Bias1TargetCurrentC.Caption = "Bias1 target current C";
             this.Bias1TargetCurrentC.ID = "Bias1TargetCurrentC";
             this.Bias1TargetCurrentC.LabelWidthFactor = 0.6;
-            this.Bias1TargetCurrentC.Location = new System.Drawing.Point(8, 122);
+            this.Bias1TargetCurrentC.Location = new System.Drawing.Point(8, 143);
             this.Bias1TargetCurrentC.Name = "Bias1TargetCurrentC";
             this.Bias1TargetCurrentC.NavigatorStream = 0;
             this.Bias1TargetCurrentC.ReadOnly = true;
-            this.Bias1TargetCurrentC.Size = new System.Drawing.Size(390, 22);
+            this.Bias1TargetCurrentC.Size = new System.Drawing.Size(346, 24);
             // 
             // Bias1DACSliderC
             // 
             this.Bias1DACSliderC.ID = "Bias1DACSliderC";
             this.Bias1DACSliderC.SafetyMarginParameter = "FinalGateBias";
-            this.Bias1DACSliderC.Location = new System.Drawing.Point(8, 148);
+            this.Bias1DACSliderC.Location = new System.Drawing.Point(8, 169);
             this.Bias1DACSliderC.Name = "Bias1DACSliderC";
             this.Bias1DACSliderC.NavigatorStream = 0;
-            this.Bias1DACSliderC.Size = new System.Drawing.Size(390, 45);
+            this.Bias1DACSliderC.Size = new System.Drawing.Size(346, 45);
             // 
             // Bias1CurrentValueC
             // 
             this.Bias1CurrentValueC.Caption = "Bias1 current value C";
             this.Bias1CurrentValueC.ID = "Bias1CurrentValueC";
             this.Bias1CurrentValueC.LabelWidthFactor = 0.6;
-            this.Bias1CurrentValueC.Location = new System.Drawing.Point(8, 174);
+            this.Bias1CurrentValueC.Location = new System.Drawing.Point(8, 216);
             this.Bias1CurrentValueC.Name = "Bias1CurrentValueC";
             this.Bias1CurrentValueC.NavigatorStream = 0;
             this.Bias1CurrentValueC.ReadOnly = true;
-            this.Bias1CurrentValueC.Size = new System.Drawing.Size(390, 22);
+            this.Bias1CurrentValueC.Size = new System.Drawing.Size(346, 24);
             // 
             // Bias1TargetCurrentD
             // 
             this.Bias1TargetCurrentD.Caption = "Bias1 target current D";
             this.Bias1TargetCurrentD.ID = "Bias1TargetCurrentD";
             this.Bias1TargetCurrentD.LabelWidthFactor = 0.6;
-            this.Bias1TargetCurrentD.Location = new System.Drawing.Point(8, 200);
+            this.Bias1TargetCurrentD.Location = new System.Drawing.Point(8, 242);
             this.Bias1TargetCurrentD.Name = "Bias1TargetCurrentD";
             this.Bias1TargetCurrentD.NavigatorStream = 0;
             this.Bias1TargetCurrentD.ReadOnly = true;
-            this.Bias1TargetCurrentD.Size = new System.Drawing.Size(390, 22);
+            this.Bias1TargetCurrentD.Size = new System.Drawing.Size(346, 24);
             // 
             // Bias1DACSliderD
             // 
             this.Bias1DACSliderD.ID = "Bias1DACSliderD";
             this.Bias1DACSliderD.SafetyMarginParameter = "FinalGateBias";
-            this.Bias1DACSliderD.Location = new System.Drawing.Point(8, 226);
+            this.Bias1DACSliderD.Location = new System.Drawing.Point(8, 268);
             this.Bias1DACSliderD.Name = "Bias1DACSliderD";
             this.Bias1DACSliderD.NavigatorStream = 0;
-            this.Bias1DACSliderD.Size = new System.Drawing.Size(390, 45);
+            this.Bias1DACSliderD.Size = new System.Drawing.Size(346, 45);
             // 
             // Bias1CurrentValueD
             // 
             this.Bias1CurrentValueD.Caption = "Bias1 current value D";
             this.Bias1CurrentValueD.ID = "Bias1CurrentValueD";
             this.Bias1CurrentValueD.LabelWidthFactor = 0.6;
-            this.Bias1CurrentValueD.Location = new System.Drawing.Point(8, 252);
+            this.Bias1CurrentValueD.Location = new System.Drawing.Point(8, 315);
             this.Bias1CurrentValueD.Name = "Bias1CurrentValueD";
             this.Bias1CurrentValueD.NavigatorStream = 0;
             this.Bias1CurrentValueD.ReadOnly = true;
-            this.Bias1CurrentValueD.Size = new System.Drawing.Size(390, 22);
+            this.Bias1CurrentValueD.Size = new System.Drawing.Size(346, 24);
             // 
             // fraFinalBias
             // 
@@ -186,7 +186,7 @@ namespace UI
             this.fraFinalBias.Controls.Add(this.Bias1CurrentValueD);
             this.fraFinalBias.Location = new System.Drawing.Point(8, 6);
             this.fraFinalBias.Name = "fraFinalBias";
-            this.fraFinalBias.Size = new System.Drawing.Size(406, 282);
+            this.fraFinalBias.Size = new System.Drawing.Size(362, 347);
             this.fraFinalBias.TabStop = false;
             this.fraFinalBias.Text = "Final bias";
             // 
@@ -194,7 +194,7 @@ namespace UI
             // 
             this.SetPorBias1StandbyCurrent.ID = "SetPorBias1StandbyCurrent";
             this.SetPorBias1StandbyCurrent.Caption = "Set standby current";
-            this.SetPorBias1StandbyCurrent.Location = new System.Drawing.Point(422, 6);
+            this.SetPorBias1StandbyCurrent.Location = new System.Drawing.Point(380, 6);
             this.SetPorBias1StandbyCurrent.Name = "SetPorBias1StandbyCurrent";
             this.SetPorBias1StandbyCurrent.NavigatorStream = 0;
             this.SetPorBias1StandbyCurrent.Size = new System.Drawing.Size(160, 28);
@@ -203,9 +203,9 @@ namespace UI
             // 
             this.FldCalInstructions1.GoToStepNumber = 1;
             this.FldCalInstructions1.ID = "FINALBIAS1_INSTRUCTIONS";
-            this.FldCalInstructions1.Location = new System.Drawing.Point(422, 42);
+            this.FldCalInstructions1.Location = new System.Drawing.Point(380, 42);
             this.FldCalInstructions1.Name = "FldCalInstructions1";
-            this.FldCalInstructions1.Size = new System.Drawing.Size(420, 320);
+            this.FldCalInstructions1.Size = new System.Drawing.Size(515, 345);
             // 
             // usrctlCalPorFinalGateBias
             // 
@@ -214,7 +214,7 @@ namespace UI
             this.Controls.Add(this.FldCalInstructions1);
             this.AutoScroll = true;
             this.Name = "usrctlCalPorFinalGateBias";
-            this.Size = new System.Drawing.Size(848, 370);
+            this.Size = new System.Drawing.Size(900, 393);
             this.Controls.SetChildIndex(this.fraFinalBias, 0);
             this.Controls.SetChildIndex(this.SetPorBias1StandbyCurrent, 0);
             this.Controls.SetChildIndex(this.FldCalInstructions1, 0);

@@ -53,14 +53,14 @@ namespace UI
             this.Band_t9k_cal.Location = new System.Drawing.Point(8, 18);
             this.Band_t9k_cal.Name = "Band_t9k_cal";
             this.Band_t9k_cal.NavigatorStream = 0;
-            this.Band_t9k_cal.Size = new System.Drawing.Size(390, 22);
+            this.Band_t9k_cal.Size = new System.Drawing.Size(346, 24);
             // 
             // fraSpecifications
             // 
             this.fraSpecifications.Controls.Add(this.Band_t9k_cal);
             this.fraSpecifications.Location = new System.Drawing.Point(8, 6);
             this.fraSpecifications.Name = "fraSpecifications";
-            this.fraSpecifications.Size = new System.Drawing.Size(406, 48);
+            this.fraSpecifications.Size = new System.Drawing.Size(362, 50);
             this.fraSpecifications.TabStop = false;
             this.fraSpecifications.Text = "Specifications";
             // 
@@ -69,7 +69,7 @@ namespace UI
             this.Controls.Add(this.fraSpecifications);
             this.AutoScroll = true;
             this.Name = "usrctlCalSpecifications";
-            this.Size = new System.Drawing.Size(848, 100);
+            this.Size = new System.Drawing.Size(376, 62);
             this.Controls.SetChildIndex(this.fraSpecifications, 0);
             this.fraSpecifications.ResumeLayout(false);
             this.ResumeLayout(false);

@@ -63,7 +63,7 @@ namespace UI
             this.TCXOFrequency.Name = "TCXOFrequency";
             this.TCXOFrequency.NavigatorStream = 0;
             this.TCXOFrequency.ReadOnly = true;
-            this.TCXOFrequency.Size = new System.Drawing.Size(390, 22);
+            this.TCXOFrequency.Size = new System.Drawing.Size(346, 24);
             // 
             // CAL_TX_TCXO
             // 
@@ -74,7 +74,7 @@ namespace UI
             this.CAL_TX_TCXO.Name = "CAL_TX_TCXO";
             this.CAL_TX_TCXO.NavigatorStream = 0;
             this.CAL_TX_TCXO.ReadOnly = false;
-            this.CAL_TX_TCXO.Size = new System.Drawing.Size(390, 22);
+            this.CAL_TX_TCXO.Size = new System.Drawing.Size(346, 24);
             // 
             // CAL_RX_TCXO
             // 
@@ -85,7 +85,7 @@ namespace UI
             this.CAL_RX_TCXO.Name = "CAL_RX_TCXO";
             this.CAL_RX_TCXO.NavigatorStream = 0;
             this.CAL_RX_TCXO.ReadOnly = false;
-            this.CAL_RX_TCXO.Size = new System.Drawing.Size(390, 22);
+            this.CAL_RX_TCXO.Size = new System.Drawing.Size(346, 24);
             // 
             // fraTcxo
             // 
@@ -94,7 +94,7 @@ namespace UI
             this.fraTcxo.Controls.Add(this.CAL_RX_TCXO);
             this.fraTcxo.Location = new System.Drawing.Point(8, 6);
             this.fraTcxo.Name = "fraTcxo";
-            this.fraTcxo.Size = new System.Drawing.Size(406, 100);
+            this.fraTcxo.Size = new System.Drawing.Size(362, 102);
             this.fraTcxo.TabStop = false;
             this.fraTcxo.Text = "TCXO";
             // 
@@ -102,7 +102,7 @@ namespace UI
             // 
             this.CalibrateTCXO.ID = "CalibrateTCXO";
             this.CalibrateTCXO.Caption = "Calibrate";
-            this.CalibrateTCXO.Location = new System.Drawing.Point(422, 6);
+            this.CalibrateTCXO.Location = new System.Drawing.Point(380, 6);
             this.CalibrateTCXO.Name = "CalibrateTCXO";
             this.CalibrateTCXO.NavigatorStream = 0;
             this.CalibrateTCXO.Size = new System.Drawing.Size(160, 28);
@@ -110,9 +110,9 @@ namespace UI
             // FldCalInstructions1
             // 
             this.FldCalInstructions1.ID = "TCXO_INSTRUCTIONS";
-            this.FldCalInstructions1.Location = new System.Drawing.Point(422, 42);
+            this.FldCalInstructions1.Location = new System.Drawing.Point(380, 42);
             this.FldCalInstructions1.Name = "FldCalInstructions1";
-            this.FldCalInstructions1.Size = new System.Drawing.Size(420, 320);
+            this.FldCalInstructions1.Size = new System.Drawing.Size(515, 345);
             // 
             // usrctlCalTCXO
             // 
@@ -121,7 +121,7 @@ namespace UI
             this.Controls.Add(this.FldCalInstructions1);
             this.AutoScroll = true;
             this.Name = "usrctlCalTCXO";
-            this.Size = new System.Drawing.Size(848, 370);
+            this.Size = new System.Drawing.Size(900, 393);
             this.Controls.SetChildIndex(this.fraTcxo, 0);
             this.Controls.SetChildIndex(this.CalibrateTCXO, 0);
             this.Controls.SetChildIndex(this.FldCalInstructions1, 0);

@@ -69,7 +69,7 @@ namespace UI
             this.TxDriverBiasStandbyCurrent.Name = "TxDriverBiasStandbyCurrent";
             this.TxDriverBiasStandbyCurrent.NavigatorStream = 0;
             this.TxDriverBiasStandbyCurrent.ReadOnly = false;
-            this.TxDriverBiasStandbyCurrent.Size = new System.Drawing.Size(390, 22);
+            this.TxDriverBiasStandbyCurrent.Size = new System.Drawing.Size(346, 24);
             // 
             // TxDriverBiasTargetCurrent
             // 
@@ -80,7 +80,7 @@ namespace UI
             this.TxDriverBiasTargetCurrent.Name = "TxDriverBiasTargetCurrent";
             this.TxDriverBiasTargetCurrent.NavigatorStream = 0;
             this.TxDriverBiasTargetCurrent.ReadOnly = true;
-            this.TxDriverBiasTargetCurrent.Size = new System.Drawing.Size(390, 22);
+            this.TxDriverBiasTargetCurrent.Size = new System.Drawing.Size(346, 24);
             // 
             // TxDriverBias
             // 
@@ -88,40 +88,40 @@ namespace UI
             this.TxDriverBias.Location = new System.Drawing.Point(8, 70);
             this.TxDriverBias.Name = "TxDriverBias";
             this.TxDriverBias.NavigatorStream = 0;
-            this.TxDriverBias.Size = new System.Drawing.Size(390, 45);
+            this.TxDriverBias.Size = new System.Drawing.Size(346, 45);
             // 
             // TxDriverBiasCurrentValue
             // 
             this.TxDriverBiasCurrentValue.Caption = "Tx driver bias current value";
             this.TxDriverBiasCurrentValue.ID = "TxDriverBiasCurrentValue";
             this.TxDriverBiasCurrentValue.LabelWidthFactor = 0.6;
-            this.TxDriverBiasCurrentValue.Location = new System.Drawing.Point(8, 96);
+            this.TxDriverBiasCurrentValue.Location = new System.Drawing.Point(8, 117);
             this.TxDriverBiasCurrentValue.Name = "TxDriverBiasCurrentValue";
             this.TxDriverBiasCurrentValue.NavigatorStream = 0;
             this.TxDriverBiasCurrentValue.ReadOnly = true;
-            this.TxDriverBiasCurrentValue.Size = new System.Drawing.Size(390, 22);
+            this.TxDriverBiasCurrentValue.Size = new System.Drawing.Size(346, 24);
             // 
             // DB_TX_DRIVER_BIAS_LIMIT_F0
             // 
             this.DB_TX_DRIVER_BIAS_LIMIT_F0.Caption = "DB TX driver bias limit F0";
             this.DB_TX_DRIVER_BIAS_LIMIT_F0.ID = "DB_TX_DRIVER_BIAS_LIMIT_F0";
             this.DB_TX_DRIVER_BIAS_LIMIT_F0.LabelWidthFactor = 0.6;
-            this.DB_TX_DRIVER_BIAS_LIMIT_F0.Location = new System.Drawing.Point(8, 122);
+            this.DB_TX_DRIVER_BIAS_LIMIT_F0.Location = new System.Drawing.Point(8, 143);
             this.DB_TX_DRIVER_BIAS_LIMIT_F0.Name = "DB_TX_DRIVER_BIAS_LIMIT_F0";
             this.DB_TX_DRIVER_BIAS_LIMIT_F0.NavigatorStream = 0;
             this.DB_TX_DRIVER_BIAS_LIMIT_F0.ReadOnly = true;
-            this.DB_TX_DRIVER_BIAS_LIMIT_F0.Size = new System.Drawing.Size(390, 22);
+            this.DB_TX_DRIVER_BIAS_LIMIT_F0.Size = new System.Drawing.Size(346, 24);
             // 
             // DB_TX_DRIVER_BIAS_LIMIT_MAX
             // 
             this.DB_TX_DRIVER_BIAS_LIMIT_MAX.Caption = "DB TX driver bias limit max";
             this.DB_TX_DRIVER_BIAS_LIMIT_MAX.ID = "DB_TX_DRIVER_BIAS_LIMIT_MAX";
             this.DB_TX_DRIVER_BIAS_LIMIT_MAX.LabelWidthFactor = 0.6;
-            this.DB_TX_DRIVER_BIAS_LIMIT_MAX.Location = new System.Drawing.Point(8, 148);
+            this.DB_TX_DRIVER_BIAS_LIMIT_MAX.Location = new System.Drawing.Point(8, 169);
             this.DB_TX_DRIVER_BIAS_LIMIT_MAX.Name = "DB_TX_DRIVER_BIAS_LIMIT_MAX";
             this.DB_TX_DRIVER_BIAS_LIMIT_MAX.NavigatorStream = 0;
             this.DB_TX_DRIVER_BIAS_LIMIT_MAX.ReadOnly = true;
-            this.DB_TX_DRIVER_BIAS_LIMIT_MAX.Size = new System.Drawing.Size(390, 22);
+            this.DB_TX_DRIVER_BIAS_LIMIT_MAX.Size = new System.Drawing.Size(346, 24);
             // 
             // fraDriverBiasLimit
             // 
@@ -133,7 +133,7 @@ namespace UI
             this.fraDriverBiasLimit.Controls.Add(this.DB_TX_DRIVER_BIAS_LIMIT_MAX);
             this.fraDriverBiasLimit.Location = new System.Drawing.Point(8, 6);
             this.fraDriverBiasLimit.Name = "fraDriverBiasLimit";
-            this.fraDriverBiasLimit.Size = new System.Drawing.Size(406, 178);
+            this.fraDriverBiasLimit.Size = new System.Drawing.Size(362, 201);
             this.fraDriverBiasLimit.TabStop = false;
             this.fraDriverBiasLimit.Text = "Driver bias limit";
             // 
@@ -141,7 +141,7 @@ namespace UI
             // 
             this.SetTxDriverBiasLimit.ID = "SetTxDriverBiasLimit";
             this.SetTxDriverBiasLimit.Caption = "Set standby current";
-            this.SetTxDriverBiasLimit.Location = new System.Drawing.Point(422, 6);
+            this.SetTxDriverBiasLimit.Location = new System.Drawing.Point(380, 6);
             this.SetTxDriverBiasLimit.Name = "SetTxDriverBiasLimit";
             this.SetTxDriverBiasLimit.NavigatorStream = 0;
             this.SetTxDriverBiasLimit.Size = new System.Drawing.Size(160, 28);
@@ -149,9 +149,9 @@ namespace UI
             // FldCalInstructions1
             // 
             this.FldCalInstructions1.ID = "TXDRIVERLIMIT_INSTRUCTIONS";
-            this.FldCalInstructions1.Location = new System.Drawing.Point(422, 42);
+            this.FldCalInstructions1.Location = new System.Drawing.Point(380, 42);
             this.FldCalInstructions1.Name = "FldCalInstructions1";
-            this.FldCalInstructions1.Size = new System.Drawing.Size(420, 320);
+            this.FldCalInstructions1.Size = new System.Drawing.Size(515, 345);
             // 
             // usrctlCalTxDriverBiasLimit
             // 
@@ -160,7 +160,7 @@ namespace UI
             this.Controls.Add(this.FldCalInstructions1);
             this.AutoScroll = true;
             this.Name = "usrctlCalTxDriverBiasLimit";
-            this.Size = new System.Drawing.Size(848, 370);
+            this.Size = new System.Drawing.Size(900, 393);
             this.Controls.SetChildIndex(this.fraDriverBiasLimit, 0);
             this.Controls.SetChildIndex(this.SetTxDriverBiasLimit, 0);
             this.Controls.SetChildIndex(this.FldCalInstructions1, 0);

@@ -88,7 +88,7 @@ namespace UI
             this.DB_VCO_FREQ_CAL_PTS_0.Name = "DB_VCO_FREQ_CAL_PTS_0";
             this.DB_VCO_FREQ_CAL_PTS_0.NavigatorStream = 0;
             this.DB_VCO_FREQ_CAL_PTS_0.ReadOnly = false;
-            this.DB_VCO_FREQ_CAL_PTS_0.Size = new System.Drawing.Size(390, 22);
+            this.DB_VCO_FREQ_CAL_PTS_0.Size = new System.Drawing.Size(346, 24);
             // 
             // DB_VCO_FREQ_CAL_PTS_1
             // 
@@ -99,7 +99,7 @@ namespace UI
             this.DB_VCO_FREQ_CAL_PTS_1.Name = "DB_VCO_FREQ_CAL_PTS_1";
             this.DB_VCO_FREQ_CAL_PTS_1.NavigatorStream = 0;
             this.DB_VCO_FREQ_CAL_PTS_1.ReadOnly = false;
-            this.DB_VCO_FREQ_CAL_PTS_1.Size = new System.Drawing.Size(390, 22);
+            this.DB_VCO_FREQ_CAL_PTS_1.Size = new System.Drawing.Size(346, 24);
             // 
             // DB_VCO_FREQ_CAL_PTS_2
             // 
@@ -110,7 +110,7 @@ namespace UI
             this.DB_VCO_FREQ_CAL_PTS_2.Name = "DB_VCO_FREQ_CAL_PTS_2";
             this.DB_VCO_FREQ_CAL_PTS_2.NavigatorStream = 0;
             this.DB_VCO_FREQ_CAL_PTS_2.ReadOnly = false;
-            this.DB_VCO_FREQ_CAL_PTS_2.Size = new System.Drawing.Size(390, 22);
+            this.DB_VCO_FREQ_CAL_PTS_2.Size = new System.Drawing.Size(346, 24);
             // 
             // DB_VCO_FREQ_CAL_PTS_3
             // 
@@ -121,7 +121,7 @@ namespace UI
             this.DB_VCO_FREQ_CAL_PTS_3.Name = "DB_VCO_FREQ_CAL_PTS_3";
             this.DB_VCO_FREQ_CAL_PTS_3.NavigatorStream = 0;
             this.DB_VCO_FREQ_CAL_PTS_3.ReadOnly = false;
-            this.DB_VCO_FREQ_CAL_PTS_3.Size = new System.Drawing.Size(390, 22);
+            this.DB_VCO_FREQ_CAL_PTS_3.Size = new System.Drawing.Size(346, 24);
             // 
             // DB_VCO_FREQ_CAL_PTS_4
             // 
@@ -132,7 +132,7 @@ namespace UI
             this.DB_VCO_FREQ_CAL_PTS_4.Name = "DB_VCO_FREQ_CAL_PTS_4";
             this.DB_VCO_FREQ_CAL_PTS_4.NavigatorStream = 0;
             this.DB_VCO_FREQ_CAL_PTS_4.ReadOnly = false;
-            this.DB_VCO_FREQ_CAL_PTS_4.Size = new System.Drawing.Size(390, 22);
+            this.DB_VCO_FREQ_CAL_PTS_4.Size = new System.Drawing.Size(346, 24);
             // 
             // DB_VCO_FREQ_CAL_PTS_5
             // 
@@ -143,7 +143,7 @@ namespace UI
             this.DB_VCO_FREQ_CAL_PTS_5.Name = "DB_VCO_FREQ_CAL_PTS_5";
             this.DB_VCO_FREQ_CAL_PTS_5.NavigatorStream = 0;
             this.DB_VCO_FREQ_CAL_PTS_5.ReadOnly = false;
-            this.DB_VCO_FREQ_CAL_PTS_5.Size = new System.Drawing.Size(390, 22);
+            this.DB_VCO_FREQ_CAL_PTS_5.Size = new System.Drawing.Size(346, 24);
             // 
             // DB_VCO_FREQ_CAL_PTS_6
             // 
@@ -154,7 +154,7 @@ namespace UI
             this.DB_VCO_FREQ_CAL_PTS_6.Name = "DB_VCO_FREQ_CAL_PTS_6";
             this.DB_VCO_FREQ_CAL_PTS_6.NavigatorStream = 0;
             this.DB_VCO_FREQ_CAL_PTS_6.ReadOnly = false;
-            this.DB_VCO_FREQ_CAL_PTS_6.Size = new System.Drawing.Size(390, 22);
+            this.DB_VCO_FREQ_CAL_PTS_6.Size = new System.Drawing.Size(346, 24);
             // 
             // DB_VCO_FREQ_CAL_PTS_7
             // 
@@ -165,7 +165,7 @@ namespace UI
             this.DB_VCO_FREQ_CAL_PTS_7.Name = "DB_VCO_FREQ_CAL_PTS_7";
             this.DB_VCO_FREQ_CAL_PTS_7.NavigatorStream = 0;
             this.DB_VCO_FREQ_CAL_PTS_7.ReadOnly = false;
-            this.DB_VCO_FREQ_CAL_PTS_7.Size = new System.Drawing.Size(390, 22);
+            this.DB_VCO_FREQ_CAL_PTS_7.Size = new System.Drawing.Size(346, 24);
             // 
             // DB_VCO_FREQ_CAL_PTS_8
             // 
@@ -176,7 +176,7 @@ namespace UI
             this.DB_VCO_FREQ_CAL_PTS_8.Name = "DB_VCO_FREQ_CAL_PTS_8";
             this.DB_VCO_FREQ_CAL_PTS_8.NavigatorStream = 0;
             this.DB_VCO_FREQ_CAL_PTS_8.ReadOnly = false;
-            this.DB_VCO_FREQ_CAL_PTS_8.Size = new System.Drawing.Size(390, 22);
+            this.DB_VCO_FREQ_CAL_PTS_8.Size = new System.Drawing.Size(346, 24);
             // 
             // fraVcoFrequencyPoints
             // 
@@ -191,7 +191,7 @@ namespace UI
             this.fraVcoFrequencyPoints.Controls.Add(this.DB_VCO_FREQ_CAL_PTS_8);
             this.fraVcoFrequencyPoints.Location = new System.Drawing.Point(8, 6);
             this.fraVcoFrequencyPoints.Name = "fraVcoFrequencyPoints";
-            this.fraVcoFrequencyPoints.Size = new System.Drawing.Size(406, 256);
+            this.fraVcoFrequencyPoints.Size = new System.Drawing.Size(362, 258);
             this.fraVcoFrequencyPoints.TabStop = false;
             this.fraVcoFrequencyPoints.Text = "VCO frequency points";
             // 
@@ -204,7 +204,7 @@ namespace UI
             this.DB_VCXO_OFFSET_CAL_PTS_0.Name = "DB_VCXO_OFFSET_CAL_PTS_0";
             this.DB_VCXO_OFFSET_CAL_PTS_0.NavigatorStream = 0;
             this.DB_VCXO_OFFSET_CAL_PTS_0.ReadOnly = false;
-            this.DB_VCXO_OFFSET_CAL_PTS_0.Size = new System.Drawing.Size(390, 22);
+            this.DB_VCXO_OFFSET_CAL_PTS_0.Size = new System.Drawing.Size(346, 24);
             // 
             // DB_VCXO_OFFSET_CAL_PTS_1
             // 
@@ -215,7 +215,7 @@ namespace UI
             this.DB_VCXO_OFFSET_CAL_PTS_1.Name = "DB_VCXO_OFFSET_CAL_PTS_1";
             this.DB_VCXO_OFFSET_CAL_PTS_1.NavigatorStream = 0;
             this.DB_VCXO_OFFSET_CAL_PTS_1.ReadOnly = false;
-            this.DB_VCXO_OFFSET_CAL_PTS_1.Size = new System.Drawing.Size(390, 22);
+            this.DB_VCXO_OFFSET_CAL_PTS_1.Size = new System.Drawing.Size(346, 24);
             // 
             // DB_VCXO_OFFSET_CAL_PTS_2
             // 
@@ -226,7 +226,7 @@ namespace UI
             this.DB_VCXO_OFFSET_CAL_PTS_2.Name = "DB_VCXO_OFFSET_CAL_PTS_2";
             this.DB_VCXO_OFFSET_CAL_PTS_2.NavigatorStream = 0;
             this.DB_VCXO_OFFSET_CAL_PTS_2.ReadOnly = false;
-            this.DB_VCXO_OFFSET_CAL_PTS_2.Size = new System.Drawing.Size(390, 22);
+            this.DB_VCXO_OFFSET_CAL_PTS_2.Size = new System.Drawing.Size(346, 24);
             // 
             // DB_VCXO_OFFSET_CAL_PTS_3
             // 
@@ -237,7 +237,7 @@ namespace UI
             this.DB_VCXO_OFFSET_CAL_PTS_3.Name = "DB_VCXO_OFFSET_CAL_PTS_3";
             this.DB_VCXO_OFFSET_CAL_PTS_3.NavigatorStream = 0;
             this.DB_VCXO_OFFSET_CAL_PTS_3.ReadOnly = false;
-            this.DB_VCXO_OFFSET_CAL_PTS_3.Size = new System.Drawing.Size(390, 22);
+            this.DB_VCXO_OFFSET_CAL_PTS_3.Size = new System.Drawing.Size(346, 24);
             // 
             // DB_VCXO_OFFSET_CAL_PTS_4
             // 
@@ -248,7 +248,7 @@ namespace UI
             this.DB_VCXO_OFFSET_CAL_PTS_4.Name = "DB_VCXO_OFFSET_CAL_PTS_4";
             this.DB_VCXO_OFFSET_CAL_PTS_4.NavigatorStream = 0;
             this.DB_VCXO_OFFSET_CAL_PTS_4.ReadOnly = false;
-            this.DB_VCXO_OFFSET_CAL_PTS_4.Size = new System.Drawing.Size(390, 22);
+            this.DB_VCXO_OFFSET_CAL_PTS_4.Size = new System.Drawing.Size(346, 24);
             // 
             // DB_CALIBRATED_M3_NUMERATOR
             // 
@@ -259,7 +259,7 @@ namespace UI
             this.DB_CALIBRATED_M3_NUMERATOR.Name = "DB_CALIBRATED_M3_NUMERATOR";
             this.DB_CALIBRATED_M3_NUMERATOR.NavigatorStream = 0;
             this.DB_CALIBRATED_M3_NUMERATOR.ReadOnly = false;
-            this.DB_CALIBRATED_M3_NUMERATOR.Size = new System.Drawing.Size(390, 22);
+            this.DB_CALIBRATED_M3_NUMERATOR.Size = new System.Drawing.Size(346, 24);
             // 
             // fraVcxoOffsetPoints
             // 
@@ -269,9 +269,9 @@ namespace UI
             this.fraVcxoOffsetPoints.Controls.Add(this.DB_VCXO_OFFSET_CAL_PTS_3);
             this.fraVcxoOffsetPoints.Controls.Add(this.DB_VCXO_OFFSET_CAL_PTS_4);
             this.fraVcxoOffsetPoints.Controls.Add(this.DB_CALIBRATED_M3_NUMERATOR);
-            this.fraVcxoOffsetPoints.Location = new System.Drawing.Point(8, 270);
+            this.fraVcxoOffsetPoints.Location = new System.Drawing.Point(8, 272);
             this.fraVcxoOffsetPoints.Name = "fraVcxoOffsetPoints";
-            this.fraVcxoOffsetPoints.Size = new System.Drawing.Size(406, 178);
+            this.fraVcxoOffsetPoints.Size = new System.Drawing.Size(362, 180);
             this.fraVcxoOffsetPoints.TabStop = false;
             this.fraVcxoOffsetPoints.Text = "VCXO offset points";
             // 
@@ -279,7 +279,7 @@ namespace UI
             // 
             this.CalibrateVCOModDeviation.ID = "CalibrateVCOModDeviation";
             this.CalibrateVCOModDeviation.Caption = "Calibrate";
-            this.CalibrateVCOModDeviation.Location = new System.Drawing.Point(422, 6);
+            this.CalibrateVCOModDeviation.Location = new System.Drawing.Point(380, 6);
             this.CalibrateVCOModDeviation.Name = "CalibrateVCOModDeviation";
             this.CalibrateVCOModDeviation.NavigatorStream = 0;
             this.CalibrateVCOModDeviation.Size = new System.Drawing.Size(160, 28);
@@ -291,7 +291,7 @@ namespace UI
             this.Controls.Add(this.CalibrateVCOModDeviation);
             this.AutoScroll = true;
             this.Name = "usrctlCalVCOModDeviation";
-            this.Size = new System.Drawing.Size(848, 456);
+            this.Size = new System.Drawing.Size(900, 458);
             this.Controls.SetChildIndex(this.fraVcoFrequencyPoints, 0);
             this.Controls.SetChildIndex(this.fraVcxoOffsetPoints, 0);
             this.Controls.SetChildIndex(this.CalibrateVCOModDeviation, 0);

@@ -89,7 +89,7 @@ namespace UI
             this.CAL_RX_FE_TUNE_CAL_FREQ_PTS.Name = "CAL_RX_FE_TUNE_CAL_FREQ_PTS";
             this.CAL_RX_FE_TUNE_CAL_FREQ_PTS.NavigatorStream = 0;
             this.CAL_RX_FE_TUNE_CAL_FREQ_PTS.ReadOnly = false;
-            this.CAL_RX_FE_TUNE_CAL_FREQ_PTS.Size = new System.Drawing.Size(390, 22);
+            this.CAL_RX_FE_TUNE_CAL_FREQ_PTS.Size = new System.Drawing.Size(346, 24);
             // 
             // CAL_RX_FE_TUNE_BPFSETTINGS
             // 
@@ -100,7 +100,7 @@ namespace UI
             this.CAL_RX_FE_TUNE_BPFSETTINGS.Name = "CAL_RX_FE_TUNE_BPFSETTINGS";
             this.CAL_RX_FE_TUNE_BPFSETTINGS.NavigatorStream = 0;
             this.CAL_RX_FE_TUNE_BPFSETTINGS.ReadOnly = false;
-            this.CAL_RX_FE_TUNE_BPFSETTINGS.Size = new System.Drawing.Size(390, 22);
+            this.CAL_RX_FE_TUNE_BPFSETTINGS.Size = new System.Drawing.Size(346, 24);
             // 
             // CAL_RSSI_CAL_FREQUENCY_PTS
             // 
@@ -111,7 +111,7 @@ namespace UI
             this.CAL_RSSI_CAL_FREQUENCY_PTS.Name = "CAL_RSSI_CAL_FREQUENCY_PTS";
             this.CAL_RSSI_CAL_FREQUENCY_PTS.NavigatorStream = 0;
             this.CAL_RSSI_CAL_FREQUENCY_PTS.ReadOnly = false;
-            this.CAL_RSSI_CAL_FREQUENCY_PTS.Size = new System.Drawing.Size(390, 22);
+            this.CAL_RSSI_CAL_FREQUENCY_PTS.Size = new System.Drawing.Size(346, 24);
             // 
             // CAL_RSSI_DELTA_GAIN_VALUES
             // 
@@ -122,7 +122,7 @@ namespace UI
             this.CAL_RSSI_DELTA_GAIN_VALUES.Name = "CAL_RSSI_DELTA_GAIN_VALUES";
             this.CAL_RSSI_DELTA_GAIN_VALUES.NavigatorStream = 0;
             this.CAL_RSSI_DELTA_GAIN_VALUES.ReadOnly = false;
-            this.CAL_RSSI_DELTA_GAIN_VALUES.Size = new System.Drawing.Size(390, 22);
+            this.CAL_RSSI_DELTA_GAIN_VALUES.Size = new System.Drawing.Size(346, 24);
             // 
             // CAL_AGC_VOLTAGE_CAL_PTS
             // 
@@ -133,7 +133,7 @@ namespace UI
             this.CAL_AGC_VOLTAGE_CAL_PTS.Name = "CAL_AGC_VOLTAGE_CAL_PTS";
             this.CAL_AGC_VOLTAGE_CAL_PTS.NavigatorStream = 0;
             this.CAL_AGC_VOLTAGE_CAL_PTS.ReadOnly = false;
-            this.CAL_AGC_VOLTAGE_CAL_PTS.Size = new System.Drawing.Size(390, 22);
+            this.CAL_AGC_VOLTAGE_CAL_PTS.Size = new System.Drawing.Size(346, 24);
             // 
             // CAL_AGC_DELTA_GAIN_VALUES
             // 
@@ -144,7 +144,7 @@ namespace UI
             this.CAL_AGC_DELTA_GAIN_VALUES.Name = "CAL_AGC_DELTA_GAIN_VALUES";
             this.CAL_AGC_DELTA_GAIN_VALUES.NavigatorStream = 0;
             this.CAL_AGC_DELTA_GAIN_VALUES.ReadOnly = false;
-            this.CAL_AGC_DELTA_GAIN_VALUES.Size = new System.Drawing.Size(390, 22);
+            this.CAL_AGC_DELTA_GAIN_VALUES.Size = new System.Drawing.Size(346, 24);
             // 
             // CAL_MUTE_NOISE_READINGS
             // 
@@ -155,7 +155,7 @@ namespace UI
             this.CAL_MUTE_NOISE_READINGS.Name = "CAL_MUTE_NOISE_READINGS";
             this.CAL_MUTE_NOISE_READINGS.NavigatorStream = 0;
             this.CAL_MUTE_NOISE_READINGS.ReadOnly = false;
-            this.CAL_MUTE_NOISE_READINGS.Size = new System.Drawing.Size(390, 22);
+            this.CAL_MUTE_NOISE_READINGS.Size = new System.Drawing.Size(346, 24);
             // 
             // fraReceiver
             // 
@@ -168,7 +168,7 @@ namespace UI
             this.fraReceiver.Controls.Add(this.CAL_MUTE_NOISE_READINGS);
             this.fraReceiver.Location = new System.Drawing.Point(8, 6);
             this.fraReceiver.Name = "fraReceiver";
-            this.fraReceiver.Size = new System.Drawing.Size(406, 204);
+            this.fraReceiver.Size = new System.Drawing.Size(362, 206);
             this.fraReceiver.TabStop = false;
             this.fraReceiver.Text = "Receiver";
             // 
@@ -181,7 +181,7 @@ namespace UI
             this.DB_TX_POWER_CONTROL_VS_FREQ_0.Name = "DB_TX_POWER_CONTROL_VS_FREQ_0";
             this.DB_TX_POWER_CONTROL_VS_FREQ_0.NavigatorStream = 0;
             this.DB_TX_POWER_CONTROL_VS_FREQ_0.ReadOnly = false;
-            this.DB_TX_POWER_CONTROL_VS_FREQ_0.Size = new System.Drawing.Size(390, 22);
+            this.DB_TX_POWER_CONTROL_VS_FREQ_0.Size = new System.Drawing.Size(346, 24);
             // 
             // DB_TX_POWER_CONTROL_VS_FREQ_1
             // 
@@ -192,7 +192,7 @@ namespace UI
             this.DB_TX_POWER_CONTROL_VS_FREQ_1.Name = "DB_TX_POWER_CONTROL_VS_FREQ_1";
             this.DB_TX_POWER_CONTROL_VS_FREQ_1.NavigatorStream = 0;
             this.DB_TX_POWER_CONTROL_VS_FREQ_1.ReadOnly = false;
-            this.DB_TX_POWER_CONTROL_VS_FREQ_1.Size = new System.Drawing.Size(390, 22);
+            this.DB_TX_POWER_CONTROL_VS_FREQ_1.Size = new System.Drawing.Size(346, 24);
             // 
             // DB_TX_POWER_CONTROL_VS_FREQ_2
             // 
@@ -203,7 +203,7 @@ namespace UI
             this.DB_TX_POWER_CONTROL_VS_FREQ_2.Name = "DB_TX_POWER_CONTROL_VS_FREQ_2";
             this.DB_TX_POWER_CONTROL_VS_FREQ_2.NavigatorStream = 0;
             this.DB_TX_POWER_CONTROL_VS_FREQ_2.ReadOnly = false;
-            this.DB_TX_POWER_CONTROL_VS_FREQ_2.Size = new System.Drawing.Size(390, 22);
+            this.DB_TX_POWER_CONTROL_VS_FREQ_2.Size = new System.Drawing.Size(346, 24);
             // 
             // DB_TX_POWER_CONTROL_VS_FREQ_3
             // 
@@ -214,7 +214,7 @@ namespace UI
             this.DB_TX_POWER_CONTROL_VS_FREQ_3.Name = "DB_TX_POWER_CONTROL_VS_FREQ_3";
             this.DB_TX_POWER_CONTROL_VS_FREQ_3.NavigatorStream = 0;
             this.DB_TX_POWER_CONTROL_VS_FREQ_3.ReadOnly = false;
-            this.DB_TX_POWER_CONTROL_VS_FREQ_3.Size = new System.Drawing.Size(390, 22);
+            this.DB_TX_POWER_CONTROL_VS_FREQ_3.Size = new System.Drawing.Size(346, 24);
             // 
             // DB_TX_POWER_CONTROL_VS_FREQ_4
             // 
@@ -225,7 +225,7 @@ namespace UI
             this.DB_TX_POWER_CONTROL_VS_FREQ_4.Name = "DB_TX_POWER_CONTROL_VS_FREQ_4";
             this.DB_TX_POWER_CONTROL_VS_FREQ_4.NavigatorStream = 0;
             this.DB_TX_POWER_CONTROL_VS_FREQ_4.ReadOnly = false;
-            this.DB_TX_POWER_CONTROL_VS_FREQ_4.Size = new System.Drawing.Size(390, 22);
+            this.DB_TX_POWER_CONTROL_VS_FREQ_4.Size = new System.Drawing.Size(346, 24);
             // 
             // DB_TX_TEMP_THRESHOLDS_0
             // 
@@ -236,7 +236,7 @@ namespace UI
             this.DB_TX_TEMP_THRESHOLDS_0.Name = "DB_TX_TEMP_THRESHOLDS_0";
             this.DB_TX_TEMP_THRESHOLDS_0.NavigatorStream = 0;
             this.DB_TX_TEMP_THRESHOLDS_0.ReadOnly = false;
-            this.DB_TX_TEMP_THRESHOLDS_0.Size = new System.Drawing.Size(390, 22);
+            this.DB_TX_TEMP_THRESHOLDS_0.Size = new System.Drawing.Size(346, 24);
             // 
             // DB_TX_TEMP_THRESHOLDS_1
             // 
@@ -247,7 +247,7 @@ namespace UI
             this.DB_TX_TEMP_THRESHOLDS_1.Name = "DB_TX_TEMP_THRESHOLDS_1";
             this.DB_TX_TEMP_THRESHOLDS_1.NavigatorStream = 0;
             this.DB_TX_TEMP_THRESHOLDS_1.ReadOnly = false;
-            this.DB_TX_TEMP_THRESHOLDS_1.Size = new System.Drawing.Size(390, 22);
+            this.DB_TX_TEMP_THRESHOLDS_1.Size = new System.Drawing.Size(346, 24);
             // 
             // DB_TX_TEMP_THRESHOLDS_2
             // 
@@ -258,7 +258,7 @@ namespace UI
             this.DB_TX_TEMP_THRESHOLDS_2.Name = "DB_TX_TEMP_THRESHOLDS_2";
             this.DB_TX_TEMP_THRESHOLDS_2.NavigatorStream = 0;
             this.DB_TX_TEMP_THRESHOLDS_2.ReadOnly = false;
-            this.DB_TX_TEMP_THRESHOLDS_2.Size = new System.Drawing.Size(390, 22);
+            this.DB_TX_TEMP_THRESHOLDS_2.Size = new System.Drawing.Size(346, 24);
             // 
             // DB_TX_TEMP_THRESHOLDS_3
             // 
@@ -269,7 +269,7 @@ namespace UI
             this.DB_TX_TEMP_THRESHOLDS_3.Name = "DB_TX_TEMP_THRESHOLDS_3";
             this.DB_TX_TEMP_THRESHOLDS_3.NavigatorStream = 0;
             this.DB_TX_TEMP_THRESHOLDS_3.ReadOnly = false;
-            this.DB_TX_TEMP_THRESHOLDS_3.Size = new System.Drawing.Size(390, 22);
+            this.DB_TX_TEMP_THRESHOLDS_3.Size = new System.Drawing.Size(346, 24);
             // 
             // DB_REVERSE_POWER_VSWR
             // 
@@ -280,7 +280,7 @@ namespace UI
             this.DB_REVERSE_POWER_VSWR.Name = "DB_REVERSE_POWER_VSWR";
             this.DB_REVERSE_POWER_VSWR.NavigatorStream = 0;
             this.DB_REVERSE_POWER_VSWR.ReadOnly = false;
-            this.DB_REVERSE_POWER_VSWR.Size = new System.Drawing.Size(390, 22);
+            this.DB_REVERSE_POWER_VSWR.Size = new System.Drawing.Size(346, 24);
             // 
             // fraTransmitter
             // 
@@ -294,9 +294,9 @@ namespace UI
             this.fraTransmitter.Controls.Add(this.DB_TX_TEMP_THRESHOLDS_2);
             this.fraTransmitter.Controls.Add(this.DB_TX_TEMP_THRESHOLDS_3);
             this.fraTransmitter.Controls.Add(this.DB_REVERSE_POWER_VSWR);
-            this.fraTransmitter.Location = new System.Drawing.Point(8, 218);
+            this.fraTransmitter.Location = new System.Drawing.Point(8, 220);
             this.fraTransmitter.Name = "fraTransmitter";
-            this.fraTransmitter.Size = new System.Drawing.Size(406, 282);
+            this.fraTransmitter.Size = new System.Drawing.Size(362, 284);
             this.fraTransmitter.TabStop = false;
             this.fraTransmitter.Text = "Transmitter";
             // 
@@ -306,7 +306,7 @@ namespace UI
             this.Controls.Add(this.fraTransmitter);
             this.AutoScroll = true;
             this.Name = "usrctlCalVariableParams";
-            this.Size = new System.Drawing.Size(848, 508);
+            this.Size = new System.Drawing.Size(376, 510);
             this.Controls.SetChildIndex(this.fraReceiver, 0);
             this.Controls.SetChildIndex(this.fraTransmitter, 0);
             this.fraTransmitter.ResumeLayout(false);

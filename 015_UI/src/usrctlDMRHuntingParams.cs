@@ -70,7 +70,7 @@ namespace UI
             this.DSDBM_MPT_REREGISTER_ON_POWERON.Location = new System.Drawing.Point(8, 18);
             this.DSDBM_MPT_REREGISTER_ON_POWERON.Name = "DSDBM_MPT_REREGISTER_ON_POWERON";
             this.DSDBM_MPT_REREGISTER_ON_POWERON.NavigatorStream = 1;
-            this.DSDBM_MPT_REREGISTER_ON_POWERON.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_MPT_REREGISTER_ON_POWERON.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_MPT_HUNT_ON_EXPIRY_NE_NR
             // 
@@ -80,7 +80,7 @@ namespace UI
             this.DSDBM_MPT_HUNT_ON_EXPIRY_NE_NR.Location = new System.Drawing.Point(8, 44);
             this.DSDBM_MPT_HUNT_ON_EXPIRY_NE_NR.Name = "DSDBM_MPT_HUNT_ON_EXPIRY_NE_NR";
             this.DSDBM_MPT_HUNT_ON_EXPIRY_NE_NR.NavigatorStream = 1;
-            this.DSDBM_MPT_HUNT_ON_EXPIRY_NE_NR.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_MPT_HUNT_ON_EXPIRY_NE_NR.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_MPT_VOTE_NOW_NUMBER_OF_SAMPLES
             // 
@@ -91,7 +91,7 @@ namespace UI
             this.DSDBM_MPT_VOTE_NOW_NUMBER_OF_SAMPLES.Name = "DSDBM_MPT_VOTE_NOW_NUMBER_OF_SAMPLES";
             this.DSDBM_MPT_VOTE_NOW_NUMBER_OF_SAMPLES.NavigatorStream = 1;
             this.DSDBM_MPT_VOTE_NOW_NUMBER_OF_SAMPLES.ReadOnly = false;
-            this.DSDBM_MPT_VOTE_NOW_NUMBER_OF_SAMPLES.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_MPT_VOTE_NOW_NUMBER_OF_SAMPLES.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_MPT_VOTE_NOW
             // 
@@ -101,7 +101,7 @@ namespace UI
             this.DSDBM_MPT_VOTE_NOW.Location = new System.Drawing.Point(8, 96);
             this.DSDBM_MPT_VOTE_NOW.Name = "DSDBM_MPT_VOTE_NOW";
             this.DSDBM_MPT_VOTE_NOW.NavigatorStream = 1;
-            this.DSDBM_MPT_VOTE_NOW.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_MPT_VOTE_NOW.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_MPT_VOTE_NOW_MARGIN
             // 
@@ -112,7 +112,7 @@ namespace UI
             this.DSDBM_MPT_VOTE_NOW_MARGIN.Name = "DSDBM_MPT_VOTE_NOW_MARGIN";
             this.DSDBM_MPT_VOTE_NOW_MARGIN.NavigatorStream = 1;
             this.DSDBM_MPT_VOTE_NOW_MARGIN.ReadOnly = false;
-            this.DSDBM_MPT_VOTE_NOW_MARGIN.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_MPT_VOTE_NOW_MARGIN.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_MPT_NOKIA_TIMESHARED_SUPPORT
             // 
@@ -122,7 +122,7 @@ namespace UI
             this.DSDBM_MPT_NOKIA_TIMESHARED_SUPPORT.Location = new System.Drawing.Point(8, 148);
             this.DSDBM_MPT_NOKIA_TIMESHARED_SUPPORT.Name = "DSDBM_MPT_NOKIA_TIMESHARED_SUPPORT";
             this.DSDBM_MPT_NOKIA_TIMESHARED_SUPPORT.NavigatorStream = 1;
-            this.DSDBM_MPT_NOKIA_TIMESHARED_SUPPORT.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_MPT_NOKIA_TIMESHARED_SUPPORT.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_MPT_BACKGROUND_HUNT
             // 
@@ -132,7 +132,7 @@ namespace UI
             this.DSDBM_MPT_BACKGROUND_HUNT.Location = new System.Drawing.Point(8, 174);
             this.DSDBM_MPT_BACKGROUND_HUNT.Name = "DSDBM_MPT_BACKGROUND_HUNT";
             this.DSDBM_MPT_BACKGROUND_HUNT.NavigatorStream = 1;
-            this.DSDBM_MPT_BACKGROUND_HUNT.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_MPT_BACKGROUND_HUNT.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_MPT_SITE_SELECT
             // 
@@ -142,7 +142,7 @@ namespace UI
             this.DSDBM_MPT_SITE_SELECT.Location = new System.Drawing.Point(8, 200);
             this.DSDBM_MPT_SITE_SELECT.Name = "DSDBM_MPT_SITE_SELECT";
             this.DSDBM_MPT_SITE_SELECT.NavigatorStream = 1;
-            this.DSDBM_MPT_SITE_SELECT.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_MPT_SITE_SELECT.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_MPT_COMPREHENSIVE_HUNT_SUPPRESSED
             // 
@@ -152,7 +152,7 @@ namespace UI
             this.DSDBM_MPT_COMPREHENSIVE_HUNT_SUPPRESSED.Location = new System.Drawing.Point(8, 226);
             this.DSDBM_MPT_COMPREHENSIVE_HUNT_SUPPRESSED.Name = "DSDBM_MPT_COMPREHENSIVE_HUNT_SUPPRESSED";
             this.DSDBM_MPT_COMPREHENSIVE_HUNT_SUPPRESSED.NavigatorStream = 1;
-            this.DSDBM_MPT_COMPREHENSIVE_HUNT_SUPPRESSED.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_MPT_COMPREHENSIVE_HUNT_SUPPRESSED.Size = new System.Drawing.Size(390, 24);
             // 
             // fraHuntingParameters
             // 

@@ -58,7 +58,7 @@ namespace UI
             this.DSDBM_MPT_BACKGROUND_HUNT.Location = new System.Drawing.Point(8, 18);
             this.DSDBM_MPT_BACKGROUND_HUNT.Name = "DSDBM_MPT_BACKGROUND_HUNT";
             this.DSDBM_MPT_BACKGROUND_HUNT.NavigatorStream = 1;
-            this.DSDBM_MPT_BACKGROUND_HUNT.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_MPT_BACKGROUND_HUNT.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_MPT_TL_MINS
             // 
@@ -69,7 +69,7 @@ namespace UI
             this.DSDBM_MPT_TL_MINS.Name = "DSDBM_MPT_TL_MINS";
             this.DSDBM_MPT_TL_MINS.NavigatorStream = 1;
             this.DSDBM_MPT_TL_MINS.ReadOnly = false;
-            this.DSDBM_MPT_TL_MINS.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_MPT_TL_MINS.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_MPT_TL_SECS
             // 
@@ -80,7 +80,7 @@ namespace UI
             this.DSDBM_MPT_TL_SECS.Name = "DSDBM_MPT_TL_SECS";
             this.DSDBM_MPT_TL_SECS.NavigatorStream = 1;
             this.DSDBM_MPT_TL_SECS.ReadOnly = false;
-            this.DSDBM_MPT_TL_SECS.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_MPT_TL_SECS.Size = new System.Drawing.Size(390, 24);
             // 
             // fraNetworkParameters
             // 

@@ -61,7 +61,7 @@ namespace UI
             this.DSDBM_PCA_FIELD_ADC_VSUPPLY_REF.Name = "DSDBM_PCA_FIELD_ADC_VSUPPLY_REF";
             this.DSDBM_PCA_FIELD_ADC_VSUPPLY_REF.NavigatorStream = 0;
             this.DSDBM_PCA_FIELD_ADC_VSUPPLY_REF.ReadOnly = false;
-            this.DSDBM_PCA_FIELD_ADC_VSUPPLY_REF.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_PCA_FIELD_ADC_VSUPPLY_REF.Size = new System.Drawing.Size(346, 24);
             // 
             // DSDBM_ADC_OFFSET
             // 
@@ -72,7 +72,7 @@ namespace UI
             this.DSDBM_ADC_OFFSET.Name = "DSDBM_ADC_OFFSET";
             this.DSDBM_ADC_OFFSET.NavigatorStream = 0;
             this.DSDBM_ADC_OFFSET.ReadOnly = true;
-            this.DSDBM_ADC_OFFSET.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_ADC_OFFSET.Size = new System.Drawing.Size(346, 24);
             // 
             // fraAdcReference
             // 
@@ -80,7 +80,7 @@ namespace UI
             this.fraAdcReference.Controls.Add(this.DSDBM_ADC_OFFSET);
             this.fraAdcReference.Location = new System.Drawing.Point(8, 6);
             this.fraAdcReference.Name = "fraAdcReference";
-            this.fraAdcReference.Size = new System.Drawing.Size(406, 74);
+            this.fraAdcReference.Size = new System.Drawing.Size(362, 76);
             this.fraAdcReference.TabStop = false;
             this.fraAdcReference.Text = "ADC reference";
             // 
@@ -88,7 +88,7 @@ namespace UI
             // 
             this.CalibrateAdcReference.ID = "CalibrateAdcReference";
             this.CalibrateAdcReference.Caption = "Calibrate";
-            this.CalibrateAdcReference.Location = new System.Drawing.Point(422, 6);
+            this.CalibrateAdcReference.Location = new System.Drawing.Point(380, 6);
             this.CalibrateAdcReference.Name = "CalibrateAdcReference";
             this.CalibrateAdcReference.NavigatorStream = 0;
             this.CalibrateAdcReference.Size = new System.Drawing.Size(160, 28);
@@ -96,9 +96,9 @@ namespace UI
             // FldCalInstructions1
             // 
             this.FldCalInstructions1.ID = "DSDBM_PCA_FIELD_ADC_INSTRUCTIONS";
-            this.FldCalInstructions1.Location = new System.Drawing.Point(422, 42);
+            this.FldCalInstructions1.Location = new System.Drawing.Point(380, 42);
             this.FldCalInstructions1.Name = "FldCalInstructions1";
-            this.FldCalInstructions1.Size = new System.Drawing.Size(420, 320);
+            this.FldCalInstructions1.Size = new System.Drawing.Size(515, 345);
             // 
             // usrctlDigitalCalADC
             // 
@@ -107,7 +107,7 @@ namespace UI
             this.Controls.Add(this.FldCalInstructions1);
             this.AutoScroll = true;
             this.Name = "usrctlDigitalCalADC";
-            this.Size = new System.Drawing.Size(848, 370);
+            this.Size = new System.Drawing.Size(900, 393);
             this.Controls.SetChildIndex(this.fraAdcReference, 0);
             this.Controls.SetChildIndex(this.CalibrateAdcReference, 0);
             this.Controls.SetChildIndex(this.FldCalInstructions1, 0);

@@ -84,7 +84,7 @@ namespace UI
             this.ReceiverSigInputLvl.Name = "ReceiverSigInputLvl";
             this.ReceiverSigInputLvl.NavigatorStream = 0;
             this.ReceiverSigInputLvl.ReadOnly = false;
-            this.ReceiverSigInputLvl.Size = new System.Drawing.Size(390, 22);
+            this.ReceiverSigInputLvl.Size = new System.Drawing.Size(346, 24);
             // 
             // Receiverf0
             // 
@@ -95,7 +95,7 @@ namespace UI
             this.Receiverf0.Name = "Receiverf0";
             this.Receiverf0.NavigatorStream = 0;
             this.Receiverf0.ReadOnly = true;
-            this.Receiverf0.Size = new System.Drawing.Size(390, 22);
+            this.Receiverf0.Size = new System.Drawing.Size(346, 24);
             // 
             // ReceiverTestFreqCheckBoxF0
             // 
@@ -105,7 +105,7 @@ namespace UI
             this.ReceiverTestFreqCheckBoxF0.Location = new System.Drawing.Point(8, 70);
             this.ReceiverTestFreqCheckBoxF0.Name = "ReceiverTestFreqCheckBoxF0";
             this.ReceiverTestFreqCheckBoxF0.NavigatorStream = 0;
-            this.ReceiverTestFreqCheckBoxF0.Size = new System.Drawing.Size(390, 22);
+            this.ReceiverTestFreqCheckBoxF0.Size = new System.Drawing.Size(346, 24);
             // 
             // Receiverf1
             // 
@@ -116,7 +116,7 @@ namespace UI
             this.Receiverf1.Name = "Receiverf1";
             this.Receiverf1.NavigatorStream = 0;
             this.Receiverf1.ReadOnly = true;
-            this.Receiverf1.Size = new System.Drawing.Size(390, 22);
+            this.Receiverf1.Size = new System.Drawing.Size(346, 24);
             // 
             // ReceiverTestFreqCheckBoxF1
             // 
@@ -126,7 +126,7 @@ namespace UI
             this.ReceiverTestFreqCheckBoxF1.Location = new System.Drawing.Point(8, 122);
             this.ReceiverTestFreqCheckBoxF1.Name = "ReceiverTestFreqCheckBoxF1";
             this.ReceiverTestFreqCheckBoxF1.NavigatorStream = 0;
-            this.ReceiverTestFreqCheckBoxF1.Size = new System.Drawing.Size(390, 22);
+            this.ReceiverTestFreqCheckBoxF1.Size = new System.Drawing.Size(346, 24);
             // 
             // Receiverf2
             // 
@@ -137,7 +137,7 @@ namespace UI
             this.Receiverf2.Name = "Receiverf2";
             this.Receiverf2.NavigatorStream = 0;
             this.Receiverf2.ReadOnly = true;
-            this.Receiverf2.Size = new System.Drawing.Size(390, 22);
+            this.Receiverf2.Size = new System.Drawing.Size(346, 24);
             // 
             // ReceiverTestFreqCheckBoxF2
             // 
@@ -147,7 +147,7 @@ namespace UI
             this.ReceiverTestFreqCheckBoxF2.Location = new System.Drawing.Point(8, 174);
             this.ReceiverTestFreqCheckBoxF2.Name = "ReceiverTestFreqCheckBoxF2";
             this.ReceiverTestFreqCheckBoxF2.NavigatorStream = 0;
-            this.ReceiverTestFreqCheckBoxF2.Size = new System.Drawing.Size(390, 22);
+            this.ReceiverTestFreqCheckBoxF2.Size = new System.Drawing.Size(346, 24);
             // 
             // Receiverf3
             // 
@@ -158,7 +158,7 @@ namespace UI
             this.Receiverf3.Name = "Receiverf3";
             this.Receiverf3.NavigatorStream = 0;
             this.Receiverf3.ReadOnly = true;
-            this.Receiverf3.Size = new System.Drawing.Size(390, 22);
+            this.Receiverf3.Size = new System.Drawing.Size(346, 24);
             // 
             // ReceiverTestFreqCheckBoxF3
             // 
@@ -168,7 +168,7 @@ namespace UI
             this.ReceiverTestFreqCheckBoxF3.Location = new System.Drawing.Point(8, 226);
             this.ReceiverTestFreqCheckBoxF3.Name = "ReceiverTestFreqCheckBoxF3";
             this.ReceiverTestFreqCheckBoxF3.NavigatorStream = 0;
-            this.ReceiverTestFreqCheckBoxF3.Size = new System.Drawing.Size(390, 22);
+            this.ReceiverTestFreqCheckBoxF3.Size = new System.Drawing.Size(346, 24);
             // 
             // Receiverf4
             // 
@@ -179,7 +179,7 @@ namespace UI
             this.Receiverf4.Name = "Receiverf4";
             this.Receiverf4.NavigatorStream = 0;
             this.Receiverf4.ReadOnly = true;
-            this.Receiverf4.Size = new System.Drawing.Size(390, 22);
+            this.Receiverf4.Size = new System.Drawing.Size(346, 24);
             // 
             // ReceiverTestFreqCheckBoxF4
             // 
@@ -189,7 +189,7 @@ namespace UI
             this.ReceiverTestFreqCheckBoxF4.Location = new System.Drawing.Point(8, 278);
             this.ReceiverTestFreqCheckBoxF4.Name = "ReceiverTestFreqCheckBoxF4";
             this.ReceiverTestFreqCheckBoxF4.NavigatorStream = 0;
-            this.ReceiverTestFreqCheckBoxF4.Size = new System.Drawing.Size(390, 22);
+            this.ReceiverTestFreqCheckBoxF4.Size = new System.Drawing.Size(346, 24);
             // 
             // RSSIMeasurementAtF0
             // 
@@ -200,7 +200,7 @@ namespace UI
             this.RSSIMeasurementAtF0.Name = "RSSIMeasurementAtF0";
             this.RSSIMeasurementAtF0.NavigatorStream = 0;
             this.RSSIMeasurementAtF0.ReadOnly = false;
-            this.RSSIMeasurementAtF0.Size = new System.Drawing.Size(390, 22);
+            this.RSSIMeasurementAtF0.Size = new System.Drawing.Size(346, 24);
             // 
             // RSSIReceiverGainFactor
             // 
@@ -211,7 +211,7 @@ namespace UI
             this.RSSIReceiverGainFactor.Name = "RSSIReceiverGainFactor";
             this.RSSIReceiverGainFactor.NavigatorStream = 0;
             this.RSSIReceiverGainFactor.ReadOnly = false;
-            this.RSSIReceiverGainFactor.Size = new System.Drawing.Size(390, 22);
+            this.RSSIReceiverGainFactor.Size = new System.Drawing.Size(346, 24);
             // 
             // fraReceiver
             // 
@@ -230,7 +230,7 @@ namespace UI
             this.fraReceiver.Controls.Add(this.RSSIReceiverGainFactor);
             this.fraReceiver.Location = new System.Drawing.Point(8, 6);
             this.fraReceiver.Name = "fraReceiver";
-            this.fraReceiver.Size = new System.Drawing.Size(406, 360);
+            this.fraReceiver.Size = new System.Drawing.Size(362, 362);
             this.fraReceiver.TabStop = false;
             this.fraReceiver.Text = "Receiver";
             // 
@@ -238,7 +238,7 @@ namespace UI
             // 
             this.CalibrateReceiver.ID = "CalibrateReceiver";
             this.CalibrateReceiver.Caption = "Calibrate";
-            this.CalibrateReceiver.Location = new System.Drawing.Point(422, 6);
+            this.CalibrateReceiver.Location = new System.Drawing.Point(380, 6);
             this.CalibrateReceiver.Name = "CalibrateReceiver";
             this.CalibrateReceiver.NavigatorStream = 0;
             this.CalibrateReceiver.Size = new System.Drawing.Size(160, 28);
@@ -246,9 +246,9 @@ namespace UI
             // FldCalInstructions1
             // 
             this.FldCalInstructions1.ID = "RECEIVER_INSTRUCTIONS";
-            this.FldCalInstructions1.Location = new System.Drawing.Point(422, 42);
+            this.FldCalInstructions1.Location = new System.Drawing.Point(380, 42);
             this.FldCalInstructions1.Name = "FldCalInstructions1";
-            this.FldCalInstructions1.Size = new System.Drawing.Size(420, 320);
+            this.FldCalInstructions1.Size = new System.Drawing.Size(515, 345);
             // 
             // usrctlDigitalCalReceiver
             // 
@@ -257,7 +257,7 @@ namespace UI
             this.Controls.Add(this.FldCalInstructions1);
             this.AutoScroll = true;
             this.Name = "usrctlDigitalCalReceiver";
-            this.Size = new System.Drawing.Size(848, 374);
+            this.Size = new System.Drawing.Size(900, 393);
             this.Controls.SetChildIndex(this.fraReceiver, 0);
             this.Controls.SetChildIndex(this.CalibrateReceiver, 0);
             this.Controls.SetChildIndex(this.FldCalInstructions1, 0);

@@ -68,7 +68,7 @@ namespace UI
             this.DSDBM_DMR_T2_CRYPTO_ENABLE.Location = new System.Drawing.Point(8, 18);
             this.DSDBM_DMR_T2_CRYPTO_ENABLE.Name = "DSDBM_DMR_T2_CRYPTO_ENABLE";
             this.DSDBM_DMR_T2_CRYPTO_ENABLE.NavigatorStream = 1;
-            this.DSDBM_DMR_T2_CRYPTO_ENABLE.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_DMR_T2_CRYPTO_ENABLE.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_DMR_T2_CRYPTO_NETWORK_KEY_ID
             // 
@@ -78,7 +78,7 @@ namespace UI
             this.DSDBM_DMR_T2_CRYPTO_NETWORK_KEY_ID.Location = new System.Drawing.Point(8, 44);
             this.DSDBM_DMR_T2_CRYPTO_NETWORK_KEY_ID.Name = "DSDBM_DMR_T2_CRYPTO_NETWORK_KEY_ID";
             this.DSDBM_DMR_T2_CRYPTO_NETWORK_KEY_ID.NavigatorStream = 1;
-            this.DSDBM_DMR_T2_CRYPTO_NETWORK_KEY_ID.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_DMR_T2_CRYPTO_NETWORK_KEY_ID.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_DMR_T2_CRYPTO_GROUP_CALLS_DEFAULT
             // 
@@ -88,7 +88,7 @@ namespace UI
             this.DSDBM_DMR_T2_CRYPTO_GROUP_CALLS_DEFAULT.Location = new System.Drawing.Point(8, 70);
             this.DSDBM_DMR_T2_CRYPTO_GROUP_CALLS_DEFAULT.Name = "DSDBM_DMR_T2_CRYPTO_GROUP_CALLS_DEFAULT";
             this.DSDBM_DMR_T2_CRYPTO_GROUP_CALLS_DEFAULT.NavigatorStream = 1;
-            this.DSDBM_DMR_T2_CRYPTO_GROUP_CALLS_DEFAULT.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_DMR_T2_CRYPTO_GROUP_CALLS_DEFAULT.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_DMR_T2_CRYPTO_INDIVIDUAL_CALLS_DEFAULT
             // 
@@ -98,7 +98,7 @@ namespace UI
             this.DSDBM_DMR_T2_CRYPTO_INDIVIDUAL_CALLS_DEFAULT.Location = new System.Drawing.Point(8, 96);
             this.DSDBM_DMR_T2_CRYPTO_INDIVIDUAL_CALLS_DEFAULT.Name = "DSDBM_DMR_T2_CRYPTO_INDIVIDUAL_CALLS_DEFAULT";
             this.DSDBM_DMR_T2_CRYPTO_INDIVIDUAL_CALLS_DEFAULT.NavigatorStream = 1;
-            this.DSDBM_DMR_T2_CRYPTO_INDIVIDUAL_CALLS_DEFAULT.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_DMR_T2_CRYPTO_INDIVIDUAL_CALLS_DEFAULT.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_DMR_T2_CRYPTO_TX_CLEARTEXT_WARNING
             // 
@@ -108,7 +108,7 @@ namespace UI
             this.DSDBM_DMR_T2_CRYPTO_TX_CLEARTEXT_WARNING.Location = new System.Drawing.Point(8, 122);
             this.DSDBM_DMR_T2_CRYPTO_TX_CLEARTEXT_WARNING.Name = "DSDBM_DMR_T2_CRYPTO_TX_CLEARTEXT_WARNING";
             this.DSDBM_DMR_T2_CRYPTO_TX_CLEARTEXT_WARNING.NavigatorStream = 1;
-            this.DSDBM_DMR_T2_CRYPTO_TX_CLEARTEXT_WARNING.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_DMR_T2_CRYPTO_TX_CLEARTEXT_WARNING.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_DMR_T2_CRYPTO_RX_CLEARTEXT_WARNING
             // 
@@ -118,7 +118,7 @@ namespace UI
             this.DSDBM_DMR_T2_CRYPTO_RX_CLEARTEXT_WARNING.Location = new System.Drawing.Point(8, 148);
             this.DSDBM_DMR_T2_CRYPTO_RX_CLEARTEXT_WARNING.Name = "DSDBM_DMR_T2_CRYPTO_RX_CLEARTEXT_WARNING";
             this.DSDBM_DMR_T2_CRYPTO_RX_CLEARTEXT_WARNING.NavigatorStream = 1;
-            this.DSDBM_DMR_T2_CRYPTO_RX_CLEARTEXT_WARNING.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_DMR_T2_CRYPTO_RX_CLEARTEXT_WARNING.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_DMR_T2_CRYPTO_KEY_ZEROIZE_ON_STUN
             // 
@@ -128,7 +128,7 @@ namespace UI
             this.DSDBM_DMR_T2_CRYPTO_KEY_ZEROIZE_ON_STUN.Location = new System.Drawing.Point(8, 174);
             this.DSDBM_DMR_T2_CRYPTO_KEY_ZEROIZE_ON_STUN.Name = "DSDBM_DMR_T2_CRYPTO_KEY_ZEROIZE_ON_STUN";
             this.DSDBM_DMR_T2_CRYPTO_KEY_ZEROIZE_ON_STUN.NavigatorStream = 1;
-            this.DSDBM_DMR_T2_CRYPTO_KEY_ZEROIZE_ON_STUN.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_DMR_T2_CRYPTO_KEY_ZEROIZE_ON_STUN.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_DMR_T2_CRYPTO_LATE_ENTRY_FAST_UNMUTE
             // 
@@ -138,7 +138,7 @@ namespace UI
             this.DSDBM_DMR_T2_CRYPTO_LATE_ENTRY_FAST_UNMUTE.Location = new System.Drawing.Point(8, 200);
             this.DSDBM_DMR_T2_CRYPTO_LATE_ENTRY_FAST_UNMUTE.Name = "DSDBM_DMR_T2_CRYPTO_LATE_ENTRY_FAST_UNMUTE";
             this.DSDBM_DMR_T2_CRYPTO_LATE_ENTRY_FAST_UNMUTE.NavigatorStream = 1;
-            this.DSDBM_DMR_T2_CRYPTO_LATE_ENTRY_FAST_UNMUTE.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_DMR_T2_CRYPTO_LATE_ENTRY_FAST_UNMUTE.Size = new System.Drawing.Size(390, 24);
             // 
             // fraEncryption
             // 

@@ -172,7 +172,7 @@ namespace UI
             this.DSDBM_CANCEL_CALL_KEY_HOLD_TIME.Name = "DSDBM_CANCEL_CALL_KEY_HOLD_TIME";
             this.DSDBM_CANCEL_CALL_KEY_HOLD_TIME.NavigatorStream = 0;
             this.DSDBM_CANCEL_CALL_KEY_HOLD_TIME.ReadOnly = false;
-            this.DSDBM_CANCEL_CALL_KEY_HOLD_TIME.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_CANCEL_CALL_KEY_HOLD_TIME.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_DURESS_KEY_HOLD_TIME
             // 
@@ -183,7 +183,7 @@ namespace UI
             this.DSDBM_DURESS_KEY_HOLD_TIME.Name = "DSDBM_DURESS_KEY_HOLD_TIME";
             this.DSDBM_DURESS_KEY_HOLD_TIME.NavigatorStream = 0;
             this.DSDBM_DURESS_KEY_HOLD_TIME.ReadOnly = false;
-            this.DSDBM_DURESS_KEY_HOLD_TIME.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_DURESS_KEY_HOLD_TIME.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_EMERGENCY_KEY_HOLD_TIME
             // 
@@ -194,7 +194,7 @@ namespace UI
             this.DSDBM_EMERGENCY_KEY_HOLD_TIME.Name = "DSDBM_EMERGENCY_KEY_HOLD_TIME";
             this.DSDBM_EMERGENCY_KEY_HOLD_TIME.NavigatorStream = 0;
             this.DSDBM_EMERGENCY_KEY_HOLD_TIME.ReadOnly = false;
-            this.DSDBM_EMERGENCY_KEY_HOLD_TIME.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_EMERGENCY_KEY_HOLD_TIME.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_KEYPAD_LOCK_RSK
             // 
@@ -204,7 +204,7 @@ namespace UI
             this.DSDBM_KEYPAD_LOCK_RSK.Location = new System.Drawing.Point(8, 96);
             this.DSDBM_KEYPAD_LOCK_RSK.Name = "DSDBM_KEYPAD_LOCK_RSK";
             this.DSDBM_KEYPAD_LOCK_RSK.NavigatorStream = 0;
-            this.DSDBM_KEYPAD_LOCK_RSK.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_KEYPAD_LOCK_RSK.Size = new System.Drawing.Size(390, 24);
             // 
             // FK1Parameter1
             // 
@@ -214,7 +214,7 @@ namespace UI
             this.FK1Parameter1.Location = new System.Drawing.Point(8, 122);
             this.FK1Parameter1.Name = "FK1Parameter1";
             this.FK1Parameter1.NavigatorStream = 0;
-            this.FK1Parameter1.Size = new System.Drawing.Size(390, 22);
+            this.FK1Parameter1.Size = new System.Drawing.Size(390, 24);
             // 
             // FK2Parameter1
             // 
@@ -224,7 +224,7 @@ namespace UI
             this.FK2Parameter1.Location = new System.Drawing.Point(8, 148);
             this.FK2Parameter1.Name = "FK2Parameter1";
             this.FK2Parameter1.NavigatorStream = 0;
-            this.FK2Parameter1.Size = new System.Drawing.Size(390, 22);
+            this.FK2Parameter1.Size = new System.Drawing.Size(390, 24);
             // 
             // FK4Parameter1
             // 
@@ -234,7 +234,7 @@ namespace UI
             this.FK4Parameter1.Location = new System.Drawing.Point(8, 174);
             this.FK4Parameter1.Name = "FK4Parameter1";
             this.FK4Parameter1.NavigatorStream = 0;
-            this.FK4Parameter1.Size = new System.Drawing.Size(390, 22);
+            this.FK4Parameter1.Size = new System.Drawing.Size(390, 24);
             // 
             // FK3Parameter1
             // 
@@ -244,7 +244,7 @@ namespace UI
             this.FK3Parameter1.Location = new System.Drawing.Point(8, 200);
             this.FK3Parameter1.Name = "FK3Parameter1";
             this.FK3Parameter1.NavigatorStream = 0;
-            this.FK3Parameter1.Size = new System.Drawing.Size(390, 22);
+            this.FK3Parameter1.Size = new System.Drawing.Size(390, 24);
             // 
             // FK6Parameter1
             // 
@@ -254,7 +254,7 @@ namespace UI
             this.FK6Parameter1.Location = new System.Drawing.Point(8, 226);
             this.FK6Parameter1.Name = "FK6Parameter1";
             this.FK6Parameter1.NavigatorStream = 0;
-            this.FK6Parameter1.Size = new System.Drawing.Size(390, 22);
+            this.FK6Parameter1.Size = new System.Drawing.Size(390, 24);
             // 
             // FK5Parameter1
             // 
@@ -264,7 +264,7 @@ namespace UI
             this.FK5Parameter1.Location = new System.Drawing.Point(8, 252);
             this.FK5Parameter1.Name = "FK5Parameter1";
             this.FK5Parameter1.NavigatorStream = 0;
-            this.FK5Parameter1.Size = new System.Drawing.Size(390, 22);
+            this.FK5Parameter1.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_CONV_QUICK_ACCESS_MENU
             // 
@@ -274,7 +274,7 @@ namespace UI
             this.DSDBM_CONV_QUICK_ACCESS_MENU.Location = new System.Drawing.Point(8, 278);
             this.DSDBM_CONV_QUICK_ACCESS_MENU.Name = "DSDBM_CONV_QUICK_ACCESS_MENU";
             this.DSDBM_CONV_QUICK_ACCESS_MENU.NavigatorStream = 0;
-            this.DSDBM_CONV_QUICK_ACCESS_MENU.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_CONV_QUICK_ACCESS_MENU.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_CONV_LSK_ACCESS_MENU
             // 
@@ -284,7 +284,7 @@ namespace UI
             this.DSDBM_CONV_LSK_ACCESS_MENU.Location = new System.Drawing.Point(8, 304);
             this.DSDBM_CONV_LSK_ACCESS_MENU.Name = "DSDBM_CONV_LSK_ACCESS_MENU";
             this.DSDBM_CONV_LSK_ACCESS_MENU.NavigatorStream = 0;
-            this.DSDBM_CONV_LSK_ACCESS_MENU.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_CONV_LSK_ACCESS_MENU.Size = new System.Drawing.Size(390, 24);
             // 
             // FK1Parameter2
             // 
@@ -294,7 +294,7 @@ namespace UI
             this.FK1Parameter2.Location = new System.Drawing.Point(8, 330);
             this.FK1Parameter2.Name = "FK1Parameter2";
             this.FK1Parameter2.NavigatorStream = 0;
-            this.FK1Parameter2.Size = new System.Drawing.Size(390, 22);
+            this.FK1Parameter2.Size = new System.Drawing.Size(390, 24);
             // 
             // FK2Parameter2
             // 
@@ -304,7 +304,7 @@ namespace UI
             this.FK2Parameter2.Location = new System.Drawing.Point(410, 18);
             this.FK2Parameter2.Name = "FK2Parameter2";
             this.FK2Parameter2.NavigatorStream = 0;
-            this.FK2Parameter2.Size = new System.Drawing.Size(390, 22);
+            this.FK2Parameter2.Size = new System.Drawing.Size(390, 24);
             // 
             // FK3Parameter2
             // 
@@ -314,7 +314,7 @@ namespace UI
             this.FK3Parameter2.Location = new System.Drawing.Point(410, 44);
             this.FK3Parameter2.Name = "FK3Parameter2";
             this.FK3Parameter2.NavigatorStream = 0;
-            this.FK3Parameter2.Size = new System.Drawing.Size(390, 22);
+            this.FK3Parameter2.Size = new System.Drawing.Size(390, 24);
             // 
             // FK4Parameter2
             // 
@@ -324,7 +324,7 @@ namespace UI
             this.FK4Parameter2.Location = new System.Drawing.Point(410, 70);
             this.FK4Parameter2.Name = "FK4Parameter2";
             this.FK4Parameter2.NavigatorStream = 0;
-            this.FK4Parameter2.Size = new System.Drawing.Size(390, 22);
+            this.FK4Parameter2.Size = new System.Drawing.Size(390, 24);
             // 
             // FK5Parameter2
             // 
@@ -334,7 +334,7 @@ namespace UI
             this.FK5Parameter2.Location = new System.Drawing.Point(410, 96);
             this.FK5Parameter2.Name = "FK5Parameter2";
             this.FK5Parameter2.NavigatorStream = 0;
-            this.FK5Parameter2.Size = new System.Drawing.Size(390, 22);
+            this.FK5Parameter2.Size = new System.Drawing.Size(390, 24);
             // 
             // FK6Parameter2
             // 
@@ -344,7 +344,7 @@ namespace UI
             this.FK6Parameter2.Location = new System.Drawing.Point(410, 122);
             this.FK6Parameter2.Name = "FK6Parameter2";
             this.FK6Parameter2.NavigatorStream = 0;
-            this.FK6Parameter2.Size = new System.Drawing.Size(390, 22);
+            this.FK6Parameter2.Size = new System.Drawing.Size(390, 24);
             // 
             // FunctionKey6
             // 
@@ -354,7 +354,7 @@ namespace UI
             this.FunctionKey6.Location = new System.Drawing.Point(410, 148);
             this.FunctionKey6.Name = "FunctionKey6";
             this.FunctionKey6.NavigatorStream = 0;
-            this.FunctionKey6.Size = new System.Drawing.Size(390, 22);
+            this.FunctionKey6.Size = new System.Drawing.Size(390, 24);
             // 
             // FunctionKey4
             // 
@@ -364,7 +364,7 @@ namespace UI
             this.FunctionKey4.Location = new System.Drawing.Point(410, 174);
             this.FunctionKey4.Name = "FunctionKey4";
             this.FunctionKey4.NavigatorStream = 0;
-            this.FunctionKey4.Size = new System.Drawing.Size(390, 22);
+            this.FunctionKey4.Size = new System.Drawing.Size(390, 24);
             // 
             // FunctionKey5
             // 
@@ -374,7 +374,7 @@ namespace UI
             this.FunctionKey5.Location = new System.Drawing.Point(410, 200);
             this.FunctionKey5.Name = "FunctionKey5";
             this.FunctionKey5.NavigatorStream = 0;
-            this.FunctionKey5.Size = new System.Drawing.Size(390, 22);
+            this.FunctionKey5.Size = new System.Drawing.Size(390, 24);
             // 
             // FunctionKey3
             // 
@@ -384,7 +384,7 @@ namespace UI
             this.FunctionKey3.Location = new System.Drawing.Point(410, 226);
             this.FunctionKey3.Name = "FunctionKey3";
             this.FunctionKey3.NavigatorStream = 0;
-            this.FunctionKey3.Size = new System.Drawing.Size(390, 22);
+            this.FunctionKey3.Size = new System.Drawing.Size(390, 24);
             // 
             // FunctionKey1
             // 
@@ -394,7 +394,7 @@ namespace UI
             this.FunctionKey1.Location = new System.Drawing.Point(410, 252);
             this.FunctionKey1.Name = "FunctionKey1";
             this.FunctionKey1.NavigatorStream = 0;
-            this.FunctionKey1.Size = new System.Drawing.Size(390, 22);
+            this.FunctionKey1.Size = new System.Drawing.Size(390, 24);
             // 
             // FunctionKey2
             // 
@@ -404,7 +404,7 @@ namespace UI
             this.FunctionKey2.Location = new System.Drawing.Point(410, 278);
             this.FunctionKey2.Name = "FunctionKey2";
             this.FunctionKey2.NavigatorStream = 0;
-            this.FunctionKey2.Size = new System.Drawing.Size(390, 22);
+            this.FunctionKey2.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_VIRTUAL_FN_KEY_CUSTOM_KEYPRESS_DURATION_1
             // 
@@ -415,7 +415,7 @@ namespace UI
             this.DSDBM_VIRTUAL_FN_KEY_CUSTOM_KEYPRESS_DURATION_1.Name = "DSDBM_VIRTUAL_FN_KEY_CUSTOM_KEYPRESS_DURATION_1";
             this.DSDBM_VIRTUAL_FN_KEY_CUSTOM_KEYPRESS_DURATION_1.NavigatorStream = 0;
             this.DSDBM_VIRTUAL_FN_KEY_CUSTOM_KEYPRESS_DURATION_1.ReadOnly = false;
-            this.DSDBM_VIRTUAL_FN_KEY_CUSTOM_KEYPRESS_DURATION_1.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_VIRTUAL_FN_KEY_CUSTOM_KEYPRESS_DURATION_1.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_VIRTUAL_FN_KEY_ENABLE_CUSTOM_KEYPRESS_DURATION_1
             // 
@@ -425,7 +425,7 @@ namespace UI
             this.DSDBM_VIRTUAL_FN_KEY_ENABLE_CUSTOM_KEYPRESS_DURATION_1.Location = new System.Drawing.Point(410, 330);
             this.DSDBM_VIRTUAL_FN_KEY_ENABLE_CUSTOM_KEYPRESS_DURATION_1.Name = "DSDBM_VIRTUAL_FN_KEY_ENABLE_CUSTOM_KEYPRESS_DURATION_1";
             this.DSDBM_VIRTUAL_FN_KEY_ENABLE_CUSTOM_KEYPRESS_DURATION_1.NavigatorStream = 0;
-            this.DSDBM_VIRTUAL_FN_KEY_ENABLE_CUSTOM_KEYPRESS_DURATION_1.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_VIRTUAL_FN_KEY_ENABLE_CUSTOM_KEYPRESS_DURATION_1.Size = new System.Drawing.Size(390, 24);
             // 
             // fraFunctionKey
             // 
@@ -469,7 +469,7 @@ namespace UI
             this.DSDBM_3WAY_SWITCH_ENABLED_STATE_A.Location = new System.Drawing.Point(8, 18);
             this.DSDBM_3WAY_SWITCH_ENABLED_STATE_A.Name = "DSDBM_3WAY_SWITCH_ENABLED_STATE_A";
             this.DSDBM_3WAY_SWITCH_ENABLED_STATE_A.NavigatorStream = 0;
-            this.DSDBM_3WAY_SWITCH_ENABLED_STATE_A.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_3WAY_SWITCH_ENABLED_STATE_A.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_3WAY_SWITCH_ENABLED_STATE_B
             // 
@@ -479,7 +479,7 @@ namespace UI
             this.DSDBM_3WAY_SWITCH_ENABLED_STATE_B.Location = new System.Drawing.Point(8, 44);
             this.DSDBM_3WAY_SWITCH_ENABLED_STATE_B.Name = "DSDBM_3WAY_SWITCH_ENABLED_STATE_B";
             this.DSDBM_3WAY_SWITCH_ENABLED_STATE_B.NavigatorStream = 0;
-            this.DSDBM_3WAY_SWITCH_ENABLED_STATE_B.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_3WAY_SWITCH_ENABLED_STATE_B.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_3WAY_SWITCH_ENABLED_STATE_C
             // 
@@ -489,7 +489,7 @@ namespace UI
             this.DSDBM_3WAY_SWITCH_ENABLED_STATE_C.Location = new System.Drawing.Point(8, 70);
             this.DSDBM_3WAY_SWITCH_ENABLED_STATE_C.Name = "DSDBM_3WAY_SWITCH_ENABLED_STATE_C";
             this.DSDBM_3WAY_SWITCH_ENABLED_STATE_C.NavigatorStream = 0;
-            this.DSDBM_3WAY_SWITCH_ENABLED_STATE_C.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_3WAY_SWITCH_ENABLED_STATE_C.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_3WAY_SCANNING_ZONEID
             // 
@@ -499,7 +499,7 @@ namespace UI
             this.DSDBM_3WAY_SCANNING_ZONEID.Location = new System.Drawing.Point(8, 96);
             this.DSDBM_3WAY_SCANNING_ZONEID.Name = "DSDBM_3WAY_SCANNING_ZONEID";
             this.DSDBM_3WAY_SCANNING_ZONEID.NavigatorStream = 0;
-            this.DSDBM_3WAY_SCANNING_ZONEID.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_3WAY_SCANNING_ZONEID.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_3WAY_SCANNING_GROUP_NUMBER
             // 
@@ -509,7 +509,7 @@ namespace UI
             this.DSDBM_3WAY_SCANNING_GROUP_NUMBER.Location = new System.Drawing.Point(8, 122);
             this.DSDBM_3WAY_SCANNING_GROUP_NUMBER.Name = "DSDBM_3WAY_SCANNING_GROUP_NUMBER";
             this.DSDBM_3WAY_SCANNING_GROUP_NUMBER.NavigatorStream = 0;
-            this.DSDBM_3WAY_SCANNING_GROUP_NUMBER.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_3WAY_SCANNING_GROUP_NUMBER.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_3WAY_SELECTOR_ZONE_ASSIGNMENT
             // 
@@ -519,7 +519,7 @@ namespace UI
             this.DSDBM_3WAY_SELECTOR_ZONE_ASSIGNMENT.Location = new System.Drawing.Point(8, 148);
             this.DSDBM_3WAY_SELECTOR_ZONE_ASSIGNMENT.Name = "DSDBM_3WAY_SELECTOR_ZONE_ASSIGNMENT";
             this.DSDBM_3WAY_SELECTOR_ZONE_ASSIGNMENT.NavigatorStream = 0;
-            this.DSDBM_3WAY_SELECTOR_ZONE_ASSIGNMENT.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_3WAY_SELECTOR_ZONE_ASSIGNMENT.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_3WAY_SELECTOR_OPERATION
             // 
@@ -529,7 +529,7 @@ namespace UI
             this.DSDBM_3WAY_SELECTOR_OPERATION.Location = new System.Drawing.Point(8, 174);
             this.DSDBM_3WAY_SELECTOR_OPERATION.Name = "DSDBM_3WAY_SELECTOR_OPERATION";
             this.DSDBM_3WAY_SELECTOR_OPERATION.NavigatorStream = 0;
-            this.DSDBM_3WAY_SELECTOR_OPERATION.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_3WAY_SELECTOR_OPERATION.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_3WAY_SELECTOR_ASSIGNMENT_VIRTUAL
             // 
@@ -539,7 +539,7 @@ namespace UI
             this.DSDBM_3WAY_SELECTOR_ASSIGNMENT_VIRTUAL.Location = new System.Drawing.Point(8, 200);
             this.DSDBM_3WAY_SELECTOR_ASSIGNMENT_VIRTUAL.Name = "DSDBM_3WAY_SELECTOR_ASSIGNMENT_VIRTUAL";
             this.DSDBM_3WAY_SELECTOR_ASSIGNMENT_VIRTUAL.NavigatorStream = 0;
-            this.DSDBM_3WAY_SELECTOR_ASSIGNMENT_VIRTUAL.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_3WAY_SELECTOR_ASSIGNMENT_VIRTUAL.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_3WAY_SWITCH_VALUE_B
             // 
@@ -549,7 +549,7 @@ namespace UI
             this.DSDBM_3WAY_SWITCH_VALUE_B.Location = new System.Drawing.Point(8, 226);
             this.DSDBM_3WAY_SWITCH_VALUE_B.Name = "DSDBM_3WAY_SWITCH_VALUE_B";
             this.DSDBM_3WAY_SWITCH_VALUE_B.NavigatorStream = 0;
-            this.DSDBM_3WAY_SWITCH_VALUE_B.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_3WAY_SWITCH_VALUE_B.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_3WAY_SWITCH_VALUE_C
             // 
@@ -559,7 +559,7 @@ namespace UI
             this.DSDBM_3WAY_SWITCH_VALUE_C.Location = new System.Drawing.Point(8, 252);
             this.DSDBM_3WAY_SWITCH_VALUE_C.Name = "DSDBM_3WAY_SWITCH_VALUE_C";
             this.DSDBM_3WAY_SWITCH_VALUE_C.NavigatorStream = 0;
-            this.DSDBM_3WAY_SWITCH_VALUE_C.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_3WAY_SWITCH_VALUE_C.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_3WAY_SWITCH_VALUE_A
             // 
@@ -569,7 +569,7 @@ namespace UI
             this.DSDBM_3WAY_SWITCH_VALUE_A.Location = new System.Drawing.Point(8, 278);
             this.DSDBM_3WAY_SWITCH_VALUE_A.Name = "DSDBM_3WAY_SWITCH_VALUE_A";
             this.DSDBM_3WAY_SWITCH_VALUE_A.NavigatorStream = 0;
-            this.DSDBM_3WAY_SWITCH_VALUE_A.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_3WAY_SWITCH_VALUE_A.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_16WAY_SELECTOR_OPERATION
             // 
@@ -579,7 +579,7 @@ namespace UI
             this.DSDBM_16WAY_SELECTOR_OPERATION.Location = new System.Drawing.Point(8, 304);
             this.DSDBM_16WAY_SELECTOR_OPERATION.Name = "DSDBM_16WAY_SELECTOR_OPERATION";
             this.DSDBM_16WAY_SELECTOR_OPERATION.NavigatorStream = 0;
-            this.DSDBM_16WAY_SELECTOR_OPERATION.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_16WAY_SELECTOR_OPERATION.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_16WAY_SELECTOR_ASSIGNMENT_VIRTUAL
             // 
@@ -589,7 +589,7 @@ namespace UI
             this.DSDBM_16WAY_SELECTOR_ASSIGNMENT_VIRTUAL.Location = new System.Drawing.Point(8, 330);
             this.DSDBM_16WAY_SELECTOR_ASSIGNMENT_VIRTUAL.Name = "DSDBM_16WAY_SELECTOR_ASSIGNMENT_VIRTUAL";
             this.DSDBM_16WAY_SELECTOR_ASSIGNMENT_VIRTUAL.NavigatorStream = 0;
-            this.DSDBM_16WAY_SELECTOR_ASSIGNMENT_VIRTUAL.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_16WAY_SELECTOR_ASSIGNMENT_VIRTUAL.Size = new System.Drawing.Size(390, 24);
             // 
             // fraWay
             // 
@@ -620,7 +620,7 @@ namespace UI
             this.DSDBM_3WAY_KEYTYPE.Location = new System.Drawing.Point(8, 18);
             this.DSDBM_3WAY_KEYTYPE.Name = "DSDBM_3WAY_KEYTYPE";
             this.DSDBM_3WAY_KEYTYPE.NavigatorStream = 0;
-            this.DSDBM_3WAY_KEYTYPE.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_3WAY_KEYTYPE.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_16WAY_KEYTYPE
             // 
@@ -630,7 +630,7 @@ namespace UI
             this.DSDBM_16WAY_KEYTYPE.Location = new System.Drawing.Point(8, 44);
             this.DSDBM_16WAY_KEYTYPE.Name = "DSDBM_16WAY_KEYTYPE";
             this.DSDBM_16WAY_KEYTYPE.NavigatorStream = 0;
-            this.DSDBM_16WAY_KEYTYPE.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_16WAY_KEYTYPE.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_FUNCTIONKEY1_KEYTYPE
             // 
@@ -640,7 +640,7 @@ namespace UI
             this.DSDBM_FUNCTIONKEY1_KEYTYPE.Location = new System.Drawing.Point(8, 70);
             this.DSDBM_FUNCTIONKEY1_KEYTYPE.Name = "DSDBM_FUNCTIONKEY1_KEYTYPE";
             this.DSDBM_FUNCTIONKEY1_KEYTYPE.NavigatorStream = 0;
-            this.DSDBM_FUNCTIONKEY1_KEYTYPE.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_FUNCTIONKEY1_KEYTYPE.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_FUNCTIONKEY2_KEYTYPE
             // 
@@ -650,7 +650,7 @@ namespace UI
             this.DSDBM_FUNCTIONKEY2_KEYTYPE.Location = new System.Drawing.Point(8, 96);
             this.DSDBM_FUNCTIONKEY2_KEYTYPE.Name = "DSDBM_FUNCTIONKEY2_KEYTYPE";
             this.DSDBM_FUNCTIONKEY2_KEYTYPE.NavigatorStream = 0;
-            this.DSDBM_FUNCTIONKEY2_KEYTYPE.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_FUNCTIONKEY2_KEYTYPE.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_FUNCTIONKEY3_KEYTYPE
             // 
@@ -660,7 +660,7 @@ namespace UI
             this.DSDBM_FUNCTIONKEY3_KEYTYPE.Location = new System.Drawing.Point(8, 122);
             this.DSDBM_FUNCTIONKEY3_KEYTYPE.Name = "DSDBM_FUNCTIONKEY3_KEYTYPE";
             this.DSDBM_FUNCTIONKEY3_KEYTYPE.NavigatorStream = 0;
-            this.DSDBM_FUNCTIONKEY3_KEYTYPE.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_FUNCTIONKEY3_KEYTYPE.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_FUNCTIONKEY4_KEYTYPE
             // 
@@ -670,7 +670,7 @@ namespace UI
             this.DSDBM_FUNCTIONKEY4_KEYTYPE.Location = new System.Drawing.Point(8, 148);
             this.DSDBM_FUNCTIONKEY4_KEYTYPE.Name = "DSDBM_FUNCTIONKEY4_KEYTYPE";
             this.DSDBM_FUNCTIONKEY4_KEYTYPE.NavigatorStream = 0;
-            this.DSDBM_FUNCTIONKEY4_KEYTYPE.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_FUNCTIONKEY4_KEYTYPE.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_FUNCTIONKEY5_KEYTYPE
             // 
@@ -680,7 +680,7 @@ namespace UI
             this.DSDBM_FUNCTIONKEY5_KEYTYPE.Location = new System.Drawing.Point(8, 174);
             this.DSDBM_FUNCTIONKEY5_KEYTYPE.Name = "DSDBM_FUNCTIONKEY5_KEYTYPE";
             this.DSDBM_FUNCTIONKEY5_KEYTYPE.NavigatorStream = 0;
-            this.DSDBM_FUNCTIONKEY5_KEYTYPE.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_FUNCTIONKEY5_KEYTYPE.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_FUNCTIONKEY6_KEYTYPE
             // 
@@ -690,7 +690,7 @@ namespace UI
             this.DSDBM_FUNCTIONKEY6_KEYTYPE.Location = new System.Drawing.Point(8, 200);
             this.DSDBM_FUNCTIONKEY6_KEYTYPE.Name = "DSDBM_FUNCTIONKEY6_KEYTYPE";
             this.DSDBM_FUNCTIONKEY6_KEYTYPE.NavigatorStream = 0;
-            this.DSDBM_FUNCTIONKEY6_KEYTYPE.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_FUNCTIONKEY6_KEYTYPE.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_NUMERIC_KEYTYPE
             // 
@@ -700,7 +700,7 @@ namespace UI
             this.DSDBM_NUMERIC_KEYTYPE.Location = new System.Drawing.Point(8, 226);
             this.DSDBM_NUMERIC_KEYTYPE.Name = "DSDBM_NUMERIC_KEYTYPE";
             this.DSDBM_NUMERIC_KEYTYPE.NavigatorStream = 0;
-            this.DSDBM_NUMERIC_KEYTYPE.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_NUMERIC_KEYTYPE.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_EXT_PTT_KEYTYPE
             // 
@@ -710,7 +710,7 @@ namespace UI
             this.DSDBM_EXT_PTT_KEYTYPE.Location = new System.Drawing.Point(8, 252);
             this.DSDBM_EXT_PTT_KEYTYPE.Name = "DSDBM_EXT_PTT_KEYTYPE";
             this.DSDBM_EXT_PTT_KEYTYPE.NavigatorStream = 0;
-            this.DSDBM_EXT_PTT_KEYTYPE.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_EXT_PTT_KEYTYPE.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_PTT_KEYTYPE
             // 
@@ -720,7 +720,7 @@ namespace UI
             this.DSDBM_PTT_KEYTYPE.Location = new System.Drawing.Point(8, 278);
             this.DSDBM_PTT_KEYTYPE.Name = "DSDBM_PTT_KEYTYPE";
             this.DSDBM_PTT_KEYTYPE.NavigatorStream = 0;
-            this.DSDBM_PTT_KEYTYPE.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_PTT_KEYTYPE.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_MENU_KEYTYPE
             // 
@@ -730,7 +730,7 @@ namespace UI
             this.DSDBM_MENU_KEYTYPE.Location = new System.Drawing.Point(8, 304);
             this.DSDBM_MENU_KEYTYPE.Name = "DSDBM_MENU_KEYTYPE";
             this.DSDBM_MENU_KEYTYPE.NavigatorStream = 0;
-            this.DSDBM_MENU_KEYTYPE.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_MENU_KEYTYPE.Size = new System.Drawing.Size(390, 24);
             // 
             // fraKeytype
             // 

@@ -139,7 +139,7 @@ namespace UI
             this.DSDBM_KEYPAD_LOCK_RSK.Location = new System.Drawing.Point(8, 18);
             this.DSDBM_KEYPAD_LOCK_RSK.Name = "DSDBM_KEYPAD_LOCK_RSK";
             this.DSDBM_KEYPAD_LOCK_RSK.NavigatorStream = 0;
-            this.DSDBM_KEYPAD_LOCK_RSK.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_KEYPAD_LOCK_RSK.Size = new System.Drawing.Size(390, 24);
             // 
             // FK1Parameter1
             // 
@@ -149,7 +149,7 @@ namespace UI
             this.FK1Parameter1.Location = new System.Drawing.Point(8, 44);
             this.FK1Parameter1.Name = "FK1Parameter1";
             this.FK1Parameter1.NavigatorStream = 0;
-            this.FK1Parameter1.Size = new System.Drawing.Size(390, 22);
+            this.FK1Parameter1.Size = new System.Drawing.Size(390, 24);
             // 
             // FK2Parameter1
             // 
@@ -159,7 +159,7 @@ namespace UI
             this.FK2Parameter1.Location = new System.Drawing.Point(8, 70);
             this.FK2Parameter1.Name = "FK2Parameter1";
             this.FK2Parameter1.NavigatorStream = 0;
-            this.FK2Parameter1.Size = new System.Drawing.Size(390, 22);
+            this.FK2Parameter1.Size = new System.Drawing.Size(390, 24);
             // 
             // FK4Parameter1
             // 
@@ -169,7 +169,7 @@ namespace UI
             this.FK4Parameter1.Location = new System.Drawing.Point(8, 96);
             this.FK4Parameter1.Name = "FK4Parameter1";
             this.FK4Parameter1.NavigatorStream = 0;
-            this.FK4Parameter1.Size = new System.Drawing.Size(390, 22);
+            this.FK4Parameter1.Size = new System.Drawing.Size(390, 24);
             // 
             // FK3Parameter1
             // 
@@ -179,7 +179,7 @@ namespace UI
             this.FK3Parameter1.Location = new System.Drawing.Point(8, 122);
             this.FK3Parameter1.Name = "FK3Parameter1";
             this.FK3Parameter1.NavigatorStream = 0;
-            this.FK3Parameter1.Size = new System.Drawing.Size(390, 22);
+            this.FK3Parameter1.Size = new System.Drawing.Size(390, 24);
             // 
             // FK6Parameter1
             // 
@@ -189,7 +189,7 @@ namespace UI
             this.FK6Parameter1.Location = new System.Drawing.Point(8, 148);
             this.FK6Parameter1.Name = "FK6Parameter1";
             this.FK6Parameter1.NavigatorStream = 0;
-            this.FK6Parameter1.Size = new System.Drawing.Size(390, 22);
+            this.FK6Parameter1.Size = new System.Drawing.Size(390, 24);
             // 
             // FK5Parameter1
             // 
@@ -199,7 +199,7 @@ namespace UI
             this.FK5Parameter1.Location = new System.Drawing.Point(8, 174);
             this.FK5Parameter1.Name = "FK5Parameter1";
             this.FK5Parameter1.NavigatorStream = 0;
-            this.FK5Parameter1.Size = new System.Drawing.Size(390, 22);
+            this.FK5Parameter1.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_CONV_QUICK_ACCESS_MENU
             // 
@@ -209,7 +209,7 @@ namespace UI
             this.DSDBM_CONV_QUICK_ACCESS_MENU.Location = new System.Drawing.Point(8, 200);
             this.DSDBM_CONV_QUICK_ACCESS_MENU.Name = "DSDBM_CONV_QUICK_ACCESS_MENU";
             this.DSDBM_CONV_QUICK_ACCESS_MENU.NavigatorStream = 0;
-            this.DSDBM_CONV_QUICK_ACCESS_MENU.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_CONV_QUICK_ACCESS_MENU.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_CONV_LSK_ACCESS_MENU
             // 
@@ -219,7 +219,7 @@ namespace UI
             this.DSDBM_CONV_LSK_ACCESS_MENU.Location = new System.Drawing.Point(8, 226);
             this.DSDBM_CONV_LSK_ACCESS_MENU.Name = "DSDBM_CONV_LSK_ACCESS_MENU";
             this.DSDBM_CONV_LSK_ACCESS_MENU.NavigatorStream = 0;
-            this.DSDBM_CONV_LSK_ACCESS_MENU.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_CONV_LSK_ACCESS_MENU.Size = new System.Drawing.Size(390, 24);
             // 
             // FK1Parameter2
             // 
@@ -229,7 +229,7 @@ namespace UI
             this.FK1Parameter2.Location = new System.Drawing.Point(8, 252);
             this.FK1Parameter2.Name = "FK1Parameter2";
             this.FK1Parameter2.NavigatorStream = 0;
-            this.FK1Parameter2.Size = new System.Drawing.Size(390, 22);
+            this.FK1Parameter2.Size = new System.Drawing.Size(390, 24);
             // 
             // FK2Parameter2
             // 
@@ -239,7 +239,7 @@ namespace UI
             this.FK2Parameter2.Location = new System.Drawing.Point(8, 278);
             this.FK2Parameter2.Name = "FK2Parameter2";
             this.FK2Parameter2.NavigatorStream = 0;
-            this.FK2Parameter2.Size = new System.Drawing.Size(390, 22);
+            this.FK2Parameter2.Size = new System.Drawing.Size(390, 24);
             // 
             // FK3Parameter2
             // 
@@ -249,7 +249,7 @@ namespace UI
             this.FK3Parameter2.Location = new System.Drawing.Point(8, 304);
             this.FK3Parameter2.Name = "FK3Parameter2";
             this.FK3Parameter2.NavigatorStream = 0;
-            this.FK3Parameter2.Size = new System.Drawing.Size(390, 22);
+            this.FK3Parameter2.Size = new System.Drawing.Size(390, 24);
             // 
             // FK4Parameter2
             // 
@@ -259,7 +259,7 @@ namespace UI
             this.FK4Parameter2.Location = new System.Drawing.Point(8, 330);
             this.FK4Parameter2.Name = "FK4Parameter2";
             this.FK4Parameter2.NavigatorStream = 0;
-            this.FK4Parameter2.Size = new System.Drawing.Size(390, 22);
+            this.FK4Parameter2.Size = new System.Drawing.Size(390, 24);
             // 
             // FK5Parameter2
             // 
@@ -269,7 +269,7 @@ namespace UI
             this.FK5Parameter2.Location = new System.Drawing.Point(410, 18);
             this.FK5Parameter2.Name = "FK5Parameter2";
             this.FK5Parameter2.NavigatorStream = 0;
-            this.FK5Parameter2.Size = new System.Drawing.Size(390, 22);
+            this.FK5Parameter2.Size = new System.Drawing.Size(390, 24);
             // 
             // FK6Parameter2
             // 
@@ -279,7 +279,7 @@ namespace UI
             this.FK6Parameter2.Location = new System.Drawing.Point(410, 44);
             this.FK6Parameter2.Name = "FK6Parameter2";
             this.FK6Parameter2.NavigatorStream = 0;
-            this.FK6Parameter2.Size = new System.Drawing.Size(390, 22);
+            this.FK6Parameter2.Size = new System.Drawing.Size(390, 24);
             // 
             // FunctionKey6
             // 
@@ -289,7 +289,7 @@ namespace UI
             this.FunctionKey6.Location = new System.Drawing.Point(410, 70);
             this.FunctionKey6.Name = "FunctionKey6";
             this.FunctionKey6.NavigatorStream = 0;
-            this.FunctionKey6.Size = new System.Drawing.Size(390, 22);
+            this.FunctionKey6.Size = new System.Drawing.Size(390, 24);
             // 
             // FunctionKey4
             // 
@@ -299,7 +299,7 @@ namespace UI
             this.FunctionKey4.Location = new System.Drawing.Point(410, 96);
             this.FunctionKey4.Name = "FunctionKey4";
             this.FunctionKey4.NavigatorStream = 0;
-            this.FunctionKey4.Size = new System.Drawing.Size(390, 22);
+            this.FunctionKey4.Size = new System.Drawing.Size(390, 24);
             // 
             // FunctionKey5
             // 
@@ -309,7 +309,7 @@ namespace UI
             this.FunctionKey5.Location = new System.Drawing.Point(410, 122);
             this.FunctionKey5.Name = "FunctionKey5";
             this.FunctionKey5.NavigatorStream = 0;
-            this.FunctionKey5.Size = new System.Drawing.Size(390, 22);
+            this.FunctionKey5.Size = new System.Drawing.Size(390, 24);
             // 
             // FunctionKey3
             // 
@@ -319,7 +319,7 @@ namespace UI
             this.FunctionKey3.Location = new System.Drawing.Point(410, 148);
             this.FunctionKey3.Name = "FunctionKey3";
             this.FunctionKey3.NavigatorStream = 0;
-            this.FunctionKey3.Size = new System.Drawing.Size(390, 22);
+            this.FunctionKey3.Size = new System.Drawing.Size(390, 24);
             // 
             // FunctionKey1
             // 
@@ -329,7 +329,7 @@ namespace UI
             this.FunctionKey1.Location = new System.Drawing.Point(410, 174);
             this.FunctionKey1.Name = "FunctionKey1";
             this.FunctionKey1.NavigatorStream = 0;
-            this.FunctionKey1.Size = new System.Drawing.Size(390, 22);
+            this.FunctionKey1.Size = new System.Drawing.Size(390, 24);
             // 
             // FunctionKey2
             // 
@@ -339,7 +339,7 @@ namespace UI
             this.FunctionKey2.Location = new System.Drawing.Point(410, 200);
             this.FunctionKey2.Name = "FunctionKey2";
             this.FunctionKey2.NavigatorStream = 0;
-            this.FunctionKey2.Size = new System.Drawing.Size(390, 22);
+            this.FunctionKey2.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_VIRTUAL_FN_KEY_CUSTOM_KEYPRESS_DURATION_1
             // 
@@ -350,7 +350,7 @@ namespace UI
             this.DSDBM_VIRTUAL_FN_KEY_CUSTOM_KEYPRESS_DURATION_1.Name = "DSDBM_VIRTUAL_FN_KEY_CUSTOM_KEYPRESS_DURATION_1";
             this.DSDBM_VIRTUAL_FN_KEY_CUSTOM_KEYPRESS_DURATION_1.NavigatorStream = 0;
             this.DSDBM_VIRTUAL_FN_KEY_CUSTOM_KEYPRESS_DURATION_1.ReadOnly = false;
-            this.DSDBM_VIRTUAL_FN_KEY_CUSTOM_KEYPRESS_DURATION_1.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_VIRTUAL_FN_KEY_CUSTOM_KEYPRESS_DURATION_1.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_VIRTUAL_FN_KEY_ENABLE_CUSTOM_KEYPRESS_DURATION_1
             // 
@@ -360,7 +360,7 @@ namespace UI
             this.DSDBM_VIRTUAL_FN_KEY_ENABLE_CUSTOM_KEYPRESS_DURATION_1.Location = new System.Drawing.Point(410, 252);
             this.DSDBM_VIRTUAL_FN_KEY_ENABLE_CUSTOM_KEYPRESS_DURATION_1.Name = "DSDBM_VIRTUAL_FN_KEY_ENABLE_CUSTOM_KEYPRESS_DURATION_1";
             this.DSDBM_VIRTUAL_FN_KEY_ENABLE_CUSTOM_KEYPRESS_DURATION_1.NavigatorStream = 0;
-            this.DSDBM_VIRTUAL_FN_KEY_ENABLE_CUSTOM_KEYPRESS_DURATION_1.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_VIRTUAL_FN_KEY_ENABLE_CUSTOM_KEYPRESS_DURATION_1.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_CANCEL_CALL_KEY_HOLD_TIME
             // 
@@ -371,7 +371,7 @@ namespace UI
             this.DSDBM_CANCEL_CALL_KEY_HOLD_TIME.Name = "DSDBM_CANCEL_CALL_KEY_HOLD_TIME";
             this.DSDBM_CANCEL_CALL_KEY_HOLD_TIME.NavigatorStream = 0;
             this.DSDBM_CANCEL_CALL_KEY_HOLD_TIME.ReadOnly = false;
-            this.DSDBM_CANCEL_CALL_KEY_HOLD_TIME.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_CANCEL_CALL_KEY_HOLD_TIME.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_DURESS_KEY_HOLD_TIME
             // 
@@ -382,7 +382,7 @@ namespace UI
             this.DSDBM_DURESS_KEY_HOLD_TIME.Name = "DSDBM_DURESS_KEY_HOLD_TIME";
             this.DSDBM_DURESS_KEY_HOLD_TIME.NavigatorStream = 0;
             this.DSDBM_DURESS_KEY_HOLD_TIME.ReadOnly = false;
-            this.DSDBM_DURESS_KEY_HOLD_TIME.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_DURESS_KEY_HOLD_TIME.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_EMERGENCY_KEY_HOLD_TIME
             // 
@@ -393,7 +393,7 @@ namespace UI
             this.DSDBM_EMERGENCY_KEY_HOLD_TIME.Name = "DSDBM_EMERGENCY_KEY_HOLD_TIME";
             this.DSDBM_EMERGENCY_KEY_HOLD_TIME.NavigatorStream = 0;
             this.DSDBM_EMERGENCY_KEY_HOLD_TIME.ReadOnly = false;
-            this.DSDBM_EMERGENCY_KEY_HOLD_TIME.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_EMERGENCY_KEY_HOLD_TIME.Size = new System.Drawing.Size(390, 24);
             // 
             // fraFunctionKey
             // 
@@ -437,7 +437,7 @@ namespace UI
             this.DSDBM_3WAY_KEYTYPE.Location = new System.Drawing.Point(8, 18);
             this.DSDBM_3WAY_KEYTYPE.Name = "DSDBM_3WAY_KEYTYPE";
             this.DSDBM_3WAY_KEYTYPE.NavigatorStream = 0;
-            this.DSDBM_3WAY_KEYTYPE.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_3WAY_KEYTYPE.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_16WAY_KEYTYPE
             // 
@@ -447,7 +447,7 @@ namespace UI
             this.DSDBM_16WAY_KEYTYPE.Location = new System.Drawing.Point(8, 44);
             this.DSDBM_16WAY_KEYTYPE.Name = "DSDBM_16WAY_KEYTYPE";
             this.DSDBM_16WAY_KEYTYPE.NavigatorStream = 0;
-            this.DSDBM_16WAY_KEYTYPE.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_16WAY_KEYTYPE.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_FUNCTIONKEY1_KEYTYPE
             // 
@@ -457,7 +457,7 @@ namespace UI
             this.DSDBM_FUNCTIONKEY1_KEYTYPE.Location = new System.Drawing.Point(8, 70);
             this.DSDBM_FUNCTIONKEY1_KEYTYPE.Name = "DSDBM_FUNCTIONKEY1_KEYTYPE";
             this.DSDBM_FUNCTIONKEY1_KEYTYPE.NavigatorStream = 0;
-            this.DSDBM_FUNCTIONKEY1_KEYTYPE.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_FUNCTIONKEY1_KEYTYPE.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_FUNCTIONKEY2_KEYTYPE
             // 
@@ -467,7 +467,7 @@ namespace UI
             this.DSDBM_FUNCTIONKEY2_KEYTYPE.Location = new System.Drawing.Point(8, 96);
             this.DSDBM_FUNCTIONKEY2_KEYTYPE.Name = "DSDBM_FUNCTIONKEY2_KEYTYPE";
             this.DSDBM_FUNCTIONKEY2_KEYTYPE.NavigatorStream = 0;
-            this.DSDBM_FUNCTIONKEY2_KEYTYPE.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_FUNCTIONKEY2_KEYTYPE.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_FUNCTIONKEY3_KEYTYPE
             // 
@@ -477,7 +477,7 @@ namespace UI
             this.DSDBM_FUNCTIONKEY3_KEYTYPE.Location = new System.Drawing.Point(8, 122);
             this.DSDBM_FUNCTIONKEY3_KEYTYPE.Name = "DSDBM_FUNCTIONKEY3_KEYTYPE";
             this.DSDBM_FUNCTIONKEY3_KEYTYPE.NavigatorStream = 0;
-            this.DSDBM_FUNCTIONKEY3_KEYTYPE.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_FUNCTIONKEY3_KEYTYPE.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_FUNCTIONKEY4_KEYTYPE
             // 
@@ -487,7 +487,7 @@ namespace UI
             this.DSDBM_FUNCTIONKEY4_KEYTYPE.Location = new System.Drawing.Point(8, 148);
             this.DSDBM_FUNCTIONKEY4_KEYTYPE.Name = "DSDBM_FUNCTIONKEY4_KEYTYPE";
             this.DSDBM_FUNCTIONKEY4_KEYTYPE.NavigatorStream = 0;
-            this.DSDBM_FUNCTIONKEY4_KEYTYPE.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_FUNCTIONKEY4_KEYTYPE.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_FUNCTIONKEY5_KEYTYPE
             // 
@@ -497,7 +497,7 @@ namespace UI
             this.DSDBM_FUNCTIONKEY5_KEYTYPE.Location = new System.Drawing.Point(8, 174);
             this.DSDBM_FUNCTIONKEY5_KEYTYPE.Name = "DSDBM_FUNCTIONKEY5_KEYTYPE";
             this.DSDBM_FUNCTIONKEY5_KEYTYPE.NavigatorStream = 0;
-            this.DSDBM_FUNCTIONKEY5_KEYTYPE.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_FUNCTIONKEY5_KEYTYPE.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_FUNCTIONKEY6_KEYTYPE
             // 
@@ -507,7 +507,7 @@ namespace UI
             this.DSDBM_FUNCTIONKEY6_KEYTYPE.Location = new System.Drawing.Point(8, 200);
             this.DSDBM_FUNCTIONKEY6_KEYTYPE.Name = "DSDBM_FUNCTIONKEY6_KEYTYPE";
             this.DSDBM_FUNCTIONKEY6_KEYTYPE.NavigatorStream = 0;
-            this.DSDBM_FUNCTIONKEY6_KEYTYPE.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_FUNCTIONKEY6_KEYTYPE.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_NUMERIC_KEYTYPE
             // 
@@ -517,7 +517,7 @@ namespace UI
             this.DSDBM_NUMERIC_KEYTYPE.Location = new System.Drawing.Point(8, 226);
             this.DSDBM_NUMERIC_KEYTYPE.Name = "DSDBM_NUMERIC_KEYTYPE";
             this.DSDBM_NUMERIC_KEYTYPE.NavigatorStream = 0;
-            this.DSDBM_NUMERIC_KEYTYPE.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_NUMERIC_KEYTYPE.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_EXT_PTT_KEYTYPE
             // 
@@ -527,7 +527,7 @@ namespace UI
             this.DSDBM_EXT_PTT_KEYTYPE.Location = new System.Drawing.Point(8, 252);
             this.DSDBM_EXT_PTT_KEYTYPE.Name = "DSDBM_EXT_PTT_KEYTYPE";
             this.DSDBM_EXT_PTT_KEYTYPE.NavigatorStream = 0;
-            this.DSDBM_EXT_PTT_KEYTYPE.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_EXT_PTT_KEYTYPE.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_PTT_KEYTYPE
             // 
@@ -537,7 +537,7 @@ namespace UI
             this.DSDBM_PTT_KEYTYPE.Location = new System.Drawing.Point(8, 278);
             this.DSDBM_PTT_KEYTYPE.Name = "DSDBM_PTT_KEYTYPE";
             this.DSDBM_PTT_KEYTYPE.NavigatorStream = 0;
-            this.DSDBM_PTT_KEYTYPE.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_PTT_KEYTYPE.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_MENU_KEYTYPE
             // 
@@ -547,7 +547,7 @@ namespace UI
             this.DSDBM_MENU_KEYTYPE.Location = new System.Drawing.Point(8, 304);
             this.DSDBM_MENU_KEYTYPE.Name = "DSDBM_MENU_KEYTYPE";
             this.DSDBM_MENU_KEYTYPE.NavigatorStream = 0;
-            this.DSDBM_MENU_KEYTYPE.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_MENU_KEYTYPE.Size = new System.Drawing.Size(390, 24);
             // 
             // fraKeytype
             // 

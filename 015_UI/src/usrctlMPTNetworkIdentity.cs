@@ -73,7 +73,7 @@ namespace UI
             this.DSDBM_MPT_NETWORK_TYPE.Location = new System.Drawing.Point(8, 18);
             this.DSDBM_MPT_NETWORK_TYPE.Name = "DSDBM_MPT_NETWORK_TYPE";
             this.DSDBM_MPT_NETWORK_TYPE.NavigatorStream = 1;
-            this.DSDBM_MPT_NETWORK_TYPE.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_MPT_NETWORK_TYPE.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_MPT_RADIO_UNIT_CONTROL_CATEGORY
             // 
@@ -83,7 +83,7 @@ namespace UI
             this.DSDBM_MPT_RADIO_UNIT_CONTROL_CATEGORY.Location = new System.Drawing.Point(8, 44);
             this.DSDBM_MPT_RADIO_UNIT_CONTROL_CATEGORY.Name = "DSDBM_MPT_RADIO_UNIT_CONTROL_CATEGORY";
             this.DSDBM_MPT_RADIO_UNIT_CONTROL_CATEGORY.NavigatorStream = 1;
-            this.DSDBM_MPT_RADIO_UNIT_CONTROL_CATEGORY.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_MPT_RADIO_UNIT_CONTROL_CATEGORY.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_MPT_MULTIPLE_REGISTRATION
             // 
@@ -93,7 +93,7 @@ namespace UI
             this.DSDBM_MPT_MULTIPLE_REGISTRATION.Location = new System.Drawing.Point(8, 70);
             this.DSDBM_MPT_MULTIPLE_REGISTRATION.Name = "DSDBM_MPT_MULTIPLE_REGISTRATION";
             this.DSDBM_MPT_MULTIPLE_REGISTRATION.NavigatorStream = 1;
-            this.DSDBM_MPT_MULTIPLE_REGISTRATION.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_MPT_MULTIPLE_REGISTRATION.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_MPT_NETWORK_SYNC_SEQUENCE_HEX
             // 
@@ -104,7 +104,7 @@ namespace UI
             this.DSDBM_MPT_NETWORK_SYNC_SEQUENCE_HEX.Name = "DSDBM_MPT_NETWORK_SYNC_SEQUENCE_HEX";
             this.DSDBM_MPT_NETWORK_SYNC_SEQUENCE_HEX.NavigatorStream = 1;
             this.DSDBM_MPT_NETWORK_SYNC_SEQUENCE_HEX.ReadOnly = false;
-            this.DSDBM_MPT_NETWORK_SYNC_SEQUENCE_HEX.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_MPT_NETWORK_SYNC_SEQUENCE_HEX.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_MPT_LA
             // 
@@ -115,7 +115,7 @@ namespace UI
             this.DSDBM_MPT_LA.Name = "DSDBM_MPT_LA";
             this.DSDBM_MPT_LA.NavigatorStream = 1;
             this.DSDBM_MPT_LA.ReadOnly = false;
-            this.DSDBM_MPT_LA.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_MPT_LA.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_MPT_LZ
             // 
@@ -126,7 +126,7 @@ namespace UI
             this.DSDBM_MPT_LZ.Name = "DSDBM_MPT_LZ";
             this.DSDBM_MPT_LZ.NavigatorStream = 1;
             this.DSDBM_MPT_LZ.ReadOnly = false;
-            this.DSDBM_MPT_LZ.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_MPT_LZ.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_MPT_VALUE_OF_INFO_IN_RQR
             // 
@@ -137,7 +137,7 @@ namespace UI
             this.DSDBM_MPT_VALUE_OF_INFO_IN_RQR.Name = "DSDBM_MPT_VALUE_OF_INFO_IN_RQR";
             this.DSDBM_MPT_VALUE_OF_INFO_IN_RQR.NavigatorStream = 1;
             this.DSDBM_MPT_VALUE_OF_INFO_IN_RQR.ReadOnly = false;
-            this.DSDBM_MPT_VALUE_OF_INFO_IN_RQR.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_MPT_VALUE_OF_INFO_IN_RQR.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_MPT_NPOFF
             // 
@@ -148,7 +148,7 @@ namespace UI
             this.DSDBM_MPT_NPOFF.Name = "DSDBM_MPT_NPOFF";
             this.DSDBM_MPT_NPOFF.NavigatorStream = 1;
             this.DSDBM_MPT_NPOFF.ReadOnly = false;
-            this.DSDBM_MPT_NPOFF.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_MPT_NPOFF.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_MPT_NPON
             // 
@@ -159,7 +159,7 @@ namespace UI
             this.DSDBM_MPT_NPON.Name = "DSDBM_MPT_NPON";
             this.DSDBM_MPT_NPON.NavigatorStream = 1;
             this.DSDBM_MPT_NPON.ReadOnly = false;
-            this.DSDBM_MPT_NPON.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_MPT_NPON.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_MPT_LSIL
             // 
@@ -170,7 +170,7 @@ namespace UI
             this.DSDBM_MPT_LSIL.Name = "DSDBM_MPT_LSIL";
             this.DSDBM_MPT_LSIL.NavigatorStream = 1;
             this.DSDBM_MPT_LSIL.ReadOnly = false;
-            this.DSDBM_MPT_LSIL.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_MPT_LSIL.Size = new System.Drawing.Size(390, 24);
             // 
             // fraNetworkIdentity
             // 

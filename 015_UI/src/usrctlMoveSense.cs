@@ -63,7 +63,7 @@ namespace UI
             this.DSDBM_ACCELEROMETER_X_DACVALUE.Name = "DSDBM_ACCELEROMETER_X_DACVALUE";
             this.DSDBM_ACCELEROMETER_X_DACVALUE.NavigatorStream = 0;
             this.DSDBM_ACCELEROMETER_X_DACVALUE.ReadOnly = true;
-            this.DSDBM_ACCELEROMETER_X_DACVALUE.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_ACCELEROMETER_X_DACVALUE.Size = new System.Drawing.Size(346, 24);
             // 
             // DSDBM_ACCELEROMETER_Y_DACVALUE
             // 
@@ -74,7 +74,7 @@ namespace UI
             this.DSDBM_ACCELEROMETER_Y_DACVALUE.Name = "DSDBM_ACCELEROMETER_Y_DACVALUE";
             this.DSDBM_ACCELEROMETER_Y_DACVALUE.NavigatorStream = 0;
             this.DSDBM_ACCELEROMETER_Y_DACVALUE.ReadOnly = true;
-            this.DSDBM_ACCELEROMETER_Y_DACVALUE.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_ACCELEROMETER_Y_DACVALUE.Size = new System.Drawing.Size(346, 24);
             // 
             // DSDBM_PA_TEMP_ADCVALUE
             // 
@@ -85,7 +85,7 @@ namespace UI
             this.DSDBM_PA_TEMP_ADCVALUE.Name = "DSDBM_PA_TEMP_ADCVALUE";
             this.DSDBM_PA_TEMP_ADCVALUE.NavigatorStream = 0;
             this.DSDBM_PA_TEMP_ADCVALUE.ReadOnly = true;
-            this.DSDBM_PA_TEMP_ADCVALUE.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_PA_TEMP_ADCVALUE.Size = new System.Drawing.Size(346, 24);
             // 
             // fraMoveSense
             // 
@@ -94,7 +94,7 @@ namespace UI
             this.fraMoveSense.Controls.Add(this.DSDBM_PA_TEMP_ADCVALUE);
             this.fraMoveSense.Location = new System.Drawing.Point(8, 6);
             this.fraMoveSense.Name = "fraMoveSense";
-            this.fraMoveSense.Size = new System.Drawing.Size(406, 100);
+            this.fraMoveSense.Size = new System.Drawing.Size(362, 102);
             this.fraMoveSense.TabStop = false;
             this.fraMoveSense.Text = "Move sense";
             // 
@@ -102,7 +102,7 @@ namespace UI
             // 
             this.CalibrateMoveSense.ID = "CalibrateMoveSense";
             this.CalibrateMoveSense.Caption = "Calibrate";
-            this.CalibrateMoveSense.Location = new System.Drawing.Point(422, 6);
+            this.CalibrateMoveSense.Location = new System.Drawing.Point(380, 6);
             this.CalibrateMoveSense.Name = "CalibrateMoveSense";
             this.CalibrateMoveSense.NavigatorStream = 0;
             this.CalibrateMoveSense.Size = new System.Drawing.Size(160, 28);
@@ -110,9 +110,9 @@ namespace UI
             // FldCalInstructions1
             // 
             this.FldCalInstructions1.ID = "MOVESENSE_INSTRUCTIONS";
-            this.FldCalInstructions1.Location = new System.Drawing.Point(422, 42);
+            this.FldCalInstructions1.Location = new System.Drawing.Point(380, 42);
             this.FldCalInstructions1.Name = "FldCalInstructions1";
-            this.FldCalInstructions1.Size = new System.Drawing.Size(420, 320);
+            this.FldCalInstructions1.Size = new System.Drawing.Size(515, 345);
             // 
             // usrctlMoveSense
             // 
@@ -121,7 +121,7 @@ namespace UI
             this.Controls.Add(this.FldCalInstructions1);
             this.AutoScroll = true;
             this.Name = "usrctlMoveSense";
-            this.Size = new System.Drawing.Size(848, 370);
+            this.Size = new System.Drawing.Size(900, 393);
             this.Controls.SetChildIndex(this.fraMoveSense, 0);
             this.Controls.SetChildIndex(this.CalibrateMoveSense, 0);
             this.Controls.SetChildIndex(this.FldCalInstructions1, 0);

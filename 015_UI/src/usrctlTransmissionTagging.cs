@@ -158,7 +158,7 @@ namespace UI
             this.DSDBM_TX_TAG_PROFILE_LABEL_VIRTUAL.Name = "DSDBM_TX_TAG_PROFILE_LABEL_VIRTUAL";
             this.DSDBM_TX_TAG_PROFILE_LABEL_VIRTUAL.NavigatorStream = 1;
             this.DSDBM_TX_TAG_PROFILE_LABEL_VIRTUAL.ReadOnly = false;
-            this.DSDBM_TX_TAG_PROFILE_LABEL_VIRTUAL.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_TX_TAG_PROFILE_LABEL_VIRTUAL.Size = new System.Drawing.Size(390, 24);
             // 
             // fraProfile
             // 
@@ -177,7 +177,7 @@ namespace UI
             this.DSDBM_TX_TAG_VOICE_OPERATING_MODE_TAG.Location = new System.Drawing.Point(8, 18);
             this.DSDBM_TX_TAG_VOICE_OPERATING_MODE_TAG.Name = "DSDBM_TX_TAG_VOICE_OPERATING_MODE_TAG";
             this.DSDBM_TX_TAG_VOICE_OPERATING_MODE_TAG.NavigatorStream = 1;
-            this.DSDBM_TX_TAG_VOICE_OPERATING_MODE_TAG.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_TX_TAG_VOICE_OPERATING_MODE_TAG.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_TX_TAG_VOICE_DIAGNOSTICS_TAG
             // 
@@ -187,7 +187,7 @@ namespace UI
             this.DSDBM_TX_TAG_VOICE_DIAGNOSTICS_TAG.Location = new System.Drawing.Point(8, 44);
             this.DSDBM_TX_TAG_VOICE_DIAGNOSTICS_TAG.Name = "DSDBM_TX_TAG_VOICE_DIAGNOSTICS_TAG";
             this.DSDBM_TX_TAG_VOICE_DIAGNOSTICS_TAG.NavigatorStream = 1;
-            this.DSDBM_TX_TAG_VOICE_DIAGNOSTICS_TAG.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_TX_TAG_VOICE_DIAGNOSTICS_TAG.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_TX_TAG_VOICE_AVL_TAG
             // 
@@ -197,7 +197,7 @@ namespace UI
             this.DSDBM_TX_TAG_VOICE_AVL_TAG.Location = new System.Drawing.Point(8, 70);
             this.DSDBM_TX_TAG_VOICE_AVL_TAG.Name = "DSDBM_TX_TAG_VOICE_AVL_TAG";
             this.DSDBM_TX_TAG_VOICE_AVL_TAG.NavigatorStream = 1;
-            this.DSDBM_TX_TAG_VOICE_AVL_TAG.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_TX_TAG_VOICE_AVL_TAG.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_TX_TAG_VOICE_DATA_ACQUISITION_TAG
             // 
@@ -207,7 +207,7 @@ namespace UI
             this.DSDBM_TX_TAG_VOICE_DATA_ACQUISITION_TAG.Location = new System.Drawing.Point(8, 96);
             this.DSDBM_TX_TAG_VOICE_DATA_ACQUISITION_TAG.Name = "DSDBM_TX_TAG_VOICE_DATA_ACQUISITION_TAG";
             this.DSDBM_TX_TAG_VOICE_DATA_ACQUISITION_TAG.NavigatorStream = 1;
-            this.DSDBM_TX_TAG_VOICE_DATA_ACQUISITION_TAG.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_TX_TAG_VOICE_DATA_ACQUISITION_TAG.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_TX_TAG_VOICE_OPERATIONAL_DATA_TAG
             // 
@@ -217,7 +217,7 @@ namespace UI
             this.DSDBM_TX_TAG_VOICE_OPERATIONAL_DATA_TAG.Location = new System.Drawing.Point(8, 122);
             this.DSDBM_TX_TAG_VOICE_OPERATIONAL_DATA_TAG.Name = "DSDBM_TX_TAG_VOICE_OPERATIONAL_DATA_TAG";
             this.DSDBM_TX_TAG_VOICE_OPERATIONAL_DATA_TAG.NavigatorStream = 1;
-            this.DSDBM_TX_TAG_VOICE_OPERATIONAL_DATA_TAG.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_TX_TAG_VOICE_OPERATIONAL_DATA_TAG.Size = new System.Drawing.Size(390, 24);
             // 
             // fraVoice
             // 
@@ -240,7 +240,7 @@ namespace UI
             this.DSDBM_TX_TAG_STARTUP_MESSAGE_OPERATING_MODE_TAG.Location = new System.Drawing.Point(8, 18);
             this.DSDBM_TX_TAG_STARTUP_MESSAGE_OPERATING_MODE_TAG.Name = "DSDBM_TX_TAG_STARTUP_MESSAGE_OPERATING_MODE_TAG";
             this.DSDBM_TX_TAG_STARTUP_MESSAGE_OPERATING_MODE_TAG.NavigatorStream = 1;
-            this.DSDBM_TX_TAG_STARTUP_MESSAGE_OPERATING_MODE_TAG.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_TX_TAG_STARTUP_MESSAGE_OPERATING_MODE_TAG.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_TX_TAG_STARTUP_MESSAGE_DIAGNOSTICS_TAG
             // 
@@ -250,7 +250,7 @@ namespace UI
             this.DSDBM_TX_TAG_STARTUP_MESSAGE_DIAGNOSTICS_TAG.Location = new System.Drawing.Point(8, 44);
             this.DSDBM_TX_TAG_STARTUP_MESSAGE_DIAGNOSTICS_TAG.Name = "DSDBM_TX_TAG_STARTUP_MESSAGE_DIAGNOSTICS_TAG";
             this.DSDBM_TX_TAG_STARTUP_MESSAGE_DIAGNOSTICS_TAG.NavigatorStream = 1;
-            this.DSDBM_TX_TAG_STARTUP_MESSAGE_DIAGNOSTICS_TAG.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_TX_TAG_STARTUP_MESSAGE_DIAGNOSTICS_TAG.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_TX_TAG_STARTUP_MESSAGE_AVL_TAG
             // 
@@ -260,7 +260,7 @@ namespace UI
             this.DSDBM_TX_TAG_STARTUP_MESSAGE_AVL_TAG.Location = new System.Drawing.Point(8, 70);
             this.DSDBM_TX_TAG_STARTUP_MESSAGE_AVL_TAG.Name = "DSDBM_TX_TAG_STARTUP_MESSAGE_AVL_TAG";
             this.DSDBM_TX_TAG_STARTUP_MESSAGE_AVL_TAG.NavigatorStream = 1;
-            this.DSDBM_TX_TAG_STARTUP_MESSAGE_AVL_TAG.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_TX_TAG_STARTUP_MESSAGE_AVL_TAG.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_TX_TAG_STARTUP_MESSAGE_DATA_ACQUISITION_TAG
             // 
@@ -270,7 +270,7 @@ namespace UI
             this.DSDBM_TX_TAG_STARTUP_MESSAGE_DATA_ACQUISITION_TAG.Location = new System.Drawing.Point(8, 96);
             this.DSDBM_TX_TAG_STARTUP_MESSAGE_DATA_ACQUISITION_TAG.Name = "DSDBM_TX_TAG_STARTUP_MESSAGE_DATA_ACQUISITION_TAG";
             this.DSDBM_TX_TAG_STARTUP_MESSAGE_DATA_ACQUISITION_TAG.NavigatorStream = 1;
-            this.DSDBM_TX_TAG_STARTUP_MESSAGE_DATA_ACQUISITION_TAG.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_TX_TAG_STARTUP_MESSAGE_DATA_ACQUISITION_TAG.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_TX_TAG_STARTUP_MESSAGE_OPERATIONAL_DATA_TAG
             // 
@@ -280,7 +280,7 @@ namespace UI
             this.DSDBM_TX_TAG_STARTUP_MESSAGE_OPERATIONAL_DATA_TAG.Location = new System.Drawing.Point(8, 122);
             this.DSDBM_TX_TAG_STARTUP_MESSAGE_OPERATIONAL_DATA_TAG.Name = "DSDBM_TX_TAG_STARTUP_MESSAGE_OPERATIONAL_DATA_TAG";
             this.DSDBM_TX_TAG_STARTUP_MESSAGE_OPERATIONAL_DATA_TAG.NavigatorStream = 1;
-            this.DSDBM_TX_TAG_STARTUP_MESSAGE_OPERATIONAL_DATA_TAG.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_TX_TAG_STARTUP_MESSAGE_OPERATIONAL_DATA_TAG.Size = new System.Drawing.Size(390, 24);
             // 
             // fraStartupMessage
             // 
@@ -303,7 +303,7 @@ namespace UI
             this.DSDBM_TX_TAG_FIXED_TEXT_MESSAGE_OPERATING_MODE_TAG.Location = new System.Drawing.Point(8, 18);
             this.DSDBM_TX_TAG_FIXED_TEXT_MESSAGE_OPERATING_MODE_TAG.Name = "DSDBM_TX_TAG_FIXED_TEXT_MESSAGE_OPERATING_MODE_TAG";
             this.DSDBM_TX_TAG_FIXED_TEXT_MESSAGE_OPERATING_MODE_TAG.NavigatorStream = 1;
-            this.DSDBM_TX_TAG_FIXED_TEXT_MESSAGE_OPERATING_MODE_TAG.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_TX_TAG_FIXED_TEXT_MESSAGE_OPERATING_MODE_TAG.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_TX_TAG_FIXED_TEXT_MESSAGE_DIAGNOSTICS_TAG
             // 
@@ -313,7 +313,7 @@ namespace UI
             this.DSDBM_TX_TAG_FIXED_TEXT_MESSAGE_DIAGNOSTICS_TAG.Location = new System.Drawing.Point(8, 44);
             this.DSDBM_TX_TAG_FIXED_TEXT_MESSAGE_DIAGNOSTICS_TAG.Name = "DSDBM_TX_TAG_FIXED_TEXT_MESSAGE_DIAGNOSTICS_TAG";
             this.DSDBM_TX_TAG_FIXED_TEXT_MESSAGE_DIAGNOSTICS_TAG.NavigatorStream = 1;
-            this.DSDBM_TX_TAG_FIXED_TEXT_MESSAGE_DIAGNOSTICS_TAG.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_TX_TAG_FIXED_TEXT_MESSAGE_DIAGNOSTICS_TAG.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_TX_TAG_FIXED_TEXT_MESSAGE_AVL_TAG
             // 
@@ -323,7 +323,7 @@ namespace UI
             this.DSDBM_TX_TAG_FIXED_TEXT_MESSAGE_AVL_TAG.Location = new System.Drawing.Point(8, 70);
             this.DSDBM_TX_TAG_FIXED_TEXT_MESSAGE_AVL_TAG.Name = "DSDBM_TX_TAG_FIXED_TEXT_MESSAGE_AVL_TAG";
             this.DSDBM_TX_TAG_FIXED_TEXT_MESSAGE_AVL_TAG.NavigatorStream = 1;
-            this.DSDBM_TX_TAG_FIXED_TEXT_MESSAGE_AVL_TAG.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_TX_TAG_FIXED_TEXT_MESSAGE_AVL_TAG.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_TX_TAG_FIXED_TEXT_MESSAGE_DATA_ACQUISITION_TAG
             // 
@@ -333,7 +333,7 @@ namespace UI
             this.DSDBM_TX_TAG_FIXED_TEXT_MESSAGE_DATA_ACQUISITION_TAG.Location = new System.Drawing.Point(8, 96);
             this.DSDBM_TX_TAG_FIXED_TEXT_MESSAGE_DATA_ACQUISITION_TAG.Name = "DSDBM_TX_TAG_FIXED_TEXT_MESSAGE_DATA_ACQUISITION_TAG";
             this.DSDBM_TX_TAG_FIXED_TEXT_MESSAGE_DATA_ACQUISITION_TAG.NavigatorStream = 1;
-            this.DSDBM_TX_TAG_FIXED_TEXT_MESSAGE_DATA_ACQUISITION_TAG.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_TX_TAG_FIXED_TEXT_MESSAGE_DATA_ACQUISITION_TAG.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_TX_TAG_FIXED_TEXT_MESSAGE_OPERATIONAL_DATA_TAG
             // 
@@ -343,7 +343,7 @@ namespace UI
             this.DSDBM_TX_TAG_FIXED_TEXT_MESSAGE_OPERATIONAL_DATA_TAG.Location = new System.Drawing.Point(8, 122);
             this.DSDBM_TX_TAG_FIXED_TEXT_MESSAGE_OPERATIONAL_DATA_TAG.Name = "DSDBM_TX_TAG_FIXED_TEXT_MESSAGE_OPERATIONAL_DATA_TAG";
             this.DSDBM_TX_TAG_FIXED_TEXT_MESSAGE_OPERATIONAL_DATA_TAG.NavigatorStream = 1;
-            this.DSDBM_TX_TAG_FIXED_TEXT_MESSAGE_OPERATIONAL_DATA_TAG.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_TX_TAG_FIXED_TEXT_MESSAGE_OPERATIONAL_DATA_TAG.Size = new System.Drawing.Size(390, 24);
             // 
             // fraFixedTextMessage
             // 
@@ -366,7 +366,7 @@ namespace UI
             this.DSDBM_TX_TAG_EXTERNAL_MESSAGE_OPERATING_MODE_TAG.Location = new System.Drawing.Point(8, 18);
             this.DSDBM_TX_TAG_EXTERNAL_MESSAGE_OPERATING_MODE_TAG.Name = "DSDBM_TX_TAG_EXTERNAL_MESSAGE_OPERATING_MODE_TAG";
             this.DSDBM_TX_TAG_EXTERNAL_MESSAGE_OPERATING_MODE_TAG.NavigatorStream = 1;
-            this.DSDBM_TX_TAG_EXTERNAL_MESSAGE_OPERATING_MODE_TAG.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_TX_TAG_EXTERNAL_MESSAGE_OPERATING_MODE_TAG.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_TX_TAG_EXTERNAL_MESSAGE_DIAGNOSTICS_TAG
             // 
@@ -376,7 +376,7 @@ namespace UI
             this.DSDBM_TX_TAG_EXTERNAL_MESSAGE_DIAGNOSTICS_TAG.Location = new System.Drawing.Point(8, 44);
             this.DSDBM_TX_TAG_EXTERNAL_MESSAGE_DIAGNOSTICS_TAG.Name = "DSDBM_TX_TAG_EXTERNAL_MESSAGE_DIAGNOSTICS_TAG";
             this.DSDBM_TX_TAG_EXTERNAL_MESSAGE_DIAGNOSTICS_TAG.NavigatorStream = 1;
-            this.DSDBM_TX_TAG_EXTERNAL_MESSAGE_DIAGNOSTICS_TAG.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_TX_TAG_EXTERNAL_MESSAGE_DIAGNOSTICS_TAG.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_TX_TAG_EXTERNAL_MESSAGE_AVL_TAG
             // 
@@ -386,7 +386,7 @@ namespace UI
             this.DSDBM_TX_TAG_EXTERNAL_MESSAGE_AVL_TAG.Location = new System.Drawing.Point(8, 70);
             this.DSDBM_TX_TAG_EXTERNAL_MESSAGE_AVL_TAG.Name = "DSDBM_TX_TAG_EXTERNAL_MESSAGE_AVL_TAG";
             this.DSDBM_TX_TAG_EXTERNAL_MESSAGE_AVL_TAG.NavigatorStream = 1;
-            this.DSDBM_TX_TAG_EXTERNAL_MESSAGE_AVL_TAG.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_TX_TAG_EXTERNAL_MESSAGE_AVL_TAG.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_TX_TAG_EXTERNAL_MESSAGE_DATA_ACQUISITION_TAG
             // 
@@ -396,7 +396,7 @@ namespace UI
             this.DSDBM_TX_TAG_EXTERNAL_MESSAGE_DATA_ACQUISITION_TAG.Location = new System.Drawing.Point(8, 96);
             this.DSDBM_TX_TAG_EXTERNAL_MESSAGE_DATA_ACQUISITION_TAG.Name = "DSDBM_TX_TAG_EXTERNAL_MESSAGE_DATA_ACQUISITION_TAG";
             this.DSDBM_TX_TAG_EXTERNAL_MESSAGE_DATA_ACQUISITION_TAG.NavigatorStream = 1;
-            this.DSDBM_TX_TAG_EXTERNAL_MESSAGE_DATA_ACQUISITION_TAG.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_TX_TAG_EXTERNAL_MESSAGE_DATA_ACQUISITION_TAG.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_TX_TAG_EXTERNAL_MESSAGE_OPERATIONAL_DATA_TAG
             // 
@@ -406,7 +406,7 @@ namespace UI
             this.DSDBM_TX_TAG_EXTERNAL_MESSAGE_OPERATIONAL_DATA_TAG.Location = new System.Drawing.Point(8, 122);
             this.DSDBM_TX_TAG_EXTERNAL_MESSAGE_OPERATIONAL_DATA_TAG.Name = "DSDBM_TX_TAG_EXTERNAL_MESSAGE_OPERATIONAL_DATA_TAG";
             this.DSDBM_TX_TAG_EXTERNAL_MESSAGE_OPERATIONAL_DATA_TAG.NavigatorStream = 1;
-            this.DSDBM_TX_TAG_EXTERNAL_MESSAGE_OPERATIONAL_DATA_TAG.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_TX_TAG_EXTERNAL_MESSAGE_OPERATIONAL_DATA_TAG.Size = new System.Drawing.Size(390, 24);
             // 
             // fraExternalMessage
             // 
@@ -429,7 +429,7 @@ namespace UI
             this.DSDBM_TX_TAG_DATA_ACQUISITION_MESSAGE_OPERATING_MODE_TAG.Location = new System.Drawing.Point(8, 18);
             this.DSDBM_TX_TAG_DATA_ACQUISITION_MESSAGE_OPERATING_MODE_TAG.Name = "DSDBM_TX_TAG_DATA_ACQUISITION_MESSAGE_OPERATING_MODE_TAG";
             this.DSDBM_TX_TAG_DATA_ACQUISITION_MESSAGE_OPERATING_MODE_TAG.NavigatorStream = 1;
-            this.DSDBM_TX_TAG_DATA_ACQUISITION_MESSAGE_OPERATING_MODE_TAG.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_TX_TAG_DATA_ACQUISITION_MESSAGE_OPERATING_MODE_TAG.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_TX_TAG_DATA_ACQUISITION_MESSAGE_DIAGNOSTICS_TAG
             // 
@@ -439,7 +439,7 @@ namespace UI
             this.DSDBM_TX_TAG_DATA_ACQUISITION_MESSAGE_DIAGNOSTICS_TAG.Location = new System.Drawing.Point(8, 44);
             this.DSDBM_TX_TAG_DATA_ACQUISITION_MESSAGE_DIAGNOSTICS_TAG.Name = "DSDBM_TX_TAG_DATA_ACQUISITION_MESSAGE_DIAGNOSTICS_TAG";
             this.DSDBM_TX_TAG_DATA_ACQUISITION_MESSAGE_DIAGNOSTICS_TAG.NavigatorStream = 1;
-            this.DSDBM_TX_TAG_DATA_ACQUISITION_MESSAGE_DIAGNOSTICS_TAG.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_TX_TAG_DATA_ACQUISITION_MESSAGE_DIAGNOSTICS_TAG.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_TX_TAG_DATA_ACQUISITION_MESSAGE_AVL_TAG
             // 
@@ -449,7 +449,7 @@ namespace UI
             this.DSDBM_TX_TAG_DATA_ACQUISITION_MESSAGE_AVL_TAG.Location = new System.Drawing.Point(8, 70);
             this.DSDBM_TX_TAG_DATA_ACQUISITION_MESSAGE_AVL_TAG.Name = "DSDBM_TX_TAG_DATA_ACQUISITION_MESSAGE_AVL_TAG";
             this.DSDBM_TX_TAG_DATA_ACQUISITION_MESSAGE_AVL_TAG.NavigatorStream = 1;
-            this.DSDBM_TX_TAG_DATA_ACQUISITION_MESSAGE_AVL_TAG.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_TX_TAG_DATA_ACQUISITION_MESSAGE_AVL_TAG.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_TX_TAG_DATA_ACQUISITION_MESSAGE_DATA_ACQUISITION_TAG
             // 
@@ -459,7 +459,7 @@ namespace UI
             this.DSDBM_TX_TAG_DATA_ACQUISITION_MESSAGE_DATA_ACQUISITION_TAG.Location = new System.Drawing.Point(8, 96);
             this.DSDBM_TX_TAG_DATA_ACQUISITION_MESSAGE_DATA_ACQUISITION_TAG.Name = "DSDBM_TX_TAG_DATA_ACQUISITION_MESSAGE_DATA_ACQUISITION_TAG";
             this.DSDBM_TX_TAG_DATA_ACQUISITION_MESSAGE_DATA_ACQUISITION_TAG.NavigatorStream = 1;
-            this.DSDBM_TX_TAG_DATA_ACQUISITION_MESSAGE_DATA_ACQUISITION_TAG.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_TX_TAG_DATA_ACQUISITION_MESSAGE_DATA_ACQUISITION_TAG.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_TX_TAG_DATA_ACQUISITION_MESSAGE_OPERATIONAL_DATA_TAG
             // 
@@ -469,7 +469,7 @@ namespace UI
             this.DSDBM_TX_TAG_DATA_ACQUISITION_MESSAGE_OPERATIONAL_DATA_TAG.Location = new System.Drawing.Point(8, 122);
             this.DSDBM_TX_TAG_DATA_ACQUISITION_MESSAGE_OPERATIONAL_DATA_TAG.Name = "DSDBM_TX_TAG_DATA_ACQUISITION_MESSAGE_OPERATIONAL_DATA_TAG";
             this.DSDBM_TX_TAG_DATA_ACQUISITION_MESSAGE_OPERATIONAL_DATA_TAG.NavigatorStream = 1;
-            this.DSDBM_TX_TAG_DATA_ACQUISITION_MESSAGE_OPERATIONAL_DATA_TAG.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_TX_TAG_DATA_ACQUISITION_MESSAGE_OPERATIONAL_DATA_TAG.Size = new System.Drawing.Size(390, 24);
             // 
             // fraDataAcquisitionMessage
             // 
@@ -492,7 +492,7 @@ namespace UI
             this.DSDBM_TX_TAG_AVL_MESSAGE_OPERATING_MODE_TAG.Location = new System.Drawing.Point(8, 18);
             this.DSDBM_TX_TAG_AVL_MESSAGE_OPERATING_MODE_TAG.Name = "DSDBM_TX_TAG_AVL_MESSAGE_OPERATING_MODE_TAG";
             this.DSDBM_TX_TAG_AVL_MESSAGE_OPERATING_MODE_TAG.NavigatorStream = 1;
-            this.DSDBM_TX_TAG_AVL_MESSAGE_OPERATING_MODE_TAG.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_TX_TAG_AVL_MESSAGE_OPERATING_MODE_TAG.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_TX_TAG_AVL_MESSAGE_DIAGNOSTICS_TAG
             // 
@@ -502,7 +502,7 @@ namespace UI
             this.DSDBM_TX_TAG_AVL_MESSAGE_DIAGNOSTICS_TAG.Location = new System.Drawing.Point(8, 44);
             this.DSDBM_TX_TAG_AVL_MESSAGE_DIAGNOSTICS_TAG.Name = "DSDBM_TX_TAG_AVL_MESSAGE_DIAGNOSTICS_TAG";
             this.DSDBM_TX_TAG_AVL_MESSAGE_DIAGNOSTICS_TAG.NavigatorStream = 1;
-            this.DSDBM_TX_TAG_AVL_MESSAGE_DIAGNOSTICS_TAG.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_TX_TAG_AVL_MESSAGE_DIAGNOSTICS_TAG.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_TX_TAG_AVL_MESSAGE_AVL_TAG
             // 
@@ -512,7 +512,7 @@ namespace UI
             this.DSDBM_TX_TAG_AVL_MESSAGE_AVL_TAG.Location = new System.Drawing.Point(8, 70);
             this.DSDBM_TX_TAG_AVL_MESSAGE_AVL_TAG.Name = "DSDBM_TX_TAG_AVL_MESSAGE_AVL_TAG";
             this.DSDBM_TX_TAG_AVL_MESSAGE_AVL_TAG.NavigatorStream = 1;
-            this.DSDBM_TX_TAG_AVL_MESSAGE_AVL_TAG.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_TX_TAG_AVL_MESSAGE_AVL_TAG.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_TX_TAG_AVL_MESSAGE_DATA_ACQUISITION_TAG
             // 
@@ -522,7 +522,7 @@ namespace UI
             this.DSDBM_TX_TAG_AVL_MESSAGE_DATA_ACQUISITION_TAG.Location = new System.Drawing.Point(8, 96);
             this.DSDBM_TX_TAG_AVL_MESSAGE_DATA_ACQUISITION_TAG.Name = "DSDBM_TX_TAG_AVL_MESSAGE_DATA_ACQUISITION_TAG";
             this.DSDBM_TX_TAG_AVL_MESSAGE_DATA_ACQUISITION_TAG.NavigatorStream = 1;
-            this.DSDBM_TX_TAG_AVL_MESSAGE_DATA_ACQUISITION_TAG.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_TX_TAG_AVL_MESSAGE_DATA_ACQUISITION_TAG.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_TX_TAG_AVL_MESSAGE_OPERATIONAL_DATA_TAG
             // 
@@ -532,7 +532,7 @@ namespace UI
             this.DSDBM_TX_TAG_AVL_MESSAGE_OPERATIONAL_DATA_TAG.Location = new System.Drawing.Point(8, 122);
             this.DSDBM_TX_TAG_AVL_MESSAGE_OPERATIONAL_DATA_TAG.Name = "DSDBM_TX_TAG_AVL_MESSAGE_OPERATIONAL_DATA_TAG";
             this.DSDBM_TX_TAG_AVL_MESSAGE_OPERATIONAL_DATA_TAG.NavigatorStream = 1;
-            this.DSDBM_TX_TAG_AVL_MESSAGE_OPERATIONAL_DATA_TAG.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_TX_TAG_AVL_MESSAGE_OPERATIONAL_DATA_TAG.Size = new System.Drawing.Size(390, 24);
             // 
             // fraAvlMessage
             // 

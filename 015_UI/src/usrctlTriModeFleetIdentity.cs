@@ -82,7 +82,7 @@ namespace UI
             this.DSDBM_MPT_DIALLING_SCHEME.Location = new System.Drawing.Point(8, 18);
             this.DSDBM_MPT_DIALLING_SCHEME.Name = "DSDBM_MPT_DIALLING_SCHEME";
             this.DSDBM_MPT_DIALLING_SCHEME.NavigatorStream = 1;
-            this.DSDBM_MPT_DIALLING_SCHEME.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_MPT_DIALLING_SCHEME.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_MPT_ANN_NUMBERING_MODEL
             // 
@@ -92,7 +92,7 @@ namespace UI
             this.DSDBM_MPT_ANN_NUMBERING_MODEL.Location = new System.Drawing.Point(8, 44);
             this.DSDBM_MPT_ANN_NUMBERING_MODEL.Name = "DSDBM_MPT_ANN_NUMBERING_MODEL";
             this.DSDBM_MPT_ANN_NUMBERING_MODEL.NavigatorStream = 1;
-            this.DSDBM_MPT_ANN_NUMBERING_MODEL.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_MPT_ANN_NUMBERING_MODEL.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_MPT_ANN_FPP
             // 
@@ -103,7 +103,7 @@ namespace UI
             this.DSDBM_MPT_ANN_FPP.Name = "DSDBM_MPT_ANN_FPP";
             this.DSDBM_MPT_ANN_FPP.NavigatorStream = 1;
             this.DSDBM_MPT_ANN_FPP.ReadOnly = false;
-            this.DSDBM_MPT_ANN_FPP.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_MPT_ANN_FPP.Size = new System.Drawing.Size(390, 24);
             // 
             // DSDBM_MPT_ANN_MEP
             // 
@@ -114,7 +114,7 @@ namespace UI
             this.DSDBM_MPT_ANN_MEP.Name = "DSDBM_MPT_ANN_MEP";
             this.DSDBM_MPT_ANN_MEP.NavigatorStream = 1;
             this.DSDBM_MPT_ANN_MEP.ReadOnly = false;
-            this.DSDBM_MPT_ANN_MEP.Size = new System.Drawing.Size(390, 22);
+            this.DSDBM_MPT_ANN_MEP.Size = new System.Drawing.Size(390, 24);
             // 
             // fraFleetIdentity
             // 

@@ -109,7 +109,7 @@ namespace UI
             this.T99TableFormat_t9k.Location = new System.Drawing.Point(8, 18);
             this.T99TableFormat_t9k.Name = "T99TableFormat_t9k";
             this.T99TableFormat_t9k.NavigatorStream = 1;
-            this.T99TableFormat_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99TableFormat_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99Custom_t9k
             // 
@@ -119,7 +119,7 @@ namespace UI
             this.T99Custom_t9k.Location = new System.Drawing.Point(8, 44);
             this.T99Custom_t9k.Name = "T99Custom_t9k";
             this.T99Custom_t9k.NavigatorStream = 1;
-            this.T99Custom_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99Custom_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99NetworkID_t9k
             // 
@@ -130,7 +130,7 @@ namespace UI
             this.T99NetworkID_t9k.Name = "T99NetworkID_t9k";
             this.T99NetworkID_t9k.NavigatorStream = 1;
             this.T99NetworkID_t9k.ReadOnly = false;
-            this.T99NetworkID_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99NetworkID_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // fraType99
             // 
@@ -152,7 +152,7 @@ namespace UI
             this.T99ToneA_t9k.Name = "T99ToneA_t9k";
             this.T99ToneA_t9k.NavigatorStream = 1;
             this.T99ToneA_t9k.ReadOnly = false;
-            this.T99ToneA_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99ToneA_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99ToneB_t9k
             // 
@@ -163,7 +163,7 @@ namespace UI
             this.T99ToneB_t9k.Name = "T99ToneB_t9k";
             this.T99ToneB_t9k.NavigatorStream = 1;
             this.T99ToneB_t9k.ReadOnly = false;
-            this.T99ToneB_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99ToneB_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99ToneC_t9k
             // 
@@ -174,7 +174,7 @@ namespace UI
             this.T99ToneC_t9k.Name = "T99ToneC_t9k";
             this.T99ToneC_t9k.NavigatorStream = 1;
             this.T99ToneC_t9k.ReadOnly = false;
-            this.T99ToneC_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99ToneC_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99ToneD_t9k
             // 
@@ -185,7 +185,7 @@ namespace UI
             this.T99ToneD_t9k.Name = "T99ToneD_t9k";
             this.T99ToneD_t9k.NavigatorStream = 1;
             this.T99ToneD_t9k.ReadOnly = false;
-            this.T99ToneD_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99ToneD_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99CustomToneA_t9k
             // 
@@ -196,7 +196,7 @@ namespace UI
             this.T99CustomToneA_t9k.Name = "T99CustomToneA_t9k";
             this.T99CustomToneA_t9k.NavigatorStream = 1;
             this.T99CustomToneA_t9k.ReadOnly = false;
-            this.T99CustomToneA_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99CustomToneA_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99CustomToneB_t9k
             // 
@@ -207,7 +207,7 @@ namespace UI
             this.T99CustomToneB_t9k.Name = "T99CustomToneB_t9k";
             this.T99CustomToneB_t9k.NavigatorStream = 1;
             this.T99CustomToneB_t9k.ReadOnly = false;
-            this.T99CustomToneB_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99CustomToneB_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99CustomToneC_t9k
             // 
@@ -218,7 +218,7 @@ namespace UI
             this.T99CustomToneC_t9k.Name = "T99CustomToneC_t9k";
             this.T99CustomToneC_t9k.NavigatorStream = 1;
             this.T99CustomToneC_t9k.ReadOnly = false;
-            this.T99CustomToneC_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99CustomToneC_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99CustomToneD_t9k
             // 
@@ -229,7 +229,7 @@ namespace UI
             this.T99CustomToneD_t9k.Name = "T99CustomToneD_t9k";
             this.T99CustomToneD_t9k.NavigatorStream = 1;
             this.T99CustomToneD_t9k.ReadOnly = false;
-            this.T99CustomToneD_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99CustomToneD_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // fraTones
             // 
@@ -256,7 +256,7 @@ namespace UI
             this.T99MinFirstTonePeriod_t9k.Name = "T99MinFirstTonePeriod_t9k";
             this.T99MinFirstTonePeriod_t9k.NavigatorStream = 1;
             this.T99MinFirstTonePeriod_t9k.ReadOnly = false;
-            this.T99MinFirstTonePeriod_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99MinFirstTonePeriod_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99MinSecondTonePeriod_t9k
             // 
@@ -267,7 +267,7 @@ namespace UI
             this.T99MinSecondTonePeriod_t9k.Name = "T99MinSecondTonePeriod_t9k";
             this.T99MinSecondTonePeriod_t9k.NavigatorStream = 1;
             this.T99MinSecondTonePeriod_t9k.ReadOnly = false;
-            this.T99MinSecondTonePeriod_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99MinSecondTonePeriod_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99MinGapPeriod_t9k
             // 
@@ -278,7 +278,7 @@ namespace UI
             this.T99MinGapPeriod_t9k.Name = "T99MinGapPeriod_t9k";
             this.T99MinGapPeriod_t9k.NavigatorStream = 1;
             this.T99MinGapPeriod_t9k.ReadOnly = false;
-            this.T99MinGapPeriod_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99MinGapPeriod_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99MinAllCallTonePeriod_t9k
             // 
@@ -289,7 +289,7 @@ namespace UI
             this.T99MinAllCallTonePeriod_t9k.Name = "T99MinAllCallTonePeriod_t9k";
             this.T99MinAllCallTonePeriod_t9k.NavigatorStream = 1;
             this.T99MinAllCallTonePeriod_t9k.ReadOnly = false;
-            this.T99MinAllCallTonePeriod_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99MinAllCallTonePeriod_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99MaxFirstTonePeriod_t9k
             // 
@@ -300,7 +300,7 @@ namespace UI
             this.T99MaxFirstTonePeriod_t9k.Name = "T99MaxFirstTonePeriod_t9k";
             this.T99MaxFirstTonePeriod_t9k.NavigatorStream = 1;
             this.T99MaxFirstTonePeriod_t9k.ReadOnly = false;
-            this.T99MaxFirstTonePeriod_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99MaxFirstTonePeriod_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99MaxSecondTonePeriod_t9k
             // 
@@ -311,7 +311,7 @@ namespace UI
             this.T99MaxSecondTonePeriod_t9k.Name = "T99MaxSecondTonePeriod_t9k";
             this.T99MaxSecondTonePeriod_t9k.NavigatorStream = 1;
             this.T99MaxSecondTonePeriod_t9k.ReadOnly = false;
-            this.T99MaxSecondTonePeriod_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99MaxSecondTonePeriod_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99MaxGapPeriod_t9k
             // 
@@ -322,7 +322,7 @@ namespace UI
             this.T99MaxGapPeriod_t9k.Name = "T99MaxGapPeriod_t9k";
             this.T99MaxGapPeriod_t9k.NavigatorStream = 1;
             this.T99MaxGapPeriod_t9k.ReadOnly = false;
-            this.T99MaxGapPeriod_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99MaxGapPeriod_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // T99MaxAllCallTonePeriod_t9k
             // 
@@ -333,7 +333,7 @@ namespace UI
             this.T99MaxAllCallTonePeriod_t9k.Name = "T99MaxAllCallTonePeriod_t9k";
             this.T99MaxAllCallTonePeriod_t9k.NavigatorStream = 1;
             this.T99MaxAllCallTonePeriod_t9k.ReadOnly = false;
-            this.T99MaxAllCallTonePeriod_t9k.Size = new System.Drawing.Size(390, 22);
+            this.T99MaxAllCallTonePeriod_t9k.Size = new System.Drawing.Size(390, 24);
             // 
             // fraPeriods
             // 

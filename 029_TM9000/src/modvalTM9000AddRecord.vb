@@ -8,9 +8,9 @@ Friend Module modvalTM9000AddRecord
     ''' </summary>
     Public Function AddRecord(ByVal lngItemNr As Integer, ByVal lngRecordCount As Integer, ByVal objTier As Types.Itier, ByVal delegateTier As Types.Itier) As Boolean
         Select Case lngItemNr
-            Case dsdbm_items_main.DSDBM_SCAN_GROUP, dsdbm_items_main.dsdbm_config_zones
-                ' Scan groups and zones share one validator, so the item number is passed on to
-                ' say which of the two is being checked.
+            Case dsdbm_items_main.DSDBM_SCAN_GROUP, dsdbm_items_main.dsdbm_temp_group_member_rec
+                ' Scan groups and their members share one validator, so the item number is passed
+                ' on to say which of the two is being checked.
                 Return gobjLocalTier.ScanGroups.OnValidateAddScanGroupRecord(CType(lngItemNr, dsdbm_items_main), objTier)
 
             Case dsdbm_items_main.dsdbm_ITEM_MESSAGE_LIST

@@ -151,12 +151,16 @@ Partial Public Class clsTransformer
         RaiseEvent UpdateNavigator(Me, New UIFieldEventArgs(String.Empty, gridId, 0, Nothing))
     End Sub
 
+    ''' <summary>
+    ''' A tier's own add or delete of a grid's record (a new zone's first channel): made as the
+    ''' user's Add and Delete make it, and the grids hear of it.
+    ''' </summary>
     Private Sub AddRecord(uiid As String, gridId As String, Optional recordNumber As Integer = 0) Implements ITransMessage.AddRecord
-        RaiseEvent RecordAdded(Me, New UIFieldEventArgs(uiid, gridId, recordNumber, Nothing))
+        AddRecordByUIID(uiid, gridId, recordNumber)
     End Sub
 
     Private Sub DeleteRecord(uiid As String, gridId As String, recordNumber As Integer) Implements ITransMessage.DeleteRecord
-        RaiseEvent RecordDeleted(Me, New UIFieldEventArgs(uiid, gridId, recordNumber, Nothing))
+        DeleteRecordsByUIID(uiid, gridId, {recordNumber})
     End Sub
 
     Private Sub DisableUserEvents(disable As Boolean) Implements ITransMessage.DisableUserEvents, ITransMessage.RaiseDisableUserEvents

@@ -208,9 +208,9 @@ Partial Public Class clsTransformer
             Interrogation.ResetRadio(True)
             Return False
         End If
-        mobjTier.ProviderOwner.PreWriteProcessing(data, TierName)
+        PrepareWrite(data)
         Dim programmed = Interrogation.RequestProgramRadio(data, radioData, parameters)
-        CurrentProvider.Initialise(Me)
+        RestoreAfterWrite()
         Return programmed
     End Function
 

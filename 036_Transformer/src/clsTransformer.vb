@@ -563,10 +563,10 @@ Partial Public Class clsTransformer
         If provider Is Nothing Then
             Return False
         End If
-        mobjTier.ProviderOwner.PreWriteProcessing(provider, TierName)
+        PrepareWrite(provider)
         Dim band = mobjTier.ProviderOwner.GetBandDesc(provider)
         Dim saved = provider.SaveFile(fileName, TierName, version, String.Empty, mobjFleetPro.Serialise(), band, comments, password)
-        CurrentProvider.Initialise(Me)
+        RestoreAfterWrite()
         Return saved
     End Function
 

@@ -10,7 +10,7 @@ namespace CommandLineInterface.Tests
     /// </summary>
     public class CommandLineTests : CommandLine
     {
-        private const string Label = "DSDBM_CHANNEL_LABEL";
+        private const string Label = "ChannelLabel";
 
         [Fact]
         public void HelpABadOptionAMissingPortAndAnUnknownTierGiveTheirExitCodes()
@@ -81,7 +81,8 @@ namespace CommandLineInterface.Tests
             Assert.Equal(0, Run("-L", InFolder("TM8100.m8p"), "-SETTAG", Label, "Depot", "2", "-T", "TM8200", "-S", saved));
             Assert.Contains("Tier=TM8200", File.ReadAllLines(saved));
 
-            Assert.Equal(0, Run("-L", saved, "-GETTAG", Label, "2"));
+            // The TM8200 keeps the channel records under this UIID (its Channels page shows the zones' channels).
+            Assert.Equal(0, Run("-L", saved, "-GETTAG", "DSDBM_CHANNEL_LABEL", "2"));
             Assert.Contains("Value:Depot", Output);
         }
 

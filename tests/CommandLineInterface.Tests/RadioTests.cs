@@ -10,7 +10,7 @@ namespace CommandLineInterface.Tests
     /// </summary>
     public class RadioTests : CommandLine, IClassFixture<RadioStandIn>
     {
-        private const string Label = "DSDBM_CHANNEL_LABEL";
+        private const string Label = "ChannelLabel";
         private readonly string _port;
 
         public RadioTests(RadioStandIn radio)

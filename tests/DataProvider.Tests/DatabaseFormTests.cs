@@ -50,7 +50,7 @@ namespace DataProvider.Tests
                 Assert.False(reopen);
             }
             provider.Rollback();
-            Assert.Equal("Depot", provider.get_Field("DSDBM_CHANNEL_LABEL").get_ValueString(2));
+            Assert.Equal("Depot", provider.get_Field("ChannelLabel").get_ValueString(2));
         }
     }
 }

@@ -25,17 +25,17 @@ namespace DataProvider.Tests
         public void ReadsTheDataFileChangesAFieldSavesAndReadsTheValueBack()
         {
             var provider = TM8100.Provider(_messenger, TM8100.DataFile);
-            Assert.Equal("Channel 2", provider.get_Field("DSDBM_CHANNEL_LABEL").get_ValueString(2));
+            Assert.Equal("Channel 2", provider.get_Field("ChannelLabel").get_ValueString(2));
             provider.get_Field("ChannelRxFreq").set_ValueLong(2, 451000000);
-            provider.AddRecordByUIID("DSDBM_CHANNEL_LABEL");
-            provider.get_Field("DSDBM_CHANNEL_LABEL").set_ValueString(3, "Depot");
+            provider.AddRecordByUIID("ChannelLabel");
+            provider.get_Field("ChannelLabel").set_ValueString(3, "Depot");
 
             var file = Path.Combine(_folder, "saved.m8p");
             Assert.True(provider.SaveFile(file, "TM8100", "1", "", "", "H6", "Workshop", ""));
 
             var read = TM8100.Provider(_messenger, file);
             Assert.Equal(451000000, read.get_Field("ChannelRxFreq").get_ValueLong(2));
-            Assert.Equal(new[] { "Channel 1", "Channel 2", "Depot" }, Enumerable.Range(1, 3).Select(r => read.get_Field("DSDBM_CHANNEL_LABEL").get_ValueString(r)));
+            Assert.Equal(new[] { "Channel 1", "Channel 2", "Depot" }, Enumerable.Range(1, 3).Select(r => read.get_Field("ChannelLabel").get_ValueString(r)));
             Assert.Equal(3, read.Items[5].RecordCount);
             Assert.Empty(_messenger.Messages);
         }
@@ -48,7 +48,7 @@ namespace DataProvider.Tests
         public void EveryChannelHoldsTheChannelPagesCheckBoxes()
         {
             var provider = TM8100.Provider(_messenger, TM8100.DataFile);
-            int channels = provider.get_Field("DSDBM_CHANNEL_LABEL").RecordCount;
+            int channels = provider.get_Field("ChannelLabel").RecordCount;
             Assert.Equal(channels, provider.get_Field("HiddenChannel").RecordCount);
             Assert.Equal(channels, provider.get_Field("DSDBM_CHANNEL_PROG_SIGNALLING_ENABLED").RecordCount);
         }
@@ -59,17 +59,17 @@ namespace DataProvider.Tests
             var source = TM8100.Provider(_messenger, TM8100.DataFile);
             var destination = TM8100.Provider(_messenger, string.Empty);
             Assert.Empty(source.CopyToProvider(destination));
-            Assert.Equal("Channel 2", destination.get_Field("DSDBM_CHANNEL_LABEL").get_ValueString(2));
+            Assert.Equal("Channel 2", destination.get_Field("ChannelLabel").get_ValueString(2));
 
-            destination.get_Field("DSDBM_CHANNEL_LABEL").set_ValueString(2, "Depot");
+            destination.get_Field("ChannelLabel").set_ValueString(2, "Depot");
             destination.Commit();
             Assert.Equal(DbState.DbStateReady, destination.DbState);
-            destination.get_Field("DSDBM_CHANNEL_LABEL").set_ValueString(2, "Yard");
-            destination.DeleteRecordsByUIID("DSDBM_CHANNEL_LABEL", new[] { 1 });
+            destination.get_Field("ChannelLabel").set_ValueString(2, "Yard");
+            destination.DeleteRecordsByUIID("ChannelLabel", new[] { 1 });
             destination.Rollback();
             Assert.Equal(2, destination.Items[5].RecordCount);
-            Assert.Equal("Depot", destination.get_Field("DSDBM_CHANNEL_LABEL").get_ValueString(2));
-            Assert.Equal("Channel 2", source.get_Field("DSDBM_CHANNEL_LABEL").get_ValueString(2));
+            Assert.Equal("Depot", destination.get_Field("ChannelLabel").get_ValueString(2));
+            Assert.Equal("Channel 2", source.get_Field("ChannelLabel").get_ValueString(2));
         }
 
         [Fact]

@@ -27,7 +27,7 @@ namespace DataProvider.Tests
                 Assert.Equal(12345678, read.SerialNumber);
 
                 var provider = TM8100.Provider(messenger, TM8100.DataFile);
-                provider.get_Field("DSDBM_CHANNEL_LABEL").set_ValueString(2, "Depot");
+                provider.get_Field("ChannelLabel").set_ValueString(2, "Depot");
                 // As the host programs: the radio is interrogated and left in programming mode.
                 interrogation.StayConnected = true;
                 Assert.True(interrogation.RequestInterrogateRadio(true).InterrogationSuccessful);
@@ -36,7 +36,7 @@ namespace DataProvider.Tests
 
                 var second = TM8100.Provider(messenger, string.Empty);
                 Assert.True(interrogation.RequestReadRadio(second), string.Join("; ", messenger.Messages));
-                Assert.Equal("Depot", second.get_Field("DSDBM_CHANNEL_LABEL").get_ValueString(2));
+                Assert.Equal("Depot", second.get_Field("ChannelLabel").get_ValueString(2));
                 Assert.Equal(450125000, second.get_Field("ChannelRxFreq").get_ValueLong(2));
                 Assert.Equal(12345678, second.SerialNumber);
                 Assert.Empty(messenger.Messages);

@@ -43,9 +43,9 @@ Public Class FieldTests
             Assert.Equal(String.Format(Resources.Info_MaximumNumberAllowedIs, "Networks", "TM8100 mobile radio", 16), host.Messages.Single())
 
             host.Messages.Clear()
-            Assert.True(t.DeleteRecordsByUIID("DSDBM_CHANNEL_LABEL", "Channels9000", {2}), String.Join("|", host.Messages))
-            Assert.False(t.DeleteRecordsByUIID("DSDBM_CHANNEL_LABEL", "Channels9000", {1}))
-            Assert.Equal(1, t.GetRecordCountByUIID("DSDBM_CHANNEL_LABEL"))
+            Assert.True(t.DeleteRecordsByUIID("ChannelLabel", "Channels9000", {2}), String.Join("|", host.Messages))
+            Assert.False(t.DeleteRecordsByUIID("ChannelLabel", "Channels9000", {1}))
+            Assert.Equal(1, t.GetRecordCountByUIID("ChannelLabel"))
             Assert.Equal(Resources.Info_CannotDeleteAllOfThe, host.Messages.Single())
         End Using
     End Sub

@@ -19,7 +19,7 @@ Public Class FileTests
             Assert.True(t.RequestReadFile(DataFile, "TM8100", "1", ""), String.Join("|", host.Messages))
             Assert.Equal("TM8100", t.TierName)
             Assert.Equal(DataFile, t.TierDataFile)
-            Assert.Equal("Channel 2", t.GetValueByUIID("DSDBM_CHANNEL_LABEL", 2))
+            Assert.Equal("Channel 2", t.GetValueByUIID("ChannelLabel", 2))
         End Using
     End Sub
 

@@ -15,11 +15,11 @@ Public Class RadioTests
             Assert.Equal("TM8100", info.TierName)
 
             Assert.True(t.RequestReadFile(IO.Path.Combine(DataFolder, "TM8100.m8p"), "TM8100", "0001", ""))
-            Assert.True(t.SetValueByUIID("DSDBM_CHANNEL_LABEL", "Depot", 2))
+            Assert.True(t.SetValueByUIID("ChannelLabel", "Depot", 2))
             Assert.True(t.RequestProgramRadio(New XpaCore.ProgrammingParameters()), String.Join("|", host.Messages))
             Assert.True(t.RequestTierChange("TM8100", False, True))
             Assert.True(t.RequestReadRadio(True, False), String.Join("|", host.Messages))
-            Assert.Equal("Depot", t.GetValueByUIID("DSDBM_CHANNEL_LABEL", 2))
+            Assert.Equal("Depot", t.GetValueByUIID("ChannelLabel", 2))
             Assert.Equal("450.125000", t.GetValueByUIID("RxFreq_t9k", 2))
             Assert.Equal(12345678, t.GetValueByUIID("SerialNumber"))
         End Using

@@ -81,6 +81,7 @@ namespace TxDmr.Tests
         public void RefreshGridByUIID(string uiid) { }
         public bool get_DisplayMessages() { return true; }
         public string GetFieldLabel(string uiid) { return uiid; }
+        public string Translate(string text, string[] args) { return args == null || args.Length == 0 ? text : string.Format(text, args); }
 
         /// <summary>
         /// Calls go to the host's method of the same name and parameters; any other fails the test.

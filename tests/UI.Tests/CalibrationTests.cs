@@ -129,6 +129,37 @@ namespace UI.Tests
         }
 
         [Fact]
+        public void ACalibrationPageShowsItsInstructionsAndTheirStepButtonsWithinThePage()
+        {
+            OpenCalibrationFile();
+            using (var radio = new Radio("TMAB32-H500 0000"))
+            {
+                Interrogate(radio);
+                ShowPage("usrctlCalTCXO");
+                Assert.Empty(LayoutTests.Misplaced(Window.LoadedUsrControl));
+                Assert.Empty(LayoutTests.Misplaced(Field<Control>("FldCalInstructions1")));
+                LeaveTestMode(radio);
+            }
+        }
+
+        [Fact]
+        public void TheTMBPowerControlPageReadsWhetherTheRadioHasASecondFinalBias()
+        {
+            OpenCalibrationFile();
+            using (var radio = new Radio("TMBB12-H500 0000"))
+            {
+                Interrogate(radio);
+                // A radio with a second final bias: the page first warns that its bias steps come first.
+                Answers.Then(d => Press(d, "OK"));
+                ShowPage("usrctlCalTxPowerControl");
+                Assert.Equal("usrctlCalTxPowerControl", Window.LoadedUsrControl.GetType().Name);
+                Assert.True(Answers.AllAnswered);
+                Assert.Empty(Answers.Unexpected);
+                LeaveTestMode(radio);
+            }
+        }
+
+        [Fact]
         public void ACalibrationPageDoesNotOpenWhenTheRadioDoesNotAnswer()
         {
             OpenCalibrationFile();

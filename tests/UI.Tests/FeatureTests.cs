@@ -175,14 +175,14 @@ namespace UI.Tests
 
                 Assert.Equal("Channel 2", before);
                 Assert.Equal("Depot", after);
-                Assert.Equal("Depot", Convert.ToString(Transformer.GetValueByUIID("DSDBM_CHANNEL_LABEL", 2)));
+                Assert.Equal("Depot", Convert.ToString(Transformer.GetValueByUIID("ChannelLabel", 2)));
                 Assert.True(Transformer.TierHasChanges);
 
                 Answers.Then(d => Press(d, "OK"));
                 Command(Resources.MainWindow_New);
                 Answers.Then(progress => { });
                 Command(Resources.MainWindow_ReadRadio);
-                Assert.Equal("Depot", Convert.ToString(Transformer.GetValueByUIID("DSDBM_CHANNEL_LABEL", 2)));
+                Assert.Equal("Depot", Convert.ToString(Transformer.GetValueByUIID("ChannelLabel", 2)));
                 Assert.True(Answers.AllAnswered);
                 Assert.Empty(Answers.Unexpected);
             }

@@ -30,6 +30,66 @@ namespace UI.Tests
         }
 
         [Fact]
+        public void TheTM8100ChannelsPageShowsEachChannelOfTheFileAndAddsOne()
+        {
+            Open(InFolder("TM8100.m8p"));
+            // Leaving the PTT page runs its check: the file's three PTT priorities differ.
+            ShowPage("usrctlPTT");
+            ShowPage("usrctlChannels");
+
+            Assert.Equal("usrctlChannels", Window.LoadedUsrControl.GetType().Name);
+            var grid = Dialogs.All<DataGridView>(Field<Control>("fldChannels9000")).Single();
+            Assert.Equal(new[] { "Channel 1", "Channel 2" }, grid.Rows.Cast<DataGridViewRow>().Select(r => Convert.ToString(r.Cells[0].Value)));
+            Assert.Equal(new[] { "Channel label", "Rx frequency", "Tx frequency", "Channel network ID" }, grid.Columns.Cast<DataGridViewColumn>().Select(c => c.HeaderText));
+            Assert.Equal("Off", Dialogs.All<ComboBox>(Field<Control>("TxPower_t9k")).Single().Text);
+            Dialogs.All<Button>(Field<Control>("fldPageNavigator1")).Single(b => b.Name == "cmdForward").PerformClick();
+            Assert.Equal("Channel 2", Dialogs.All<TextBox>(Field<Control>("fldTextField1")).Single().Text);
+
+            Command(Resources.MainWindow_Add);
+            Assert.Equal(3, Transformer.GetRecordCountByUIID("ChannelLabel"));
+            Assert.Equal(3, grid.RowCount);
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
+        public void AChannelsFlagSetOnChannel2IsThereWhenTheSavedFileIsOpenedAgain()
+        {
+            Open(InFolder("TM8100.m8p"));
+            ShowPage("usrctlChannels");
+            Dialogs.All<Button>(Field<Control>("fldPageNavigator1")).Single(b => b.Name == "cmdForward").PerformClick();
+            // A mouse click on the check box: it toggles, then the field reports the click.
+            var flag = Dialogs.All<CheckBox>(Field<Control>("NoiseBlanker_t9k")).Single();
+            flag.Checked = true;
+            typeof(Control).GetMethod("OnMouseClick", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance)
+                .Invoke(flag, new object[] { new MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0) });
+            Application.DoEvents();
+            var file = InFolder("Flag.m8p");
+            Answers.Then(d => Press(d, Resources.OK));
+            Answers.Then(d => Dialogs.Enter(d, string.Empty));
+            Answers.Then(d => Dialogs.Enter(d, file));
+            Command(Resources.SaveAs);
+
+            Command(Resources.MainWindow_New);
+            Open(file);
+            Assert.Equal(new[] { "0", "1" }, new[] { 1, 2 }.Select(r => Convert.ToString(Transformer.GetValueByUIID("NoiseBlanker_t9k", r))));
+            Assert.True(Answers.AllAnswered);
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
+        public void ASignallingSystemAddedOnTheSelcallSetupPageShowsItsOwnFlags()
+        {
+            Open(InFolder("TM8100.m8p"));
+            ShowPage("usrctlSelcallSetup");
+
+            Dialogs.All<Button>(Field<Control>("fldPageNavigator1")).Single(b => b.Name == "cmdAdd").PerformClick();
+            Assert.Equal(2, Transformer.GetRecordCountByUIID("SignalSystemId_t9k"));
+            Assert.Equal(2, Transformer.GetRecordCountByUIID("DSDBM_SELCALL_USE_STATUS_LABELS"));
+            Assert.Equal(2, ((Transformer.Inavigator)Field<Control>("fldPageNavigator1")).Position);
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
         public void AChangeSavedWithAPasswordIsThereWhenTheFileIsOpenedAgain()
         {
             Open(InFolder("TM8100.m8p"));
@@ -55,6 +115,31 @@ namespace UI.Tests
             Open(file, d => Dialogs.Enter(d, "secret"));
             Assert.Equal(file, Transformer.TierDataFile);
             Assert.Equal("9", Convert.ToString(Transformer.GetValueByUIID("BacklightDuration", 1)));
+            Assert.True(Answers.AllAnswered);
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
+        public void ANewTM8200FileIsSavedAndOpensAgain()
+        {
+            // A TM8200 file, made by the engine as the command line makes one, opened; then File New,
+            // whose default data the final validation before Save As passes.
+            Assert.True(Transformer.RequestTierChange("TM8200", false, true));
+            Assert.True(Transformer.SaveFile(InFolder("Made.m82p"), string.Empty, Transformer.TierVersion, string.Empty, false, false));
+            System.IO.File.Copy(InFolder("Made.m82p"), InFolder("TM8200.m82p"));
+            Open(InFolder("TM8200.m82p"));
+            Command(Resources.MainWindow_New);
+            var file = InFolder("New.m82p");
+            Answers.Then(d => Press(d, Resources.OK));
+            Answers.Then(d => Dialogs.Enter(d, string.Empty));
+            Answers.Then(d => Dialogs.Enter(d, file));
+            Command(Resources.SaveAs);
+            Assert.Equal(file, Transformer.TierDataFile);
+
+            Command(Resources.MainWindow_New);
+            Open(file);
+            Assert.Equal(file, Transformer.TierDataFile);
+            Assert.Equal("TM8200", Transformer.TierName);
             Assert.True(Answers.AllAnswered);
             Assert.Empty(Answers.Unexpected);
         }

@@ -29,50 +29,84 @@ namespace XpaCore.Tests
         [Fact]
         public void AZoneWorkbookReplacesTheZonesChannelsAndScanGroups()
         {
-            var workbook = Path.Combine(Path.GetTempPath(), "ZoneImportTests.xml");
-            File.WriteAllText(workbook, Workbook(
-                Sheet(Resources.Version, new[] { "Version" }),
-                Sheet("Zones", new[] { "Zone label", "Zone ID" }, new[] { "North", "1" }, new[] { "South", "2" }),
-                Sheet(Resources.Channels, new[] { "Zone", "Zone ID", "Channel label" },
-                    new[] { "1", "1", "Depot" }, new[] { "1", "1", "Yard" }, new[] { "2", "2", "Harbour" }),
-                Sheet(Resources.ScanGroups, new[] { "Zone", "Zone ID", "Scan group number", "Scan group label" }, new[] { "1", "1", "1", "All north" }),
-                Sheet(Resources.ScanGroupMembers, new[] { "Group" }),
-                Sheet(Resources.ScanGroupsDependent, new[] { "Zone ID", "Scan group label" }),
-                Sheet(Resources.NetworkDependencies, new[] { "Network name" }),
-                Sheet(Resources.OtherDependencies, new[] { "Startup zone" })));
+            var import = new Import(Sheet(Resources.ScanGroupsDependent, new[] { "Zone ID", "Scan group label" }));
 
-            var memory = new MemoryProvider("TM8200");
-            var settings = memory.Add(0, "Settings", "DSDBM_ZONE_CHANNEL_GROUP_IMPORT_FILENAME");
-            settings.AddRecord();
-            settings.Item["DSDBM_ZONE_CHANNEL_GROUP_IMPORT_FILENAME"].set_ValueString(1, workbook);
-            var zones = memory.Add(1119, "Zones", "ZoneLabel", "ZoneID");
-            zones.AddRecord();
-            zones.Item["ZoneLabel"].set_ValueString(1, "Old zone");
-            memory.Add(5, "Channels", "ChannelZoneID", "ZoneID", "ChannelLabel");
-            var channels = memory.Add(1123, "Channels in zones", "ChannelZoneID", "ZoneID", "ChannelLabel");
-            memory.Add(16, "Scan groups", "GroupZoneID", "ZoneID", "DSDBM_GROUP_GROUP_NUMBER_UI", "GroupLabel", "GroupIDTracker");
-            var groups = memory.Add(1016, "Scan groups in zones", "GroupZoneID", "ZoneID", "DSDBM_GROUP_GROUP_NUMBER_UI", "GroupLabel", "GroupIDTracker");
-            memory.Add(18, "Scan group members", "MemberGroupId", "GroupIdTracker");
-            memory.Add(1018, "Scan group members in zones", "MemberGroupId", "GroupIdTracker");
-            memory.Add(1019, "Scan group members of the zone", "MemberGroupId", "GroupIdTracker");
-            memory.Add(21, "Networks", "DSDBM_NETWORK_NAME_FOR_SERVICE_KIT");
-            memory.Add(1107, "Current", "CurrentZoneNr", "CurrentScanGroup").AddRecord();
-            var labels = new Dictionary<string, string>
+            Assert.True(import.Run(), string.Join(" | ", import.Messenger.Messages));
+
+            Assert.True(import.Memory.Committed);
+            Assert.Equal(new[] { "North", "South" }, import.Zones.Item.RecordNumbers.Select(r => import.Zones.Item["ZoneLabel"].get_ValueString(r)));
+            Assert.Equal(new[] { "Depot", "Yard", "Harbour" }, import.Channels.Item.RecordNumbers.Select(r => import.Channels.Item["ChannelLabel"].get_ValueString(r)));
+            Assert.Equal(new[] { 1, 1, 2 }, import.Channels.Item.RecordNumbers.Select(r => import.Channels.Item["ZoneID"].get_ValueLong(r)));
+            Assert.Equal("All north", import.Groups.Item["GroupLabel"].get_ValueString(1));
+        }
+
+        [Fact]
+        public void TheDependentSheetFindsAScanGroupByItsZoneAndItsNumberDashLabel()
+        {
+            var import = new Import(Sheet(Resources.ScanGroupsDependent, new[] { "Zone ID", "Scan group label", "Scan group label" },
+                new[] { "North", "1 - All north", "Everything north" }));
+
+            Assert.True(import.Run(), string.Join(" | ", import.Messenger.Messages));
+
+            Assert.Equal("Everything north", import.Groups.Item["GroupLabel"].get_ValueString(1));
+        }
+
+        /// <summary>
+        /// A workbook of two zones (three channels, one scan group in the first) with the given
+        /// scan-group settings sheet, and a memory tier with the items, labels and grids the
+        /// import reads.
+        /// </summary>
+        private sealed class Import
+        {
+            public readonly MemoryProvider Memory = new MemoryProvider("TM8200");
+            public readonly MemoryMessenger Messenger;
+            public readonly MemoryItem Zones;
+            public readonly MemoryItem Channels;
+            public readonly MemoryItem Groups;
+
+            public Import(string dependentSheet)
             {
-                { "ZoneLabel", "Zone label" }, { "ZoneID", "Zone ID" }, { "ChannelZoneID", "Zone" }, { "ChannelLabel", "Channel label" },
-                { "GroupZoneID", "Zone" }, { "DSDBM_GROUP_GROUP_NUMBER_UI", "Scan group number" }, { "GroupLabel", "Scan group label" },
-                { "MemberGroupId", "Group" }, { "DSDBM_NETWORK_NAME_FOR_SERVICE_KIT", "Network name" },
-            };
-            var grids = new Dictionary<string, int> { { "Zones", 1119 }, { "Channels9000", 5 }, { "ScanGroups", 16 }, { "GroupMembership", 18 } };
-            var messenger = new MemoryMessenger(memory, labels, grids);
+                var workbook = Path.Combine(Path.GetTempPath(), "ZoneImportTests.xml");
+                File.WriteAllText(workbook, Workbook(
+                    Sheet(Resources.Version, new[] { "Version" }),
+                    Sheet("Zones", new[] { "Zone label", "Zone ID" }, new[] { "North", "1" }, new[] { "South", "2" }),
+                    Sheet(Resources.Channels, new[] { "Zone", "Zone ID", "Channel label" },
+                        new[] { "1", "1", "Depot" }, new[] { "1", "1", "Yard" }, new[] { "2", "2", "Harbour" }),
+                    Sheet(Resources.ScanGroups, new[] { "Zone", "Zone ID", "Scan group number", "Scan group label" }, new[] { "1", "1", "1", "All north" }),
+                    Sheet(Resources.ScanGroupMembers, new[] { "Group" }),
+                    dependentSheet,
+                    Sheet(Resources.NetworkDependencies, new[] { "Network name" }),
+                    Sheet(Resources.OtherDependencies, new[] { "Startup zone" })));
 
-            Assert.True(new ZoneImport().ImportZones(Fake.Of<Itier>(new Tier(memory, messenger))), string.Join(" | ", messenger.Messages));
+                var settings = Memory.Add(0, "Settings", "DSDBM_ZONE_CHANNEL_GROUP_IMPORT_FILENAME");
+                settings.AddRecord();
+                settings.Item["DSDBM_ZONE_CHANNEL_GROUP_IMPORT_FILENAME"].set_ValueString(1, workbook);
+                Zones = Memory.Add(1119, "Zones", "ZoneLabel", "ZoneID");
+                Zones.AddRecord();
+                Zones.Item["ZoneLabel"].set_ValueString(1, "Old zone");
+                Memory.Add(5, "Channels", "ChannelZoneID", "ZoneID", "ChannelLabel");
+                Channels = Memory.Add(1123, "Channels in zones", "ChannelZoneID", "ZoneID", "ChannelLabel");
+                Memory.Add(16, "Scan groups", "GroupZoneID", "ZoneID", "DSDBM_GROUP_GROUP_NUMBER_UI", "GroupLabel", "GroupIDTracker");
+                Groups = Memory.Add(1016, "Scan groups in zones", "GroupZoneID", "ZoneID", "DSDBM_GROUP_GROUP_NUMBER_UI", "GroupLabel", "GroupIDTracker");
+                Memory.Add(18, "Scan group members", "MemberGroupId", "GroupIdTracker");
+                Memory.Add(1018, "Scan group members in zones", "MemberGroupId", "GroupIdTracker");
+                Memory.Add(1019, "Scan group members of the zone", "MemberGroupId", "GroupIdTracker");
+                Memory.Add(21, "Networks", "DSDBM_NETWORK_NAME_FOR_SERVICE_KIT");
+                Memory.Add(1107, "Current", "CurrentZoneNr", "CurrentScanGroup").AddRecord();
+                var labels = new Dictionary<string, string>
+                {
+                    { "ZoneLabel", "Zone label" }, { "ZoneID", "Zone ID" }, { "ChannelZoneID", "Zone" }, { "ChannelLabel", "Channel label" },
+                    { "GroupZoneID", "Zone" }, { "DSDBM_GROUP_GROUP_NUMBER_UI", "Scan group number" }, { "GroupLabel", "Scan group label" },
+                    { "MemberGroupId", "Group" }, { "DSDBM_NETWORK_NAME_FOR_SERVICE_KIT", "Network name" },
+                };
+                var grids = new Dictionary<string, int> { { "Zones", 1119 }, { "Channels9000", 5 }, { "ScanGroups", 16 }, { "GroupMembership", 18 } };
+                Messenger = new MemoryMessenger(Memory, labels, grids);
+            }
 
-            Assert.True(memory.Committed);
-            Assert.Equal(new[] { "North", "South" }, zones.Item.RecordNumbers.Select(r => zones.Item["ZoneLabel"].get_ValueString(r)));
-            Assert.Equal(new[] { "Depot", "Yard", "Harbour" }, channels.Item.RecordNumbers.Select(r => channels.Item["ChannelLabel"].get_ValueString(r)));
-            Assert.Equal(new[] { 1, 1, 2 }, channels.Item.RecordNumbers.Select(r => channels.Item["ZoneID"].get_ValueLong(r)));
-            Assert.Equal("All north", groups.Item["GroupLabel"].get_ValueString(1));
+            public bool Run()
+            {
+                return new ZoneImport().ImportZones(Fake.Of<Itier>(new Tier(Memory, Messenger)));
+            }
         }
 
         private static string Workbook(params string[] sheets)

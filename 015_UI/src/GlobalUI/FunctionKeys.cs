@@ -230,7 +230,7 @@ namespace UI.GlobalUI
             this.DSDBM_KEYPAD_LOCK_RSK.Location = new System.Drawing.Point(8, 18);
             this.DSDBM_KEYPAD_LOCK_RSK.Name = "DSDBM_KEYPAD_LOCK_RSK";
             this.DSDBM_KEYPAD_LOCK_RSK.NavigatorStream = 0;
-            this.DSDBM_KEYPAD_LOCK_RSK.Size = new System.Drawing.Size(400, 22);
+            this.DSDBM_KEYPAD_LOCK_RSK.Size = new System.Drawing.Size(400, 24);
             // 
             // DSDBM_VIRTUAL_FN_KEY_ENABLE_CUSTOM_KEYPRESS_DURATION_1
             // 
@@ -240,7 +240,7 @@ namespace UI.GlobalUI
             this.DSDBM_VIRTUAL_FN_KEY_ENABLE_CUSTOM_KEYPRESS_DURATION_1.Location = new System.Drawing.Point(8, 44);
             this.DSDBM_VIRTUAL_FN_KEY_ENABLE_CUSTOM_KEYPRESS_DURATION_1.Name = "DSDBM_VIRTUAL_FN_KEY_ENABLE_CUSTOM_KEYPRESS_DURATION_1";
             this.DSDBM_VIRTUAL_FN_KEY_ENABLE_CUSTOM_KEYPRESS_DURATION_1.NavigatorStream = 0;
-            this.DSDBM_VIRTUAL_FN_KEY_ENABLE_CUSTOM_KEYPRESS_DURATION_1.Size = new System.Drawing.Size(400, 22);
+            this.DSDBM_VIRTUAL_FN_KEY_ENABLE_CUSTOM_KEYPRESS_DURATION_1.Size = new System.Drawing.Size(400, 24);
             // 
             // DSDBM_VIRTUAL_FN_KEY_CUSTOM_KEYPRESS_DURATION_1
             // 
@@ -251,7 +251,7 @@ namespace UI.GlobalUI
             this.DSDBM_VIRTUAL_FN_KEY_CUSTOM_KEYPRESS_DURATION_1.Name = "DSDBM_VIRTUAL_FN_KEY_CUSTOM_KEYPRESS_DURATION_1";
             this.DSDBM_VIRTUAL_FN_KEY_CUSTOM_KEYPRESS_DURATION_1.NavigatorStream = 0;
             this.DSDBM_VIRTUAL_FN_KEY_CUSTOM_KEYPRESS_DURATION_1.ReadOnly = false;
-            this.DSDBM_VIRTUAL_FN_KEY_CUSTOM_KEYPRESS_DURATION_1.Size = new System.Drawing.Size(400, 22);
+            this.DSDBM_VIRTUAL_FN_KEY_CUSTOM_KEYPRESS_DURATION_1.Size = new System.Drawing.Size(400, 24);
             // 
             // FunctionKeys
             // 

@@ -1,0 +1,69 @@
+using System.Collections.Generic;
+using System.Linq;
+using System.Windows.Forms;
+using Xunit;
+
+namespace UI.Tests
+{
+    /// <summary>
+    /// The pages' layouts, as the window shows them in its page frame: each control within its
+    /// parent, none over another.
+    /// </summary>
+    public class LayoutTests : MainWindow
+    {
+        /// <summary>
+        /// The visible controls under this one (on every tab; a field's own parts left to the field)
+        /// that lie outside their parent's client area or over a sibling.
+        /// </summary>
+        internal static List<string> Misplaced(Control parent)
+        {
+            var found = new List<string>();
+            var shown = parent.Controls.Cast<Control>().Where(c => c.Visible && c.Dock == DockStyle.None && c.Width > 1 && c.Height > 1).ToList();
+            foreach (var control in shown)
+            {
+                if (!parent.ClientRectangle.Contains(control.Bounds))
+                {
+                    found.Add(control.Name + " outside " + parent.Name);
+                }
+                found.AddRange(shown.Skip(shown.IndexOf(control) + 1).Where(c => c.Bounds.IntersectsWith(control.Bounds)).Select(c => control.Name + " over " + c.Name));
+            }
+            foreach (var control in parent.Controls.Cast<Control>().Where(c => c.Visible && !(c is Transformer.Ifield)))
+            {
+                var tabs = control as TabControl;
+                if (tabs == null)
+                {
+                    found.AddRange(Misplaced(control));
+                    continue;
+                }
+                foreach (TabPage tab in tabs.TabPages)
+                {
+                    tabs.SelectedTab = tab;
+                    Application.DoEvents();
+                    found.AddRange(Misplaced(tab));
+                }
+            }
+            return found;
+        }
+
+        [Fact]
+        public void EveryPageOfANewTM9480FileFitsThePageFrame()
+        {
+            Assert.True(Transformer.RequestTierChange("TM9480", false, true));
+            Assert.True(Transformer.SaveFile(InFolder("Made.m9480p"), string.Empty, Transformer.TierVersion, string.Empty, false, false));
+            System.IO.File.Copy(InFolder("Made.m9480p"), InFolder("TM9480.m9480p"));
+            Open(InFolder("TM9480.m9480p"));
+            Command(TerminalSupportSoftwareResources.Properties.Resources.MainWindow_New);
+            Assert.Equal("TM9480", Transformer.TierName);
+
+            UserControl shown = null;
+            foreach (var key in Transformer.FormsCollection.Keys)
+            {
+                ShowPage(key);
+                Assert.NotSame(shown, Window.LoadedUsrControl);
+                shown = Window.LoadedUsrControl;
+                Assert.Empty(Misplaced(shown).Select(m => key + ": " + m));
+            }
+            Assert.Empty(Answers.Unexpected);
+        }
+    }
+}

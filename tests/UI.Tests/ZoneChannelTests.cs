@@ -1,0 +1,57 @@
+using System;
+using System.Linq;
+using System.Windows.Forms;
+using GartenoUpgradeApplicationFacade.Tests;
+using Xunit;
+using Resources = TerminalSupportSoftwareResources.Properties.Resources;
+
+namespace UI.Tests
+{
+    /// <summary>
+    /// A zone tier shows one zone's channels and scan groups at a time and keeps every zone's apart.
+    /// </summary>
+    public class ZoneChannelTests : MainWindow
+    {
+        [Fact]
+        public void EachZonesChannelIsSavedAndOpensAgainAndTheShownZoneStays()
+        {
+            Assert.True(Transformer.RequestTierChange("TM8200", false, true));
+            Assert.True(Transformer.SaveFile(InFolder("Made.m82p"), string.Empty, Transformer.TierVersion, string.Empty, false, false));
+            System.IO.File.Copy(InFolder("Made.m82p"), InFolder("TM8200.m82p"));
+            Open(InFolder("TM8200.m82p"));
+            Command(Resources.MainWindow_New);
+            ShowPage("usrctlZones");
+            Dialogs.All<Button>(Field<Control>("fldNavZone")).Single(b => b.Name == "cmdAdd").PerformClick();
+            ShowPage("usrctlChannels");
+            // Each zone's first channel gets its own label (as the page's label field sets it), the
+            // zone navigator moving between them.
+            Assert.True(Transformer.SetValueByUIID("DSDBM_CHANNEL_LABEL", "One", 1));
+            Dialogs.All<Button>(Field<Control>("fldNavZone")).Single(b => b.Name == "cmdForward").PerformClick();
+            Assert.True(Transformer.SetValueByUIID("DSDBM_CHANNEL_LABEL", "Two", 1));
+            var file = InFolder("Zones.m82p");
+            Answers.Then(d => Press(d, Resources.OK));
+            Answers.Then(d => Dialogs.Enter(d, string.Empty));
+            Answers.Then(d => Dialogs.Enter(d, file));
+            Command(Resources.SaveAs);
+            Assert.Equal(file, Transformer.TierDataFile);
+            Assert.Equal(new object[] { "Two" }, Labels("DSDBM_CHANNEL_LABEL"));
+
+            Command(Resources.MainWindow_New);
+            Open(file);
+            // Every zone's channels, by label and zone.
+            Assert.Equal(new[] { "One@1", "Two@2" }, Labels("1123.ChannelLabel").Zip(Labels("1123.ZoneID"), (l, z) => l + "@" + z).Where(s => !s.StartsWith("Channel")));
+            // Zone 1's scan group, written while zone 2 (which has none) was shown.
+            Assert.Equal(new object[] { 1 }, Labels("1016.ZoneID"));
+            Assert.True(Answers.AllAnswered);
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        /// <summary>
+        /// The values of the field's records.
+        /// </summary>
+        private object[] Labels(string uiid)
+        {
+            return Enumerable.Range(1, Transformer.GetRecordCountByUIID(uiid)).Select(r => Transformer.GetValueByUIID(uiid, r)).ToArray();
+        }
+    }
+}
