@@ -145,6 +145,42 @@ namespace UI.Tests
         }
 
         [Fact]
+        public void ALicenceKeyFileOfAnotherNameIsPickedInTheFileDialogAndRefused()
+        {
+            Open(InFolder("TM8100.m8p"));
+            using (var radio = new Radio("--his \"TMAB22-H601 0000\" --feature 1=" + Licence))
+            {
+                Interrogate(radio);
+                File.WriteAllText(InFolder("Trunking.key"), "ABCD EFGH IJKL MNOP QRST UV");
+                var settings = typeof(frmMain).Assembly.GetType("UI.Properties.Settings");
+                settings.GetProperty("SfeDirectory").SetValue(settings.GetProperty("Default").GetValue(null, null), Folder, null);
+
+                string refusal = null;
+                Answers.Then(sfe => Later(sfe, () =>
+                {
+                    Find<Button>(sfe, "cmdReadRadio").PerformClick();
+                    var grid = Find<DataGridView>(sfe, "_sfeGrid");
+                    grid.ClearSelection();
+                    grid.Rows[1].Selected = true;
+                    Find<Button>(sfe, "cmdFindLicenseFile").PerformClick();
+                    sfe.DialogResult = DialogResult.Cancel;
+                }));
+                Answers.Then(progress => { });
+                Answers.Then(files => Dialogs.Enter(files, InFolder("Trunking.key")));
+                Answers.Then(message =>
+                {
+                    refusal = Ui.Field<string>(message, "msgbox_text");
+                    Dialogs.Press(message, DialogResult.OK);
+                });
+                Command(Resources.MainWindow_SoftwareFeatures);
+
+                Assert.NotNull(refusal);
+                Assert.True(Answers.AllAnswered);
+                Assert.Empty(Answers.Unexpected);
+            }
+        }
+
+        [Fact]
         public void TheDatabaseWindowEditsAValueAndProgramsTheRadio()
         {
             Open(InFolder("TM8100.m8p"));

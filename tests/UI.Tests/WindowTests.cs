@@ -180,6 +180,28 @@ namespace UI.Tests
         }
 
         [Fact]
+        public void SaveWithTheFocusInAChannelsListOfATM9480FileWorks()
+        {
+            // The list of Rx busy detect takes its choices from the schema (it had none).
+            Assert.True(Transformer.RequestTierChange("TM9480", false, true));
+            Assert.True(Transformer.SaveFile(InFolder("Made.m9480p"), string.Empty, Transformer.TierVersion, string.Empty, false, false));
+            System.IO.File.Copy(InFolder("Made.m9480p"), InFolder("TM9480.m9480p"));
+            Open(InFolder("TM9480.m9480p"));
+            ShowPage("usrctlChannelsTriMode");
+            var busy = Dialogs.All<ComboBox>(Field<Control>("RxBusyDetect_t9k")).Single();
+            var tab = (TabPage)Field<Control>("RxBusyDetect_t9k").Parent.Parent;
+            ((TabControl)tab.Parent).SelectedTab = tab;
+            busy.Focus();
+            Application.DoEvents();
+            Assert.Equal("Off", busy.Text);
+
+            Answers.Then(d => Dialogs.Press(d, DialogResult.Yes));
+            Command(Resources.Save);
+            Assert.True(Answers.AllAnswered);
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
         public void TheStandInIsProgrammedAndRead()
         {
             Open(InFolder("TM8100.m8p"));
