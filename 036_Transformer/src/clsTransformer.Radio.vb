@@ -208,9 +208,9 @@ Partial Public Class clsTransformer
             Interrogation.ResetRadio(True)
             Return False
         End If
-        PrepareWrite(data)
+        Dim shown = PrepareWrite(data)
         Dim programmed = Interrogation.RequestProgramRadio(data, radioData, parameters)
-        RestoreAfterWrite()
+        RestoreAfterWrite(shown)
         Return programmed
     End Function
 

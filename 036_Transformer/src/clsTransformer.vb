@@ -191,13 +191,24 @@ Partial Public Class clsTransformer
     ''' TransformToUI), as the tier's checks read them.
     ''' </summary>
     Private Sub DeriveMappedFields()
-        For Each partition As IdbPartition In CurrentProvider.colPartitions
+        ForEachMappedField(CurrentProvider, False, Sub(owner, field, record) owner.TransformToUI(CurrentProvider, field, record))
+    End Sub
+
+    ''' <summary>
+    ''' Calls transform with the field's tier's provider owner for every record of every mapped field
+    ''' of provider (with derivedOnly, only the fields of its derived items).
+    ''' </summary>
+    Private Sub ForEachMappedField(provider As Iprovider, derivedOnly As Boolean, transform As Action(Of IproviderOwner, IdbField, Integer))
+        For Each partition As IdbPartition In provider.colPartitions
             For Each item As IdbItem In partition.Items
+                If derivedOnly AndAlso Not item.Derived Then
+                    Continue For
+                End If
                 For Each field As IdbField In item.Fields
                     If field.MappingID <> 0 Then
-                        Dim owner = OwnerTier(field)
+                        Dim owner = OwnerTier(field).ProviderOwner
                         For record = 1 To item.RecordCount
-                            owner.ProviderOwner.TransformToUI(CurrentProvider, field, record)
+                            transform(owner, field, record)
                         Next
                     End If
                 Next
@@ -563,10 +574,10 @@ Partial Public Class clsTransformer
         If provider Is Nothing Then
             Return False
         End If
-        PrepareWrite(provider)
+        Dim shown = PrepareWrite(provider)
         Dim band = mobjTier.ProviderOwner.GetBandDesc(provider)
         Dim saved = provider.SaveFile(fileName, TierName, version, String.Empty, mobjFleetPro.Serialise(), band, comments, password)
-        RestoreAfterWrite()
+        RestoreAfterWrite(shown)
         Return saved
     End Function
 

@@ -26,15 +26,16 @@ namespace GartenoUpgradeApplicationFacade.Tests
         /// <summary>
         /// A radio whose key is the one made from Password; locked with GRP1 when asked.
         /// </summary>
-        public RadioStandIn(bool locked)
+        public RadioStandIn(bool locked) : this(KeyOptions(locked))
+        {
+        }
+
+        /// <summary>
+        /// A radio started with the stand-in's own options (its model, its licences, its key).
+        /// </summary>
+        public RadioStandIn(string options)
         {
             var program = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "RadioStandIn.exe");
-            byte[] key;
-            using (var md5 = MD5.Create())
-            {
-                key = md5.ComputeHash(Encoding.UTF8.GetBytes(Password));
-            }
-            var options = "--key " + string.Concat(key.Select(b => b.ToString("X2")).ToArray()) + (locked ? " --group 47525031" : "");
             _process = Process.Start(new ProcessStartInfo("mono", "\"" + program + "\" " + options)
             {
                 UseShellExecute = false,
@@ -45,6 +46,16 @@ namespace GartenoUpgradeApplicationFacade.Tests
         }
 
         public string Port { get; private set; }
+
+        private static string KeyOptions(bool locked)
+        {
+            byte[] key;
+            using (var md5 = MD5.Create())
+            {
+                key = md5.ComputeHash(Encoding.UTF8.GetBytes(Password));
+            }
+            return "--key " + string.Concat(key.Select(b => b.ToString("X2")).ToArray()) + (locked ? " --group 47525031" : "");
+        }
 
         /// <summary>A radio in upgrade mode answers a Confirm Ready packet with Radio Ready.</summary>
         public bool IsInUpgradeMode()

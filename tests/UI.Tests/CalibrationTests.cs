@@ -1,5 +1,4 @@
 using System;
-using System.Diagnostics;
 using System.IO;
 using System.Linq;
 using System.Windows.Forms;
@@ -17,35 +16,6 @@ namespace UI.Tests
     public class CalibrationTests : MainWindow
     {
         /// <summary>
-        /// The radio stand-in started as the model of a hardware identification string.
-        /// </summary>
-        private sealed class Radio : IDisposable
-        {
-            private readonly Process _process;
-
-            public Radio(string his)
-            {
-                var program = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "RadioStandIn.exe");
-                _process = Process.Start(new ProcessStartInfo("mono", "\"" + program + "\" --his \"" + his + "\"")
-                {
-                    UseShellExecute = false,
-                    RedirectStandardInput = true,
-                    RedirectStandardOutput = true
-                });
-                Port = _process.StandardOutput.ReadLine();
-            }
-
-            public string Port { get; private set; }
-
-            public void Dispose()
-            {
-                _process.Kill();
-                _process.WaitForExit();
-                _process.Dispose();
-            }
-        }
-
-        /// <summary>
         /// A new TMA STD calibration file, saved by the engine as the command line makes one, opened
         /// with File, Open.
         /// </summary>
@@ -60,7 +30,7 @@ namespace UI.Tests
         /// <summary>
         /// Radio, Interrogate on the radio: the engine moves to the radio's calibration tier.
         /// </summary>
-        private void Interrogate(Radio radio)
+        private void Interrogate(GartenoUpgradeApplicationFacade.Tests.RadioStandIn radio)
         {
             Transformer.SaveSetting("CommPort", radio.Port);
             Answers.Then(progress =>
@@ -75,7 +45,7 @@ namespace UI.Tests
         /// The radio back in its normal mode, as leaving the calibration pages puts it (the radio
         /// state is the program's, kept for the next radio).
         /// </summary>
-        private void LeaveTestMode(Radio radio)
+        private void LeaveTestMode(GartenoUpgradeApplicationFacade.Tests.RadioStandIn radio)
         {
             Assert.True(((ITransMessage)Engine).ChangePhoenixRadioState(ePhoenix_Radio_State.ePhoenix_Radio_State_Target, radio.Port, true));
         }
@@ -84,7 +54,7 @@ namespace UI.Tests
         public void ACalibrationPageOpensTheRadioInTestModeShowsItsInstructionsAndStoresWhatItsTriggerMeasures()
         {
             OpenCalibrationFile();
-            using (var radio = new Radio("TMBB12-H500 0000"))
+            using (var radio = new GartenoUpgradeApplicationFacade.Tests.RadioStandIn("--his \"TMBB12-H500 0000\""))
             {
                 Interrogate(radio);
                 Assert.Equal("TMB", Transformer.TierName);
@@ -111,7 +81,7 @@ namespace UI.Tests
         public void ATMBPageThatTheTMBTierDoesNotHandleIsCalibratedByTheTMATier()
         {
             OpenCalibrationFile();
-            using (var radio = new Radio("TMBB12-H500 0000"))
+            using (var radio = new GartenoUpgradeApplicationFacade.Tests.RadioStandIn("--his \"TMBB12-H500 0000\""))
             {
                 Interrogate(radio);
                 ShowPage("usrctlCalTCXO");
@@ -132,7 +102,7 @@ namespace UI.Tests
         public void ACalibrationPageShowsItsInstructionsAndTheirStepButtonsWithinThePage()
         {
             OpenCalibrationFile();
-            using (var radio = new Radio("TMAB32-H500 0000"))
+            using (var radio = new GartenoUpgradeApplicationFacade.Tests.RadioStandIn("--his \"TMAB32-H500 0000\""))
             {
                 Interrogate(radio);
                 ShowPage("usrctlCalTCXO");
@@ -146,7 +116,7 @@ namespace UI.Tests
         public void TheTMBPowerControlPageReadsWhetherTheRadioHasASecondFinalBias()
         {
             OpenCalibrationFile();
-            using (var radio = new Radio("TMBB12-H500 0000"))
+            using (var radio = new GartenoUpgradeApplicationFacade.Tests.RadioStandIn("--his \"TMBB12-H500 0000\""))
             {
                 Interrogate(radio);
                 // A radio with a second final bias: the page first warns that its bias steps come first.

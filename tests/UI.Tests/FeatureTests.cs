@@ -1,5 +1,4 @@
 using System;
-using System.Diagnostics;
 using System.IO;
 using System.Linq;
 using System.Windows.Forms;
@@ -17,35 +16,6 @@ namespace UI.Tests
     {
         private const string Licence = "0123456789ABCDEF0123456789AB";
 
-        /// <summary>
-        /// The radio stand-in started with a test's own options (its model, its licences).
-        /// </summary>
-        private sealed class Radio : IDisposable
-        {
-            private readonly Process _process;
-
-            public Radio(string options)
-            {
-                var program = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "RadioStandIn.exe");
-                _process = Process.Start(new ProcessStartInfo("mono", "\"" + program + "\" " + options)
-                {
-                    UseShellExecute = false,
-                    RedirectStandardInput = true,
-                    RedirectStandardOutput = true
-                });
-                Port = _process.StandardOutput.ReadLine();
-            }
-
-            public string Port { get; private set; }
-
-            public void Dispose()
-            {
-                _process.Kill();
-                _process.WaitForExit();
-                _process.Dispose();
-            }
-        }
-
         private static T Find<T>(Form dialog, string name) where T : Control
         {
             return (T)dialog.Controls.Find(name, true).Single();
@@ -56,7 +26,7 @@ namespace UI.Tests
         /// dialog is closed once its job has ended, from a timer of its own, so that the dialogs
         /// the job opens meanwhile are answered in turn.
         /// </summary>
-        private void Interrogate(Radio radio)
+        private void Interrogate(GartenoUpgradeApplicationFacade.Tests.RadioStandIn radio)
         {
             Transformer.SaveSetting("CommPort", radio.Port);
             Answers.Then(progress => AfterJob(progress, () => progress.DialogResult = DialogResult.Cancel));
@@ -94,7 +64,7 @@ namespace UI.Tests
         public void TheRadiosFeaturesAreReadAndALicenceKeyFileIsRefused()
         {
             Open(InFolder("TM8100.m8p"));
-            using (var radio = new Radio("--his \"TMAB22-H601 0000\" --feature 1=" + Licence))
+            using (var radio = new GartenoUpgradeApplicationFacade.Tests.RadioStandIn("--his \"TMAB22-H601 0000\" --feature 1=" + Licence))
             {
                 Interrogate(radio);
                 Assert.Equal("TM8200", Transformer.TierName);
@@ -148,7 +118,7 @@ namespace UI.Tests
         public void ALicenceKeyFileOfAnotherNameIsPickedInTheFileDialogAndRefused()
         {
             Open(InFolder("TM8100.m8p"));
-            using (var radio = new Radio("--his \"TMAB22-H601 0000\" --feature 1=" + Licence))
+            using (var radio = new GartenoUpgradeApplicationFacade.Tests.RadioStandIn("--his \"TMAB22-H601 0000\" --feature 1=" + Licence))
             {
                 Interrogate(radio);
                 File.WriteAllText(InFolder("Trunking.key"), "ABCD EFGH IJKL MNOP QRST UV");
@@ -184,7 +154,7 @@ namespace UI.Tests
         public void TheDatabaseWindowEditsAValueAndProgramsTheRadio()
         {
             Open(InFolder("TM8100.m8p"));
-            using (var radio = new Radio(string.Empty))
+            using (var radio = new GartenoUpgradeApplicationFacade.Tests.RadioStandIn(string.Empty))
             {
                 Transformer.SaveSetting("CommPort", radio.Port);
                 string before = null, after = null;
@@ -259,7 +229,7 @@ namespace UI.Tests
             WriteWave(wave);
             try
             {
-                using (var radio = new Radio("--his \"TMBB12-H601 0000\""))
+                using (var radio = new GartenoUpgradeApplicationFacade.Tests.RadioStandIn("--his \"TMBB12-H601 0000\""))
                 {
                     Interrogate(radio);
                     Assert.Equal("TM9400", Transformer.TierName);
