@@ -16,7 +16,7 @@ namespace UI
 
         /// <summary>
         /// The navigator streams of a page whose groups, group members and systems each have a
-        /// navigator (the numbers its 9400 twin gives).
+        /// navigator.
         /// </summary>
         public static class EnumNavigatorStream
         {

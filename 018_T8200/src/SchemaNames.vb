@@ -1,11 +1,10 @@
-' Names of the schema that this tier's modules use and that the first commit does not hold where
-' the build can reach them. Item numbers and field names are those of the data schema (021's
-' tables, the items other code reads the same fields from, or XpaCore's item names); an enum that
-' stands elsewhere under another name takes its members' values. Names for which the tree gives no
-' value are numbered from 30001 (items) or in the order the callers first use them.
+' Names of the schema that this tier's modules use. Item numbers and field names are those of the
+' data schema's tables, of the items other code reads the same fields from, or of XpaCore's item
+' names; an enum known under another name takes its members' values. Items no schema holds are
+' numbered from 30001, other members in the order the callers first use them.
 
 ''' <summary>
-''' The group type of a scan group (GroupType); as 009's dsdbm.vb gives it.
+''' The group type of a scan group (GroupType).
 ''' </summary>
 Public Enum pscvcs_groupType_t
     PSCVCS_SCANNING_GROUP = 0
@@ -615,8 +614,8 @@ Friend Enum pscmch_txPower_t
 End Enum
 
 ''' <summary>
-''' Members that the callers name and that no enum of the build holds under any name: constants of
-''' the enum's type, numbered from 30101 as no schema in the tree gives them a value.
+''' Members that the callers name and that their enums lack: constants of the enum's type, numbered
+''' from 30101, apart from every schema value.
 ''' </summary>
 Friend Module OtherGenerationMembers
     Public Const uicmpa_uiAudioPause As Garteno.DataSchema.uicmpa_uiProgrammableActionType_t = CType(30101, Garteno.DataSchema.uicmpa_uiProgrammableActionType_t)

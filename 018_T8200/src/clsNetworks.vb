@@ -3,8 +3,7 @@ Imports Types
 Imports XpaCore
 
 ''' <summary>
-''' The networks form of the tier (signalling systems, presets on channels, emergency settings),
-''' in Visual Basic after its other version, 028's C# Tiers.T8200.clsNetworks.
+''' The networks form of the tier (signalling systems, presets on channels, emergency settings).
 ''' </summary>
 Public Class clsNetworks
     Inherits ChannelProfilesBase

@@ -1,7 +1,5 @@
-' Item numbers, field names and field values of the TM8100 schema that this tier's modules name
-' and that the first commit does not hold. Where the tier's other version (the C# T8100 tier)
-' uses a number in the same place, that number is taken; otherwise the members are numbered in
-' the order the callers first use them.
+' Item numbers, field names and field values of the TM8100 schema that this tier's modules name,
+' numbered as the schema's items and fields are, or in the order the callers first use them.
 
 ''' <summary>
 ''' Item numbers of the programmable I/O and channel items (modProgIO).

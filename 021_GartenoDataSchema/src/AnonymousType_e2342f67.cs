@@ -371,7 +371,7 @@ namespace Garteno.DataSchema {
         /// Because of the gap at 18, it is not the number of named actions, which is 47.
         /// </summary>
         UICMPA_NUMBER_OF_TORSO_PROG_ACTION_TYPES,
-        // Named by 030_Tx9400 and given no value in the tree: numbered from 30401.
+        // Members the TM9400 tier names, numbered from 30401.
         uicmpa_torsoUnitIdDisplayChange = 30411,
         uicmpa_torsoRecentCalls = 30412,
         uicmpa_torsoNewCallAlertPresetDefined = 30413,
@@ -434,12 +434,12 @@ namespace Garteno.DataSchema {
         UICMPA_CALL_QUEUE,
         UICMPA_MPT_GO_TO_HOMEGROUP,
         UICMPA_VIEW_GPS_LOGS,
-        // Named by 030_Tx9400 and given no value in the tree: numbered from 30401.
+        // Members the TM9400 tier names, numbered from 30401.
         uicmpa_controlHomeChannel = 30407,
         uicmpa_controlRescanChannel = 30408,
         uicmpa_indicatorControlChannelCurrent = 30409,
         uicmpa_indicatorControlChannelHome = 30410,
-        // Named by 032_TxTriMode and given no value in the tree: numbered from 30601.
+        // Members the tri-mode tier names, numbered from 30601.
         uiCMPA_PAT_CONTROL_CHANNEL_SCAN_ON = 30611,
         uiCMPA_PAT_CONTROL_CHANNEL_SCAN_OFF = 30612,
     }

@@ -33,8 +33,7 @@ namespace Garteno.DataSchema {
         DSDBM_DIALLING_SCHEME_PRESETS = 4,
 
         /// <summary>
-        /// The 1-wire scheme that the MPT1327 address field names; the tree gives it no value, so it
-        /// takes the next one.
+        /// The 1-wire scheme that the MPT1327 address field names; it takes the next value.
         /// </summary>
         DSDBM_DIALLING_SCHEME_1_WIRE = 6,
     }
@@ -217,7 +216,7 @@ namespace Garteno.DataSchema {
         DSDBM_MENU_STRUCTURE_APCO = 1004,
         DSDBM_UTM_ELLIPSOID_LOOKUP = 1102,
         DSDBM_UTM_MERCATOR_LOOKUP = 1103,
-        // Named by 032_TxTriMode and given no value in the tree: numbered from 30601.
+        // Members the tri-mode tier names, numbered from 30601.
         DSDBM_RADIO_PROMINENT_INDICATORS = 30609,
         DSDBM_RADIO_RSSI = 30610,
     }

@@ -1,7 +1,5 @@
-// Enums that the schema wrappers and their callers name and that the first commit does not hold.
-// Where 009_CalTmaTpa has a Visual Basic twin, its members and values are taken. Otherwise the
-// members are the names the callers use, numbered in the order they first appear, since the
-// first commit gives no values for them.
+// Enums that the schema wrappers and their callers name. Their members are the names the callers
+// use, numbered in the order they first appear, or valued as the calibration tier's enums of the same name.
 namespace Garteno.DataSchema
 {
     public enum dsdbm_mptGroupIsSubscribed_t
@@ -167,7 +165,7 @@ namespace Garteno.DataSchema
     {
     }
 
-    /// <summary>Members and values of 009's pcapps_signallingOnPTTRelease_t; the other names are the spellings its callers use.</summary>
+    /// <summary>Members and values of pcapps_signallingOnPTTRelease_t; the other names are the spellings its callers use.</summary>
     public enum pcapps_signallingOnPTTRelease_t
     {
         PCAPPS_SIGNALLING_ON_PTT_RELEASE_NONE = 0,
@@ -187,7 +185,7 @@ namespace Garteno.DataSchema
         pcapps_signallingOnPTTRelease_1_ANI = PCAPPS_SIGNALLING_ON_PTT_RELEASE_ANI,
     }
 
-    /// <summary>Members and values of 009's pcapps_tonesetAll_t; the other names are the spellings its callers use.</summary>
+    /// <summary>Members and values of pcapps_tonesetAll_t; the other names are the spellings its callers use.</summary>
     public enum pcapps_tonesetAll_t
     {
         PCAPPS_TONE_SET_CCIR = 0,
@@ -202,7 +200,7 @@ namespace Garteno.DataSchema
         PCAPPS_TONE_SET_ALL = 9,
     }
 
-    /// <summary>Members and values of 009's pcapps_waitAck_t; the other names are the spellings its callers use.</summary>
+    /// <summary>Members and values of pcapps_waitAck_t; the other names are the spellings its callers use.</summary>
     public enum pcapps_waitAck_t
     {
         PCAPPS_WAIT_ACK_500 = 500,
@@ -211,7 +209,7 @@ namespace Garteno.DataSchema
         PCAPPS_WAIT_ACK_2000 = 2000,
     }
 
-    /// <summary>Members and values of 009's psapcv_apcoEncryptMode_t; the other names are the spellings its callers use.</summary>
+    /// <summary>Members and values of psapcv_apcoEncryptMode_t; the other names are the spellings its callers use.</summary>
     public enum psapcv_apcoEncryptMode_t
     {
         DSDBM_MODE_CLEAR = 0,
@@ -221,7 +219,7 @@ namespace Garteno.DataSchema
         psapcv_apcoEncryptMode_fixedEncryption = DSDBM_MODE_SECURE,
     }
 
-    /// <summary>Members and values of 009's psapcv_apcoStrappedSelectable_t; the other names are the spellings its callers use.</summary>
+    /// <summary>Members and values of psapcv_apcoStrappedSelectable_t; the other names are the spellings its callers use.</summary>
     public enum psapcv_apcoStrappedSelectable_t
     {
         PSAPCV_SELECTABLE = 0,
@@ -236,7 +234,7 @@ namespace Garteno.DataSchema
         psapcv_statusMsgUpdateDestination_individualMobile = 2,
     }
 
-    /// <summary>Members and values of 009's pscmgp_globalPresetsChannelType_t; the other names are the spellings its callers use.</summary>
+    /// <summary>Members and values of pscmgp_globalPresetsChannelType_t; the other names are the spellings its callers use.</summary>
     public enum pscmgp_globalPresetsChannelType_t
     {
         PSCPGP_CURRENT_CHANNEL = 0,
@@ -265,7 +263,7 @@ namespace Garteno.DataSchema
         DSDBM_GLOBAL_PRESET_CHANNEL_TYPE_DUAL_CHANNEL = 15,
     }
 
-    /// <summary>Members and values of 009's pscmps_gpsChannelType_t; the other names are the spellings its callers use.</summary>
+    /// <summary>Members and values of pscmps_gpsChannelType_t; the other names are the spellings its callers use.</summary>
     public enum pscmps_gpsChannelType_t
     {
         PSCMPS_CURRENT_CHANNEL = 0,
@@ -280,7 +278,7 @@ namespace Garteno.DataSchema
     {
     }
 
-    /// <summary>Members and values of 009's pscvcc_controlChannelType_t; the other names are the spellings its callers use.</summary>
+    /// <summary>Members and values of pscvcc_controlChannelType_t; the other names are the spellings its callers use.</summary>
     public enum pscvcc_controlChannelType_t
     {
         PSCVCC_CONTROL_CHANNEL_TYPE_STANDARD = 0,
@@ -290,7 +288,7 @@ namespace Garteno.DataSchema
         CONTROL_CHANNEL_TYPE__CROSSBAND = PSCVCC_CONTROL_CHANNEL_TYPE_CROSSBAND,
     }
 
-    /// <summary>Members and values of 009's pscvcp_sdmCompatibilityType_t; the other names are the spellings its callers use.</summary>
+    /// <summary>Members and values of pscvcp_sdmCompatibilityType_t; the other names are the spellings its callers use.</summary>
     public enum pscvcp_sdmCompatibilityType_t
     {
         PSCVCP_CCDI2_TXT_SDM_ONLY = 0,
@@ -300,7 +298,7 @@ namespace Garteno.DataSchema
         PSCVCP_TM8100_TXT_AND_AVL_CCDI2_GPS_SDM = 4,
     }
 
-    /// <summary>Members and values of 009's pscvcr_diallingType_t; the other names are the spellings its callers use.</summary>
+    /// <summary>Members and values of pscvcr_diallingType_t; the other names are the spellings its callers use.</summary>
     public enum pscvcr_diallingType_t
     {
         PSCVCR_BUFFERED_DIALLING = 0,
@@ -309,7 +307,7 @@ namespace Garteno.DataSchema
         Freeform = PSCVCR_FREEFORM_DIALLING,
     }
 
-    /// <summary>Members and values of 009's pscvcs_scanType_t; the other names are the spellings its callers use.</summary>
+    /// <summary>Members and values of pscvcs_scanType_t; the other names are the spellings its callers use.</summary>
     public enum pscvcs_scanType_t
     {
         PSCVCS_STANDARD_SCANNING = 0,

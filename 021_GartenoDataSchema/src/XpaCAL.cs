@@ -142,7 +142,7 @@ namespace XpaCore
         /// LAST_ENTRY inclusive, 36 to 39.
         /// </summary>
         IOGPIO_SYS_CH_LAST_ENTRY = 39,
-        // Named by 032_TxTriMode and given no value in the tree: numbered from 30601.
+        // Members the tri-mode tier names, numbered from 30601.
         IOGPIO_PIN_SU_PA_SPEAKER = 30607,
         IOGPIO_PIN_SU_PA_INHIBIT = 30608,
     }
@@ -564,7 +564,7 @@ namespace XpaCore
         PCAPPS_FK_TOGGLE_VOICE_ANNUNCIATION = 72,
         PCAPPS_FK_VOX_ACTIVATION = 31,
         PCAPPS_FK_TOGGLE_BLUETOOTH = 74,
-        // Named by 030_Tx9400 and given no value in the tree: numbered from 30401.
+        // Members the TM9400 tier names, numbered from 30401.
         pcapps_controlChannelBeacon = 30401,
         pcapps_controlChannelScan = 30402,
         pcapps_controlChannelRescanningChannelIndicator = 30403,
@@ -581,7 +581,7 @@ namespace XpaCore
         FUNCKEY_RESERVE_CH_DOWN = 30421,
         FUNCKEY_DISPLAY_CH_TYPE = 30422,
         FUNCKEY_CHANNEL_PROFILE_EDIT = 30423,
-        // Named by 032_TxTriMode and given no value in the tree: numbered from 30601.
+        // Members the tri-mode tier names, numbered from 30601.
         PCAPPS_FOUR_BUTTON_KEYPAD_VOLUME = 30613,
     }
 

@@ -1,7 +1,5 @@
-// Enums that the schema wrappers and their callers name and that the first commit does not hold.
-// Where 009_CalTmaTpa has a Visual Basic twin, its members and values are taken. Otherwise the
-// members are the names the callers use, numbered in the order they first appear, since the
-// first commit gives no values for them.
+// Enums that the schema wrappers and their callers name. Their members are the names the callers
+// use, numbered in the order they first appear, or valued as the calibration tier's enums of the same name.
 namespace XpaCore
 {
     public enum rdclcm_uiOpMode_t
@@ -105,8 +103,8 @@ namespace XpaCore
     }
 
     /// <summary>
-    /// Named by 030_Tx9400 and given no value in the tree: numbered from 30401 with the tiers'
-    /// other leftover members.
+    /// Optional access pages that the TM9400 tier names, numbered from 30401 with that tier's other
+    /// members.
     /// </summary>
     public enum rdclcm_optionalAccessPages_t
     {

@@ -1,17 +1,15 @@
 Imports XpaCore
 
-' Names of the schema that this tier's modules use and that the first commit does not hold where
-' the build can reach them. Item numbers and field names are those of the data schema (021's
-' tables, the items other code reads the same fields from, or the numbers the names carry); an
-' enum that stands elsewhere under another name takes its members' values. Names for which the
-' tree gives no value are numbered from 30101, apart from every schema value.
+' Names of the schema that this tier's modules use. Item numbers and field names are those of the
+' data schema's tables, of the items other code reads the same fields from, or the numbers the
+' names carry; an enum known under another name takes its members' values. Names with no schema
+' value are numbered from 30101, apart from every schema value.
 
 #Region "Mapping IDs"
 
 ''' <summary>
 ''' The mapping IDs of this tier's derived fields (700 to 799), on which TransformToUI and
-''' TransformFromUI dispatch. The values are those the C# twin of the transforms (028 Tx9100)
-''' dispatches the same work on; the few it lacks take the free numbers between their neighbours.
+''' TransformFromUI dispatch.
 ''' </summary>
 Friend Enum MapID
     TIER_TO_TIER = 701
@@ -195,7 +193,7 @@ End Namespace
 #Region "Field values"
 
 ''' <summary>
-''' The format of the Type 99 tone tables; as 009's pcapps.vb gives it.
+''' The format of the Type 99 tone tables.
 ''' </summary>
 Friend Enum pcapps_t99tableformat_t
     PCAPPS_T99_MOTOROLA = 0
@@ -895,9 +893,9 @@ Namespace Global.XpaCore
 End Namespace
 
 ''' <summary>
-''' Members that the callers name and that no enum of the build holds under any name: constants of
-''' the enum's type. Items carry the number of the schema table their fields are in; the rest are
-''' numbered from 30201, as no schema in the tree gives them a value.
+''' Members that the callers name and that their enums lack: constants of the enum's type. Items
+''' carry the number of the schema table their fields are in; the rest are numbered from 30201,
+''' apart from every schema value.
 ''' </summary>
 Friend Module OtherGenerationMembers
     Public Const dsdbm_alphaLabelOptionMode As dsdbm_alphaLabelType_t = CType(30101, dsdbm_alphaLabelType_t)

@@ -4,8 +4,7 @@ namespace XpaGlobals
     /// The schema items this tier's classes name. Each takes the number of the item that holds the
     /// fields read from it: the item of the data schema (021) (the lists, their virtual member
     /// items and the tables the members stand in), or the item this tier's other classes read the
-    /// same field from. The control channel items are numbered as the C# twin of this tier (028
-    /// Tx9400) numbers them.
+    /// same field from.
     /// </summary>
     public enum XpaPublicTable
     {

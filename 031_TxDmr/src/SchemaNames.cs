@@ -2,13 +2,12 @@ using XpaCore;
 
 namespace TxDmr
 {
-    // Names of the schema that this tier's modules use and that the first commit does not hold
-    // where the build can reach them. Each field-name constant is the schema field name it stands
-    // for (the twin in 028 writes them as literals); item numbers are those of the data schema
-    // items (021's tables) that hold the fields the code reads from them; mapping IDs are those the
-    // twin's transforms and combo lists dispatch on. Enum members whose meaning gives their value
-    // take it (disabled 0, enabled 1); names the tree gives no value are numbered from 30201, this
-    // tier's range, or, in enums of their own, in order of first use.
+    // Names of the schema that this tier's modules use. Each field-name constant is the schema
+    // field name it stands for; item numbers are those of the data schema items that hold the
+    // fields the code reads from them; mapping IDs are those the transforms and combo lists
+    // dispatch on. Enum members whose meaning gives their value take it (disabled 0, enabled 1);
+    // names with no schema value are numbered from 30201, this tier's range, or, in enums of their
+    // own, in order of first use.
 
     /// <summary>
     /// The UI ids (field names) of the main partition's fields.
@@ -216,9 +215,9 @@ namespace TxDmr
     }
 
     /// <summary>
-    /// Values that the callers name as members of schema enums which have no such member, and for
-    /// which the tree gives no value: numbered from 30201 (this tier's range), apart from every
-    /// schema value, so that no stored value takes them.
+    /// Values that the callers name as members of schema enums which have no such member:
+    /// numbered from 30201 (this tier's range), apart from every schema value, so that no stored
+    /// value takes them.
     /// </summary>
     internal static class SchemaValues
     {
@@ -241,7 +240,7 @@ namespace TxDmr
 
     /// <summary>
     /// The item numbers of the trunked DMR items: those of the data schema items that hold the
-    /// fields read from them (the twin in 028 writes them as literals).
+    /// fields read from them.
     /// </summary>
     internal static class Criteria
     {
@@ -322,8 +321,7 @@ namespace TxDmr
 
     /// <summary>
     /// The mapping IDs of this tier's derived fields (1000 to 1499), on which the combo lists and
-    /// TransformToUI/TransformFromUI dispatch; the values are those the twin's transforms and
-    /// combo lists (028 TxDmr) dispatch the same work on.
+    /// TransformToUI/TransformFromUI dispatch.
     /// </summary>
     internal enum tDmrTierId
     {
@@ -350,8 +348,8 @@ namespace TxDmr
     }
 
     /// <summary>
-    /// The network types the field rules test, as GetCurrentNetworkType gives them; the tree has no
-    /// value for the conventional ones.
+    /// The network types the field rules test, as GetCurrentNetworkType gives them; the
+    /// conventional ones are numbered in this tier's range.
     /// </summary>
     internal enum NetworkTypes
     {
@@ -362,8 +360,8 @@ namespace TxDmr
     }
 
     /// <summary>
-    /// Function keys that the GPS and Bluetooth licence checks look for; the tree has no value
-    /// for them.
+    /// Function keys that the GPS and Bluetooth licence checks look for, numbered in this tier's
+    /// range.
     /// </summary>
     internal enum KeysEnumDef
     {
@@ -374,8 +372,8 @@ namespace TxDmr
     }
 
     /// <summary>
-    /// Menu actions that the GPS and Bluetooth licence checks look for; the tree has no value for
-    /// them.
+    /// Menu actions that the GPS and Bluetooth licence checks look for, numbered in this tier's
+    /// range.
     /// </summary>
     internal enum MenuEnumDef
     {

@@ -193,7 +193,7 @@ namespace TxDmr
                     case "DSDBM_16_WAY_OPTION_TRUNKED":
                     case "DSDBM_16WAY_SELECTOR_OPERATION_TRUNKED":
                         // Option and operation fields are enabled for any assignment type except
-                        // NONE. The filter field below needs FILTERED exactly.
+                        // disabled. The filter field below needs zones and workgroups exactly.
                         return TierSupport.gobjLocalTier.TrunkedSelectors.Get16WayAssignmentType(tier.CurrentProvider) != iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_DISABLED;
                     case "DSDBM_16_WAY_OPTION_FILTER_TRUNKED":
                         return TierSupport.gobjLocalTier.TrunkedSelectors.Get16WayAssignmentType(tier.CurrentProvider) == iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_ZONES_AND_WORKGROUPS;
@@ -233,7 +233,7 @@ namespace TxDmr
                     case "PTTPRESSCALLSETUP1_T9K":
                     case "PTTPRESSCALLSETUP2_T9K":
                         // Always enabled on non-portable radios. On portables they are disabled
-                        // only when the 16-way assignment is DENSE.
+                        // only when the 16-way assignment is channels.
                         return (!IsPortable(tier))
                                 || (TierSupport.gobjLocalTier.TrunkedSelectors.Get16WayAssignmentType(tier.CurrentProvider) != iohp_portable16WayAssignment_t.DSDBM_16WAY_ASSIGN_CHANNELS);
                     case "GROUPMEMBERSHIPWORKGROUPASSIGNMENTS":

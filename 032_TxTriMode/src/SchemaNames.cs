@@ -1,10 +1,8 @@
 namespace TxTriMode
 {
-    // Names of the schema that this tier's modules use and that the first commit does not hold
-    // where the build can reach them. Values are those the tree gives for the same item or field
-    // (018's virtual function key item and its four raw actions per key, the active-high state 028
-    // writes); names for which the tree gives no value are numbered from 30601, apart from every
-    // schema value.
+    // Names of the schema that this tier's modules use. Values are those of the same item or field
+    // elsewhere (the virtual function key item and its four raw actions per key, the active-high
+    // state); names with no schema value are numbered from 30601, apart from every schema value.
 
     /// <summary>
     /// Values of the virtual function key item.

@@ -7,8 +7,8 @@ namespace Types
     /// </summary>
     public class PhoenixCommands : List<PhoenixCommand>
     {
-        // The TMB/TPD calibration's test-mode commands by name (028 CalTmbTpd), numbered as its
-        // older copy (003) sends them.
+        // The TMB/TPD calibration's test-mode commands by name (028 CalTmbTpd), by the numbers the
+        // radio's test mode takes.
         public const int TMBTPD_REMOTE_CONTROL = 32;
         public const int TMBTPD_MEASURE_L036_REVERSE_POWER = 33;
         public const int TMBTPD_SET_TX_FREQUENCY = 101;

@@ -3,7 +3,7 @@ namespace XpaCore
     /// <summary>
     /// Schema names of the common tier and the tiers: items (their numbers, as dsdbm_items_main where
     /// the importers take one) and field UIIDs. Item numbers are those of the data schema, or of the item
-    /// other code reads the same fields from; the tree gives none for the ones numbered from 20001.
+    /// other code reads the same fields from; names no schema item holds are numbered from 20001.
     /// </summary>
     public static class DsdbmItems
     {

@@ -1,9 +1,8 @@
 namespace XpaCore
 {
-    // Schema constants that the common tier names and the tree defines nowhere else. Field classes give
-    // each field's UIID (the schema names fields by these UIIDs); item classes give item numbers, taken
-    // from the item that other code reads the same fields from, or numbered from 20001 where the tree
-    // has none. Enumerations give the values their names carry, else 0 for none/off and then in order.
+    // Schema constants that the common tier names. Field classes give each field's UIID (the schema
+    // names fields by these UIIDs); item classes give item numbers, taken from the item that other code
+    // reads the same fields from, or numbered from 20001 where no schema item holds them. Enumerations give the values their names carry, else 0 for none/off and then in order.
 
     public static class dsdbm_fieldid_t
     {

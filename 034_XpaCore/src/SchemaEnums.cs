@@ -2,7 +2,7 @@ namespace XpaCore
 {
     /// <summary>
     /// Standards compliance of the older (FccCompliance) form of DSDBM_GLOBAL_STANDARDS_COMPLIANCE;
-    /// values as in its newer twin dsdbm_standardsCompliance_t (FCC, NON_FCC, AUSTRALIA).
+    /// values as in its newer form dsdbm_standardsCompliance_t (FCC, NON_FCC, AUSTRALIA).
     /// </summary>
     public enum dsdbm_apcoStandards_t
     {
@@ -13,7 +13,7 @@ namespace XpaCore
 
     /// <summary>
     /// P25 trunking key types (DSDBM_APCO_TRUNKED_PROFILE_KEY_TYPE), under the names the tiers use.
-    /// The tree gives no values: they are numbered in order, clear first.
+    /// They are numbered in order, clear first.
     /// </summary>
     public enum dsdbm_trunkingKey_t
     {
@@ -31,7 +31,7 @@ namespace XpaCore
 
     /// <summary>
     /// Menu title strings (DSDBM_MENU_TITLE_STRINGS record numbers less one), under the names the
-    /// tiers use. The tree gives no values: they are numbered in order.
+    /// tiers use, numbered in order.
     /// </summary>
     public enum uichwm_menuTitleStringId_t
     {

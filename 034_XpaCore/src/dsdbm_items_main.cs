@@ -2,7 +2,7 @@ namespace XpaCore
 {
     /// <summary>
     /// The item numbers of the configuration database schema, under the names the tiers use (several
-    /// names stand for one item). Values come from the tree: the data schema's item enumeration and
+    /// names stand for one item). Values come from the data schema's item enumeration and
     /// table numbers, the number a name carries (b202_, _ITEM29, thousand_two_hundred_and_one_), or the
     /// item that other code reads the same fields from. Names with none of these are numbered from 20001,
     /// apart from every schema item, so that a schema without them fails to find them.

@@ -19,8 +19,6 @@ Namespace ADODB
     End Class
 
     Public Class Field
-        Public Property Name As String
-        Public Property Value As Object
     End Class
 
 End Namespace

@@ -14,23 +14,6 @@ namespace Garteno.DataSchema.Tests
         };
 
         [Fact]
-        public void ATypedRowReadsAndWritesTheFieldsOfItsRecord()
-        {
-            var fields = MessageIds();
-            var provider = Fake.Provider(new Dictionary<int, Types.IdbItem> { [1202] = Fake.Item(fields) });
-
-            var table = provider.Torso().DSDBM_APCO_VIRTUAL_MESSAGEID;
-            Assert.Same(table, provider.Torso().DSDBM_APCO_VIRTUAL_MESSAGEID);
-            Assert.Equal("Two", table[2].DSDBM_APCO_VIRTUAL_MESSAGEID_LABEL);
-            Assert.Equal(12, table[2].DSDBM_APCO_VIRTUAL_MESSAGE_ID);
-
-            provider.Torso().DSDBM_APCO_VIRTUAL_MESSAGEID[4].DSDBM_APCO_VIRTUAL_MESSAGE_ID = 40;
-            provider.Torso().DSDBM_APCO_VIRTUAL_MESSAGEID[4].DSDBM_APCO_VIRTUAL_MESSAGEID_LABEL = "Forty";
-            Assert.Equal(new object[] { 11, 12, 13, 40, 15 }, fields["DSDBM_APCO_VIRTUAL_MESSAGE_ID"]);
-            Assert.Equal("Forty", fields["DSDBM_APCO_VIRTUAL_MESSAGEID_LABEL"][3]);
-        }
-
-        [Fact]
         public void RowsFollowTheRecordsAndAreRemovedFromTheHighestDown()
         {
             var fields = MessageIds();

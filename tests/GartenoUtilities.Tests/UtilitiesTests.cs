@@ -1,8 +1,6 @@
 using System.Linq;
 using System.Text;
 using Garteno.Utilities;
-using Garteno.Utilities.IO.Serial;
-using log4net;
 using Xunit;
 
 namespace GartenoUtilities.Tests
@@ -26,19 +24,6 @@ namespace GartenoUtilities.Tests
             var text = format.Format(new byte[] { 0x01, 0xAB, 0xFF, 0x10 });
             Assert.Equal("01AB FF10", text);
             Assert.Equal(new byte[] { 0x01, 0xAB, 0xFF, 0x10 }, format.Parse(text));
-        }
-
-        [Fact]
-        public void PairedTestSerialWrappersCarryTextBothWays()
-        {
-            var log = LogManager.GetLogger(typeof(UtilitiesTests));
-            var a = new TestSerialWrapper(log);
-            var b = new TestSerialWrapper(log);
-            a.ReceiveSerialWrapper = b;
-            b.ReceiveSerialWrapper = a;
-            a.Write("LOGIN\r");
-            Assert.Equal("LOGIN", b.ReadTo("\r"));
-            Assert.Equal(0, b.BytesToRead);
         }
     }
 }

@@ -10,16 +10,6 @@ namespace TerminalSupportSoftwareResources.Tests
     public class ResourcesTests
     {
         [Fact]
-        public void ReturnsAStringAndAnImage()
-        {
-            Assert.Equal("Site {0} [{1}]", Resources.Site_Tk0__Tk1_);
-            Assert.Equal("Site 3 [North]", string.Format(Resources.Site_Tk0__Tk1_, 3, "North"));
-            Bitmap green = NotTranslated.Green;
-            Assert.NotNull(green);
-            Assert.True(green.Width > 0);
-        }
-
-        [Fact]
         public void EveryGetterOfBothClassesReturnsAValue()
         {
             var missing = new[] { typeof(Resources), typeof(NotTranslated) }

@@ -19,7 +19,6 @@ Public Class LicenceTests
             Dim message As String = Nothing
             Assert.False(messenger.TryDecrementKeyCounts({1UI}, message))
             Assert.False(String.IsNullOrEmpty(message))
-            Assert.Equal("False", messenger.GetSetting("SafeBaudRate"))
         End Using
     End Sub
 

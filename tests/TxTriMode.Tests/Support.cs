@@ -152,12 +152,6 @@ namespace TxTriMode.Tests
             return Add(uiid, 0, 32, 0, 65535, defaultValue.ToString(), mapping);
         }
 
-        /// <summary>Adds a text field (type 11) to the last item added.</summary>
-        public TriModeData Text(string uiid, string defaultValue = "", int mapping = 0)
-        {
-            return Add(uiid, 11, 8, 0, 0, defaultValue, mapping);
-        }
-
         private TriModeData Add(string uiid, int type, int length, int min, int max, string defaultValue, int mapping)
         {
             var fields = _head ? _headFields : _fields;

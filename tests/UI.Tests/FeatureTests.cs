@@ -144,7 +144,7 @@ namespace UI.Tests
                 });
                 Command(Resources.MainWindow_SoftwareFeatures);
 
-                Assert.NotNull(refusal);
+                Assert.Contains(Resources.CannotOpenFileInvaildFilename, refusal);
                 Assert.True(Answers.AllAnswered);
                 Assert.Empty(Answers.Unexpected);
             }

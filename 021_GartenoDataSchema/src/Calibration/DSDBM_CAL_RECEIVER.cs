@@ -1,7 +1,6 @@
 using Types;
 
-// The receiver calibration table that Calibration names and the first commit does not hold. Stored names follow
-// its neighbours: DB_ for the calibration values, the PCA names without their prefix, and the spelling callers use where they use one.
+// The receiver calibration table that Calibration names. Stored names follow its neighbours: DB_ for the calibration values, the PCA names without their prefix, and the spelling callers use where they use one.
 namespace Garteno.DataSchema.Calibration
 {
     /// <summary>

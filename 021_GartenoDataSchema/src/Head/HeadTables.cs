@@ -1,7 +1,6 @@
 using Types;
 
-// Head tables and rows that Head names and the first commit does not hold, in the form of their
-// generated neighbours. Item numbers come from dsdbm_items_head.
+// Head tables and rows that Head names, in the form of their generated neighbours. Item numbers come from dsdbm_items_head.
 namespace Garteno.DataSchema.Head
 {
     /// <summary>

@@ -1,7 +1,7 @@
 using XpaCore;
 
-// Row classes that tables of the first commit name and that it does not hold, in the form of their
-// generated neighbours, with the columns their callers read.
+// Row classes that the Torso tables name, in the form of their generated neighbours, with the
+// columns their callers read.
 namespace Garteno.DataSchema.Torso
 {
     /// <summary>

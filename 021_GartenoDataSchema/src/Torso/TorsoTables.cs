@@ -1,8 +1,8 @@
 using Types;
 
-// Tables that the Torso accessors name and the first commit does not hold, in the form of their
-// generated neighbours. Item numbers come from dsdbm_items_main; columns are the ones their rows or callers read,
-// bound by the stored name that callers use for them where the tree shows one, else by the member name.
+// Tables that the Torso accessors name, in the form of their generated neighbours. Item numbers come
+// from dsdbm_items_main; columns are the ones their rows or callers read, bound by the stored name that
+// callers use for them where there is one, else by the member name.
 namespace Garteno.DataSchema.Torso
 {
     /// <summary>

@@ -1,8 +1,8 @@
 namespace Tiers.CalTmaTpa
 {
     /// <summary>
-    /// The calibration items by the names the calibration code uses; the numbers are the items the
-    /// older calibration tier (001) addresses literally. Several names share an item.
+    /// The calibration items by the names the calibration code uses; the numbers are those of the
+    /// calibration partition's items. Several names share an item.
     /// </summary>
     internal enum dsdbm_items
     {
@@ -33,7 +33,7 @@ namespace Tiers.CalTmaTpa
     }
 
     /// <summary>
-    /// The calibration items the TCXO/VCO and driver bias screens address, as 001 numbers them.
+    /// The calibration items the TCXO/VCO and driver bias screens address.
     /// </summary>
     internal static class CpsPartitions
     {
@@ -42,9 +42,8 @@ namespace Tiers.CalTmaTpa
     }
 
     /// <summary>
-    /// The test-mode (Phoenix) commands by name, numbered as the older calibration tier (001, 009)
-    /// sends them. DCD_SEND_PEAK_DEVIATION has no number anywhere in the tree and is numbered from
-    /// 30001, as the tiers' other leftover numbers are.
+    /// The test-mode (Phoenix) commands by name, by the numbers the radio's test mode takes.
+    /// DCD_SEND_PEAK_DEVIATION is numbered from 30001, apart from every command number.
     /// </summary>
     internal static class EnDecodeCommand
     {

@@ -9,7 +9,7 @@ namespace Tiers.CalTmbTpd
     }
 
     /// <summary>
-    /// The calibration item of the clamp power limits, as the older copy (003) numbers it.
+    /// The calibration item of the clamp power limits.
     /// </summary>
     internal enum eItemNumber
     {

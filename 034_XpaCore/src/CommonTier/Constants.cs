@@ -2,7 +2,7 @@ namespace XpaCore.CommonTier
 {
     /// <summary>
     /// Item numbers that the address book names (values as the data schema and the fields read from
-    /// them give; the tree gives none for the ones numbered from 20001).
+    /// them give; names no schema item holds are numbered from 20001).
     /// </summary>
     public static class Constants
     {
