@@ -200,7 +200,7 @@ namespace Garteno.CalibrationParametersReader
                 {
                     foreach (Hardware supported in SupportedHardwares)
                     {
-                        result = supported.IsContainedBy(parameter, string.Format(Resources.Table_Parameter_Error_, table.Name, parameter.Name) + " {0}");
+                        result = supported.IsContainedBy(parameter, string.Format(Resources.Table_Parameter_Error_, table.Name, parameter.Name));
                         if (!result.Successful)
                         {
                             errors.Add(result.ErrorMessage);

@@ -5,8 +5,8 @@
 // values it gives, separated by commas, then CR and the prompt '-' ("512,498\r-"); a command it
 // does not know is answered "{C01}", parameters it cannot take "{C02}". '^' resets the radio.
 // What it reports comes from what it was set to (its synthesizer, receiver, transmitter DACs,
-// offsets and TCXO corrections) and from the bench it stands on: a 13.8 V supply and a signal
-// generator at -47 dBm on the receive frequency.
+// offsets and TCXO corrections) and from the bench it stands on: a 13.8 V supply, a signal
+// generator at -47 dBm on the receive frequency, and the radio lying flat.
 using System;
 using System.Collections.Generic;
 using System.Globalization;
@@ -27,14 +27,18 @@ namespace RadioStandIn
         /// <summary>The voltage reference register's step (mV).</summary>
         private const int VoltageReferenceStep = 20;
         /// <summary>How far the TCXO is off at the test frequency, in steps of its correction.</summary>
-        private const int TcxoError = 37;
+        private const int TcxoError = 5;
+        /// <summary>The receiver's noise figure and the bandwidth of its squelch's noise detector.</summary>
+        private const int NoiseFigure = 8;
+        private const int NoiseBandwidth = 25000;
 
         /// <summary>The commands that set a value of the radio, and how many values each takes.</summary>
         private static readonly Dictionary<int, int> Settings = new Dictionary<int, int>
         {
-            { 21, 0 }, { 26, 0 }, { 44, 1 }, { 45, 1 }, { 70, 1 }, { 84, 0 }, { 87, 1 }, { 114, 1 },
-            { 300, 1 }, { 304, 1 }, { 326, 1 }, { 331, 1 }, { 332, 1 }, { 334, 1 }, { 335, 1 },
-            { 340, 0 }, { 341, 0 }, { 371, 2 }, { 376, 1 }, { 388, 8 }, { 402, 1 }, { 700, 1 },
+            { 21, 0 }, { 26, 0 }, { 30, 0 }, { 31, 0 }, { 44, 1 }, { 45, 1 }, { 70, 1 }, { 84, 0 },
+            { 87, 1 }, { 114, 1 }, { 300, 1 }, { 304, 1 }, { 326, 1 }, { 331, 1 }, { 332, 1 },
+            { 334, 1 }, { 335, 1 }, { 340, 0 }, { 341, 0 }, { 371, 2 }, { 376, 1 }, { 383, 0 },
+            { 384, 0 }, { 388, 8 }, { 402, 1 }, { 700, 1 },
         };
 
         private readonly Radio _radio;
@@ -116,7 +120,7 @@ namespace RadioStandIn
                     break;
                 case 46:
                     // The supply voltage as the radio measures it (mV).
-                    Reply(SupplyMillivolts + VoltageReadingError + Set(44) + Set(45) * VoltageReferenceStep);
+                    Reply(SupplyReading());
                     break;
                 case 63:
                     // The received signal strength (tenths of a dBm), scaled by the calibration
@@ -147,11 +151,36 @@ namespace RadioStandIn
                     break;
                 case 297:
                 case 299:
-                    // TCXO measurement: the synthesizer's counts (net mix, net reference,
-                    // fractional numerator and denominator, initial mixer numerator), how far off
-                    // the oscillator still is after the transmit correction set (40 counts a
-                    // step), the master count and the mixer divider.
-                    Reply(5000, 1000, 5000, 2000, 0, (TcxoError - Set(371, 1)) * 40, 0, 26000);
+                    // TCXO measurement on the reference frequency given (Hz), the synthesizer on the
+                    // receive frequency: its divider and the fraction over it (of 65536), the mix
+                    // and reference counted for 100 us, the master clock (1.5 times the reference)
+                    // likewise, and the meter's reading of the generator's carrier, off by what the
+                    // transmit correction set has left of the TCXO's error.
+                    if (values.Length < 1 || values[0] <= 0)
+                    {
+                        Error(InvalidParameters);
+                        return;
+                    }
+                    int divider = _rxFrequency / values[0], fraction = (int) ((long) (_rxFrequency % values[0]) * 65536 / values[0]);
+                    int mix = _rxFrequency / 10000, reference = values[0] / 10000, master = values[0] * 3 / 20000;
+                    int correction = Set(371, 1);
+                    if (command == 299)
+                    {
+                        // Analog: a correction step moves the carrier by A + B Hz, the meter counts 20
+                        // a Hz, and the mixer numerator loaded before the correction goes with the
+                        // counts (A divider - 64000 + B (divider + 12000 + master)).
+                        double a = 65536.0 / (2 * reference), b = (double) fraction / mix;
+                        int loaded = (int) Math.Round(a * divider - 64000 + b * (divider + 12000 + master) - correction * (a + b));
+                        Reply(mix, reference, fraction, 65536, loaded, (int) Math.Round(20 * (a + b) * (TcxoError - correction)), master, divider);
+                    }
+                    else
+                    {
+                        // Digital: a correction step moves the carrier by 1.7346 + 1.2505 N / M
+                        // (N the divider with its fraction, M the reference count) of the meter's
+                        // units, 10.275 for 32767 counts; no meter bias; then the correction set.
+                        double step = 1.7346 + 1.2505 * (divider + fraction / 65536.0) / reference;
+                        Reply(reference, divider, fraction, 65536, 0, (int) Math.Round((correction - TcxoError) * step * 32767000 / 10275), master, correction);
+                    }
                     break;
                 case 298:
                     // VCO modulation: the M3 numerator that centres the deviation.
@@ -172,12 +201,16 @@ namespace RadioStandIn
                     Reply(_transmitting ? Set(304) * 4 + Set(114) / 8 : 0);
                     break;
                 case 391:
-                    // The receiver's noise: the quieter the stronger the signal.
-                    Reply((int) (1000 * Math.Pow(10, -(SignalGeneratorLevel + 120) / 40.0)) + Set(84));
+                    // The noise the squelch's detector measures above the voice band, where the
+                    // generator's carrier gives none (tenths of dBm): the thermal noise over its
+                    // bandwidth and the receiver's noise figure, to which the front end's loss on the
+                    // receive frequency adds.
+                    Reply(-1740 + (int) (100 * Math.Log10(NoiseBandwidth)) + NoiseFigure * 10 - FrontEndLoss(_rxFrequency));
                     break;
                 case 802:
-                    // The accelerometer, the radio lying flat.
-                    Reply(512, 498);
+                    // The accelerometer's X and Y axes, lying flat at no acceleration: half its
+                    // range (512, its Y axis 14 below), read through the ADC that reads the supply.
+                    Reply(512 * SupplyReading() / SupplyMillivolts, 498 * SupplyReading() / SupplyMillivolts);
                     break;
                 case 803:
                     _radio.Send(Encoding.ASCII.GetBytes(string.Format(CultureInfo.InvariantCulture, "PA die temperature 25 C ADC value {0}\r-", 1200 + Set(304) / 4)));
@@ -186,6 +219,12 @@ namespace RadioStandIn
                     Error(InvalidCommand);
                     break;
             }
+        }
+
+        /// <summary>The supply voltage as the radio's ADC measures it (mV), with the offsets set.</summary>
+        private int SupplyReading()
+        {
+            return SupplyMillivolts + VoltageReadingError + Set(44) + Set(45) * VoltageReferenceStep;
         }
 
         private int Set(int command, int index = 0)

@@ -112,6 +112,7 @@ namespace CommandLineInterface.Tests
 
             File.WriteAllText(manifest, "<CalibrationParameters><Table Name='BandLimits'><Parameter Name='FreqMin'><Hardware Id='TMAB12' VersionStart='0' VersionStop='9' Value='1'/></Parameter></Table></CalibrationParameters>");
             Assert.Equal(6, Run("-VCP", manifest));
+            Assert.Contains("BandLimits.FreqMin: (TMAB12) is not a valid hardware id", Output);
         }
     }
 }

@@ -90,9 +90,50 @@ namespace UI.Tests
                 Answers.Then(d => Press(d, "OK"));
                 Dialogs.All<Button>(Field<Control>("CalibrateTCXO")).Single().PerformClick();
                 Application.DoEvents();
-                Assert.Equal("26000", Convert.ToString(Transformer.GetValueByUIID("CAL_TX_TCXO", 1)));
-                Assert.Equal("26000", Dialogs.All<TextBox>(Field<Control>("CAL_TX_TCXO")).Single().Text);
+                // The stand-in's TCXO is 5 steps of its correction off.
+                Assert.Equal("5", Convert.ToString(Transformer.GetValueByUIID("CAL_TX_TCXO", 1)));
+                Assert.Equal("5", Dialogs.All<TextBox>(Field<Control>("CAL_TX_TCXO")).Single().Text);
                 Assert.True(Answers.AllAnswered);
+                Assert.Empty(Answers.Unexpected);
+                LeaveTestMode(radio);
+            }
+        }
+
+        [Fact]
+        public void TheMutePageCalibratesFromTheNoiseTheRadioMeasures()
+        {
+            OpenCalibrationFile();
+            using (var radio = new GartenoUpgradeApplicationFacade.Tests.RadioStandIn("--his \"TMAB32-H500 0000\""))
+            {
+                Interrogate(radio);
+                ShowPage("usrctlCalMute");
+                Answers.Then(d => Press(d, "OK"));
+                Dialogs.All<Button>(Field<Control>("CalibrateMute")).Single().PerformClick();
+                Application.DoEvents();
+                Assert.Equal("20", Dialogs.All<TextBox>(Field<Control>("DB_MUTE_NOISE_CAL_PTS_b")).Single().Text);
+                Assert.Equal("20", Dialogs.All<TextBox>(Field<Control>("CAL_SQUELCH_HISTERESIS_NARROW_BAND")).Single().Text);
+                Assert.True(Answers.AllAnswered);
+                Assert.Empty(Answers.Unexpected);
+                LeaveTestMode(radio);
+            }
+        }
+
+        [Fact]
+        public void TheFinalGateBiasPageSetsItsTargetCurrentsFromTheStandbyCurrent()
+        {
+            OpenCalibrationFile();
+            using (var radio = new GartenoUpgradeApplicationFacade.Tests.RadioStandIn("--his \"TMAB32-H500 0000\""))
+            {
+                Interrogate(radio);
+                ShowPage("usrctlCalFinalGateBias1");
+                Assert.Equal("usrctlCalFinalGateBias1", Window.LoadedUsrControl.GetType().Name);
+                Edit(Dialogs.All<TextBox>(Field<Control>("Bias1StandbyCurrent")).Single(), "250");
+                var set = Dialogs.All<Button>(Field<Control>("cmdSetBias1StandbyCurrent")).Single();
+                Assert.Equal("Set", set.Text);
+                set.PerformClick();
+                Application.DoEvents();
+                Assert.Equal("270", Dialogs.All<TextBox>(Field<Control>("Bias1TargetCurrentA")).Single().Text);
+                Assert.Equal("330", Dialogs.All<TextBox>(Field<Control>("Bias1TargetCurrentD")).Single().Text);
                 Assert.Empty(Answers.Unexpected);
                 LeaveTestMode(radio);
             }

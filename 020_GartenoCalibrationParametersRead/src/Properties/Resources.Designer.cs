@@ -156,7 +156,7 @@ namespace Garteno.CalibrationParametersReader.Properties {
         }
         
         /// <summary>
-        ///   Looks up a localized string similar to {0}.{1}:.
+        ///   Looks up a localized string similar to {0}.{1}: {{0}}.
         /// </summary>
         public static string Table_Parameter_Error_ {
             get {
