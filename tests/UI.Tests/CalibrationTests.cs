@@ -112,6 +112,8 @@ namespace UI.Tests
                 Application.DoEvents();
                 Assert.Equal("20", Dialogs.All<TextBox>(Field<Control>("DB_MUTE_NOISE_CAL_PTS_b")).Single().Text);
                 Assert.Equal("20", Dialogs.All<TextBox>(Field<Control>("CAL_SQUELCH_HISTERESIS_NARROW_BAND")).Single().Text);
+                // The stand-in's noise floor of -121.1 dBm gives the narrow band's 8 dB level.
+                Assert.Equal("339", Convert.ToString(Transformer.GetValueByUIID("CAL_MUTE_NOISE_READINGS", 1)));
                 Assert.True(Answers.AllAnswered);
                 Assert.Empty(Answers.Unexpected);
                 LeaveTestMode(radio);
