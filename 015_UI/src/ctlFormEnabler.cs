@@ -1724,8 +1724,19 @@ namespace UI
                         foreach (var oNavigator in GetGridNavigators(oGrid.GetGridID()))
                         {
                             oNav = oNavigator;
-                            oNav.NumberRecords =
-                                modProjectGlobals.TransformerInterface.GetRecordCountByUIID(oNav.GuideUIID);
+                            int iRecords = modProjectGlobals.TransformerInterface.GetRecordCountByUIID(oNav.GuideUIID);
+                            // Fields of the navigator's stream that show a deleted record go to the last
+                            // one left before the new count moves the navigator: the move checks every
+                            // field at the record it shows.
+                            foreach (var oCtlItem in ctrlItems())
+                            {
+                                if (oCtlItem.Field.GetNavigatorStream() == oNav.NavigatorStream &&
+                                    oCtlItem.FieldTypeName != "fldPageNavigator" && oCtlItem.Field.GetRecordNr() > iRecords)
+                                {
+                                    oCtlItem.Field.SetRecordNumber(iRecords);
+                                }
+                            }
+                            oNav.NumberRecords = iRecords;
                             oNav.SetPositionAndUpdateDropDown(oNav.Position);
                             iStream = oNav.NavigatorStream;
 

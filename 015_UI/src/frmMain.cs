@@ -345,7 +345,8 @@ namespace UI
         }
 
         /// <summary>
-        /// Puts the page's fields back as they were at its last commit.
+        /// Puts the page's data back as it was at its last commit, and opens the page again on it
+        /// (a page's fields are initialised once, when it is made).
         /// </summary>
         private void PageRevert_Click(object sender, EventArgs e)
         {
@@ -353,8 +354,10 @@ namespace UI
             {
                 return;
             }
+            // The focus leaves the page before its data goes back, as when the user picks a page in the tree.
+            tvwPages.Focus();
             Engine.Rollback(Frame1.Text);
-            CurrentEnabler.InitialiseFields();
+            ShowPage(modProjectGlobals.strCurrentEnabler, Frame1.Text);
             CalculateRevertAndValidateMenuEnabledStates(false);
         }
 

@@ -52,6 +52,47 @@ namespace UI.Tests
         }
 
         [Fact]
+        public void TheChannelShownIsDeletedAndTheGridLosesItsRow()
+        {
+            Open(InFolder("TM8100.m8p"));
+            ShowPage("usrctlChannels");
+            var navigator = Field<Control>("fldPageNavigator1");
+            Dialogs.All<Button>(navigator).Single(b => b.Name == "cmdForward").PerformClick();
+
+            // The channel's fields showed channel 2, which is gone when the navigator moves back.
+            Dialogs.All<Button>(navigator).Single(b => b.Name == "cmdDelete").PerformClick();
+            Assert.Equal(1, Transformer.GetRecordCountByUIID("ChannelLabel"));
+            var grid = Dialogs.All<DataGridView>(Field<Control>("fldChannels9000")).Single();
+            Assert.Equal(new[] { "Channel 1" }, grid.Rows.Cast<DataGridViewRow>().Select(r => Convert.ToString(r.Cells[0].Value)));
+            Assert.Equal("Channel 1", Dialogs.All<TextBox>(Field<Control>("fldTextField1")).Single().Text);
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
+        public void RevertPutsTheChannelBackAndTheGridKeepsItsColumns()
+        {
+            Open(InFolder("TM8100.m8p"));
+            ShowPage("usrctlChannels");
+            // A label typed into the grid, which keeps the focus.
+            var grid = Dialogs.All<DataGridView>(Field<Control>("fldChannels9000")).Single();
+            grid.Focus();
+            grid.CurrentCell = grid[0, 0];
+            grid.BeginEdit(true);
+            grid.EditingControl.Text = "Oscar";
+            grid.EndEdit();
+            Assert.Equal("Oscar", Convert.ToString(Transformer.GetValueByUIID("ChannelLabel", 1)));
+
+            Answers.Then(d => Dialogs.Press(d, DialogResult.OK));
+            Command(Resources.Revert);
+            Assert.Equal("Channel 1", Convert.ToString(Transformer.GetValueByUIID("ChannelLabel", 1)));
+            grid = Dialogs.All<DataGridView>(Field<Control>("fldChannels9000")).Single();
+            Assert.Equal(4, grid.ColumnCount);
+            Assert.Equal("Channel 1", Convert.ToString(grid.Rows[0].Cells[0].Value));
+            Assert.True(Answers.AllAnswered);
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
         public void AChannelsFlagSetOnChannel2IsThereWhenTheSavedFileIsOpenedAgain()
         {
             Open(InFolder("TM8100.m8p"));
