@@ -206,7 +206,7 @@ namespace CommandLineInterface
 
         private void TransformerFacade_StatusUpdate(object sender, StatusUpdateEventArgs<string> args)
         {
-            WriteLine(args.ForcePrint, args.Data, string.Empty);
+            WriteLine(args.ForcePrint, args.Data);
         }
 
         private void TransformerFacade_ProgressPing(object sender, StatusUpdateEventArgs<int> args) 
@@ -231,7 +231,7 @@ namespace CommandLineInterface
             }
         }
 
-        private void WriteLine(bool force, string message, params object[] args)
+        private void WriteLine(bool force, string message)
         {
             // Forced messages print even outside verbose mode, while empty messages are never
             // printed.
@@ -239,7 +239,7 @@ namespace CommandLineInterface
             {
                 if (!string.IsNullOrEmpty(message))
                 {
-                    Console.WriteLine(message, args);
+                    Console.WriteLine(message);
                 }
             }
         }

@@ -195,9 +195,9 @@ namespace DataProvider
                 // been queued.
                 mobjWorker.Enabled = false;
             }
-            catch (System.IO.IOException)
+            catch (System.IO.IOException ex)
             {
-                RaiseErrorMessage(Resources.Info_CommPortInUseError, MsgBoxStyle.Exclamation);
+                RaiseErrorMessage(Resources.Info_CommPortInUseError, MsgBoxStyle.Exclamation, CommPort, ex.Message);
                 return false;
             }
             catch (UnauthorizedAccessException)

@@ -1,5 +1,4 @@
 using System;
-using Garteno.XpaPublicInterface;
 using TerminalSupportSoftwareResources.Properties;
 
 namespace Types
@@ -25,12 +24,13 @@ namespace Types
         public int FeatureCode { get; private set; }
 
         /// <summary>
-        /// A feature licence from the six values of a licence key. The key's format is not part of
-        /// this program, so no licence code is made from them: the key is refused.
+        /// A feature licence from the six values of a licence key, which together are its licence
+        /// code in key form. The key's format is not part of this program, so its binary form stays
+        /// unknown and the radio refuses it.
         /// </summary>
         public SoftwareFeatureEnabler(params string[] licenceKey)
         {
-            throw new SoftwareFeatureEnablerException(Resources.SFE_InvalidLicenceKey);
+            FeatureLicenceCode = string.Concat(licenceKey);
         }
 
         /// <summary>

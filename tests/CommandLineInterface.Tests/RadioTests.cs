@@ -1,6 +1,7 @@
 using System.IO;
 using System.Linq;
 using Xunit;
+using Resources = TerminalSupportSoftwareResources.Properties.Resources;
 
 namespace CommandLineInterface.Tests
 {
@@ -32,6 +33,14 @@ namespace CommandLineInterface.Tests
 
             Assert.Equal(0, Run("-A", "TM8100", "-C", _port, "-R", "-GETTAG", Label, "2"));
             Assert.Contains("Value:Depot", Output);
+        }
+
+        [Fact]
+        public void APortWithNoRadioIsNamedAndTheInterrogationFails()
+        {
+            var port = InFolder("pts");
+            Assert.Equal(2, Run("-C", port, "-I"));
+            Assert.Contains(string.Format(Resources.Info_CommPortInUseError, port, "No such file or directory"), Output);
         }
 
         [Fact]

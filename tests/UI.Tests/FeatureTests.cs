@@ -151,6 +151,49 @@ namespace UI.Tests
         }
 
         [Fact]
+        public void AKeyTypedInTheBoxesIsRefusedByTheRadioAndTheDialogStaysUsable()
+        {
+            Open(InFolder("TM8100.m8p"));
+            using (var radio = new GartenoUpgradeApplicationFacade.Tests.RadioStandIn("--his \"TMAB22-H601 0000\""))
+            {
+                Interrogate(radio);
+                string refusal = null, state = null;
+                bool usable = false;
+                Answers.Then(sfe => Later(sfe, () =>
+                {
+                    var key = new[] { "ABCD", "EFGH", "IJKL", "MNOP", "QRST", "UV" };
+                    for (int i = 0; i < key.Length; i++)
+                    {
+                        Find<TextBox>(sfe, "txtKey_00" + i).Text = key[i];
+                    }
+                    try
+                    {
+                        Find<Button>(sfe, "cmdActivateFeature").PerformClick();
+                        usable = sfe.Enabled;
+                        state = Convert.ToString(Find<DataGridView>(sfe, "_sfeGrid").Rows[0].Cells["EnabledText"].Value);
+                    }
+                    finally
+                    {
+                        sfe.DialogResult = DialogResult.Cancel;
+                    }
+                }));
+                Answers.Then(radioError => Dialogs.Press(radioError, DialogResult.OK));
+                Answers.Then(message =>
+                {
+                    refusal = Ui.Field<TextBox>(message, "_message").Text;
+                    Dialogs.Press(message, DialogResult.OK);
+                });
+                Command(Resources.MainWindow_SoftwareFeatures);
+
+                Assert.Equal(Resources.SFE_UnknownError, refusal);
+                Assert.True(usable);
+                Assert.Equal(Resources.SFE_Deactivated, state);
+                Assert.True(Answers.AllAnswered);
+                Assert.Empty(Answers.Unexpected);
+            }
+        }
+
+        [Fact]
         public void TheDatabaseWindowEditsAValueAndProgramsTheRadio()
         {
             Open(InFolder("TM8100.m8p"));
