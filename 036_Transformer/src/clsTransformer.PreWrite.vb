@@ -1,19 +1,23 @@
 ' What the engine does around a write of the data (to a file or a radio): the tier's own
-' pre-write processing, after the mapped fields of the derived items have been transformed back
-' into the data they show (a zone tier keeps one zone's channels and scan groups on show and every
-' zone's apart; its FilteredChannels and FilteredGroups fields merge them back).
+' pre-write processing, after the mapped fields have been transformed back into the data they
+' show: a programming tier's derived items (a zone tier keeps one zone's channels and scan groups
+' on show and every zone's apart; its FilteredChannels and FilteredGroups fields merge them back),
+' a calibration tier's raw fields (written from the values its pages and calibrations set).
 Partial Public Class clsTransformer
 
     ''' <summary>
-    ''' Makes provider ready to be written: every mapped field of a derived item (one that is not
-    ''' written, only shown) is given to its tier's TransformFromUI, record by record, the inverse of
-    ''' DeriveMappedFields after a read; then the tier's PreWriteProcessing runs. Returns a copy of
-    ''' the data as it stood, from which RestoreAfterWrite gives it back as the user sees it.
+    ''' Makes provider ready to be written: mapped fields are given to their tier's TransformFromUI,
+    ''' record by record, the inverse of DeriveMappedFields after a read; then the tier's
+    ''' PreWriteProcessing runs. A programming tier's mapped fields of stored items are transformed
+    ''' as they are set (SetValueByUIID), so only those of its derived items (not written, only
+    ''' shown) are; a calibration tier's mappings sit on the raw stored fields, which nothing sets
+    ''' by UIID, so all of them are. Returns a copy of the data as it stood, from which
+    ''' RestoreAfterWrite gives it back as the user sees it.
     ''' </summary>
     Private Function PrepareWrite(provider As Iprovider) As Iprovider
         Dim shown = NewProvider(TierName, mobjTier.CurrentTierInfo.CurrentVersion, String.Empty, String.Empty, True)
         CurrentProvider.CopyToProvider(shown)
-        ForEachMappedField(provider, True, Sub(owner, field, record) owner.TransformFromUI(provider, field, record))
+        ForEachMappedField(provider, IsProgTier(), Sub(owner, field, record) owner.TransformFromUI(provider, field, record))
         mobjTier.ProviderOwner.PreWriteProcessing(provider, TierName)
         Return shown
     End Function

@@ -57,6 +57,25 @@ Public Class FileTests
     End Sub
 
     <Fact>
+    Public Sub TheCalibrationPagesValuesAreWrittenToTheFileThroughTheirRawFields()
+        Using host As New Host("TMA STD")
+            Dim t = host.Transformer
+            Dim file = TempFile("tmac")
+            Dim values As New Dictionary(Of String, String) From {
+                {"CAL_TX_TCXO", "37"}, {"CAL_RX_TCXO", "74"}, {"CAL_AD6521_VOLTAGE_REFERENCE_OFFSET", "11"},
+                {"RSSIMeasurementAtF0", "-478"}, {"RSSIReceiverGainFactor", "-0.8"}}
+            For Each value In values
+                Assert.True(t.SetValueByUIID(value.Key, value.Value, 1, False), value.Key & String.Join("|", host.Messages))
+            Next
+            Assert.True(t.SaveFile(file, "", "", "", False, False), String.Join("|", host.Messages))
+            Assert.True(t.RequestTierChange("TMA STD", False, True))
+            Assert.True(t.RequestReadFile(file, "TMA STD", t.TierVersion, ""), String.Join("|", host.Messages))
+            Assert.Equal(values.Values, values.Keys.Select(Function(uiid) Convert.ToString(t.GetValueByUIID(uiid, 1))))
+            Assert.Equal(74, t.GetValueByUIID("DB_RX_TCXO", 1))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub APasswordProtectedFileOpensOnlyWithItsPassword()
         Using host As New Host("TM8100")
             Dim t = host.Transformer

@@ -98,6 +98,37 @@ namespace UI.Tests
             }
         }
 
+        [Theory]
+        [InlineData("TMAB32-H500 0000")]
+        [InlineData("TMBB12-H500 0000")]
+        public void WhatTheTCXOPageCalibratesIsSavedAndShownWhenTheFileIsOpenedAgain(string model)
+        {
+            OpenCalibrationFile();
+            using (var radio = new GartenoUpgradeApplicationFacade.Tests.RadioStandIn("--his \"" + model + "\""))
+            {
+                Interrogate(radio);
+                ShowPage("usrctlCalTCXO");
+                Answers.Then(d => Press(d, "OK"));
+                Dialogs.All<Button>(Field<Control>("CalibrateTCXO")).Single().PerformClick();
+                Application.DoEvents();
+                var calibrated = new[] { "CAL_TX_TCXO", "CAL_RX_TCXO" }.Select(f => Dialogs.All<TextBox>(Field<Control>(f)).Single().Text).ToArray();
+                Assert.DoesNotContain("0", calibrated);
+                var file = InFolder("Calibrated." + Transformer.DataFileExtension());
+                Answers.Then(d => Press(d, Resources.OK));
+                Answers.Then(d => Dialogs.Enter(d, string.Empty));
+                Answers.Then(d => Dialogs.Enter(d, file));
+                Command(Resources.SaveAs);
+
+                Open(file);
+                Assert.Equal(calibrated, new[] { "CAL_TX_TCXO", "CAL_RX_TCXO" }.Select(f => Convert.ToString(Transformer.GetValueByUIID(f, 1))));
+                ShowPage("usrctlCalTCXO");
+                Assert.Equal(calibrated, new[] { "CAL_TX_TCXO", "CAL_RX_TCXO" }.Select(f => Dialogs.All<TextBox>(Field<Control>(f)).Single().Text));
+                Assert.True(Answers.AllAnswered);
+                Assert.Empty(Answers.Unexpected);
+                LeaveTestMode(radio);
+            }
+        }
+
         [Fact]
         public void ACalibrationPageShowsItsInstructionsAndTheirStepButtonsWithinThePage()
         {
