@@ -56,6 +56,21 @@ Public Class FileTests
         End Using
     End Sub
 
+    <Theory>
+    <InlineData("TM8100", "DSDBM_SPECS_TORSO_NAME", "Alpha1")>
+    <InlineData("TM9300", "DSDBM_MPT_ALLI_CALLS", "1")>
+    Public Sub AFieldThatAPageEditsIsSavedAndOpenedAgain(tierName As String, uiid As String, value As String)
+        Using host As New Host(tierName)
+            Dim t = host.Transformer
+            Dim file = TempFile("dat")
+            Assert.True(t.SetValueByUIID(uiid, value, 1, False), String.Join("|", host.Messages))
+            Assert.True(t.SaveFile(file, "", "", "", False, False), String.Join("|", host.Messages))
+            Assert.True(t.RequestTierChange(tierName, False, True))
+            Assert.True(t.RequestReadFile(file, tierName, t.TierVersion, ""), String.Join("|", host.Messages))
+            Assert.Equal(value, Convert.ToString(t.GetValueByUIID(uiid, 1)))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub TheCalibrationPagesValuesAreWrittenToTheFileThroughTheirRawFields()
         Using host As New Host("TMA STD")
