@@ -2084,6 +2084,7 @@ namespace UI
             fldPageNavigator mNav = null;
 
             //Temporariuly disable evaluation of enabled disabled state of grids and fields
+            bool initialising = modProjectGlobals.blnInitialisingFields;
             modProjectGlobals.blnInitialisingFields = true;
 
             UserLog.LogInfo("Navigated to record '{0}' of '{1}'.", navigator.Position, navigator.ComboLabel);
@@ -2217,8 +2218,9 @@ namespace UI
                 }
             }
 
-            //Turning on evaluation of enabled state of controls now that updating is finished.
-            modProjectGlobals.blnInitialisingFields = false;
+            //Turning on evaluation of enabled state of controls now that updating is finished,
+            //unless the page's fields are still being initialised.
+            modProjectGlobals.blnInitialisingFields = initialising;
         }
 
         /// <summary>

@@ -201,6 +201,37 @@ namespace UI.Tests
             Assert.Empty(Answers.Unexpected);
         }
 
+        [Theory]
+        [InlineData("TM9400", "usrctlSpecificationsAPCO9400", false)]
+        [InlineData("TM8100", "usrctlStartupMobile", false)]
+        [InlineData("TM9400", "usrctlChannelsApco9400", true)]
+        public void FileExitClosesTheWindowFromAPage(string tier, string page, bool addChannel)
+        {
+            // Closing validates every field of the page: the band (whose check reads the talkgroups'
+            // failsoft frequencies), the security PIN lists, a new channel's Rx busy detect.
+            if (tier == "TM8100")
+            {
+                Open(InFolder("TM8100.m8p"));
+            }
+            else
+            {
+                Assert.True(Transformer.RequestTierChange(tier, false, true));
+                Assert.True(Transformer.SaveFile(InFolder("Made.m94p"), string.Empty, Transformer.TierVersion, string.Empty, false, false));
+                System.IO.File.Copy(InFolder("Made.m94p"), InFolder("TM9400.m94p"));
+                Open(InFolder("TM9400.m94p"));
+            }
+            ShowPage(page);
+            if (addChannel)
+            {
+                Dialogs.All<Button>(Field<Control>("fldPageNavigator1")).Single(b => b.Name == "cmdAdd").PerformClick();
+            }
+
+            Answers.Then(d => Dialogs.Press(d, DialogResult.Yes));
+            Command(Resources.MainWindow_Exit);
+            Assert.True(Window.IsDisposed);
+            Assert.Empty(Answers.Unexpected);
+        }
+
         [Fact]
         public void TheStandInIsProgrammedAndRead()
         {

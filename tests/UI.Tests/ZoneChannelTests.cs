@@ -46,6 +46,50 @@ namespace UI.Tests
             Assert.Empty(Answers.Unexpected);
         }
 
+        [Fact]
+        public void AChannelAddedToANewTM9400FileIsDeletedAndTheSavedFileKeepsTheOthers()
+        {
+            // The new file's scan group has no members, so no channel is refused as one.
+            Open(NewFile("TM9400", "m94p"));
+            ShowPage("usrctlChannelsApco9400");
+            var navigator = Field<Control>("fldPageNavigator1");
+            Dialogs.All<Button>(navigator).Single(b => b.Name == "cmdAdd").PerformClick();
+            Dialogs.All<Button>(navigator).Single(b => b.Name == "cmdAdd").PerformClick();
+            var grid = Dialogs.All<DataGridView>(Field<Control>("fldChannels9000")).Single();
+            grid.ClearSelection();
+            grid.Rows[2].Selected = true;
+            Dialogs.All<Button>(navigator).Single(b => b.Name == "cmdDelete").PerformClick();
+            Answers.Then(d => Dialogs.Press(d, DialogResult.Yes));
+            Command(Resources.Save);
+
+            ShowPage("usrctlSpecificationsAPCO9400");
+            Command(Resources.MainWindow_New);
+            Open(InFolder("TM9400.m94p"));
+            Assert.Equal(new object[] { "Channel1", "Channel 2" }, Labels("ChannelLabel"));
+            Assert.True(Answers.AllAnswered);
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
+        public void TheScanGroupsPageOfANewTM9400FileOpensWithoutAskingToChangeItsScanType()
+        {
+            Open(NewFile("TM9400", "m94p"));
+            ShowPage("usrctlScanGroupsApco9400");
+            Assert.Equal(2, Convert.ToInt32(Transformer.GetValueByUIID("ScanType", 1)));
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        /// <summary>
+        /// A new file of the tier, made by the engine as the command line makes one.
+        /// </summary>
+        private string NewFile(string tier, string extension)
+        {
+            Assert.True(Transformer.RequestTierChange(tier, false, true));
+            Assert.True(Transformer.SaveFile(InFolder("Made." + extension), string.Empty, Transformer.TierVersion, string.Empty, false, false));
+            System.IO.File.Copy(InFolder("Made." + extension), InFolder(tier + "." + extension));
+            return InFolder(tier + "." + extension);
+        }
+
         /// <summary>
         /// The values of the field's records.
         /// </summary>
