@@ -81,8 +81,7 @@ namespace CommandLineInterface.Tests
             Assert.Equal(0, Run("-L", InFolder("TM8100.m8p"), "-SETTAG", Label, "Depot", "2", "-T", "TM8200", "-S", saved));
             Assert.Contains("Tier=TM8200", File.ReadAllLines(saved));
 
-            // The TM8200 keeps the channel records under this UIID (its Channels page shows the zones' channels).
-            Assert.Equal(0, Run("-L", saved, "-GETTAG", "DSDBM_CHANNEL_LABEL", "2"));
+            Assert.Equal(0, Run("-L", saved, "-GETTAG", Label, "2"));
             Assert.Contains("Value:Depot", Output);
         }
 

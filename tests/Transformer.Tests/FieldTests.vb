@@ -8,7 +8,7 @@ Public Class FieldTests
         Using host As New Host("TM8200")
             Dim t = host.Transformer
             Dim channel As Integer
-            Assert.True(t.AddRecordByUIID("DSDBM_CHANNEL_LABEL", "Channels9000", channel), String.Join("|", host.Messages))
+            Assert.True(t.AddRecordByUIID("ChannelLabel", "Channels9000", channel), String.Join("|", host.Messages))
             ' RxFreq_t9k (mapping 502, the TM8100 tier's) shows the stored Hz in MHz, and back.
             Assert.Equal("450.000000", t.GetValueByUIID("RxFreq_t9k", channel))
             Assert.True(t.SetValueByUIID("RxFreq_t9k", "450.125", channel))
@@ -22,7 +22,7 @@ Public Class FieldTests
         Using host As New Host("TM8200")
             Dim t = host.Transformer
             Dim channel As Integer
-            t.AddRecordByUIID("DSDBM_CHANNEL_LABEL", "Channels9000", channel)
+            t.AddRecordByUIID("ChannelLabel", "Channels9000", channel)
             Assert.False(t.SetValueByUIID("RxFreq_t9k", "999.125", channel))
             Assert.Equal(450000000, t.GetValueByUIID("ChannelRxFreq", channel))
             Assert.StartsWith(Resources.TheValueEnteredIsOutsideTheAllowableRangesForThisBand_Tk0_Mhz.Split("{"c)(0), host.Messages.Single())

@@ -33,11 +33,11 @@ Public Class FileTests
         Using host As New Host(tierName)
             Dim t = host.Transformer
             Dim file = TempFile("dat")
-            Assert.True(t.SetValueByUIID("DSDBM_CHANNEL_LABEL", "Depot", 1, False))
+            Assert.True(t.SetValueByUIID("ChannelLabel", "Depot", 1, False))
             Assert.True(t.SaveFile(file, "", "", "", False, False), String.Join("|", host.Messages))
             Assert.True(t.RequestTierChange(tierName, False, True))
             Assert.True(t.RequestReadFile(file, tierName, t.TierVersion, ""), String.Join("|", host.Messages))
-            Assert.Equal("Depot", t.GetValueByUIID("DSDBM_CHANNEL_LABEL", 1))
+            Assert.Equal("Depot", t.GetValueByUIID("ChannelLabel", 1))
         End Using
     End Sub
 
@@ -47,7 +47,7 @@ Public Class FileTests
     Public Sub ANewFileOfADmrTierStartsWithItsDefaults(tierName As String)
         Using host As New Host(tierName)
             Assert.Equal(tierName, host.Transformer.TierName)
-            Assert.Equal(1, host.Transformer.GetRecordCountByUIID("DSDBM_CHANNEL_LABEL"))
+            Assert.Equal(1, host.Transformer.GetRecordCountByUIID("ChannelLabel"))
             ' The network's pages show their fields for the network the file starts with.
             For Each uiid In {"DSDBM_DMR_NOISE_BLANKER", "DSDBM_DMR_TX_VOICE_HEADERS", "DSDBM_DMR_IMPOLITE_TX_GROUP_CALLS", "DSDBM_MPT_USER_GROUP_EDIT", "DSDBM_MPT_ALLI_CALLS"}
                 Assert.Equal(0, CInt(host.Transformer.GetValueByUIID(uiid, 1)))

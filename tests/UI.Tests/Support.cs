@@ -5,6 +5,7 @@ using System.Windows.Forms;
 using GartenoUpgradeApplicationFacade.Tests;
 using Transformer;
 using UI;
+using Xunit;
 using Resources = TerminalSupportSoftwareResources.Properties.Resources;
 
 namespace UI.Tests
@@ -108,6 +109,33 @@ namespace UI.Tests
         protected T Field<T>(string name) where T : class
         {
             return Window.LoadedUsrControl.Controls.Find(name, true).First() as T;
+        }
+
+        /// <summary>
+        /// A new file of the tier, made by the engine as the command line makes one, opened.
+        /// </summary>
+        protected void OpenNew(string tier, string extension)
+        {
+            Assert.True(Transformer.RequestTierChange(tier, false, true));
+            Assert.True(Transformer.SaveFile(InFolder("Made." + extension), string.Empty, Transformer.TierVersion, string.Empty, false, false));
+            System.IO.File.Copy(InFolder("Made." + extension), InFolder("New." + extension));
+            Open(InFolder("New." + extension));
+        }
+
+        /// <summary>
+        /// File, Save As to a file of this name, then File, New and Open of that file.
+        /// </summary>
+        protected void SaveAndOpen(string name)
+        {
+            var file = InFolder(name);
+            Answers.Then(d => Press(d, Resources.OK));
+            Answers.Then(d => Dialogs.Enter(d, string.Empty));
+            Answers.Then(d => Dialogs.Enter(d, file));
+            Command(Resources.SaveAs);
+            Assert.Equal(file, Transformer.TierDataFile);
+            Command(Resources.MainWindow_New);
+            Open(file);
+            Assert.True(Answers.AllAnswered);
         }
 
         private void Application_ThreadException(object sender, System.Threading.ThreadExceptionEventArgs e)

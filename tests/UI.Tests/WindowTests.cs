@@ -40,7 +40,7 @@ namespace UI.Tests
             Assert.Equal("usrctlChannels", Window.LoadedUsrControl.GetType().Name);
             var grid = Dialogs.All<DataGridView>(Field<Control>("fldChannels9000")).Single();
             Assert.Equal(new[] { "Channel 1", "Channel 2" }, grid.Rows.Cast<DataGridViewRow>().Select(r => Convert.ToString(r.Cells[0].Value)));
-            Assert.Equal(new[] { "Channel label", "Rx frequency", "Tx frequency", "Channel network ID" }, grid.Columns.Cast<DataGridViewColumn>().Select(c => c.HeaderText));
+            Assert.Equal(new[] { "Channel label", "Rx frequency", "Tx frequency", "Channel number", "Channel network ID" }, grid.Columns.Cast<DataGridViewColumn>().Select(c => c.HeaderText));
             Assert.Equal("Off", Dialogs.All<ComboBox>(Field<Control>("TxPower_t9k")).Single().Text);
             Dialogs.All<Button>(Field<Control>("fldPageNavigator1")).Single(b => b.Name == "cmdForward").PerformClick();
             Assert.Equal("Channel 2", Dialogs.All<TextBox>(Field<Control>("fldTextField1")).Single().Text);
@@ -177,6 +177,23 @@ namespace UI.Tests
             Command(Resources.Navigation_Delete, Resources.MainWindow_Records);
             Assert.Equal(records, Transformer.GetRecordCountByUIID("ControlStatusValue"));
             Assert.Equal(records, grid.RowCount);
+        }
+
+        [Theory]
+        [InlineData("TM9300", "m93p", "usrctlScanGroupsDmr", "fldPageNavigator1", "GroupLabel")]
+        [InlineData("TM9300", "m93p", "usrctlStatusLists", "currentStatusListNavigator", "DSDBM_STATUS_LIST_VFIELD_LABEL")]
+        public void AScanGroupOrStatusListIsAddedTwice(string tier, string extension, string page, string navigator, string uiid)
+        {
+            OpenNew(tier, extension);
+            ShowPage(page);
+            int records = Transformer.GetRecordCountByUIID(uiid);
+            for (int i = 0; i < 2; i++)
+            {
+                Dialogs.All<Button>(Field<Control>(navigator)).Single(b => b.Name == "cmdAdd").PerformClick();
+                Application.DoEvents();
+            }
+            Assert.Equal(records + 2, Transformer.GetRecordCountByUIID(uiid));
+            Assert.Empty(Answers.Unexpected);
         }
 
         [Fact]

@@ -25,16 +25,16 @@ namespace UI.Tests
             ShowPage("usrctlChannels");
             // Each zone's first channel gets its own label (as the page's label field sets it), the
             // zone navigator moving between them.
-            Assert.True(Transformer.SetValueByUIID("DSDBM_CHANNEL_LABEL", "One", 1));
+            Assert.True(Transformer.SetValueByUIID("ChannelLabel", "One", 1));
             Dialogs.All<Button>(Field<Control>("fldNavZone")).Single(b => b.Name == "cmdForward").PerformClick();
-            Assert.True(Transformer.SetValueByUIID("DSDBM_CHANNEL_LABEL", "Two", 1));
+            Assert.True(Transformer.SetValueByUIID("ChannelLabel", "Two", 1));
             var file = InFolder("Zones.m82p");
             Answers.Then(d => Press(d, Resources.OK));
             Answers.Then(d => Dialogs.Enter(d, string.Empty));
             Answers.Then(d => Dialogs.Enter(d, file));
             Command(Resources.SaveAs);
             Assert.Equal(file, Transformer.TierDataFile);
-            Assert.Equal(new object[] { "Two" }, Labels("DSDBM_CHANNEL_LABEL"));
+            Assert.Equal(new object[] { "Two" }, Labels("ChannelLabel"));
 
             Command(Resources.MainWindow_New);
             Open(file);
@@ -44,6 +44,42 @@ namespace UI.Tests
             Assert.Equal(new object[] { 1 }, Labels("1016.ZoneID"));
             Assert.True(Answers.AllAnswered);
             Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
+        public void TheTM9000ChannelsGridShowsTheChannelsLabelAndAChannelAddedThereIsSaved()
+        {
+            OpenNew("TM9000", "m91p");
+            ShowPage("usrctlChannelsApco");
+            var grid = Dialogs.All<DataGridView>(Field<Control>("fldChannels9000")).Single();
+            Assert.Equal(new[] { "Channel1" }, Column(grid));
+
+            Command(Resources.MainWindow_Add);
+            Assert.Equal(Labels("ChannelLabel").Select(v => Convert.ToString(v)), Column(grid));
+            SaveAndOpen("Added.m91p");
+            Assert.Equal(2, Transformer.GetRecordCountByUIID("ChannelLabel"));
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
+        public void TheTM9480ChannelsGridFollowsTheZoneChosen()
+        {
+            OpenNew("TM9480", "m9480p");
+            ShowPage("usrctlZonesApco");
+            Command(Resources.MainWindow_Add);
+            ShowPage("usrctlChannelsTriMode");
+            var grid = Dialogs.All<DataGridView>(Field<Control>("fldChannels9000")).Single();
+            foreach (var button in new[] { "cmdForward", "cmdBack" })
+            {
+                Dialogs.All<Button>(Field<Control>("fldNavZone")).Single(b => b.Name == button).PerformClick();
+                Assert.Equal(Labels("ChannelLabel").Select(v => Convert.ToString(v)), Column(grid));
+            }
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        private static string[] Column(DataGridView grid)
+        {
+            return grid.Rows.Cast<DataGridViewRow>().Select(r => Convert.ToString(r.Cells[0].Value)).ToArray();
         }
 
         /// <summary>
