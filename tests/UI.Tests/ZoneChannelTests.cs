@@ -25,16 +25,16 @@ namespace UI.Tests
             ShowPage("usrctlChannels");
             // Each zone's first channel gets its own label (as the page's label field sets it), the
             // zone navigator moving between them.
-            Assert.True(Transformer.SetValueByUIID("DSDBM_CHANNEL_LABEL", "One", 1));
+            Assert.True(Transformer.SetValueByUIID("ChannelLabel", "One", 1));
             Dialogs.All<Button>(Field<Control>("fldNavZone")).Single(b => b.Name == "cmdForward").PerformClick();
-            Assert.True(Transformer.SetValueByUIID("DSDBM_CHANNEL_LABEL", "Two", 1));
+            Assert.True(Transformer.SetValueByUIID("ChannelLabel", "Two", 1));
             var file = InFolder("Zones.m82p");
             Answers.Then(d => Press(d, Resources.OK));
             Answers.Then(d => Dialogs.Enter(d, string.Empty));
             Answers.Then(d => Dialogs.Enter(d, file));
             Command(Resources.SaveAs);
             Assert.Equal(file, Transformer.TierDataFile);
-            Assert.Equal(new object[] { "Two" }, Labels("DSDBM_CHANNEL_LABEL"));
+            Assert.Equal(new object[] { "Two" }, Labels("ChannelLabel"));
 
             Command(Resources.MainWindow_New);
             Open(file);
@@ -50,7 +50,7 @@ namespace UI.Tests
         public void AChannelAddedToANewTM9400FileIsDeletedAndTheSavedFileKeepsTheOthers()
         {
             // The new file's scan group has no members, so no channel is refused as one.
-            Open(NewFile("TM9400", "m94p"));
+            OpenNew("TM9400", "m94p");
             ShowPage("usrctlChannelsApco9400");
             var navigator = Field<Control>("fldPageNavigator1");
             Dialogs.All<Button>(navigator).Single(b => b.Name == "cmdAdd").PerformClick();
@@ -64,30 +64,55 @@ namespace UI.Tests
 
             ShowPage("usrctlSpecificationsAPCO9400");
             Command(Resources.MainWindow_New);
-            Open(InFolder("TM9400.m94p"));
+            Open(InFolder("New.m94p"));
             Assert.Equal(new object[] { "Channel1", "Channel 2" }, Labels("ChannelLabel"));
             Assert.True(Answers.AllAnswered);
             Assert.Empty(Answers.Unexpected);
         }
 
         [Fact]
+        public void TheTM9000ChannelsGridShowsTheChannelsLabelAndAChannelAddedThereIsSaved()
+        {
+            OpenNew("TM9000", "m91p");
+            ShowPage("usrctlChannelsApco");
+            var grid = Dialogs.All<DataGridView>(Field<Control>("fldChannels9000")).Single();
+            Assert.Equal(new[] { "Channel1" }, Column(grid));
+
+            Command(Resources.MainWindow_Add);
+            Assert.Equal(Labels("ChannelLabel").Select(v => Convert.ToString(v)), Column(grid));
+            SaveAndOpen("Added.m91p");
+            Assert.Equal(2, Transformer.GetRecordCountByUIID("ChannelLabel"));
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
         public void TheScanGroupsPageOfANewTM9400FileOpensWithoutAskingToChangeItsScanType()
         {
-            Open(NewFile("TM9400", "m94p"));
+            OpenNew("TM9400", "m94p");
             ShowPage("usrctlScanGroupsApco9400");
             Assert.Equal(2, Convert.ToInt32(Transformer.GetValueByUIID("ScanType", 1)));
             Assert.Empty(Answers.Unexpected);
         }
 
-        /// <summary>
-        /// A new file of the tier, made by the engine as the command line makes one.
-        /// </summary>
-        private string NewFile(string tier, string extension)
+        [Fact]
+        public void TheTM9480ChannelsGridFollowsTheZoneChosen()
         {
-            Assert.True(Transformer.RequestTierChange(tier, false, true));
-            Assert.True(Transformer.SaveFile(InFolder("Made." + extension), string.Empty, Transformer.TierVersion, string.Empty, false, false));
-            System.IO.File.Copy(InFolder("Made." + extension), InFolder(tier + "." + extension));
-            return InFolder(tier + "." + extension);
+            OpenNew("TM9480", "m9480p");
+            ShowPage("usrctlZonesApco");
+            Command(Resources.MainWindow_Add);
+            ShowPage("usrctlChannelsTriMode");
+            var grid = Dialogs.All<DataGridView>(Field<Control>("fldChannels9000")).Single();
+            foreach (var button in new[] { "cmdForward", "cmdBack" })
+            {
+                Dialogs.All<Button>(Field<Control>("fldNavZone")).Single(b => b.Name == button).PerformClick();
+                Assert.Equal(Labels("ChannelLabel").Select(v => Convert.ToString(v)), Column(grid));
+            }
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        private static string[] Column(DataGridView grid)
+        {
+            return grid.Rows.Cast<DataGridViewRow>().Select(r => Convert.ToString(r.Cells[0].Value)).ToArray();
         }
 
         /// <summary>
