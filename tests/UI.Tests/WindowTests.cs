@@ -75,6 +75,7 @@ namespace UI.Tests
             ShowPage("usrctlChannels");
             // A label typed into the grid, which keeps the focus.
             var grid = Dialogs.All<DataGridView>(Field<Control>("fldChannels9000")).Single();
+            int columns = grid.ColumnCount;
             grid.Focus();
             grid.CurrentCell = grid[0, 0];
             grid.BeginEdit(true);
@@ -86,7 +87,7 @@ namespace UI.Tests
             Command(Resources.Revert);
             Assert.Equal("Channel 1", Convert.ToString(Transformer.GetValueByUIID("ChannelLabel", 1)));
             grid = Dialogs.All<DataGridView>(Field<Control>("fldChannels9000")).Single();
-            Assert.Equal(4, grid.ColumnCount);
+            Assert.Equal(columns, grid.ColumnCount);
             Assert.Equal("Channel 1", Convert.ToString(grid.Rows[0].Cells[0].Value));
             Assert.True(Answers.AllAnswered);
             Assert.Empty(Answers.Unexpected);
