@@ -393,8 +393,20 @@ namespace DataProvider
 			cboPartition.SelectedIndexChanged += FillItemComboBox;
 			cboItem.SelectedIndexChanged += FillSchemaAndDataGrids;
 			// Every finished cell edit is written straight into the provider; OK commits and
-			// Cancel rolls back those writes.
-			dgvItemData.CellEndEdit += CommitCurrentItemData;
+			// Cancel rolls back those writes. A write's error goes to the program's handler of
+			// unexpected errors from here: after a key's edit it would leave the window's message
+			// loop, which then ends without enabling the windows below it again.
+			dgvItemData.CellEndEdit += (editor, cell) =>
+			{
+				try
+				{
+					CommitCurrentItemData(editor, cell);
+				}
+				catch (Exception ex)
+				{
+					Application.OnThreadException(ex);
+				}
+			};
 		}
 
 		private void CommitCurrentItemData(object sender, DataGridViewCellEventArgs e)

@@ -423,7 +423,8 @@ namespace UI
         /// that will only be sent to Fleet Pro radios.
         /// </param>
         /// <param name="FileNameFromUI">The file to load, if the filename is passed</param>
-        public void RequestReadFile(Itransformer objTransformer,
+        /// <returns>True when the file was read.</returns>
+        public bool RequestReadFile(Itransformer objTransformer,
             object Parent, bool ignoreFleetPro, string FileNameFromUI = "")
         {
             var strFileSpec = string.Empty;
@@ -457,7 +458,7 @@ namespace UI
                     {
                         // Cancelling the dialog leaves the remembered directory and the
                         // transformer untouched.
-                        return;
+                        return false;
                     }
                 }
             }
@@ -472,10 +473,10 @@ namespace UI
             // strBoardType receives the version and strMbVersion receives the password.
             if (!ReadHeader(strFileSpec, ref strMobileName, ref strBoardType, ref strMbVersion, ignoreFleetPro))
             {
-                return;
+                return false;
             }
             Password = strMbVersion;
-            objTransformer.RequestReadFile(strFileSpec, strMobileName, strBoardType, strMbVersion);
+            return objTransformer.RequestReadFile(strFileSpec, strMobileName, strBoardType, strMbVersion);
         }
 
         /// <summary>

@@ -293,8 +293,8 @@ namespace UI
         }
 
         /// <summary>
-        /// Runs a job that may give the engine new data or another tier: the page shown meanwhile
-        /// is the old data's, so it takes none of the engine's events.
+        /// Runs a job that may give the engine new data or another tier, or that reads a radio into
+        /// data of its own: the page shown meanwhile takes none of the engine's events.
         /// </summary>
         private bool ChangeTier(Func<bool> job)
         {
@@ -468,18 +468,18 @@ namespace UI
             {
                 return;
             }
-            string previousFile = Engine.TierDataFile;
+            bool read;
             Cursor = Cursors.WaitCursor;
             try
             {
-                ChangeTier(() => { _fileIO.RequestReadFile(Engine, this, false, fileName); return true; });
+                read = ChangeTier(() => _fileIO.RequestReadFile(Engine, this, false, fileName));
             }
             finally
             {
                 Cursor = Cursors.Default;
             }
             string file = Engine.TierDataFile;
-            if (!string.IsNullOrEmpty(file) && (file != previousFile || !string.IsNullOrEmpty(fileName)))
+            if (read)
             {
                 _fileVersion = string.Empty;
                 _filePassword = _fileIO.Password;
@@ -571,7 +571,8 @@ namespace UI
         }
 
         /// <summary>
-        /// The tier's quick reference card, saved as a PDF where the user picks.
+        /// The quick reference card of the data's device (a TP tier's is a portable, a TM tier's a
+        /// mobile with its standard control head), saved as a PDF where the user picks.
         /// </summary>
         private void FileQuickRefCard_Click(object sender, EventArgs e)
         {
@@ -581,7 +582,8 @@ namespace UI
             }
             using (var save = new SaveFileDialog { Title = Resources.SaveQuickReferenceCardAs, Filter = Resources.QuickReferenceCardSaveFilter })
             {
-                if (save.ShowDialog(this) == DialogResult.OK && !Engine.GenerateQuickRefCard(save.FileName))
+                if (save.ShowDialog(this) == DialogResult.OK && !Engine.GenerateQuickRefCard(save.FileName,
+                    (int)(Engine.TierName.StartsWith("TP", StringComparison.Ordinal) ? DeviceId.Portable : DeviceId.StandardHead)))
                 {
                     modMsgbox.MsgBoxEx(Resources.UnableToCreateQuickReferenceCard, MsgBoxStyle.Exclamation);
                 }
@@ -761,7 +763,7 @@ namespace UI
             {
                 return;
             }
-            StartProgressDialog(eInterrogationType.eProgramRadio);
+            ChangeTier(() => { StartProgressDialog(eInterrogationType.eProgramRadio); return true; });
         }
 
         /// <summary>
@@ -826,12 +828,13 @@ namespace UI
         }
 
         /// <summary>
-        /// The database window on the tier's data; the pages show what it changed.
+        /// The database window on the tier's data; the pages show what it kept or rolled back.
         /// </summary>
         private void ToolsDatabase_Click(object sender, EventArgs e)
         {
-            if (LeavePage() && Engine.ShowDatabaseForm(this))
+            if (LeavePage())
             {
+                Engine.ShowDatabaseForm(this);
                 RefreshTier();
             }
         }

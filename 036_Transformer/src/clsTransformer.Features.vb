@@ -14,8 +14,8 @@ Partial Public Class clsTransformer
 
     ''' <summary>
     ''' Shows the database window (006) on the tier's data, again each time it asks to be reopened
-    ''' (after programming the radio from it). True when it closed with its changes committed; False
-    ''' without a tier or when cancelled.
+    ''' (after programming the radio from it, whose progress then ends). True when it closed with its
+    ''' changes committed; False without a tier or when cancelled.
     ''' </summary>
     Private Function ShowDatabaseForm(parentForm As Object) As Boolean Implements Itransformer.ShowDatabaseForm
         If CurrentProvider Is Nothing Then
@@ -27,6 +27,9 @@ Partial Public Class clsTransformer
         Dim reopen = True
         Do While reopen
             CurrentProvider.ShowDatabaseForm(parentForm, cancel, reopen)
+            If reopen Then
+                RaiseProcessingEnd()
+            End If
         Loop
         If cancel Then
             Return False

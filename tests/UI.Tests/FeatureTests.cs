@@ -179,6 +179,7 @@ namespace UI.Tests
                 });
                 Command(Resources.MainWindow_Database);
 
+                Assert.DoesNotContain(Application.OpenForms.Cast<Form>(), f => f.Name == "frmProcessing");
                 Assert.Equal("Channel 2", before);
                 Assert.Equal("Depot", after);
                 Assert.Equal("Depot", Convert.ToString(Transformer.GetValueByUIID("ChannelLabel", 2)));
@@ -192,6 +193,64 @@ namespace UI.Tests
                 Assert.True(Answers.AllAnswered);
                 Assert.Empty(Answers.Unexpected);
             }
+        }
+
+        [Fact]
+        public void ANumberTheDatabaseWindowRefusesReachesTheErrorHandlerAndCancelShowsTheDataAgain()
+        {
+            Open(InFolder("TM8100.m8p"));
+            ShowPage("usrctlChannels");
+            var channels = Dialogs.All<DataGridView>(Field<Control>("fldChannels9000")).Single();
+            Answers.Then(database =>
+            {
+                var items = Find<ComboBox>(database, "cboItem");
+                items.SelectedIndex = Enumerable.Range(0, items.Items.Count).Single(i => items.Items[i].ToString().EndsWith(": DSDBM_CHANNELS"));
+                var grid = Find<DataGridView>(database, "dgvItemData");
+                grid.CurrentCell = grid[2, 0];
+                grid.BeginEdit(true);
+                grid.EditingControl.Text = "Delta";
+                grid.EndEdit();
+                Assert.Equal("Delta", Convert.ToString(channels[0, 0].Value));
+                // A number's cell, left with Enter as the user does.
+                grid.CurrentCell = grid[1, 0];
+                grid.BeginEdit(true);
+                grid.EditingControl.Text = "abc";
+                PressEnter(grid.EditingControl);
+                var timer = new Timer { Interval = 100 };
+                timer.Tick += (s, e) =>
+                {
+                    if (Errors.Count > 0)
+                    {
+                        timer.Dispose();
+                        Find<Button>(database, "cmdCancel").PerformClick();
+                    }
+                };
+                timer.Start();
+            });
+            Command(Resources.MainWindow_Database);
+
+            Assert.IsType<FormatException>(Errors.Single());
+            Errors.Clear();
+            Assert.True(Window.Enabled);
+            ShowPage("usrctlChannels");
+            Assert.Equal("Channel 1", Convert.ToString(Dialogs.All<DataGridView>(Field<Control>("fldChannels9000")).Single()[0, 0].Value));
+            Assert.Equal("Channel 1", Convert.ToString(Transformer.GetValueByUIID("ChannelLabel", 1)));
+            Assert.True(Answers.AllAnswered);
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        /// <summary>
+        /// Enter as the keyboard gives it: a key message in the control's queue, which the message
+        /// loop of its window takes (Mono's XplatUI.PostMessage; no window is active under Xvfb, so
+        /// SendKeys reaches none).
+        /// </summary>
+        private static void PressEnter(Control control)
+        {
+            var forms = typeof(Control).Assembly;
+            var message = forms.GetType("System.Windows.Forms.Msg");
+            forms.GetType("System.Windows.Forms.XplatUI").GetMethod("PostMessage", System.Reflection.BindingFlags.Static | System.Reflection.BindingFlags.NonPublic,
+                null, new[] { typeof(IntPtr), message, typeof(IntPtr), typeof(IntPtr) }, null)
+                .Invoke(null, new object[] { control.Handle, Enum.ToObject(message, 0x100), (IntPtr)(int)Keys.Enter, IntPtr.Zero });
         }
 
         /// <summary>

@@ -163,14 +163,17 @@ namespace UI.Tests
             Assert.False(File.Exists(InFolder("TM8100.pdf")));
             Assert.StartsWith(Resources.UnableToCreateQuickReferenceCard, message);
 
-            // A TM9000 file, saved by the engine as the command line makes one.
+            // A TM9000 file, saved by the engine as the command line makes one: a mobile's card.
             Assert.True(Transformer.RequestTierChange("TM9000", false, true));
             var data = InFolder("New." + Transformer.DataFileExtension());
             Assert.True(Transformer.SaveFile(data, string.Empty, Transformer.TierVersion, string.Empty, false, false));
             Open(data);
             Answers.Then(save => Dialogs.Enter(save, InFolder("TM9000.pdf")));
             Command(Resources.SaveQuickReferenceCardAs);
-            Assert.Equal("%PDF", System.Text.Encoding.ASCII.GetString(File.ReadAllBytes(InFolder("TM9000.pdf")), 0, 4));
+            var card = File.ReadAllText(InFolder("TM9000.pdf"));
+            Assert.StartsWith("%PDF", card);
+            Assert.Contains("TM9100 mobile controls", card);
+            Assert.DoesNotContain(Resources.TP9100_PortableControls, card);
             Assert.True(Answers.AllAnswered);
         }
 

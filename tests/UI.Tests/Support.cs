@@ -23,7 +23,11 @@ namespace UI.Tests
         protected readonly frmMain Window;
         internal readonly Dialogs Answers = new Dialogs();
 
-        private readonly System.Collections.Generic.List<Exception> _errors = new System.Collections.Generic.List<Exception>();
+        /// <summary>
+        /// The errors that reached the window's message loop (where Program.Main shows them); a test
+        /// takes out those it expects.
+        /// </summary>
+        protected readonly System.Collections.Generic.List<Exception> Errors = new System.Collections.Generic.List<Exception>();
 
         protected MainWindow()
         {
@@ -112,7 +116,7 @@ namespace UI.Tests
 
         private void Application_ThreadException(object sender, System.Threading.ThreadExceptionEventArgs e)
         {
-            _errors.Add(e.Exception);
+            Errors.Add(e.Exception);
         }
 
         /// <summary>
@@ -128,9 +132,9 @@ namespace UI.Tests
             {
                 File.Delete(file);
             }
-            if (_errors.Count > 0)
+            if (Errors.Count > 0)
             {
-                throw new AggregateException(_errors);
+                throw new AggregateException(Errors);
             }
         }
     }

@@ -202,26 +202,69 @@ namespace UI.Tests
         }
 
         [Fact]
-        public void TheStandInIsProgrammedAndRead()
+        public void ChannelsProgrammedStayOnThePageAndAreSavedAndReadBack()
         {
             Open(InFolder("TM8100.m8p"));
-            ShowPage("usrctlUIPreferences");
-            Edit(Dialogs.All<TextBox>(Field<Control>("fldBacklightDuration")).Single(), "7");
+            ShowPage("usrctlChannels");
+            EditCell(ChannelsGrid(), 0, "Alpha");
+            EditCell(ChannelsGrid(), 1, "Bravo");
             using (var radio = new GartenoUpgradeApplicationFacade.Tests.RadioStandIn(false))
             {
                 Transformer.SaveSetting("CommPort", radio.Port);
                 Answers.Then(progress => { });
                 Command(Resources.ProgramRadio);
+                // The radio's data, read before programming, reaches neither the page nor the file.
+                Assert.Equal(new[] { "Alpha", "Bravo" }, ChannelsGrid().Rows.Cast<DataGridViewRow>().Select(r => Convert.ToString(r.Cells[0].Value)));
+                Answers.Then(d => Dialogs.Press(d, DialogResult.Yes));
+                Command(Resources.Save);
 
-                Answers.Then(d => Press(d, "OK"));
                 Command(Resources.MainWindow_New);
-                Assert.Equal("0", Convert.ToString(Transformer.GetValueByUIID("BacklightDuration", 1)));
                 Answers.Then(progress => { });
                 Command(Resources.MainWindow_ReadRadio);
-                Assert.Equal("7", Convert.ToString(Transformer.GetValueByUIID("BacklightDuration", 1)));
+                Assert.Equal(new[] { "Alpha", "Bravo" }, Labels());
+                Open(InFolder("TM8100.m8p"));
+                Assert.Equal(new[] { "Alpha", "Bravo" }, Labels());
                 Assert.True(Answers.AllAnswered);
                 Assert.Empty(Answers.Unexpected);
             }
+        }
+
+        [Fact]
+        public void TheLoadedFileOpenedAgainShowsItsOwnData()
+        {
+            Open(InFolder("TM8100.m8p"));
+            ShowPage("usrctlChannels");
+            EditCell(ChannelsGrid(), 0, "Zulu");
+            Answers.Then(d => Dialogs.Press(d, DialogResult.Yes));
+            Open(InFolder("TM8100.m8p"));
+            ShowPage("usrctlChannels");
+            Assert.Equal("Channel 1", Convert.ToString(ChannelsGrid()[0, 0].Value));
+            Assert.True(Answers.AllAnswered);
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        private DataGridView ChannelsGrid()
+        {
+            return Dialogs.All<DataGridView>(Field<Control>("fldChannels9000")).Single();
+        }
+
+        /// <summary>
+        /// Types a channel's label into the grid's first column and leaves the grid.
+        /// </summary>
+        private void EditCell(DataGridView grid, int row, string text)
+        {
+            grid.Focus();
+            grid.CurrentCell = grid[0, row];
+            grid.BeginEdit(true);
+            grid.EditingControl.Text = text;
+            grid.EndEdit();
+            Pages.Focus();
+            Application.DoEvents();
+        }
+
+        private string[] Labels()
+        {
+            return new[] { 1, 2 }.Select(r => Convert.ToString(Transformer.GetValueByUIID("ChannelLabel", r))).ToArray();
         }
     }
 }
