@@ -1670,7 +1670,7 @@ namespace UI
 
         private void RowChange(object sender, EventArgs e)
         {
-            if (modProjectGlobals.frmMain.ChangingForms)
+            if (modProjectGlobals.frmMain.ChangingForms || this._removingRow)
             {
                 return;
             }
@@ -2065,12 +2065,17 @@ namespace UI
                             // rows, cached rows and enabled states keep the same count.
                             if (recordNumber.Result && !this._rebindOccured)
                             {
+                                // The current row is told once the row is gone: Mono moves the current
+                                // cell off a removed row before removing it, to an index one past its record.
+                                this._removingRow = true;
                                 this.grid.Rows.RemoveAt(row);
+                                this._removingRow = false;
 
                                 this._tableCache.Rows.RemoveAt(row);
 
                                 // Keep the enabled states in step with the rows.
                                 this.EnabledStates.RemoveAt(row);
+                                this.RowChange(this, EventArgs.Empty);
                             }
                         }
 
@@ -2670,6 +2675,7 @@ namespace UI
 
         private bool _wholeGridDisabled;
         private bool _rebindOccured;
+        private bool _removingRow;
         private bool _newRowAddedOK;
         private bool _requiresSortBeforeAdd;
         private bool _sortable;

@@ -250,6 +250,9 @@ namespace UI
             {
                 return true;
             }
+            // The focus leaves the page first, as when the user picks a page in the tree: the field
+            // that has it gives its value while the page's records are there.
+            tvwPages.Focus();
             if (!enabler.ValidateForm(true))
             {
                 return false;

@@ -71,6 +71,43 @@ namespace UI.Tests
         }
 
         [Fact]
+        public void TwoOfFourTM9400ChannelsAreDeletedAndThePageShowsTheGridsCurrentChannel()
+        {
+            Open(NewFile("TM9400", "m94p"));
+            ShowPage("usrctlChannelsApco9400");
+            var navigator = Field<Control>("fldPageNavigator1");
+            for (int added = 0; added < 3; added++)
+            {
+                Dialogs.All<Button>(navigator).Single(b => b.Name == "cmdAdd").PerformClick();
+            }
+            var grid = Dialogs.All<DataGridView>(Field<Control>("fldChannels9000")).Single();
+            // Rows picked by their headers: the current row stays where it was.
+            foreach (var row in new[] { 2, 0 })
+            {
+                grid.ClearSelection();
+                grid.Rows[row].Selected = true;
+                Dialogs.All<Button>(navigator).Single(b => b.Name == "cmdDelete").PerformClick();
+                Assert.Equal(Convert.ToString(grid.CurrentRow.Cells[0].Value), Dialogs.All<TextBox>(Field<Control>("fldTextField1")).Single().Text);
+            }
+            Assert.Equal(new object[] { "Channel 2", "Channel 4" }, Labels("ChannelLabel"));
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
+        public void FileNewWhileAnAddedTM9400ChannelHasTheFocusGivesTheNewFilesChannel()
+        {
+            Open(NewFile("TM9400", "m94p"));
+            ShowPage("usrctlChannelsApco9400");
+            // The grid takes the focus on its new row.
+            Dialogs.All<Button>(Field<Control>("fldPageNavigator1")).Single(b => b.Name == "cmdAdd").PerformClick();
+            Answers.Then(d => Dialogs.Press(d, DialogResult.OK));
+            Command(Resources.MainWindow_New);
+            Assert.Equal(new object[] { "Channel1" }, Labels("ChannelLabel"));
+            Assert.True(Answers.AllAnswered);
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
         public void TheScanGroupsPageOfANewTM9400FileOpensWithoutAskingToChangeItsScanType()
         {
             Open(NewFile("TM9400", "m94p"));
