@@ -47,30 +47,6 @@ namespace UI.Tests
         }
 
         [Fact]
-        public void AChannelAddedToANewTM9400FileIsDeletedAndTheSavedFileKeepsTheOthers()
-        {
-            // The new file's scan group has no members, so no channel is refused as one.
-            OpenNew("TM9400", "m94p");
-            ShowPage("usrctlChannelsApco9400");
-            var navigator = Field<Control>("fldPageNavigator1");
-            Dialogs.All<Button>(navigator).Single(b => b.Name == "cmdAdd").PerformClick();
-            Dialogs.All<Button>(navigator).Single(b => b.Name == "cmdAdd").PerformClick();
-            var grid = Dialogs.All<DataGridView>(Field<Control>("fldChannels9000")).Single();
-            grid.ClearSelection();
-            grid.Rows[2].Selected = true;
-            Dialogs.All<Button>(navigator).Single(b => b.Name == "cmdDelete").PerformClick();
-            Answers.Then(d => Dialogs.Press(d, DialogResult.Yes));
-            Command(Resources.Save);
-
-            ShowPage("usrctlSpecificationsAPCO9400");
-            Command(Resources.MainWindow_New);
-            Open(InFolder("New.m94p"));
-            Assert.Equal(new object[] { "Channel1", "Channel 2" }, Labels("ChannelLabel"));
-            Assert.True(Answers.AllAnswered);
-            Assert.Empty(Answers.Unexpected);
-        }
-
-        [Fact]
         public void TheTM9000ChannelsGridShowsTheChannelsLabelAndAChannelAddedThereIsSaved()
         {
             OpenNew("TM9000", "m91p");
@@ -82,6 +58,46 @@ namespace UI.Tests
             Assert.Equal(Labels("ChannelLabel").Select(v => Convert.ToString(v)), Column(grid));
             SaveAndOpen("Added.m91p");
             Assert.Equal(2, Transformer.GetRecordCountByUIID("ChannelLabel"));
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
+        public void TwoOfFourTM9400ChannelsAreDeletedAndThePageShowsTheGridsCurrentChannel()
+        {
+            OpenNew("TM9400", "m94p");
+            ShowPage("usrctlChannelsApco9400");
+            var navigator = Field<Control>("fldPageNavigator1");
+            for (int added = 0; added < 3; added++)
+            {
+                Dialogs.All<Button>(navigator).Single(b => b.Name == "cmdAdd").PerformClick();
+            }
+            var grid = Dialogs.All<DataGridView>(Field<Control>("fldChannels9000")).Single();
+            // Rows picked by their headers: the current row stays where it was.
+            foreach (var row in new[] { 2, 0 })
+            {
+                grid.ClearSelection();
+                grid.Rows[row].Selected = true;
+                Dialogs.All<Button>(navigator).Single(b => b.Name == "cmdDelete").PerformClick();
+                Assert.Equal(Convert.ToString(grid.CurrentRow.Cells[0].Value), Dialogs.All<TextBox>(Field<Control>("fldTextField1")).Single().Text);
+            }
+            Assert.Equal(new object[] { "Channel 2", "Channel 4" }, Labels("ChannelLabel"));
+            // The new file's scan group has no members, so no channel was refused as one.
+            SaveAndOpen("Deleted.m94p");
+            Assert.Equal(new object[] { "Channel 2", "Channel 4" }, Labels("ChannelLabel"));
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
+        public void FileNewWhileAnAddedTM9400ChannelHasTheFocusGivesTheNewFilesChannel()
+        {
+            OpenNew("TM9400", "m94p");
+            ShowPage("usrctlChannelsApco9400");
+            // The grid takes the focus on its new row.
+            Dialogs.All<Button>(Field<Control>("fldPageNavigator1")).Single(b => b.Name == "cmdAdd").PerformClick();
+            Answers.Then(d => Dialogs.Press(d, DialogResult.OK));
+            Command(Resources.MainWindow_New);
+            Assert.Equal(new object[] { "Channel1" }, Labels("ChannelLabel"));
+            Assert.True(Answers.AllAnswered);
             Assert.Empty(Answers.Unexpected);
         }
 
