@@ -614,6 +614,17 @@ namespace UI
             Close();
         }
 
+        /// <summary>
+        /// Mono's close validates every control of the window (here, before the closing events);
+        /// the window validates only the active one, as a close does on the framework: the focus
+        /// leaves it for the page tree, and stays where its check fails.
+        /// </summary>
+        public override bool ValidateChildren()
+        {
+            tvwPages.Focus();
+            return tvwPages.Focused;
+        }
+
         private void frmMain_FormClosing(object sender, FormClosingEventArgs e)
         {
             if (_transformerEvents != null && Engine.TierHasChanges && !SilentMode &&

@@ -131,7 +131,10 @@ Partial Public Class clsTransformer
         Finally
             mblnDisplayMessages = display
         End Try
-        MarkChanged()
+        ' A value set again as it was is no change.
+        If Not Equals(oldValue, GetValueByUIID(uiid, recordNumber)) Then
+            MarkChanged()
+        End If
         RaiseEvent UpdateUIField(Me, New UIFieldEventArgs(uiid, String.Empty, recordNumber, GetValueByUIID(uiid, recordNumber)))
         Return True
     End Function
@@ -210,8 +213,19 @@ Partial Public Class clsTransformer
         Return mobjTier IsNot Nothing AndAlso mobjTier.Validator.GetEnabledStatebyUIID(triggerId, recordNumber)
     End Function
 
+    ''' <summary>
+    ''' A page field's list: where neither the tier nor the schema gives it choices, the value its
+    ''' record holds.
+    ''' </summary>
     Private Function GetComboItemsByUIID(uiid As String, recordNumber As Integer, ByRef items As ComboItems) As Boolean Implements Itransformer.GetComboItemsByUIID
-        Return GetComboItemsByUIID(uiid, recordNumber, items, ComboItemsType.items)
+        Dim field = FieldOf(uiid)
+        If GetComboItemsByUIID(uiid, recordNumber, items, ComboItemsType.items) OrElse field Is Nothing OrElse
+           recordNumber < 1 OrElse recordNumber > field.RecordCount Then
+            Return items IsNot Nothing AndAlso items.Count > 0
+        End If
+        Dim value = Convert.ToString(GetValueByUIID(uiid, recordNumber))
+        items.Add(value, value)
+        Return True
     End Function
 
     ''' <summary>

@@ -246,10 +246,13 @@ namespace UI.Tests
         [InlineData("TM9400", "usrctlSpecificationsAPCO9400", false)]
         [InlineData("TM8100", "usrctlStartupMobile", false)]
         [InlineData("TM9400", "usrctlChannelsApco9400", true)]
+        [InlineData("TM9480", "usrctlMPTUIPreferencesTriMode", false)]
         public void FileExitClosesTheWindowFromAPage(string tier, string page, bool addChannel)
         {
-            // Closing validates every field of the page: the band (whose check reads the talkgroups'
-            // failsoft frequencies), the security PIN lists, a new channel's Rx busy detect.
+            // Closing validates the active field, as on the framework, not every field of the page
+            // (Mono's close): the band (whose check reads the talkgroups' failsoft frequencies), the
+            // security PIN lists, a new channel's Rx busy detect, and no MPT field of a file without
+            // MPT records.
             if (tier == "TM8100")
             {
                 Open(InFolder("TM8100.m8p"));
@@ -268,6 +271,39 @@ namespace UI.Tests
             }
 
             Answers.Then(d => Dialogs.Press(d, DialogResult.Yes));
+            Command(Resources.MainWindow_Exit);
+            Assert.True(Window.IsDisposed);
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
+        public void SaveWithTheFocusInAListTheSchemaGivesNoChoicesThenExitAsksNothing()
+        {
+            // The list offers the value its record holds; Save, then Exit, closes without a question.
+            Open(InFolder("TM8100.m8p"));
+            ShowPage("usrctlUIPreferences");
+            var list = Dialogs.All<ComboBox>(Field<Control>("fldAudibleIndicatorsLevel")).Single();
+            list.Focus();
+            Application.DoEvents();
+            Assert.Equal(Convert.ToString(Transformer.GetValueByUIID("AudibleIndicatorsLevel", 1)), list.Text);
+
+            Answers.Then(replace => Dialogs.Press(replace, DialogResult.Yes));
+            Command(Resources.Save);
+            Command(Resources.MainWindow_Exit);
+            Assert.True(Window.IsDisposed);
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
+        public void ExitAfterOnlyViewingARecordPageAsksNothing()
+        {
+            // Showing the page sets its navigators' records again as they were: no change.
+            Assert.True(Transformer.RequestTierChange("TM9400", false, true));
+            Assert.True(Transformer.SaveFile(InFolder("Made.m94p"), string.Empty, Transformer.TierVersion, string.Empty, false, false));
+            System.IO.File.Copy(InFolder("Made.m94p"), InFolder("TM9400.m94p"));
+            Open(InFolder("TM9400.m94p"));
+            ShowPage("usrctlNetworksApco9400");
+
             Command(Resources.MainWindow_Exit);
             Assert.True(Window.IsDisposed);
             Assert.Empty(Answers.Unexpected);
