@@ -224,6 +224,7 @@ namespace UI.Tests
         [Theory]
         [InlineData("TM9300", "m93p", "usrctlScanGroupsDmr", "fldPageNavigator1", "GroupLabel")]
         [InlineData("TM9300", "m93p", "usrctlStatusLists", "currentStatusListNavigator", "DSDBM_STATUS_LIST_VFIELD_LABEL")]
+        [InlineData("TM9480", "m9480p", "usrctlScanGroupsTriMode", "fldPageNavigator1", "GroupLabel")]
         public void AScanGroupOrStatusListIsAddedTwice(string tier, string extension, string page, string navigator, string uiid)
         {
             OpenNew(tier, extension);
@@ -235,6 +236,33 @@ namespace UI.Tests
                 Application.DoEvents();
             }
             Assert.Equal(records + 2, Transformer.GetRecordCountByUIID(uiid));
+            SaveAndOpen("Added." + extension);
+            Assert.Equal(records + 2, Transformer.GetRecordCountByUIID(uiid));
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Theory]
+        [InlineData("TM8100", "m8p")]
+        [InlineData("TM8200", "m82p")]
+        public void Type99RecordsAreAddedWithTheirTonesAndSaved(string tier, string extension)
+        {
+            // The form check before an add passes a record whose tone set is valid (tone B, the
+            // file's format): each record gets one before the next is added.
+            if (tier == "TM8100") { Open(InFolder("TM8100.m8p")); } else { OpenNew(tier, extension); }
+            ShowPage("usrctlType99");
+            Field<TabControl>("TabControl1").SelectedIndex = 1;
+            var tones = new[] { "330.5", "339.6", "349.0" };
+            for (int i = 0; i < tones.Length; i++)
+            {
+                if (i > 0)
+                {
+                    Dialogs.All<Button>(Field<Control>("fldPageNavigator1")).Single(b => b.Name == "cmdAdd").PerformClick();
+                    Application.DoEvents();
+                }
+                Edit(Dialogs.All<TextBox>(Field<Control>("T99ToneB_t9k")).Single(), tones[i]);
+            }
+            SaveAndOpen("Type99." + extension);
+            Assert.Equal(tones, Enumerable.Range(1, Transformer.GetRecordCountByUIID("T99NetworkID_t9k")).Select(r => Convert.ToString(Transformer.GetValueByUIID("T99ToneB_t9k", r))));
             Assert.Empty(Answers.Unexpected);
         }
 
