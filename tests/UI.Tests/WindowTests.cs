@@ -222,10 +222,10 @@ namespace UI.Tests
         }
 
         [Theory]
-        [InlineData("TM9300", "m93p", "usrctlScanGroupsDmr", "fldPageNavigator1", "GroupLabel")]
-        [InlineData("TM9300", "m93p", "usrctlStatusLists", "currentStatusListNavigator", "DSDBM_STATUS_LIST_VFIELD_LABEL")]
-        [InlineData("TM9480", "m9480p", "usrctlScanGroupsTriMode", "fldPageNavigator1", "GroupLabel")]
-        public void AScanGroupOrStatusListIsAddedTwice(string tier, string extension, string page, string navigator, string uiid)
+        [InlineData("TM9300", "m93p", "usrctlScanGroupsDmr", "fldPageNavigator1", "GroupLabel", false)]
+        [InlineData("TM9300", "m93p", "usrctlStatusLists", "currentStatusListNavigator", "DSDBM_STATUS_LIST_VFIELD_LABEL", true)]
+        [InlineData("TM9480", "m9480p", "usrctlScanGroupsTriMode", "fldPageNavigator1", "GroupLabel", false)]
+        public void AScanGroupOrStatusListIsAddedTwice(string tier, string extension, string page, string navigator, string uiid, bool saved)
         {
             OpenNew(tier, extension);
             ShowPage(page);
@@ -236,8 +236,12 @@ namespace UI.Tests
                 Application.DoEvents();
             }
             Assert.Equal(records + 2, Transformer.GetRecordCountByUIID(uiid));
-            SaveAndOpen("Added." + extension);
-            Assert.Equal(records + 2, Transformer.GetRecordCountByUIID(uiid));
+            // A scan group without members is refused by the save's final validation.
+            if (saved)
+            {
+                SaveAndOpen("Added." + extension);
+                Assert.Equal(records + 2, Transformer.GetRecordCountByUIID(uiid));
+            }
             Assert.Empty(Answers.Unexpected);
         }
 
