@@ -545,11 +545,9 @@ namespace UI
 
         private void SaveFile(string fileName, string version, string password)
         {
-            var enabler = CurrentEnabler;
-            if (enabler != null)
+            if (!LeavePage())
             {
-                enabler.ForceSaveToCurrentField();
-                Engine.Commit(Frame1.Text, LoadedUsrControl);
+                return;
             }
             if (_fileIO.RequestSaveFile(Engine, this, fileName, version, password))
             {

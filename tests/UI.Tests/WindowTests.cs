@@ -222,10 +222,10 @@ namespace UI.Tests
         }
 
         [Theory]
-        [InlineData("TM9300", "m93p", "usrctlScanGroupsDmr", "fldPageNavigator1", "GroupLabel", false)]
-        [InlineData("TM9300", "m93p", "usrctlStatusLists", "currentStatusListNavigator", "DSDBM_STATUS_LIST_VFIELD_LABEL", true)]
-        [InlineData("TM9480", "m9480p", "usrctlScanGroupsTriMode", "fldPageNavigator1", "GroupLabel", false)]
-        public void AScanGroupOrStatusListIsAddedTwice(string tier, string extension, string page, string navigator, string uiid, bool saved)
+        [InlineData("TM9300", "m93p", "usrctlScanGroupsDmr", "fldPageNavigator1", "GroupLabel", "fldGridField1")]
+        [InlineData("TM9300", "m93p", "usrctlStatusLists", "currentStatusListNavigator", "DSDBM_STATUS_LIST_VFIELD_LABEL", null)]
+        [InlineData("TM9480", "m9480p", "usrctlScanGroupsTriMode", "fldPageNavigator1", "GroupLabel", "grdMembership")]
+        public void AScanGroupOrStatusListIsAddedTwice(string tier, string extension, string page, string navigator, string uiid, string members)
         {
             OpenNew(tier, extension);
             ShowPage(page);
@@ -234,13 +234,26 @@ namespace UI.Tests
             {
                 Dialogs.All<Button>(Field<Control>(navigator)).Single(b => b.Name == "cmdAdd").PerformClick();
                 Application.DoEvents();
+                // A group comes with one member; a standard group is saved with two or more. The
+                // grid's own button, focused by the click, adds to it (not to the groups' grid).
+                if (members != null)
+                {
+                    var add = Dialogs.All<Button>(Field<Control>(members)).Single(b => b.Name == "cmdAdd");
+                    add.Focus();
+                    add.PerformClick();
+                    Application.DoEvents();
+                }
             }
             Assert.Equal(records + 2, Transformer.GetRecordCountByUIID(uiid));
-            // A scan group without members is refused by the save's final validation.
-            if (saved)
+            SaveAndOpen("Added." + extension);
+            Assert.Equal(records + 2, Transformer.GetRecordCountByUIID(uiid));
+            if (members != null)
             {
-                SaveAndOpen("Added." + extension);
-                Assert.Equal(records + 2, Transformer.GetRecordCountByUIID(uiid));
+                // The first added group's members, shown when the navigator moves to it.
+                ShowPage(page);
+                Dialogs.All<Button>(Field<Control>(navigator)).Single(b => b.Name == "cmdForward").PerformClick();
+                Application.DoEvents();
+                Assert.Equal(2, Transformer.GetRecordCountByUIID("DSDBM_GROUP_CHANNEL_NR"));
             }
             Assert.Empty(Answers.Unexpected);
         }
