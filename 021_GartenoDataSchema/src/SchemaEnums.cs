@@ -1,5 +1,6 @@
 // Enums that the schema wrappers and their callers name. Their members are the names the callers
-// use, numbered in the order they first appear, or valued as the calibration tier's enums of the same name.
+// use, numbered in the order they first appear, or valued as the calibration tier's enums of the same name
+// or as the tiers' code compares the stored value (start-up on channel 1, on group 2).
 namespace Garteno.DataSchema
 {
     public enum dsdbm_mptGroupIsSubscribed_t
@@ -345,15 +346,15 @@ namespace Garteno.DataSchema
 
     public enum pscvcs_startupOnChannelOrGroup_t
     {
-        pscvcs_startupChannel = 0,
-        pscvcs_startupGroup = 1,
-        pscvcs_startupOnMarSubScreen = 2,
-        pscvcs_startupOnChannel = 3,
-        pscvcs_startupOnGroup = 4,
-        pscvcs_startupOnChannelOrGroup_group = 5,
-        pscvcs_startupOnChannelOrGroup_active = 6,
-        pscvcs_ONCHANNEL = 7,
-        pscvcs_ONGROUP = 8,
+        pscvcs_startupChannel = 1,
+        pscvcs_startupGroup = 2,
+        pscvcs_startupOnMarSubScreen = 3,
+        pscvcs_startupOnChannel = 4,
+        pscvcs_startupOnGroup = 5,
+        pscvcs_startupOnChannelOrGroup_group = 6,
+        pscvcs_startupOnChannelOrGroup_active = 7,
+        pscvcs_ONCHANNEL = 8,
+        pscvcs_ONGROUP = 9,
     }
 
     public enum pscvem_calloutCyclingOption_t

@@ -238,6 +238,24 @@ namespace UI.Tests
             Assert.Empty(Answers.Unexpected);
         }
 
+        [Theory]
+        [InlineData("TM9000", "m91p", "usrctlEmergencyAPCO")]
+        [InlineData("TM8200", "m82p", "usrctlKeySettings")]
+        [InlineData("TP9400", "p94p", "usrctlPttApcoPortable9400")]
+        public void APageOfANewFileOpensAndIsLeft(string tier, string extension, string page)
+        {
+            // The per-network emergency flag (item 21), the function keys a save rebuilds from the
+            // head's item 15, and two portable PTT priorities that differ.
+            OpenNew(tier, extension);
+            ShowPage(page);
+            Assert.Equal(page, Window.LoadedUsrControl.GetType().Name);
+
+            string first = Transformer.FormsCollection.Keys.Cast<string>().First();
+            ShowPage(first);
+            Assert.Equal(first, Window.LoadedUsrControl.GetType().Name);
+            Assert.Empty(Answers.Unexpected);
+        }
+
         [Fact]
         public void SaveWithTheFocusInAChannelsListOfATM9480FileWorks()
         {
@@ -321,6 +339,22 @@ namespace UI.Tests
             Command(Resources.Save);
             Command(Resources.MainWindow_Exit);
             Assert.True(Window.IsDisposed);
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
+        public void SaveWithTheFocusInTheStartupListOfANewTM8200FileWorks()
+        {
+            // A data start-up (0) has no start-up group; channel start-up is 1, as the tier reads it.
+            OpenNew("TM8200", "m82p");
+            ShowPage("usrctlStartupMobile");
+            var list = Dialogs.All<ComboBox>(Field<Control>("DSDBM_STARTUP_ON_CHANNEL_OR_GROUP")).Single();
+            list.Focus();
+            Application.DoEvents();
+
+            Answers.Then(d => Dialogs.Press(d, DialogResult.Yes));
+            Command(Resources.Save);
+            Assert.True(Answers.AllAnswered);
             Assert.Empty(Answers.Unexpected);
         }
 
