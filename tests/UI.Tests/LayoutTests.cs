@@ -48,10 +48,7 @@ namespace UI.Tests
         [Fact]
         public void EveryPageOfANewTM9480FileFitsThePageFrame()
         {
-            Assert.True(Transformer.RequestTierChange("TM9480", false, true));
-            Assert.True(Transformer.SaveFile(InFolder("Made.m9480p"), string.Empty, Transformer.TierVersion, string.Empty, false, false));
-            System.IO.File.Copy(InFolder("Made.m9480p"), InFolder("TM9480.m9480p"));
-            Open(InFolder("TM9480.m9480p"));
+            OpenNew("TM9480", "m9480p");
             Command(TerminalSupportSoftwareResources.Properties.Resources.MainWindow_New);
             Assert.Equal("TM9480", Transformer.TierName);
 

@@ -166,23 +166,10 @@ namespace UI.Tests
         {
             // A TM8200 file, made by the engine as the command line makes one, opened; then File New,
             // whose default data the final validation before Save As passes.
-            Assert.True(Transformer.RequestTierChange("TM8200", false, true));
-            Assert.True(Transformer.SaveFile(InFolder("Made.m82p"), string.Empty, Transformer.TierVersion, string.Empty, false, false));
-            System.IO.File.Copy(InFolder("Made.m82p"), InFolder("TM8200.m82p"));
-            Open(InFolder("TM8200.m82p"));
+            OpenNew("TM8200", "m82p");
             Command(Resources.MainWindow_New);
-            var file = InFolder("New.m82p");
-            Answers.Then(d => Press(d, Resources.OK));
-            Answers.Then(d => Dialogs.Enter(d, string.Empty));
-            Answers.Then(d => Dialogs.Enter(d, file));
-            Command(Resources.SaveAs);
-            Assert.Equal(file, Transformer.TierDataFile);
-
-            Command(Resources.MainWindow_New);
-            Open(file);
-            Assert.Equal(file, Transformer.TierDataFile);
+            SaveAndOpen("Saved.m82p");
             Assert.Equal("TM8200", Transformer.TierName);
-            Assert.True(Answers.AllAnswered);
             Assert.Empty(Answers.Unexpected);
         }
 
@@ -305,10 +292,7 @@ namespace UI.Tests
         public void SaveWithTheFocusInAChannelsListOfATM9480FileWorks()
         {
             // The list of Rx busy detect takes its choices from the schema (it had none).
-            Assert.True(Transformer.RequestTierChange("TM9480", false, true));
-            Assert.True(Transformer.SaveFile(InFolder("Made.m9480p"), string.Empty, Transformer.TierVersion, string.Empty, false, false));
-            System.IO.File.Copy(InFolder("Made.m9480p"), InFolder("TM9480.m9480p"));
-            Open(InFolder("TM9480.m9480p"));
+            OpenNew("TM9480", "m9480p");
             ShowPage("usrctlChannelsTriMode");
             var busy = Dialogs.All<ComboBox>(Field<Control>("RxBusyDetect_t9k")).Single();
             var tab = (TabPage)Field<Control>("RxBusyDetect_t9k").Parent.Parent;

@@ -15,10 +15,7 @@ namespace UI.Tests
         [Fact]
         public void EachZonesChannelIsSavedAndOpensAgainAndTheShownZoneStays()
         {
-            Assert.True(Transformer.RequestTierChange("TM8200", false, true));
-            Assert.True(Transformer.SaveFile(InFolder("Made.m82p"), string.Empty, Transformer.TierVersion, string.Empty, false, false));
-            System.IO.File.Copy(InFolder("Made.m82p"), InFolder("TM8200.m82p"));
-            Open(InFolder("TM8200.m82p"));
+            OpenNew("TM8200", "m82p");
             Command(Resources.MainWindow_New);
             ShowPage("usrctlZones");
             Dialogs.All<Button>(Field<Control>("fldNavZone")).Single(b => b.Name == "cmdAdd").PerformClick();
