@@ -212,7 +212,8 @@ namespace UI.Tests
         [InlineData("TM9300", "m93p", "usrctlScanGroupsDmr", "fldPageNavigator1", "GroupLabel", "fldGridField1")]
         [InlineData("TM9300", "m93p", "usrctlStatusLists", "currentStatusListNavigator", "DSDBM_STATUS_LIST_VFIELD_LABEL", null)]
         [InlineData("TM9480", "m9480p", "usrctlScanGroupsTriMode", "fldPageNavigator1", "GroupLabel", "grdMembership")]
-        public void AScanGroupOrStatusListIsAddedTwice(string tier, string extension, string page, string navigator, string uiid, string members)
+        [InlineData("TM9300", "m93p", "usrctlTrunkedChannels", "grdTrunkedChannels", "DSDBM_MPT_TRK_START_CHANNEL_UI", null)]
+        public void AScanGroupStatusListOrTrunkedChannelBlockIsAddedTwice(string tier, string extension, string page, string navigator, string uiid, string members)
         {
             OpenNew(tier, extension);
             ShowPage(page);
@@ -242,6 +243,31 @@ namespace UI.Tests
                 Application.DoEvents();
                 Assert.Equal(2, Transformer.GetRecordCountByUIID("DSDBM_GROUP_CHANNEL_NR"));
             }
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
+        public void TrunkedChannelBlocksTypedInTheGridOfATM9300FileAreSavedAndOpenAgain()
+        {
+            // The blocks are kept in item 100, from which the page's own item is built on opening.
+            OpenNew("TM9300", "m93p");
+            ShowPage("usrctlTrunkedChannels");
+            var grid = Dialogs.All<DataGridView>(Field<Control>("grdTrunkedChannels")).Single();
+            int records = grid.RowCount;
+            var blocks = new[] { new[] { "1", "5", "450", "455" }, new[] { "6", "8", "451", "456" } };
+            foreach (var block in blocks)
+            {
+                Dialogs.All<Button>(Field<Control>("grdTrunkedChannels")).Single(b => b.Name == "cmdAdd").PerformClick();
+                Application.DoEvents();
+                for (int column = 0; column < block.Length; column++)
+                {
+                    EditCell(grid, grid.RowCount - 1, block[column], column);
+                }
+            }
+            SaveAndOpen("Trunked.m93p");
+            ShowPage("usrctlTrunkedChannels");
+            Assert.Equal(records + 2, Transformer.GetRecordCountByUIID("DSDBM_MPT_TRK_START_CHANNEL_UI"));
+            Assert.Equal("6", Convert.ToString(Transformer.GetValueByUIID("DSDBM_MPT_TRK_START_CHANNEL_UI", records + 2)));
             Assert.Empty(Answers.Unexpected);
         }
 
@@ -449,10 +475,10 @@ namespace UI.Tests
         /// <summary>
         /// Types a channel's label into the grid's first column and leaves the grid.
         /// </summary>
-        private void EditCell(DataGridView grid, int row, string text)
+        private void EditCell(DataGridView grid, int row, string text, int column = 0)
         {
             grid.Focus();
-            grid.CurrentCell = grid[0, row];
+            grid.CurrentCell = grid[column, row];
             grid.BeginEdit(true);
             grid.EditingControl.Text = text;
             grid.EndEdit();
