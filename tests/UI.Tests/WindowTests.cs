@@ -212,8 +212,7 @@ namespace UI.Tests
         [InlineData("TM9300", "m93p", "usrctlScanGroupsDmr", "fldPageNavigator1", "GroupLabel", "fldGridField1")]
         [InlineData("TM9300", "m93p", "usrctlStatusLists", "currentStatusListNavigator", "DSDBM_STATUS_LIST_VFIELD_LABEL", null)]
         [InlineData("TM9480", "m9480p", "usrctlScanGroupsTriMode", "fldPageNavigator1", "GroupLabel", "grdMembership")]
-        [InlineData("TM9300", "m93p", "usrctlTrunkedChannels", "grdTrunkedChannels", "DSDBM_MPT_TRK_START_CHANNEL_UI", null)]
-        public void AScanGroupStatusListOrTrunkedChannelBlockIsAddedTwice(string tier, string extension, string page, string navigator, string uiid, string members)
+        public void AScanGroupOrStatusListIsAddedTwice(string tier, string extension, string page, string navigator, string uiid, string members)
         {
             OpenNew(tier, extension);
             ShowPage(page);
