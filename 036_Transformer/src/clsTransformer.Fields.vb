@@ -132,10 +132,11 @@ Partial Public Class clsTransformer
             mblnDisplayMessages = display
         End Try
         ' A value set again as it was is no change.
-        If Not Equals(oldValue, GetValueByUIID(uiid, recordNumber)) Then
+        Dim newValue = GetValueByUIID(uiid, recordNumber)
+        If Not Equals(oldValue, newValue) Then
             MarkChanged()
         End If
-        RaiseEvent UpdateUIField(Me, New UIFieldEventArgs(uiid, String.Empty, recordNumber, GetValueByUIID(uiid, recordNumber)))
+        RaiseEvent UpdateUIField(Me, New UIFieldEventArgs(uiid, String.Empty, recordNumber, newValue))
         Return True
     End Function
 

@@ -21,10 +21,7 @@ namespace UI.Tests
         /// </summary>
         private void OpenCalibrationFile()
         {
-            Assert.True(Transformer.RequestTierChange("TMA STD", false, true));
-            Assert.True(Transformer.SaveFile(InFolder("New.tmac"), string.Empty, Transformer.TierVersion, string.Empty, false, false));
-            File.Copy(InFolder("New.tmac"), InFolder("Radio.tmac"));
-            Open(InFolder("Radio.tmac"));
+            OpenNew("TMA STD", "tmac");
         }
 
         /// <summary>

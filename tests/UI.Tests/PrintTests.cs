@@ -164,10 +164,7 @@ namespace UI.Tests
             Assert.StartsWith(Resources.UnableToCreateQuickReferenceCard, message);
 
             // A TM9000 file, saved by the engine as the command line makes one: a mobile's card.
-            Assert.True(Transformer.RequestTierChange("TM9000", false, true));
-            var data = InFolder("New." + Transformer.DataFileExtension());
-            Assert.True(Transformer.SaveFile(data, string.Empty, Transformer.TierVersion, string.Empty, false, false));
-            Open(data);
+            OpenNew("TM9000", "m91p");
             Answers.Then(save => Dialogs.Enter(save, InFolder("TM9000.pdf")));
             Command(Resources.SaveQuickReferenceCardAs);
             var card = File.ReadAllText(InFolder("TM9000.pdf"));

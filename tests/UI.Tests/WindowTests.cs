@@ -105,16 +105,8 @@ namespace UI.Tests
             typeof(Control).GetMethod("OnMouseClick", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance)
                 .Invoke(flag, new object[] { new MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0) });
             Application.DoEvents();
-            var file = InFolder("Flag.m8p");
-            Answers.Then(d => Press(d, Resources.OK));
-            Answers.Then(d => Dialogs.Enter(d, string.Empty));
-            Answers.Then(d => Dialogs.Enter(d, file));
-            Command(Resources.SaveAs);
-
-            Command(Resources.MainWindow_New);
-            Open(file);
+            SaveAndOpen("Flag.m8p");
             Assert.Equal(new[] { "0", "1" }, new[] { 1, 2 }.Select(r => Convert.ToString(Transformer.GetValueByUIID("NoiseBlanker_t9k", r))));
-            Assert.True(Answers.AllAnswered);
             Assert.Empty(Answers.Unexpected);
         }
 

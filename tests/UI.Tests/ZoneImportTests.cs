@@ -17,12 +17,7 @@ namespace UI.Tests
         public void AWorkbookImportedOnTheZonesPageReplacesTheZonesChannelsAndScanGroups()
         {
             // A TM9480 file, made by the engine as the command line makes one, opened; then File New.
-            Assert.True(Transformer.RequestTierChange("TM9480", false, true));
-            var made = InFolder("Made." + Transformer.DataFileExtension());
-            Assert.True(Transformer.SaveFile(made, string.Empty, Transformer.TierVersion, string.Empty, false, false));
-            var data = InFolder("TM9480." + Transformer.DataFileExtension());
-            File.Copy(made, data);
-            Open(data);
+            OpenNew("TM9480", "m9480p");
             Command(Resources.MainWindow_New);
             ShowPage("usrctlZonesApco");
 
