@@ -237,6 +237,59 @@ namespace UI.Tests
             Assert.Empty(Answers.Unexpected);
         }
 
+        [Theory]
+        [InlineData("TM9000", "m91p", "usrctlChannelsApco", "usrctlScanGroupsApco")]
+        [InlineData("TM9400", "m94p", "usrctlChannelsApco9400", "usrctlScanGroupsApco9400")]
+        public void ScanGroupsWithLabelsAndMembersPickedFromTheChannelsAreSavedAndOpenAgain(string tier, string extension, string channelsPage, string page)
+        {
+            // The member grid adds to item 18, as the tiers read it (the TM9400 tier adds its own
+            // step to a new group); its channel list is the zone's channels.
+            OpenNew(tier, extension);
+            ShowPage(channelsPage);
+            Command(Resources.MainWindow_Add);
+            Command(Resources.MainWindow_Add);
+            Pages.Focus();
+            int channels = Transformer.GetRecordCountByUIID("ChannelLabel");
+            ShowPage(page);
+            var groups = Dialogs.All<DataGridView>(Field<Control>("grdGroups")).Single();
+            var members = Dialogs.All<DataGridView>(Field<Control>("grdMembership")).Single();
+            var picks = new[] { new[] { "1", "2" }, new[] { "2", "3" } };
+            foreach (var pick in picks)
+            {
+                // Each Add button is focused by its click, as a user's click focuses it.
+                var addGroup = Dialogs.All<Button>(Field<Control>("fldPageNavigator1")).Single(b => b.Name == "cmdAdd");
+                addGroup.Focus();
+                addGroup.PerformClick();
+                Application.DoEvents();
+                EditCell(groups, groups.RowCount - 1, "Scan " + pick[0], 1);
+                var add = Dialogs.All<Button>(Field<Control>("grdMembership")).Single(b => b.Name == "cmdAdd");
+                add.Focus();
+                add.PerformClick();
+                Application.DoEvents();
+                Types.ComboItems items = null;
+                Transformer.GetComboItemsByUIID("DSDBM_GROUP_CHANNEL_NR", 1, ref items);
+                Assert.Equal(new[] { "1", "2", "3" }, items.Select(i => i.Key));
+                // The last pick is in the first row: the next group's members rebind the grid with
+                // fewer rows, and Mono leaves a current cell of a dropped row in no column.
+                for (int row = pick.Length - 1; row >= 0; row--)
+                {
+                    EditCell(members, row, items.Single(i => i.Key == pick[row]).Value, 1);
+                }
+            }
+            Assert.Equal(channels, Transformer.GetRecordCountByUIID("ChannelLabel"));
+            SaveAndOpen("Scan." + extension);
+            Assert.Equal(channels, Transformer.GetRecordCountByUIID("ChannelLabel"));
+            ShowPage(page);
+            for (int group = 0; group < picks.Length; group++)
+            {
+                Dialogs.All<Button>(Field<Control>("fldPageNavigator1")).Single(b => b.Name == "cmdForward").PerformClick();
+                Application.DoEvents();
+                Assert.Equal("Scan " + picks[group][0], Convert.ToString(Transformer.GetValueByUIID("GroupLabel", group + 2)));
+                Assert.Equal(picks[group], Enumerable.Range(1, Transformer.GetRecordCountByUIID("DSDBM_GROUP_CHANNEL_NR")).Select(r => Convert.ToString(Transformer.GetValueByUIID("DSDBM_GROUP_CHANNEL_NR", r))));
+            }
+            Assert.Empty(Answers.Unexpected);
+        }
+
         [Fact]
         public void TrunkedChannelBlocksTypedInTheGridOfATM9300FileAreSavedAndOpenAgain()
         {
