@@ -253,13 +253,6 @@ Partial Public Class clsTransformer
             Dim keys = If(field.ComboIndexArray, New String() {})
             items = New ComboItems(keys.ToList(), labels.ToList())
             itemsType = ComboItemsType.items
-            ' Without choices of its own, a key field lists the records its tier relates it to.
-            Dim relationship = If(items.Count = 0, owner.ProviderOwner.GetRelationshipsByUiid(CurrentProvider, uiid, recordNumber), Nothing)
-            If relationship IsNot Nothing Then
-                For Each pair In relationship.GetItems(CurrentProvider)
-                    items.Add(CStr(pair.Key), pair.Value)
-                Next
-            End If
         End If
         owner.ProviderOwner.ModifyComboItemsByUiid(CurrentProvider, uiid, recordNumber, items)
         Return items.Count > 0
