@@ -238,6 +238,44 @@ namespace UI.Tests
         }
 
         [Fact]
+        public void TheTM8100ScanGroupIsLabelledAndGivenMembersThatAreSavedAndOpenAgain()
+        {
+            // The TM8100 tier adds no scan group: its one group is labelled and given members.
+            OpenNew("TM8100", "m8p");
+            ShowPage("usrctlChannels");
+            Command(Resources.MainWindow_Add);
+            int channels = Transformer.GetRecordCountByUIID("ChannelLabel");
+            ShowPage("usrctlScanGroups");
+            var groups = Dialogs.All<DataGridView>(Field<Control>("fldGridField2")).Single();
+            EditCell(groups, 0, "Bravo", 1);
+            Answers.Then(d => Dialogs.Press(d, DialogResult.OK));
+            Dialogs.All<Button>(Field<Control>("fldPageNavigator1")).Single(b => b.Name == "cmdAdd").PerformClick();
+            var add = Dialogs.All<Button>(Field<Control>("fldGridField1")).Single(b => b.Name == "cmdAdd");
+            add.Focus();
+            add.PerformClick();
+            Application.DoEvents();
+            var members = Dialogs.All<DataGridView>(Field<Control>("fldGridField1")).Single();
+            foreach (var member in new[] { new { Row = 0, Channel = "2" }, new { Row = 1, Channel = "1" } })
+            {
+                members.Focus();
+                members.CurrentCell = members[0, member.Row];
+                members.BeginEdit(true);
+                var list = (ComboBox)members.EditingControl;
+                list.SelectedIndex = list.FindStringExact(member.Channel);
+                members.EndEdit();
+            }
+            Pages.Focus();
+            SaveAndOpen("ScanGroup.m8p");
+            Assert.Equal(1, Transformer.GetRecordCountByUIID("GroupLabel"));
+            Assert.Equal("Bravo", Convert.ToString(Transformer.GetValueByUIID("GroupLabel", 1)));
+            Assert.Equal(new[] { "2", "1" }, new[] { 1, 2 }.Select(r => Convert.ToString(Transformer.GetValueByUIID("DSDBM_GROUP_CHANNEL_NR", r))));
+            Assert.Equal(2, Transformer.GetRecordCountByUIID("DSDBM_GROUP_CHANNEL_NR"));
+            Assert.Equal(channels, Transformer.GetRecordCountByUIID("ChannelLabel"));
+            Assert.True(Answers.AllAnswered);
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
         public void TrunkedChannelBlocksTypedInTheGridOfATM9300FileAreSavedAndOpenAgain()
         {
             // The blocks are kept in item 100, from which the page's own item is built on opening.
