@@ -202,7 +202,6 @@ namespace UI.Tests
 
         [Theory]
         [InlineData("TM9300", "m93p", "usrctlScanGroupsDmr", "fldPageNavigator1", "GroupLabel", "fldGridField1")]
-        [InlineData("TM9300", "m93p", "usrctlStatusLists", "currentStatusListNavigator", "DSDBM_STATUS_LIST_VFIELD_LABEL", null)]
         [InlineData("TM9480", "m9480p", "usrctlScanGroupsTriMode", "fldPageNavigator1", "GroupLabel", "grdMembership")]
         public void AScanGroupOrStatusListIsAddedTwice(string tier, string extension, string page, string navigator, string uiid, string members)
         {
@@ -233,6 +232,37 @@ namespace UI.Tests
                 Dialogs.All<Button>(Field<Control>(navigator)).Single(b => b.Name == "cmdForward").PerformClick();
                 Application.DoEvents();
                 Assert.Equal(2, Transformer.GetRecordCountByUIID("DSDBM_GROUP_CHANNEL_NR"));
+            }
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
+        public void TwoStatusListsOfATM9300FileKeepTheirOwnEntries()
+        {
+            OpenNew("TM9300", "m93p");
+            ShowPage("usrctlStatusLists");
+            var labels = new[] { "Yard", "Depot" };
+            foreach (var label in labels)
+            {
+                Dialogs.All<Button>(Field<Control>("currentStatusListNavigator")).Single(b => b.Name == "cmdAdd").PerformClick();
+                Application.DoEvents();
+                var lists = Dialogs.All<DataGridView>(Field<Control>("grdStatusLists")).Single();
+                EditCell(lists, lists.RowCount - 1, label);
+                // A list comes with one entry; the entries' own button, focused by the click, adds the second.
+                var add = Dialogs.All<Button>(Field<Control>("grdStatusIDs")).Single(b => b.Name == "cmdAdd");
+                add.Focus();
+                add.PerformClick();
+                Application.DoEvents();
+                EditCell(Dialogs.All<DataGridView>(Field<Control>("grdStatusIDs")).Single(), 1, label + " busy", 1);
+            }
+            SaveAndOpen("Lists.m93p");
+            ShowPage("usrctlStatusLists");
+            foreach (var label in labels)
+            {
+                Dialogs.All<Button>(Field<Control>("currentStatusListNavigator")).Single(b => b.Name == "cmdForward").PerformClick();
+                Application.DoEvents();
+                var entries = Dialogs.All<DataGridView>(Field<Control>("grdStatusIDs")).Single();
+                Assert.Equal(new[] { "Status 1", label + " busy" }, entries.Rows.Cast<DataGridViewRow>().Select(r => Convert.ToString(r.Cells[1].Value)));
             }
             Assert.Empty(Answers.Unexpected);
         }
