@@ -47,6 +47,7 @@ Public Class ValidatorTests
                       String.Format(Resources.Validation_TheMayOnlyContainNumericValue, "Power label"),
                       String.Format(Resources.The_Tk0_MustBeAValueWithinTheRange_Tk1_To_Tk2__Tk3_, "Power label", "0", "50", " W"),
                       String.Format(Resources.Info_MustHaveStepOf, "Power label", "5")}, _messages)
+        Assert.All(_messages.Take(2), Sub(message) Assert.Contains("Power label", message))
     End Sub
 
     <Fact>
