@@ -213,6 +213,21 @@ namespace UI
 		public virtual void SetFocus()
 		{
 		}
+		/// <summary>
+		/// Tabbing into a field makes it its container's active control, which validates the field
+		/// left; the field's own control is selected only when its container took it. (Mono's
+		/// ContainerControl selects it in any case: a refused field is then validated again and
+		/// kept as this field's active control, which this field cannot select later.)
+		/// </summary>
+		protected override void Select(bool directed, bool forward)
+		{
+			base.Select(false, forward);
+			IContainerControl container = Parent == null ? null : Parent.GetContainerControl();
+			if (directed && (container == null || container.ActiveControl == this))
+			{
+				SelectNextControl(null, forward, true, true, false);
+			}
+		}
 		public virtual void SetInvisible()
 		{
 		}

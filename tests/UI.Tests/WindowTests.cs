@@ -181,6 +181,24 @@ namespace UI.Tests
         }
 
         [Fact]
+        public void AValueRefusedOnTabbingToTheNextFieldIsRefusedOnceAndItsCorrectionIsKept()
+        {
+            Open(InFolder("TM8100.m8p"));
+            ShowPage("usrctlStartupMobile");
+            var line1 = Dialogs.All<TextBox>(Field<Control>("txtDSDBM_POWERUP_MESSAGE_LINE1")).Single();
+
+            foreach (var text in new[] { "Hello", "12" })
+            {
+                line1.Focus();
+                line1.Text = text;
+                Window.LoadedUsrControl.SelectNextControl(line1, true, true, true, false);
+                Application.DoEvents();
+            }
+            Assert.Equal("12", Convert.ToString(Transformer.GetValueByUIID("DSDBM_POWERUP_MESSAGE_LINE1", 1)));
+            Assert.Single(Answers.Unexpected);
+        }
+
+        [Fact]
         public void AGridRecordIsAddedAndDeleted()
         {
             Open(InFolder("TM8100.m8p"));
