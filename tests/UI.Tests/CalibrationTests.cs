@@ -142,6 +142,18 @@ namespace UI.Tests
                 Assert.Equal("20", Dialogs.All<TextBox>(Field<Control>("CAL_SQUELCH_HISTERESIS_NARROW_BAND")).Single().Text);
                 // The stand-in's noise floor of -121.1 dBm gives the narrow band's 8 dB level.
                 Assert.Equal("339", Convert.ToString(Transformer.GetValueByUIID("CAL_MUTE_NOISE_READINGS", 1)));
+
+                // Each band's hystereses at 8, 12 and 20 dB are saved and read again.
+                var bands = new[] { "CAL_SQUELCH_HISTERESIS_NARROW_BAND", "CAL_SQUELCH_HISTERESIS_MEDIUM_BAND", "CAL_SQUELCH_HISTERESIS_WIDE_BAND" };
+                var file = InFolder("Calibrated." + Transformer.DataFileExtension());
+                Answers.Then(d => Press(d, Resources.OK));
+                Answers.Then(d => Dialogs.Enter(d, string.Empty));
+                Answers.Then(d => Dialogs.Enter(d, file));
+                Command(Resources.SaveAs);
+                Open(file);
+                Assert.All(bands, band => Assert.Equal(new[] { "20", "30", "40" }, Enumerable.Range(1, 3).Select(r => Convert.ToString(Transformer.GetValueByUIID(band, r)))));
+                ShowPage("usrctlCalMute");
+                Assert.All(bands, band => Assert.Equal("20", Dialogs.All<TextBox>(Field<Control>(band)).Single().Text));
                 Assert.True(Answers.AllAnswered);
                 Assert.Empty(Answers.Unexpected);
                 LeaveTestMode(radio);
