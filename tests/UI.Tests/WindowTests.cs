@@ -404,12 +404,17 @@ namespace UI.Tests
             Assert.Empty(Answers.Unexpected);
         }
 
-        [Fact]
-        public void ExitAfterOnlyViewingARecordPageAsksNothing()
+        [Theory]
+        [InlineData("TM9400", "m94p", "usrctlNetworksApco9400")]
+        [InlineData("TM9400", "m94p", "usrctlChannelsApco9400")]
+        [InlineData("TM8100", "m8p", "usrctlScanGroups")]
+        [InlineData("TM8100", null, "usrctlChannels")]
+        public void ExitAfterOnlyViewingARecordPageAsksNothing(string tier, string extension, string page)
         {
-            // Showing the page sets its navigators' records again as they were: no change.
-            OpenNew("TM9400", "m94p");
-            ShowPage("usrctlNetworksApco9400");
+            // Showing the page stores its navigators' first records, which a new or the shipped
+            // file holds already: no change.
+            if (extension == null) { Open(InFolder("TM8100.m8p")); } else { OpenNew(tier, extension); }
+            ShowPage(page);
 
             Command(Resources.MainWindow_Exit);
             Assert.True(Window.IsDisposed);
