@@ -215,10 +215,12 @@ namespace UI
                     }
                 }
                 // The new range takes the slider's value into it, as the framework's slider does
-                // on Windows (Mono's leaves it where it was).
+                // on Windows, without a change event (Mono's leaves it where it was).
                 if (sldSelector.Value < sldSelector.Minimum)
                 {
+                    sldSelector.ValueChanged -= sldSelector_Change;
                     sldSelector.Value = sldSelector.Minimum;
+                    sldSelector.ValueChanged += sldSelector_Change;
                 }
                 // Clamps the current position into the new count. Reading Position returns the
                 // slider value, which the new range may already have adjusted.

@@ -20,18 +20,19 @@ namespace UI.Tests
             ShowPage("usrctlZones");
             Dialogs.All<Button>(Field<Control>("fldNavZone")).Single(b => b.Name == "cmdAdd").PerformClick();
             ShowPage("usrctlChannels");
-            // Each zone's first channel gets its own label (as the page's label field sets it), the
-            // zone navigator moving between them.
-            Assert.True(Transformer.SetValueByUIID("ChannelLabel", "One", 1));
-            Dialogs.All<Button>(Field<Control>("fldNavZone")).Single(b => b.Name == "cmdForward").PerformClick();
+            // The page opens on the zone added (the Zones page's choice). Each zone's first channel
+            // gets its own label (as the page's label field sets it), the zone navigator moving
+            // between them.
             Assert.True(Transformer.SetValueByUIID("ChannelLabel", "Two", 1));
+            Dialogs.All<Button>(Field<Control>("fldNavZone")).Single(b => b.Name == "cmdBack").PerformClick();
+            Assert.True(Transformer.SetValueByUIID("ChannelLabel", "One", 1));
             var file = InFolder("Zones.m82p");
             Answers.Then(d => Press(d, Resources.OK));
             Answers.Then(d => Dialogs.Enter(d, string.Empty));
             Answers.Then(d => Dialogs.Enter(d, file));
             Command(Resources.SaveAs);
             Assert.Equal(file, Transformer.TierDataFile);
-            Assert.Equal(new object[] { "Two" }, Labels("ChannelLabel"));
+            Assert.Equal(new object[] { "One" }, Labels("ChannelLabel"));
 
             Command(Resources.MainWindow_New);
             Open(file);
@@ -107,20 +108,48 @@ namespace UI.Tests
             Assert.Empty(Answers.Unexpected);
         }
 
-        [Fact]
-        public void TheTM9480ChannelsGridFollowsTheZoneChosen()
+        [Theory]
+        [InlineData("TM9480", "m9480p")]
+        [InlineData("TP9480", "p9480p")]
+        public void TriModeChannelsAddedInTwoZonesKeepTheirZoneAndLabel(string tier, string extension)
         {
-            OpenNew("TM9480", "m9480p");
+            OpenNew(tier, extension);
+            ShowPage("usrctlChannelsTriMode");
+            AddChannels("A", "B");
             ShowPage("usrctlZonesApco");
             Command(Resources.MainWindow_Add);
+            // The page opens on the zone its zone list shows, in its grid too.
             ShowPage("usrctlChannelsTriMode");
             var grid = Dialogs.All<DataGridView>(Field<Control>("fldChannels9000")).Single();
-            foreach (var button in new[] { "cmdForward", "cmdBack" })
+            var zones = (fldPageNavigator)Field<Control>("fldNavZone");
+            Assert.Equal(Convert.ToInt32(Transformer.GetValueByUIID("CurrentZoneNr", 1)), zones.Position);
+            Assert.Equal(Labels("ChannelLabel").Select(v => Convert.ToString(v)), Column(grid));
+            AddChannels("C", "D");
+            foreach (var button in new[] { "cmdBack", "cmdForward" })
             {
-                Dialogs.All<Button>(Field<Control>("fldNavZone")).Single(b => b.Name == button).PerformClick();
+                Dialogs.All<Button>(zones).Single(b => b.Name == button).PerformClick();
                 Assert.Equal(Labels("ChannelLabel").Select(v => Convert.ToString(v)), Column(grid));
             }
+            SaveAndOpen("Zones." + extension);
+            Assert.Equal(new[] { "A@1", "B@1", "C@2", "D@2" }, Labels("1123.ChannelLabel").Zip(Labels("1123.ZoneID"), (l, z) => l + "@" + z).Where(s => !s.StartsWith("Channel")));
             Assert.Empty(Answers.Unexpected);
+        }
+
+        /// <summary>
+        /// Adds a channel per label on the Channels page and types its label into the grid's new row.
+        /// </summary>
+        private void AddChannels(params string[] labels)
+        {
+            var grid = Dialogs.All<DataGridView>(Field<Control>("fldChannels9000")).Single();
+            foreach (var label in labels)
+            {
+                Dialogs.All<Button>(Field<Control>("fldPageNavigator1")).Single(b => b.Name == "cmdAdd").PerformClick();
+                grid.CurrentCell = grid[0, grid.RowCount - 1];
+                grid.BeginEdit(true);
+                grid.EditingControl.Text = label;
+                grid.EndEdit();
+                Application.DoEvents();
+            }
         }
 
         private static string[] Column(DataGridView grid)
