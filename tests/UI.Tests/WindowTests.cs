@@ -181,6 +181,24 @@ namespace UI.Tests
         }
 
         [Fact]
+        public void AValueRefusedOnTabbingToTheNextFieldIsRefusedOnceAndItsCorrectionIsKept()
+        {
+            Open(InFolder("TM8100.m8p"));
+            ShowPage("usrctlStartupMobile");
+            var line1 = Dialogs.All<TextBox>(Field<Control>("txtDSDBM_POWERUP_MESSAGE_LINE1")).Single();
+
+            foreach (var text in new[] { "Hello", "12" })
+            {
+                line1.Focus();
+                line1.Text = text;
+                Window.LoadedUsrControl.SelectNextControl(line1, true, true, true, false);
+                Application.DoEvents();
+            }
+            Assert.Equal("12", Convert.ToString(Transformer.GetValueByUIID("DSDBM_POWERUP_MESSAGE_LINE1", 1)));
+            Assert.Single(Answers.Unexpected);
+        }
+
+        [Fact]
         public void AGridRecordIsAddedAndDeleted()
         {
             Open(InFolder("TM8100.m8p"));
@@ -202,7 +220,6 @@ namespace UI.Tests
 
         [Theory]
         [InlineData("TM9300", "m93p", "usrctlScanGroupsDmr", "fldPageNavigator1", "GroupLabel", "fldGridField1")]
-        [InlineData("TM9300", "m93p", "usrctlStatusLists", "currentStatusListNavigator", "DSDBM_STATUS_LIST_VFIELD_LABEL", null)]
         [InlineData("TM9480", "m9480p", "usrctlScanGroupsTriMode", "fldPageNavigator1", "GroupLabel", "grdMembership")]
         public void AScanGroupOrStatusListIsAddedTwice(string tier, string extension, string page, string navigator, string uiid, string members)
         {
@@ -286,6 +303,75 @@ namespace UI.Tests
                 Application.DoEvents();
                 Assert.Equal("Scan " + picks[group][0], Convert.ToString(Transformer.GetValueByUIID("GroupLabel", group + 2)));
                 Assert.Equal(picks[group], Enumerable.Range(1, Transformer.GetRecordCountByUIID("DSDBM_GROUP_CHANNEL_NR")).Select(r => Convert.ToString(Transformer.GetValueByUIID("DSDBM_GROUP_CHANNEL_NR", r))));
+            }
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
+        public void TheTM8100ScanGroupIsLabelledAndGivenMembersThatAreSavedAndOpenAgain()
+        {
+            // The TM8100 tier adds no scan group: its one group is labelled and given members.
+            OpenNew("TM8100", "m8p");
+            ShowPage("usrctlChannels");
+            Command(Resources.MainWindow_Add);
+            int channels = Transformer.GetRecordCountByUIID("ChannelLabel");
+            ShowPage("usrctlScanGroups");
+            var groups = Dialogs.All<DataGridView>(Field<Control>("fldGridField2")).Single();
+            EditCell(groups, 0, "Bravo", 1);
+            Answers.Then(d => Dialogs.Press(d, DialogResult.OK));
+            Dialogs.All<Button>(Field<Control>("fldPageNavigator1")).Single(b => b.Name == "cmdAdd").PerformClick();
+            var add = Dialogs.All<Button>(Field<Control>("fldGridField1")).Single(b => b.Name == "cmdAdd");
+            add.Focus();
+            add.PerformClick();
+            Application.DoEvents();
+            var members = Dialogs.All<DataGridView>(Field<Control>("fldGridField1")).Single();
+            foreach (var member in new[] { new { Row = 0, Channel = "2" }, new { Row = 1, Channel = "1" } })
+            {
+                members.Focus();
+                members.CurrentCell = members[0, member.Row];
+                members.BeginEdit(true);
+                var list = (ComboBox)members.EditingControl;
+                list.SelectedIndex = list.FindStringExact(member.Channel);
+                members.EndEdit();
+            }
+            Pages.Focus();
+            SaveAndOpen("ScanGroup.m8p");
+            Assert.Equal(1, Transformer.GetRecordCountByUIID("GroupLabel"));
+            Assert.Equal("Bravo", Convert.ToString(Transformer.GetValueByUIID("GroupLabel", 1)));
+            Assert.Equal(new[] { "2", "1" }, new[] { 1, 2 }.Select(r => Convert.ToString(Transformer.GetValueByUIID("DSDBM_GROUP_CHANNEL_NR", r))));
+            Assert.Equal(2, Transformer.GetRecordCountByUIID("DSDBM_GROUP_CHANNEL_NR"));
+            Assert.Equal(channels, Transformer.GetRecordCountByUIID("ChannelLabel"));
+            Assert.True(Answers.AllAnswered);
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
+        public void TwoStatusListsOfATM9300FileKeepTheirOwnEntries()
+        {
+            OpenNew("TM9300", "m93p");
+            ShowPage("usrctlStatusLists");
+            var labels = new[] { "Yard", "Depot" };
+            foreach (var label in labels)
+            {
+                Dialogs.All<Button>(Field<Control>("currentStatusListNavigator")).Single(b => b.Name == "cmdAdd").PerformClick();
+                Application.DoEvents();
+                var lists = Dialogs.All<DataGridView>(Field<Control>("grdStatusLists")).Single();
+                EditCell(lists, lists.RowCount - 1, label);
+                // A list comes with one entry; the entries' own button, focused by the click, adds the second.
+                var add = Dialogs.All<Button>(Field<Control>("grdStatusIDs")).Single(b => b.Name == "cmdAdd");
+                add.Focus();
+                add.PerformClick();
+                Application.DoEvents();
+                EditCell(Dialogs.All<DataGridView>(Field<Control>("grdStatusIDs")).Single(), 1, label + " busy", 1);
+            }
+            SaveAndOpen("Lists.m93p");
+            ShowPage("usrctlStatusLists");
+            foreach (var label in labels)
+            {
+                Dialogs.All<Button>(Field<Control>("currentStatusListNavigator")).Single(b => b.Name == "cmdForward").PerformClick();
+                Application.DoEvents();
+                var entries = Dialogs.All<DataGridView>(Field<Control>("grdStatusIDs")).Single();
+                Assert.Equal(new[] { "Status 1", label + " busy" }, entries.Rows.Cast<DataGridViewRow>().Select(r => Convert.ToString(r.Cells[1].Value)));
             }
             Assert.Empty(Answers.Unexpected);
         }
@@ -457,12 +543,17 @@ namespace UI.Tests
             Assert.Empty(Answers.Unexpected);
         }
 
-        [Fact]
-        public void ExitAfterOnlyViewingARecordPageAsksNothing()
+        [Theory]
+        [InlineData("TM9400", "m94p", "usrctlNetworksApco9400")]
+        [InlineData("TM9400", "m94p", "usrctlChannelsApco9400")]
+        [InlineData("TM8100", "m8p", "usrctlScanGroups")]
+        [InlineData("TM8100", null, "usrctlChannels")]
+        public void ExitAfterOnlyViewingARecordPageAsksNothing(string tier, string extension, string page)
         {
-            // Showing the page sets its navigators' records again as they were: no change.
-            OpenNew("TM9400", "m94p");
-            ShowPage("usrctlNetworksApco9400");
+            // Showing the page stores its navigators' first records, which a new or the shipped
+            // file holds already: no change.
+            if (extension == null) { Open(InFolder("TM8100.m8p")); } else { OpenNew(tier, extension); }
+            ShowPage(page);
 
             Command(Resources.MainWindow_Exit);
             Assert.True(Window.IsDisposed);
