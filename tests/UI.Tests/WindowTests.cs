@@ -238,6 +238,48 @@ namespace UI.Tests
         }
 
         [Fact]
+        public void TwoScanGroupsOfATM8200FileGetLabelsAndTwoMembersEach()
+        {
+            // The groups' members are item 18's records (DSDBM_GROUP_CHANNEL_NR, GroupChannelUI_t9k),
+            // not the groups' or the channels'; every field of the page follows the group.
+            OpenNew("TM8200", "m82p");
+            ShowPage("usrctlChannels");
+            for (int i = 0; i < 3; i++)
+            {
+                Command(Resources.MainWindow_Add);
+            }
+            int channels = Transformer.GetRecordCountByUIID("ChannelLabel");
+            ShowPage("usrctlScanGroups");
+            int groups = Transformer.GetRecordCountByUIID("GroupLabel");
+            var labels = new[] { "Alpha", "Bravo" };
+            foreach (var label in labels)
+            {
+                Dialogs.All<Button>(Field<Control>("fldPageNavigator1")).Single(b => b.Name == "cmdAdd").PerformClick();
+                Application.DoEvents();
+                var grid = Dialogs.All<DataGridView>(Field<Control>("fldGridField2")).Single();
+                EditCell(grid, grid.RowCount - 1, label, 1);
+                // A group comes with one member; the member grid's own button adds the second.
+                var add = Dialogs.All<Button>(Field<Control>("fldGridField1")).Single(b => b.Name == "cmdAdd");
+                add.Focus();
+                add.PerformClick();
+                Application.DoEvents();
+            }
+            Assert.Equal(channels, Transformer.GetRecordCountByUIID("ChannelLabel"));
+            SaveAndOpen("Scan.m82p");
+            Assert.Equal(channels, Transformer.GetRecordCountByUIID("ChannelLabel"));
+            ShowPage("usrctlScanGroups");
+            foreach (var label in labels)
+            {
+                Dialogs.All<Button>(Field<Control>("fldPageNavigator1")).Single(b => b.Name == "cmdForward").PerformClick();
+                Application.DoEvents();
+                Assert.Equal(label, Convert.ToString(Transformer.GetValueByUIID("GroupLabel", Convert.ToInt32(Transformer.GetValueByUIID("CurrentScanGroup", 1)))));
+            }
+            ShowPage("usrctlChannels");
+            Assert.Equal(groups + 2, Transformer.GetRecordCountByUIID("GroupLabel"));
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
         public void TrunkedChannelBlocksTypedInTheGridOfATM9300FileAreSavedAndOpenAgain()
         {
             // The blocks are kept in item 100, from which the page's own item is built on opening.
