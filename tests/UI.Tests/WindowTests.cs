@@ -263,7 +263,20 @@ namespace UI.Tests
                 add.Focus();
                 add.PerformClick();
                 Application.DoEvents();
+                var members = Dialogs.All<DataGridView>(Field<Control>("fldGridField1")).Single();
+                foreach (var member in new[] { 0, 1 })
+                {
+                    members.Focus();
+                    members.CurrentCell = members[0, member];
+                    members.BeginEdit(true);
+                    var list = (ComboBox)members.EditingControl;
+                    // The list offers the zone's channels (item 5), not the row's own value.
+                    Assert.Equal(channels, list.Items.Count);
+                    list.SelectedIndex = list.FindStringExact(member == 0 ? "2" : "1");
+                    members.EndEdit();
+                }
             }
+            Pages.Focus();
             Assert.Equal(channels, Transformer.GetRecordCountByUIID("ChannelLabel"));
             SaveAndOpen("Scan.m82p");
             Assert.Equal(channels, Transformer.GetRecordCountByUIID("ChannelLabel"));
@@ -273,6 +286,7 @@ namespace UI.Tests
                 Dialogs.All<Button>(Field<Control>("fldPageNavigator1")).Single(b => b.Name == "cmdForward").PerformClick();
                 Application.DoEvents();
                 Assert.Equal(label, Convert.ToString(Transformer.GetValueByUIID("GroupLabel", Convert.ToInt32(Transformer.GetValueByUIID("CurrentScanGroup", 1)))));
+                Assert.Equal(new[] { "2", "1" }, new[] { 1, 2 }.Select(r => Convert.ToString(Transformer.GetValueByUIID("DSDBM_GROUP_CHANNEL_NR", r))));
             }
             ShowPage("usrctlChannels");
             Assert.Equal(groups + 2, Transformer.GetRecordCountByUIID("GroupLabel"));

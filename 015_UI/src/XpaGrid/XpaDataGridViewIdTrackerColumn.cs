@@ -67,10 +67,11 @@ namespace UI.XpaGrid
 
             // Replace any blank values with None
             ComboItems tmpItems = new ComboItems();
-            // Copies into a new list so the host's own list is left untouched.
+            // Copies into a new list so the host's own list is left untouched. A cell holds the
+            // ID itself, so each item is keyed by its ID, not by its place in the host's list.
             foreach (KeyValuePair<string, string> pair in comboItems)
             {
-                tmpItems.Add(pair.Key, ReplaceNullWithNone(pair.Value));
+                tmpItems.Add(pair.Value ?? string.Empty, ReplaceNullWithNone(pair.Value));
             }
 
             return tmpItems;
