@@ -258,7 +258,8 @@ namespace UI.Tests
         public void TwoScanGroupsOfATM8200FileGetLabelsAndTwoMembersEach()
         {
             // The groups' members are item 18's records (DSDBM_GROUP_CHANNEL_NR, GroupChannelUI_t9k),
-            // not the groups' or the channels'; every field of the page follows the group.
+            // not the groups' or the channels'; every field of the page follows the group. Save links
+            // each group's members (16.FirstGroupMember, 18.GroupNextMemberRecordNum) and a read follows the links.
             OpenNew("TM8200", "m82p");
             ShowPage("usrctlChannels");
             for (int i = 0; i < 3; i++)
@@ -289,6 +290,11 @@ namespace UI.Tests
                     var list = (ComboBox)members.EditingControl;
                     // The list offers the zone's channels (item 5), not the row's own value.
                     Assert.Equal(channels, list.Items.Count);
+                    if (member == 0)
+                    {
+                        // The first member is the group's preset Tx channel: its change asks to change that too.
+                        Answers.Then(d => Dialogs.Press(d, DialogResult.Yes));
+                    }
                     list.SelectedIndex = list.FindStringExact(member == 0 ? "2" : "1");
                     members.EndEdit();
                 }
