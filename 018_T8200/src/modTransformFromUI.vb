@@ -66,11 +66,8 @@ Module modTransformFromUI
             Case 600
                 gobjLocalTier.ProgIO.MapPinModeFromUI(objTier, RecordNr)
             Case 601
-                ' Record 1 is skipped for 601, while 602 and 607 set the channel index for every
-                ' record.
-                If RecordNr <> 1 Then
-                    gobjLocalTier.ScanGroups.SetChannelIndex(objTier, Provider, objField, RecordNr)
-                End If
+                ' A member's channel is set on the page, where record 1 is the group's first member.
+                gobjLocalTier.ScanGroups.SetChannelIndex(objTier, Provider, objField, RecordNr)
             Case 602
                 gobjLocalTier.ScanGroups.SetChannelIndex(objTier, Provider, objField, RecordNr)
             Case 603, 612   'When Individual Receive Channel Selected, the ZoneID for zones is set to 0 in Progdata.mdb
