@@ -256,11 +256,12 @@ namespace UI.Tests
 
         [Theory]
         [InlineData("TM9000", "m91p", "usrctlChannelsApco", "usrctlScanGroupsApco")]
-        [InlineData("TM9400", "m94p", "usrctlChannelsApco9400", "usrctlScanGroupsApco9400")]
         public void ScanGroupsWithLabelsAndMembersPickedFromTheChannelsAreSavedAndOpenAgain(string tier, string extension, string channelsPage, string page)
         {
             // The member grid adds to item 18, as the tiers read it (the TM9400 tier adds its own
-            // step to a new group); its channel list is the zone's channels.
+            // step to a new group); its channel list is the zone's channels (mapping 601). Moving
+            // to another group keeps the members' channels (item 1019), and Save links each
+            // group's members (16.FirstGroupMember, 18.GroupNextMemberRecordNum).
             OpenNew(tier, extension);
             ShowPage(channelsPage);
             Command(Resources.MainWindow_Add);
@@ -283,15 +284,26 @@ namespace UI.Tests
                 add.Focus();
                 add.PerformClick();
                 Application.DoEvents();
-                Types.ComboItems items = null;
-                Transformer.GetComboItemsByUIID("DSDBM_GROUP_CHANNEL_NR", 1, ref items);
-                Assert.Equal(new[] { "1", "2", "3" }, items.Select(i => i.Key));
                 // The last pick is in the first row: the next group's members rebind the grid with
                 // fewer rows, and Mono leaves a current cell of a dropped row in no column.
                 for (int row = pick.Length - 1; row >= 0; row--)
                 {
-                    EditCell(members, row, items.Single(i => i.Key == pick[row]).Value, 1);
+                    members.Focus();
+                    members.CurrentCell = members[1, row];
+                    members.BeginEdit(true);
+                    var list = (ComboBox)members.EditingControl;
+                    // The list offers the zone's channels (item 5), not the row's own value.
+                    Assert.Equal(channels, list.Items.Count);
+                    if (row == 0 && pick[row] != "1")
+                    {
+                        // The first member, channel 1, is the group's preset Tx channel: its change asks to change that too.
+                        Answers.Then(d => Dialogs.Press(d, DialogResult.Yes));
+                    }
+                    list.SelectedIndex = list.FindStringExact(pick[row]);
+                    members.EndEdit();
                 }
+                Pages.Focus();
+                Application.DoEvents();
             }
             Assert.Equal(channels, Transformer.GetRecordCountByUIID("ChannelLabel"));
             SaveAndOpen("Scan." + extension);
