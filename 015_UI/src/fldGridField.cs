@@ -1006,6 +1006,13 @@ namespace UI
             if (this.grid.RowCount > 0)
             {
                 this.grid.UpdateRowHeightInfo(0, true);
+
+                // Mono keeps the first shown row of a longer table that was scrolled, past the
+                // rows of this one, and then draws none above it.
+                if (this.grid.FirstDisplayedScrollingRowIndex >= this.grid.RowCount)
+                {
+                    this.grid.FirstDisplayedScrollingRowIndex = 0;
+                }
             }
 
             // Tells DeleteSelectedRows that a handler rebound the grid, so it must not remove the
