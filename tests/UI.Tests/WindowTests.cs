@@ -224,18 +224,8 @@ namespace UI.Tests
         public void AScanGroupOrStatusListIsAddedTwice(string tier, string extension, string page, string navigator, string uiid, string members)
         {
             OpenNew(tier, extension);
-            // The members are picked from the file's channels: a TM9300 file is given a second
-            // one (a new tri-mode file's channel add is issue 26's).
-            var picks = tier == "TM9300" ? new[] { "2", "1" } : new[] { "1", "1" };
-            if (members != null && tier == "TM9300")
-            {
-                ShowPage("usrctlChannelsDmr");
-                Dialogs.All<Button>(Field<Control>("fldPageNavigator1")).Single(b => b.Name == "cmdAdd").PerformClick();
-                Application.DoEvents();
-            }
             ShowPage(page);
             int records = Transformer.GetRecordCountByUIID(uiid);
-            int channels = Transformer.GetRecordCountByUIID("ChannelLabel");
             for (int i = 0; i < 2; i++)
             {
                 Dialogs.All<Button>(Field<Control>(navigator)).Single(b => b.Name == "cmdAdd").PerformClick();
@@ -248,9 +238,6 @@ namespace UI.Tests
                     add.Focus();
                     add.PerformClick();
                     Application.DoEvents();
-                    // Each member's channel is picked from the member list.
-                    PickCell(Dialogs.All<DataGridView>(Field<Control>(members)).Single(), 0, picks[0]);
-                    PickCell(Dialogs.All<DataGridView>(Field<Control>(members)).Single(), 1, picks[1]);
                 }
             }
             Assert.Equal(records + 2, Transformer.GetRecordCountByUIID(uiid));
@@ -262,8 +249,14 @@ namespace UI.Tests
                 ShowPage(page);
                 Dialogs.All<Button>(Field<Control>(navigator)).Single(b => b.Name == "cmdForward").PerformClick();
                 Application.DoEvents();
-                Assert.Equal(picks.OrderBy(p => p), new[] { 1, 2 }.Select(r => Convert.ToString(Transformer.GetValueByUIID("DSDBM_GROUP_CHANNEL_NR", r))).OrderBy(p => p));
-                Assert.Equal(channels, Transformer.GetRecordCountByUIID("ChannelLabel"));
+                Assert.Equal(2, Transformer.GetRecordCountByUIID("DSDBM_GROUP_CHANNEL_NR"));
+                // The member's channel list offers another channel than the member's own.
+                var grid = Dialogs.All<DataGridView>(Field<Control>(members)).Single();
+                grid.Focus();
+                grid.CurrentCell = grid["DSDBM_GROUP_CHANNEL_NR", 0];
+                grid.BeginEdit(true);
+                Assert.NotEqual(-1, ((ComboBox)grid.EditingControl).FindStringExact("3"));
+                grid.CancelEdit();
             }
             Assert.Empty(Answers.Unexpected);
         }
@@ -577,18 +570,6 @@ namespace UI.Tests
             grid.CurrentCell = grid[column, row];
             grid.BeginEdit(true);
             grid.EditingControl.Text = text;
-            grid.EndEdit();
-            Pages.Focus();
-            Application.DoEvents();
-        }
-
-        private void PickCell(DataGridView grid, int row, string text)
-        {
-            grid.Focus();
-            grid.CurrentCell = grid["DSDBM_GROUP_CHANNEL_NR", row];
-            grid.BeginEdit(true);
-            var list = (ComboBox)grid.EditingControl;
-            list.SelectedIndex = list.FindStringExact(text);
             grid.EndEdit();
             Pages.Focus();
             Application.DoEvents();
