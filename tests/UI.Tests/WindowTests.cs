@@ -262,6 +262,68 @@ namespace UI.Tests
         }
 
         [Fact]
+        public void TwoScanGroupsOfATM8200FileGetLabelsAndTwoMembersEach()
+        {
+            // The groups' members are item 18's records (DSDBM_GROUP_CHANNEL_NR, GroupChannelUI_t9k),
+            // not the groups' or the channels'; every field of the page follows the group. Save links
+            // each group's members (16.FirstGroupMember, 18.GroupNextMemberRecordNum) and a read follows the links.
+            OpenNew("TM8200", "m82p");
+            ShowPage("usrctlChannels");
+            for (int i = 0; i < 3; i++)
+            {
+                Command(Resources.MainWindow_Add);
+            }
+            int channels = Transformer.GetRecordCountByUIID("ChannelLabel");
+            ShowPage("usrctlScanGroups");
+            int groups = Transformer.GetRecordCountByUIID("GroupLabel");
+            var labels = new[] { "Alpha", "Bravo" };
+            foreach (var label in labels)
+            {
+                Dialogs.All<Button>(Field<Control>("fldPageNavigator1")).Single(b => b.Name == "cmdAdd").PerformClick();
+                Application.DoEvents();
+                var grid = Dialogs.All<DataGridView>(Field<Control>("fldGridField2")).Single();
+                EditCell(grid, grid.RowCount - 1, label, 1);
+                // A group comes with one member; the member grid's own button adds the second.
+                var add = Dialogs.All<Button>(Field<Control>("fldGridField1")).Single(b => b.Name == "cmdAdd");
+                add.Focus();
+                add.PerformClick();
+                Application.DoEvents();
+                var members = Dialogs.All<DataGridView>(Field<Control>("fldGridField1")).Single();
+                foreach (var member in new[] { 0, 1 })
+                {
+                    members.Focus();
+                    members.CurrentCell = members[0, member];
+                    members.BeginEdit(true);
+                    var list = (ComboBox)members.EditingControl;
+                    // The list offers the zone's channels (item 5), not the row's own value.
+                    Assert.Equal(channels, list.Items.Count);
+                    if (member == 0)
+                    {
+                        // The first member is the group's preset Tx channel: its change asks to change that too.
+                        Answers.Then(d => Dialogs.Press(d, DialogResult.Yes));
+                    }
+                    list.SelectedIndex = list.FindStringExact(member == 0 ? "2" : "1");
+                    members.EndEdit();
+                }
+            }
+            Pages.Focus();
+            Assert.Equal(channels, Transformer.GetRecordCountByUIID("ChannelLabel"));
+            SaveAndOpen("Scan.m82p");
+            Assert.Equal(channels, Transformer.GetRecordCountByUIID("ChannelLabel"));
+            ShowPage("usrctlScanGroups");
+            foreach (var label in labels)
+            {
+                Dialogs.All<Button>(Field<Control>("fldPageNavigator1")).Single(b => b.Name == "cmdForward").PerformClick();
+                Application.DoEvents();
+                Assert.Equal(label, Convert.ToString(Transformer.GetValueByUIID("GroupLabel", Convert.ToInt32(Transformer.GetValueByUIID("CurrentScanGroup", 1)))));
+                Assert.Equal(new[] { "2", "1" }, new[] { 1, 2 }.Select(r => Convert.ToString(Transformer.GetValueByUIID("DSDBM_GROUP_CHANNEL_NR", r))));
+            }
+            ShowPage("usrctlChannels");
+            Assert.Equal(groups + 2, Transformer.GetRecordCountByUIID("GroupLabel"));
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
         public void TheTM8100ScanGroupIsLabelledAndGivenMembersThatAreSavedAndOpenAgain()
         {
             // The TM8100 tier adds no scan group: its one group is labelled and given members.
