@@ -219,11 +219,17 @@ namespace UI.Tests
         }
 
         [Theory]
-        [InlineData("TM9300", "m93p", "usrctlScanGroupsDmr", "fldPageNavigator1", "GroupLabel", "fldGridField1")]
-        [InlineData("TM9480", "m9480p", "usrctlScanGroupsTriMode", "fldPageNavigator1", "GroupLabel", "grdMembership")]
-        public void AScanGroupOrStatusListIsAddedTwice(string tier, string extension, string page, string navigator, string uiid, string members)
+        [InlineData("TM9300", "m93p", "usrctlChannelsDmr", "usrctlScanGroupsDmr", "fldPageNavigator1", "GroupLabel", "fldGridField1", new[] { 0, 1 })]
+        [InlineData("TM9480", "m9480p", "usrctlChannelsTriMode", "usrctlScanGroupsTriMode", "fldPageNavigator1", "GroupLabel", "grdMembership", new[] { 1 })]
+        public void AScanGroupOrStatusListIsAddedTwice(string tier, string extension, string channelsPage, string page, string navigator, string uiid, string members, int[] asking)
         {
             OpenNew(tier, extension);
+            ShowPage(channelsPage);
+            for (int i = 0; i < 3; i++)
+            {
+                Command(Resources.MainWindow_Add);
+            }
+            int channels = Transformer.GetRecordCountByUIID("ChannelLabel");
             ShowPage(page);
             int records = Transformer.GetRecordCountByUIID(uiid);
             for (int i = 0; i < 2; i++)
@@ -238,6 +244,25 @@ namespace UI.Tests
                     add.Focus();
                     add.PerformClick();
                     Application.DoEvents();
+                    // Each member's channel is picked from the list of the file's channels.
+                    var grid = Dialogs.All<DataGridView>(Field<Control>(members)).Single();
+                    foreach (var member in new[] { 0, 1 })
+                    {
+                        grid.Focus();
+                        grid.CurrentCell = grid["DSDBM_GROUP_CHANNEL_NR", member];
+                        grid.BeginEdit(true);
+                        var list = (ComboBox)grid.EditingControl;
+                        Assert.Equal(channels, list.Items.Count);
+                        if (asking.Contains(member))
+                        {
+                            // A member on the group's preset Tx or priority channel asks to change that
+                            // too (TM9300: each; TM9480: the last member left on it).
+                            Answers.Then(d => Dialogs.Press(d, DialogResult.Yes));
+                        }
+                        list.SelectedIndex = list.FindStringExact(member == 0 ? "3" : "2");
+                        grid.EndEdit();
+                    }
+                    Pages.Focus();
                 }
             }
             Assert.Equal(records + 2, Transformer.GetRecordCountByUIID(uiid));
@@ -245,18 +270,15 @@ namespace UI.Tests
             Assert.Equal(records + 2, Transformer.GetRecordCountByUIID(uiid));
             if (members != null)
             {
-                // The first added group's members, shown when the navigator moves to it.
+                // Each added group's members, shown when the navigator moves to it.
                 ShowPage(page);
-                Dialogs.All<Button>(Field<Control>(navigator)).Single(b => b.Name == "cmdForward").PerformClick();
-                Application.DoEvents();
-                Assert.Equal(2, Transformer.GetRecordCountByUIID("DSDBM_GROUP_CHANNEL_NR"));
-                // The member's channel list offers another channel than the member's own.
-                var grid = Dialogs.All<DataGridView>(Field<Control>(members)).Single();
-                grid.Focus();
-                grid.CurrentCell = grid["DSDBM_GROUP_CHANNEL_NR", 0];
-                grid.BeginEdit(true);
-                Assert.NotEqual(-1, ((ComboBox)grid.EditingControl).FindStringExact("3"));
-                grid.CancelEdit();
+                for (int i = 0; i < 2; i++)
+                {
+                    Dialogs.All<Button>(Field<Control>(navigator)).Single(b => b.Name == "cmdForward").PerformClick();
+                    Application.DoEvents();
+                    Assert.Equal(new[] { "3", "2" }, new[] { 1, 2 }.Select(r => Convert.ToString(Transformer.GetValueByUIID("DSDBM_GROUP_CHANNEL_NR", r))));
+                }
+                Assert.Equal(channels, Transformer.GetRecordCountByUIID("ChannelLabel"));
             }
             Assert.Empty(Answers.Unexpected);
         }
