@@ -285,6 +285,7 @@ namespace UI.Tests
 
         [Theory]
         [InlineData("TM9000", "m91p", "usrctlChannelsApco", "usrctlScanGroupsApco")]
+        [InlineData("TM9400", "m94p", "usrctlChannelsApco9400", "usrctlScanGroupsApco9400")]
         public void ScanGroupsWithLabelsAndMembersPickedFromTheChannelsAreSavedAndOpenAgain(string tier, string extension, string channelsPage, string page)
         {
             // The member grid adds to item 18, as the tiers read it (the TM9400 tier adds its own
