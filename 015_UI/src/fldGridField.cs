@@ -624,6 +624,10 @@ namespace UI
                             idTrackerColumn.PopulateCellDatasource(recordNumber, Convert.ToString(value));
                         }
 
+                        // A value read again unchanged (a tier's read can write it back) leaves a pick
+                        // in the cell's editing control that is not yet committed as it is.
+                        bool changed = Convert.ToString(this.grid.Rows[recordNumber - 1].Cells[col.Index].Value) != Convert.ToString(value);
+
                         // Set row and col values
                         this.grid.Rows[recordNumber - 1].Cells[col.Index].Value = value;
 
@@ -635,7 +639,16 @@ namespace UI
 
                         // Trap to commit pending edit changes.
                         // Without this the invalidate call does not take effect.
-                        this.grid.RefreshEdit();
+                        if (changed)
+                        {
+                            this.grid.RefreshEdit();
+                            // Mono's RefreshEdit shows a combo's first option: the edited cell's list shows its new value.
+                            var combo = this.grid.EditingControl as ComboBox;
+                            if (combo != null && this.grid.CurrentCell == this.grid.Rows[recordNumber - 1].Cells[col.Index])
+                            {
+                                combo.SelectedValue = Convert.ToString(value);
+                            }
+                        }
                         break;
                     }
                 }

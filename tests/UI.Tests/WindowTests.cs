@@ -385,12 +385,12 @@ namespace UI.Tests
                     var list = (ComboBox)members.EditingControl;
                     // The list offers the zone's channels (item 5), not the row's own value.
                     Assert.Equal(channels, list.Items.Count);
-                    if (member == 0)
-                    {
-                        // The first member is the group's preset Tx channel: its change asks to change that too.
-                        Answers.Then(d => Dialogs.Press(d, DialogResult.Yes));
-                    }
-                    list.SelectedIndex = list.FindStringExact(member == 0 ? "2" : "1");
+                    // The first member is the group's preset Tx channel and the second the channel 1 of
+                    // its priority channel: each change asks to change that too.
+                    Answers.Then(d => Dialogs.Press(d, DialogResult.Yes));
+                    // A mouse pick closes the list, which stores the pick while the cell is still edited.
+                    list.SelectedIndex = list.FindStringExact(member == 0 ? "2" : "3");
+                    typeof(ComboBox).GetMethod("OnDropDownClosed", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).Invoke(list, new object[] { EventArgs.Empty });
                     members.EndEdit();
                 }
             }
@@ -404,7 +404,7 @@ namespace UI.Tests
                 Dialogs.All<Button>(Field<Control>("fldPageNavigator1")).Single(b => b.Name == "cmdForward").PerformClick();
                 Application.DoEvents();
                 Assert.Equal(label, Convert.ToString(Transformer.GetValueByUIID("GroupLabel", Convert.ToInt32(Transformer.GetValueByUIID("CurrentScanGroup", 1)))));
-                Assert.Equal(new[] { "2", "1" }, new[] { 1, 2 }.Select(r => Convert.ToString(Transformer.GetValueByUIID("DSDBM_GROUP_CHANNEL_NR", r))));
+                Assert.Equal(new[] { "2", "3" }, new[] { 1, 2 }.Select(r => Convert.ToString(Transformer.GetValueByUIID("DSDBM_GROUP_CHANNEL_NR", r))));
             }
             ShowPage("usrctlChannels");
             Assert.Equal(groups + 2, Transformer.GetRecordCountByUIID("GroupLabel"));
