@@ -396,6 +396,10 @@ namespace UI.Tests
             }
             Pages.Focus();
             Assert.Equal(channels, Transformer.GetRecordCountByUIID("ChannelLabel"));
+            Answers.Then(d => Dialogs.Press(d, DialogResult.Yes));
+            Command(Resources.Save);
+            // The member grid shows the engine's members after the save, as it did before.
+            Assert.Equal(new[] { "2", "3" }, Dialogs.All<DataGridView>(Field<Control>("fldGridField1")).Single().Rows.Cast<DataGridViewRow>().Select(r => Convert.ToString(r.Cells[0].Value)));
             SaveAndOpen("Scan.m82p");
             Assert.Equal(channels, Transformer.GetRecordCountByUIID("ChannelLabel"));
             ShowPage("usrctlScanGroups");
