@@ -65,10 +65,8 @@ Module modTransformFromUI
 
             Case 600
                 gobjLocalTier.ProgIO.MapPinModeFromUI(objTier, RecordNr)
-            Case 601
-                ' A member's channel is set on the page, where record 1 is the group's first member.
-                gobjLocalTier.ScanGroups.SetChannelIndex(objTier, Provider, objField, RecordNr)
-            Case 602
+            Case 601, 602
+                ' 601: a member's channel is set on the page, where record 1 is the group's first member.
                 gobjLocalTier.ScanGroups.SetChannelIndex(objTier, Provider, objField, RecordNr)
             Case 603, 612   'When Individual Receive Channel Selected, the ZoneID for zones is set to 0 in Progdata.mdb
             Case 604

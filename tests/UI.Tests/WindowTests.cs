@@ -248,19 +248,13 @@ namespace UI.Tests
                     var grid = Dialogs.All<DataGridView>(Field<Control>(members)).Single();
                     foreach (var member in new[] { 0, 1 })
                     {
-                        grid.Focus();
-                        grid.CurrentCell = grid["DSDBM_GROUP_CHANNEL_NR", member];
-                        grid.BeginEdit(true);
-                        var list = (ComboBox)grid.EditingControl;
-                        Assert.Equal(channels, list.Items.Count);
                         if (asking.Contains(member))
                         {
                             // A member on the group's preset Tx or priority channel asks to change that
                             // too (TM9300: each; TM9480: the last member left on it).
                             Answers.Then(d => Dialogs.Press(d, DialogResult.Yes));
                         }
-                        list.SelectedIndex = list.FindStringExact(member == 0 ? "3" : "2");
-                        grid.EndEdit();
+                        PickCell(grid["DSDBM_GROUP_CHANNEL_NR", member], member == 0 ? "3" : "2", channels);
                     }
                     Pages.Focus();
                 }
@@ -318,19 +312,13 @@ namespace UI.Tests
                 // fewer rows, and Mono leaves a current cell of a dropped row in no column.
                 for (int row = pick.Length - 1; row >= 0; row--)
                 {
-                    members.Focus();
-                    members.CurrentCell = members[1, row];
-                    members.BeginEdit(true);
-                    var list = (ComboBox)members.EditingControl;
-                    // The list offers the zone's channels (item 5), not the row's own value.
-                    Assert.Equal(channels, list.Items.Count);
                     if (row == 0 && pick[row] != "1")
                     {
                         // The first member, channel 1, is the group's preset Tx channel: its change asks to change that too.
                         Answers.Then(d => Dialogs.Press(d, DialogResult.Yes));
                     }
-                    list.SelectedIndex = list.FindStringExact(pick[row]);
-                    members.EndEdit();
+                    // The list offers the zone's channels (item 5), not the row's own value.
+                    PickCell(members[1, row], pick[row], channels);
                 }
                 Pages.Focus();
                 Application.DoEvents();
@@ -379,19 +367,12 @@ namespace UI.Tests
                 var members = Dialogs.All<DataGridView>(Field<Control>("fldGridField1")).Single();
                 foreach (var member in new[] { 0, 1 })
                 {
-                    members.Focus();
-                    members.CurrentCell = members[0, member];
-                    members.BeginEdit(true);
-                    var list = (ComboBox)members.EditingControl;
-                    // The list offers the zone's channels (item 5), not the row's own value.
-                    Assert.Equal(channels, list.Items.Count);
                     // The first member is the group's preset Tx channel and the second the channel 1 of
                     // its priority channel: each change asks to change that too.
                     Answers.Then(d => Dialogs.Press(d, DialogResult.Yes));
-                    // A mouse pick closes the list, which stores the pick while the cell is still edited.
-                    list.SelectedIndex = list.FindStringExact(member == 0 ? "2" : "3");
-                    typeof(ComboBox).GetMethod("OnDropDownClosed", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).Invoke(list, new object[] { EventArgs.Empty });
-                    members.EndEdit();
+                    // The list offers the zone's channels (item 5), not the row's own value; the pick
+                    // is made as a mouse makes it.
+                    PickCell(members[0, member], member == 0 ? "2" : "3", channels, true);
                 }
             }
             Pages.Focus();
@@ -433,15 +414,8 @@ namespace UI.Tests
             add.PerformClick();
             Application.DoEvents();
             var members = Dialogs.All<DataGridView>(Field<Control>("fldGridField1")).Single();
-            foreach (var member in new[] { new { Row = 0, Channel = "2" }, new { Row = 1, Channel = "1" } })
-            {
-                members.Focus();
-                members.CurrentCell = members[0, member.Row];
-                members.BeginEdit(true);
-                var list = (ComboBox)members.EditingControl;
-                list.SelectedIndex = list.FindStringExact(member.Channel);
-                members.EndEdit();
-            }
+            PickCell(members[0, 0], "2");
+            PickCell(members[0, 1], "1");
             Pages.Focus();
             SaveAndOpen("ScanGroup.m8p");
             Assert.Equal(1, Transformer.GetRecordCountByUIID("GroupLabel"));
@@ -727,6 +701,30 @@ namespace UI.Tests
             grid.EndEdit();
             Pages.Focus();
             Application.DoEvents();
+        }
+
+        /// <summary>
+        /// Picks a value in the cell's drop-down list, where the list offers this many choices (any,
+        /// where null); a mouse's pick (closeList) closes the list, which stores the pick while the
+        /// cell is still edited.
+        /// </summary>
+        private static void PickCell(DataGridViewCell cell, string value, int? offered = null, bool closeList = false)
+        {
+            var grid = cell.DataGridView;
+            grid.Focus();
+            grid.CurrentCell = cell;
+            grid.BeginEdit(true);
+            var list = (ComboBox)grid.EditingControl;
+            if (offered != null)
+            {
+                Assert.Equal(offered, list.Items.Count);
+            }
+            list.SelectedIndex = list.FindStringExact(value);
+            if (closeList)
+            {
+                typeof(ComboBox).GetMethod("OnDropDownClosed", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).Invoke(list, new object[] { EventArgs.Empty });
+            }
+            grid.EndEdit();
         }
 
         private string[] Labels()
