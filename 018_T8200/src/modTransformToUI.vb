@@ -60,8 +60,7 @@ Module modTransformToUI
 
             Case 600
                 gobjLocalTier.ProgIO.MapPinModeToUI(objTier, RecordNr)
-            ' One getter serves all three IDs, including record 1 of 601, which TransformFromUI
-            ' skips when saving.
+            ' One getter serves all three IDs, including record 1 of 601.
             Case 601, 602, 607
                 gobjLocalTier.ScanGroups.GetChannelIndex(Provider, strCompound, RecordNr)
             Case 603
