@@ -135,6 +135,18 @@ namespace UI.Tests
             Assert.Empty(Answers.Unexpected);
         }
 
+        [Fact]
+        public void ANewZonesChannelsAreNumberedFromOne()
+        {
+            OpenNew("TM9480", "m9480p");
+            ShowPage("usrctlZonesApco");
+            Command(Resources.MainWindow_Add);
+            ShowPage("usrctlChannelsTriMode");
+            Dialogs.All<Button>(Field<Control>("fldPageNavigator1")).Single(b => b.Name == "cmdAdd").PerformClick();
+            Assert.Equal(new object[] { 1, 2 }, Labels("DSDBM_CHANNEL_CHANNEL_NUMBER"));
+            Assert.Empty(Answers.Unexpected);
+        }
+
         /// <summary>
         /// Adds a channel per label on the Channels page and types its label into the grid's new row.
         /// </summary>
