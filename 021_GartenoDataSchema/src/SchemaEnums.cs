@@ -369,9 +369,9 @@ namespace Garteno.DataSchema
         PSCVEM_CALLOUTCYCLINGOPTION_Phase = 7,
         PSCVEM_CALLOUTCYCLINGOPTION_None = 8,
         pscvem_calloutCyclingOption_switchBetweenOnAnd1200Hz = 9,
-        pscvem_calloutcyclingOptionNone = 10,
-        pscvem_calloutcyclingOptionOnce = 11,
-        pscvem_calloutcyclingOptionRepeated = 12,
+        pscvem_calloutcyclingOptionNone = 0,
+        pscvem_calloutcyclingOptionOnce = 1,
+        pscvem_calloutcyclingOptionRepeated = 2,
     }
 
     public enum pscvgp_globalPresetsSignallingType_t
