@@ -23,11 +23,13 @@ Partial Public Class clsTransformer
     End Function
 
     ''' <summary>
-    ''' After a write: the data goes back to shown (PrepareWrite's copy), as the user sees it, and the
-    ''' page's grids, which the write's transforms reached record by record, show it again.
+    ''' After a write: the data goes back to shown (PrepareWrite's copy), as the user sees it, with the
+    ''' ID trackers built again from it (the copy frees the IDs and takes none), and the page's grids,
+    ''' which the write's transforms reached record by record, show it again.
     ''' </summary>
     Private Sub RestoreAfterWrite(shown As Iprovider)
         shown.CopyToProvider(CurrentProvider)
+        CurrentProvider.InitialiseIDTrackerLists()
         CurrentProvider.Initialise(Me)
         RaiseEvent RefreshGrid(Me, New UIFieldEventArgs(String.Empty, String.Empty, 0, Nothing))
     End Sub

@@ -338,6 +338,38 @@ namespace UI.Tests
         }
 
         [Fact]
+        public void ScanGroupsAddedToAReopenedTM9000FileAndAfterItsSaveTakeNumbersNoGroupHas()
+        {
+            // A new group takes the first free number of the channel numbers' ID tracker (item 5),
+            // which a read, and the data put back after a save, build from the fields that name it:
+            // the group numbers on show among them.
+            Action addGroup = () =>
+            {
+                Dialogs.All<Button>(Field<Control>("fldPageNavigator1")).Single(b => b.Name == "cmdAdd").PerformClick();
+                Application.DoEvents();
+                // A group is saved with two members or more; the member grid's button, focused by its click, adds one.
+                var addMember = Dialogs.All<Button>(Field<Control>("grdMembership")).Single(b => b.Name == "cmdAdd");
+                addMember.Focus();
+                addMember.PerformClick();
+                Pages.Focus();
+            };
+            OpenNew("TM9000", "m91p");
+            ShowPage("usrctlScanGroupsApco");
+            addGroup();
+            SaveAndOpen("Reopened.m91p");
+            ShowPage("usrctlScanGroupsApco");
+            addGroup();
+            Answers.Then(d => Dialogs.Press(d, DialogResult.Yes));
+            Command(Resources.Save);
+            addGroup();
+            var numbers = Enumerable.Range(1, Transformer.GetRecordCountByUIID("GroupLabel")).Select(r => Convert.ToInt32(Transformer.GetValueByUIID("DSDBM_GROUP_GROUP_NUMBER_UI", r))).ToList();
+            Assert.Equal(4, numbers.Count);
+            Assert.Equal(numbers.Count, numbers.Distinct().Count());
+            Assert.True(Answers.AllAnswered);
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
         public void TwoScanGroupsOfATM8200FileGetLabelsAndTwoMembersEach()
         {
             // The groups' members are item 18's records (DSDBM_GROUP_CHANNEL_NR, GroupChannelUI_t9k),
