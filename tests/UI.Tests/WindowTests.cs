@@ -512,10 +512,12 @@ namespace UI.Tests
         [InlineData("TM9000", "m91p", "usrctlEmergencyAPCO")]
         [InlineData("TM8200", "m82p", "usrctlKeySettings")]
         [InlineData("TP9400", "p94p", "usrctlPttApcoPortable9400")]
+        [InlineData("TP9480", "p9480p", "usrctlKeySettingsTriModeTrunked")]
         public void APageOfANewFileOpensAndIsLeft(string tier, string extension, string page)
         {
             // The per-network emergency flag (item 21), the function keys a save rebuilds from the
-            // head's item 15, and two portable PTT priorities that differ.
+            // head's item 15 (TM8200, and TP9480, whose trunked keys TM8200 checks), and two portable
+            // PTT priorities that differ.
             OpenNew(tier, extension);
             ShowPage(page);
             Assert.Equal(page, Window.LoadedUsrControl.GetType().Name);
