@@ -428,6 +428,19 @@ namespace UI.Tests
         }
 
         [Fact]
+        public void AControlStatusTypePickedFromItsGridListIsSavedAndOpensAgain()
+        {
+            Open(InFolder("TM8100.m8p"));
+            ShowPage("usrctlControlStatus");
+            var grid = Dialogs.All<DataGridView>(Field<Control>("ControlStatusGrid")).Single();
+            PickCell(grid["ControlStatusType", 0], "Transmit stun", 15);
+            Pages.Focus();
+            SaveAndOpen("ControlStatus.m8p");
+            Assert.Equal("10", Convert.ToString(Transformer.GetValueByUIID("ControlStatusType", 1)));
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
         public void TwoStatusListsOfATM9300FileKeepTheirOwnEntries()
         {
             OpenNew("TM9300", "m93p");

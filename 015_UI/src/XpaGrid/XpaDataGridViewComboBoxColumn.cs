@@ -71,15 +71,14 @@ namespace UI.XpaGrid
         /// <summary>
         /// In situations where we do not bind to a DPO collection, we must populate each
         /// combo using a DataSource before the Rows are added / inserted.
-        /// This method provides a default (cached) datasource.
+        /// Each row gets the list of its own record, as the host can make a list per record;
+        /// record numbers are one more than row indexes.
         /// </summary>
         public virtual void PopulateDataSource()
         {
-            // Filled once, using record 0, and kept afterwards; set DataSource to null to force a
-            // refresh.
-            if (this.DataSource == null)
+            foreach (DataGridViewRow row in DataGridView.Rows)
             {
-                this.DataSource = this.GetComboItems(0);
+                ((DataGridViewComboBoxCell)row.Cells[Index]).DataSource = GetComboItems(row.Index + 1);
             }
         }
 
