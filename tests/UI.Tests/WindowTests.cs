@@ -483,6 +483,40 @@ namespace UI.Tests
             Assert.Empty(Answers.Unexpected);
         }
 
+        [Fact]
+        public void ATrunkedChannelsProfilePickedInTheGridOfATM9300FileKeepsItsNameThroughSave()
+        {
+            // The column holds the profile's name, which the tier lists from the profiles' records.
+            OpenNew("TM9300", "m93p");
+            ShowPage("usrctlTrunkedChannelProfiles");
+            for (int i = 0; i < 2; i++)
+            {
+                Dialogs.All<Button>(Field<Control>("fldPageNavigator2")).Single(b => b.Name == "cmdAdd").PerformClick();
+                Application.DoEvents();
+            }
+            ShowPage("usrctlTrunkedChannels");
+            var grid = Dialogs.All<DataGridView>(Field<Control>("grdTrunkedChannels")).Single();
+            Dialogs.All<Button>(Field<Control>("grdTrunkedChannels")).Single(b => b.Name == "cmdAdd").PerformClick();
+            Application.DoEvents();
+            EditCell(grid, 0, "450", 2);
+            PickCell(grid["DSDBM_MPT_TRK_PROFILE_NAME_UI", 0], "Profile 2", 2);
+            Assert.Equal("Profile 2", Convert.ToString(Transformer.GetValueByUIID("DSDBM_MPT_TRK_PROFILE_NAME_UI", 1)));
+            SaveAndOpen("Profile.m93p");
+            Assert.Equal("Profile 2", Convert.ToString(Transformer.GetValueByUIID("DSDBM_MPT_TRK_PROFILE_NAME_UI", 1)));
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
+        public void TheAddressBookPageOfATM9480FileShowsItsEntries()
+        {
+            OpenNew("TM9480", "m9480p");
+            ShowPage("usrctlAddressBook");
+            var grid = Dialogs.All<DataGridView>(Field<Control>("_addressBookLabelsGrid")).Single();
+            Assert.Equal(Transformer.GetRecordCountByUIID("DSDBM_ADDRESS_BOOK_LABEL_VIRTUAL"), grid.RowCount);
+            Assert.NotEqual(0, grid.RowCount);
+            Assert.Empty(Answers.Unexpected);
+        }
+
         [Theory]
         [InlineData("TM8100", "m8p")]
         [InlineData("TM8200", "m82p")]
