@@ -677,11 +677,11 @@ namespace UI.Tests
         {
             // The list offers the value its record holds; Save, then Exit, closes without a question.
             Open(InFolder("TM8100.m8p"));
-            ShowPage("usrctlUIPreferences");
-            var list = Dialogs.All<ComboBox>(Field<Control>("fldAudibleIndicatorsLevel")).Single();
+            ShowPage("usrctlSerialProtocol");
+            var list = Dialogs.All<ComboBox>(Field<Control>("cboDSDBM_MAP27_LINK_LAYER_TYPE")).Single();
             list.Focus();
             Application.DoEvents();
-            Assert.Equal(Convert.ToString(Transformer.GetValueByUIID("AudibleIndicatorsLevel", 1)), list.Text);
+            Assert.Equal(Convert.ToString(Transformer.GetValueByUIID("DSDBM_MAP27_LINK_LAYER_TYPE", 1)), list.Text);
 
             Answers.Then(replace => Dialogs.Press(replace, DialogResult.Yes));
             Command(Resources.Save);
@@ -704,6 +704,50 @@ namespace UI.Tests
             Command(Resources.Save);
             Assert.True(Answers.AllAnswered);
             Assert.Empty(Answers.Unexpected);
+        }
+
+        [Theory]
+        [InlineData("TM8100", "m8p")]
+        [InlineData("TM8200", "m82p")]
+        [InlineData("TM9000", "m91p")]
+        [InlineData("TP9000", "p91p")]
+        [InlineData("TM9400", "m94p")]
+        [InlineData("TP9400", "p94p")]
+        [InlineData("TM9300", "m93p")]
+        [InlineData("TP9300", "p93p")]
+        [InlineData("TM9480", "m9480p")]
+        [InlineData("TP9480", "p9480p")]
+        public void EveryEnabledListOnTheModelsPagesOffersAChoice(string tier, string extension)
+        {
+            // A list field or a grid's list column that can be changed offers more than the value it
+            // holds (the schema's or the tier's choices); the link layer is UDP only.
+            OpenNew(tier, extension);
+            var single = new System.Collections.Generic.List<string>();
+            foreach (string page in Transformer.FormsCollection.Keys)
+            {
+                ShowPage(page);
+                foreach (var field in Dialogs.All<Control>(Window.LoadedUsrControl).Where(c => c.GetType().Name == "fldComboField"))
+                {
+                    var list = Dialogs.All<ComboBox>(field).Single();
+                    string uiid = ((Transformer.Ifield)field).GetUIID();
+                    if (list.Enabled && list.Items.Count < 2 && !uiid.EndsWith("_LINK_LAYER_TYPE"))
+                    {
+                        single.Add(page + " " + uiid);
+                    }
+                }
+                foreach (var grid in Dialogs.All<DataGridView>(Window.LoadedUsrControl).Where(g => g.Enabled && g.RowCount > 0))
+                {
+                    foreach (var column in grid.Columns.OfType<DataGridViewComboBoxColumn>().Where(c => c.GetType().Name == "XpaDataGridViewComboBoxColumn" && !c.ReadOnly))
+                    {
+                        var items = (((DataGridViewComboBoxCell)grid.Rows[0].Cells[column.Index]).DataSource ?? column.DataSource) as System.Collections.IList;
+                        if (items == null || items.Count < 2)
+                        {
+                            single.Add(page + " " + column.Name);
+                        }
+                    }
+                }
+            }
+            Assert.Empty(single);
         }
 
         [Theory]
