@@ -107,8 +107,9 @@ Partial Public Class clsTransformer
         If bNormaliseForEntrySetting AndAlso TypeOf value Is String Then
             value = DirectCast(value, String).Trim()
         End If
-        ' A check box gives its value as a Short; the tiers' validators unbox an Integer (or its enum).
-        If TypeOf value Is Short Then value = CInt(value)
+        ' A check box gives its value as a Short, a list its key as text; the tiers' validators unbox an Integer (or its enum).
+        If TypeOf value Is Short OrElse (TypeOf value Is String AndAlso field.VectorType = VType.VTLong AndAlso
+                                         If(field.ComboIndexArray, New String() {}).Contains(DirectCast(value, String))) Then value = CInt(value)
         Dim oldValue = GetValueByUIID(uiid, recordNumber)
         Dim display = mblnDisplayMessages
         mblnDisplayMessages = display AndAlso displayErrorMessage
