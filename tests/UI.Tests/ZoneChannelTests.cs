@@ -45,6 +45,16 @@ namespace UI.Tests
         }
 
         [Fact]
+        public void AZoneIsAddedOnATM8200FileOpenedFromDisk()
+        {
+            OpenNew("TM8200", "m82p");
+            ShowPage("usrctlZones");
+            Dialogs.All<Button>(Field<Control>("fldNavZone")).Single(b => b.Name == "cmdAdd").PerformClick();
+            Assert.Equal(new object[] { 1, 2 }, Labels("ZoneID"));
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
         public void TheTM9000ChannelsGridShowsTheChannelsLabelAndAChannelAddedThereIsSaved()
         {
             OpenNew("TM9000", "m91p");
