@@ -65,7 +65,7 @@ namespace TerminalSupportSoftwareResources.Properties {
         }
         
         /// <summary>
-        ///   Looks up a localized string similar to Setting both Tk0 and Tk1 to zero is not allowed, please set a non-zero value for either Tk0 or Tk1 for this alert..
+        ///   Looks up a localized string similar to Setting both {0} and {1} to zero is not allowed, please set a non-zero value for either {0} or {1} for this alert..
         /// </summary>
         public static string SettingBoth_Tk0_And_Tk1_ToZeroIsNotAllowedPleaseSetANonzeroValueForEither_Tk0_Or_Tk1_ForThisAlert {
             get {
@@ -749,7 +749,7 @@ namespace TerminalSupportSoftwareResources.Properties {
         }
         
         /// <summary>
-        ///   Looks up a localized string similar to Squelch Detect Type can only be set to On if Hide DMR is off on the alert edit page..
+        ///   Looks up a localized string similar to Squelch Detect Type can only be set to {0} if Hide DMR is off on the alert edit page..
         /// </summary>
         public static string SquelchDetectTypeCanOnlyBeSetTo_OnDmr {
             get {
@@ -1004,7 +1004,7 @@ namespace TerminalSupportSoftwareResources.Properties {
         }
         
         /// <summary>
-        ///   Looks up a localized string similar to Talkgroup assignment for Channel: {0} in Zone: {1} has been set to Talkgroup: {2}.
+        ///   Looks up a localized string similar to Talkgroup assignment for Channel: {0} in Zone: {2} has been set to Talkgroup: {4}.
         /// </summary>
         public static string TalkgroupAssignmentForChannel_InZone_HasBeenSetToTalkgroup_ {
             get {
@@ -1209,7 +1209,7 @@ namespace TerminalSupportSoftwareResources.Properties {
         }
         
         /// <summary>
-        ///   Looks up a localized string similar to The {0} does not have any rows..
+        ///   Looks up a localized string similar to The {0} {1} does not have any rows..
         /// </summary>
         public static string The__DoesNotHaveAnyRows {
             get {
@@ -1218,7 +1218,7 @@ namespace TerminalSupportSoftwareResources.Properties {
         }
         
         /// <summary>
-        ///   Looks up a localized string similar to The {0} is not valid, ensure it exists..
+        ///   Looks up a localized string similar to The {0} {1} is not valid, ensure it exists..
         /// </summary>
         public static string The__IsNotValidEnsureItExists {
             get {

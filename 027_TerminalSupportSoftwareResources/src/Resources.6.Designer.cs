@@ -474,7 +474,7 @@ namespace TerminalSupportSoftwareResources.Properties {
         }
         
         /// <summary>
-        ///   Looks up a localized string similar to Flow Control can not be set to Hardware when the Data port is set to MIC. If you continue, PPP Flow Control will be set to {0} Data Port Flow Control will be set to {1}.
+        ///   Looks up a localized string similar to Flow Control can not be set to Hardware when the Data port is set to MIC. If you continue, PPP Flow Control will be set to None Data Port Flow Control will be set to None.
         /// </summary>
         public static string FlowControlCanNotBeSetToHardwareWhenTheDataPortIsSetToMicIfYouContinuePppFlowControlWillBeSetToNoneD {
             get {
@@ -566,7 +566,7 @@ namespace TerminalSupportSoftwareResources.Properties {
         }
         
         /// <summary>
-        ///   Looks up a localized string similar to + .
+        ///   Looks up a localized string similar to {0} + {1}.
         /// </summary>
         public static string FormJoiner {
             get {

@@ -45,7 +45,7 @@ namespace TerminalSupportSoftwareResources.Properties {
         }
 
         /// <summary>
-        ///   Looks up a localized string similar to IdValue_Tk0_IsInUseDoYouWishToSwapTheIdsForTheTwoRows.
+        ///   Looks up a localized string similar to ID value {0} is in use. Do you wish to swap the IDs for the two rows?.
         /// </summary>
         public static string IdValue_Tk0_IsInUseDoYouWishToSwapTheIdsForTheTwoRows {
             get {
@@ -54,7 +54,7 @@ namespace TerminalSupportSoftwareResources.Properties {
         }
 
         /// <summary>
-        ///   Looks up a localized string similar to If_Tk0_IsUncheckedThenOnly_Tk1_StatusMessagesAreAllowed.
+        ///   Looks up a localized string similar to If {0} is unchecked then only {1} status messages are allowed.
         /// </summary>
         public static string If_Tk0_IsUncheckedThenOnly_Tk1_StatusMessagesAreAllowed {
             get {
@@ -90,7 +90,7 @@ namespace TerminalSupportSoftwareResources.Properties {
         }
 
         /// <summary>
-        ///   Looks up a localized string similar to IfSpecifyingAValueFor_Tk0_MustAlsoSpecifyValueFor_Tk2.
+        ///   Looks up a localized string similar to If specifying a value for {0} must also specify value for {1}.
         /// </summary>
         public static string IfSpecifyingAValueFor_Tk0_MustAlsoSpecifyValueFor_Tk2 {
             get {
@@ -117,7 +117,7 @@ namespace TerminalSupportSoftwareResources.Properties {
         }
 
         /// <summary>
-        ///   Looks up a localized string similar to IfYouProceedAnyStatusMessagesAbove_Tk0_WillBeDeletedFromTheStatusMessagesGridDoYouWishToProceed.
+        ///   Looks up a localized string similar to If you proceed any status messages above {0} will be deleted from the status messages grid. Do you wish to proceed?.
         /// </summary>
         public static string IfYouProceedAnyStatusMessagesAbove_Tk0_WillBeDeletedFromTheStatusMessagesGridDoYouWishToProceed {
             get {
@@ -127,7 +127,7 @@ namespace TerminalSupportSoftwareResources.Properties {
         }
 
         /// <summary>
-        ///   Looks up a localized string similar to IfYouProceedTheStatusValues0And_Tk0_WillBeDeletedFromTheStatusMessagesGridDoYouWishToProceed.
+        ///   Looks up a localized string similar to If you proceed the status values 0 and {0} will be deleted from the status messages grid. Do you wish to proceed?.
         /// </summary>
         public static string IfYouProceedTheStatusValues0And_Tk0_WillBeDeletedFromTheStatusMessagesGridDoYouWishToProceed {
             get {
@@ -209,7 +209,7 @@ namespace TerminalSupportSoftwareResources.Properties {
         }
 
         /// <summary>
-        ///   Looks up a localized string similar to Import failed with no further explanation available. (You may resolve this problem by pressing CTRL while clicking Import to adjust import settings).
+        ///   Looks up a localized string similar to Import failed with no further explanation available. (You may resolve this problem by pressing CTRL while clicking Import to adjust import settings) {0}.
         /// </summary>
         public static string ImportFailedGenericError_ {
             get {
@@ -265,7 +265,7 @@ namespace TerminalSupportSoftwareResources.Properties {
         }
 
         /// <summary>
-        ///   Looks up a localized string similar to Importing {0} of {1}....
+        ///   Looks up a localized string similar to Importing {0} {1} of {2}....
         /// </summary>
         public static string Importing__of_ {
             get {
@@ -475,7 +475,7 @@ namespace TerminalSupportSoftwareResources.Properties {
         }
 
         /// <summary>
-        ///   Looks up a localized string similar to Cannot delete all of the .
+        ///   Looks up a localized string similar to Cannot delete all of the {0}.
         /// </summary>
         public static string Info_CannotDeleteAllOfThe {
             get {
@@ -745,7 +745,7 @@ namespace TerminalSupportSoftwareResources.Properties {
         }
 
         /// <summary>
-        ///   Looks up a localized string similar to Database versions of {0} not identical. Programming terminated..
+        ///   Looks up a localized string similar to Database versions of devices not identical. Programming terminated..
         /// </summary>
         public static string Info_DatabaseVersionsOfDevicesAreDifferentProgramming {
             get {
@@ -754,7 +754,7 @@ namespace TerminalSupportSoftwareResources.Properties {
         }
 
         /// <summary>
-        ///   Looks up a localized string similar to Database versions of {0} not identical. Reading terminated..
+        ///   Looks up a localized string similar to Database versions of devices not identical. Reading terminated..
         /// </summary>
         public static string Info_DatabaseVersionsOfDevicesAreDifferentReading {
             get {
@@ -1082,7 +1082,7 @@ namespace TerminalSupportSoftwareResources.Properties {
         }
 
         /// <summary>
-        ///   Looks up a localized string similar to Invalid parameter {0}: {1}.
+        ///   Looks up a localized string similar to Invalid parameter {0}.
         /// </summary>
         public static string Info_InvalidParamter {
             get {
@@ -1199,7 +1199,7 @@ namespace TerminalSupportSoftwareResources.Properties {
         }
 
         /// <summary>
-        ///   Looks up a localized string similar to Maximum number of dependent {0} reached. Cannot add another..
+        ///   Looks up a localized string similar to Maximum number of dependent {1} reached. Cannot add another..
         /// </summary>
         public static string Info_MaximumDependentReached_CannotAddAnother {
             get {
@@ -1208,7 +1208,7 @@ namespace TerminalSupportSoftwareResources.Properties {
         }
 
         /// <summary>
-        ///   Looks up a localized string similar to Maximum limits exceeded for one or more Standard terminals. The Standard Terminal limits are being enforced. Please edit your data to correct the items below..
+        ///   Looks up a localized string similar to Maximum limits exceeded for one or more Standard terminals. The Standard Terminal limits are being enforced. Please edit your data to correct the items below.{0}{1}.
         /// </summary>
         public static string Info_MaximumLimitsExceededForStandardTerminal {
             get {
@@ -1235,7 +1235,7 @@ namespace TerminalSupportSoftwareResources.Properties {
         }
 
         /// <summary>
-        ///   Looks up a localized string similar to Maximum number of {0}s allowed for Standard terminals is {1}..
+        ///   Looks up a localized string similar to Maximum number of {0} allowed for Standard terminals is {2}..
         /// </summary>
         public static string Info_MaximumNumberAllowedForStandardIs {
             get {
@@ -1253,7 +1253,7 @@ namespace TerminalSupportSoftwareResources.Properties {
         }
 
         /// <summary>
-        ///   Looks up a localized string similar to Measured noise out of range ({0}).  Ensure that the radio has been muted.  Check the antenna connection..
+        ///   Looks up a localized string similar to Measured noise out of range.  Ensure that the radio has been muted.  Check the antenna connection..
         /// </summary>
         public static string Info_MeasuredNoiseOutOfRange {
             get {
@@ -1271,7 +1271,7 @@ namespace TerminalSupportSoftwareResources.Properties {
         }
 
         /// <summary>
-        ///   Looks up a localized string similar to Minimum number of {0}s allowed is {1}..
+        ///   Looks up a localized string similar to Minimum number of {0}s allowed is {2}..
         /// </summary>
         public static string Info_MinimumNumberAllowedIs {
             get {
@@ -1316,7 +1316,7 @@ namespace TerminalSupportSoftwareResources.Properties {
         }
 
         /// <summary>
-        ///   Looks up a localized string similar to Must have a step of 2.5, 5 or 12.5..
+        ///   Looks up a localized string similar to The {0} must have a step of {1}..
         /// </summary>
         public static string Info_MustHaveStepOf {
             get {

@@ -60,11 +60,13 @@ Friend Class TM8200Data
     Private ReadOnly _headItems As New List(Of String)
     Private ReadOnly _headFields As New List(Of String)
     Private _head As Boolean
+    Private _uiids As Boolean
     Private Shared ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "T8200.Tests")
 
-    ''' <summary>Adds an item to the main partition: its number, name and record limits.</summary>
-    Function Item(id As Integer, name As String, Optional initial As Integer = 1, Optional max As Integer = 100) As TM8200Data
+    ''' <summary>Adds an item to the main partition: its number, name and record limits; its fields have no UIIDs where uiids is False.</summary>
+    Function Item(id As Integer, name As String, Optional initial As Integer = 1, Optional max As Integer = 100, Optional uiids As Boolean = True) As TM8200Data
         _head = False
+        _uiids = uiids
         _items.Add(String.Join(vbTab, id, name, name, 0, max, initial, 0, "ReadWrite", ""))
         Return Me
     End Function
@@ -72,6 +74,7 @@ Friend Class TM8200Data
     ''' <summary>Adds an item to the control head partition.</summary>
     Function HeadItem(id As Integer, name As String, Optional initial As Integer = 1, Optional max As Integer = 100) As TM8200Data
         _head = True
+        _uiids = True
         _headItems.Add(String.Join(vbTab, id, name, name, 0, max, initial, 0, "ReadWrite", ""))
         Return Me
     End Function
@@ -90,7 +93,7 @@ Friend Class TM8200Data
         Dim fields = If(_head, _headFields, _fields)
         Dim itemId = If(_head, _headItems, _items).Last().Split(CChar(vbTab))(0)
         Dim index = fields.Where(Function(f) f.StartsWith(itemId & vbTab)).Count()
-        fields.Add(String.Join(vbTab, itemId, uiid, uiid, index, type, length, 0, If(type = 11, 12, 0), min, max, 1, defaultValue, "", "", "", "", 0, "", mapping))
+        fields.Add(String.Join(vbTab, itemId, uiid, If(_uiids, uiid, String.Empty), index, type, length, 0, If(type = 11, 12, 0), min, max, 1, defaultValue, "", "", "", "", 0, "", mapping))
         Return Me
     End Function
 

@@ -56,4 +56,18 @@ Public Class ValidationTests
         Assert.Single(host.Prompts)
     End Sub
 
+    <Fact>
+    Public Sub FinalValidation_AScanGroupOfOneMemberIsNamedWithItsZone()
+        Dim host As New Host()
+        Dim provider = New TM8200Data().
+            Item(1119, "DSDBM_ZONE").Field("ZoneID", 2).Text("ZoneLabel", "North").
+            Item(1016, "DSDBM_GROUP_ALL", uiids:=False).Field("GroupIDTracker", 3).Field("ZoneID", 2).Text("GroupLabel", "Depot").Field("GroupType").Field("ScanType").Field("ScanInclCurrentChan").
+            Item(1018, "DSDBM_GROUP_MEMBERS_ALL", uiids:=False).Field("GroupIdTracker", 3).
+            Provider(host)
+        Dim tier = TM8200.Tier(provider, host)
+
+        Assert.False(New Global.T8200.clsScanGroups().FinalValidateScanGroupMembers(tier))
+        Assert.EndsWith("for scan group 3 zone 2", host.Prompts.Single())
+    End Sub
+
 End Class

@@ -46,7 +46,7 @@ Public Class FieldTests
             Assert.True(t.DeleteRecordsByUIID("ChannelLabel", "Channels9000", {2}), String.Join("|", host.Messages))
             Assert.False(t.DeleteRecordsByUIID("ChannelLabel", "Channels9000", {1}))
             Assert.Equal(1, t.GetRecordCountByUIID("ChannelLabel"))
-            Assert.Equal(Resources.Info_CannotDeleteAllOfThe, host.Messages.Single())
+            Assert.Equal(String.Format(Resources.Info_CannotDeleteAllOfThe, "Channels"), host.Messages.Single())
         End Using
     End Sub
 

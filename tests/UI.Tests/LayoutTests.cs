@@ -1,6 +1,7 @@
 using System.Collections.Generic;
 using System.Linq;
 using System.Windows.Forms;
+using GartenoUpgradeApplicationFacade.Tests;
 using Xunit;
 
 namespace UI.Tests
@@ -61,6 +62,23 @@ namespace UI.Tests
                 Assert.Empty(Misplaced(shown).Select(m => key + ": " + m));
             }
             Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
+        public void TheTM9400ScanGroupsPageShowsItsFieldsUnderLabelsNotTheirNames()
+        {
+            OpenNew("TM9400", "m94p");
+            ShowPage("usrctlScanGroupsApco9400");
+
+            var page = Window.LoadedUsrControl;
+            var captions = Dialogs.All<Control>(page).OfType<Transformer.Ifield>().Where(f => !(f is fldGridField))
+                .Select(f => new { Uiid = f.GetUIID(), Caption = f.GetName(), Navigator = f is fldPageNavigator })
+                .Concat(Dialogs.All<DataGridView>(page).SelectMany(g => g.Columns.Cast<DataGridViewColumn>())
+                    .Select(c => new { Uiid = c.Name, Caption = c.HeaderText.Trim(), Navigator = false })).ToList();
+            Assert.Contains(captions, c => c.Uiid == "DSDBM_ALLOW_SCANNING_ACTIVATION_ON_VOTING_CHANNEL");
+            Assert.Empty(captions.Where(c => c.Navigator ? c.Caption == string.Empty : c.Caption.Contains("DSDBM_") || c.Caption.Contains(c.Uiid) || c.Caption == "Undefined"
+                || !c.Caption.Contains(" ") && string.Equals(c.Caption, c.Uiid.Replace("_t9k", string.Empty), System.StringComparison.OrdinalIgnoreCase))
+                .Select(c => c.Uiid + ": '" + c.Caption + "'"));
         }
     }
 }
