@@ -60,6 +60,7 @@ Public Class FileTests
     <InlineData("TM8100", "DSDBM_SPECS_TORSO_NAME", "Alpha1")>
     <InlineData("TM9300", "DSDBM_MPT_ALLI_CALLS", "1")>
     <InlineData("TM9300", "DSDBM_MPT_QUICK_ACCESS_MENU", "2")>
+    <InlineData("TM9000", "RxSignalling_t9k", "4")>
     Public Sub AFieldThatAPageEditsIsSavedAndOpenedAgain(tierName As String, uiid As String, value As String)
         Using host As New Host(tierName)
             Dim t = host.Transformer
