@@ -22,9 +22,9 @@ Friend Module modProgrammableIODefinitions
 
         'pin data
         With objTier.ProgIODefinitions
-            ' ClassConstruct runs before any Set call. Its first argument, 15, matches the pin
-            ' indices 0 to 14 set below.
-            .ClassConstruct(15, 37, 28)
+            ' ClassConstruct runs before any Set call. Its arguments match the positions set below:
+            ' pins 0 to 14, active mode actions 0 to 33 and status mode actions 0 to 25.
+            .ClassConstruct(15, 34, 26)
             'pin, pinnum, name, pinsource, readpin, writepin
             .SetPinData(0, 22, "AUX_GPI1", "AUX", True, False)
             .SetPinData(1, 23, "AUX_GPI2", "AUX", True, False)
@@ -48,7 +48,7 @@ Friend Module modProgrammableIODefinitions
 
             'actions
             'active mode actions
-            .SetActionData(0, True, 0, "NO_ACTION", TerminalSupportSoftwareResources.Properties.Resources.NoAction, False)
+            .SetActionData(0, True, 0, "NO_ACTION", TerminalSupportSoftwareResources.Properties.Resources.Info_NoAction, False)
             ' The first argument is the list position and the third is the action ID. IDs do not
             ' follow list order (positions 3 and 4 hold IDs 4 and 3), so a position cannot be used
             ' as an ID.
@@ -87,7 +87,7 @@ Friend Module modProgrammableIODefinitions
             .SetActionData(33, True, 33, "RTS_CONTROL", TerminalSupportSoftwareResources.Properties.Resources.RtsControlDce, True)
 
             'status mode actions
-            .SetActionData(0, False, 0, "NO_ACTION", TerminalSupportSoftwareResources.Properties.Resources.NoAction, False)
+            .SetActionData(0, False, 0, "NO_ACTION", TerminalSupportSoftwareResources.Properties.Resources.Info_NoAction, False)
             ' Status entries pass False as the second argument and restart their positions at 0,
             ' so they form a list separate from the active mode actions. NO_ACTION appears in both
             ' lists with ID 0.

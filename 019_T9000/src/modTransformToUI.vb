@@ -15,17 +15,15 @@ Module modTransformToUI
     Public Function TransformToUI(ByVal objTier As Types.Itier, ByVal provider As Types.Iprovider, ByVal objField As Types.IdbField, ByVal RecordNr As Integer) As Boolean
         Dim entry As String = ""
         ' Because it is Static, one instance is kept across all calls to this function. It is
-        ' created on the first call made for an APCO programming tier.
+        ' created on the first call.
         Static progIO As clsProgrammableIODefinitions
 
-        ' This runs before the dispatch and on every call for such a tier, whatever the field's
-        ' MappingID, so the definitions are reinitialised from the current tier each time.
-        If IsApcoProgTier(objTier.CurrentTierInfo.TierName) Then
-            If progIO Is Nothing Then
-                progIO = New clsProgrammableIODefinitions()
-            End If
-            progIO.InitialiseProgrammableIODefinitions(objTier)
+        ' This runs before the dispatch and on every call, whatever the field's MappingID, so the
+        ' tier has its pin and action definitions before any mapping reads them.
+        If progIO Is Nothing Then
+            progIO = New clsProgrammableIODefinitions()
         End If
+        progIO.InitialiseProgrammableIODefinitions(objTier)
 
         ' As in TransformFromUI, every listed mapping returns True, including empty Case blocks.
         ' Only Case Else returns False.

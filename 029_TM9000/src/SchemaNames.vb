@@ -565,14 +565,20 @@ Partial Public Class clsProgIO
         Undefined = 2
     End Enum
 
+    ''' <summary>
+    ''' The direction of a digital line, as iogpio_assignation_t numbers it (0 unassigned).
+    ''' </summary>
     Public Enum enmDigitalIODirection
-        Input = 0
-        Output = 1
+        Input = iogpio_assignation_t.IOGPIO_LINE_INPUT
+        Output = iogpio_assignation_t.IOGPIO_LINE_OUTPUT
     End Enum
 
+    ''' <summary>
+    ''' The signal type of an output, as the TM8100 tier's IDs number it (1 latching).
+    ''' </summary>
     Public Enum enmSignalType
-        Latching = 0
-        Momentary = 1
+        Latching = 1
+        Momentary = 0
     End Enum
 
     Public Enum enmBcdIdxType

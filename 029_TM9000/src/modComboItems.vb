@@ -33,6 +33,8 @@ Module modComboItems
                 Return gobjLocalTier.StatusLists.ChannelStatusListMembersComboItems(objTier, Provider, UIID, RecordNr, xComboItems)
 
             Case 752
+                ' The filler sets the list's first entry, so an empty list is given one.
+                If xComboItems IsNot Nothing AndAlso xComboItems.Count = 0 Then xComboItems.Add("Undefined")
                 gobjLocalTier.ProgIO.GetT9000ProgIODigital(Provider, UIID, RecordNr, xComboItems, objTier)
 
             Case 757

@@ -231,7 +231,8 @@ Partial Public Class clsTransformer
 
     ''' <summary>
     ''' The items to pick from: those the field's tier makes for the record (itemsType Transform),
-    ''' else the schema's COMBOINDEX/COMBOITEMS (itemsType items); then the tier amends them.
+    ''' keyed by their place in the list, or by their text where the field holds text; else the
+    ''' schema's COMBOINDEX/COMBOITEMS (itemsType items); then the tier amends them.
     ''' </summary>
     Private Function GetComboItemsByUIID(uiid As String, recordNumber As Integer, ByRef items As ComboItems, ByRef itemsType As ComboItemsType) As Boolean Implements Itransformer.GetComboItemsByUIID
         Dim field = FieldOf(uiid)
@@ -244,7 +245,7 @@ Partial Public Class clsTransformer
         If owner.ProviderOwner.GetComboItemsByUIID(CurrentProvider, uiid, recordNumber, made) Then
             For index = 0 To made.Count - 1
                 If made(index) IsNot Nothing Then
-                    items.Add(CStr(index), made(index))
+                    items.Add(If(field.VectorType = VType.VTString, made(index), CStr(index)), made(index))
                 End If
             Next
             itemsType = ComboItemsType.Transform

@@ -270,9 +270,11 @@ Friend Module Tiers
     ''' </summary>
     Friend Function DelegateOfTM8200(db As FakeDb, msg As FakeMessenger) As Itier
         Dim info = Make(Of ItierInfo)(Function(n, a) If(n = "get_TierName", "TM8200", NotCalled(n)))
+        Dim definitions As New clsProgIODefs()
         Dim primary = Make(Of Itier)(Function(n, a)
                                          Select Case n
                                              Case "get_CurrentProvider" : Return db.Provider
+                                             Case "get_ProgIODefinitions" : Return definitions
                                              Case "get_Messenger" : Return msg.Messenger
                                              Case "get_CurrentTierInfo" : Return info
                                          End Select

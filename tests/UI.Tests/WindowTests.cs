@@ -2,6 +2,7 @@ using System;
 using System.Linq;
 using System.Windows.Forms;
 using GartenoUpgradeApplicationFacade.Tests;
+using Transformer;
 using Xunit;
 using Resources = TerminalSupportSoftwareResources.Properties.Resources;
 
@@ -473,6 +474,23 @@ namespace UI.Tests
         }
 
         [Fact]
+        public void AnActionPickedForAPinOnTheProgIOPageIsSavedAndOpensAgain()
+        {
+            // A row per pin; the fourth, AUX_GPIO4, is offered its actions once it is an input.
+            Open(InFolder("TM8100.m8p"));
+            ShowPage("usrctlProgIO");
+            var grid = Dialogs.All<DataGridView>(Field<Control>("fldDigitalIO")).Single();
+            Assert.Equal(15, grid.RowCount);
+            PickCell(grid["DigitalIODirection", 3], Resources.Info_Input, 3);
+            PickCell(grid["DigitalIOAction", 3], Resources.HomeChannel);
+            Pages.Focus();
+            SaveAndOpen("ProgIO.m8p");
+            Assert.Equal("24", Convert.ToString(Transformer.GetValueByUIID("DigitalIOInputActivationAction", 4)));
+            Assert.Equal(Resources.HomeChannel, Transformer.GetValueByUIID("DigitalIOAction", 4));
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
         public void TwoStatusListsOfATM9300FileKeepTheirOwnEntries()
         {
             OpenNew("TM9300", "m93p");
@@ -720,7 +738,8 @@ namespace UI.Tests
         public void EveryEnabledListOnTheModelsPagesOffersAChoice(string tier, string extension)
         {
             // A list field or a grid's list column that can be changed offers more than the value it
-            // holds (the schema's or the tier's choices); the link layer is UDP only.
+            // holds (the schema's or the tier's choices); the link layer is UDP only; a tier's list of
+            // a grid's row offers what the row allows (a pin with no direction: no action).
             OpenNew(tier, extension);
             var single = new System.Collections.Generic.List<string>();
             foreach (string page in Transformer.FormsCollection.Keys)
@@ -740,7 +759,9 @@ namespace UI.Tests
                     foreach (var column in grid.Columns.OfType<DataGridViewComboBoxColumn>().Where(c => c.GetType().Name == "XpaDataGridViewComboBoxColumn" && !c.ReadOnly))
                     {
                         var items = (((DataGridViewComboBoxCell)grid.Rows[0].Cells[column.Index]).DataSource ?? column.DataSource) as System.Collections.IList;
-                        if (items == null || items.Count < 2)
+                        var made = new Types.ComboItems();
+                        var type = ComboItemsType.items;
+                        if ((items == null || items.Count < 2) && !(Transformer.GetComboItemsByUIID(column.Name, 1, ref made, ref type) && type == ComboItemsType.Transform))
                         {
                             single.Add(page + " " + column.Name);
                         }

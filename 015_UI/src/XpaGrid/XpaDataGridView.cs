@@ -124,6 +124,21 @@ namespace UI.XpaGrid
             base.OnRowsAdded(e);
         }
 
+        /// <summary>
+        /// A combo cell's edit offers its record's options as they stand then: they can follow the
+        /// record's other cells, changed since the rows came.
+        /// </summary>
+        protected override void OnCellBeginEdit(DataGridViewCellCancelEventArgs e)
+        {
+            var column = Columns[e.ColumnIndex] as XpaDataGridViewComboBoxColumn;
+            if (column != null && !(column is XpaDataGridViewIdTrackerColumn))
+            {
+                ((DataGridViewComboBoxCell)this[e.ColumnIndex, e.RowIndex]).DataSource = column.GetComboItems(e.RowIndex + 1);
+            }
+
+            base.OnCellBeginEdit(e);
+        }
+
         protected override void OnCurrentCellChanged(EventArgs e)
         {
             base.OnCurrentCellChanged(e);
