@@ -2122,7 +2122,9 @@ namespace UI
                         // The record number is set before the value, so any later read or write by
                         // this field targets the new record.
                         oCtrl.SetRecordNumber(navigator.Position);
-                        oCtrl.SetValue(oValue);
+                        // A navigator without records is at position 0, whose values are "Undefined":
+                        // a checkbox shows them as DSDBM_DISABLED, as InitialiseField does.
+                        oCtrl.SetValue(ctrlItem.FieldTypeName == "fldCheckboxField" && !XpaCore.CommonGlobals.IsNumeric(oValue) ? dsdbm_enable_t.DSDBM_DISABLED : oValue);
 
                         if (modProjectGlobals.TransformerInterface.GetEnabledDisabledByUIID(oCtrl.GetUIID(), navigator.Position))
                         {

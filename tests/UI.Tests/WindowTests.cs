@@ -124,6 +124,27 @@ namespace UI.Tests
         }
 
         [Fact]
+        public void ATDMAChannelAddedKeepsItsFlagAndTheScanGroupsPageOfAnAddedZoneOpens()
+        {
+            OpenNew("TM8200", "m82p");
+            ShowPage("usrctlTDMAChannels");
+            Command(Resources.MainWindow_Add);
+            var flag = Dialogs.All<CheckBox>(Field<Control>("DSDBM_TDMA_FEC")).Single();
+            flag.Checked = true;
+            typeof(Control).GetMethod("OnMouseClick", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance)
+                .Invoke(flag, new object[] { new MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0) });
+            Application.DoEvents();
+            // The new zone has no scan group: its page shows none.
+            ShowPage("usrctlZones");
+            Dialogs.All<Button>(Field<Control>("fldNavZone")).Single(b => b.Name == "cmdAdd").PerformClick();
+            ShowPage("usrctlScanGroups");
+            Assert.Equal(0, ((fldPageNavigator)Field<Control>("fldPageNavigator1")).NumberRecords);
+            SaveAndOpen("Tdma.m82p");
+            Assert.Equal("1", Convert.ToString(Transformer.GetValueByUIID("DSDBM_TDMA_FEC", 1)));
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
         public void AChangeSavedWithAPasswordIsThereWhenTheFileIsOpenedAgain()
         {
             Open(InFolder("TM8100.m8p"));
