@@ -420,7 +420,7 @@ End Enum
 
 Friend Enum dsdbm_rs232_map27_serial_port_source_t
     DSDBM_MAP27_SERIAL_PORT_SOURCE_AUX = dsdbm_portId_t.DSDBM_PORT_AUX
-    DSDBM_MAP27_SERIAL_PORT_SOURCE_SER = dsdbm_portId_t.DSDBM_PORT_PPP
+    DSDBM_MAP27_SERIAL_PORT_SOURCE_SER = dsdbm_portId_t.DSDBM_PORT_MIC
 End Enum
 
 Friend Enum dsdbm_gps_serial_port_source_t
@@ -429,7 +429,7 @@ End Enum
 
 Friend Enum dsdbm_data_port_source_t
     DSDBM_DATA_DATA_SOURCE_AUX = dsdbm_portId_t.DSDBM_PORT_AUX
-    DSDBM_DATA_DATA_SOURCE_SER = dsdbm_portId_t.DSDBM_PORT_PPP
+    DSDBM_DATA_DATA_SOURCE_SER = dsdbm_portId_t.DSDBM_PORT_MIC
 End Enum
 
 Friend Enum dsd16WayScan_t
@@ -599,7 +599,7 @@ End Enum
 
 Friend Enum pscvnw_autoAckType_t
     cpcvaa_none = 0
-    cpcvaa_ackBySequence = 1
+    cpcvaa_ackBySequence = XpaCore.cpcvsl_autoAckType_t.CPCVSL_AUTO_ACK_SEQUENCE
 End Enum
 
 Friend Enum pscvnw_ptt1Option_t

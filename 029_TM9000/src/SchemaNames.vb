@@ -441,7 +441,7 @@ Friend Enum dscon_3WaySelectorValue_t
 End Enum
 
 Friend Enum dscon_baudRate_t
-    DSCON_BAUDRATE_2400 = 30125
+    DSCON_BAUDRATE_2400 = 2
 End Enum
 
 Friend Enum dssc_standardsCompliance_t

@@ -371,7 +371,7 @@ namespace TxDmr
             case "DSDBM_MPT_GROUP_SELECT":
                return true;
             case "DSDBM_MPT_IDLE_DISPLAY":
-               return TierSupport.gobjLocalTier.TrunkedUserInterface.ValidateMptIdleDisplay(tier, (uichwm_mptIdleDisplay_t)value);
+               return TierSupport.gobjLocalTier.TrunkedUserInterface.ValidateMptIdleDisplay(tier, (uichwm_mptIdleDisplay_t)Convert.ToInt32(value));
 
             case "DSDBM_MPT_QUICK_ACCESS_MENU":
                return TierSupport.gobjLocalTier.KeySettings.ValidateScrollKey(tier, (uichwm_mptQuickAccessMenu_t)value);

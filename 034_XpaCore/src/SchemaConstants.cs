@@ -2,7 +2,7 @@ namespace XpaCore
 {
     // Schema constants that the common tier names. Field classes give each field's UIID (the schema
     // names fields by these UIIDs); item classes give item numbers, taken from the item that other code
-    // reads the same fields from, or numbered from 20001 where no schema item holds them. Enumerations give the values their names carry, else 0 for none/off and then in order.
+    // reads the same fields from, or numbered from 20001 where no schema item holds them. Enumerations give the values their names carry or the tiers' code compares the stored field with, else 0 for none/off and then in order.
 
     public static class dsdbm_fieldid_t
     {
@@ -360,7 +360,7 @@ namespace XpaCore
 
     public enum rcvCfg_busyDetectType_t
     {
-        PC_CFG_HYBRID_BUSY_DETECT = 1,
+        PC_CFG_HYBRID_BUSY_DETECT = 2,
     }
 
     public enum pcapps_audibleBeep_t
@@ -395,7 +395,7 @@ namespace XpaCore
 
     public enum pcapps_3wayZoneSelectorAssignment_t
     {
-        PcAppsZoneSelectorAssignment_Manual = 1,
+        PcAppsZoneSelectorAssignment_Manual = 2,
     }
 
     public enum pscvc_calloutType_t

@@ -338,6 +338,37 @@ namespace UI.Tests
         }
 
         [Fact]
+        public void ATM9000ScanGroupsTypePickedFromItsListRunsTheTiersRuleForThatType()
+        {
+            // The tier names the list's values (Standard, Background, Inzone, Talkgroup: 0 to 3) in
+            // its checks: a talkgroup group needs a trunked channel, which a new file lacks, while
+            // a background group is kept.
+            OpenNew("TM9000", "m91p");
+            ShowPage("usrctlScanGroupsApco");
+            var addGroup = Dialogs.All<Button>(Field<Control>("fldPageNavigator1")).Single(b => b.Name == "cmdAdd");
+            addGroup.Focus();
+            addGroup.PerformClick();
+            Application.DoEvents();
+            int group = Convert.ToInt32(Transformer.GetValueByUIID("CurrentScanGroup", 1));
+            var list = Dialogs.All<ComboBox>(Field<Control>("cboScanType")).Single();
+            var tab = (TabPage)Field<Control>("cboScanType").Parent.Parent;
+            ((TabControl)tab.Parent).SelectedTab = tab;
+            string said = null;
+            Answers.Then(d => { said = Ui.Field<string>(d, "msgbox_text"); Dialogs.Press(d, DialogResult.OK); });
+            foreach (var type in new[] { "Talkgroup", "Background" })
+            {
+                list.Focus();
+                list.SelectedIndex = list.FindStringExact(type);
+                Pages.Focus();
+                Application.DoEvents();
+            }
+            Assert.Contains(Resources.YouMustHaveAtLeastOneTrunkingChannelToSelectTalkgroupForTheScanType, said);
+            Assert.Equal("Background", list.Text);
+            Assert.Equal(1, Convert.ToInt32(Transformer.GetValueByUIID("ScanType_t9k", group)));
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
         public void TwoScanGroupsOfATM8200FileGetLabelsAndTwoMembersEach()
         {
             // The groups' members are item 18's records (DSDBM_GROUP_CHANNEL_NR, GroupChannelUI_t9k),

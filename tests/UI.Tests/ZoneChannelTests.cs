@@ -38,8 +38,9 @@ namespace UI.Tests
             Open(file);
             // Every zone's channels, by label and zone.
             Assert.Equal(new[] { "One@1", "Two@2" }, Labels("1123.ChannelLabel").Zip(Labels("1123.ZoneID"), (l, z) => l + "@" + z).Where(s => !s.StartsWith("Channel")));
-            // Zone 1's scan group, written while zone 2 (which has none) was shown.
-            Assert.Equal(new object[] { 1 }, Labels("1016.ZoneID"));
+            // Zone 1's scan group and the in-zone group zone 2 was given when it was added (as the
+            // tier gives a new zone a copy of the shown zone's), written while zone 2 was shown.
+            Assert.Equal(new object[] { 1, 2 }, Labels("1016.ZoneID"));
             Assert.True(Answers.AllAnswered);
             Assert.Empty(Answers.Unexpected);
         }

@@ -32,6 +32,10 @@ namespace UI.Tests
                 Sheet(Resources.NetworkDependencies, new[] { "Channel profile name" }),
                 Sheet(Resources.OtherDependencies, new[] { "Startup zone" })));
             Answers.Then(d => Dialogs.Enter(d, workbook));
+            // A zone's first scan group is its in-zone group (scan type 2, the schema's default for
+            // the first record), whose members the channels give: the tier refuses the member that a
+            // new group is given.
+            Answers.Then(d => Dialogs.Press(d, DialogResult.OK));
             Field<Button>("_importButton").PerformClick();
             Application.DoEvents();
 
