@@ -790,8 +790,9 @@ namespace UI.Tests
         public void EveryEnabledListOnTheModelsPagesOffersAChoice(string tier, string extension)
         {
             // A list field or a grid's list column that can be changed offers more than the value it
-            // holds (the schema's or the tier's choices); the link layer is UDP only; a tier's list of
-            // a grid's row offers what the row allows (a pin with no direction: no action).
+            // holds (the schema's or the tier's choices); the link layer is UDP only, and no code names
+            // a NAT entry's type; a tier's list of a grid's row offers what the row allows (a pin with
+            // no direction: no action).
             OpenNew(tier, extension);
             var single = new System.Collections.Generic.List<string>();
             foreach (string page in Transformer.FormsCollection.Keys)
@@ -813,7 +814,8 @@ namespace UI.Tests
                         var items = (((DataGridViewComboBoxCell)grid.Rows[0].Cells[column.Index]).DataSource ?? column.DataSource) as System.Collections.IList;
                         var made = new Types.ComboItems();
                         var type = ComboItemsType.items;
-                        if ((items == null || items.Count < 2) && !(Transformer.GetComboItemsByUIID(column.Name, 1, ref made, ref type) && type == ComboItemsType.Transform))
+                        if ((items == null || items.Count < 2) && column.Name != "DSDBM_NAT_ENTRY_TYPE" &&
+                            !(Transformer.GetComboItemsByUIID(column.Name, 1, ref made, ref type) && type == ComboItemsType.Transform))
                         {
                             single.Add(page + " " + column.Name);
                         }

@@ -154,7 +154,8 @@ namespace UI.Tests
             Command(Resources.MainWindow_Add);
             ShowPage("usrctlChannelsTriMode");
             Dialogs.All<Button>(Field<Control>("fldPageNavigator1")).Single(b => b.Name == "cmdAdd").PerformClick();
-            Assert.Equal(new object[] { 1, 2 }, Labels("DSDBM_CHANNEL_CHANNEL_NUMBER"));
+            // The zone's in-zone scan group takes 2, the next number of the pool channels and groups share.
+            Assert.Equal(new object[] { 1, 3 }, Labels("DSDBM_CHANNEL_CHANNEL_NUMBER"));
             Assert.Empty(Answers.Unexpected);
         }
 
