@@ -418,7 +418,8 @@ Module modPostAddProcessing
             'Initialise the zone label.
             zoneItem.Fields.Item("ZoneLabel").ValueString(intNoFields) = gobjLocalTier.AlphaLabelUtil.GetNewLabel(intNoFields, zoneItem, strFFLabel, "ZoneLabel", strChannelLabelDefault, strZoneLabelDefault, intZoneID)
 
-            Dim intNewChannelID As Integer = groupChanItem.Fields.Item("ChannelIDTracker").UnusedIDs(0)
+            ' An ID no channel holds (see UpdateAddedChannel).
+            Dim intNewChannelID As Integer = groupChanItem.Fields.Item("ChannelIDTracker").UnusedIDs.First(Function(id) groupChanItem.Fields.Item("ChannelIDTracker").FindLong(id) = -1 AndAlso channelItem.Fields.Item("ChannelIDTracker").FindLong(id) = -1)
             intSelectedZoneRec = objProvider.Field("CurrentZoneNr").ValueLong(1)
 
             ' RQM_1039 only level 3 should ever have a zoneid = 0.
@@ -770,9 +771,12 @@ Module modPostAddProcessing
         fieldChannelTrackerGG = channelItem.Fields("ChannelIDTracker")
 
         ' The same ID is taken from the group channel tracker and removed from the channel
-        ' tracker, so item 5 and item 1123 share one channel ID.
-        intChannelGroundUIID = fieldChannelTrackerFF.UnusedIDs.Item(0)
-        fieldChannelTrackerFF.UnusedIDs.Remove(0)
+        ' tracker, so item 5 and item 1123 share one channel ID, one that no channel of either
+        ' holds: a channel added to the zone shown stays in item 5 alone, outside the values the
+        ' group channel tracker is built from (again after a write), until the zone goes back
+        ' into 1123.
+        intChannelGroundUIID = fieldChannelTrackerFF.UnusedIDs.First(Function(id) fieldChannelTrackerFF.FindLong(id) = -1 AndAlso fieldChannelTrackerGG.FindLong(id) = -1)
+        fieldChannelTrackerFF.UnusedIDs.Remove(fieldChannelTrackerFF.UnusedIDs.Find(intChannelGroundUIID))
         intChanNewIndex = fieldChannelTrackerGG.UnusedIDs.Find(intChannelGroundUIID)
 
         If (intChanNewIndex <> -1) Then

@@ -70,6 +70,26 @@ namespace UI.Tests
         }
 
         [Fact]
+        public void ChannelsAddedToAnOpenedTM8200FileAroundASaveTakeIdsNoChannelHas()
+        {
+            // A channel's ID comes from the tracker of every zone's channels (1123), which counts
+            // neither the channels added to the zone shown (item 5) since it was shown nor, once
+            // the file is opened, the first channel (a deleted patch call record held its ID).
+            OpenNew("TM8200", "m82p");
+            ShowPage("usrctlChannels");
+            Action add = () => Dialogs.All<Button>(Field<Control>("fldPageNavigator1")).Single(b => b.Name == "cmdAdd").PerformClick();
+            add();
+            Answers.Then(d => Dialogs.Press(d, DialogResult.Yes));
+            Command(Resources.Save);
+            add();
+            var ids = Labels("ChannelID_t9k");
+            Assert.Equal(3, ids.Length);
+            Assert.Equal(ids.Length, ids.Distinct().Count());
+            Assert.True(Answers.AllAnswered);
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
         public void TwoOfFourTM9400ChannelsAreDeletedAndThePageShowsTheGridsCurrentChannel()
         {
             OpenNew("TM9400", "m94p");
