@@ -61,6 +61,7 @@ Public Class FileTests
     <InlineData("TM9300", "DSDBM_MPT_ALLI_CALLS", "1")>
     <InlineData("TM9300", "DSDBM_MPT_QUICK_ACCESS_MENU", "2")>
     <InlineData("TM9000", "RxSignalling_t9k", "4")>
+    <InlineData("TM8200", "IsUserDefined_t9k", "1")>
     Public Sub AFieldThatAPageEditsIsSavedAndOpenedAgain(tierName As String, uiid As String, value As String)
         Using host As New Host(tierName)
             Dim t = host.Transformer

@@ -423,6 +423,34 @@ namespace UI.Tests
         }
 
         [Fact]
+        public void ATM9000ScanGroupsTypeIsTheTypeTheTierStoresAndIsKeptThroughSave()
+        {
+            // The zone's first group is the tier's in-zone group (stored type 2); a type picked for
+            // another group goes into the field every zone's groups keep, so Save keeps it.
+            OpenNew("TM9000", "m91p");
+            ShowPage("usrctlScanGroupsApco");
+            Assert.Equal("Inzone", Dialogs.All<ComboBox>(Field<Control>("cboScanType")).Single().Text);
+            var addGroup = Dialogs.All<Button>(Field<Control>("fldPageNavigator1")).Single(b => b.Name == "cmdAdd");
+            addGroup.Focus();
+            addGroup.PerformClick();
+            Application.DoEvents();
+            var list = Dialogs.All<ComboBox>(Field<Control>("cboScanType")).Single();
+            var tab = (TabPage)Field<Control>("cboScanType").Parent.Parent;
+            ((TabControl)tab.Parent).SelectedTab = tab;
+            list.Focus();
+            list.SelectedIndex = list.FindStringExact("Background");
+            Pages.Focus();
+            Application.DoEvents();
+            SaveAndOpen("ScanType.m91p");
+            ShowPage("usrctlScanGroupsApco");
+            Dialogs.All<Button>(Field<Control>("fldPageNavigator1")).Single(b => b.Name == "cmdForward").PerformClick();
+            Application.DoEvents();
+            Assert.Equal("Background", Dialogs.All<ComboBox>(Field<Control>("cboScanType")).Single().Text);
+            Assert.Equal(new[] { 2, 1 }, new[] { 1, 2 }.Select(r => Convert.ToInt32(Transformer.GetValueByUIID("ScanType_t9k", r))));
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
         public void TwoScanGroupsOfATM8200FileGetLabelsAndTwoMembersEach()
         {
             // The groups' members are item 18's records (DSDBM_GROUP_CHANNEL_NR, GroupChannelUI_t9k),

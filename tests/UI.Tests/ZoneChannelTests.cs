@@ -115,7 +115,7 @@ namespace UI.Tests
         {
             OpenNew("TM9400", "m94p");
             ShowPage("usrctlScanGroupsApco9400");
-            Assert.Equal(2, Convert.ToInt32(Transformer.GetValueByUIID("ScanType", 1)));
+            Assert.Equal(2, Convert.ToInt32(Transformer.GetValueByUIID("ScanType_t9k", 1)));
             Assert.Empty(Answers.Unexpected);
         }
 
