@@ -135,11 +135,11 @@ namespace UI.Tests
             typeof(Control).GetMethod("OnMouseClick", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance)
                 .Invoke(flag, new object[] { new MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0) });
             Application.DoEvents();
-            // The new zone has no scan group: its page shows none.
+            // The new zone has its in-zone scan group: its page shows it.
             ShowPage("usrctlZones");
             Dialogs.All<Button>(Field<Control>("fldNavZone")).Single(b => b.Name == "cmdAdd").PerformClick();
             ShowPage("usrctlScanGroups");
-            Assert.Equal(0, ((fldPageNavigator)Field<Control>("fldPageNavigator1")).NumberRecords);
+            Assert.Equal(1, ((fldPageNavigator)Field<Control>("fldPageNavigator1")).NumberRecords);
             SaveAndOpen("Tdma.m82p");
             Assert.Equal("1", Convert.ToString(Transformer.GetValueByUIID("DSDBM_TDMA_FEC", 1)));
             Assert.Empty(Answers.Unexpected);
