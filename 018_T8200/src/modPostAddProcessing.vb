@@ -418,8 +418,7 @@ Module modPostAddProcessing
             'Initialise the zone label.
             zoneItem.Fields.Item("ZoneLabel").ValueString(intNoFields) = gobjLocalTier.AlphaLabelUtil.GetNewLabel(intNoFields, zoneItem, strFFLabel, "ZoneLabel", strChannelLabelDefault, strZoneLabelDefault, intZoneID)
 
-            ' An ID no channel holds (see UpdateAddedChannel).
-            Dim intNewChannelID As Integer = groupChanItem.Fields.Item("ChannelIDTracker").UnusedIDs.First(Function(id) groupChanItem.Fields.Item("ChannelIDTracker").FindLong(id) = -1 AndAlso channelItem.Fields.Item("ChannelIDTracker").FindLong(id) = -1)
+            Dim intNewChannelID As Integer = UnheldChannelID(groupChanItem.Fields.Item("ChannelIDTracker"), channelItem.Fields.Item("ChannelIDTracker"))
             intSelectedZoneRec = objProvider.Field("CurrentZoneNr").ValueLong(1)
 
             ' RQM_1039 only level 3 should ever have a zoneid = 0.
@@ -749,6 +748,16 @@ Module modPostAddProcessing
     End Sub
 
     ''' <summary>
+    ''' The first unused ID of the group channel tracker (1123) that no channel of 1123 or of the
+    ''' zone shown (item 5) holds: a channel added to the zone shown stays in item 5 alone, outside
+    ''' the values the group channel tracker is built from (again after a write), until the zone
+    ''' goes back into 1123.
+    ''' </summary>
+    Private Function UnheldChannelID(groupChannelTracker As Types.IdbField, channelTracker As Types.IdbField) As Integer
+        Return groupChannelTracker.UnusedIDs.First(Function(id) groupChannelTracker.FindLong(id) = -1 AndAlso channelTracker.FindLong(id) = -1)
+    End Function
+
+    ''' <summary>
     ''' This fills a channel in item 5, either the last record on add or insertChannelRecord on
     ''' insert. It sets the channel ID, label, zone, presets, channel number and a CIB entry.
     ''' </summary>
@@ -771,11 +780,8 @@ Module modPostAddProcessing
         fieldChannelTrackerGG = channelItem.Fields("ChannelIDTracker")
 
         ' The same ID is taken from the group channel tracker and removed from the channel
-        ' tracker, so item 5 and item 1123 share one channel ID, one that no channel of either
-        ' holds: a channel added to the zone shown stays in item 5 alone, outside the values the
-        ' group channel tracker is built from (again after a write), until the zone goes back
-        ' into 1123.
-        intChannelGroundUIID = fieldChannelTrackerFF.UnusedIDs.First(Function(id) fieldChannelTrackerFF.FindLong(id) = -1 AndAlso fieldChannelTrackerGG.FindLong(id) = -1)
+        ' tracker, so item 5 and item 1123 share one channel ID.
+        intChannelGroundUIID = UnheldChannelID(fieldChannelTrackerFF, fieldChannelTrackerGG)
         fieldChannelTrackerFF.UnusedIDs.Remove(fieldChannelTrackerFF.UnusedIDs.Find(intChannelGroundUIID))
         intChanNewIndex = fieldChannelTrackerGG.UnusedIDs.Find(intChannelGroundUIID)
 
