@@ -545,10 +545,16 @@ namespace UI.Tests
         {
             Open(InFolder("TM8100.m8p"));
             ShowPage("usrctlControlStatus");
-            var grid = Dialogs.All<DataGridView>(Field<Control>("ControlStatusGrid")).Single();
-            PickCell(grid["ControlStatusType", 0], "Transmit stun", 15);
+            Func<DataGridViewCell> type = () => Dialogs.All<DataGridView>(Field<Control>("ControlStatusGrid")).Single()["ControlStatusType", 0];
+            PickCell(type(), "Transmit stun", 15);
             Pages.Focus();
             SaveAndOpen("ControlStatus.m8p");
+            Assert.Equal("10", Convert.ToString(Transformer.GetValueByUIID("ControlStatusType", 1)));
+            // The cell read again shows its label, and its list opened and closed with no pick keeps it.
+            ShowPage("usrctlControlStatus");
+            Assert.Equal("Transmit stun", type().FormattedValue);
+            PickCell(type(), null, closeList: true);
+            Pages.Focus();
             Assert.Equal("10", Convert.ToString(Transformer.GetValueByUIID("ControlStatusType", 1)));
             Assert.Empty(Answers.Unexpected);
         }
@@ -933,8 +939,8 @@ namespace UI.Tests
 
         /// <summary>
         /// Picks a value in the cell's drop-down list, where the list offers this many choices (any,
-        /// where null); a mouse's pick (closeList) closes the list, which stores the pick while the
-        /// cell is still edited.
+        /// where null), or none (a null value); a mouse's pick (closeList) closes the list, which
+        /// stores the pick while the cell is still edited.
         /// </summary>
         private static void PickCell(DataGridViewCell cell, string value, int? offered = null, bool closeList = false)
         {
@@ -947,7 +953,10 @@ namespace UI.Tests
             {
                 Assert.Equal(offered, list.Items.Count);
             }
-            list.SelectedIndex = list.FindStringExact(value);
+            if (value != null)
+            {
+                list.SelectedIndex = list.FindStringExact(value);
+            }
             if (closeList)
             {
                 typeof(ComboBox).GetMethod("OnDropDownClosed", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance).Invoke(list, new object[] { EventArgs.Empty });

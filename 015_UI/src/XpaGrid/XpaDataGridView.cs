@@ -2,6 +2,7 @@ namespace UI.XpaGrid
 {
     using System;
     using System.Windows.Forms;
+    using Types;
 
     /// <summary>
     /// The kinds of column a grid field's column string names (Text, ID Tracker, Combo).
@@ -137,6 +138,22 @@ namespace UI.XpaGrid
             }
 
             base.OnCellBeginEdit(e);
+        }
+
+        /// <summary>
+        /// A combo cell shows the label of the option its key names; the key is met as text, as
+        /// the options' keys are text and the engine's values can be numbers.
+        /// </summary>
+        protected override void OnCellFormatting(DataGridViewCellFormattingEventArgs e)
+        {
+            var cell = e.RowIndex < 0 || e.ColumnIndex < 0 ? null : this[e.ColumnIndex, e.RowIndex] as XpaDataGridViewComboBoxCell;
+            var items = cell == null ? null : cell.DataSource as ComboItems;
+            if (items != null && e.Value != null && items.ContainsKey(e.Value))
+            {
+                e.Value = items.GetValue(Convert.ToString(e.Value));
+            }
+
+            base.OnCellFormatting(e);
         }
 
         protected override void OnCurrentCellChanged(EventArgs e)

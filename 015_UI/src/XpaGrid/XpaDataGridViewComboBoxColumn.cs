@@ -16,6 +16,7 @@ namespace UI.XpaGrid
         public XpaDataGridViewComboBoxColumn()
             : base()
         {
+            CellTemplate = new XpaDataGridViewComboBoxCell();
             // Drop-down buttons are drawn only on the current cell, so other cells look like plain
             // text.
             DisplayStyleForCurrentCellOnly = true;
