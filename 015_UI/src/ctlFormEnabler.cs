@@ -940,8 +940,9 @@ namespace UI
                                           {
                                               // Plain fields update only when both UIID and record
                                               // number match, so other records of the same UIID
-                                              // keep their values.
-                                              if (oCtrl.GetUIID() == uiid && recordNumber == oCtrl.GetRecordNr())
+                                              // keep their values. The CE names a field as its
+                                              // schema spells the UIID, in any case.
+                                              if (CommonGlobals.EqualsIgnoreCaseInvariant(oCtrl.GetUIID(), uiid) && recordNumber == oCtrl.GetRecordNr())
                                               {
                                                   oCtrl.SetValue(value);
                                                   oCtrl.GetUIIDNotFound = false;

@@ -529,7 +529,15 @@ namespace UI.Tests
             var members = Dialogs.All<DataGridView>(Field<Control>("fldGridField1")).Single();
             PickCell(members[0, 0], "2");
             PickCell(members[0, 1], "1");
+            // A Background scan makes the tier set the initiate call channel, which the page shows at once.
+            var tab = (TabPage)Field<Control>("fraScan").Parent;
+            ((TabControl)tab.Parent).SelectedTab = tab;
+            var type = Dialogs.All<ComboBox>(Field<Control>("cboScanType")).Single();
+            type.Focus();
+            type.SelectedIndex = type.FindStringExact("Background");
             Pages.Focus();
+            Application.DoEvents();
+            Assert.Equal("Selected", Dialogs.All<ComboBox>(Field<Control>("cboScanDefaultTxChannel")).Single().Text);
             SaveAndOpen("ScanGroup.m8p");
             Assert.Equal(1, Transformer.GetRecordCountByUIID("GroupLabel"));
             Assert.Equal("Bravo", Convert.ToString(Transformer.GetValueByUIID("GroupLabel", 1)));
