@@ -451,6 +451,35 @@ namespace UI.Tests
         }
 
         [Fact]
+        public void ATM9000InZoneGroupSetToStandardWithYesKeepsTheGroupAndIsSaved()
+        {
+            // Yes removes the zones' in-zone groups from the items of every zone's groups and
+            // members (1016, 1018), not the shown group from the zone's (16); a standard group is
+            // saved with a second member.
+            OpenNew("TM9000", "m91p");
+            ShowPage("usrctlScanGroupsApco");
+            var list = Dialogs.All<ComboBox>(Field<Control>("cboScanType")).Single();
+            var tab = (TabPage)Field<Control>("cboScanType").Parent.Parent;
+            ((TabControl)tab.Parent).SelectedTab = tab;
+            Answers.Then(d => Dialogs.Press(d, DialogResult.Yes));
+            list.Focus();
+            list.SelectedIndex = list.FindStringExact("Standard");
+            Pages.Focus();
+            Application.DoEvents();
+            Assert.Equal("Standard", list.Text);
+            Assert.Equal(1, Transformer.GetRecordCountByUIID("GroupLabel"));
+            ((TabControl)tab.Parent).SelectedIndex = 0;
+            var addMember = Dialogs.All<Button>(Field<Control>("grdMembership")).Single(b => b.Name == "cmdAdd");
+            addMember.Focus();
+            addMember.PerformClick();
+            Pages.Focus();
+            SaveAndOpen("Standard.m91p");
+            Assert.Equal(0, Convert.ToInt32(Transformer.GetValueByUIID("ScanType_t9k", 1)));
+            Assert.Equal(2, Transformer.GetRecordCountByUIID("DSDBM_GROUP_CHANNEL_NR"));
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
         public void TwoScanGroupsOfATM8200FileGetLabelsAndTwoMembersEach()
         {
             // The groups' members are item 18's records (DSDBM_GROUP_CHANNEL_NR, GroupChannelUI_t9k),
