@@ -93,7 +93,7 @@ Partial Public Class clsTransformer
     ''' fields from it (TransformFromUI), the tier hears of the change and, with
     ''' checkForSideEffect, the changes it queued run; the host hears the value (UpdateUIField). False, after the checks' message (shown only
     ''' with displayErrorMessage), when a check refuses the value. A record the field does not have
-    ''' is an ArgumentOutOfRangeException.
+    ''' is an ArgumentOutOfRangeException. A value as it already stands is True, with no check.
     ''' </summary>
     Private Function SetValueByUIID(uiid As String, value As Object, Optional recordNumber As Integer = 1, Optional displayErrorMessage As Boolean = True,
                                     Optional bNormaliseForEntrySetting As Boolean = False, Optional checkForSideEffect As Boolean = True) As Boolean Implements Itransformer.SetValueByUIID
@@ -111,6 +111,12 @@ Partial Public Class clsTransformer
         If TypeOf value Is Short OrElse (TypeOf value Is String AndAlso field.VectorType = VType.VTLong AndAlso
                                          If(field.ComboIndexArray, New String() {}).Contains(DirectCast(value, String))) Then value = CInt(value)
         Dim oldValue = GetValueByUIID(uiid, recordNumber)
+        ' A value set as it already stands runs no check (a list sets its value again on each
+        ' Validating); a navigator's position set again still moves to its record, which may be another.
+        If field.ItemID <> dsdbm_items_main.DSDBM_GLOBAL_NAVIGATOR_STORAGE_POSITIONS AndAlso field.VectorType <> VType.VTNumList AndAlso
+           field.VectorType <> VType.VTDoubleList AndAlso Convert.ToString(oldValue) = Convert.ToString(value) Then
+            Return True
+        End If
         Dim display = mblnDisplayMessages
         mblnDisplayMessages = display AndAlso displayErrorMessage
         Try

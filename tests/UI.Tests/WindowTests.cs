@@ -451,6 +451,36 @@ namespace UI.Tests
         }
 
         [Fact]
+        public void ATM9000ScanTypeListLeftUnchangedAsksNothingAndARefusedChangeAsksOnce()
+        {
+            // A list sets its value again each time it is left: the engine runs no check for a
+            // value as it already stands, so the in-zone group's own type is not "already there".
+            OpenNew("TM9000", "m91p");
+            ShowPage("usrctlScanGroupsApco");
+            var list = Dialogs.All<ComboBox>(Field<Control>("cboScanType")).Single();
+            var tab = (TabPage)Field<Control>("cboScanType").Parent.Parent;
+            ((TabControl)tab.Parent).SelectedTab = tab;
+            list.Focus();
+            Pages.Focus();
+            Application.DoEvents();
+            Assert.Empty(Answers.Unexpected);
+
+            // A pick, as the mouse makes it, asks whether to remove the in-zone groups; No, and
+            // leaving the list asks nothing more.
+            Answers.Then(d => Dialogs.Press(d, DialogResult.No));
+            list.Focus();
+            list.SelectedIndex = list.FindStringExact("Background");
+            typeof(ComboBox).GetMethod("OnSelectionChangeCommitted", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance)
+                .Invoke(list, new object[] { EventArgs.Empty });
+            Pages.Focus();
+            Application.DoEvents();
+            Assert.True(Answers.AllAnswered);
+            Assert.Equal("Inzone", list.Text);
+            Assert.Equal(2, Convert.ToInt32(Transformer.GetValueByUIID("ScanType_t9k", 1)));
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
         public void ATM9000InZoneGroupSetToStandardWithYesKeepsTheGroupAndIsSaved()
         {
             // Yes removes the zones' in-zone groups from the items of every zone's groups and
