@@ -654,8 +654,9 @@ Module modPostAddProcessing
         Dim grpUnusedId = objProvider.Items.Item(1016).Fields.Item("GroupIDTracker")
         intNewGrpID = grpUnusedId.UnusedIDs(0)
 
-        'First find a new Group ID and and remove from the unused id list.
-        While (objProvider.Items.Item(1016).RecordCount <> 0) And (objScngrpItem.Fields.Item("GroupIDTracker").FindLong(intNewGrpID) <> -1)
+        'First find a new Group ID and and remove from the unused id list: one that no group of the
+        'zone shown (16) or of any zone (1016) holds, as emptying 16 for another zone frees its IDs.
+        While (objProvider.Items.Item(1016).RecordCount <> 0) And (objScngrpItem.Fields.Item("GroupIDTracker").FindLong(intNewGrpID) <> -1 OrElse grpUnusedId.FindLong(intNewGrpID) <> -1)
 
             'Find and remove this key from the unused keys list.
             intSearchIndex = grpUnusedId.UnusedIDs.Find(intNewGrpID)

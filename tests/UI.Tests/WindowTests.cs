@@ -510,6 +510,35 @@ namespace UI.Tests
         }
 
         [Fact]
+        public void ScanGroupsAddedToTwoZonesOfATM9480FileTakeTheirOwnTrackersAndAreSaved()
+        {
+            // Showing another zone empties the zone's groups (16), which frees their trackers while
+            // item 1016 keeps every zone's groups: a group added then takes a tracker that no
+            // group of any zone holds, as Save keys every group by its tracker.
+            OpenNew("TM9480", "m9480p");
+            ShowPage("usrctlZonesApco");
+            Command(Resources.MainWindow_Add);
+            ShowPage("usrctlScanGroupsTriMode");
+            foreach (var zone in new[] { "cmdBack", "cmdForward" })
+            {
+                Dialogs.All<Button>(Field<Control>("fldPageNavigator2")).Single(b => b.Name == zone).PerformClick();
+                Application.DoEvents();
+                Dialogs.All<Button>(Field<Control>("fldPageNavigator1")).Single(b => b.Name == "cmdAdd").PerformClick();
+                Application.DoEvents();
+                // A standard group is saved with two members or more.
+                var addMember = Dialogs.All<Button>(Field<Control>("grdMembership")).Single(b => b.Name == "cmdAdd");
+                addMember.Focus();
+                addMember.PerformClick();
+                Pages.Focus();
+            }
+            SaveAndOpen("TwoZones.m9480p");
+            var groups = Enumerable.Range(1, Transformer.GetRecordCountByUIID("1016.ZoneID")).Select(r => Convert.ToInt32(Transformer.GetValueByUIID("1016.ZoneID", r))).ToList();
+            Assert.Equal(new[] { 1, 1, 2, 2 }, groups.OrderBy(z => z));
+            Assert.True(Answers.AllAnswered);
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
         public void TwoScanGroupsOfATM8200FileGetLabelsAndTwoMembersEach()
         {
             // The groups' members are item 18's records (DSDBM_GROUP_CHANNEL_NR, GroupChannelUI_t9k),
