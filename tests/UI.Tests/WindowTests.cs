@@ -451,6 +451,94 @@ namespace UI.Tests
         }
 
         [Fact]
+        public void ATM9000ScanTypeListLeftUnchangedAsksNothingAndARefusedChangeAsksOnce()
+        {
+            // A list sets its value again each time it is left: the engine runs no check for a
+            // value as it already stands, so the in-zone group's own type is not "already there".
+            OpenNew("TM9000", "m91p");
+            ShowPage("usrctlScanGroupsApco");
+            var list = Dialogs.All<ComboBox>(Field<Control>("cboScanType")).Single();
+            var tab = (TabPage)Field<Control>("cboScanType").Parent.Parent;
+            ((TabControl)tab.Parent).SelectedTab = tab;
+            list.Focus();
+            Pages.Focus();
+            Application.DoEvents();
+            Assert.Empty(Answers.Unexpected);
+
+            // A pick, as the mouse makes it, asks whether to remove the in-zone groups; No, and
+            // leaving the list asks nothing more.
+            Answers.Then(d => Dialogs.Press(d, DialogResult.No));
+            list.Focus();
+            list.SelectedIndex = list.FindStringExact("Background");
+            typeof(ComboBox).GetMethod("OnSelectionChangeCommitted", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance)
+                .Invoke(list, new object[] { EventArgs.Empty });
+            Pages.Focus();
+            Application.DoEvents();
+            Assert.True(Answers.AllAnswered);
+            Assert.Equal("Inzone", list.Text);
+            Assert.Equal(2, Convert.ToInt32(Transformer.GetValueByUIID("ScanType_t9k", 1)));
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
+        public void ATM9000InZoneGroupSetToStandardWithYesKeepsTheGroupAndIsSaved()
+        {
+            // Yes removes the zones' in-zone groups from the items of every zone's groups and
+            // members (1016, 1018), not the shown group from the zone's (16); a standard group is
+            // saved with a second member.
+            OpenNew("TM9000", "m91p");
+            ShowPage("usrctlScanGroupsApco");
+            var list = Dialogs.All<ComboBox>(Field<Control>("cboScanType")).Single();
+            var tab = (TabPage)Field<Control>("cboScanType").Parent.Parent;
+            ((TabControl)tab.Parent).SelectedTab = tab;
+            Answers.Then(d => Dialogs.Press(d, DialogResult.Yes));
+            list.Focus();
+            list.SelectedIndex = list.FindStringExact("Standard");
+            Pages.Focus();
+            Application.DoEvents();
+            Assert.Equal("Standard", list.Text);
+            Assert.Equal(1, Transformer.GetRecordCountByUIID("GroupLabel"));
+            ((TabControl)tab.Parent).SelectedIndex = 0;
+            var addMember = Dialogs.All<Button>(Field<Control>("grdMembership")).Single(b => b.Name == "cmdAdd");
+            addMember.Focus();
+            addMember.PerformClick();
+            Pages.Focus();
+            SaveAndOpen("Standard.m91p");
+            Assert.Equal(0, Convert.ToInt32(Transformer.GetValueByUIID("ScanType_t9k", 1)));
+            Assert.Equal(2, Transformer.GetRecordCountByUIID("DSDBM_GROUP_CHANNEL_NR"));
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
+        public void ScanGroupsAddedToTwoZonesOfATM9480FileTakeTheirOwnTrackersAndAreSaved()
+        {
+            // Showing another zone empties the zone's groups (16), which frees their trackers while
+            // item 1016 keeps every zone's groups: a group added then takes a tracker that no
+            // group of any zone holds, as Save keys every group by its tracker.
+            OpenNew("TM9480", "m9480p");
+            ShowPage("usrctlZonesApco");
+            Command(Resources.MainWindow_Add);
+            ShowPage("usrctlScanGroupsTriMode");
+            foreach (var zone in new[] { "cmdBack", "cmdForward" })
+            {
+                Dialogs.All<Button>(Field<Control>("fldPageNavigator2")).Single(b => b.Name == zone).PerformClick();
+                Application.DoEvents();
+                Dialogs.All<Button>(Field<Control>("fldPageNavigator1")).Single(b => b.Name == "cmdAdd").PerformClick();
+                Application.DoEvents();
+                // A standard group is saved with two members or more.
+                var addMember = Dialogs.All<Button>(Field<Control>("grdMembership")).Single(b => b.Name == "cmdAdd");
+                addMember.Focus();
+                addMember.PerformClick();
+                Pages.Focus();
+            }
+            SaveAndOpen("TwoZones.m9480p");
+            var groups = Enumerable.Range(1, Transformer.GetRecordCountByUIID("1016.ZoneID")).Select(r => Convert.ToInt32(Transformer.GetValueByUIID("1016.ZoneID", r))).ToList();
+            Assert.Equal(new[] { 1, 1, 2, 2 }, groups.OrderBy(z => z));
+            Assert.True(Answers.AllAnswered);
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
         public void TwoScanGroupsOfATM8200FileGetLabelsAndTwoMembersEach()
         {
             // The groups' members are item 18's records (DSDBM_GROUP_CHANNEL_NR, GroupChannelUI_t9k),
