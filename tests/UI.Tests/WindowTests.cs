@@ -690,11 +690,18 @@ namespace UI.Tests
         [InlineData("TM8200", "m82p", "usrctlKeySettings")]
         [InlineData("TP9400", "p94p", "usrctlPttApcoPortable9400")]
         [InlineData("TP9480", "p9480p", "usrctlKeySettingsTriModeTrunked")]
+        [InlineData("TM8100", "m8p", "usrctlDTMF")]
+        [InlineData("TM8100", "m8p", "usrctlType99")]
+        [InlineData("TM8200", "m82p", "usrctlType99")]
+        [InlineData("TM8200", "m82p", "usrctlNetworkFeatures")]
+        [InlineData("TM9400", "m94p", "usrctlAPCOAnalog9400")]
+        [InlineData("TP9400", "p94p", "usrctlAPCOAnalog9400")]
         public void APageOfANewFileOpensAndIsLeft(string tier, string extension, string page)
         {
             // The per-network emergency flag (item 21), the function keys a save rebuilds from the
             // head's item 15 (TM8200, and TP9480, whose trunked keys TM8200 checks), and two portable
-            // PTT priorities that differ.
+            // PTT priorities that differ; a new file holds no blank DTMF preset or ANI decode sequence
+            // and a Type 99 tone set the check accepts, so leaving asks nothing.
             OpenNew(tier, extension);
             ShowPage(page);
             Assert.Equal(page, Window.LoadedUsrControl.GetType().Name);
