@@ -1,0 +1,68 @@
+using System;
+using System.Linq;
+using System.Windows.Forms;
+using GartenoUpgradeApplicationFacade.Tests;
+using Xunit;
+
+namespace UI.Tests
+{
+    /// <summary>
+    /// Values set on a page of a new file are saved, read back and shown on reopen (issue 34).
+    /// </summary>
+    public class PageValueTests : MainWindow
+    {
+        [Theory]
+        [InlineData("TM8200", "m82p", "usrctlStartupMobile", "DSDBM_SECURITY_PIN1", "3", 3)]
+        [InlineData("TM8200", "m82p", "usrctlChannels", "TxPower_t9k", "Medium", 3)]
+        [InlineData("TM9000", "m91p", "usrctlChannelsApco", "ChannelBandwidth_t9k", "25 kHz", 2)]
+        [InlineData("TP9000", "p91p", "usrctlUIPreferencesApcoPortable", "DSDBM_CHANNEL_FREED_INDIC", null, 1)]
+        [InlineData("TM9400", "m94p", "usrctlChannelsApco9400", "RxBusyDetect_t9k", "1", 1)]
+        [InlineData("TM9300", "m93p", "usrctlStartupDmrMobile", "DSDBM_SECURITY_PIN4", "7", 7)]
+        public void AValueSetOnThePageIsKeptThroughSave(string tier, string extension, string page, string uiid, string text, int stored)
+        {
+            // text is the list entry picked; a check box (no text) is ticked.
+            OpenNew(tier, extension);
+            ShowPage(page);
+            Set(PageField(uiid), text);
+            SaveAndOpen("Kept." + extension);
+            Assert.Equal(stored, Convert.ToInt32(Transformer.GetValueByUIID(uiid, 1)));
+            ShowPage(page);
+            var field = PageField(uiid);
+            Assert.Equal(text ?? bool.TrueString, text == null ? Dialogs.All<CheckBox>(field).Single().Checked.ToString() : Dialogs.All<ComboBox>(field).Single().Text);
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        private Control PageField(string uiid)
+        {
+            return Dialogs.All<Control>(Window.LoadedUsrControl).Single(c => (c.GetType().GetProperty("ID")?.GetValue(c, null) as string) == uiid);
+        }
+
+        private void Set(Control field, string text)
+        {
+            // The field's tab is shown first, as the user does.
+            for (var parent = field.Parent; parent != null; parent = parent.Parent)
+            {
+                var tab = parent as TabPage;
+                if (tab != null)
+                {
+                    ((TabControl)tab.Parent).SelectedTab = tab;
+                }
+            }
+            Assert.True(field.Enabled);
+            if (text == null)
+            {
+                var box = Dialogs.All<CheckBox>(field).Single();
+                box.Focus();
+                box.Checked = true;
+            }
+            else
+            {
+                var list = Dialogs.All<ComboBox>(field).Single();
+                list.Focus();
+                list.SelectedIndex = list.FindStringExact(text);
+            }
+            Pages.Focus();
+            Application.DoEvents();
+        }
+    }
+}
