@@ -16,6 +16,7 @@ namespace UI.Tests
         [InlineData("TM8200", "m82p", "usrctlChannels", "TxPower_t9k", "Medium", 3)]
         [InlineData("TM9000", "m91p", "usrctlChannelsApco", "ChannelBandwidth_t9k", "25 kHz", 2)]
         [InlineData("TP9000", "p91p", "usrctlUIPreferencesApcoPortable", "DSDBM_CHANNEL_FREED_INDIC", null, 1)]
+        [InlineData("TP9000", "p91p", "usrctl16WaySelectorApco", "DSDBM_16_WAY_SELECTOR_TYPE", "Linear", 1)]
         [InlineData("TM9400", "m94p", "usrctlChannelsApco9400", "RxBusyDetect_t9k", "1", 1)]
         [InlineData("TM9300", "m93p", "usrctlStartupDmrMobile", "DSDBM_SECURITY_PIN4", "7", 7)]
         public void AValueSetOnThePageIsKeptThroughSave(string tier, string extension, string page, string uiid, string text, int stored)
