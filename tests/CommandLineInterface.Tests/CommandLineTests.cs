@@ -59,6 +59,20 @@ namespace CommandLineInterface.Tests
                          Output.Split('\r', '\n').Where(l => l.StartsWith("UIID:")));
         }
 
+        [Theory]
+        [InlineData("TM9400", "m94p")]
+        [InlineData("TP9400", "p94p")]
+        public void AZoneAddedToANewFileIsKeptOnReopen(string tier, string extension)
+        {
+            string created = InFolder("new." + extension), saved = InFolder("zones." + extension);
+            Assert.Equal(0, Run("-A", tier, "-S", created));
+            Assert.Equal(0, Run("-L", created, "-AR", "ZoneLabel", "Zones", "-S", saved));
+
+            Assert.Equal(0, Run("-L", saved, "-RC", "ZoneLabel", "-GETTAG", "ZoneID", "2", "-RC", "ChannelLabel"));
+            Assert.Equal(new[] { "UIID:ZoneLabel Record Count:2", "UIID:ZoneID Record Number:2 Value:2", "UIID:ChannelLabel Record Count:1" },
+                         Output.Split('\r', '\n').Where(l => l.StartsWith("UIID:")));
+        }
+
         [Fact]
         public void UpgradeSavesEveryDataFileOfAFolderAgainLeavingTheExcludedOnes()
         {
