@@ -42,6 +42,8 @@ namespace UI.Tests
             var grid = Dialogs.All<DataGridView>(Field<Control>("fldChannels9000")).Single();
             Assert.Equal(new[] { "Channel 1", "Channel 2" }, grid.Rows.Cast<DataGridViewRow>().Select(r => Convert.ToString(r.Cells[0].Value)));
             Assert.Equal(new[] { "Channel label", "Rx frequency", "Tx frequency", "Channel number", "Channel network ID" }, grid.Columns.Cast<DataGridViewColumn>().Select(c => c.HeaderText));
+            Assert.Equal(new[] { "1", "2" }, grid.Rows.Cast<DataGridViewRow>().Select(r => Convert.ToString(r.Cells[3].Value)));
+            Assert.Equal(new[] { 1, 2 }, new[] { 1, 2 }.Select(r => Convert.ToInt32(Transformer.GetValueByUIID("ChannelID_t9k", r))));
             Assert.Equal("Off", Dialogs.All<ComboBox>(Field<Control>("TxPower_t9k")).Single().Text);
             Dialogs.All<Button>(Field<Control>("fldPageNavigator1")).Single(b => b.Name == "cmdForward").PerformClick();
             Assert.Equal("Channel 2", Dialogs.All<TextBox>(Field<Control>("fldTextField1")).Single().Text);
