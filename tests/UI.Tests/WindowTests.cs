@@ -553,20 +553,45 @@ namespace UI.Tests
             Assert.Empty(Answers.Unexpected);
         }
 
-        [Fact]
-        public void AnActionPickedForAPinOnTheProgIOPageIsSavedAndOpensAgain()
+        [Theory]
+        [InlineData("TM8100", "m8p")]
+        [InlineData("TM8200", "m82p")]
+        public void AnActionPickedForAPinOnTheProgIOPageIsSavedAndOpensAgain(string tier, string extension)
         {
             // A row per pin; the fourth, AUX_GPIO4, is offered its actions once it is an input.
-            Open(InFolder("TM8100.m8p"));
+            // A pin that sends the channel preset call asks for the call's number.
+            OpenNew(tier, extension);
             ShowPage("usrctlProgIO");
             var grid = Dialogs.All<DataGridView>(Field<Control>("fldDigitalIO")).Single();
             Assert.Equal(15, grid.RowCount);
             PickCell(grid["DigitalIODirection", 3], Resources.Info_Input, 3);
-            PickCell(grid["DigitalIOAction", 3], Resources.HomeChannel);
+            PickCell(grid["DigitalIOAction", 3], Resources.SendChannelPresetCall);
             Pages.Focus();
-            SaveAndOpen("ProgIO.m8p");
-            Assert.Equal("24", Convert.ToString(Transformer.GetValueByUIID("DigitalIOInputActivationAction", 4)));
-            Assert.Equal(Resources.HomeChannel, Transformer.GetValueByUIID("DigitalIOAction", 4));
+            SaveAndOpen("ProgIO." + extension);
+            Assert.Equal("3", Convert.ToString(Transformer.GetValueByUIID("DigitalIOInputActivationAction", 4)));
+            Assert.Equal(Resources.SendChannelPresetCall, Transformer.GetValueByUIID("DigitalIOAction", 4));
+            ShowPage("usrctlProgIO");
+            Assert.True(Field<Control>("cboDSDBM_CHANNEL_PRESET_CALL_NR").Enabled);
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
+        public void AGlobalPresetAddedOnTheTM8200PageKeepsItsStatusThroughSaveAndOpen()
+        {
+            // The page's grid is the address book: Add adds an entry on the zone's first channel and names it.
+            OpenNew("TM8200", "m82p");
+            ShowPage("usrctlGlobalPreset");
+            var grid = Dialogs.All<DataGridView>(Field<Control>("fldGridField1")).Single();
+            int entries = grid.RowCount;
+            Dialogs.All<Button>(Field<Control>("fldGridField1")).Single(b => b.Name == "cmdAdd").PerformClick();
+            Application.DoEvents();
+            Assert.Equal(entries + 1, grid.RowCount);
+            EditCell(grid, entries, "42", grid.Columns["DSDBM_GLOBAL_PRESET_STATUS_VALUE"].Index);
+            SaveAndOpen("GlobalPreset.m82p");
+            Assert.Equal(entries + 1, Transformer.GetRecordCountByUIID("DSDBM_GLOBAL_PRESET_NAME"));
+            Assert.Equal(1, Transformer.GetRecordCountByUIID("ChannelLabel"));
+            Assert.Equal("4", Convert.ToString(Transformer.GetValueByUIID("DSDBM_GLOBAL_PRESET_CHANNEL_TYPE", entries + 1)));
+            Assert.Equal("42", Convert.ToString(Transformer.GetValueByUIID("DSDBM_GLOBAL_PRESET_STATUS_VALUE", entries + 1)));
             Assert.Empty(Answers.Unexpected);
         }
 
