@@ -49,12 +49,12 @@ namespace TxTriMode
 		}
 
 		/// <summary>
-		/// Reads the action just stored for uiid from the default profile of the actions-profile
-		/// item, then runs the shared handling with that action as the new one.
+		/// Reads the action just stored for uiid (the page's field, in its item's one record), then
+		/// runs the shared handling with that action as the new one.
 		/// </summary>
 		public virtual void OnFunctionKeyActionValidated(Itier tier, Itier delegateTier, string uiid, int oldAction, int recordNumber)
 		{
-            int newAction = (int)tier.CurrentProvider.Items[(int)DbItems.DBI_ACTIONS_PROFILE].Fields[uiid].get_ValueLong(DbValues.DEFAULT_PROFILE);
+            int newAction = (int)tier.CurrentProvider.get_Field(uiid).get_ValueLong(DbValues.DEFAULT_PROFILE);
             OnFunctionKeyActionValidated(tier, delegateTier, uiid, oldAction, newAction, recordNumber);
         }
 

@@ -16,14 +16,6 @@ namespace TxTriMode
     }
 
     /// <summary>
-    /// Items of the virtual function keys.
-    /// </summary>
-    internal enum DbItems
-    {
-        DBI_ACTIONS_PROFILE = 1099,
-    }
-
-    /// <summary>
     /// Active state of a digital input.
     /// </summary>
     internal enum dsdbm_DigitalIOInputActiveState_t

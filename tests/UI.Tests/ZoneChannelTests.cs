@@ -166,6 +166,29 @@ namespace UI.Tests
             Assert.Empty(Answers.Unexpected);
         }
 
+        [Theory]
+        [InlineData("TM9480", "m9480p", "usrctlKeySettingsTriModeMobile")]
+        [InlineData("TP9480", "p9480p", "usrctlKeySettingsTriModePortable")]
+        public void TriModeFunctionKeysPickedOnBothKeyPagesAreKept(string tier, string extension, string globalPage)
+        {
+            // The global page's first key is FunctionKey1, the trunked page's is FunctionKey7.
+            OpenNew(tier, extension);
+            foreach (var page in new[] { globalPage, "usrctlKeySettingsTriModeTrunked" })
+            {
+                ShowPage(page);
+                var list = Dialogs.All<ComboBox>(Field<Control>("FunctionKey1")).Single();
+                list.Focus();
+                list.SelectedIndex = list.FindStringExact("Call cleardown");
+                Pages.Focus();
+                Application.DoEvents();
+            }
+            SaveAndOpen("Keys." + extension);
+            Assert.Equal(new[] { 6, 6 }, new[] { "FunctionKey1", "FunctionKey7" }.Select(k => Convert.ToInt32(Transformer.GetValueByUIID(k, 1))));
+            ShowPage("usrctlKeySettingsTriModeTrunked");
+            Assert.Equal("Call cleardown", Dialogs.All<ComboBox>(Field<Control>("FunctionKey1")).Single().Text);
+            Assert.Empty(Answers.Unexpected);
+        }
+
         [Fact]
         public void ANewZonesChannelsAreNumberedFromOne()
         {
