@@ -690,6 +690,10 @@ Module modPostAddProcessing
 
         'New group added to a zone
         objScngrpItem.Fields.Item("ZoneID").ValueLong(intRecordNr) = lngCurrentSelectedZone
+        ' A zone's first group takes the schema's record default, a new file's in-zone group (scan
+        ' type 2); an added group is of the field's default type, as the tier makes the in-zone
+        ' groups itself (AddInZoneScangroup), and its first member is added below.
+        objScngrpItem.Fields.Item("ScanType").ResetToDefault(intRecordNr)
 
         ' Group numbers are drawn from the channel-number pool of item 5, so the number is moved
         ' from unused to used there.

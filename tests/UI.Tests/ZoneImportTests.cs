@@ -21,21 +21,19 @@ namespace UI.Tests
             Command(Resources.MainWindow_New);
             ShowPage("usrctlZonesApco");
 
+            // Two zones, each with two channels and a scan group of both (a standard group is saved with
+            // two members or more), and a dependent row for each group.
             var workbook = InFolder("Zones.xml");
             File.WriteAllText(workbook, Workbook(
                 Sheet(Resources.Version, new[] { "Channel table version" }),
                 Sheet(Resources.Zones, new[] { "Zone label" }, new[] { "North" }, new[] { "South" }),
-                Sheet(Resources.Channels, new[] { "Zone", "Channel label" }, new[] { "North", "Depot" }, new[] { "North", "Yard" }, new[] { "South", "Harbour" }),
-                Sheet(Resources.ScanGroups, new[] { "Zone", "Scan group label" }, new[] { "North", "All north" }),
-                Sheet(Resources.ScanGroupMembers, new[] { "Group" }),
-                Sheet(Resources.ScanGroupsDependent, new[] { "Zone ID", "Scan group label" }),
+                Sheet(Resources.Channels, new[] { "Zone", "Channel label" }, new[] { "North", "Depot" }, new[] { "North", "Yard" }, new[] { "South", "Harbour" }, new[] { "South", "Quay" }),
+                Sheet(Resources.ScanGroups, new[] { "Zone", "Scan group label", "Scan group number" }, new[] { "North", "All north", "5" }, new[] { "South", "All south", "5" }),
+                Sheet(Resources.ScanGroupMembers, new[] { "Group", "Group channel (GroupChannelUI_t9k)" }, new[] { "5 - All north", "3" }, new[] { "5 - All north", "2" }, new[] { "5 - All south", "3" }, new[] { "5 - All south", "2" }),
+                Sheet(Resources.ScanGroupsDependent, new[] { "Zone ID", "Scan group label", Priority1 }, new[] { "North", "5 - All north", "3" }, new[] { "South", "5 - All south", "3" }),
                 Sheet(Resources.NetworkDependencies, new[] { "Channel profile name" }),
                 Sheet(Resources.OtherDependencies, new[] { "Startup zone" })));
             Answers.Then(d => Dialogs.Enter(d, workbook));
-            // A zone's first scan group is its in-zone group (scan type 2, the schema's default for
-            // the first record), whose members the channels give: the tier refuses the member that a
-            // new group is given.
-            Answers.Then(d => Dialogs.Press(d, DialogResult.OK));
             Field<Button>("_importButton").PerformClick();
             Application.DoEvents();
 
@@ -44,9 +42,22 @@ namespace UI.Tests
             // The page's zone (the first) shows its channels and its scan group.
             Assert.Equal(new[] { "Depot", "Yard" }, Values("ChannelLabel", 2));
             Assert.Equal(new[] { "All north" }, Values("GroupLabel", 1));
+
+            // Every zone's channels and groups, each of the default scan type (standard: the import
+            // asked nothing about in-zone members) and with its dependent setting.
+            SaveAndOpen("Imported.m9480p");
+            Assert.Equal(new[] { "Depot", "Yard", "Harbour", "Quay" }, Values("1123.ChannelLabel", 4));
+            Assert.Equal(new[] { "All north@1", "All south@2" }, Values("1016.GroupLabel", 2).Zip(Values("1016.ZoneID", 2), (l, z) => l + "@" + z));
+            Assert.Equal(new[] { "0", "0" }, Values("1016.ScanType", 2));
+            Assert.Equal(new[] { "3", "3" }, Values("1016.Priority1ChannelUI", 2));
             Assert.True(Answers.AllAnswered);
             Assert.Empty(Answers.Unexpected);
         }
+
+        /// <summary>
+        /// The label of the first priority channel, a group's setting that depends on its zone's channels.
+        /// </summary>
+        private const string Priority1 = "Priority1 channel (Priority1ChannelUI)";
 
         private string[] Values(string uiid, int count)
         {
