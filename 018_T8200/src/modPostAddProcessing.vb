@@ -588,6 +588,11 @@ Module modPostAddProcessing
                         groupChanItem.Fields.Item("DSDBM_CHANNEL_IS_INZONE_SCAN_MEMBER").ValueLong(lngNewChanNrRec) = 1
                     End If
 
+                Else
+                    ' Without a modulation check the channel is the new in-zone group's member,
+                    ' and the tidy up below keeps the current zone's members.
+                    IsGroupIDCheck = True
+                    groupChanItem.Fields.Item("DSDBM_CHANNEL_IS_INZONE_SCAN_MEMBER").ValueLong(lngNewChanNrRec) = 1
                 End If
 
                 ' this is a Tidy up - RQM-681 - As zone has only one scangroup we only need up to 1 scangroup

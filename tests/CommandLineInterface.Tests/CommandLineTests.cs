@@ -62,6 +62,7 @@ namespace CommandLineInterface.Tests
         [Theory]
         [InlineData("TM9400", "m94p")]
         [InlineData("TP9400", "p94p")]
+        [InlineData("TM8200", "m82p")]
         public void AZoneAddedToANewFileIsKeptOnReopen(string tier, string extension)
         {
             string created = InFolder("new." + extension), saved = InFolder("zones." + extension);
