@@ -825,12 +825,15 @@ namespace UI.Tests
         [InlineData("TM8200", "m82p", "usrctlNetworkFeatures")]
         [InlineData("TM9400", "m94p", "usrctlAPCOAnalog9400")]
         [InlineData("TP9400", "p94p", "usrctlAPCOAnalog9400")]
+        [InlineData("TM8200", "m82p", "usrctlDTMF")]
+        [InlineData("TM9000", "m91p", "usrctlLocationReportFormats")]
+        [InlineData("TP9000", "p91p", "usrctlLocationReportFormats")]
         public void APageOfANewFileOpensAndIsLeft(string tier, string extension, string page)
         {
             // The per-network emergency flag (item 21), the function keys a save rebuilds from the
             // head's item 15 (TM8200, and TP9480, whose trunked keys TM8200 checks), and two portable
             // PTT priorities that differ; a new file holds no blank DTMF preset or ANI decode sequence
-            // and a Type 99 tone set the check accepts, so leaving asks nothing.
+            // and a Type 99 tone set the check accepts, and sends an NMEA payload, so leaving asks nothing.
             OpenNew(tier, extension);
             ShowPage(page);
             Assert.Equal(page, Window.LoadedUsrControl.GetType().Name);
