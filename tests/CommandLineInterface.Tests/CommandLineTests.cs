@@ -63,6 +63,8 @@ namespace CommandLineInterface.Tests
         [InlineData("TM9400", "m94p")]
         [InlineData("TP9400", "p94p")]
         [InlineData("TM8200", "m82p")]
+        [InlineData("TM9300", "m93p")]
+        [InlineData("TP9300", "p93p")]
         public void AZoneAddedToANewFileIsKeptOnReopen(string tier, string extension)
         {
             string created = InFolder("new." + extension), saved = InFolder("zones." + extension);
