@@ -144,8 +144,9 @@ namespace UI
         public DialogResult OpenSubForm(int lngRecordNr, string controlNameToFocus)
         {
 			_deleteButton.Visible = _showDeleteButton;
-            Assembly asm = Assembly.GetExecutingAssembly();
-            var type = asm.CreateInstance(System.IO.Path.GetFileNameWithoutExtension(asm.ManifestModule.ToString()) + "." + this.Tag.ToString());
+            // The control is made by its name, as the main window makes its pages (they stand in
+            // the program, not in this library).
+            var type = modProjectGlobals.frmMain.PageFactory(this.Tag.ToString());
 
 
             this._usrControl = type as UserControl;
