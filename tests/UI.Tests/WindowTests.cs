@@ -696,6 +696,12 @@ namespace UI.Tests
             Assert.Equal(1, Transformer.GetRecordCountByUIID("ChannelLabel"));
             Assert.Equal("4", Convert.ToString(Transformer.GetValueByUIID("DSDBM_GLOBAL_PRESET_CHANNEL_TYPE", entries + 1)));
             Assert.Equal("42", Convert.ToString(Transformer.GetValueByUIID("DSDBM_GLOBAL_PRESET_STATUS_VALUE", entries + 1)));
+            // Details opens the entry's sub-form.
+            ShowPage("usrctlGlobalPreset");
+            var details = false;
+            Answers.Then(d => { details = Dialogs.All<Control>(d).Any(c => c.Name == "usrctlGlobalPresetSeq"); Dialogs.Press(d, DialogResult.Cancel); });
+            Dialogs.All<Button>(Field<Control>("fldSubFormCallUp1")).Single().PerformClick();
+            Assert.True(details);
             Assert.Empty(Answers.Unexpected);
         }
 
