@@ -15,13 +15,14 @@ namespace UI.Tests
         [InlineData("TM8200", "m82p", "usrctlStartupMobile", "DSDBM_SECURITY_PIN1", "3", 3)]
         [InlineData("TM8200", "m82p", "usrctlChannels", "TxPower_t9k", "Medium", 3)]
         [InlineData("TM9000", "m91p", "usrctlChannelsApco", "ChannelBandwidth_t9k", "25 kHz", 2)]
+        [InlineData("TM9000", "m91p", "usrctlNetworksApco", "DTMFAniSequence8200", "123", 123)]
         [InlineData("TP9000", "p91p", "usrctlUIPreferencesApcoPortable", "DSDBM_CHANNEL_FREED_INDIC", null, 1)]
         [InlineData("TP9000", "p91p", "usrctl16WaySelectorApco", "DSDBM_16_WAY_SELECTOR_TYPE", "Linear", 1)]
         [InlineData("TM9400", "m94p", "usrctlChannelsApco9400", "RxBusyDetect_t9k", "1", 1)]
         [InlineData("TM9300", "m93p", "usrctlStartupDmrMobile", "DSDBM_SECURITY_PIN4", "7", 7)]
         public void AValueSetOnThePageIsKeptThroughSave(string tier, string extension, string page, string uiid, string text, int stored)
         {
-            // text is the list entry picked; a check box (no text) is ticked.
+            // text is the list entry picked or typed; a check box (no text) is ticked.
             OpenNew(tier, extension);
             ShowPage(page);
             Set(PageField(uiid), text);
@@ -29,7 +30,7 @@ namespace UI.Tests
             Assert.Equal(stored, Convert.ToInt32(Transformer.GetValueByUIID(uiid, 1)));
             ShowPage(page);
             var field = PageField(uiid);
-            Assert.Equal(text ?? bool.TrueString, text == null ? Dialogs.All<CheckBox>(field).Single().Checked.ToString() : Dialogs.All<ComboBox>(field).Single().Text);
+            Assert.Equal(text ?? bool.TrueString, text == null ? Dialogs.All<CheckBox>(field).Single().Checked.ToString() : (Dialogs.All<ComboBox>(field).FirstOrDefault() ?? (Control)Dialogs.All<TextBox>(field).Single()).Text);
             Assert.Empty(Answers.Unexpected);
         }
 
@@ -56,11 +57,17 @@ namespace UI.Tests
                 box.Focus();
                 box.Checked = true;
             }
-            else
+            else if (Dialogs.All<ComboBox>(field).Any())
             {
                 var list = Dialogs.All<ComboBox>(field).Single();
                 list.Focus();
                 list.SelectedIndex = list.FindStringExact(text);
+            }
+            else
+            {
+                var box = Dialogs.All<TextBox>(field).Single();
+                box.Focus();
+                box.Text = text;
             }
             Pages.Focus();
             Application.DoEvents();
