@@ -699,7 +699,13 @@ namespace UI.Tests
             // Details opens the entry's sub-form.
             ShowPage("usrctlGlobalPreset");
             var details = false;
-            Answers.Then(d => { details = Dialogs.All<Control>(d).Any(c => c.Name == "usrctlGlobalPresetSeq"); Dialogs.Press(d, DialogResult.Cancel); });
+            // The dialog shows the whole control, its group boxes and its OK button.
+            Answers.Then(d =>
+            {
+                Func<Control, bool> shown = c => d.ClientRectangle.Contains(d.RectangleToClient(c.RectangleToScreen(c.ClientRectangle)));
+                details = Dialogs.All<Control>(d).Single(c => c.Name == "usrctlGlobalPresetSeq").Controls.Cast<Control>().All(shown) && shown(Dialogs.All<Button>(d).Single(b => b.Name == "OKButton"));
+                Dialogs.Press(d, DialogResult.Cancel);
+            });
             Dialogs.All<Button>(Field<Control>("fldSubFormCallUp1")).Single().PerformClick();
             Assert.True(details);
             Assert.Empty(Answers.Unexpected);
