@@ -663,7 +663,7 @@ namespace UI.Tests
         public void AnActionPickedForAPinOnTheProgIOPageIsSavedAndOpensAgain(string tier, string extension)
         {
             // A row per pin; the fourth, AUX_GPIO4, is offered its actions once it is an input.
-            // A pin that sends the channel preset call asks for the call's number.
+            // A pin that sends the channel preset call asks for the call's number, which is kept.
             OpenNew(tier, extension);
             ShowPage("usrctlProgIO");
             var grid = Dialogs.All<DataGridView>(Field<Control>("fldDigitalIO")).Single();
@@ -671,11 +671,17 @@ namespace UI.Tests
             PickCell(grid["DigitalIODirection", 3], Resources.Info_Input, 3);
             PickCell(grid["DigitalIOAction", 3], Resources.SendChannelPresetCall);
             Pages.Focus();
+            var number = Dialogs.All<ComboBox>(Field<Control>("cboDSDBM_CHANNEL_PRESET_CALL_NR")).Single();
+            number.Focus();
+            number.SelectedIndex = number.FindStringExact("2");
+            Pages.Focus();
             SaveAndOpen("ProgIO." + extension);
+            Assert.Equal(2, Convert.ToInt32(Transformer.GetValueByUIID("DSDBM_CHANNEL_PRESET_CALL_NR", 1)));
             Assert.Equal("3", Convert.ToString(Transformer.GetValueByUIID("DigitalIOInputActivationAction", 4)));
             Assert.Equal(Resources.SendChannelPresetCall, Transformer.GetValueByUIID("DigitalIOAction", 4));
             ShowPage("usrctlProgIO");
             Assert.True(Field<Control>("cboDSDBM_CHANNEL_PRESET_CALL_NR").Enabled);
+            Assert.Equal("2", Dialogs.All<ComboBox>(Field<Control>("cboDSDBM_CHANNEL_PRESET_CALL_NR")).Single().Text);
             Assert.Empty(Answers.Unexpected);
         }
 
