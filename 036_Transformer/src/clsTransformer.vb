@@ -283,6 +283,8 @@ Partial Public Class clsTransformer
         Dim tierName = If(dot < 0, tierKey, tierKey.Substring(0, dot))
         Dim source = CurrentProvider
         Dim sourceInfo = CurrentTierInfo.Clone()
+        ' The clone leaves its versions without providers; the tier's transfer steps read the source's.
+        sourceInfo.CurrentVersion.Provider = source
         Dim tier = StartTier(tierName)
         If tier Is Nothing Then
             Return False
