@@ -295,7 +295,12 @@ Partial Public Class clsTransformer
             tier.Dispose()
             Return False
         End If
+        ' The data goes over as it is saved (a zone tier's every zone and scan group chain), not as shown.
+        Dim shown = PrepareWrite(source)
         source.CopyToProvider(destination, False)
+        RestoreAfterWrite(shown)
+        ' The tier's preparation works on the destination before SetTier makes it the tier's.
+        tier.CurrentTierInfo.CurrentVersion.Provider = destination
         tier.PreparePostTransferProcessing(sourceInfo, tier.CurrentTierInfo)
         If version.Version <> tier.CurrentTierInfo.CurrentVersion.Version Then
             Dim previous = mobjTier
