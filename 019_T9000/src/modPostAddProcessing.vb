@@ -616,6 +616,7 @@ Module modPostAddProcessing
         Value = provider.Field("5.ChannelIDTracker").UnusedIDs(0)
 
         provider.Field("5.ChannelIDTracker").ValueLong(RecordNr) = CInt(CStr(Value))
+        provider.Field("5.DSDBM_CHANNEL_CHANNEL_NUMBER").ValueLong(RecordNr) = provider.Field("5.DSDBM_CHANNEL_CHANNEL_NUMBER").UnusedIDs(0)
 
     End Sub
 

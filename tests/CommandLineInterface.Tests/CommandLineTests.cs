@@ -95,11 +95,13 @@ namespace CommandLineInterface.Tests
         public void TransferTakesTheDataToAnotherTier()
         {
             var saved = InFolder("TM8200.m82p");
-            Assert.Equal(0, Run("-L", InFolder("TM8100.m8p"), "-SETTAG", Label, "Depot", "2", "-T", "TM8200", "-S", saved));
+            Assert.Equal(0, Run("-L", InFolder("TM8100.m8p"), "-SETTAG", Label, "Depot", "1", "-SETTAG", "RxFreq_t9k", "451.5", "1", "-T", "TM8200", "-S", saved));
             Assert.Contains("Tier=TM8200", File.ReadAllLines(saved));
 
-            Assert.Equal(0, Run("-L", saved, "-GETTAG", Label, "2"));
+            Assert.Equal(0, Run("-L", saved, "-GETTAG", Label, "1", "-GETTAG", "RxFreq_t9k", "1", "-GETTAG", Label, "2"));
             Assert.Contains("Value:Depot", Output);
+            Assert.Contains("Value:451.500000", Output);
+            Assert.Contains("Record Number:2 Value:Channel 2", Output);
         }
 
         [Fact]
