@@ -17,5 +17,11 @@ namespace CommandLineInterface.Tests
             Assert.Equal(0, Run("-L", saved, "-GETTAG", "ChannelLabel", "1"));
             Assert.Contains("Value:Alpha", Output);
         }
+
+        [Fact]
+        public void TransferToDmrModelKeepsChannelOne()
+        {
+            AssertTransferKeepsChannelOne("TM8200", "TM9300");
+        }
     }
 }
