@@ -671,7 +671,7 @@ Friend Module OtherGenerationMembers
     Public Const iohp_portable3Way_ManualTalkGroup As XpaCore.iohp_portable3WayAssignment_t = CType(30151, XpaCore.iohp_portable3WayAssignment_t)
     Public Const DSDBM_DIALLING_SCHEME_CHINA As Garteno.DataSchema.dsdbm_diallingScheme_t = CType(30152, Garteno.DataSchema.dsdbm_diallingScheme_t)
     Public Const DS_PHILLIPS_MODE As Garteno.DataSchema.dsdbm_diallingScheme_t = CType(30153, Garteno.DataSchema.dsdbm_diallingScheme_t)
-    Public Const DSDBM_GUI_PREFERENCES As Garteno.DataSchema.dsdbm_items_head = CType(30154, Garteno.DataSchema.dsdbm_items_head)
+    Public Const DSDBM_GUI_PREFERENCES As Garteno.DataSchema.dsdbm_items_head = Garteno.DataSchema.dsdbm_items_head.DSDBM_UI
     Public Const DSDBM_IO_PC_SETTINGS As Garteno.DataSchema.dsdbm_items_head = CType(30155, Garteno.DataSchema.dsdbm_items_head)
     Public Const DSDBM_ITHD_ONSCRREQ_MI As Garteno.DataSchema.dsdbm_items_head = CType(30156, Garteno.DataSchema.dsdbm_items_head)
     Public Const dsdbm_items_custom_label_strings As Garteno.DataSchema.dsdbm_items_head = CType(30157, Garteno.DataSchema.dsdbm_items_head)
