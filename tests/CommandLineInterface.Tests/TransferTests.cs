@@ -22,6 +22,7 @@ namespace CommandLineInterface.Tests
         public void TransferToDmrModelKeepsChannelOne()
         {
             AssertTransferKeepsChannelOne("TM8200", "TM9300");
+            AssertTransferKeepsChannelOne("TM9300", "TP9300");
         }
     }
 }
