@@ -516,8 +516,9 @@ Public Class clsMenu
 
     'Post transfer processing extension
     Public Sub PostTransferProcessing(ByVal destinationTier As Itier, ByVal destinationPartition As IdbPartition, ByVal sourcePartition As IdbPartition)
-        ' The whole label transfer is skipped when the destination has no item 5.
-        If destinationPartition.Items.Exists(5) Then
+        ' The whole label transfer is skipped when the destination has no item 5, or when the
+        ' source has no head partition (a TM8100 file has only the main partition, so no menu).
+        If destinationPartition.Items.Exists(5) AndAlso sourcePartition IsNot Nothing Then
             'Transfer the menu items
             TransferCommonVirtualMenuItems(sourcePartition.Items(DSDBM_APCO_MENU), destinationPartition.Items(DSDBM_APCO_MENU), destinationTier)
 

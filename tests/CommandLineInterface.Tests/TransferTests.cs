@@ -17,5 +17,12 @@ namespace CommandLineInterface.Tests
             Assert.Equal(0, Run("-L", saved, "-GETTAG", "ChannelLabel", "1"));
             Assert.Contains("Value:Alpha", Output);
         }
+
+        [Fact]
+        public void TransferToApcoModelKeepsChannelOne()
+        {
+            AssertTransferKeepsChannelOne("TM8100", "TM9000");
+            AssertTransferKeepsChannelOne("TM9000", "TP9000");
+        }
     }
 }
