@@ -321,6 +321,11 @@ namespace DataProvider
 					}
 				}
 				target.RebuildItem();
+				// An item holds at least the destination schema's minimum of records (defaults).
+				while (target.RecordCount < target.MinRecords)
+				{
+					target.AddRecord();
+				}
 			}
 			return unmatched;
 		}
