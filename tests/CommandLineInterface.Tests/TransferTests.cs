@@ -30,6 +30,7 @@ namespace CommandLineInterface.Tests
         {
             AssertTransferKeepsChannelOne("TM8100", "TM9000");
             AssertTransferKeepsChannelOne("TM9000", "TP9000");
+            AssertTransferKeepsChannelOne("TP9000", "TM9000");
         }
     }
 }
