@@ -280,6 +280,9 @@ namespace XpaCore
         DSDBM_NETWORK_APCO_RECORD = 200,
         DSDBM_NETWORK_ITEM = 200,
         DSDBM_NETWORK_MODULATION_TYPES = 200,
+        // The network records of the APCO profile, one per record of item 21 (Tx9400 fills them in
+        // for a T[MP]9000 source, whose schema keeps one).
+        DSDBM_NETWORK_RADIO_SYSTEM = 200,
         dsdbm_network_profile = 200,
         DSDBM_TROUBLESHOOTING = 200,
         items_TrunkingProtocols = 200,
@@ -697,7 +700,6 @@ namespace XpaCore
         DSDBM_NETWORK_DISPLAYED_PROFILE_TYPE = 20252,
         DSDBM_NETWORK_LABELED_CONTROL_STATUS = 20253,
         DSDBM_NETWORK_MANUAL_CONTROL_STATUS = 20254,
-        DSDBM_NETWORK_RADIO_SYSTEM = 20255,
         DSDBM_NETWORK_RECORDS = 20256,
         DSDBM_NETWORK_STATUSID_LIST_PRIVATE_ITEM = 20258,
         DSDBM_NETWORK_STRAPPED_UNIT_IDS_PRIVATE_ITEM = 20259,

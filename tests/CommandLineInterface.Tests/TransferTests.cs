@@ -24,5 +24,12 @@ namespace CommandLineInterface.Tests
             AssertTransferKeepsChannelOne("TM8200", "TM9300");
             AssertTransferKeepsChannelOne("TM9300", "TP9300");
         }
+
+        [Fact]
+        public void TransferToApcoModelKeepsChannelOne()
+        {
+            AssertTransferKeepsChannelOne("TM9000", "TM9400");
+            AssertTransferKeepsChannelOne("TM9480", "TP9480");
+        }
     }
 }
