@@ -32,5 +32,12 @@ namespace CommandLineInterface.Tests
             AssertTransferKeepsChannelOne("TM9000", "TP9000");
             AssertTransferKeepsChannelOne("TP9000", "TM9000");
         }
+
+        [Fact]
+        public void TransferTo9400AndTriModeModelsKeepsChannelOne()
+        {
+            AssertTransferKeepsChannelOne("TM9000", "TM9400");
+            AssertTransferKeepsChannelOne("TM9480", "TP9480");
+        }
     }
 }
