@@ -20,10 +20,16 @@ namespace UI.Tests
         [InlineData("TP9000", "p91p", "usrctl16WaySelectorApco", "DSDBM_16_WAY_SELECTOR_TYPE", "Linear", 1)]
         [InlineData("TM9400", "m94p", "usrctlChannelsApco9400", "RxBusyDetect_t9k", "1", 1)]
         [InlineData("TM9300", "m93p", "usrctlStartupDmrMobile", "DSDBM_SECURITY_PIN4", "7", 7)]
-        public void AValueSetOnThePageIsKeptThroughSave(string tier, string extension, string page, string uiid, string text, int stored)
+        [InlineData("TM9000", "m91p", "usrctlLocationReportFormats", "DSDBM_GPS_NMEA_PAYLOAD_GGA_DATA", null, 1, "GPSSDMCompatibility", "GPSEnabled")]
+        public void AValueSetOnThePageIsKeptThroughSave(string tier, string extension, string page, string uiid, string text, int stored, params string[] enabledBy)
         {
-            // text is the list entry picked or typed; a check box (no text) is ticked.
+            // text is the list entry picked or typed; a check box (no text) is ticked. enabledBy are
+            // the settings the field needs first, each set to 1 as -SETTAG sets it.
             OpenNew(tier, extension);
+            foreach (var setting in enabledBy)
+            {
+                Assert.True(Transformer.SetValueByUIID(setting, "1", 1, false));
+            }
             ShowPage(page);
             Set(PageField(uiid), text);
             SaveAndOpen("Kept." + extension);
