@@ -50,6 +50,10 @@ namespace UI.Tests
             Assert.Equal(new[] { "All north@1", "All south@2" }, Values("1016.GroupLabel", 2).Zip(Values("1016.ZoneID", 2), (l, z) => l + "@" + z));
             Assert.Equal(new[] { "0", "0" }, Values("1016.ScanType", 2));
             Assert.Equal(new[] { "3", "3" }, Values("1016.Priority1ChannelUI", 2));
+            // Each member is the channel its row names in its group's zone, as the page shows the first
+            // group's members.
+            Assert.Equal(new[] { "1:3", "1:2", "2:3", "2:2" }, Values("1018.DSDBM_GROUP_CHANNEL_ZONE_ID", 4).Zip(Values("1018.DSDBM_GROUP_CHANNEL_NR", 4), (z, c) => z + ":" + c));
+            Assert.Equal(new[] { "3", "2" }, Values("DSDBM_GROUP_CHANNEL_NR", 2));
             Assert.True(Answers.AllAnswered);
             Assert.Empty(Answers.Unexpected);
         }

@@ -241,6 +241,20 @@ namespace XpaCore.CommonTier
             IdbItem allZones = ((IPartitionReader)provider).Items[1119];
 			IdbItem groups = ((IPartitionReader)provider).Items[16];
 
+			// Each member row gives its channel's number in the group's zone (pasted into
+			// GroupChannelUI); the member takes that channel, as its ID and its channel index.
+			IdbItem members = ((IPartitionReader)provider).Items[18];
+			IdbItem channels = ((IPartitionReader)provider).Items[7];
+			foreach (int r in members.RecordNumbers)
+			{
+				int channelNr = members["GroupChannelUI"].get_ValueLong(r);
+				int cibRecord = channels.RecordNumbers.First(c => channels["DSDBM_CIB_ZONE_ID"].get_ValueLong(c) == members["DSDBM_GROUP_CHANNEL_ZONE_ID"].get_ValueLong(r)
+				                                                && channels["DSDBM_CIB_CHANNEL_NUMBER"].get_ValueLong(c) == channelNr);
+				members["DSDBM_GROUP_CHANNEL_NR"].set_ValueLong(r, channelNr);
+				members["GroupChannelUI"].set_ValueLong(r, channels["CibChannelID"].get_ValueLong(cibRecord));
+				members["GroupChannelRecordNum"].set_ValueLong(r, cibRecord - 1);
+			}
+
             // Computed before the commit so the check uses the current zone's groups and not those
             // of the zone that follows.
             bool shouldChangeZone = !ZoneContainsGroup(groups, newValue);
@@ -261,6 +275,7 @@ namespace XpaCore.CommonTier
 					rowPastCount = CommitAndSetCurrentZone(provider, GROUP_MEM_REC, GROUP_MEMBERS_IN_ZONE, shouldChangeZone);
                     FilterGroupsForCurrentZone(provider);
                 }
+                FilterChannelsForCurrentZone(provider);
                 // Set to the first group.
                 currentZoneGroup.set_ValueLong(1, 1);
 			}
@@ -357,6 +372,7 @@ namespace XpaCore.CommonTier
 
 			((IPartitionReader)tier.CurrentProvider).Items[1107]["CurrentZoneNr"].set_ValueLong(1, 1);
             FilterGroupsForCurrentZone(tier.CurrentProvider);
+            FilterChannelsForCurrentZone(tier.CurrentProvider);
 			((IPartitionReader)tier.CurrentProvider).Items[1107]["CurrentScanGroup"].set_ValueLong(1, 1);
 			result = ImportWorksheetDataToNewRecords(tier, fileName, Resources.ScanGroupMembers, "GroupMembership", GROUP_MEM_REC, CommitAndSetCurrentZoneForGroupMembers, "MemberGroupId", true);
 			if (!result.Successful)
