@@ -18,11 +18,12 @@ namespace UI.Tests
         [InlineData("TM9000", "m91p", "usrctlNetworksApco", "DTMFAniSequence8200", "123", 123)]
         [InlineData("TP9000", "p91p", "usrctlUIPreferencesApcoPortable", "DSDBM_CHANNEL_FREED_INDIC", null, 1)]
         [InlineData("TP9000", "p91p", "usrctl16WaySelectorApco", "DSDBM_16_WAY_SELECTOR_TYPE", "Linear", 1)]
+        [InlineData("TP9000", "p91p", "usrctl16WaySelectorApco", "DSDBM_16_WAY_POINTER_1", "1", 1)]
         [InlineData("TM9400", "m94p", "usrctlChannelsApco9400", "RxBusyDetect_t9k", "1", 1)]
         [InlineData("TM9300", "m93p", "usrctlStartupDmrMobile", "DSDBM_SECURITY_PIN4", "7", 7)]
         public void AValueSetOnThePageIsKeptThroughSave(string tier, string extension, string page, string uiid, string text, int stored)
         {
-            // text is the list entry picked or typed; a check box (no text) is ticked.
+            // text is the list entry picked or typed (in a grid, in its first row); a check box (no text) is ticked.
             OpenNew(tier, extension);
             ShowPage(page);
             Set(PageField(uiid), text);
@@ -30,13 +31,18 @@ namespace UI.Tests
             Assert.Equal(stored, Convert.ToInt32(Transformer.GetValueByUIID(uiid, 1)));
             ShowPage(page);
             var field = PageField(uiid);
-            Assert.Equal(text ?? bool.TrueString, text == null ? Dialogs.All<CheckBox>(field).Single().Checked.ToString() : (Dialogs.All<ComboBox>(field).FirstOrDefault() ?? (Control)Dialogs.All<TextBox>(field).Single()).Text);
+            Assert.Equal(text ?? bool.TrueString, text == null ? Dialogs.All<CheckBox>(field).Single().Checked.ToString() : field is DataGridView ? Convert.ToString(ListCell(field).FormattedValue) : (Dialogs.All<ComboBox>(field).FirstOrDefault() ?? (Control)Dialogs.All<TextBox>(field).Single()).Text);
             Assert.Empty(Answers.Unexpected);
         }
 
         private Control PageField(string uiid)
         {
-            return Dialogs.All<Control>(Window.LoadedUsrControl).Single(c => (c.GetType().GetProperty("ID")?.GetValue(c, null) as string) == uiid);
+            return Dialogs.All<Control>(Window.LoadedUsrControl).Single(c => (c.GetType().GetProperty("ID")?.GetValue(c, null) as string) == uiid || (c as DataGridView)?.Columns.Contains(uiid) == true);
+        }
+
+        private static DataGridViewCell ListCell(Control grid)
+        {
+            return ((DataGridView)grid).Rows[0].Cells.OfType<DataGridViewComboBoxCell>().Single();
         }
 
         private void Set(Control field, string text)
@@ -56,6 +62,18 @@ namespace UI.Tests
                 var box = Dialogs.All<CheckBox>(field).Single();
                 box.Focus();
                 box.Checked = true;
+            }
+            else if (field is DataGridView)
+            {
+                // A 16-way pointer picked while the selector type is automatic asks to make it manual.
+                Answers.Then(d => Dialogs.Press(d, DialogResult.Yes));
+                var grid = (DataGridView)field;
+                grid.Focus();
+                grid.CurrentCell = ListCell(grid);
+                grid.BeginEdit(true);
+                var list = (ComboBox)grid.EditingControl;
+                list.SelectedIndex = list.FindStringExact(text);
+                grid.EndEdit();
             }
             else if (Dialogs.All<ComboBox>(field).Any())
             {
