@@ -54,6 +54,39 @@ namespace UI.Tests
             Assert.Empty(Answers.Unexpected);
         }
 
+        [Fact]
+        public void AWorkbookWithoutDependentRowsKeepsItsScanGroupsAndMembers()
+        {
+            OpenNew("TM9480", "m9480p");
+            Command(Resources.MainWindow_New);
+            ShowPage("usrctlZonesApco");
+
+            // Two zones, each with a scan group of two members; the dependent sheet has only its
+            // header, as the settings to change are optional.
+            var workbook = InFolder("Zones.xml");
+            File.WriteAllText(workbook, Workbook(
+                Sheet(Resources.Version, new[] { "Channel table version" }),
+                Sheet(Resources.Zones, new[] { "Zone label" }, new[] { "North" }, new[] { "South" }),
+                Sheet(Resources.Channels, new[] { "Zone", "Channel label" }, new[] { "North", "Depot" }, new[] { "North", "Yard" }, new[] { "South", "Harbour" }, new[] { "South", "Quay" }),
+                Sheet(Resources.ScanGroups, new[] { "Zone", "Scan group label", "Scan group number" }, new[] { "North", "All north", "5" }, new[] { "South", "All south", "6" }),
+                Sheet(Resources.ScanGroupMembers, new[] { "Group", "Group channel (GroupChannelUI_t9k)" }, new[] { "5 - All north", "3" }, new[] { "5 - All north", "2" }, new[] { "6 - All south", "3" }, new[] { "6 - All south", "2" }),
+                Sheet(Resources.ScanGroupsDependent, new[] { "Zone ID", "Scan group label", Priority1 }),
+                Sheet(Resources.NetworkDependencies, new[] { "Channel profile name" }),
+                Sheet(Resources.OtherDependencies, new[] { "Startup zone" })));
+            Answers.Then(d => Dialogs.Enter(d, workbook));
+            Field<Button>("_importButton").PerformClick();
+            Application.DoEvents();
+            Assert.Equal(new[] { "All north" }, Values("GroupLabel", 1));
+
+            SaveAndOpen("Imported.m9480p");
+            Assert.Equal(new[] { "All north@1", "All south@2" }, Values("1016.GroupLabel", 2).Zip(Values("1016.ZoneID", 2), (l, z) => l + "@" + z));
+            // Each group keeps its two members.
+            var groups = Values("1016.GroupIDTracker", 2);
+            Assert.Equal(new[] { groups[0], groups[0], groups[1], groups[1] }, Values("1018.GroupIdTracker", 4));
+            Assert.True(Answers.AllAnswered);
+            Assert.Empty(Answers.Unexpected);
+        }
+
         /// <summary>
         /// The label of the first priority channel, a group's setting that depends on its zone's channels.
         /// </summary>

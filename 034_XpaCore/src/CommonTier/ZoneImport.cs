@@ -155,7 +155,6 @@ namespace XpaCore.CommonTier
             currentZoneNr.Fields["CurrentZoneNr"].set_ValueLong(1, 1);
 
             tier.Messenger.RefreshGridByUIID("ZoneLabel");
-            tier.Messenger.UpdateNavigatorByGridId("Zones");
 
             FilterChannelsForCurrentZone(tier.CurrentProvider);
 
@@ -171,6 +170,10 @@ namespace XpaCore.CommonTier
             {
                 ((IPartitionReader)tier.CurrentProvider).Items[1018].CopyToItemByFilterLong(((IPartitionReader)tier.CurrentProvider).Items[1019], "GroupIdTracker", groupId);
             }
+
+            // Last, as the navigator's zone change writes the working groups and members back
+            // under the current zone: before the filters above they were another zone's.
+            tier.Messenger.UpdateNavigatorByGridId("Zones");
         }
 
 		/// <summary>
@@ -347,8 +350,8 @@ namespace XpaCore.CommonTier
 		{
 			((IPartitionReader)tier.CurrentProvider).Items[1107]["CurrentZoneNr"].set_ValueLong(1, 1);
 			FilterChannelsForCurrentZone(tier.CurrentProvider);
-			// Groups are not copied into the all-zones item at the final commit (false), unlike
-			// channels and members.
+			// A zone may have no scan groups (false), while each zone needs channels and each
+			// group members.
 			var result = ImportWorksheetDataToNewRecords(tier, fileName, Resources.ScanGroups, "ScanGroups", GROUP_RECS, CommitAndSetCurrentZoneForGroups, "GroupZoneID", false);
 			if (!result.Successful)
 			{
