@@ -246,8 +246,8 @@ Public Class clsScanGroups
 				Exit Sub
 		End Select
 		
-        ' An index outside item 5's records falls back to 0.
-        If lngChannelId < 0 Or lngChannelId > Provider.Items.Item(5).RecordCount - 1 Then
+        ' An index outside item 7's records (every zone's channels) falls back to 0.
+        If lngChannelId < 0 Or lngChannelId > Provider.Items.Item(7).RecordCount - 1 Then
 			lngChannelId = 0
 		End If
         ' The index is stored zero-based, so +1 gives the item 7 record.

@@ -54,6 +54,10 @@ namespace UI.Tests
             // group's members.
             Assert.Equal(new[] { "1:3", "1:2", "2:3", "2:2" }, Values("1018.DSDBM_GROUP_CHANNEL_ZONE_ID", 4).Zip(Values("1018.DSDBM_GROUP_CHANNEL_NR", 4), (z, c) => z + ":" + c));
             Assert.Equal(new[] { "3", "2" }, Values("DSDBM_GROUP_CHANNEL_NR", 2));
+            // The Scan Groups page on the second zone shows that zone's group's members.
+            ShowPage("usrctlScanGroupsTriMode");
+            Dialogs.All<Button>(Field<Control>("fldPageNavigator2")).Single(b => b.Name == "cmdForward").PerformClick();
+            Assert.Equal(new[] { "2:3", "2:2" }, Values("DSDBM_GROUP_CHANNEL_ZONE_ID", 2).Zip(Values("DSDBM_GROUP_CHANNEL_NR", 2), (z, c) => z + ":" + c));
             Assert.True(Answers.AllAnswered);
             Assert.Empty(Answers.Unexpected);
         }
