@@ -21,15 +21,16 @@ namespace UI.Tests
         [InlineData("TP9000", "p91p", "usrctl16WaySelectorApco", "DSDBM_16_WAY_POINTER_1", "1", 1)]
         [InlineData("TM9400", "m94p", "usrctlChannelsApco9400", "RxBusyDetect_t9k", "1", 1)]
         [InlineData("TM9300", "m93p", "usrctlStartupDmrMobile", "DSDBM_SECURITY_PIN4", "7", 7)]
-        [InlineData("TM9000", "m91p", "usrctlLocationReportFormats", "DSDBM_GPS_NMEA_PAYLOAD_GGA_DATA", null, 1, "GPSSDMCompatibility", "GPSEnabled")]
+        [InlineData("TM9000", "m91p", "usrctlLocationReportFormats", "DSDBM_GPS_NMEA_PAYLOAD_GGA_DATA", null, 1, "usrctlLocationReportTriggers", "GPSEnabled")]
         public void AValueSetOnThePageIsKeptThroughSave(string tier, string extension, string page, string uiid, string text, int stored, params string[] enabledBy)
         {
             // text is the list entry picked or typed (in a grid, in its first row); a check box (no text) is
-            // ticked. enabledBy are the settings the field needs first, each set to 1 as -SETTAG sets it.
+            // ticked. enabledBy are the check boxes the field needs first, each a page and its box, ticked there.
             OpenNew(tier, extension);
-            foreach (var setting in enabledBy)
+            for (var i = 0; i < enabledBy.Length; i += 2)
             {
-                Assert.True(Transformer.SetValueByUIID(setting, "1", 1, false));
+                ShowPage(enabledBy[i]);
+                Set(PageField(enabledBy[i + 1]), null);
             }
             ShowPage(page);
             Set(PageField(uiid), text);
