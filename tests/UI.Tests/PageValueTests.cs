@@ -18,18 +18,24 @@ namespace UI.Tests
         [InlineData("TM9000", "m91p", "usrctlNetworksApco", "DTMFAniSequence8200", "123", 123)]
         [InlineData("TP9000", "p91p", "usrctlUIPreferencesApcoPortable", "DSDBM_CHANNEL_FREED_INDIC", null, 1)]
         [InlineData("TP9000", "p91p", "usrctl16WaySelectorApco", "DSDBM_16_WAY_SELECTOR_TYPE", "Linear", 1)]
-        [InlineData("TP9000", "p91p", "usrctl16WaySelectorApco", "DSDBM_16_WAY_POINTER_1", "1", 1)]
+        [InlineData("TP9000", "p91p", "usrctl16WaySelectorApco", "DSDBM_16_WAY_POINTER_1", "2", 2, "usrctlChannelsApco", null)]
         [InlineData("TM9400", "m94p", "usrctlChannelsApco9400", "RxBusyDetect_t9k", "1", 1)]
         [InlineData("TM9300", "m93p", "usrctlStartupDmrMobile", "DSDBM_SECURITY_PIN4", "7", 7)]
         [InlineData("TM9000", "m91p", "usrctlLocationReportFormats", "DSDBM_GPS_NMEA_PAYLOAD_GGA_DATA", null, 1, "usrctlLocationReportTriggers", "GPSEnabled")]
         public void AValueSetOnThePageIsKeptThroughSave(string tier, string extension, string page, string uiid, string text, int stored, params string[] enabledBy)
         {
             // text is the list entry picked or typed (in a grid, in its first row); a check box (no text) is
-            // ticked. enabledBy are the check boxes the field needs first, each a page and its box, ticked there.
+            // ticked. enabledBy are what the field needs first, each a page and its box, ticked there, or a page
+            // where a record is added (no box).
             OpenNew(tier, extension);
             for (var i = 0; i < enabledBy.Length; i += 2)
             {
                 ShowPage(enabledBy[i]);
+                if (enabledBy[i + 1] == null)
+                {
+                    Command(Resources.MainWindow_Add);
+                    continue;
+                }
                 Set(PageField(enabledBy[i + 1]), null);
             }
             ShowPage(page);
