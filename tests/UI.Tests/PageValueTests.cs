@@ -3,6 +3,7 @@ using System.Linq;
 using System.Windows.Forms;
 using GartenoUpgradeApplicationFacade.Tests;
 using Xunit;
+using Resources = TerminalSupportSoftwareResources.Properties.Resources;
 
 namespace UI.Tests
 {
