@@ -828,6 +828,9 @@ Module modPostAddProcessing
 
         'RQM-568 Dont try a set the rx stuff if we are calling this from the CheckInsertedRecord
         If insertChannelRecord = -1 Then
+            ' An added record holds no number yet: the first record's default (a new file's channel 1)
+            ' would keep that number from it in the tracker.
+            provider.Field("5.DSDBM_CHANNEL_CHANNEL_NUMBER").ResetToDefault(intUnusedChannelNewFFToUpdate)
             provider.Field("5.ChannelNetworkIdUI").ValueLong(
                     intUnusedChannelNewFFToUpdate) = provider.Field("21.NetworkIDTracker").ValueLong(1)
             provider.Field("5.ChannelTxFreqUI").ValueString(

@@ -193,12 +193,19 @@ namespace UI.Tests
         public void ANewZonesChannelsAreNumberedFromOne()
         {
             OpenNew("TM9480", "m9480p");
+            ShowPage("usrctlChannelsTriMode");
+            AddChannels("A", "B");
             ShowPage("usrctlZonesApco");
             Command(Resources.MainWindow_Add);
+            // A save builds the pool again from the fields that name it.
+            Answers.Then(d => Dialogs.Press(d, DialogResult.Yes));
+            Command(Resources.Save);
             ShowPage("usrctlChannelsTriMode");
             Dialogs.All<Button>(Field<Control>("fldPageNavigator1")).Single(b => b.Name == "cmdAdd").PerformClick();
-            // The zone's in-zone scan group takes 2, the next number of the pool channels and groups share.
+            // The zone's in-zone scan group takes 2, the next number of the pool the zone's channels and
+            // groups share; the first zone's channels (1 to 3) are not in it.
             Assert.Equal(new object[] { 1, 3 }, Labels("DSDBM_CHANNEL_CHANNEL_NUMBER"));
+            Assert.True(Answers.AllAnswered);
             Assert.Empty(Answers.Unexpected);
         }
 

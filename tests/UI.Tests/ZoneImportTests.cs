@@ -29,8 +29,8 @@ namespace UI.Tests
                 Sheet(Resources.Zones, new[] { "Zone label" }, new[] { "North" }, new[] { "South" }),
                 Sheet(Resources.Channels, new[] { "Zone", "Channel label" }, new[] { "North", "Depot" }, new[] { "North", "Yard" }, new[] { "South", "Harbour" }, new[] { "South", "Quay" }),
                 Sheet(Resources.ScanGroups, new[] { "Zone", "Scan group label", "Scan group number" }, new[] { "North", "All north", "5" }, new[] { "South", "All south", "5" }),
-                Sheet(Resources.ScanGroupMembers, new[] { "Group", "Group channel (GroupChannelUI_t9k)" }, new[] { "5 - All north", "3" }, new[] { "5 - All north", "2" }, new[] { "5 - All south", "3" }, new[] { "5 - All south", "2" }),
-                Sheet(Resources.ScanGroupsDependent, new[] { "Zone ID", "Scan group label", Priority1 }, new[] { "North", "5 - All north", "3" }, new[] { "South", "5 - All south", "3" }),
+                Sheet(Resources.ScanGroupMembers, new[] { "Group", "Group channel (GroupChannelUI_t9k)" }, new[] { "5 - All north", "1" }, new[] { "5 - All north", "2" }, new[] { "5 - All south", "1" }, new[] { "5 - All south", "2" }),
+                Sheet(Resources.ScanGroupsDependent, new[] { "Zone ID", "Scan group label", Priority1 }, new[] { "North", "5 - All north", "2" }, new[] { "South", "5 - All south", "2" }),
                 Sheet(Resources.NetworkDependencies, new[] { "Channel profile name" }),
                 Sheet(Resources.OtherDependencies, new[] { "Startup zone" })));
             Answers.Then(d => Dialogs.Enter(d, workbook));
@@ -47,17 +47,19 @@ namespace UI.Tests
             // asked nothing about in-zone members) and with its dependent setting.
             SaveAndOpen("Imported.m9480p");
             Assert.Equal(new[] { "Depot", "Yard", "Harbour", "Quay" }, Values("1123.ChannelLabel", 4));
+            // Each zone's channels are numbered from 1, as the members name them.
+            Assert.Equal(new[] { "1", "2", "1", "2" }, Values("1123.DSDBM_CHANNEL_CHANNEL_NUMBER", 4));
             Assert.Equal(new[] { "All north@1", "All south@2" }, Values("1016.GroupLabel", 2).Zip(Values("1016.ZoneID", 2), (l, z) => l + "@" + z));
             Assert.Equal(new[] { "0", "0" }, Values("1016.ScanType", 2));
-            Assert.Equal(new[] { "3", "3" }, Values("1016.Priority1ChannelUI", 2));
+            Assert.Equal(new[] { "2", "2" }, Values("1016.Priority1ChannelUI", 2));
             // Each member is the channel its row names in its group's zone, as the page shows the first
             // group's members.
-            Assert.Equal(new[] { "1:3", "1:2", "2:3", "2:2" }, Values("1018.DSDBM_GROUP_CHANNEL_ZONE_ID", 4).Zip(Values("1018.DSDBM_GROUP_CHANNEL_NR", 4), (z, c) => z + ":" + c));
-            Assert.Equal(new[] { "3", "2" }, Values("DSDBM_GROUP_CHANNEL_NR", 2));
+            Assert.Equal(new[] { "1:1", "1:2", "2:1", "2:2" }, Values("1018.DSDBM_GROUP_CHANNEL_ZONE_ID", 4).Zip(Values("1018.DSDBM_GROUP_CHANNEL_NR", 4), (z, c) => z + ":" + c));
+            Assert.Equal(new[] { "1", "2" }, Values("DSDBM_GROUP_CHANNEL_NR", 2));
             // The Scan Groups page on the second zone shows that zone's group's members.
             ShowPage("usrctlScanGroupsTriMode");
             Dialogs.All<Button>(Field<Control>("fldPageNavigator2")).Single(b => b.Name == "cmdForward").PerformClick();
-            Assert.Equal(new[] { "2:3", "2:2" }, Values("DSDBM_GROUP_CHANNEL_ZONE_ID", 2).Zip(Values("DSDBM_GROUP_CHANNEL_NR", 2), (z, c) => z + ":" + c));
+            Assert.Equal(new[] { "2:1", "2:2" }, Values("DSDBM_GROUP_CHANNEL_ZONE_ID", 2).Zip(Values("DSDBM_GROUP_CHANNEL_NR", 2), (z, c) => z + ":" + c));
             Assert.True(Answers.AllAnswered);
             Assert.Empty(Answers.Unexpected);
         }
@@ -77,7 +79,7 @@ namespace UI.Tests
                 Sheet(Resources.Zones, new[] { "Zone label" }, new[] { "North" }, new[] { "South" }),
                 Sheet(Resources.Channels, new[] { "Zone", "Channel label" }, new[] { "North", "Depot" }, new[] { "North", "Yard" }, new[] { "South", "Harbour" }, new[] { "South", "Quay" }),
                 Sheet(Resources.ScanGroups, new[] { "Zone", "Scan group label", "Scan group number" }, new[] { "North", "All north", "5" }, new[] { "South", "All south", "6" }),
-                Sheet(Resources.ScanGroupMembers, new[] { "Group", "Group channel (GroupChannelUI_t9k)" }, new[] { "5 - All north", "3" }, new[] { "5 - All north", "2" }, new[] { "6 - All south", "3" }, new[] { "6 - All south", "2" }),
+                Sheet(Resources.ScanGroupMembers, new[] { "Group", "Group channel (GroupChannelUI_t9k)" }, new[] { "5 - All north", "1" }, new[] { "5 - All north", "2" }, new[] { "6 - All south", "1" }, new[] { "6 - All south", "2" }),
                 Sheet(Resources.ScanGroupsDependent, new[] { "Zone ID", "Scan group label", Priority1 }),
                 Sheet(Resources.NetworkDependencies, new[] { "Channel profile name" }),
                 Sheet(Resources.OtherDependencies, new[] { "Startup zone" })));
