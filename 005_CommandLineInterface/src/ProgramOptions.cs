@@ -117,7 +117,7 @@ namespace CommandLineInterface
                                     // Only the parent directory must exist; the file itself is
                                     // created later by the task. A bare file name yields an empty
                                     // directory name.
-                                    if (!Directory.Exists(Path.GetDirectoryName(filename)))
+                                    if (!String.IsNullOrEmpty(Path.GetDirectoryName(filename)) && !Directory.Exists(Path.GetDirectoryName(filename)))
                                     {
                                         RaiseError("S - Save", "The target directory for saving does not exist.");
                                     }
@@ -205,6 +205,7 @@ namespace CommandLineInterface
                                 if ((i < (args.Length - 3)) && (int.TryParse(args[i + 3], out recordNumber)))
                                 {
                                     tasks.Add(new SetTagTask(new KeyValuePair<string, string>(args[i + 1], args[i + 2]), recordNumber));
+                                    i += 3;
                                 }
                                 else RaiseError("SETTAG - Set new value for a given UIID", "Not enough arguments or record number cannot be converted to an integer.");
 
