@@ -192,8 +192,8 @@ namespace CommandLineInterface
 
         /// <summary>
         /// Wraps an existing transformer with no event wiring and no tier selection.
-        /// _transformerEvents stays null, so Dispose on an instance built this way throws when it
-        /// reaches the unsubscription.
+        /// _transformerEvents stays null, so Dispose on an instance built this way skips the
+        /// unsubscription.
         /// </summary>
         internal TransformerFacade(Itransformer transformer)
         {
@@ -243,11 +243,10 @@ namespace CommandLineInterface
             // some messages we want to print to the window and then to the log
             DoStatusUpdate(prompt, true);
 
-            // Answers every dialog without user input. HasFlag tests bits, and OkOnly is zero, so
-            // the OkOnly test always passes and catches every style not matched by the yes/no
-            // branch. The AbortRetryIgnore and RetryCancel branches are reached only when the
-            // yes/no flags are clear.
-            if(buttons.HasFlag(MsgBoxStyle.YesNo) || buttons.HasFlag(MsgBoxStyle.YesNoCancel))
+            // Answers every dialog without user input. Only the button bits of the style are
+            // compared, so icon and default-button flags do not change which branch is taken.
+            MsgBoxStyle buttonStyle = buttons & (MsgBoxStyle.OkCancel | MsgBoxStyle.AbortRetryIgnore | MsgBoxStyle.YesNo);
+            if(buttonStyle == MsgBoxStyle.YesNo || buttonStyle == MsgBoxStyle.YesNoCancel)
             {
                 // handle special cases
                 
@@ -276,15 +275,15 @@ namespace CommandLineInterface
                     answer = MsgBoxResult.Yes;
                 }
             }
-            else if(buttons.HasFlag(MsgBoxStyle.OkOnly) || buttons.HasFlag(MsgBoxStyle.OkCancel))
+            else if(buttonStyle == MsgBoxStyle.OkOnly || buttonStyle == MsgBoxStyle.OkCancel)
             {
                 answer = MsgBoxResult.Ok;
             }
-            else if(buttons.HasFlag(MsgBoxStyle.AbortRetryIgnore))
+            else if(buttonStyle == MsgBoxStyle.AbortRetryIgnore)
             {
                 answer = MsgBoxResult.Abort;
             }
-            else if(buttons.HasFlag(MsgBoxStyle.RetryCancel))
+            else if(buttonStyle == MsgBoxStyle.RetryCancel)
             {
                 answer = MsgBoxResult.Cancel;
             }
@@ -590,8 +589,8 @@ namespace CommandLineInterface
             bool isPasswordProtected = false;
 
             // The header is read first to get the product code and database version that
-            // RequestReadFile needs, and to find out whether a password is required. The result of
-            // RequestReadFile is not checked, so "Finished loading file" is reported either way.
+            // RequestReadFile needs, and to find out whether a password is required. A failed
+            // RequestReadFile throws, so "Finished loading file" is reported only on success.
             if (_transformer.GetFileHeader(fileName, ref dummyProductCode, ref productCode, 
                                            ref databaseVersion, ref calibrationVersion,
                                            ref schemaName, ref dummyBaseSchemaName,
@@ -603,7 +602,10 @@ namespace CommandLineInterface
 				}
 				else
 				{
-					_transformer.RequestReadFile(fileName, productCode, databaseVersion, password);
+					if (!_transformer.RequestReadFile(fileName, productCode, databaseVersion, password))
+					{
+						throw new IOException(String.Format("Could not load file '{0}'.", fileName));
+					}
 				}
             }
             else
@@ -1235,15 +1237,18 @@ namespace CommandLineInterface
                 {
                     // Removing a new delegate still works, because delegate equality compares the
                     // target and the method.
-                    _transformerEvents.GeneralDialog -= new EventHandler<UserNotificationEventArgs>(TransformerEvents_HandleDialogBox);
-                    _transformerEvents.NotifyUser -= new EventHandler<UserNotificationEventArgs>(TransformerEvents_HandleDialogBox);
-                    _transformerEvents.RequestInput -= new EventHandler<InputRequiredEventArgs>(TransformerEvents_RequestInput);
-                    _transformerEvents.ProgressBarStart -= new EventHandler<ProgressEventArgs>(TransformerEvents_ProgressBarStart);
-                    _transformerEvents.ProgressPing -= new EventHandler<ProgressEventArgs>(TransformerEvents_ProgressPing);
-                    _transformerEvents.ProgressBarEnd -= new EventHandler<Garteno.Utilities.EventArgs<bool>>(TransformerEvents_ProgressBarEnd);
-                    _transformerEvents.ChangeToTier -= new EventHandler<ChangeTierEventArgs>(TransformerEvents_ChangeToTier);
-                    _transformerEvents.GetSelectedDevices -= new EventHandler<GetSelectedDevicesEventArgs>(TransformerEvents_GetSelectedDevices);
-                    _transformerEvents.TodoList -= new EventHandler<TodoEventArgs>(TransformerEvents_TodoList);
+                    if (_transformerEvents != null)
+                    {
+                        _transformerEvents.GeneralDialog -= new EventHandler<UserNotificationEventArgs>(TransformerEvents_HandleDialogBox);
+                        _transformerEvents.NotifyUser -= new EventHandler<UserNotificationEventArgs>(TransformerEvents_HandleDialogBox);
+                        _transformerEvents.RequestInput -= new EventHandler<InputRequiredEventArgs>(TransformerEvents_RequestInput);
+                        _transformerEvents.ProgressBarStart -= new EventHandler<ProgressEventArgs>(TransformerEvents_ProgressBarStart);
+                        _transformerEvents.ProgressPing -= new EventHandler<ProgressEventArgs>(TransformerEvents_ProgressPing);
+                        _transformerEvents.ProgressBarEnd -= new EventHandler<Garteno.Utilities.EventArgs<bool>>(TransformerEvents_ProgressBarEnd);
+                        _transformerEvents.ChangeToTier -= new EventHandler<ChangeTierEventArgs>(TransformerEvents_ChangeToTier);
+                        _transformerEvents.GetSelectedDevices -= new EventHandler<GetSelectedDevicesEventArgs>(TransformerEvents_GetSelectedDevices);
+                        _transformerEvents.TodoList -= new EventHandler<TodoEventArgs>(TransformerEvents_TodoList);
+                    }
 
                     ((IDisposable)_transformer).Dispose();
                     _transformer = null;
