@@ -147,10 +147,9 @@ namespace DataProvider
     {
         command_beginTransaction =  0X80,
         /// <summary>
-        /// Shares 0x80 with command_beginTransaction, so the two names compare equal and a switch
-        /// cannot tell them apart.
+        /// Closes the transaction opened by command_beginTransaction.
         /// </summary>
-        command_endTransaction =    0X80,
+        command_endTransaction =    0X81,
         command_abortTransaction =  0X82,
         command_initialisePartition = 0x83,
         command_listItems =         0X84,
