@@ -631,8 +631,10 @@ namespace DataProvider
             mobjWorker.BaudRate = 19200;
             if (modProjectGlobals.Phoenix_State == ePhoenix_Radio_State.Phoenix_Radio_Connected)
             {
-                // Retries with no limit until the queue accepts the command. Each command is sent
-                // with a carriage return appended.
+                // A queue closed by EndSlider refuses commands until a later timer tick removes
+                // it, so adding is retried for up to two seconds; then the error is reported. Each
+                // command is sent with a carriage return appended.
+                int attempts = 0;
                 while (true)
                 {
                     try
@@ -641,7 +643,17 @@ namespace DataProvider
                         mobjWorker.AddQueueCmd(queueName, command + '\r', '-');
                         break;
                     }
-                    catch { }
+                    catch (Exception ex)
+                    {
+                        if (++attempts < 20)
+                        {
+                            Thread.Sleep(100);
+                            continue;
+                        }
+                        _workerError = true;
+                        RaiseErrorMessage(ex.Message, MsgBoxStyle.Exclamation);
+                        break;
+                    }
                 }
             }
             // The Worker is enabled even when the radio is not connected and nothing was queued.
