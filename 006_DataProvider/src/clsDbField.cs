@@ -238,9 +238,9 @@ public class clsDbField : IdbField
         switch (this.mVType)
         {
             case VType.vtLong:
-                if (IsNumeric(strFind))
+                if (IsNumeric(strFind) && Convert.ToDouble(strFind) % 1 == 0 && modProjectGlobals.DoesDoubleFitInLong(Convert.ToDouble(strFind)))
                 {
-                    return this.mvlTemp.CountMatches(Convert.ToInt32(strFind));
+                    return this.mvlTemp.CountMatches(Convert.ToInt32(Convert.ToDouble(strFind)));
                 }
                 else
                 {
@@ -660,9 +660,9 @@ public class clsDbField : IdbField
         switch (this.mVType)
         {
             case VType.vtLong:
-                if (IsNumeric(strFind))
+                if (IsNumeric(strFind) && Convert.ToDouble(strFind) % 1 == 0 && modProjectGlobals.DoesDoubleFitInLong(Convert.ToDouble(strFind)))
                 {
-                    return this.mvlTemp.FindMatches(Convert.ToInt32(strFind), out lngRecs);
+                    return this.mvlTemp.FindMatches(Convert.ToInt32(Convert.ToDouble(strFind)), out lngRecs);
                 }
                 else
                 {
@@ -696,9 +696,9 @@ public class clsDbField : IdbField
         switch (this.mVType)
         {
             case VType.vtLong:
-                if (IsNumeric(strFind))
+                if (IsNumeric(strFind) && Convert.ToDouble(strFind) % 1 == 0 && modProjectGlobals.DoesDoubleFitInLong(Convert.ToDouble(strFind)))
                 {
-                    return this.mvlTemp.Find(Convert.ToInt32(strFind), sdDirection);
+                    return this.mvlTemp.Find(Convert.ToInt32(Convert.ToDouble(strFind)), sdDirection);
                 }
                 else
                 {
@@ -1735,8 +1735,8 @@ public class clsDbField : IdbField
     
     /// <summary>
     /// The copy shares, not duplicates, the ID tracker lists, so both fields update one pair.
-    /// DataType is set first because setting it creates the vectors that the CopyTo calls below
-    /// write into.
+    /// DataType is set after Min, Max and the default, which decide the vector type, and before the
+    /// CopyTo calls, because setting it creates the vectors that the CopyTo calls below write into.
     /// </summary>
     internal IdbField Clone()
     {
@@ -1751,7 +1751,6 @@ public class clsDbField : IdbField
             fld.mUsedIDTrackerIDs = this.mUsedIDTrackerIDs;
         }
         newVersion = fld;
-        newVersion.DataType = this.mlngDatatype;
         fld.mlngLength = this.mlngLength;
         fld.mvntDefaultValue = this.mvntDefaultValue;
         fld.mlngMappingId = this.mlngMappingId;
@@ -1765,6 +1764,7 @@ public class clsDbField : IdbField
         newVersion.ItemID = this.mlngItemId;
         newVersion.Max = this.mdblMax;
         newVersion.Min = this.mdblMin;
+        newVersion.DataType = this.mlngDatatype;
         newVersion.RecordDefaults = this.mstrRecordDefaults;
         newVersion.Step = this.mdblStep;
         newVersion.UIID = this.mstrUIID;
@@ -1896,7 +1896,7 @@ public class clsDbField : IdbField
     /// Record numbers run from 1 to RecordCount. An untyped field reports -1, which gives an empty
     /// range.
     /// </summary>
-    public IEnumerable<int> RecordNumbers => Enumerable.Range(1, this.RecordCount);
+    public IEnumerable<int> RecordNumbers => Enumerable.Range(1, Math.Max(0, this.RecordCount));
 
     /// <summary>
     /// Returns the first value in Min..Max, or in validValues when that is given and not empty,

@@ -1362,7 +1362,6 @@ Err_ValueNumList:
 
             ' Accessing Friend Variables Directly
             Dim defaultField As IdbField = objRet
-            defaultField.DataType = Me.mlngDatatype
             .mlngLength = Me.mlngLength
             .mvntDefaultValue = Me.mvntDefaultValue
             .mlngMappingId = Me.mlngMappingId
@@ -1377,6 +1376,7 @@ Err_ValueNumList:
             defaultField.ItemID = Me.mlngItemId
             defaultField.Max = Me.mdblMax
             defaultField.Min = Me.mdblMin
+            defaultField.DataType = Me.mlngDatatype
             defaultField.RecordDefaults = Me.mstrRecordDefaults
             defaultField.Step = Me.mdblStep
             defaultField.UIID = Me.mstrUIID
@@ -1468,7 +1468,7 @@ Err_ValueNumList:
     Public ReadOnly Property RecordNumbers() As IEnumerable(Of Integer) Implements IdbField.RecordNumbers
         Get
             ' Gives the record numbers 1 to RecordCount, matching the 1-based vectors.
-            Return Enumerable.Range(1, RecordCount)
+            Return Enumerable.Range(1, Math.Max(0, RecordCount))
         End Get
     End Property
 
