@@ -355,7 +355,7 @@ namespace DataProvider
 				// The destination shares the same manager instance, not a copy.
 				castDestination._annunciationManager = _annunciationManager;
 			}
-			else
+			else if (castDestination != null)
 			{
 				castDestination.InitialiseAnnunciationManager(string.Empty);
 			}
@@ -968,7 +968,7 @@ namespace DataProvider
 
 			// Clips are appended only after every partition saved. The check uses the current
 			// partition's items.
-			if (functionReturnValue && Items.Exists(VoiceAnnunciationItemNr))
+			if (functionReturnValue && _annunciationManager != null && Items.Exists(VoiceAnnunciationItemNr))
 			{
 				_annunciationManager.AppendAnnunciationsToFile(filename);
 
