@@ -174,6 +174,7 @@ namespace DataProvider
         public void RemoveAll()
         {
             _itemsById.Clear();
+            _fieldIdsByUiid.Clear();
         }
 	}
 }
