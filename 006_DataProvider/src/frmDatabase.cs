@@ -110,9 +110,9 @@ namespace DataProvider
 		{
 			List<ComboBoxItem> newPartitions = new List<ComboBoxItem>();
 			cboPartition.DataSource = null;
-			// This indexes the device list before the count check below, so an empty device list
-			// throws here.
-			int deviceType = ((ComboBoxItem) cboDevice.Items[cboDevice.SelectedIndex]).Value;
+			// The device list is read only when it has entries, so an empty device list leaves
+			// the partition list empty.
+			int deviceType = cboDevice.Items.Count > 0 ? ((ComboBoxItem) cboDevice.Items[cboDevice.SelectedIndex]).Value : 0;
 			if (cboDevice.Items.Count > 0 && _provider.colPartitions != null)
 			{
 				foreach (Types.IdbPartition p in _provider.colPartitions)
@@ -174,13 +174,13 @@ namespace DataProvider
 			table.Columns.Add(Resources.DatabaseForm_Bits);
 			table.Columns.Add(Resources.DatabaseForm_MinElems);
 			table.Columns.Add(Resources.DatabaseForm_MaxElems);
-			// itemIndex is computed but not used: the lookup below reads cboItem.SelectedItem
-			// directly.
+			// With no selection yet, the first entry of the item combo is used for the lookup
+			// below.
 			var itemIndex = cboItem.SelectedIndex;
 			if (itemIndex == -1)
 				itemIndex = 0;
 
-			Types.IdbItem i = _provider.colPartitions[deviceType, partitionNumber].Items[((ComboBoxItem) cboItem.SelectedItem).Value];
+			Types.IdbItem i = _provider.colPartitions[deviceType, partitionNumber].Items[((ComboBoxItem) cboItem.Items[itemIndex]).Value];
 
 			if (i != null && i.Fields != null)
 			{
@@ -281,6 +281,12 @@ namespace DataProvider
 			var deviceTypeIndex = cboDevice.SelectedIndex;
 			if (deviceTypeIndex == -1)
 				deviceTypeIndex = 0;
+			if (cboPartition.Items.Count == 0 || cboItem.Items.Count == 0)
+			{
+				dgvItemDef.DataSource = null;
+				dgvItemData.DataSource = null;
+				return;
+			}
 			var partitionIndex = cboPartition.SelectedIndex;
 			if (partitionIndex == -1)
 				partitionIndex = 0;
@@ -434,9 +440,16 @@ namespace DataProvider
 						switch (f.VectorType)
 						{
 							case VType.vtNum:
-								// Int32.Parse and Double.Parse throw on empty or non-numeric text,
-								// and this handler does not catch them.
-								f.set_ValueLong(currentCell.RowIndex + 1, Int32.Parse(itemValue));
+								// Empty or non-numeric text is rejected: the cell is reset to the
+								// field's default and nothing is stored.
+								int newLong;
+								if (!Int32.TryParse(itemValue, out newLong))
+								{
+									MessageBox.Show(string.Format(Resources.DatabaseForm_NonNumericValue, f.ItemID), Text, MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
+									currentCell.Value = f.DefaultValueString;
+									return;
+								}
+								f.set_ValueLong(currentCell.RowIndex + 1, newLong);
 								break;
 							case VType.vtStr:
 								f.set_ValueString(currentCell.RowIndex + 1, itemValue);
@@ -483,7 +496,14 @@ namespace DataProvider
 								f.set_ValueDblList(currentCell.RowIndex + 1, valueList2);
 								break;
 							case VType.vtDbl:
-								f.set_ValueDouble(currentCell.RowIndex + 1, Double.Parse(itemValue));
+								double newDouble;
+								if (!Double.TryParse(itemValue, out newDouble))
+								{
+									MessageBox.Show(string.Format(Resources.DatabaseForm_NonNumericValue, f.ItemID), Text, MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
+									currentCell.Value = f.DefaultValueString;
+									return;
+								}
+								f.set_ValueDouble(currentCell.RowIndex + 1, newDouble);
 								break;
 							default:
 								MessageBox.Show(string.Format(Resources.DatabaseForm_DataTypeNotRecognised, f.DataType, f.ItemID, f.FieldName));

@@ -239,13 +239,15 @@ namespace UI.Tests
         }
 
         [Fact]
-        public void ANumberTheDatabaseWindowRefusesReachesTheErrorHandlerAndCancelShowsTheDataAgain()
+        public void ANumberTheDatabaseWindowRefusesIsToldInAMessageAndCancelShowsTheDataAgain()
         {
             Open(InFolder("TM8100.m8p"));
             ShowPage("usrctlChannels");
             var channels = Dialogs.All<DataGridView>(Field<Control>("fldChannels9000")).Single();
+            Form databaseWindow = null;
             Answers.Then(database =>
             {
+                databaseWindow = database;
                 var items = Find<ComboBox>(database, "cboItem");
                 items.SelectedIndex = Enumerable.Range(0, items.Items.Count).Single(i => items.Items[i].ToString().EndsWith(": DSDBM_CHANNELS"));
                 var grid = Find<DataGridView>(database, "dgvItemData");
@@ -259,21 +261,15 @@ namespace UI.Tests
                 grid.BeginEdit(true);
                 grid.EditingControl.Text = "abc";
                 PressEnter(grid.EditingControl);
-                var timer = new Timer { Interval = 100 };
-                timer.Tick += (s, e) =>
-                {
-                    if (Errors.Count > 0)
-                    {
-                        timer.Dispose();
-                        Find<Button>(database, "cmdCancel").PerformClick();
-                    }
-                };
-                timer.Start();
+            });
+            Answers.Then(box =>
+            {
+                box.DialogResult = DialogResult.OK;
+                Later(databaseWindow, () => Find<Button>(databaseWindow, "cmdCancel").PerformClick());
             });
             Command(Resources.MainWindow_Database);
 
-            Assert.IsType<FormatException>(Errors.Single());
-            Errors.Clear();
+            Assert.Empty(Errors);
             Assert.True(Window.Enabled);
             ShowPage("usrctlChannels");
             Assert.Equal("Channel 1", Convert.ToString(Dialogs.All<DataGridView>(Field<Control>("fldChannels9000")).Single()[0, 0].Value));
