@@ -54,6 +54,7 @@ namespace Garteno.Protocols.UpgradeApplication.Commander.Commands
         protected virtual bool Authorise( DataBearingPacket packet )
         {
             ReportProgress( 0 );
+            this.IsQnumberAuthorised = false;
 
             IAsyncResult result = BeginTrySendCommand( packet, PacketTimer.NormalResponse );
 
