@@ -228,8 +228,8 @@ namespace Garteno.Protocols.UpgradeApplication.Commander.Commands
 				lock (FlashBlocksLock)
 				{
 					// A failure refers to the block most recently counted, so it is marked failed
-					// without advancing the count.
-					if (FlashBlockCount <= FlashBlocks.Count)
+					// without advancing the count; a failure before any busy reply has no block.
+					if (FlashBlockCount > 0 && FlashBlockCount <= FlashBlocks.Count)
 					{
 						// The failed block isn't counted until
 						// a success occurs.
