@@ -219,15 +219,16 @@ namespace Garteno.Protocols.UpgradeApplication.Commander.Commands
 		{
 			var packetProccessed = true;
 
-			// Cleared on every reply, so any reply received during a write counts against the
-			// write having completed.
-			IsDataWritten = false;
+			// Cleared only on error or unhandled replies, so a busy reply during a write does not
+			// count against the write having completed.
 			if(replyPacket.PacketId.Equals(ResponseType.NullWriteAddress))
 			{
+				IsDataWritten = false;
 				NullWriteAddressEvent.Fire(this, EventArgs.Empty);
 			}
 			else if(replyPacket.PacketId.Equals(ResponseType.FlashBlockLocked))
 			{
+				IsDataWritten = false;
 				FlashLockedEvent.Fire(this, EventArgs.Empty);
 			}
 			else if (replyPacket.PacketId.Equals(ResponseType.RadioBusy))
@@ -239,6 +240,7 @@ namespace Garteno.Protocols.UpgradeApplication.Commander.Commands
 			}
 			else
 			{
+				IsDataWritten = false;
 				packetProccessed = false;
 			}
 			return packetProccessed;
