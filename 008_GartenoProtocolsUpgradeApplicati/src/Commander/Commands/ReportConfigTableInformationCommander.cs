@@ -57,6 +57,7 @@ namespace Garteno.Protocols.UpgradeApplication.Commander.Commands
 			// Set before sending, because the reply handler reads it while the send is in
 			// progress.
 			_memoryDeviceId = memoryDeviceId;
+			_reportSucceeded = false;
 
 			var success = EndTrySendCommand(BeginTrySendCommand(new ReportConfigTableInformation(), PacketTimer.NormalResponse));
 
@@ -92,7 +93,7 @@ namespace Garteno.Protocols.UpgradeApplication.Commander.Commands
 			
 			if (replyPacket is MemoryDeviceUnknown)
 			{
-				// Accepted so the transaction ends, but _reportSucceeded stays as it was.
+				// Accepted so the transaction ends, but _reportSucceeded stays false.
 				return true;
 			}
 			
