@@ -69,6 +69,11 @@ namespace Garteno.Protocols.UpgradeApplication.Commander.Commands
         {
             ReportProgress(0);
 
+            lock (UniqueIdLock)
+            {
+                UniqueId = new List<byte>();
+            }
+
             // The command is started asynchronously so progress can be reported while it waits for
             // replies.
             var result = BeginTrySendCommand(new ReportUniqueId(), PacketTimer.NormalResponse);
