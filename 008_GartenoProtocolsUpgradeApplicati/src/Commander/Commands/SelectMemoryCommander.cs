@@ -68,6 +68,8 @@ namespace Garteno.Protocols.UpgradeApplication.Commander.Commands
         {
             ReportProgress(0);
 
+            _selectSucceeded = true;
+
             // device must not be null, because its NetworkId and Id are read straight away.
             var result = BeginTrySendCommand(new SelectMemory(device.NetworkId, device.Id), PacketTimer.NormalResponse);
 
@@ -107,8 +109,8 @@ namespace Garteno.Protocols.UpgradeApplication.Commander.Commands
                     Log.Debug("\tThe memory device is unknown.");
                 }
                 
-                // _selectSucceeded is only ever set to false and is never reset. After one
-                // failure, every later SelectMemory call on this instance returns false.
+                // _selectSucceeded is set to false here and reset at the start of each
+                // SelectMemory call.
                 _selectSucceeded = false;
             }
             else if (replyPacket.PacketId.Equals(ResponseType.NetworkComponentUnknown))
