@@ -284,6 +284,12 @@ namespace Garteno.Protocols.UpgradeApplication.Commander.Commands
                     }
                 }
 
+                // The port goes back to the old rate whenever the radio did not confirm the new one.
+                if (firstReplyReceived)
+                {
+                    Transactor.BaudRate = originalBaudRate;
+                }
+
                 Transactor.TimedOut -= OnTimedOut;
             }
             else
