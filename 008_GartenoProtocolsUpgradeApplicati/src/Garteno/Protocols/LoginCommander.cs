@@ -277,6 +277,7 @@ namespace Garteno.Protocols
             {
                 try
                 {
+                    Cancelling = false;
                     if (powerCycleManager != null)
                     {
                         // Cancellation from the manual power-cycle manager sets Cancelling, which
@@ -318,8 +319,8 @@ namespace Garteno.Protocols
         }
 
         /// <summary>
-        /// Never reset to false, so once a cancel arrives every later long wait on this instance
-        /// returns at its first read timeout.
+        /// Cleared when each BeginWaitOnReset worker starts, so a cancel only ends the wait that was
+        /// running when it arrived.
         /// </summary>
         private bool Cancelling { get; set; }
 
