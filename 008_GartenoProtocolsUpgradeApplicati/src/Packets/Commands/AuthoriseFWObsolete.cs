@@ -39,14 +39,13 @@ namespace Garteno.Protocols.UpgradeApplication.Packets.Commands
 
         protected override bool WordCountIsLegal(byte wordCount)
         {
-            // Requires at least two words, although only wordCount minus one of them are given to
-            // the string.
-            return wordCount > 1;
+            // Requires at least one word, and all of them are given to the string.
+            return wordCount > 0;
         }
 
         protected override System.Collections.Generic.IEnumerable<Field> BuildDataFields(byte wordCount)
         {
-            QnumberField = new WideAsciiStringField(2 * (wordCount - 1));
+            QnumberField = new WideAsciiStringField(2 * wordCount);
             return new System.Collections.Generic.List<Field> { QnumberField };
         }
     }
