@@ -48,7 +48,7 @@ namespace Garteno.Protocols.UpgradeApplication.Packets.Messages
         {
             get
             {
-                return FlashRegionsField.GetFields().Cast<FlashRegionField>();
+                return FlashRegionsField.GetFields().OfType<FlashRegionField>();
             }
         }
 
