@@ -141,7 +141,17 @@ namespace Garteno.Protocols.UpgradeApplication.Serial
             DoDisposeCheck();
             // Returns at once; reading continues on a pool thread until a packet says no more
             // follow, a header times out, or the worker closes.
-            ThreadPool.QueueUserWorkItem(_ => Receive(packetTimeout));
+            ThreadPool.QueueUserWorkItem(_ =>
+            {
+                try
+                {
+                    Receive(packetTimeout);
+                }
+                catch (Exception ex)
+                {
+                    Log.Error(String.Format("{0}: Receive stopped by an unexpected error", ToString()), ex);
+                }
+            });
         }
 
         private void Receive(Int32 packetTimeout)
