@@ -79,7 +79,7 @@ namespace Garteno.Protocols.UpgradeApplication.Serial
                                     DataEventArgs e)
         {
             DoDisposeCheck();
-            if (Log.IsDebugEnabled)
+            if (Log != null && Log.IsDebugEnabled)
             {
                 Log.DebugFormat("{0}: Received DataReceived event with data 0x{1}", ToString(), String.Concat(e.Data.Select(d => d.ToString("X2")).ToArray()));
                 Log.DebugFormat("{0}: Wait on WordReceivedEventLock to process the received data", ToString());
