@@ -20,6 +20,7 @@ namespace Garteno.Protocols.UpgradeApplication
         private bool _leaveInUpgradeMode;
         private bool _replace;
         private bool _isDisposed;
+        private bool _upgradeApplicationRequiredSubscribed;
 
         public UpgradeApplicationCommander(IUploader uploader, IFileLoader fileLoader, IDisposableLoginCommander loginCommander,  IUpgradeAppLoaderCommander upgradeAppLoaderCommander)
         {
@@ -309,13 +310,18 @@ namespace Garteno.Protocols.UpgradeApplication
                     return;
                 }
                 isLoginSuccessful = LoginCommander.LoginInUnprotectedUpgradeMode();
+                if (!isLoginSuccessful)
+                {
+                    throw new TimeoutException(Resources.TimeoutResetting);
+                }
             }
             else
             {
                 EventFiringProxy.Fire(UploadProgressUpdateEvent, this, new ProgressEventArgs(Resources.ResettingRadio, 0f));
 
-                // The handler is added on every call and never removed, so repeated operations on
-                // one instance add another loader invocation each time.
+                // The handler is added once per instance, so repeated operations on one instance
+                // invoke the loader only once per request.
+                if (!_upgradeApplicationRequiredSubscribed)
                 LoginCommander.UpgradeApplicationRequired += (sender, args) =>
                 {
                                                                  EventHandler<ProgressEventArgs> uploadProgressHandler = (sender1, args1) =>
@@ -328,6 +334,7 @@ namespace Garteno.Protocols.UpgradeApplication
                                                                  UpgradeAppLoaderCommander.LoadUpgradeApplication(args.Data);
                                                                  UpgradeAppLoaderCommander.Progress -= uploadProgressHandler;
                                                              };
+                _upgradeApplicationRequiredSubscribed = true;
                 isLoginSuccessful = LoginCommander.LoginInUpgradeMode();
                 if (!isLoginSuccessful)
                 {
