@@ -39,8 +39,8 @@ namespace Garteno.Protocols.UpgradeApplication
             Guard.ArgumentNotNull(baudRateManager, "baudRateManager");
             _commander = commander;
             _authoriseManager = new AuthoriseKeyManager();
-            // Sets a static commander used by the extension methods, so the most recently built
-            // flow decides which commander every flow's Erase, Lock and Upload calls reach.
+            // Sets a static commander used by the extension methods; each flow sets it again
+            // before its own authorise, write and erase steps.
             UpgradeApplicationCommanderExtensionMethods.Commander = commander;
             _baudRateManager = baudRateManager;
             MaximumBaudRate = BaudRate.Is460800;
@@ -54,6 +54,7 @@ namespace Garteno.Protocols.UpgradeApplication
         /// </summary>
         public bool AuthoriseUpgrade(IDevice device, IComponent component)
         {
+            UpgradeApplicationCommanderExtensionMethods.Commander = _commander;
             var authorised = _commander.AuthoriseFirmwareImage(device, component);
             // The device does not know the newer command, so fall back to the older one and then
             // select the device unless it skips selection.
@@ -84,6 +85,7 @@ namespace Garteno.Protocols.UpgradeApplication
         /// </summary>
         public void WriteData(IDevice device, IFirmwareComponent image)
         {
+            UpgradeApplicationCommanderExtensionMethods.Commander = _commander;
             var startTime = DateTime.Now;
             var dataBlocks = image.ContiguousDataBlocks();
             if (dataBlocks.Count() == 0)
@@ -188,6 +190,7 @@ namespace Garteno.Protocols.UpgradeApplication
 
         public void EraseFlashBlocks(IEnumerable<IFlashBlock> blocks, IComponent component)
         {
+            UpgradeApplicationCommanderExtensionMethods.Commander = _commander;
             UnlockBlocks(blocks, component);
             blocks.Erase();
             blocks.Lock();

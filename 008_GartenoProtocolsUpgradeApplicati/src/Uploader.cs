@@ -63,8 +63,8 @@ namespace Garteno.Protocols.UpgradeApplication
             Commander = commander;
             UploadFlow = uploadFlow;
 
-            // The extension methods keep static references, so the most recently constructed
-            // Uploader's commander and flow are the ones they use.
+            // The extension methods keep static references; each Upload sets them again to this
+            // Uploader's commander and flow.
             UpgradeApplicationCommanderExtensionMethods.Commander = Commander;
             UpgradeApplicationCommanderExtensionMethods.UploadFlow = UploadFlow;
 
@@ -168,6 +168,8 @@ namespace Garteno.Protocols.UpgradeApplication
                                               bool replace) where TSourceComponent : IExtendedComponent
         {
             DoDisposeCheck();
+            UpgradeApplicationCommanderExtensionMethods.Commander = Commander;
+            UpgradeApplicationCommanderExtensionMethods.UploadFlow = UploadFlow;
             var skippedComponents = new List<string>();
 
             DateTime mark = DateTime.Now;
