@@ -112,7 +112,7 @@ namespace ComVectorLib1
                 }
                 return this.FindLastIndex(x => x.Equals(value));
             }
-            return this.BinarySearch(value);
+            return this.BinarySearch(value, this.Comparer);
         }
 
         /// <summary>
