@@ -16,6 +16,7 @@ namespace Garteno.XpaPublicInterface
     {
         private string _xpaInstallationPath = null;
         private IXpaFacade _facadeInstance = null;
+        private AppDomain _appDomain = null;
 
         /// <summary>
         /// Creates the interface instance in it's own app domain.
@@ -32,7 +33,7 @@ namespace Garteno.XpaPublicInterface
             _xpaInstallationPath = xpaInstallationPath;
             // The installation path becomes the new domain's base directory, so assemblies the
             // tool needs are resolved from its installation folder.
-            var appDomain = AppDomain.CreateDomain("XPA_LOAD", AppDomain.CurrentDomain.Evidence, _xpaInstallationPath, null, false);
+            var appDomain = _appDomain = AppDomain.CreateDomain("XPA_LOAD", AppDomain.CurrentDomain.Evidence, _xpaInstallationPath, null, false);
             // This assembly is only read for its full name, which tells CreateInstanceAndUnwrap
             // what to load in the other domain.
             var commandLineIterfaceAssembly = System.Reflection.Assembly.LoadFrom(Path.Combine(_xpaInstallationPath, "CommandLineInterface.exe"));
@@ -64,12 +65,17 @@ namespace Garteno.XpaPublicInterface
         /// <param name="disposing">true if disposing of the instance</param>
         protected void Dispose(bool disposing)
         {
-            // Only the facade is disposed here; this class has no other cleanup.
+            // The facade is disposed first, then the app domain that holds it is unloaded.
             if (disposing && _facadeInstance != null)
             {
                 _facadeInstance.Dispose();
                 // Clearing the field makes a repeated Dispose call do nothing.
                 _facadeInstance = null;
+            }
+            if (disposing && _appDomain != null)
+            {
+                AppDomain.Unload(_appDomain);
+                _appDomain = null;
             }
         }
 
