@@ -163,8 +163,8 @@ namespace Garteno.FirmwareImageParser
         }
 
         /// <summary>
-        /// Takes the first run of digits on the line as a decimal byte; no digits or a value above
-        /// 255 fails.
+        /// Takes a 0x-prefixed hexadecimal value, or else the first run of digits on the line, as a
+        /// byte; no digits or a value above 255 fails.
         /// </summary>
         private bool TryProcessNumericalValue(byte[] buffer, int offset, out int newOffset, Action<byte> setComponent)
         {
@@ -173,14 +173,15 @@ namespace Garteno.FirmwareImageParser
             string s = Encoding.ASCII.GetString(bytes, 0, bytes.Length);
             newOffset = offset;
 
-            string byteStr = Regex.Match(s, @"\d+").Value;
+            var hexMatch = Regex.Match(s, @"0[xX]([0-9A-Fa-f]+)");
+            string byteStr = hexMatch.Success ? hexMatch.Groups[1].Value : Regex.Match(s, @"\d+").Value;
             if (string.IsNullOrEmpty(byteStr))
                 return false;
 
             byte nTIdByte = 0;
             try
             {
-                nTIdByte = byte.Parse(byteStr);
+                nTIdByte = hexMatch.Success ? byte.Parse(byteStr, System.Globalization.NumberStyles.HexNumber) : byte.Parse(byteStr);
             }
             catch (FormatException)
             {
