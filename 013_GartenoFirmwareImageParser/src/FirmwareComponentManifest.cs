@@ -28,7 +28,7 @@ namespace Garteno.FirmwareImageParser
         /// </summary>
         public static IFirmwareComponentManifest Deserialize(string path, string firmwarePath)
         {
-            using (FileStream fileRead = System.IO.File.Open(path, FileMode.Open))
+            using (FileStream fileRead = System.IO.File.Open(path, FileMode.Open, FileAccess.Read, FileShare.Read))
             {
                 using (StreamReader readStream = new StreamReader(fileRead, Encoding.Unicode))
                 {
