@@ -184,7 +184,7 @@ namespace Garteno.FirmwareImageParser.SRecords
 
 		private bool ValidateTerminator(ITerminator terminator)
 		{
-			return terminator.AddressByteCount.Equals(LastDataRecordAdded.StartAddressByteCount);
+			return LastDataRecordAdded == null || terminator.AddressByteCount.Equals(LastDataRecordAdded.StartAddressByteCount);
 		}
 
 		/// <summary>
