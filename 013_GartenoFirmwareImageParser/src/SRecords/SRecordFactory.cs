@@ -70,6 +70,10 @@ namespace Garteno.FirmwareImageParser.SRecords
 				{
 					return false;
 				}
+				catch (OverflowException)
+				{
+					return false;
+				}
 
 			}
 
