@@ -23,6 +23,7 @@ namespace Garteno.Terminals.LoginManager
         /// At 9600 baud the ready reply is awaited 2000 ms; at any other rate 10000 ms.
         /// </summary>
         private static readonly int WaitForResetTime = 10000;
+        private volatile bool stopReading;
 
         public Login(Garteno.Utilities.IO.Serial.ISerialWrapper serialPort, IMode mode)
         {
@@ -52,11 +53,11 @@ namespace Garteno.Terminals.LoginManager
         }
 
         /// <summary>
-        /// This method trys to read serial port until required value is read or we are disposing of this class.
+        /// This method trys to read serial port until required value is read, the read is stopped or we are disposing of this class.
         /// </summary>
         /// <param name="value">The value we wich to read to.</param>
         /// <param name="valueRead">The value we read.</param>
-        /// <returns>returns true if the value specified is read or false if we are disposing!</returns>
+        /// <returns>returns true if the value specified is read or false if we are disposing or the read was stopped!</returns>
         private bool TryReadTo(string value, out string valueRead)
         {
             // The port's timeout is swapped for SerialPortReadTimeout while looping and restored
@@ -66,7 +67,7 @@ namespace Garteno.Terminals.LoginManager
             SerialPort.ReadTimeout = SerialPortReadTimeout;
             bool valueRecieved = false;
             valueRead = string.Empty;
-            while(!Disposing)
+            while(!Disposing && !stopReading)
             {
                 try
                 {
@@ -76,7 +77,7 @@ namespace Garteno.Terminals.LoginManager
                 catch (TimeoutException)
                 {
                     // A timeout only ends one short read; the loop keeps waiting until the value
-                    // arrives or Dispose sets Disposing.
+                    // arrives, the read is stopped or Dispose sets Disposing.
                     continue;
                 }
                 catch(IOException)
@@ -111,21 +112,29 @@ namespace Garteno.Terminals.LoginManager
         }
 
         /// <summary>
-        /// Returns false if no 'v' arrives within timeout ms. The queued read keeps running after a
-        /// false return until 'v' arrives or the object is disposed.
+        /// Returns false if no 'v' arrives within timeout ms. The queued read is stopped and has
+        /// finished before a false return.
         /// </summary>
         public bool TryReset(int timeout)
         {
             bool didntTimeOut = false;
             var finishedRead = new ManualResetEvent(false);
+            var workerDone = new ManualResetEvent(false);
 
             SerialPort.Write("^");
 
             ThreadPool.QueueUserWorkItem(_ =>
             {
-                if(TryReadTo("v"))
+                try
                 {
-                    finishedRead.Set();
+                    if(TryReadTo("v"))
+                    {
+                        finishedRead.Set();
+                    }
+                }
+                finally
+                {
+                    workerDone.Set();
                 }
             });
 
@@ -133,6 +142,12 @@ namespace Garteno.Terminals.LoginManager
             {
                 didntTimeOut = true;
                 Thread.Sleep(ResetSleepTime);
+            }
+            else
+            {
+                stopReading = true;
+                workerDone.WaitOne();
+                stopReading = false;
             }
 
             return didntTimeOut;
