@@ -110,7 +110,7 @@ namespace Garteno.Terminals.LoginManager
             {
                 lock (_portLock)
                 {
-                    if(!_vRecieved)
+                    if(!_vRecieved && !_disposing)
                     {
                         _serialPort.Write("^");
                     }
@@ -132,7 +132,7 @@ namespace Garteno.Terminals.LoginManager
             {
                 if (disposing)
                 {
-                    _disposing = true;
+                    lock (_portLock) { _disposing = true; }
                     if (_timer != null)
                     {
                         _timer.Dispose();
