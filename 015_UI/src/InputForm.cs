@@ -22,7 +22,8 @@ namespace UI
         public static void GetInput(InputRequiredEventArgs args)
         {
             var inputForm = new InputForm(args);
-            inputForm.ShowDialog();
+            if (inputForm.ShowDialog() != DialogResult.OK)
+                args.Cancel = true;
             return;
         }
 
