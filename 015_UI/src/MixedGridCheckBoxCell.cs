@@ -35,7 +35,7 @@ namespace UI
                     var Myself = (MixedGridCheckBoxColumn)DataGridView.Columns[ColumnIndex];
                     var buttonState = ButtonState.Flat;
 
-                    if (Myself.GetCheckedState(RowIndex, ColumnIndex))
+                    if (Myself.GetCheckedState(rowIndex, ColumnIndex))
                         buttonState = buttonState | ButtonState.Checked;
 
                     // Centres the 16px box within the cell height. For example, a height of 22
