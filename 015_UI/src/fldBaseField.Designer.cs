@@ -278,7 +278,9 @@ namespace UI
 						_wrapperCtrlItem.Dispose();
 						_wrapperCtrlItem = null;
 					}
-					this.ContextMenu.Popup -= ContextMenuPopupEventHandler;
+					if (this.ContextMenu != null) {
+						this.ContextMenu.Popup -= ContextMenuPopupEventHandler;
+					}
 					if (components != null) {
 						components.Dispose();
 					}

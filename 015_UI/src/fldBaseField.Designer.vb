@@ -30,7 +30,7 @@ Partial Class fldBaseField
                     mobjWrapperCtrlItem.Dispose()
                     mobjWrapperCtrlItem = Nothing
                 End If
-                RemoveHandler Me.ContextMenu.Popup, New EventHandler(AddressOf ContextMenuPopupEventHandler)
+                If Me.ContextMenu IsNot Nothing Then RemoveHandler Me.ContextMenu.Popup, New EventHandler(AddressOf ContextMenuPopupEventHandler)
                 If Not (components Is Nothing) Then
                     components.Dispose()
                 End If
