@@ -96,6 +96,7 @@ namespace UI {
 				Show();
 			Combo1.Enabled = true;
 			Combo1.Visible = true;
+			Label1.Visible = true;
 			Label1.Enabled = true;
 			Label1.ForeColor = SystemColors.WindowText;
 			_isVisible = true;
