@@ -124,6 +124,9 @@ namespace UI {
 			if ((modifierKeys & Keys.Control) == Keys.Control || (modifierKeys & Keys.Shift) == Keys.Shift)
 				return;
 
+			if (e.RowIndex < 0 || e.ColumnIndex < 0)
+				return;
+
 			var doubleClickedCell = this._dataGridView.Rows[e.RowIndex].Cells[e.ColumnIndex];
 			// The editor acts on the whole selection, so a double-click outside the selection is
 			// ignored.

@@ -86,6 +86,7 @@ Namespace UI
             ' Ctrl or Shift double-clicks only extend the selection and never start an edit.
             If (Control.ModifierKeys And Keys.Control) = Keys.Control _
                 Or (Control.ModifierKeys And Keys.Shift) = Keys.Shift Then Exit Sub
+            If e.RowIndex = -1 Or e.ColumnIndex = -1 Then Exit Sub
             Dim clickedCell As DataGridViewCell = _dataGridView.Rows(e.RowIndex).Cells(e.ColumnIndex)
             ' A double-click on a cell outside the selection does nothing.
             If Not (_dataGridView.SelectedCells.Contains(clickedCell)) Then Exit Sub
