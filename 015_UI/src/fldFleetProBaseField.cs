@@ -64,12 +64,14 @@ namespace UI
         {
             ContextMenu currentMenu = menu;
             // With the menu switched off, both items are removed rather than disabled, so later
-            // lookups by the keys "Add" or "Remove" on this menu return null; only the removal
-            // branch checks for that.
+            // lookups by the keys "Add" or "Remove" on this menu return null until the items are
+            // added back when the menu is switched on again.
             if (!_allowFleetProMenu && _initializationFinished) {
                 currentMenu.MenuItems.RemoveByKey("Add");
                 currentMenu.MenuItems.RemoveByKey("Remove");
             } else {
+                EnsureMenuItem(currentMenu, "Add", 0, Resources.FleetPro_AddToSpreadsheet, new EventHandler(AddToSpreadSheetMenuItemClickEventHandler));
+                EnsureMenuItem(currentMenu, "Remove", 1, Resources.FleetPro_DisassociateFromSpreadsheet, new EventHandler(RemoveFromSpreadSheetMenuItemClickEventHandler));
                 Iusrfrm userControl = FindParentUserControl();
                 if (userControl != null) {
                     bool fieldIsInConfiguration = userControl.Enabler().IsFieldInFleetConfiguration(control, uiid, recordNumber);
@@ -85,6 +87,15 @@ namespace UI
             return currentMenu;
         }
  
+        private void EnsureMenuItem(ContextMenu menu, string key, int index, string text, EventHandler handler)
+        {
+            if (!menu.MenuItems.ContainsKey(key)) {
+                MenuItem item = new MenuItem(text, handler);
+                item.Name = key;
+                menu.MenuItems.Add(Math.Min(index, menu.MenuItems.Count), item);
+            }
+        }
+
         protected override void ContextMenuPopupEventHandler(object sender, System.EventArgs e)
         {
             if (sender != null)

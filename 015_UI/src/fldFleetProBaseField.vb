@@ -56,6 +56,8 @@ Partial Class fldFleetProBaseField
             myContextMenu.MenuItems.RemoveByKey("Add")
             myContextMenu.MenuItems.RemoveByKey("Remove")
         Else
+            If Not myContextMenu.MenuItems.ContainsKey("Add") Then myContextMenu.MenuItems.Add(0, New MenuItem(TerminalSupportSoftwareResources.Properties.Resources.FleetPro_AddToSpreadsheet, AddressOf AddToSpreadSheetMenuItemClickEventHandler) With {.Name = "Add"})
+            If Not myContextMenu.MenuItems.ContainsKey("Remove") Then myContextMenu.MenuItems.Add(1, New MenuItem(TerminalSupportSoftwareResources.Properties.Resources.FleetPro_DisassociateFromSpreadsheet, AddressOf RemoveFromSpreadSheetMenuItemClickEventHandler) With {.Name = "Remove"})
             ' get the parent control 
             Dim usrfrm As Iusrfrm = FindParentUserControl(Me)
 
