@@ -610,8 +610,8 @@ namespace UI
         /// <param name="value">The value.</param>
         public void SetValue(string uiid, int recordNumber, object value)
         {
-            // recordNumber is one-based. Record 0 passes this range check but then indexes row -1.
-            if (recordNumber >= 0 && recordNumber <= this.grid.Rows.Count)
+            // recordNumber is one-based. Record 0 fails this range check and is ignored.
+            if (recordNumber > 0 && recordNumber <= this.grid.Rows.Count)
             {
                 foreach (IXpaDataGridViewColumn col in this.grid.Columns)
                 {
@@ -1925,7 +1925,7 @@ namespace UI
                 // This allows you to select an entire row of grid cells for deletion.
                 this.DeleteSelectedRows(sender);
             }
-            else if (this.grid.CurrentCell.IsInEditMode)
+            else if (this.grid.CurrentCell != null && this.grid.CurrentCell.IsInEditMode)
             {
                 this.DeleteSelectedText();
             }

@@ -1634,7 +1634,7 @@ Namespace UI
             Dim deleteEntireRow As Boolean = wholeRow Or grid.SelectedRows.Count >= 1
             If deleteEntireRow Then
                 DeleteSelectedRows(sender)
-            ElseIf grid.CurrentCell.IsInEditMode Then
+            ElseIf grid.CurrentCell IsNot Nothing AndAlso grid.CurrentCell.IsInEditMode Then
                 DeleteSelectedText()
             End If
         End Sub
