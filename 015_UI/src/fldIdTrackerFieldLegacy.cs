@@ -178,10 +178,10 @@ namespace UI
 
 			if (!string.IsNullOrEmpty(currentValue))
 			{
-				if (!items.ContainsValue(currentValue))
+				if (items == null || !items.ContainsValue(currentValue))
 				{
 					AddItem(currentValue);
-					Combo1.SelectedIndex = 0;
+					Combo1.SelectedIndex = Combo1.Items.IndexOf(currentValue);
 				}
 				else
 				{
@@ -388,8 +388,7 @@ namespace UI
 				item = _noneString;
 			}
 
-			// Entries are inserted at index 0, which GetComboItems relies on when it selects index
-			// 0 straight after this call.
+			// Entries are inserted at index 0, unless the combo already holds them.
 			if (!Combo1.Items.Contains(item))
 				Combo1.Items.Insert(0, item);
 		}

@@ -154,15 +154,14 @@ Partial Class fldIdTrackerFieldLegacy
         Dim cur_value As String = TransformerInterface.GetValueByUIID(Ifield_GetUIID(), Ifield_GetRecordNr).ToString
 
         If TransformerInterface.GetComboItemsByUIID(Ifield_GetUIID(), Ifield_GetRecordNr, combo_items, ComboItemsType.items) _
-            AndAlso combo_items.Count > 0 Then
+            AndAlso combo_items IsNot Nothing AndAlso combo_items.Count > 0 Then
             AddItems(combo_items)
         End If
 
         If cur_value <> Nothing Then
-            If Not combo_items.ContainsValue(cur_value) Then
+            If combo_items Is Nothing OrElse Not combo_items.ContainsValue(cur_value) Then
                 AddItem(cur_value)
-                ' AddItem inserts at the front.
-                Combo1.SelectedIndex = 0
+                Combo1.SelectedIndex = Combo1.Items.IndexOf(cur_value)
             Else
                 ' AddItems adds one entry per item in the same order, so the index in combo_items
                 ' is also the combo index, e.g. values {"A","B"} with cur_value "B" gives index 1.
