@@ -192,7 +192,7 @@ namespace UI
 
                 labelNode.InnerText = this.Caption;
                 xNc.AppendChild(labelNode);
-                valueNode.InnerText = string.Format("{0}:{1}:{2}:{3}", ((Ifield)this.FldTextField1).GetValue(), ((Ifield)this.FldTextField2).GetValue(), ((Ifield)this.FldTextField3).GetValue(), ((Ifield)this.FldTextField4).GetValue());
+                valueNode.InnerText = string.Format("{0}.{1}.{2}.{3}", ((Ifield)this.FldTextField1).GetValue(), ((Ifield)this.FldTextField2).GetValue(), ((Ifield)this.FldTextField3).GetValue(), ((Ifield)this.FldTextField4).GetValue());
                 xNc.AppendChild(valueNode);
                 parentNode.AppendChild(xNc);
 
