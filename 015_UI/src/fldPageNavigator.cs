@@ -649,6 +649,7 @@ namespace UI
                     _oldPosition = sldSelector.Value;
                 }
             }
+            _oldPosition = sldSelector.Value;
             // PositionChanged is raised both when the move is accepted and when no storage UIID is
             // set.
             Garteno.Utilities.EventFiringProxy.Fire(PositionChanged, this, new Garteno.Utilities.EventArgs<string>(this.PositionStorageUIID));

@@ -590,6 +590,7 @@ Namespace UI
             blnOk = True
             lngOldPosition = sldSelector.Value
         End If
+        lngOldPosition = sldSelector.Value
 
         RaiseEvent PositionChanged(Me, New EventArgs(Of String)(PositionStorageUIID))
 
