@@ -720,7 +720,7 @@ namespace Garteno.CalibrationParametersReader
             }
 
             // Detects a cycle by asking whether the destination can reach itself through its
-            // pointers; this recursion ends only if no cycle exists beyond the destination.
+            // pointers; the search skips parameters already on the current chain.
             if (_destination.HasPointerTo(_destination))
             {
                 return ValidationResult.Failure(Resources.CircularPointerNotAllowed);
@@ -729,17 +729,32 @@ namespace Garteno.CalibrationParametersReader
             return ValidationResult.Success();
         }
 
+        [ThreadStatic]
+        private static List<Parameter> _visiting;
+
         public bool HasPointerTo(Parameter paramter)
         {
             if (_destination == null) return false;
 
             // Follows the chain of pointers, so an indirect reference counts as well.
-            return _destination.Equals(paramter) || _destination.HasPointerTo(paramter);
+            if (_destination.Equals(paramter)) return true;
+            if (_visiting == null) _visiting = new List<Parameter>();
+            var destination = _destination;
+            if (_visiting.Any(p => ReferenceEquals(p, destination))) return false;
+            _visiting.Add(destination);
+            try
+            {
+                return destination.HasPointerTo(paramter);
+            }
+            finally
+            {
+                _visiting.RemoveAt(_visiting.Count - 1);
+            }
         }
 
         public override string ToString()
         {
-            return string.Format("Pointer: {{{0}}}", _destination.ToString());
+            return string.Format("Pointer: {{{0}}}", _destination);
         }
 
         public override bool Equals(object obj)
@@ -756,12 +771,12 @@ namespace Garteno.CalibrationParametersReader
         {
             if (other == null) return false;
 
-            return (_destination.Equals(other._destination));
+            return (object.Equals(_destination, other._destination));
         }
 
         public override int GetHashCode()
         {
-            return _destination.GetHashCode();
+            return _destination == null ? 0 : _destination.GetHashCode();
         }
     }
 }
