@@ -333,7 +333,7 @@ namespace Garteno.UpgradeApplication.UserInterface
 			                		
 				                	Devices = new BindingListView<MultiDeviceConfigBindingSource>(_upgradeFacade.MultiDeviceConfigurationReport.ToList());
 				                	
-				                	Dirty = true;
+				                	Dirty = false;
 				                	
 				                	RebindImages();
 				                }
@@ -491,6 +491,7 @@ namespace Garteno.UpgradeApplication.UserInterface
 			{
 				var row = _dataGridViewMultiDeviceConfig.CurrentCell.RowIndex;
 				Devices.RemoveAt(row);
+				Dirty = true;
 			}
 			UpdateEditMenu();
 		}
@@ -563,8 +564,10 @@ namespace Garteno.UpgradeApplication.UserInterface
 		/// </summary>
 		void _dataGridViewMultiDeviceConfig_CellValueChanged(object sender, DataGridViewCellEventArgs e)
 		{
-			Dirty = _dataGridViewMultiDeviceConfig.RowCount > 0 &&
-				!(e.ColumnIndex == clmStatusImage.Index);
+			if (e.ColumnIndex != clmStatusImage.Index)
+			{
+				Dirty = _dataGridViewMultiDeviceConfig.RowCount > 0;
+			}
 		}
 		
 		void _dataGridViewMultiDeviceConfig_CellValidating(object sender, DataGridViewCellValidatingEventArgs e)
