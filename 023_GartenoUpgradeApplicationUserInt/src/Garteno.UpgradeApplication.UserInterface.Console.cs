@@ -85,9 +85,9 @@ namespace Garteno.UpgradeApplication.UserInterface
                 _passwordRequired = true;
                 return;
             }
-            // Set whenever the prompt differs from the last one, including the first request,
-            // because the previous prompt starts empty.
-            if (_previousAskedForPasswordPrompt != eventArgs.Prompt)
+            // Set when a different prompt follows an answered one, which means the previous key
+            // accepted the password.
+            if (_alreadyAskedForPassword && _previousAskedForPasswordPrompt != eventArgs.Prompt)
             {
                 _correctPasswordForAtLeastOneKey = true;
             }
@@ -570,7 +570,12 @@ namespace Garteno.UpgradeApplication.UserInterface
                                        || config.OperationMode == OperationMode.Unknown)
                              select config;
 
-                if (images.Count() != 1 && images.First().CodeAndVersion != _options.EraseImageQCode)
+                if (!images.Any())
+                {
+                    WriteError("Your search term matches no active or unknown images.");
+                    _exitCode = ExitCode.SpecifiedQCodeNotUnique;
+                }
+                else if (images.Count() != 1 && images.First().CodeAndVersion != _options.EraseImageQCode)
                 {
                     WriteError("Your search term matches multiple images. Please use a more specific search term.");
                     WriteError("Matching images are");
