@@ -20,7 +20,7 @@ namespace Garteno.Utilities
         {
             // The flag and the handle are both set before the callback runs, so a callback that
             // calls EndFire returns without blocking.
-            IsCompleted = true;
+            var callback = AsyncCallback;
 
             // The handle is the ManualResetEvent from the constructor until Dispose sets it to
             // null. The type check then skips signalling.
@@ -30,11 +30,13 @@ namespace Garteno.Utilities
                 manualEvent.Set();
             }
 
-            if (AsyncCallback != null)
+            IsCompleted = true;
+
+            if (callback != null)
             {
                 // Runs on whichever thread calls Complete: a pool thread, or the caller of
                 // BeginFire when there is nothing to fire.
-                AsyncCallback(this);
+                callback(this);
             }
         }
         #region IAsyncResult Members
