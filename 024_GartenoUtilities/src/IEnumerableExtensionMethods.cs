@@ -36,10 +36,11 @@ namespace Garteno.Utilities
 
         static public IEnumerable<IEnumerable<T>> Split<T>(this IEnumerable<T> list, int length)
         {
-            var index = 0;
-            // The captured counter numbers elements in order, so 10 items with length 4 give
+            // Each element's position numbers it in order, so 10 items with length 4 give
             // blocks of 4, 4 and 2.
-            return list.GroupBy(name => index++ / length).Select(part => part.AsEnumerable());
+            return list.Select((name, index) => new { name, index })
+                       .GroupBy(x => x.index / length, x => x.name)
+                       .Select(part => part.AsEnumerable());
         }
 
         static public IEnumerable<uint> ToUint(this IEnumerable<byte> list)
