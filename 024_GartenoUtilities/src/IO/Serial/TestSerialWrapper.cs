@@ -118,7 +118,7 @@ namespace Garteno.Utilities.IO.Serial
             {
                 PerformDisposeCheck();
 
-                return SerialQueue.Count;
+                return 0;
             }
         }
 
