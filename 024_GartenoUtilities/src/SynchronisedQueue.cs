@@ -279,6 +279,10 @@ namespace Garteno.Utilities
                 if (result != null)
                 {
                     _data.Remove(result);
+                    if (_data.Count == 0)
+                    {
+                        _waitHandle.Reset();
+                    }
                     UpdateInstrumentation();
                 }
             }
@@ -294,6 +298,10 @@ namespace Garteno.Utilities
             lock(((ICollection)_data).SyncRoot)
             {
                 _data.RemoveAll(match);
+                if (_data.Count == 0)
+                {
+                    _waitHandle.Reset();
+                }
                 UpdateInstrumentation();
             }
         }
