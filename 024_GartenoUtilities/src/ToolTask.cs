@@ -113,6 +113,14 @@ namespace Garteno.Utilities
                 }
                 else
                 {
+                    try
+                    {
+                        process.Kill();
+                    }
+                    catch (InvalidOperationException)
+                    {
+                        // The process has already exited.
+                    }
                     var message = string.Format(
                         Resources.ProcessTimeout, ToolPath, milliseconds);
                     throw new TimeoutException(message);
