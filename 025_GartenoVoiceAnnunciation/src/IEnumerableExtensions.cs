@@ -14,14 +14,13 @@ namespace Garteno.VoiceAnnunciation
             var dataEnumerator = data.GetEnumerator();
             var finished = false;
             var holdingArray = new byte[2];
-            dataEnumerator.MoveNext();  // Move to first position.
+            var hasData = dataEnumerator.MoveNext();  // Move to first position.
             var converter = GulliversBitConverter.GetBigEndian();
 
             while (!finished)
             {
-                holdingArray[0] = dataEnumerator.Current;
-                dataEnumerator.MoveNext();
-                holdingArray[1] = dataEnumerator.Current;
+                holdingArray[0] = hasData ? dataEnumerator.Current : (byte)0;
+                holdingArray[1] = dataEnumerator.MoveNext() ? dataEnumerator.Current : holdingArray[0];
                 finished = !dataEnumerator.MoveNext();
                 yield return converter.ToUInt16(holdingArray, 0);
             }
