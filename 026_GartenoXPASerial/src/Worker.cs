@@ -106,7 +106,10 @@ namespace Garteno.XPASerial
             CommandQueue newQueue = new CommandQueue();
             // Dictionary.Add throws on a duplicate name, so a queue name can be started again only
             // after the queue is removed.
-            mcolQueues.Add(queueName, newQueue);
+            lock (mcolQueues)
+            {
+                mcolQueues.Add(queueName, newQueue);
+            }
             _queueTimer.Enabled = true;
         }
 
@@ -114,38 +117,44 @@ namespace Garteno.XPASerial
         {
             DoDisposedCheck();
             //END queue must come after ADD queue....
-            if (!mcolQueues.ContainsKey(queueName))
+            lock (mcolQueues)
             {
-                // The queue is created on first use. A closed queue rejects new commands with
-                // InvalidOperationException.
-                StartQueue(queueName);
+                if (!mcolQueues.ContainsKey(queueName))
+                {
+                    // The queue is created on first use. A closed queue rejects new commands with
+                    // InvalidOperationException.
+                    StartQueue(queueName);
+                }
+                if (!mcolQueues[queueName].QueueOpen)
+                {
+                    throw new System.InvalidOperationException();
+                }
+                // The char is cast to a byte, so only its low 8 bits are matched; for example '\r'
+                // becomes 13.
+                var retCodeList = new List<byte[]>() { new byte[] { (byte)returnCode } };
+                mcolQueues[queueName].Add(new SerialCommand(command, retCodeList));
             }
-            if (!mcolQueues[queueName].QueueOpen)
-            {
-                throw new System.InvalidOperationException();
-            }
-            // The char is cast to a byte, so only its low 8 bits are matched; for example '\r'
-            // becomes 13.
-            var retCodeList = new List<byte[]>() { new byte[] { (byte)returnCode } };
-            mcolQueues[queueName].Add(new SerialCommand(command, retCodeList));
         }
 
         public void EndQueue(string queueName)
         {
             DoDisposedCheck();
             // A null or empty name closes every queue.
-            if (!string.IsNullOrEmpty(queueName))
+            lock (mcolQueues)
             {
-                if (mcolQueues.ContainsKey(queueName))
+                if (!string.IsNullOrEmpty(queueName))
                 {
-                    mcolQueues[queueName].QueueOpen = false;
+                    if (mcolQueues.ContainsKey(queueName))
+                    {
+                        mcolQueues[queueName].QueueOpen = false;
+                    }
                 }
-            }
-            else
-            {
-                foreach (CommandQueue queue in mcolQueues.Values)
+                else
                 {
-                    queue.QueueOpen = false;        //close all command queues
+                    foreach (CommandQueue queue in mcolQueues.Values)
+                    {
+                        queue.QueueOpen = false;        //close all command queues
+                    }
                 }
             }
         }
@@ -214,10 +223,13 @@ namespace Garteno.XPASerial
             DoDisposedCheck();
             // A missing queue counts as ready, because CheckQueueStatus removes queues once they
             // are empty and closed.
-            if (mcolQueues.ContainsKey(queueName))
-                return mcolQueues[queueName].Count == 0 & !(mcolQueues[queueName].QueueOpen);    //queue is ready if it has no commands waiting in it and is not open for appending
-            else
-                return true;    //if the queue doesn't exist and has been disposed of, then it is ready
+            lock (mcolQueues)
+            {
+                if (mcolQueues.ContainsKey(queueName))
+                    return mcolQueues[queueName].Count == 0 & !(mcolQueues[queueName].QueueOpen);    //queue is ready if it has no commands waiting in it and is not open for appending
+                else
+                    return true;    //if the queue doesn't exist and has been disposed of, then it is ready
+            }
         }
 
         internal int TimeoutPeriod
@@ -349,6 +361,7 @@ namespace Garteno.XPASerial
             DoDisposedCheck();
             try
             {
+                WaitForTask();
                 mpctCommandType = pendingCmdType.pctAscii;
                 // ScheduleAsync waits for any previous task before starting, so only one command
                 // run is in flight at a time.
@@ -479,25 +492,33 @@ namespace Garteno.XPASerial
             }
 
             //get the next command we can send from the first command queue......
-            KeyValuePair<string, CommandQueue> queue = mcolQueues.First(q => q.Value.Count > 0);
-            SerialCommand sc = queue.Value.First();
-            // An item already marked Sent is removed without being sent again.
-            if (sc.Sent)
+            KeyValuePair<string, CommandQueue> queue;
+            SerialCommand sc;
+            lock (mcolQueues)
             {
-                queue.Value.Remove(sc);
-                return;
+                queue = mcolQueues.First(q => q.Value.Count > 0);
+                sc = queue.Value.First();
+                // An item already marked Sent is removed without being sent again.
+                if (sc.Sent)
+                {
+                    queue.Value.Remove(sc);
+                    return;
+                }
             }
             
             mblnCancelAsyncCmd = false;
-            if (SendAsciiData(sc))       //transmit the command and wait for a response
+            if (SendAsciiData(sc) && !mblnTimedOut)       //transmit the command and wait for a response
             {
                 //command was sent, dequeue command....
-                if (mcolQueues.Count > 0)
+                lock (mcolQueues)
                 {
-                    //need to check that there are still commands after transmission
-                    if (queue.Value.Count > 0)
+                    if (mcolQueues.Count > 0)
                     {
-                        queue.Value.Remove(sc);
+                        //need to check that there are still commands after transmission
+                        if (queue.Value.Count > 0)
+                        {
+                            queue.Value.Remove(sc);
+                        }
                     }
                 }
                 return;
@@ -537,7 +558,16 @@ namespace Garteno.XPASerial
             var rxedBytes = new List<byte>();
             do
             {
-                byte b = (byte)SerialPort.ReadByte();
+                byte b;
+                try
+                {
+                    b = (byte)SerialPort.ReadByte();
+                }
+                catch (TimeoutException)
+                {
+                    if (mblnTimedOut || mblnCancelAsyncCmd) throw;
+                    continue;
+                }
                 rxedBytes.Add(b);
                 foreach (var ret in possibleResponses)
                 {
@@ -766,22 +796,25 @@ namespace Garteno.XPASerial
         /// </summary>
         private bool CheckQueueStatus()
         {
-            if (mcolQueues.Count == 0)
+            lock (mcolQueues)
+            {
+                if (mcolQueues.Count == 0)
+                    return false;
+
+                //if there are any commands left to send, return TRUE....
+                if (mcolQueues.Values.Any(q => q.Count > 0))
+                {
+                    return true;
+                }
+
+                //..no commands to send, remove any empty, closed queues and return FALSE...
+                KeyValuePair<string, CommandQueue>[] emptyClosedQueues = mcolQueues.Where(queue => !queue.Value.QueueOpen).ToArray();
+                foreach (var item in emptyClosedQueues)
+                {
+                    mcolQueues.Remove(item.Key);
+                }
                 return false;
-
-            //if there are any commands left to send, return TRUE....
-            if (mcolQueues.Values.Any(q => q.Count > 0))
-            {
-                return true;
             }
-
-            //..no commands to send, remove any empty, closed queues and return FALSE...
-            KeyValuePair<string, CommandQueue>[] emptyClosedQueues = mcolQueues.Where(queue => !queue.Value.QueueOpen).ToArray();
-            foreach (var item in emptyClosedQueues)
-            {
-                mcolQueues.Remove(item.Key);
-            }
-            return false;
         }
 
         private ISerialWrapper _port;
@@ -826,17 +859,23 @@ namespace Garteno.XPASerial
         {
             lock (_taskLock)
             {
-                // Task.Wait throws when the task faulted, which leaves _task in place for the next
-                // caller to observe.
+                // Task.Wait throws when the task faulted; _task is cleared either way so later
+                // callers are not blocked by it.
                 if (_task != null)
                 {
-                    _task.Wait();
-                    if (_task.Exception != null)
+                    try
                     {
-                        throw _task.Exception;
+                        _task.Wait();
+                        if (_task.Exception != null)
+                        {
+                            throw _task.Exception;
+                        }
+                        _task.Dispose();
                     }
-                    _task.Dispose();
-                    _task = null;
+                    finally
+                    {
+                        _task = null;
+                    }
                 }
             }
         }
@@ -1001,6 +1040,7 @@ namespace Garteno.XPASerial
         public void PostBinaryCommand(byte[] command, byte terminator)
         {
             DoDisposedCheck();
+            WaitForTask();
             mpctCommandType = pendingCmdType.pctBinary;
             // The reply is delivered through the BinaryData event.
             mPendingBinCmd.arrCmd = command;

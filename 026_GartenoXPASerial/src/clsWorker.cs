@@ -458,6 +458,7 @@ namespace Garteno.XPASerial {
             DoDisposedCheck();
 
             try {
+                WaitForTask();
                 mpctCommandType = pendingCmdType.pctAscii;
                 _asyncCommands = commands;
                 // Replies left from earlier commands are discarded before the new run.
@@ -682,9 +683,14 @@ namespace Garteno.XPASerial {
             int tmpIndex;
 
             do {
-                // ReadByte throws TimeoutException after ReadTimeout; bytes gathered so far are
-                // then not returned.
-                currByte = (byte) SerialPort.ReadByte();
+                // ReadByte throws TimeoutException after ReadTimeout; the read goes on with the
+                // bytes gathered so far until the command times out or is cancelled.
+                try {
+                    currByte = (byte) SerialPort.ReadByte();
+                } catch(TimeoutException) {
+                    if(mblnTimedOut || mblnCancelAsyncCmd) throw;
+                    continue;
+                }
                 buffer.Add(currByte);
 
                 // Matching is against the tail of everything read, so text before the code stays
@@ -1144,6 +1150,7 @@ namespace Garteno.XPASerial {
         /// <param name="terminator">Terminator byte to signal end of recv</param>
         public void PostBinaryCommand(byte[] command, byte terminator) {
             DoDisposedCheck();
+            WaitForTask();
 
             // These fields are read by RunScheduledCommand on the task thread.
             mpctCommandType = pendingCmdType.pctBinary;
