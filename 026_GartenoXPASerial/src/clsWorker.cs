@@ -67,6 +67,10 @@ namespace Garteno.XPASerial {
         private Task _task;
         private volatile bool mblnCancelAsyncCmd;
         private double mdblTimeoutFactor;
+        /// <summary>
+        /// Set when a queued command times out, so the queue tick leaves the queue timer stopped.
+        /// </summary>
+        private volatile bool mblnQueueHalted;
 
         IEnumerable<SerialCommand> _asyncCommands;
         /// <summary>
@@ -203,7 +207,7 @@ namespace Garteno.XPASerial {
             //create a new list
             colCmdQueue objQueue = new colCmdQueue();
             //add it to the queue
-            mcolQueues.Add(queueName, objQueue);
+            lock(mcolQueues) mcolQueues.Add(queueName, objQueue);
             //start the timer
             _queueTimer.Enabled = true;
         }
@@ -211,18 +215,20 @@ namespace Garteno.XPASerial {
         public void AddQueueCmd(string queueName, string command, char returnCode) {
             DoDisposedCheck();
 
-            //make sure the queue exists!
-            if(!mcolQueues.ContainsKey(queueName)) StartQueue(queueName);
+            lock(mcolQueues) {
+                //make sure the queue exists!
+                if(!mcolQueues.ContainsKey(queueName)) StartQueue(queueName);
 
-            // Once EndQueue has closed a queue, adding to it throws until the queue has been
-            // removed and is started again.
-            if(!mcolQueues[queueName].QueueOpen) throw new InvalidOperationException();
+                // Once EndQueue has closed a queue, adding to it throws until the queue has been
+                // removed and is started again.
+                if(!mcolQueues[queueName].QueueOpen) throw new InvalidOperationException();
 
-            List<byte[]> possibleCodes = new List<byte[]>();
-            // The char is narrowed to one byte, so only its low eight bits are matched: U+20AC
-            // becomes 0xAC.
-            possibleCodes.Add(new byte[] { (byte) returnCode });
-            mcolQueues[queueName].Add(new SerialCommand(command, possibleCodes));
+                List<byte[]> possibleCodes = new List<byte[]>();
+                // The char is narrowed to one byte, so only its low eight bits are matched: U+20AC
+                // becomes 0xAC.
+                possibleCodes.Add(new byte[] { (byte) returnCode });
+                mcolQueues[queueName].Add(new SerialCommand(command, possibleCodes));
+            }
         }
 
         public void EndQueue(string queueName) {
@@ -230,12 +236,14 @@ namespace Garteno.XPASerial {
 
             // A null or empty name closes every queue. Closed queues are removed only once all
             // queues are empty.
-            if(!string.IsNullOrEmpty(queueName)) {
-                //only close the queue passed
-                if(mcolQueues.ContainsKey(queueName)) mcolQueues[queueName].QueueOpen = false;
-            } else {
-                //close ALL the queues
-                foreach(var queue in mcolQueues.Values) queue.QueueOpen = false;
+            lock(mcolQueues) {
+                if(!string.IsNullOrEmpty(queueName)) {
+                    //only close the queue passed
+                    if(mcolQueues.ContainsKey(queueName)) mcolQueues[queueName].QueueOpen = false;
+                } else {
+                    //close ALL the queues
+                    foreach(var queue in mcolQueues.Values) queue.QueueOpen = false;
+                }
             }
         }
 
@@ -320,11 +328,13 @@ namespace Garteno.XPASerial {
         public bool QueueReady(string queueName) {
             DoDisposedCheck();
 
-            if(mcolQueues.ContainsKey(queueName)) {
-                // A queue is ready only when it is empty and closed; an unknown name counts as
-                // ready.
-                return (mcolQueues[queueName].Count == 0 && !mcolQueues[queueName].QueueOpen);
-            } else return true;
+            lock(mcolQueues) {
+                if(mcolQueues.ContainsKey(queueName)) {
+                    // A queue is ready only when it is empty and closed; an unknown name counts as
+                    // ready.
+                    return (mcolQueues[queueName].Count == 0 && !mcolQueues[queueName].QueueOpen);
+                } else return true;
+            }
         }
 
 
@@ -626,16 +636,20 @@ namespace Garteno.XPASerial {
                 _queueTimer.Interval = mlngQueueTimerInterval;
             }
 
-            //pick the first queue that has commands
-            KeyValuePair<string, colCmdQueue> queue = mcolQueues.First(q => q.Value.Count > 0);
-            //get the top command on the queue
-            SerialCommand command = queue.Value.First();
+            KeyValuePair<string, colCmdQueue> queue;
+            SerialCommand command;
+            lock(mcolQueues) {
+                //pick the first queue that has commands
+                queue = mcolQueues.First(q => q.Value.Count > 0);
+                //get the top command on the queue
+                command = queue.Value.First();
+            }
 
             //if it's already hit the radio, get out of here
             if(command.Sent) {
                 // A command already marked Sent is dropped without resending; this is where a
                 // timed-out or cancelled command leaves its queue.
-                queue.Value.Remove(command);
+                lock(mcolQueues) queue.Value.Remove(command);
                 return;
             }
 
@@ -644,8 +658,8 @@ namespace Garteno.XPASerial {
             mblnCancelAsyncCmd = false;
 
             //if we succeded
-            if(SendAsciiData(command)) {
-                if(mcolQueues.Count != 0) {
+            if(SendAsciiData(command) && !mblnTimedOut) {
+                lock(mcolQueues) if(mcolQueues.Count != 0) {
                     if(queue.Value.Count != 0) queue.Value.Remove(command);
                 }
             } else {
@@ -657,6 +671,7 @@ namespace Garteno.XPASerial {
                                     "GartenoCommsLib.clsWorker.ProcessQueueItem");
                     }
 
+                    mblnQueueHalted = true;
                     _queueTimer.Enabled = false;
                 }
             }
@@ -878,6 +893,7 @@ namespace Garteno.XPASerial {
 
                 // Disabled while the item runs so ticks do not overlap on pool threads.
                 _queueTimer.Enabled = false;
+                mblnQueueHalted = false;
 
                 //call the mobjTick subroutine
                 ProcessQueueItem();
@@ -888,7 +904,7 @@ namespace Garteno.XPASerial {
                     _queueTimer.Enabled = false;
 
                     mblnReady = true;
-                } else {
+                } else if(!mblnQueueHalted) {
                     _queueTimer.Enabled = true;
                 }
             } catch(Exception ex) {
@@ -919,18 +935,20 @@ namespace Garteno.XPASerial {
         /// removes the queues that have been closed.
         /// </summary>
         private bool CheckQueueStatus() {
-            if(mcolQueues.Count == 0) return false;
-            if(mcolQueues.Values.Any(q => q.Count > 0)) {
-                return true;
-            } else {
-                // Open empty queues stay, keeping the timer ticking at the back-off interval.
-                var queuesToClose = mcolQueues.Where(queue => !queue.Value.QueueOpen).ToArray();
+            lock(mcolQueues) {
+                if(mcolQueues.Count == 0) return false;
+                if(mcolQueues.Values.Any(q => q.Count > 0)) {
+                    return true;
+                } else {
+                    // Open empty queues stay, keeping the timer ticking at the back-off interval.
+                    var queuesToClose = mcolQueues.Where(queue => !queue.Value.QueueOpen).ToArray();
 
-                foreach(var queue in queuesToClose) {
-                    mcolQueues.Remove(queue.Key);
+                    foreach(var queue in queuesToClose) {
+                        mcolQueues.Remove(queue.Key);
+                    }
+
+                    return false;
                 }
-
-                return false;
             }
         }
 
@@ -972,11 +990,14 @@ namespace Garteno.XPASerial {
                 if(_task != null) {
                     //if this async task errored out,
                     //re-throw the error in this thread
-                    _task.Wait();
-                    if(_task.Exception != null)
-                        throw _task.Exception;
-                    _task.Dispose();
-                    _task = null;
+                    try {
+                        _task.Wait();
+                        if(_task.Exception != null)
+                            throw _task.Exception;
+                    } finally {
+                        _task.Dispose();
+                        _task = null;
+                    }
                 }
             }
         }
