@@ -46,9 +46,8 @@ namespace Tiers.CalTmaTpa
 
         public ChanBandLimits GetBandLimitsByFreqRange(int lngMin, int lngMax)
         {
-            // Indexes element 5 before searching, so this throws when fewer than six bands are
-            // supported, even if a later match would succeed.
-            var CurrentBand = m_BandLimits[5];
+            // Starts with no current band; the search below does not depend on it.
+            var CurrentBand = default(ChanBandLimits);
             string[] Supported_bands = null;
             Supported_bands = CommonGlobals.SplitString(_supportedBands, "|");
             for (var i = 0; i < Supported_bands.Length; i++)
