@@ -56,7 +56,7 @@ namespace Tiers.CalTmaTpa
 			// Reads the band field's long value as a combo box position to look up band limits.
 			// _primaryTier is set only by Activate or InitializeAsDelegate, so calling this
 			// earlier fails.
-			string BandCode = this.BandLimits.GetBandLimitsByComboBoxPosition(((IPartitionReader)_primaryTier.CurrentProvider).get_Field("Band_t9k_cal").get_ValueLong(1)).Code;
+			string BandCode = (this.BandLimits ?? ((IcalParamOwner)_primaryTier).BandLimits).GetBandLimitsByComboBoxPosition(((IPartitionReader)_primaryTier.CurrentProvider).get_Field("Band_t9k_cal").get_ValueLong(1)).Code;
 			// The result is prefix, band code, then two digits. For example, "TMA STD" with band
 			// code "H5" gives "TMAB32-H500".
 			switch (_primaryTier.CurrentTierInfo.TierName) {
