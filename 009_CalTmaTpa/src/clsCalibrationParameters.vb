@@ -232,8 +232,9 @@ Public Class clsCalibrationParameters
 
                 ' initialize variables at beginning of each table
                 strModels = String.Empty
-                ' strHWID is not reset here, so the RadioOptions value carries into the next table
-                ' unless that table sets its own.
+                ' The radio option goes back to Default, so a table without RadioOptions suits
+                ' every radio.
+                strHWID = "Default"
                 strBand = String.Empty
                 ' Reset to -1, so a data line placed before HWversStart, HWversStop, Bands or
                 ' Models in the same table fails validation in SetParameterInformation.

@@ -167,10 +167,11 @@ namespace Tiers.CalTmaTpa
                 }
                 if (Strings.Left(tmpTxt, 1) == "[")
                 {
-                    // A new section resets band, model and version range, but not the radio
-                    // option, which carries over from the section before.
+                    // A new section resets band, model and version range, and sets the radio
+                    // option back to Default, so a section without RadioOptions suits every radio.
                     mstrTable = Strings.Trim(Strings.Replace(Strings.Replace(tmpTxt, "[", ""), "]", ""));
                     mstrBand = string.Empty;
+                    mstrRadioOption = "Default";
                     mstrModel = string.Empty;
                     mintHWVersionStart = -1;
                     mintHWVersionStop = -1;
