@@ -103,7 +103,7 @@ namespace Tiers.CalTmaTpa
                         if (lngArray[i] > lngTemp)
                             lngTemp = lngArray[i];
                     }
-                    DestProvider.get_Field("DB_TX_DRIVER_BIAS_LIMIT_5_POINTS").set_ValueLong(1, lngTemp);
+                    DestProvider.get_Field("41.DB_TX_DRIVER_BIAS_LIMIT_5_POINTS").set_ValueLong(1, lngTemp);
              
                     break;
 
