@@ -129,9 +129,8 @@ Friend Module modvalCalHPMClampPower
         intDBFlashLimitDac = tier.CurrentProvider.Items(41).Fields(strUIID).ValueLong(ToolStripOption.IgnoreWarning)
         intDBMaxPABias = tier.CurrentProvider.Items(41).Fields("DB_TX_DRIVER_BIAS_LIMIT_MAX").ValueLong(ToolStripOption.IgnoreWarning)
 
-        ' Clamped only when above both limits, and then to the max. Flash 600, max 500: 700
-        ' becomes 500, but 550 passes unchanged.
-        If intValue > intDBFlashLimitDac And intValue > intDBMaxPABias Then
+        ' Clamped whenever above the max, and then to the max.
+        If intValue > intDBMaxPABias Then
             vntValue = intDBMaxPABias
 
         End If
@@ -140,9 +139,8 @@ Friend Module modvalCalHPMClampPower
         blnUpdateUIOnFieldChange = tier.CurrentProvider.UpdateUIOnFieldChange
 
         ' Select correct slider if selected DAC is changing
-        If (mintCurrentSlider = 0) Then
-            ' Once a slider is chosen, strUIID is not checked again; values go to that slider's
-            ' field until init or shutdown resets it.
+        If StrComp(strUIID, "TxDriverBias" & mintCurrentSlider - 1, CompareMethod.Text) <> 0 Then
+            ' A slider not selected yet, or another slider, is selected and the radio retuned.
             If Not SelectHPMClampPowerSlider(tier, strUIID, vntValue.ToString) Then
                 SendDACToRadio = False
                 Exit Function

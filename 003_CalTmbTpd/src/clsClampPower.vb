@@ -155,9 +155,9 @@ Public Class clsClampPower
 
     blnUpdate = CType(tier, Itier).CurrentProvider.UpdateUIOnFieldChange
 
-    ' When no slider is selected, strUIID selects one and sets mintCurrentSlider. After that, the
-    ' write below goes to the selected slider's field, whatever strUIID is.
-    If mintCurrentSlider = 0 Then
+    ' When no slider or another slider is selected, strUIID selects one and sets
+    ' mintCurrentSlider, so the write below goes to that slider's field.
+    If StrComp(strUIID, "TxDriverBias" & mintCurrentSlider - 1, CompareMethod.Text) <> 0 Then
       If SelectClampPowerSlider(CType(tier, ICalTier), strUIID, vntValue.ToString) = False Then
         Return False
       End If

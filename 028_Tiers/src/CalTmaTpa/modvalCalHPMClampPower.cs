@@ -123,9 +123,8 @@ namespace Tiers.CalTmaTpa
             int maxValue = ((IPartitionReader)tier.CurrentProvider).Items[41].Fields[strUIID].get_ValueLong(1);
             int maxDacFromDb = ((IPartitionReader)tier.CurrentProvider).Items[41].Fields["DB_TX_DRIVER_BIAS_LIMIT_MAX"].get_ValueLong(1);
             
-            // The value is clamped only when it exceeds both the field's current value and the
-            // database maximum. Non-short-circuit AND is used here.
-            if ((value > maxValue) & (value > maxDacFromDb))
+            // The value is clamped whenever it exceeds the database maximum.
+            if (value > maxDacFromDb)
             {
                 vntValue = maxDacFromDb;
             }
@@ -133,9 +132,9 @@ namespace Tiers.CalTmaTpa
             // Captures the UI update setting so it can be put back after the field write below.
             previousSetting = tier.CurrentProvider.UpdateUIOnFieldChange;
 
-            // A slider is selected only when none is active yet. Afterwards, moving a different
-            // slider keeps writing to the one already selected.
-            if ((mintCurrentSlider == 0) && !SelectHPMClampPowerSlider(tier, strUIID, vntValue.ToString()))
+            // A slider is selected when none is active yet or when a different slider is moved,
+            // so the radio is retuned to that slider's frequency.
+            if (!string.Equals(strUIID, "TxDriverBias" + Convert.ToString(mintCurrentSlider - 1), StringComparison.OrdinalIgnoreCase) && !SelectHPMClampPowerSlider(tier, strUIID, vntValue.ToString()))
             {
                 return false;
             }

@@ -165,8 +165,8 @@ namespace Tiers.CalTmbTpd
                 value = maxOverall;
             }
 
-            // Initial setup.
-            if (_currentSlider == 0)
+            // Initial setup, or another slider moved: the radio is retuned to that slider.
+            if (!string.Equals(fieldUIID, "TxDriverBias" + (_currentSlider - 1), StringComparison.OrdinalIgnoreCase))
             {
                 // Selecting a slider sets _currentSlider to 1 to 5. Without it, the write below
                 // would target field F-1.
