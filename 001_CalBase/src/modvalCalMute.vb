@@ -137,6 +137,8 @@ Module modvalCalMute
 
         'get cal parameters
         Row = tier.CalParameters.GetTableForConnectedRadio(tier, "SquelchCalibrationAlgorithm")
+        ' Without a table, the calibration is aborted and writes no fields.
+        If Row Is Nothing Then Exit Sub
 
         If Row IsNot Nothing Then
             'note there are actually two averages (ummmmm) measured so perhaps there should be two ranges, one for each.

@@ -141,8 +141,11 @@ namespace Tiers.CalTmaTpa
             // and store the noise level min and max for later use
             muteCalAlgorithms = tier.CalParameters.GetTableForConnectedRadio(tier,
                                                                      "SquelchCalibrationAlgorithm");
-            // Without a table, every derived level stays zero, and zeros are still written to the
-            // noise readings below.
+            // Without a table, the calibration is aborted and writes no fields.
+            if (muteCalAlgorithms == null)
+            {
+                return;
+            }
             if (muteCalAlgorithms != null)
             {
                 AvgNoiseMin = Convert.ToDouble(muteCalAlgorithms["AvgNoiseMin"]);
