@@ -146,10 +146,9 @@ Public Class clsClampPower
     intBiasLimit = CType(CType(tier, Itier).CurrentProvider, IPartitionReader).Items(41).Fields(strUIID).ValueLong(1)
     intBiasLimitMax = CType(CType(tier, Itier).CurrentProvider, IPartitionReader).Items(41).Fields("DB_TX_DRIVER_BIAS_LIMIT_MAX").ValueLong(1)
 
-    ' The value is clamped only when it is above both limits. For example, with a limit of 600 and
-    ' a maximum of 500, an input of 700 becomes 500, while 550 passes unchanged. vntValue is
-    ' ByRef, so the caller sees the clamped value.
-    If intUserInputValue > intBiasLimit And intUserInputValue > intBiasLimitMax Then
+    ' The value is clamped whenever it is above the maximum. For example, with a maximum of 500,
+    ' an input of 550 becomes 500. vntValue is ByRef, so the caller sees the clamped value.
+    If intUserInputValue > intBiasLimitMax Then
       vntValue = intBiasLimitMax
     End If
 

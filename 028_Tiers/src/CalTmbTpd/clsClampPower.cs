@@ -157,10 +157,10 @@ namespace Tiers.CalTmbTpd
             // Cap to the maximum value
             int maxOverall = tier.CurrentProvider.Items[(int)eItemNumber.CalTMBTPD_HPM_Clamp_Power].Fields["DB_TX_DRIVER_BIAS_LIMIT_MAX"].get_ValueLong(1);
 
-            // Capped only when the value exceeds both the field's stored value and the overall
-            // maximum, and it is capped to the overall maximum. For example, with a field value of
+            // Capped whenever the value exceeds the overall maximum, and it is capped to the
+            // overall maximum. For example, with a field value of
             // 800, an overall maximum of 900 and a request of 950, the result is 900.
-            if (Convert.ToInt32(value) > maxValue && Convert.ToInt32(value) > maxOverall)
+            if (Convert.ToInt32(value) > maxOverall)
             {
                 value = maxOverall;
             }
