@@ -423,15 +423,15 @@ Exit_Point:
         Dim objResponse As Object = Nothing
 
         ' VB Select Case does not fall through: the empty VL and H cases go on to the measurement
-        ' below, while L and M only mark the points set and leave at once, with no receive command
-        ' sent and mintCurrentSlider unchanged.
+        ' below, while L and M only return the radio to receive, mark the points set and clear
+        ' mintCurrentSlider.
         Select Case UCase(strUIID)
             Case "TXPWRDACSLIDERVL"
-            Case "TXPWRDACSLIDERL"
+            Case "TXPWRDACSLIDERL", "TXPWRDACSLIDERM"
+                If Not IsArray6(objTier.Messenger.PhoenixCommand(32)) Then Exit Sub
+                mblnReceiveMode = True
                 mblnFwdPowerControlPointsSet = True
-                Exit Sub
-            Case "TXPWRDACSLIDERM"
-                mblnFwdPowerControlPointsSet = True
+                mintCurrentSlider = 0
                 Exit Sub
             Case "TXPWRDACSLIDERH"
             Case Else

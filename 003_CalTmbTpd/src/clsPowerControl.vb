@@ -416,15 +416,15 @@ Friend Class clsPowerControl
 
 
         ' A Select Case branch does not fall through: VL and H go on to take a forward power
-        ' reading, while L and M only mark the points as set and return, leaving mintCurrentSlider
-        ' and the radio mode unchanged.
+        ' reading, while L and M only return the radio to receive, mark the points as set and
+        ' clear mintCurrentSlider.
         Select Case UCase(uiid)
             Case "TXPWRDACSLIDERVL"
-            Case "TXPWRDACSLIDERL"
+            Case "TXPWRDACSLIDERL", "TXPWRDACSLIDERM"
+                If Not IsArray6(tier.Messenger.PhoenixCommand(32, "", "")) Then Exit Sub
+                mblnReceiveMode = True
                 mblnFwdPowerControlPointsSet = True
-                Exit Sub
-            Case "TXPWRDACSLIDERM"
-                mblnFwdPowerControlPointsSet = True
+                mintCurrentSlider = 0
                 Exit Sub
             Case "TXPWRDACSLIDERH"
             Case Else

@@ -446,12 +446,18 @@ namespace Tiers.CalTmaTpa
                 // Do VL and H together
                 case "TXPWRDACSLIDERVL":
                 // Forward power points are read only for the VL and H sliders. Leaving L or M only
-                // marks the points as set, and the radio is not returned to receive mode here.
+                // returns the radio to receive mode and marks the points as set.
                 case "TXPWRDACSLIDERH":
                     break;
                 case "TXPWRDACSLIDERL":
                 case "TXPWRDACSLIDERM":
+                    if (objTier.Messenger.PhoenixCommand(32, "", "") == null)
+                    {
+                        return;
+                    }
+                    mblnReceiveMode = true;
                     mblnFwdPowerControlPointsSet = true;
+                    mintCurrentSlider = 0;
                     return; // don't care about the others =)
                 default:
                     // The flag is set before the throw, so that after an unknown slider id,

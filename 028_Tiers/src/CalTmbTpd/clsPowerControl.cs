@@ -383,8 +383,8 @@ namespace Tiers.CalTmbTpd
 			string[] strIFRelayResist = null;
 			int intLoop = 0;
 
-			// Only the VL and H sliders produce forward-power points. L and M just mark the points
-			// as set, so the next slider can be selected.
+			// Only the VL and H sliders produce forward-power points. L and M just return to receive
+			// and mark the points as set, so the next slider can be selected.
 			switch (uiid.ToUpperInvariant())
 			{
 				case "TXPWRDACSLIDERVL":
@@ -392,7 +392,10 @@ namespace Tiers.CalTmbTpd
 					break;
 				case "TXPWRDACSLIDERL":
 				case "TXPWRDACSLIDERM":
+					if (tier.Messenger.PhoenixCommand(32, "", "") == null) return;
+					this.mblnReceiveMode = true;
 					this.mblnFwdPowerControlPointsSet = true;
+					this.mintCurrentSlider = 0;
 					return;
 				default:
 					//Don't know which DAC slider this is, inform the developer
