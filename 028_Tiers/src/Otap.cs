@@ -37,7 +37,7 @@ namespace Tiers
             TierSupport.gobjLocalTier.IPAddressUtil.MapToRaw(
                 provider.Items[246],
                 PCAppsFields.DSDBM_TRU_SERVER_MULTICAST_IP_ADDRESS,
-                PCAppsFields.DSDBM_VIRTUAL_TRU_SERVER_IP_ADDRESS_NUM);
+                PCAppsFields.DSDBM_VIRTUAL_TRU_SERVER_MULTICAST_IP_ADDRESS_NUM);
 
             // Each profile's multicast port is always overwritten with its server port before
             // writing.
