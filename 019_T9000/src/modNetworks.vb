@@ -183,7 +183,7 @@ Module modNetworks
             Case 1 ' Selcall
                 Dim selcallSystemItem As Types.IdbItem
                 selcallSystemItem = provider.Items(29)
-                signallingId = ReadSignallingId(selcallSystemItem, "SelcallID", signallingFieldValue)
+                signallingId = ReadSignallingId(selcallSystemItem, "SignalSystemId", signallingFieldValue)
 
             Case 2 ' DTMF
                 Dim dtmfSignallingSystemItem As Types.IdbItem

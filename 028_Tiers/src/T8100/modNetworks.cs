@@ -117,7 +117,7 @@ namespace Tiers.T8100
             {
                 case cpcvnw_networkType_t.cpcvnw_networkType_selcall:
                     IdbItem selcallNetworkIdTable = provider.Items[29];
-                    networkSignallingIdValue = ReadSignallingId(selcallNetworkIdTable, "SelcallID", networkPointerValue);
+                    networkSignallingIdValue = ReadSignallingId(selcallNetworkIdTable, "SignalSystemId", networkPointerValue);
                     break;
                 case cpcvnw_networkType_t.cpcvnw_networkType_dtmf:
                     IdbItem dtmfNetworkIdTable = provider.Items[64];
