@@ -101,9 +101,9 @@ Module modPostAddProcessing
         ' in place while the list of choices is built.
         provider.Field("SignalSystemID_t9k").ValueLong(lngNewLstSignalSysRecordNr) = -1
 
-        ' The first combo entry becomes the new signalling system ID. If the lookup returns False,
-        ' the ID stays 0.
-        If objTier.ProviderOwner.GetComboItemsByUIID(provider, "SignalSystemID_t9k", lngNewLstSignalSysRecordNr, astrComboItems) Then
+        ' The first combo entry becomes the new signalling system ID. If the lookup returns False
+        ' or no free ID is left, the ID stays 0.
+        If objTier.ProviderOwner.GetComboItemsByUIID(provider, "SignalSystemID_t9k", lngNewLstSignalSysRecordNr, astrComboItems) AndAlso astrComboItems.Count > 0 Then
 
             lngNewLastSignalSystemID = CInt(astrComboItems(0))
 

@@ -114,7 +114,7 @@ namespace Tiers.T8100
 
             // The first id offered becomes the selcall signal system. If no list comes back, it
             // stays 0.
-            if (tier.ProviderOwner.GetComboItemsByUIID(provider, "SignalSystemID_t9k", firstRecord, SignalSystemIDList))
+            if (tier.ProviderOwner.GetComboItemsByUIID(provider, "SignalSystemID_t9k", firstRecord, SignalSystemIDList) && SignalSystemIDList.Count > 0)
             {
                 selcallSigSystem = int.Parse((string)SignalSystemIDList[0]);
             }
