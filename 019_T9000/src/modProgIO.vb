@@ -21,11 +21,10 @@ Module modProgIO
         Dim dbitItioCompositeItem As IdbItem
         dbitItioCompositeItem = provider.Items(GenItem.Itio_composite)
 
-        ' The loop ends only at exactly 15 records. Above PinCount it deletes the first record,
-        ' otherwise it adds one. The counter throws after 256 passes, so a count that never
-        ' reaches 15 raises an exception instead of hanging.
+        ' The loop ends only at exactly 15 records. Above 15 it deletes the first record,
+        ' otherwise it adds one. The counter throws after 256 passes as a last way out.
         Do Until dbitItioCompositeItem.RecordCount = 15
-            If dbitItioCompositeItem.RecordCount > tier.ProgIODefinitions.PinCount Then
+            If dbitItioCompositeItem.RecordCount > 15 Then
                 dbitItioCompositeItem.DeleteRecord(1)
             Else
                 dbitItioCompositeItem.AddRecord()
@@ -74,6 +73,8 @@ Module modProgIO
         For j = 1 To dbitI.RecordCount
             ' CByte throws OverflowException for a pin ID outside 0 to 255.
             actnum = tier.ProgIODefinitions.GetDigitalIOGridRow(tier.ProgIODefinitions.GetDigitalIOPinName(CByte(dbitI.Fields("DigitalIOInputPinID").ValueLong(j))))
+            ' As in the output loop below, input pins whose grid row is 0 or less are skipped.
+            If actnum <= 0 Then Continue For
 
             If (dbitI.Fields("DigitalIOInputDirection").ValueLong(j) = 1) Then
                 strTextBoxName = dbitI.Fields("DigitalIOInputLabel").ValueString(j)

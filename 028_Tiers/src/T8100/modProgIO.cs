@@ -32,10 +32,9 @@ namespace Tiers.T8100
             // The DigitalIOPin item always has 15 records - nothing more, nothing less - so this first lump of code just ensures that we have exactly 15
             while (DebugIO.RecordCount != 15)
             {
-                // Records are removed only while the count exceeds PinCount. If PinCount is above
-                // 15, the count can fall to 15 and then grow again, so the loop may never settle;
-                // the try counter below is the only way out.
-                if (DebugIO.RecordCount > tier.ProgIODefinitions.PinCount)
+                // Records are removed only while the count exceeds 15 and added while it is below
+                // 15; the try counter below is a last way out.
+                if (DebugIO.RecordCount > 15)
                 {
                     // Record 1 is always the one deleted, so trimming drops rows from the top and
                     // shifts the remaining rows up.
@@ -87,9 +86,12 @@ namespace Tiers.T8100
             for (i = 1; i <= DigitalIOInputs.RecordCount; i++)
             {
                 // Convert.ToByte throws OverflowException if a stored pin ID is outside 0 to 255.
-                // Unlike the output loop below, the row found here is used without a check that it
-                // is above zero.
+                // As in the output loop below, records with no matching grid row are skipped.
                 index = tier.ProgIODefinitions.GetDigitalIOGridRow(tier.ProgIODefinitions.GetDigitalIOPinName(System.Convert.ToByte(DigitalIOInputs.Fields["DigitalIOInputPinID"].ValueLong[i])));
+                if (index <= 0)
+                {
+                    continue;
+                }
                 if (DigitalIOInputs.Fields["DigitalIOInputDirection"].ValueLong[i] == 1) // Port is an input
                 {
                     pinLabel = DigitalIOInputs.Fields["DigitalIOInputLabel"].ValueString[i];
