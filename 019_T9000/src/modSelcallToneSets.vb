@@ -99,16 +99,17 @@ Module modSelcallToneSets
             vlCustomFreqs.Add(cf)
         Next rm
         For rm = 0 To 15
-            ' The last 8 characters, e.g. "004--007", give the table row in the first 3 and the
-            ' original position in the last 3.
-            strCustomFreqs = Right(vlSortArray(rm), 8)
-            i = CInt(Left(strCustomFreqs, 3))
+            ' After the 5-digit frequency, e.g. "004--007" gives the table row 4 and the original
+            ' position 7, and "-001--007" gives row -1 for a frequency not in the table.
+            strCustomFreqs = Mid(vlSortArray(rm), 6)
+            i = CInt(Left(strCustomFreqs, Len(strCustomFreqs) - 5))
             col = CInt(Right(strCustomFreqs, 3))
             ' The remap table lists the original positions in ascending frequency. Low and high
-            ' frequencies come from columns 1 and 2 of each matched table row.
+            ' frequencies come from columns 1 and 2 of each matched table row, and are 0 for a
+            ' frequency not in the table.
             vlRemapTable.Add(col)
-            vlHighFreqs.Add(haystack(i, 2))
-            vlLowFreqs.Add(haystack(i, 1))
+            vlHighFreqs.Add(If(i < 0, 0, haystack(i, 2)))
+            vlLowFreqs.Add(If(i < 0, 0, haystack(i, 1)))
         Next rm
         With prgItem.Fields
             .Item("CustomFrequencies").ValueNumList(recordNumber) = vlCustomFreqs

@@ -163,15 +163,16 @@ namespace Tiers.T8100
 
             for (ii = 0; ii <= 15; ii++)
             {
-                // The last 8 characters hold the position, "--" and the slot, for example
-                // "003--012" gives row 3 and slot 12.
-                strReturn = Strings.Right(vlSelcallPairs[ii], 8);
-                intToneSetObjCount = System.Convert.ToInt32(Strings.Left(strReturn, 3));
+                // After the five-digit frequency the text holds the position, "--" and the slot, for example
+                // "003--012" gives row 3 and slot 12, and "-001--012" gives position -1.
+                strReturn = Strings.Mid(vlSelcallPairs[ii], 6);
+                intToneSetObjCount = System.Convert.ToInt32(Strings.Left(strReturn, strReturn.Length - 5));
                 intHexEq = System.Convert.ToInt32(Strings.Right(strReturn, 3));
                 vlRemapTable.Add(intHexEq);
-                // Column 2 holds the high frequency and column 1 the low frequency.
-                vlHighFrequency.Add(arrToneSetData[intToneSetObjCount,2]);
-                vlLowFrequency.Add(arrToneSetData[intToneSetObjCount, 1]);
+                // Column 2 holds the high frequency and column 1 the low frequency; a frequency
+                // that is not in the tone set has neither and gets 0.
+                vlHighFrequency.Add(intToneSetObjCount < 0 ? 0 : arrToneSetData[intToneSetObjCount,2]);
+                vlLowFrequency.Add(intToneSetObjCount < 0 ? 0 : arrToneSetData[intToneSetObjCount, 1]);
             }
 
             //    ' XA_19104160 Set the mapping before the high and low frequencies as the firmware
