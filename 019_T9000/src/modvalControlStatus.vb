@@ -308,9 +308,10 @@ Module modvalControlStatus
 
             Next lngControlIndex
 
+            ' The display is rebuilt from the intermediate rows of the current selcall record.
             provider.ClearItemValues(1115, True)
             For lngControlIndex = 1 To generatedItem.Fields("ValueTracker").RecordCount
-                If generatedItem.Fields("SelcallId").ValueLong(lngControlIndex) = t9kSelcallId Then
+                If generatedItem.Fields("SelcallId").ValueLong(lngControlIndex) = selcallRecordNumber Then
                     filteredIndex = filteredItem.AddRecordWithoutDefaults
 
                     filteredItem.Fields("SelcallID").ValueLong(filteredIndex) = selcallRecordNumber
@@ -467,6 +468,8 @@ Module modvalControlStatus
         Dim varCtrlStatusTx As Object = Nothing
         Dim varDerivedUIDecoderRXFormat As Object = Nothing
         Dim varDerivedUIDecoderTXFormat As Object = Nothing
+        Dim lngSelcallNr As Integer
+        Dim strSrc As String = "1115"
 
         ReDim arrFrmts(2, 1)
 
@@ -492,14 +495,22 @@ Module modvalControlStatus
             arrFrmts(1, 0) = CStr(varDerivedUIDecoderRXFormat)
             arrFrmts(2, 0) = CStr(varDerivedUIDecoderTXFormat)
 
-            'Loop thru Control Statuses of the current selcall
-            lngCntRecCtrlStatus = .Field("1115.ValueTracker").RecordCount
-            ' The rows checked are those now in 1115.
+            'Loop thru Control Statuses of the current selcall, or for one system the stored rows
+            'of its selcalls, current grid edits included
+            If lngSigSysId <> -1 Then
+                CopyFromControlUI(objTier, CInt(.Field("CurrentSelcallNumber").ValueLong(1)))
+                strSrc = "1111"
+            End If
+            lngCntRecCtrlStatus = .Field(strSrc & ".ValueTracker").RecordCount
             For lngCntNum = 1 To lngCntRecCtrlStatus
 
-                varCtrlStatusTyp = .Field("1115.ValueTracker").ValueLong(lngCntNum)
-                varCtrlStatusRx = .Field("1115.Rx").ValueLong(lngCntNum)
-                varCtrlStatusTx = .Field("1115.Tx").ValueLong(lngCntNum)
+                If lngSigSysId <> -1 Then
+                    lngSelcallNr = .Field("1111.SelcallId").ValueLong(lngCntNum)
+                    If lngSelcallNr < 1 OrElse lngSelcallNr > .Items(29).RecordCount OrElse .Items(29).Fields("SignalSystemId").ValueLong(lngSelcallNr) <> lngSigSysId Then Continue For
+                End If
+                varCtrlStatusTyp = .Field(strSrc & ".ValueTracker").ValueLong(lngCntNum)
+                varCtrlStatusRx = .Field(strSrc & ".Rx").ValueLong(lngCntNum)
+                varCtrlStatusTx = .Field(strSrc & ".Tx").ValueLong(lngCntNum)
 
                 ' A row's Rx or Tx value becomes the flag, so the Rx and Tx formats are checked
                 ' only for rows where that value passes the test.

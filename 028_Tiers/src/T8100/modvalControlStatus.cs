@@ -288,11 +288,10 @@ namespace Tiers.T8100
 			//refresh display items
 			provider.ClearItemValues(ProviderItem.ControlStatusDisplay, true);
 			
-			// lngItemSelcallId holds whatever the last pass of the loop above read, which is row
-			// 1's SelcallId or 0 if there were no rows.
+			// The display is rebuilt from the intermediate rows of the current selcall record.
 			for (lngCntr1 = 1; lngCntr1 <= itemInterm.Fields["ValueTracker"].RecordCount; lngCntr1++)
 			{
-				if (itemInterm.Fields["SelcallId"].get_ValueLong(lngCntr1) == lngItemSelcallId)
+				if (itemInterm.Fields["SelcallId"].get_ValueLong(lngCntr1) == selcallRecordNumber)
 				{
 					lngNewRecordNr = itemDisplay.AddRecordWithoutDefaults();
 					itemDisplay.Fields["SelcallID"].set_ValueLong(lngNewRecordNr, selcallRecordNumber);
@@ -415,6 +414,8 @@ namespace Tiers.T8100
 			
 			int lngRecordNr = 0;
 			int lngRX_Rt_dbl = 0;
+			int lngSelcallNr = 0;
+			string strSrc = "1115";
 			bool blnReportOutOfRange = false;
 			bool blnOutOfRange = false;
 			
@@ -464,14 +465,28 @@ namespace Tiers.T8100
 			arrTones[1, 0] = System.Convert.ToString(vntSignallingRx);
 			arrTones[2, 0] = System.Convert.ToString(vntSignallingTx);
 			
-			lngControlRT_dbl = provider.get_Field("1115.ValueTracker").RecordCount;
+			if (lngSigSysId != -1)
+			{
+				//check the stored rows of every selcall, current grid edits included
+				CopyFromControlUI(objTier, provider.get_Field("CURRENTSELCALLNUMBER").get_ValueLong(1));
+				strSrc = "1111";
+			}
+			lngControlRT_dbl = provider.get_Field(strSrc + ".ValueTracker").RecordCount;
 			//Count of Control Statuss
 			for (lngToneCntr1 = 1; lngToneCntr1 <= lngControlRT_dbl; lngToneCntr1++)
 			{
-				lngControlRT = provider.get_Field("1115.ValueTracker").get_ValueLong(lngToneCntr1);
+				if (lngSigSysId != -1)
+				{
+					lngSelcallNr = provider.get_Field("1111.SelcallId").get_ValueLong(lngToneCntr1);
+					if (lngSelcallNr < 1 || lngSelcallNr > provider.Items[ProviderItem.SelcallVarient].RecordCount || provider.Items[ProviderItem.SelcallVarient].Fields["SignalSystemId"].get_ValueLong(lngSelcallNr) != lngSigSysId)
+					{
+						continue;
+					}
+				}
+				lngControlRT = provider.get_Field(strSrc + ".ValueTracker").get_ValueLong(lngToneCntr1);
 				//Get RX and Tx Values
-				vntRx = provider.get_Field("1115.Rx").get_ValueLong(lngToneCntr1);
-				vntTx = provider.get_Field("1115.Tx").get_ValueLong(lngToneCntr1);
+				vntRx = provider.get_Field(strSrc + ".Rx").get_ValueLong(lngToneCntr1);
+				vntTx = provider.get_Field(strSrc + ".Tx").get_ValueLong(lngToneCntr1);
 				
 				//Load If Valid for Range Checking
 				arrTones[1, 1] = (! string.IsNullOrEmpty(arrTones[1, 0])) ? System.Convert.ToString(vntRx) : "0";
