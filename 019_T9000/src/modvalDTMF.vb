@@ -36,6 +36,15 @@ Module modvalDTMF
             lngCurrentSelectedDTMFRcrd = .Field("CurrentDTMFNr").ValueLong(1)
             If lngCurrentSelectedDTMFRcrd > 0 And lngCurrentSelectedDTMFRcrd <= .Field("DTMFNetworkSigSystemID").RecordCount Then
                 lngCurrentDTMFID = .Field("DTMFNetworkSigSystemID").ValueLong(lngCurrentSelectedDTMFRcrd)
+                ' Ask about blank or "Undefined" sequences before any existing preset is deleted.
+                For lngRecNr = objSequenceItem.RecordCount To 1 Step -1
+                    sq = objSequenceItem.Fields("DTMFPresetSequence").ValueString(lngRecNr)
+                    If Not blnOverWrite AndAlso (sq = vbNullString OrElse StrComp(sq, "Undefined") = 0) Then
+                        strMsg = TerminalSupportSoftwareResources.Properties.Resources.ThereIsAtLeastOneBlankOrUndefinedPresetSequenceContinuingWillDeleteAnyBlankOrUndefinedSequencesDoYou
+                        blnOverWrite = objTier.Messenger.MsgBox(strMsg, MsgBoxStyle.YesNo + MsgBoxStyle.Information) = MsgBoxResult.Yes
+                        If Not blnOverWrite Then Return False
+                    End If
+                Next lngRecNr
                 ' Loop through all existing Preset Dtmf sequences having DTMFNetworkSigSystemID as current selected
                 ' in DTMF Preset filtered grid. 
                 For lngDeleteRecNr = objPresetItem.RecordCount To 2 Step -1
@@ -65,8 +74,8 @@ Module modvalDTMF
                             strMsg = TerminalSupportSoftwareResources.Properties.Resources.ThereIsAtLeastOneBlankOrUndefinedPresetSequenceContinuingWillDeleteAnyBlankOrUndefinedSequencesDoYou
                             blnOverWrite = objTier.Messenger.MsgBox(strMsg, MsgBoxStyle.YesNo + MsgBoxStyle.Information) = MsgBoxResult.Yes
                         End If
-                        ' On No the loop stops and False is returned. 65 then holds only the
-                        ' sequences appended so far for this system, and 1098 keeps the rest.
+                        ' The user was asked before 65 was cleared, so a No has returned
+                        ' already and does not reach here.
                         If Not blnOverWrite Then
                             blnRslt = False
                             Exit For

@@ -52,6 +52,21 @@ namespace Tiers.T8100
 				//Get Signalling System ID -This system to users data
 				lngDTMFSigSysID = provider.get_Field("DTMFNetworkSigSystemID").get_ValueLong(lngRecordNr);
 				
+				//Ask about blank or 'Undefined' sequences before any raw preset is cleared
+				for (lngCntr = itmFilteredDTMFPresetSequence.RecordCount; lngCntr >= 1 && !blnStatusUndefined; lngCntr += -1)
+				{
+					strTemp = itmFilteredDTMFPresetSequence.Fields["DTMFPresetSequence"].get_ValueString(lngCntr);
+					if (String.IsNullOrEmpty(strTemp) | Strings.StrComp(strTemp, "Undefined", CompareMethod.Binary) == 0)
+					{
+						strDTMFUserText = TerminalSupportSoftwareResources.Properties.Resources.ThereIsAtLeastOneBlankOrUndefinedPresetSequenceContinuingWillDeleteAnyBlankOrUndefinedSequencesDoYou;
+						blnStatusUndefined = (objTier.Messenger.MsgBox(strDTMFUserText, Microsoft.VisualBasic.Constants.vbYesNo | Microsoft.VisualBasic.Constants.vbInformation) == Microsoft.VisualBasic.MsgBoxResult.Yes);
+						if (! blnStatusUndefined)
+						{
+							return false;
+						}
+					}
+				}
+				
 				//Clear any old records from filtered list (2 is because liberty has two system index 0 and 1)
 				for (lngFilteredRecordNr = itmFilteredDTMFPresetRecord.RecordCount; lngFilteredRecordNr >= 2; lngFilteredRecordNr += -1)
 				{
@@ -90,8 +105,8 @@ namespace Tiers.T8100
 						if (! blnStatusUndefined)
 						{
 							SetPresetFilteredGrid = false;
-							// The raw presets for this system have already been partly rewritten
-							// when the loop stops here.
+							// The grid is checked before the raw presets are cleared, so a No
+							// returns earlier and does not reach here.
 							break;
 						}
 						itmFilteredDTMFPresetSequence.DeleteRecord(lngCntr);
