@@ -337,8 +337,9 @@ Module modvalFixedformatBursts
                 End If
             End If
             
-            'Find other burst sequences that use the current signalling.
-            ValidateBurstSequence = UpdateChannelBurstReferences(objTier, UIID, RecordNr, CType(Value, String), DBName)
+            'Find other burst sequences that use the current signalling. The channels are given
+            'the value with the G-tone swap below applied, matching what the grid keeps.
+            ValidateBurstSequence = UpdateChannelBurstReferences(objTier, UIID, RecordNr, If(UIID = "BurstSequence0_t9k" OrElse UIID = "BurstSequence1_t9k" OrElse UIID = "BurstSequence2_t9k", SwapTone1WithTone2(CStr(Value), ConvertToneToString(CInt(objProvider.Field("GroupTone").ValueLong(currentSigRecordNumber))), "G"), CType(Value, String)), DBName)
             If Not ValidateBurstSequence Then Return False
             
         End If

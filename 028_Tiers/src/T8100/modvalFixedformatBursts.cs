@@ -365,9 +365,9 @@ namespace Tiers.T8100
         			   
         		    }
         			
-        			// This runs before the G-tone swap below, so the channels receive the value
-        			// from before the swap while the grid keeps the swapped one.
-        			returnValue = UpdateChannelBurstReferences(objTier, UIID, RecordNr, Value,strPresetSelcallFieldId);
+        			// This runs before the G-tone swap below, so the channels are given the value
+        			// with the same swap applied, matching what the grid keeps.
+        			returnValue = UpdateChannelBurstReferences(objTier, UIID, RecordNr, (UIID == "BurstSequence0_t9k" || UIID == "BurstSequence1_t9k" || UIID == "BurstSequence2_t9k") ? modvalSelcall.SwapTone1WithTone2(Value, CommonGlobals.ConvertToneToString(provider.Field["GroupTone"].ValueLong[lngCurrentSigRecordNumber]), "G") : Value,strPresetSelcallFieldId);
         			if(!returnValue) return returnValue;
         		}
         		
