@@ -859,6 +859,7 @@ Module modvalNetworks
                         End If
 
                         .Field("DTMFPresetCallSequence").ValueString(lngAllCount) = String.Empty
+                        .Field("5.TXCallBurstSeq").ValueString(lngAllCount) = String.Empty
 
                     End If
                 End If

@@ -798,6 +798,7 @@ namespace Tiers.T8100
 							return false;
 					}
 					objCHProvider.Field("DTMFPresetCallSequence").set_ValueString(intCounter, string.Empty);
+					objCHProvider.Field("5.TXCallBurstSeq").set_ValueString(intCounter, string.Empty);
 				}
 			}
 
