@@ -373,14 +373,19 @@ Module modvalProgIO
         objTier.ProviderOwner.GetComboItemsByUIID(dbProv, "DigitalIOSignalType", lngRecordNr, list)
         dbProv.Field("DigitalIOSignalType").ValueString(lngRecordNr) = list(0)
 
-        ' RTS or CTS flow control follows the pin that now has the action.
+        ' RTS or CTS flow control follows the pin that now has the action, and is cleared when the
+        ' pin's old action was RTS or CTS control.
         If dbProv.Field("DigitalIODirection").ValueString(lngRecordNr) = Resources.Info_Input Then
             If progIO.GetDigitalIOActionKey(actionField.ValueString(lngRecordNr), True) = "RTS_CONTROL" Then
                 dbProv.Field("IOPRTS").ValueLong(1) = progIO.GetDigitalIOPinID(dbProv.Field("DigitalIOPin").ValueString(lngRecordNr))
+            ElseIf progIO.GetDigitalIOActionKey(oldAction, True) = "RTS_CONTROL" Then
+                dbProv.Field("IOPRTS").ValueLong(1) = 0
             End If
         ElseIf dbProv.Field("DigitalIODirection").ValueString(lngRecordNr) = Resources.Info_Output Then
             If progIO.GetDigitalIOActionKey(actionField.ValueString(lngRecordNr), False) = "CTS_CONTROL" Then
                 dbProv.Field("IOPCTS").ValueLong(1) = progIO.GetDigitalIOPinID(dbProv.Field("DigitalIOPin").ValueString(lngRecordNr))
+            ElseIf progIO.GetDigitalIOActionKey(oldAction, False) = "CTS_CONTROL" Then
+                dbProv.Field("IOPCTS").ValueLong(1) = 0
             End If
         End If
 

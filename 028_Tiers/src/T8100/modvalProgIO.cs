@@ -706,26 +706,26 @@ namespace Tiers.T8100
 			{
 				if (((Types.IPartitionReader)dbProv).get_Field("DigitalIODirection").get_ValueString(lngRecordNr) == Resources.Info_Input)
 				{
-					sChangingActionTo = objTier.ProgIODefinitions.GetDigitalIOActionKey(actionField.get_ValueString(lngRecordNr), true);
-					// The action was just set to Value, so the first branch cannot match here. RTS
-					// control therefore always records this pin's ID.
-					if (Microsoft.VisualBasic.Strings.StrComp(sChangingActionTo, "RTS_CONTROL", Microsoft.VisualBasic.CompareMethod.Binary) == 0 & !(Microsoft.VisualBasic.Strings.StrComp(Value, actionField.get_ValueString(lngRecordNr), Microsoft.VisualBasic.CompareMethod.Binary) == 0))
+					sChangingActionTo = objTier.ProgIODefinitions.GetDigitalIOActionKey(oldAction, true);
+					// The old action decides whether the RTS reference is cleared. Selecting RTS
+					// control records this pin's ID.
+					if (Microsoft.VisualBasic.Strings.StrComp(sChangingActionTo, "RTS_CONTROL", Microsoft.VisualBasic.CompareMethod.Binary) == 0 & !(Microsoft.VisualBasic.Strings.StrComp(Value, oldAction, Microsoft.VisualBasic.CompareMethod.Binary) == 0))
 					{
 						((Types.IPartitionReader)dbProv).get_Field("IOPRTS").set_ValueLong(1, 0);
 					}
-					else if (Microsoft.VisualBasic.Strings.StrComp(sChangingActionTo, "RTS_CONTROL", Microsoft.VisualBasic.CompareMethod.Binary) == 0)
+					else if (Microsoft.VisualBasic.Strings.StrComp(objTier.ProgIODefinitions.GetDigitalIOActionKey(Value, true), "RTS_CONTROL", Microsoft.VisualBasic.CompareMethod.Binary) == 0)
 					{
 						((Types.IPartitionReader)dbProv).get_Field("IOPRTS").set_ValueLong(1, objTier.ProgIODefinitions.GetDigitalIOPinID(((Types.IPartitionReader)dbProv).get_Field("DigitalIOPin").get_ValueString(lngRecordNr)));
 					}
 				}
 				else if (((Types.IPartitionReader)dbProv).get_Field("DigitalIODirection").get_ValueString(lngRecordNr) == Resources.Info_Output)
 				{
-					sChangingActionTo = objTier.ProgIODefinitions.GetDigitalIOActionKey(actionField.get_ValueString(lngRecordNr), false);
-					if (Microsoft.VisualBasic.Strings.StrComp(sChangingActionTo, "CTS_CONTROL", Microsoft.VisualBasic.CompareMethod.Binary) == 0 & !(Microsoft.VisualBasic.Strings.StrComp(Value, actionField.get_ValueString(lngRecordNr), Microsoft.VisualBasic.CompareMethod.Binary) == 0))
+					sChangingActionTo = objTier.ProgIODefinitions.GetDigitalIOActionKey(oldAction, false);
+					if (Microsoft.VisualBasic.Strings.StrComp(sChangingActionTo, "CTS_CONTROL", Microsoft.VisualBasic.CompareMethod.Binary) == 0 & !(Microsoft.VisualBasic.Strings.StrComp(Value, oldAction, Microsoft.VisualBasic.CompareMethod.Binary) == 0))
 					{
 						((Types.IPartitionReader)dbProv).get_Field("IOPCTS").set_ValueLong(1, 0);
 					}
-					else if (Microsoft.VisualBasic.Strings.StrComp(sChangingActionTo, "CTS_CONTROL", Microsoft.VisualBasic.CompareMethod.Binary) == 0)
+					else if (Microsoft.VisualBasic.Strings.StrComp(objTier.ProgIODefinitions.GetDigitalIOActionKey(Value, false), "CTS_CONTROL", Microsoft.VisualBasic.CompareMethod.Binary) == 0)
 					{
 						((Types.IPartitionReader)dbProv).get_Field("IOPCTS").set_ValueLong(1, objTier.ProgIODefinitions.GetDigitalIOPinID(((Types.IPartitionReader)dbProv).get_Field("DigitalIOPin").get_ValueString(lngRecordNr)));
 					}
