@@ -225,7 +225,7 @@ namespace Tiers.T8200
             pMenuDefaultList = objProvider.HeadPartition.Items[(int)cMapItemData.CDDB_ITEM_MMI_MENU_TREE];
 
             iRec = (int)pMenuDefaultList.Fields["DSDBM_MENU_WINDOW_ID"].FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_SERVICE, ComVectorLib1.CVSearchDirection.CVSEARCH_DIRECTION_FORWARDS);
-            if (iRec != 0)
+            if (iRec != -1)
             {
                 iMenuId = FindDescendantMenuId(pMenuDefaultList, uichwm_menuActionId_t.UICHWM_MAID_MENU_RADIO_INFO_CROSSBAND, iRec);
                 if (iMenuId != 0)
@@ -235,7 +235,7 @@ namespace Tiers.T8200
             }
 
             iRec = (int)pMenuDefaultList.Fields["DSDBM_MENU_WINDOW_ID"].FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_CALL, ComVectorLib1.CVSearchDirection.CVSEARCH_DIRECTION_FORWARDS);
-            if (iRec != 0)
+            if (iRec != -1)
             {
                 iMenuId = FindDescendantMenuId(pMenuDefaultList, uichwm_menuActionId_t.UICHWM_MAID_MENU_CALL_CHANGENETWORK, iRec);
                 if (iMenuId != 0)
@@ -258,7 +258,7 @@ namespace Tiers.T8200
             pMenuDefaultList = objProvider.HeadPartition.Items[(int)cMapItemData.CDDB_ITEM_MMI_MENU_TREE];
 
             iRec = (int)pMenuDefaultList.Fields["DSDBM_MENU_WINDOW_ID"].FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_SERVICE, ComVectorLib1.CVSearchDirection.CVSEARCH_DIRECTION_FORWARDS);
-            if (iRec != 0)
+            if (iRec != -1)
             {
                 iMenuId = FindDescendantMenuId(pMenuDefaultList, uichwm_menuActionId_t.UICHWM_MAID_MENU_RADIO_INFO_REPEATER_TALKAROUND, iRec);
                 if (iMenuId != 0)
@@ -268,7 +268,7 @@ namespace Tiers.T8200
             }
 
             iRec = (int)pMenuDefaultList.Fields["DSDBM_MENU_WINDOW_ID"].FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_CALL, ComVectorLib1.CVSearchDirection.CVSEARCH_DIRECTION_FORWARDS);
-            if (iRec != 0)
+            if (iRec != -1)
             {
                 iMenuId = FindDescendantMenuId(pMenuDefaultList, uichwm_menuActionId_t.UICHWM_MAID_MENU_RADIO_INFO_GPS_INFO, iRec);
                 if (iMenuId != 0)
@@ -294,7 +294,7 @@ namespace Tiers.T8200
             pMenuDefaultList = MenuItems[(int)cMapItemData.CDDB_ITEM_MMI_MENU_TREE];
 
             iRec = (int)pMenuDefaultList.Fields["DSDBM_MENU_WINDOW_ID"].FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_SERVICE, ComVectorLib1.CVSearchDirection.CVSEARCH_DIRECTION_FORWARDS);
-            if (iRec != 0)
+            if (iRec != -1)
             {
                 int iMenuBaseId;
                 int iRptTalkHasBeenSupportedBefore;
@@ -322,7 +322,7 @@ namespace Tiers.T8200
                     // menu after this line.
                     iRec = (int)pMenuDefaultList.Fields["DSDBM_MENU_WINDOW_ID"].FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_CALL, ComVectorLib1.CVSearchDirection.CVSEARCH_DIRECTION_FORWARDS);
 
-                    iMenuBaseId = FindDescendantMenuId(pMenuDefaultList, uichwm_menuActionId_t.UICHWM_MAID_MENU_CALL_CHANGENETWORK, iRec);
+                    iMenuBaseId = (iRec != -1) ? FindDescendantMenuId(pMenuDefaultList, uichwm_menuActionId_t.UICHWM_MAID_MENU_CALL_CHANGENETWORK, iRec) : 0;
                     if (iMenuBaseId != 0)
                     {
                         // GPS Info goes in as enabled because it was already enabled in the
@@ -334,7 +334,7 @@ namespace Tiers.T8200
                 {
                     iRec = (int)pMenuDefaultList.Fields["DSDBM_MENU_WINDOW_ID"].FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_CALL, ComVectorLib1.CVSearchDirection.CVSEARCH_DIRECTION_FORWARDS);
 
-                    iMenuBaseId = FindDescendantMenuId(pMenuDefaultList, uichwm_menuActionId_t.UICHWM_MAID_MENU_CALL_CHANGENETWORK, iRec);
+                    iMenuBaseId = (iRec != -1) ? FindDescendantMenuId(pMenuDefaultList, uichwm_menuActionId_t.UICHWM_MAID_MENU_CALL_CHANGENETWORK, iRec) : 0;
                     if (iMenuBaseId != 0)
                     {
                         // The only difference from the branch above is that GPS Info starts
@@ -362,7 +362,7 @@ namespace Tiers.T8200
                 FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_SERVICE,
                         ComVectorLib1.CVSearchDirection.CVSEARCH_DIRECTION_FORWARDS);
 
-            if (iRec != 0)
+            if (iRec != -1)
             {
                 iMenuId = FindDescendantMenuId(pMenuDefaultList, uichwm_menuActionId_t.UICHWM_MAID_MENU_RADIO_INFO_MULTI_HEAD_MODE_MTM5400, iRec);
                 if (iMenuId != 0)
@@ -385,7 +385,7 @@ namespace Tiers.T8200
                FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_CALL,
                        ComVectorLib1.CVSearchDirection.CVSEARCH_DIRECTION_FORWARDS);
 
-            if (iRec != 0)
+            if (iRec != -1)
             {
                 iMenuId = FindDescendantMenuId(pMenuDefaultList, uichwm_menuActionId_t.UICHWM_MAID_MENU_RADIO_INFO_MULTI_HEAD_MODE_MTM5400, iRec);
                 if (iMenuId != 0)
@@ -409,7 +409,7 @@ namespace Tiers.T8200
                 FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_SERVICE,
                         ComVectorLib1.CVSearchDirection.CVSEARCH_DIRECTION_FORWARDS);
 
-            if (iRec != 0)
+            if (iRec != -1)
             {
                 iMenuId = FindDescendantMenuId(pMenuDefaultList, uichwm_menuActionId_t.UICHWM_MAID_MENU_RADIO_INFO_VALUE_R_1, iRec);
                 if (iMenuId != 0)
@@ -430,7 +430,7 @@ namespace Tiers.T8200
                FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_CALL,
                        ComVectorLib1.CVSearchDirection.CVSEARCH_DIRECTION_FORWARDS);
 
-            if (iRec != 0)
+            if (iRec != -1)
             {
                 iMenuId = FindDescendantMenuId(pMenuDefaultList, uichwm_menuActionId_t.UICHWM_MAID_MENU_RADIO_INFO_VALUE_R_2, iRec);
                 if (iMenuId != 0)
@@ -465,7 +465,7 @@ namespace Tiers.T8200
             pMenuDefaultList = objProvider.HeadPartition.Items[(int)cMapItemData.CDDB_ITEM_MMI_MENU_TREE];
 
             iRec = (int)pMenuDefaultList.Fields["DSDBM_MENU_WINDOW_ID"].FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_SERVICE, ComVectorLib1.CVSearchDirection.CVSEARCH_DIRECTION_FORWARDS);
-            if (iRec != 0)
+            if (iRec != -1)
             {
                 iMenuId = FindDescendantMenuId(pMenuDefaultList, uichwm_menuActionId_t.UICHWM_MAID_MENU_RADIO_INFO_MULTIHEAD, iRec);
                 if (iMenuId != 0)
@@ -483,7 +483,7 @@ namespace Tiers.T8200
             }
 
              iRec = (int)pMenuDefaultList.Fields["DSDBM_MENU_WINDOW_ID"].FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_CALL, ComVectorLib1.CVSearchDirection.CVSEARCH_DIRECTION_FORWARDS);
-            if (iRec != 0)
+            if (iRec != -1)
             {
                 iMenuId = FindDescendantMenuId(pMenuDefaultList, uichwm_menuActionId_t.UICHWM_MAID_MENU_RADIO_INFO_MULTIHEAD, iRec);
                 if (iMenuId != 0)
