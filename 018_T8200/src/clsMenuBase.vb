@@ -1309,7 +1309,7 @@ Public MustInherit Class clsMenuBase
     ' Nothing is added when no entry point for the Send To group exists; only the last such
     ' entry point is checked.
     If lngRec > 0 Then
-      lngRec = objMenu4.Fields("DSDBM_MENU_ENTRY_POINT").ValueLong(lngRec)
+      lngRec = objMenu4.Fields("DSDBM_MENU_ENTRY_POINT").ValueLong(lngRec) + 1
       If objMenu5.Fields("DSDBM_MENU_WINDOW_ID").ValueLong(lngRec) <> uichwm_menuActionId_t.UICHWM_DIRECT_PCMODE_PAGE_GROUP_ID Then
         AddSendToMenu(objMenu4, objMenu5)
       End If
@@ -2196,6 +2196,7 @@ Public MustInherit Class clsMenuBase
     destLabelId = If(upgrade, newLabelId, oldLabelId)
 
     Dim descendant As Integer = FindDescendantMenuId(menuStructureItem, srcId, rootRecord)
+    If descendant = 0 Then Exit Sub
 
     menuStructureItem.Fields("DSDBM_MENU_WINDOW_ID").ValueLong(descendant) = destId
     If menuStructureItem.Fields("DSDBM_MENU_LABEL_ID").ValueLong(descendant) = srcLabelId Then

@@ -1497,7 +1497,7 @@ namespace Tiers.T8200
             
             if (lngSendToBranch > 0)
             {
-                lngSendToBranch = tblMenuEntryPoints.Fields["DSDBM_MENU_ENTRY_POINT"].get_ValueLong(lngSendToBranch);
+                lngSendToBranch = tblMenuEntryPoints.Fields["DSDBM_MENU_ENTRY_POINT"].get_ValueLong(lngSendToBranch) + 1;
                 if (tblMenu.Fields["DSDBM_MENU_WINDOW_ID"].get_ValueLong(lngSendToBranch) != (int) uichwm_menuActionId_t.uichwm_SEND_TO)
                 {
                     AddSendToMenu(tblMenuEntryPoints, tblMenu);
@@ -2306,6 +2306,10 @@ namespace Tiers.T8200
             // This only searches under rootRecord, so items with the same id in other trees are
             // left alone.
             var descendantMenuId = FindDescendantMenuId(dsdbm_menu_treetor, oldOrNewId, rootRecord);
+            if (descendantMenuId == 0)
+            {
+                return;
+            }
             dsdbm_menu_treetor.Fields["DSDBM_MENU_WINDOW_ID"].set_ValueLong(descendantMenuId, (int) newOrOldId);
 
             if (dsdbm_menu_treetor.Fields["DSDBM_MENU_LABEL_ID"].get_ValueLong(descendantMenuId) == (int) oldOrNewLabelId)
