@@ -309,9 +309,9 @@ namespace Tiers.T8200
                         }
 
                         int zoneId = item.Fields[fieldName].get_ValueLong(1);
-                        int zoneIdx = 0;
-                        // A zone ID of -1 means unassigned; the index stays 0, which is not -1, so
-                        // a label is still read at record 0.
+                        int zoneIdx = -1;
+                        // A zone ID of -1 means unassigned; the index stays -1, so no label is
+                        // read.
                         if (zoneId > -1)
                         {
                             zoneIdx = tier.CurrentProvider.Items[dsdbmItem_t.DSDBM_ZONES].Fields[dsdbmField_t.DSDBM_ZONE_ID].FindLong(zoneId);
@@ -484,13 +484,13 @@ namespace Tiers.T8200
                 // assignment is.
                 if (assignmentField.get_ValueLong(1) == (int)iohp_portable16WayAssignment_t.IOHP_PORTABLE_16WAY_ASSIGNMENT_ZONE)
                 {
-                    workgroupName = this.Get16WayTrunkedDisplayName(tier, position);                    
-                    zoneName = this.Resolve3wsPositionDisplayName(tier, threeWsIndex);
+                    zoneName = this.Get16WayTrunkedDisplayName(tier, position);                    
+                    workgroupName = this.Resolve3wsPositionDisplayName(tier, threeWsIndex);
                 }
                 else if (assignmentField.get_ValueLong(1) == (int)iohp_portable16WayAssignment_t.IOHP_PORTABLE_16WAY_ASSIGNMENT_WORKGROUP)
                 {
-                    workgroupName = this.Resolve3wsPositionDisplayName(tier, threeWsIndex);
-                    zoneName = this.Get16WayTrunkedDisplayName(tier, position);
+                    zoneName = this.Resolve3wsPositionDisplayName(tier, threeWsIndex);
+                    workgroupName = this.Get16WayTrunkedDisplayName(tier, position);
                 }
 
                 int networkId = this.GetTrunkedNetworkRecordId(tier);
