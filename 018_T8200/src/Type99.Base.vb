@@ -96,7 +96,7 @@ Public MustInherit Class Type99Base
 						Next
 						'because i know the frequencies are within a certain bandwidth and that duplications are not allowed,
 						'i can be assured that at least two freqs in any tonset should be at least x distance from one another
-						For idx = 2 To FrequenciesKeyed.Length - 1
+						For idx = 2 To FrequenciesKeyed.Length
 							' Zero means an unset tone. Sorting puts zeros first, and they are
 							' skipped rather than measured against.
 							If sortedTones(idx) > 0 And sortedTones(idx - 1) > 0 Then
@@ -140,15 +140,17 @@ Public MustInherit Class Type99Base
 	''' </summary>
 	Public Function ValidateType99NetworksTonesets(ByVal tier As Types.Itier) As Boolean
 		Dim format As eType99Format
-		Dim record As Integer
+		Dim record, tone As Integer
 		Dim customSet As Boolean
 
 		ValidateType99NetworksTonesets = True
 		With tier.CurrentProvider
 			For record = 1 To .Field("SignallingType").RecordCount
 				If (.Field("SignallingType").ValueLong(record) = tpSignallingType.tpSignallingTypeTwoTone) Then
-					customSet = (tier.CurrentProvider.Field("37.T99CustomSet").ValueLong(record) = 1)
-					format = CType(.Field("37.T99TableFormat").ValueLong(record), eType99Format)
+					' The custom set flag and table format are read from the network's two-tone record.
+					tone = .Items(37).Fields("T99NetworkID").FindLong(.Items(21).Fields("NetworkSignallingID").ValueLong(record))
+					customSet = (tier.CurrentProvider.Field("37.T99CustomSet").ValueLong(tone) = 1)
+					format = CType(.Field("37.T99TableFormat").ValueLong(tone), eType99Format)
 
 					If (Not ValidToneSet(tier, record, customSet, format)) Then
 						Return False

@@ -169,7 +169,7 @@ namespace Tiers.T8200
                 }
 
                 // Validate the frequency to the rule
-                for (iIterator = 2; iIterator <= csCustomToneFields.Length - 1; iIterator++)
+                for (iIterator = 2; iIterator <= csCustomToneFields.Length; iIterator++)
                 {
                     // Unused tones (zero) and identical tones (difference zero) are skipped, so
                     // duplicates are never rejected.
@@ -224,10 +224,12 @@ namespace Tiers.T8200
                 // if the network is a two tone then check the tone sets for validity
                 if (objCurrentProvider.Field("SignallingType").ValueLong[i] == (int)pcapps_signallingType.PCAPPS_SIGNALLING_TYPE_TWOTONE)
                 {
-                    // The custom set flag and table format are read from the same record index as
-                    // the signalling type.
-                    bool customTones = (tier.CurrentProvider.Field("37.T99CustomSet").ValueLong[i] == 1);
-                    pcapps_t99tableformat_t t99TableFormat = (pcapps_t99tableformat_t)objCurrentProvider.Field("37.T99TableFormat").ValueLong[i];
+                    // The custom set flag and table format are read from the two tone record of
+                    // the network.
+                    int networkID = tier.CurrentProvider.Items[(int)item_list.NETWORK_SIGNALLING_ITEM].Fields["NetworkSignallingID"].ValueLong[i];
+                    int twoToneRecord = tier.CurrentProvider.Items[(int)item_list.T99_ITEM].Fields["T99NetworkID"].FindLong(networkID);
+                    bool customTones = (twoToneRecord != -1) && (tier.CurrentProvider.Field("37.T99CustomSet").ValueLong[twoToneRecord] == 1);
+                    pcapps_t99tableformat_t t99TableFormat = (pcapps_t99tableformat_t)objCurrentProvider.Field("37.T99TableFormat").ValueLong[twoToneRecord];
                     if (!ValidToneSet(tier, i, customTones, t99TableFormat))
                     {
                         return false;
