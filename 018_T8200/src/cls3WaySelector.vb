@@ -25,7 +25,9 @@ Public Class cls3WaySelector
         If switchValues.Count = 3 Then
             Dim indexVariable As Integer
             For indexVariable = 0 To _var3WayFields.Length - 1
-                sourceItem.Fields(_var3WayFields(indexVariable)).ValueLong(recordNumber) = switchValues(indexVariable)
+                ' Each packed entry is a zone record, as Set3WaySelectorValues stores it, and is turned
+                ' back into that zone's id.
+                sourceItem.Fields(_var3WayFields(indexVariable)).ValueLong(recordNumber) = tier.CurrentProvider.Items(PCApps_Define.DSDBM_ZONE_INFO_MI).Fields("ZoneId").ValueLong(switchValues(indexVariable))
             Next
         End If
 

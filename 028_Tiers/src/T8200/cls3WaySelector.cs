@@ -40,9 +40,9 @@ namespace Tiers.T8200
             {
                 for (i = 0; i <= _var3WayFields.Length - 1; i++)
                 {
-                    // Copies entry i of the packed vector into the field for position A, B or C in
-                    // the same order as _var3WayFields.
-                    lclItem.Fields[_var3WayFields[i]].set_ValueLong(recordNumber, lclNumVector[i]);
+                    // Converts entry i of the packed vector, a zone record index, back to its zone
+                    // ID for position A, B or C in the same order as _var3WayFields.
+                    lclItem.Fields[_var3WayFields[i]].set_ValueLong(recordNumber, tier.CurrentProvider.Items[dsdbm_items_head.DSDBM_ITEMS_ZONES].Fields["ZoneId"].get_ValueLong(lclNumVector[i]));
                 }
             }
         }
@@ -68,7 +68,7 @@ namespace Tiers.T8200
             {
                 lclZoneId = lclItem.Fields[_var3WayFields[lclRecord]].get_ValueLong(recordNumber);
                 // Stores the zone's record index from FindLong, not the ZoneId itself.
-                // Get3WaySelectorValues copies the stored values back unchanged, so both
+                // Get3WaySelectorValues converts the stored values back to zone IDs, so both
                 // directions must agree on this encoding.
                 lclNumVector.Add(tier.CurrentProvider.Items[dsdbm_items_head.DSDBM_ITEMS_ZONES].Fields["ZoneId"].FindLong(lclZoneId));
             }
