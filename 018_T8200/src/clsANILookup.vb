@@ -387,7 +387,7 @@ Public Class clsANILookup
 
                         ' Check that the change has an impact on profiles that have a DSDBM_CONV_ANI_DECODE entry, i.e. an Ani Decode entry
                         If .Items(21).Fields("SignallingType").ValueLong(lngCurNetId) = 1 AndAlso _
-                            .Items(143).CountMatchesLong("DSDBM_CONV_ANI_DECODE_NETWORK_ID", lngNetId) Then
+                            .Items(143).CountMatchesLong("DSDBM_CONV_ANI_DECODE_NETWORK_ID", .Items(21).Fields("NetworkIdTracker").ValueLong(lngCurNetId)) Then
                             ' The prompt is raised at the first affected network, before anything
                             ' is deleted, so declining leaves every network's entries intact. Once
                             ' the user confirms, no further prompt is shown.

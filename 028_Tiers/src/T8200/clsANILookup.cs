@@ -314,7 +314,7 @@ namespace Tiers.T8200
 						if (objConfig.Items[21].Fields["SignallingType"].get_ValueLong(rec) == 1)
 						{
 							// Test to see if there are any ANI Decodes set for these networks
-							if (objConfig.Items[143].CountMatchesLong("DSDBM_CONV_ANI_DECODE_NETWORK_ID", lngCurNetId) != 0)
+							if (objConfig.Items[143].CountMatchesLong("DSDBM_CONV_ANI_DECODE_NETWORK_ID", objConfig.Items[21].Fields["NetworkIdTracker"].get_ValueLong(rec)) != 0)
 							{
 								// The user is asked at most once; one Yes clears every matching
 								// network in this loop, and No stops the loop and returns false.
@@ -482,8 +482,9 @@ namespace Tiers.T8200
 				}
 				lngNewNetId = objNetIds.Fields["NetworkIdTracker"].get_ValueLong(lngNewNetRec);
 				objConfig.Items[1143].EmptyItem(false);
-				// lngCurrNetId keeps its starting value of 0 here, so the filter is on network id
-				// 0.
+				// lngCurrNetId is the id of the network being deleted, so its stored rows are
+				// removed.
+				lngCurrNetId = objNetIds.Fields["NetworkIdTracker"].get_ValueLong(lngRec);
 				objConfig.Items[143].EmptyItemByFilterLong("DSDBM_CONV_ANI_DECODE_NETWORK_ID", lngCurrNetId, false);
 				objConfig.Items[143].CopyToItemByFilterLong(objConfig.Items[1143], "DSDBM_CONV_ANI_DECODE_NETWORK_ID", lngNewNetId);
 			}
