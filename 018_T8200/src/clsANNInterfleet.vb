@@ -11,8 +11,9 @@ Friend Class clsANNInterfleet
         'Copy the value ANN prefix from the interfleet to the fleet
         Dim lngInterfleetANNPrefix As Integer
 
-        ' A blank or non-numeric entry makes CInt raise an exception.
-        lngInterfleetANNPrefix = CInt(provider.Field(derivedFieldID).ValueString(recordNr))
+        ' A blank entry, as GetIFANNPrefix shows for numbering model 0, is stored as 0; a
+        ' non-numeric entry makes CInt raise an exception.
+        If provider.Field(derivedFieldID).ValueString(recordNr) <> String.Empty Then lngInterfleetANNPrefix = CInt(provider.Field(derivedFieldID).ValueString(recordNr))
         provider.Field("DSDBM_MPT_ANN_PREFIX").ValueLong(recordNr) = lngInterfleetANNPrefix
     End Sub
 

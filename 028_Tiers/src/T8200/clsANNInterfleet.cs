@@ -10,9 +10,10 @@ namespace Tiers.T8200
 		
 		public void SetIFANNPrefix(Iprovider provider, string derivedFieldID, int recordNr)
 		{
-			// int.Parse throws on an empty or non-numeric string, such as the blank prefix shown
-			// for fleet-based networks.
-			int prefix = int.Parse(provider.get_Field(derivedFieldID).get_ValueString(recordNr));
+			// An empty prefix, as shown for fleet-based networks, is stored as 0; int.Parse throws
+			// on a non-numeric string.
+			string prefixText = provider.get_Field(derivedFieldID).get_ValueString(recordNr);
+			int prefix = string.IsNullOrEmpty(prefixText) ? 0 : int.Parse(prefixText);
 			provider.Items[117].Fields["DSDBM_MPT_ANN_PREFIX"].set_ValueLong(recordNr, prefix);
 			
 		}
