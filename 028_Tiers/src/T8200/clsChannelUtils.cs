@@ -181,10 +181,10 @@ namespace Tiers.T8200
                         {
                             // Slot 0 holds an empty entry so that index 1 is the first real
                             // sequence; Count - 1 > 0 means at least one sequence was returned.
+                            retCols.Clear();
                             retCols.Add(string.Empty);
-                            // retCols is not cleared between fields here, unlike the MDC1200
-                            // branch, so on the second field the list already holds the entries
-                            // from the first.
+                            // retCols is cleared for each field, as in the MDC1200 branch, so
+                            // index 1 always belongs to the current field's sequences.
                             TierSupport.gobjLocalTier.DTMF.GetSequencesComboItems(objTier, iChannelFields[i], lngChanRec, retCols);
                             if (retCols.Count - 1 > 0)
                             {
