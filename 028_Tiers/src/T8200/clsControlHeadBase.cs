@@ -32,8 +32,8 @@ namespace Tiers.T8200
 
         public virtual void MapItemFromControlHead(Iprovider provider, dsdbm_items_head headItemNumber, dsdbm_items_main torsoItemNumber = 0, bool emptyItem = false)
         {
-            // This overload passes false for emptyItem, so its own emptyItem argument is ignored.
-            this.MapItemFromControlHead(provider, provider, headItemNumber, torsoItemNumber, false);
+            // This overload passes its own emptyItem argument through to the two-provider overload.
+            this.MapItemFromControlHead(provider, provider, headItemNumber, torsoItemNumber, emptyItem);
         }
 
         public virtual void MapItemFromControlHead(Iprovider sourceProvider, Iprovider destProvider, dsdbm_items_head headItemNumber, dsdbm_items_main torsoItemNumber = 0, bool emptyItem = false)
