@@ -2252,11 +2252,7 @@ Public Class clsGlobalPresets
                           gobjLocalTier.ZoneUtilities.GetZoneLabelForMessage(tier, lngZoneId), System.Environment.NewLine)
 
                     If MbResult = MsgBoxResult.Yes Then
-                        objItem = tier.CurrentProvider.Items(dsdbm_items_main.ditm_channels)
-
-                        lngTempRec = objItem.Fields("DSDBM_CHANNEL_CHANNEL_NUMBER").FindLong(lngChannelNr, ComVectorLib1.CVSearchDirection.eCVSDForward)
-
-                        lngTempRec = CInt(objItem.Fields("ChannelIDTracker").ValueLong(lngTempRec))
+                        lngTempRec = ChannelIDOfRecord(objItem, intI, tier)
 
                         DeleteGPsForChannel(lngTempRec, tier, False)
 
@@ -3035,6 +3031,7 @@ Public Class clsGlobalPresets
                         If objTier.CurrentProvider.Items.Exists(dsdbm_items_main.ditm_trimode_fk_cfg) Then
                             ResetSignallingToNone(objItemGlobalPresets, lngTempRec)
                         Else
+                            DeleteFKeysUsingGP(objTier, lngTempRec)
                             objItemGlobalPresets.DeleteRecord(lngTempRec)
                         End If
                     End If

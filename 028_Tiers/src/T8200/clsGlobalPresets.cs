@@ -862,8 +862,8 @@ namespace Tiers.T8200
 		/// <summary>
 		/// Copies the editing-view fields back into the stored tables. Old selcall records for
 		/// entries are removed first (backwards, because deleting shifts numbers), and the Set*
-		/// helpers then add them again. Patch records are not removed here, so SetPatch adds to
-		/// those already there.
+		/// helpers then add them again. Patch records are not removed here: the provider owner runs
+		/// SetPatchCalls first, which clears the patch item before SetPatch adds to it.
 		/// </summary>
 		public void WriteVirtualValuesToRaw(Itier objTier, Iprovider Provider)
 		{
@@ -1645,9 +1645,7 @@ namespace Tiers.T8200
 						MsgBoxResult result = tier.Messenger.MsgBox(message, MsgBoxStyle.YesNo | Microsoft.VisualBasic.MsgBoxStyle.Information, lngChannelNr.ToString(), chanLabel, lngZoneId.ToString(), TierSupport.gobjLocalTier.ZoneUtilities.GetZoneLabelForMessage(tier, lngZoneId), System.Environment.NewLine);
 						if (result == Microsoft.VisualBasic.MsgBoxResult.Yes) {
 							//First delete records if people say yes.
-							IdbItem channelTable = tier.CurrentProvider.Items[(int)dsdbm_items_main.D1_4_CHANNELS];
-							int channelTableRecord = channelTable.Fields["DSDBM_CHANNEL_CHANNEL_NUMBER"].FindLong(lngChannelNr, CVSearchDirection.Forward);
-							int channelId = channelTable.Fields["ChannelIDTracker"].get_ValueLong(channelTableRecord);
+							int channelId = ChannelIDOfRecord(globalPresets, gpItem, tier);
 							DeleteGPsForChannel(channelId, tier);
 						}
 						else {
@@ -2135,6 +2133,7 @@ namespace Tiers.T8200
 								ResetSignallingToNone(globalPresets, lngLoop);
 							}
 							else {
+								DeleteFKeysUsingGP(objTier, lngLoop);
 								globalPresets.DeleteRecord(lngLoop);
 							}
 						}
