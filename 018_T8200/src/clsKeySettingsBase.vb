@@ -308,9 +308,9 @@ Public MustInherit Class clsKeySettingsBase
     ''' parameter string name.</returns>
     Friend Function GetParamIdFromString(parameterValue As String, base As ComVectorLib1.CVOptBase) As Integer
 
-        ' Only the final single digit is captured, and at least one character must precede it.
-        ' "Parameter3" gives 3, or 2 with base ePtOB_N0. "3" alone gives -1.
-        Dim match As Match = Regex.Match(parameterValue, "^.+(\d)$")
+        ' All trailing digits are captured, and at least one character must precede them.
+        ' "Parameter12" gives 12, or 11 with base ePtOB_N0. "3" alone gives -1.
+        Dim match As Match = Regex.Match(parameterValue, "^.+?(\d+)$")
         If match.Success Then
             Dim value As Integer = CInt(match.Groups(1).Captures(0).Value)
             If base = ComVectorLib1.CVOptBase.ePtOB_N0 Then

@@ -382,12 +382,18 @@ namespace Tiers.T8200
 				}
 				case pcapps_functionKey_t.NoneStealthDeactivate:
 				{
-					// Only "Non Stealth" is converted back here. For other values param1 keeps the
-					// value it got from nullRawAction (0).
+					// The display string is converted back to its value. For other values param1
+					// keeps the value it got from nullRawAction (0).
 					switch (param1)
 					{
 						case "Non Stealth":
 							data[(int) actionType].param1 = 0;
+							break;
+						case "Stealth":
+							data[(int) actionType].param1 = 1;
+							break;
+						case "Deactivate":
+							data[(int) actionType].param1 = 2;
 							break;
 					}
 
@@ -816,9 +822,9 @@ namespace Tiers.T8200
 		/// <returns>The parameter index for the consumer-facing name passed in.</returns>
 		internal int GetParamIdFromString(string parameterValue, CVOptBase @base)
 		{
-			// Only the final single digit is captured. For example, "Preset 12" yields 2, not 12.
+			// All trailing digits are captured. For example, "Preset 12" yields 12.
 			// Strings that do not end in a digit return -1.
-			var matches = Regex.Match(parameterValue, @"^.+(\d)$");
+			var matches = Regex.Match(parameterValue, @"^.+?(\d+)$");
 			if (matches.Success)
 			{
 				int parameter = (Convert.ToInt32(matches.Groups[1].Captures[0].Value));
