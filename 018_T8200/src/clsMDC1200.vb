@@ -272,6 +272,7 @@ Friend Class clsMDC1200
     Public Sub UpdateChannelPresetSequencesPointers(objTier As Itier)
         Dim iChannelNet As Integer
         Dim iSigSysId As Integer
+        Dim iSigSysRec As Integer
         Dim sSequence As String = String.Empty
 
         Dim objItemChNw As IdbItem
@@ -288,14 +289,16 @@ Friend Class clsMDC1200
                 iChannelNet = objItemChNw.Fields("ChannelNetworkId").ValueLong(iNr) + 1
                 If objItemNw.Fields("SignallingType").ValueLong(iChannelNet) = 4 Then
                     iSigSysId = objItemNw.Fields("NetworkSignallingID").ValueLong(iChannelNet)
+                    ' The sequences are read at the MDC1200 record whose signalling id this is.
+                    iSigSysRec = objTier.CurrentProvider.Field("DSDBM_MDC1200_NETWORK_SIG_SYSTEM_ID").FindLong(iSigSysId)
                     'Ani Sequence
-                    sSequence = objTier.CurrentProvider.Field("DSDBM_MDC1200_ANI_SEQUENCE_HEX").ValueString(iSigSysId)
+                    sSequence = objTier.CurrentProvider.Field("DSDBM_MDC1200_ANI_SEQUENCE_HEX").ValueString(iSigSysRec)
                     If Len6(sSequence) > 0 Then
                         ' A sequence not found in item 147 writes -1.
                         .Fields("DSDBM_CHANNEL_ANI_CALL_POINTER").ValueLong(iNr) = FindMDC1200NetworkSequence(objTier, sSequence, iSigSysId, 101)
                     End If
                     'Emergency Sequence
-                    sSequence = objTier.CurrentProvider.Field("DSDBM_MDC1200_EMERGENCY_SEQUENCE_HEX").ValueString(iSigSysId)
+                    sSequence = objTier.CurrentProvider.Field("DSDBM_MDC1200_EMERGENCY_SEQUENCE_HEX").ValueString(iSigSysRec)
                     If Len6(sSequence) > 0 Then
                         .Fields("DSDBM_CHANNEL_EMERGENCY_CALL_POINTER").ValueLong(iNr) = FindMDC1200NetworkSequence(objTier, sSequence, iSigSysId, 106)
                     End If

@@ -295,14 +295,15 @@ namespace Tiers.T8200 {
 				int lngNetworkRec = pChannelItem.Fields["ChannelNetworkId"].get_ValueLong(i) + 1;
 				if (pNetworkItem.Fields["SignallingType"].get_ValueLong(lngNetworkRec) == (int)cpcvnw_networkSignallingType_t.NST_MDC1200) {
 					int lngNetworkSigSysId = pNetworkItem.Fields["NetworkSignallingID"].get_ValueLong(lngNetworkRec);
-					// The signalling id is used as the record number into the MDC1200 sequence
-					// fields.
-					string xSequenceHex = pProvider.get_Field("DSDBM_MDC1200_ANI_SEQUENCE_HEX").get_ValueString(lngNetworkSigSysId);
+					// The signalling id is looked up to find the record number into the MDC1200
+					// sequence fields.
+					int lngNetworkSigSysRec = pProvider.get_Field("DSDBM_MDC1200_NETWORK_SIG_SYSTEM_ID").FindLong(lngNetworkSigSysId);
+					string xSequenceHex = pProvider.get_Field("DSDBM_MDC1200_ANI_SEQUENCE_HEX").get_ValueString(lngNetworkSigSysRec);
 					// When a sequence is blank, the channel's pointer is left as it was.
 					if (!string.IsNullOrEmpty(xSequenceHex)) {
 						pChannelItem.Fields["DSDBM_CHANNEL_ANI_CALL_POINTER"].set_ValueLong(i, FindMDC1200NetworkSequence(objTier, xSequenceHex, lngNetworkSigSysId, (int)cpcvnw_callSequenceType_t.cpcvnw_callSequenceType_ani));
 					}
-					xSequenceHex = pProvider.get_Field("DSDBM_MDC1200_EMERGENCY_SEQUENCE_HEX").get_ValueString(lngNetworkSigSysId);
+					xSequenceHex = pProvider.get_Field("DSDBM_MDC1200_EMERGENCY_SEQUENCE_HEX").get_ValueString(lngNetworkSigSysRec);
 					if (!string.IsNullOrEmpty(xSequenceHex)) {
 						pChannelItem.Fields["DSDBM_CHANNEL_EMERGENCY_CALL_POINTER"].set_ValueLong(i, FindMDC1200NetworkSequence(objTier, xSequenceHex, lngNetworkSigSysId, (int)cpcvnw_callSequenceType_t.cpcvnw_callSequenceType_emergency));
 					}
