@@ -1760,7 +1760,7 @@ Public Class clsMPT
             strFieldArray(10) = "DSDBM_MPT_CALL_OPTIONS_NETWORK_ID"
             strFieldArray(11) = "DSDBM_MPT_NIC_NETWORK_ID"
             strFieldArray(12) = "DSDBM_MPT_NORMAL_HUNT_CHANNELS_NETWORK_ID"
-            strFieldArray(13) = "DSDBM_MPT_HUNTING_PARAMETERS_NETWORK_ID"
+            strFieldArray(13) = "DSDBM_MPT_NON_APPLICABLE_CHANS_NETWORK_ID"
             strFieldArray(14) = "DSDBM_MPT_SDM_STRINGS_NETWORK_ID"
             strFieldArray(15) = "DSDBM_MPT_ANN_FLEET_NETWORK_ID"
             strFieldArray(16) = "DSDBM_MPT_ANN_INTERFLEET_NETWORK_ID"

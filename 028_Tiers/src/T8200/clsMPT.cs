@@ -141,10 +141,10 @@ namespace Tiers.T8200
                     break;
             }
 
-            // Both this value and the dialling scheme are read at the caller's record, while the
-            // digit flag and the ident conversion use the network record.
+            // This value is read at the caller's record, while the dialling scheme, the digit flag
+            // and the ident conversion use the network record.
             var fleetHighGroup = provider.get_Field(derivedFieldId).get_ValueLong(recordNumber);
-            var diallingScheme = (dsdbm_diallingScheme_t)provider.get_Field("115.DSDBM_MPT_DIALLING_SCHEME").get_ValueLong(recordNumber);
+            var diallingScheme = (dsdbm_diallingScheme_t)provider.get_Field("115.DSDBM_MPT_DIALLING_SCHEME").get_ValueLong(MPTNetworkRecNr);
 
             if (diallingScheme != dsdbm_diallingScheme_t.dsdbm_DS_4_digit_dialling_with_leading_9)
             {
@@ -1321,7 +1321,7 @@ namespace Tiers.T8200
 				    ,PT.DSDBM_MPT_CALL_OPTIONS_NETWORK_ID
 				    ,PT.DSDBM_MPT_NIC_NETWORK_ID
 				    ,PT.DSDBM_MPT_NORMAL_HUNT_CHANNELS_NETWORK_ID
-				    ,PT.DSDBM_MPT_HUNTING_PARAMETERS_NETWORK_ID
+				    ,PT.DSDBM_MPT_NON_APPLICABLE_CHANS_NETWORK_ID
 				    ,PT.DSDBM_MPT_SDM_STRINGS_NETWORK_ID
 				    ,PT.DSDBM_MPT_ANN_FLEET_NETWORK_ID
 				    ,PT.DSDBM_MPT_ANN_INTERFLEET_NETWORK_ID
