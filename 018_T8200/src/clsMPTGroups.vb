@@ -324,13 +324,13 @@ Friend Class clsMPTGroups
 
 
             ' The last label always closes whatever ring is open. Example with network IDs 0,1,1
-            ' and alpha records 1,2,3: records 1 and 2 form one ring, and record 3 links to
-            ' itself.
+            ' and alpha records 1,2,3: record 1 links to itself, and records 2 and 3 form one
+            ' ring.
             If n = labelNamesElement.RecordCount Then
                 previousElement.ValueLong(firstEmptyRecord) = emptyRecord - 1
                 nextElement.ValueLong(emptyRecord) = firstEmptyRecord - 1
 
-            ElseIf groupNetworkElement.ValueLong(n + 1) = lngRefItemId + 1 Then
+            ElseIf groupNetworkElement.ValueLong(n + 1) = lngRefItemId Then
                 'Group is in a series
                 lngForwardLink = emptyRecord
             Else

@@ -293,9 +293,9 @@ namespace Tiers.T8200
                     // Figure out if this is the end of the group - When the network ID in the source label
                     // doesn't match the network ID from the record label
                     int nextNetwork = srcNetworkID.get_ValueLong(i + 1);
-                    // A run continues only while the next record's network ID equals this one plus
-                    // one; any other value closes the list and resets the start marker.
-                    if (nextNetwork != (currentNetwork + 1))
+                    // A run continues only while the next record's network ID equals this one;
+                    // any other value closes the list and resets the start marker.
+                    if (nextNetwork != currentNetwork)
                     {
                         // Close the list to itself
                         destPrevItem.set_ValueLong(startEntryForCurrentNetwork, newIndex - 1);
