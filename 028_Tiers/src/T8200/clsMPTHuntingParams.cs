@@ -148,19 +148,20 @@ namespace Tiers.T8200
                 if (XpaCore.CommonGlobals.IsDmrProgTier(objTier.CurrentTierInfo.TierName) == false)
                 {
                     // Remove the undefined item from the list
-                    if (lstItems[0] != "Undefined")
+                    if (lstItems[0] == "Undefined")
                     {
-                        for (int i = 1; i <= recordCount; i++)
+                        lstItems.RemoveAt(0);
+                    }
+                    for (int i = 1; i <= recordCount; i++)
+                    {
+                        if (lstItems.Count > 0)
                         {
-                            if (lstItems.Count > 0)
+                            // Removes each channel already used in the alias, including the
+                            // new row's provisional value.
+                            int lngIndex = lstItems.IndexOf(mptChansAlias.Fields["DSDBM_MPT_HUNT_CHANNEL_IDT"].get_ValueLong(i).ToString());
+                            if (lngIndex != -1)
                             {
-                                // Removes each channel already used in the alias, including the
-                                // new row's provisional value.
-                                int lngIndex = lstItems.IndexOf(mptChansAlias.Fields["DSDBM_MPT_HUNT_CHANNEL_IDT"].get_ValueLong(i).ToString());
-                                if (lngIndex != -1)
-                                {
-                                    lstItems.RemoveAt(lngIndex);
-                                }
+                                lstItems.RemoveAt(lngIndex);
                             }
                         }
                     }
