@@ -124,12 +124,11 @@ namespace Tiers.T8200 {
 			IdbItem itmMptNetworks = objProvider.Items[106];
 			IdbField fldKPLabelRef = itmMptNetworks.Fields["DSDBM_MPT_NETWORKS_LABEL_REF"];
 			IdbField fldKPLabel = itmMptNetworks.Fields["DSDBM_MPT_NETWORK_LABEL"];	
-			// A label reference of 0 is treated as unset and leaves the label empty. That means
-			// the label at the first alpha record can never be picked up here. A stored reference
-			// of n reads alpha record n + 1.
+			// A negative label reference is treated as unset and leaves the label empty. A stored
+			// reference of n reads alpha record n + 1.
 			for (int lng = 1; lng <= itmMptNetworks.RecordCount; lng++) {
 				int lngRecNr = fldKPLabelRef.get_ValueLong(lng);
-				if (lngRecNr > 0) {
+				if (lngRecNr >= 0) {
 					fldKPLabel.set_ValueString(lng, fld.get_ValueString(lngRecNr + 1));
 				}
 			}
