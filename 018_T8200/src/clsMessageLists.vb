@@ -323,7 +323,7 @@ Partial Public Class clsMessageLists
         Dim lngIndex As Integer
         Dim lngMessageListSetID As Integer
         Dim lngMessageListSetRecordNr As Integer
-        Dim DeleteIsValid As Boolean
+        Dim DeleteIsValid As Boolean = True
         Dim blnPrevious As Boolean
 
         OnValidateDeleteMessageList = False

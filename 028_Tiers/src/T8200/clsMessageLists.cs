@@ -290,7 +290,7 @@ namespace Tiers.T8200
     public bool OnValidateDeleteMessageList(int lngRecordNr, Itier objTier)
     {
       int[] lngrecordNumberList = null;
-      bool listUnusedFlag = false;
+      bool listUnusedFlag = true;
       bool retval = false;
 
       Iprovider objProvider;
@@ -319,7 +319,7 @@ namespace Tiers.T8200
 
       objItem = objProvider.Items[(int)dsdbm_items_main.DSDBM_APCO_MESSAGEID_MEMBER_SET_RECORD];
       // A list is deleted only if no network record points at its ID, so with zero network records
-      // the flag stays false and nothing is deleted.
+      // the flag stays true and the list is deleted.
       if (listUnusedFlag)
       {
         if (objItem.FindMatchesLong("DSDBM_APCO_MESSAGEID_MEMBER_SET_ID", lngSetID, ref lngrecordNumberList))
@@ -532,8 +532,8 @@ namespace Tiers.T8200
       eConfigItem = provider.Items[(int)dsdbm_items_main.DSDBM_GLOBAL];
       eConfigSortOption = Convert.ToInt32(eConfigItem["DSDBM_GLOBAL_MESSAGE_LIST_SORT_BY_ID"].get_ValueLong(1));
 
-      // Members are sorted by label only when the global sort option is not the label option.
-      if (eConfigSortOption != (int)eDSDBM_ALIST_SORT_OPT.eEnhanced_el_Label)
+      // Members are sorted by label only when the global sort option is the label option.
+      if (eConfigSortOption == (int)eDSDBM_ALIST_SORT_OPT.eEnhanced_el_Label)
       {
         return true;
       }
