@@ -405,6 +405,8 @@ Friend Class clsMptPresetCalls
             ' record.
             objDb38AlphaLabelRefItemField.ValueLong(lngPresetItemId) = lngrec - 1
 
+            ' The preset call's label may be a calling-party number.
+            strLabel = db38AlphaLabelItem.Fields("DSDBM_ALPHA_LABEL_LABEL").ValueString(lngPresetItemId)
             val = False
             If IsNumeric(strLabel) Then
                 val = True

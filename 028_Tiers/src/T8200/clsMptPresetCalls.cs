@@ -420,8 +420,8 @@ namespace Tiers.T8200 {
 
 				//Transfor Calling Pary to Label Lookup...
 				blnReqFlag = false;
-				// strTemp is never assigned inside the loop, so what the lookup gets depends only
-				// on its initial value.
+				// strTemp holds the preset call's label, which may be a calling-party number.
+				strTemp = fids["DSDBM_ALPHA_LABEL_LABEL"].get_ValueString(lngLabelRecNr);
 				if (XpaCore.CommonGlobals.IsNumeric( strTemp)) {
 					blnReqFlag = true;
 				}
