@@ -200,6 +200,8 @@ Public Class clsNetworks
             If blnExpandedChanFound Then
                 arrAllChanRecs = FilterChannelRecs(objTier, arrAllChanRecs, 1123, lngSigId, lngSigType)
             End If
+            blnSys5Found = blnSys5Found AndAlso arrRecs(0) <> -1
+            blnExpandedChanFound = blnExpandedChanFound AndAlso arrAllChanRecs(0) <> -1
 
             If Not blnSys5Found AndAlso Not blnExpandedChanFound Then
                 blnChanInUse = False
@@ -482,7 +484,7 @@ Public Class clsNetworks
         End If
 
         If blnDelete Then
-            If blnSys5Found Then
+            If blnSys5Found AndAlso arrAllChanRecs(0) <> -1 Then
                 For Each rec As Integer In arrAllChanRecs
                     provider.Items(5).Fields("DSDBM_CHANNEL_ANI_SEQUENCE").ValueString(rec) = String.Empty
                 Next
@@ -1007,7 +1009,7 @@ Public Class clsNetworks
 
     Public Function ValidateEmChannel(objTier As Itier) As Boolean
         Dim recs As Integer() = Nothing
-        Dim chanItemNr As Integer = 0
+        Dim chanItemNr As Integer = 1123
         Dim valid As Boolean = True
 
         Dim provider = objTier.CurrentProvider
@@ -1484,6 +1486,7 @@ Public Class clsNetworks
                         End If
                         If Not blnICanDoIt Then
                             objTier.Messenger.MsgBox(strMsg, MsgBoxStyle.Exclamation)
+                            Return blnICanDoIt
                         End If
 
                 End Select
@@ -1590,7 +1593,9 @@ Public Class clsNetworks
             ' Check for dtmf seq
             Case cpcvnw_networkType_t.CPCVNW_DTMF_NETWORK
                 If Not provider.Items(66).GetMatchingRecordsRangeLong("DTMFNetworkPresetSeqType", 106, 110, presetRecordsArray) Then
-                    Return True
+                    strMsgBoxString = TerminalSupportSoftwareResources.Properties.Resources. EmergencyCalloutIsCurrentlyEnabledButTheSignallingSystemAssociatedWithThisNetworkDoesNotHaveAnyEmerg
+                    tier.Messenger.MsgBox(strMsgBoxString, MsgBoxStyle.Exclamation)
+                    Return False
                 End If
                 Dim recordsValues As Object() = Nothing
                 If provider.Items(66).GetValuesAtRecNumsByFilterLong( "DTMFNetworkPresetSeqSigSysID", lngSigID, False, presetRecordsArray, recordsValues, "DSDBM_DTMF_NETWORK_PRESET_SEQ_SEQUENCE_UI") Then
@@ -1783,7 +1788,7 @@ Public Class clsNetworks
         End If
 
         If Strings.StrComp(strOverrideUiid, "DSDBM_53_CHANNEL_NUMBER", Microsoft.VisualBasic.CompareMethod.Binary) = 0 Then
-            lngEmergencyPointer = overrideVal
+            lngEmergencyPointer = objProvider.Items(1123).Fields("ChannelIdTracker").ValueLong(objProvider.Items(1123).FindMatchBinary({"ZoneID", "DSDBM_CHANNEL_CHANNEL_NUMBER"}, New Object() {objProvider.Items(53).Fields("DSDBM_53_ZONE_ID").ValueLong(lngRec), overrideVal}))
         Else
             lngEmergencyPointer = objProvider.Items(53).Fields("ChannelIdTracker").ValueLong(lngRec)
         End If
@@ -2451,32 +2456,39 @@ Public Class clsNetworks
         Dim recordsArray As Integer() = Nothing
         Dim provider = objTier.CurrentProvider
         Dim sigSysIdField As IdbField
+        Dim blnAniFound As Boolean = False
 
         Select Case newSigType
             Case cpcvnw_networkType_t.CPCVNW_SELCALL_NETWORK
                 If provider.Items(1077).CountMatchesLong("DSDBM_SELCALL_FREE_FORM_SIG_SYSTEM_ID", newSigId) = 0 Then
                     ResetPTTFields(objTier, lngNetRec)
                 End If
-            ' The DTMF reset runs only when an ANI preset (types 101 to 105) exists for
+            ' The DTMF reset runs only when no ANI preset (types 101 to 105) exists for
             ' the new system.
             Case cpcvnw_networkType_t.CPCVNW_DTMF_NETWORK
                 If provider.Items(66).GetMatchingRecordsRangeLong("DTMFNetworkPresetSeqType", 101, 105, recordsArray) Then
                     sigSysIdField = provider.Items(66).Fields("DTMFNetworkPresetSeqSigSysID")
                     For Each rec As Integer In recordsArray
                         If sigSysIdField.ValueLong(rec) = newSigId Then
-                            ResetPTTFields(objTier, lngNetRec)
+                            blnAniFound = True
                             Exit For
                         End If
                     Next
+                End If
+                If Not blnAniFound Then
+                    ResetPTTFields(objTier, lngNetRec)
                 End If
             Case cpcvnw_networkType_t.CPCVNW_MDC1200_NETWORK
                 If provider.Items(146).FindMatchesLong("DSDBM_MDC1200_NETWORK_SIG_SYSTEM_ID", newSigId, recordsArray) Then
                     For Each rec As Integer In recordsArray
                         If Not String.IsNullOrEmpty(provider.Items(146).Fields("DSDBM_MDC1200_ANI_SEQUENCE_HEX").ValueString(rec)) Then
-                            ResetPTTFields(objTier, lngNetRec)
+                            blnAniFound = True
                             Exit For
                         End If
                     Next
+                End If
+                If Not blnAniFound Then
+                    ResetPTTFields(objTier, lngNetRec)
                 End If
         End Select
     End Sub

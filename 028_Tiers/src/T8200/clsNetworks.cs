@@ -236,6 +236,8 @@ namespace Tiers.T8200
                     arrRecs = FilterChannelRecs(objTier, arrRecs, 5, lngSigId, lngSigType);
                 if (blnExpandedChanFound)
                     arrAllChanRecs = FilterChannelRecs(objTier, arrAllChanRecs, 1123, lngSigId, lngSigType);
+                blnSys5Found = blnSys5Found && arrRecs[0] != -1;
+                blnExpandedChanFound = blnExpandedChanFound && arrAllChanRecs[0] != -1;
 
                 if (!blnSys5Found && !blnExpandedChanFound)
                 {
@@ -553,7 +555,7 @@ namespace Tiers.T8200
 
             if (blnDelete)
             {
-                if (blnSys5Found)
+                if (blnSys5Found && arrAllChanRecs[0] != -1)
                 {
                     foreach (int rec in arrAllChanRecs)
                         provider.Items[5].Fields["DSDBM_CHANNEL_ANI_SEQUENCE"].set_ValueString(rec, string.Empty);
@@ -1193,7 +1195,7 @@ namespace Tiers.T8200
         public bool ValidateEmChannel(Itier objTier)
         {
             int[] recs = null;
-            int chanItemNr = 0;
+            int chanItemNr = 1123;
             bool valid = true;
 
             var provider = objTier.CurrentProvider;
@@ -1801,7 +1803,10 @@ namespace Tiers.T8200
                                 }
                             }
                             if (!blnICanDoIt)
+                            {
                                 objTier.Messenger.MsgBox(strMsg, MsgBoxStyle.Exclamation);
+                                return blnICanDoIt;
+                            }
 
                             break;
 	                }
@@ -1929,7 +1934,11 @@ namespace Tiers.T8200
                     // Check for dtmf seq
 	                if (!provider.Items[66].GetMatchingRecordsRangeLong("DTMFNetworkPresetSeqType", 106, 110, ref presetRecordsArray))
 	                {
-	                    return true;
+	                    strMsgBoxString =
+	                        TerminalSupportSoftwareResources.Properties.Resources.
+	                            EmergencyCalloutIsCurrentlyEnabledButTheSignallingSystemAssociatedWithThisNetworkDoesNotHaveAnyEmerg;
+	                    tier.Messenger.MsgBox(strMsgBoxString, MsgBoxStyle.Exclamation);
+	                    return false;
 	                }
 	                object[] recordsValues = null;
 	                if (provider.Items[66].GetValuesAtRecNumsByFilterLong(
@@ -2181,7 +2190,9 @@ namespace Tiers.T8200
                 lngEmergencyChannelType = objProvider.Items[53].Fields["ChannelType"].get_ValueLong(lngRec);
 
             if (Strings.StrComp(strOverrideUiid, "DSDBM_53_CHANNEL_NUMBER", Microsoft.VisualBasic.CompareMethod.Binary) == 0)
-                lngEmergencyPointer = overrideVal;
+                lngEmergencyPointer = objProvider.Items[1123].Fields["ChannelIdTracker"].get_ValueLong(
+                    objProvider.Items[1123].FindMatchBinary(new[] { "ZoneID", "DSDBM_CHANNEL_CHANNEL_NUMBER" },
+                        objProvider.Items[53].Fields["DSDBM_53_ZONE_ID"].get_ValueLong(lngRec), overrideVal));
             else
                 lngEmergencyPointer = objProvider.Items[53].Fields["ChannelIdTracker"].get_ValueLong(lngRec);
 
@@ -3032,6 +3043,7 @@ namespace Tiers.T8200
             int[] recordsArray = null;
             var provider = objTier.CurrentProvider;
             IdbField sigSysIdField;
+            bool blnAniFound = false;
 
             switch (newSigType)
             {
@@ -3040,7 +3052,7 @@ namespace Tiers.T8200
                         ResetPTTFields(objTier, lngNetRec);
                     break;
                 case cpcvnw_networkType_t.cpcvnw_dtmf:
-                    // The DTMF reset runs only when an ANI preset (types 101 to 105) exists for
+                    // The DTMF reset runs only when no ANI preset (types 101 to 105) exists for
                     // the new system.
                     if (provider.Items[66].GetMatchingRecordsRangeLong("DTMFNetworkPresetSeqType", 101, 105, ref recordsArray))
                     {
@@ -3049,11 +3061,13 @@ namespace Tiers.T8200
                         {
                             if (sigSysIdField.get_ValueLong(rec) == newSigId)
                             {
-                                ResetPTTFields(objTier, lngNetRec);
+                                blnAniFound = true;
                                 break;
                             }
                         }
                     }
+                    if (!blnAniFound)
+                        ResetPTTFields(objTier, lngNetRec);
                     break;
                 case cpcvnw_networkType_t.cpcvnw_mdc1200:
                     if (provider.Items[146].FindMatchesLong("DSDBM_MDC1200_NETWORK_SIG_SYSTEM_ID", newSigId, ref recordsArray))
@@ -3062,11 +3076,13 @@ namespace Tiers.T8200
                         {
                             if (!String.IsNullOrEmpty(provider.Items[146].Fields["DSDBM_MDC1200_ANI_SEQUENCE_HEX"].get_ValueString(rec)))
                             {
-                                ResetPTTFields(objTier, lngNetRec);
+                                blnAniFound = true;
                                 break;
                             }
                         }
                     }
+                    if (!blnAniFound)
+                        ResetPTTFields(objTier, lngNetRec);
                     break;
             }
         }
