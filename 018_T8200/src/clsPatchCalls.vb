@@ -329,12 +329,18 @@ Public Class clsPatchCalls
                     ' is this the last record for this dialling rec
                     If lngLoop <> objPatchCall.RecordCount Then
                         ' will next record be for the same network
-                        enuPrevSequenceType = CType(objPatchCall.Fields("DTMFPatchSeqSequenceType").ValueLong(lngLoop + 1), cpcvnw_callSequenceType_t)
-                        ' The run ends when the next row belongs to another network or is not
-                        ' a patch call. The last label's NEXT then points back to the head and
-                        ' the head's PREV to the last label, closing the ring. A single label
-                        ' points to itself both ways.
-                        If objPatchCall.Fields("DTMFPatchSeqNetworkID").ValueLong(lngLoop + 1) <> lngNet Or Not (enuPrevSequenceType >= cpcvnw_callSequenceType_t.CPCVNW_MIN_PRESET_CALL And enuPrevSequenceType <= cpcvnw_callSequenceType_t.CPCVNW_MAX_PRESET_CALL) Then
+                        Dim lngNext As Integer = lngLoop + 1
+                        enuPrevSequenceType = CType(objPatchCall.Fields("DTMFPatchSeqSequenceType").ValueLong(lngNext), cpcvnw_callSequenceType_t)
+                        ' Unlabelled patch calls of the same network add no label and are passed over.
+                        Do While lngNext < objPatchCall.RecordCount AndAlso String.IsNullOrEmpty(objPatchCall.Fields("DSDBM_PATCH_CALL_LABEL").ValueString(lngNext)) AndAlso objPatchCall.Fields("DTMFPatchSeqNetworkID").ValueLong(lngNext) = lngNet AndAlso enuPrevSequenceType >= cpcvnw_callSequenceType_t.CPCVNW_MIN_PRESET_CALL AndAlso enuPrevSequenceType <= cpcvnw_callSequenceType_t.CPCVNW_MAX_PRESET_CALL
+                            lngNext += 1
+                            enuPrevSequenceType = CType(objPatchCall.Fields("DTMFPatchSeqSequenceType").ValueLong(lngNext), cpcvnw_callSequenceType_t)
+                        Loop
+                        ' The run ends when the next labelled row belongs to another network or is
+                        ' not a patch call, or no labelled row follows. The last label's NEXT then
+                        ' points back to the head and the head's PREV to the last label, closing
+                        ' the ring. A single label points to itself both ways.
+                        If objPatchCall.Fields("DTMFPatchSeqNetworkID").ValueLong(lngNext) <> lngNet Or Not (enuPrevSequenceType >= cpcvnw_callSequenceType_t.CPCVNW_MIN_PRESET_CALL And enuPrevSequenceType <= cpcvnw_callSequenceType_t.CPCVNW_MAX_PRESET_CALL) Or String.IsNullOrEmpty(objPatchCall.Fields("DSDBM_PATCH_CALL_LABEL").ValueString(lngNext)) Then
                             ' not the same network so this is the last record
                             objAlphaLabel.Fields("DSDBM_ALPHA_LABEL_NEXT_ITEM").ValueLong(lngNewRec) = lngDiallingRec - 1
                             objAlphaLabel.Fields("DSDBM_ALPHA_LABEL_PREV_ITEM").ValueLong(lngDiallingRec) = lngNewRec - 1

@@ -222,11 +222,19 @@ namespace Tiers.T8200
 
                         if (cnt != temp_seq.RecordCount)
                         {
-                            cpcvnw_callSequenceType_t next_type = (cpcvnw_callSequenceType_t)temp_seq.Fields["DTMFPatchSeqSequenceType"].ValueLong[cnt + 1];
-                            // The list is closed when the next record is on another network or is
-                            // not a standard patch. Example: first label at record 5 and last at
-                            // record 7 gives last.next = 4 and first.prev = 6.
-                            if (temp_seq.Fields["DTMFPatchSeqNetworkID"].ValueLong[cnt + 1] != netid || next_type < cpcvnw_callSequenceType_t.cpcvnw_callSequenceType_patch1 || next_type > cpcvnw_callSequenceType_t.cpcvnw_callSequenceType_patchEnd)
+                            int nxt = cnt + 1;
+                            cpcvnw_callSequenceType_t next_type = (cpcvnw_callSequenceType_t)temp_seq.Fields["DTMFPatchSeqSequenceType"].ValueLong[nxt];
+                            // Unlabelled standard patches on the same network add no label and are passed over.
+                            while (nxt < temp_seq.RecordCount && string.IsNullOrEmpty(temp_seq.Fields["DSDBM_PATCH_CALL_LABEL"].ValueString[nxt]) && temp_seq.Fields["DTMFPatchSeqNetworkID"].ValueLong[nxt] == netid && next_type >= cpcvnw_callSequenceType_t.cpcvnw_callSequenceType_patch1 && next_type <= cpcvnw_callSequenceType_t.cpcvnw_callSequenceType_patchEnd)
+                            {
+                                nxt++;
+                                next_type = (cpcvnw_callSequenceType_t)temp_seq.Fields["DTMFPatchSeqSequenceType"].ValueLong[nxt];
+                            }
+                            // The list is closed when the next labelled record is on another network
+                            // or is not a standard patch, or no labelled record follows. Example:
+                            // first label at record 5 and last at record 7 gives last.next = 4 and
+                            // first.prev = 6.
+                            if (temp_seq.Fields["DTMFPatchSeqNetworkID"].ValueLong[nxt] != netid || next_type < cpcvnw_callSequenceType_t.cpcvnw_callSequenceType_patch1 || next_type > cpcvnw_callSequenceType_t.cpcvnw_callSequenceType_patchEnd || string.IsNullOrEmpty(temp_seq.Fields["DSDBM_PATCH_CALL_LABEL"].ValueString[nxt]))
                             {
                                 labels.Fields["DSDBM_ALPHA_LABEL_NEXT_ITEM"].ValueLong[idx] = nl - 1;
                                 labels.Fields["DSDBM_ALPHA_LABEL_PREV_ITEM"].ValueLong[nl] = idx - 1;
