@@ -20,6 +20,8 @@ Public MustInherit Class clsProgIOBase
 
                 For Each recordNumber As Integer In .RecordNumbers.Where(Function(recordNumber1 As Integer) .Fields("DigitalIOInputActivationAction").ValueLong(recordNumber1) = 3 OrElse .Fields("DigitalIOInputDeactivationAction").ValueLong(recordNumber1) = 3).Where(Function(recordNumber2 As Integer) .Fields("DSDBM_MPT_GPIO_OP_MODE").ValueLong(recordNumber2) <> 1)
                     .Fields("DigitalIOInputDirection").ValueLong(recordNumber) = CInt(.Fields("DigitalIOInputDirection").DefaultRecordValue(recordNumber))
+                    .Fields("DigitalIOInputActivationAction").ValueLong(recordNumber) = CInt(.Fields("DigitalIOInputActivationAction").DefaultRecordValue(recordNumber))
+                    .Fields("DigitalIOInputDeactivationAction").ValueLong(recordNumber) = CInt(.Fields("DigitalIOInputDeactivationAction").DefaultRecordValue(recordNumber))
                     .Fields("DigitalIOInputActiveState").ValueLong(recordNumber) = CInt(.Fields("DigitalIOInputActiveState").DefaultRecordValue(recordNumber))
                     .Fields("DigitalIOInputDebounceTime").ValueLong(recordNumber) = CInt(.Fields("DigitalIOInputDebounceTime").DefaultRecordValue(recordNumber))
                     .Fields("DSDBM_MPT_GPIO_OP_MODE").ValueLong(recordNumber) = CInt(.Fields("DSDBM_MPT_GPIO_OP_MODE").DefaultRecordValue(recordNumber))

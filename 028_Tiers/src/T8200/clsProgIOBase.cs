@@ -46,7 +46,7 @@ namespace Tiers.T8200
 			var progIO = destProvider.Items[(int)Tables.prio_gpio_entries];
 
 			// Entries in op mode 1 are excluded, so they keep their preset-call actions. Only the
-			// listed fields are defaulted; the action fields themselves are left as they are.
+			// listed fields, including the action fields, are defaulted.
 			var recordsToReset = from recordNumber in progIO.RecordNumbers
 								 where ((progIO.Fields["DigitalIOInputActivationAction"].get_ValueLong(recordNumber) == (int)uiPRIORITY_DEF.RECEIVER_ACTIVATION_ACTION_SEND_CHANNEL_PRESET_CALL) ||
 								 (progIO.Fields["DigitalIOInputDeactivationAction"].get_ValueLong(recordNumber) == (int)uiPRIORITY_DEF.RECEIVER_ACTIVATION_ACTION_SEND_CHANNEL_PRESET_CALL))
@@ -58,6 +58,8 @@ namespace Tiers.T8200
 			{
 				//Default the IO entry
 				progIO.Fields["DigitalIOInputDirection"].set_ValueLong(recordNumber, Convert.ToInt32(progIO.Fields["DigitalIOInputDirection"].get_DefaultRecordValue(recordNumber)));
+				progIO.Fields["DigitalIOInputActivationAction"].set_ValueLong(recordNumber, Convert.ToInt32(progIO.Fields["DigitalIOInputActivationAction"].get_DefaultRecordValue(recordNumber)));
+				progIO.Fields["DigitalIOInputDeactivationAction"].set_ValueLong(recordNumber, Convert.ToInt32(progIO.Fields["DigitalIOInputDeactivationAction"].get_DefaultRecordValue(recordNumber)));
 				progIO.Fields["DigitalIOInputActiveState"].set_ValueLong(recordNumber, Convert.ToInt32(progIO.Fields["DigitalIOInputActiveState"].get_DefaultRecordValue(recordNumber)));
 				progIO.Fields["DigitalIOInputDebounceTime"].set_ValueLong(recordNumber, Convert.ToInt32(progIO.Fields["DigitalIOInputDebounceTime"].get_DefaultRecordValue(recordNumber)));
 				progIO.Fields["DSDBM_MPT_GPIO_OP_MODE"].set_ValueLong(recordNumber, Convert.ToInt32(progIO.Fields["DSDBM_MPT_GPIO_OP_MODE"].get_DefaultRecordValue(recordNumber)));
