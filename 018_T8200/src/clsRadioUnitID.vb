@@ -606,9 +606,9 @@ Friend Class clsRadioUnitID
         dsdbMain = provider.Items(121)
         If DerivedFieldID = cANN_GROUP Then
             mptNetworkID = dsdbMain.Fields("DSDBM_MPT_GROUPS_NETWORK_ID").ValueLong(RecordNr)
-            ' The group's network ID is matched against DSDBM_MPT_NETWORKS_ID of item 106 to find
-            ' the network record that supplies the scheme and numbering model.
-            recordNumber = tier.CurrentProvider.Items(106).Fields("DSDBM_MPT_NETWORKS_ID").FindLong(mptNetworkID)
+            ' The group's network ID is matched against DSDBM_MPT_NETWORK_IDTRACKER of item 106 to
+            ' find the network record that supplies the scheme and numbering model.
+            recordNumber = tier.CurrentProvider.Items(106).Fields("DSDBM_MPT_NETWORK_IDTRACKER").FindLong(mptNetworkID)
         Else
             recordNumber = RecordNr
         End If

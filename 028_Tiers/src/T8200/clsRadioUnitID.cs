@@ -521,7 +521,7 @@ namespace Tiers.T8200
 			if (DerivedFieldID == "121.DSDBM_ANN_GRP_LEAD")
 			{
 				Network1343Id = dbItem.Fields["DSDBM_MPT_GROUPS_NETWORK_ID"].get_ValueLong(RecordNr);
-				FirstNetworkRow = tier.CurrentProvider.Items[106].Fields["DSDBM_MPT_NETWORKS_ID"].FindLong(Network1343Id);
+				FirstNetworkRow = tier.CurrentProvider.Items[106].Fields["DSDBM_MPT_NETWORK_IDTRACKER"].FindLong(Network1343Id);
 			}
 			else
 			{
