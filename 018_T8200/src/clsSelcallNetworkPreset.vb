@@ -1126,6 +1126,8 @@ Friend Class clsSelcallNetworkPreset
 
             ' Loop through each call, and remove them from the Channels.
             For lngLoopRow = UBound(alngRow) To LBound(alngRow) Step -1
+                lngCurrentRow = -1
+                lngUnused = -1
 
                 ' First, select the channel to delete calls from.
                 Select Case objProvider.Items(49).Fields("FreeFormSeqID").ValueLong(alngRow(lngLoopRow))
@@ -1164,8 +1166,8 @@ Friend Class clsSelcallNetworkPreset
                     ' The matches are visited from last to first, so deleting this row of item 49
                     ' does not move any row still to be visited.
                     objProvider.Items(49).DeleteRecord(alngRow(lngLoopRow))
-                    objProvider.Items(CStr(lngRowChanItemNr)).DeleteRecord(lngCurrentRow)
-                    objProvider.Items(CStr(lngRowFreeItemNr)).DeleteRecord(lngUnused)
+                    If lngCurrentRow <> -1 Then objProvider.Items(CStr(lngRowChanItemNr)).DeleteRecord(lngCurrentRow)
+                    If lngUnused <> -1 Then objProvider.Items(CStr(lngRowFreeItemNr)).DeleteRecord(lngUnused)
 
                 End If
 

@@ -1044,6 +1044,8 @@ namespace Tiers.T8200
                 foreach (int lngWorkRec in System.Linq.Enumerable.Reverse<int>(lngMatch))
                 {
                     cpcvnw_callSequenceType_t enmCallSequenceType = (cpcvnw_callSequenceType_t)Provider.Items[ITEM_FREE_FORM_SEQUENCES].Fields["FreeFormSeqID"].get_ValueLong(lngWorkRec);
+                    lngRec = -1;
+                    lngRec2 = -1;
 
                     if ((int)enmCallSequenceType >= (int)cpcvnw_callSequenceType_t.kFwdAniSequence && (int)enmCallSequenceType <= (int)cpcvnw_callSequenceType_t.kRptAniSequence)
                     {
@@ -1086,8 +1088,14 @@ namespace Tiers.T8200
                     {
                         // delete the seqs
                         Provider.Items[ITEM_FREE_FORM_SEQUENCES].DeleteRecord(lngWorkRec);
-                        Provider.Items[Item].DeleteRecord(lngRec);
-                        Provider.Items[Item2].DeleteRecord(lngRec2);
+                        if (lngRec != -1)
+                        {
+                            Provider.Items[Item].DeleteRecord(lngRec);
+                        }
+                        if (lngRec2 != -1)
+                        {
+                            Provider.Items[Item2].DeleteRecord(lngRec2);
+                        }
                     }
                 }
             }
@@ -1265,7 +1273,7 @@ namespace Tiers.T8200
                     // is cleared.
                     while (Strings.Right(strSeq, 1) == "-")
                     {
-                        foreach (string burstGap in strBurstGap)
+                        foreach (string burstGap in System.Linq.Enumerable.Reverse<string>(strBurstGap))
                         {
                             if (item49.Fields[burstGap].get_ValueLong(lngRec) != 0)
                             {
@@ -1918,6 +1926,7 @@ namespace Tiers.T8200
             if ((int)eSequenceId >= (int)cpcvnw_callSequenceType_t.kFwdAniSequence & (int)eSequenceId <= (int)cpcvnw_callSequenceType_t.kRptAniSequence)
             {
                 intItemNr = ITEM_ANI_MAIN;
+                blnIsPreset = false;
             }
             else if ((int)eSequenceId >= (int)cpcvnw_callSequenceType_t.kAutoAckSequence & (int)eSequenceId <= (int)cpcvnw_callSequenceType_t.kExternalSequence8)
             {
