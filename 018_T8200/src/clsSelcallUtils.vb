@@ -44,6 +44,7 @@ Class clsSelcallUtils
         ''Scan through all the records associated with this sig sys starting
         ''with the one we have found
         For lngRec = lngStartRec To objFreeForm.RecordCount
+            If objFreeForm.Fields("FreeFormSigSysID").ValueLong(lngRec) <> lngSigSysId OrElse objFreeForm.Fields("FreeFormSeqID").ValueLong(lngRec) <> lngEnum Then Exit For
             strSequenceString = objFreeForm.Fields("FreeFormSequence").ValueString(lngRec)
             ' StrComp uses binary comparison by default, so sequence matching is case-sensitive.
             If StrComp(strSequence, strSequenceString) = 0 Then

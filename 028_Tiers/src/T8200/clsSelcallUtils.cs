@@ -35,13 +35,16 @@ namespace Tiers.T8200
 			IdbItem matchItem = objItem;
 			string[] keyFields = new string[] {"FreeFormSigSysID", "FreeFormSeqID"};
 			// The binary match gives the first record for this sig sys / sequence id pair. The
-			// scan below then runs on to the end of the table and never checks the key again, so a
-			// later record from another key can match on text alone.
+			// scan below stops at the first record that belongs to another key.
 			int i = matchItem.FindMatchBinary(keyFields, lngSigSysId, lngEnum);
 			if (i >= 1)
 			{
 				for (int j = i; j <= objItem.RecordCount; j++)
 				{
+					if (objItem.Fields["FreeFormSigSysID"].get_ValueLong(j) != lngSigSysId || objItem.Fields["FreeFormSeqID"].get_ValueLong(j) != lngEnum)
+					{
+						break;
+					}
 						string strSeq = objItem.Fields["FreeFormSequence"].get_ValueString(j);
 					if (Strings.StrComp(strSequence, strSeq, CompareMethod.Binary) == 0)
 					{
