@@ -974,7 +974,8 @@ namespace Tiers.T8200
 
                 // The return value is ignored. In silent mode any hardware flow control (value 2)
                 // is set to none (0) without asking.
-                ValidateFlowControl(objTier, strPortField, blnSilent: true);
+                if (blnCanEnablePort)
+                    ValidateFlowControl(objTier, strPortField, blnSilent: true);
 
                 return blnCanEnablePort;
             }
@@ -1276,6 +1277,11 @@ namespace Tiers.T8200
                     break;
 
                 case "DSDBM_PPP_SERIAL_PORT":
+                    if (!provider.Items.Exists(item.DSDBM_PPP))
+                    {
+                        return false;
+                    }
+
                     dbItem = item.DSDBM_PPP;
                     break;
 
