@@ -356,8 +356,8 @@ Friend Class clsStatuses
     End If
 
     ' Rebuilds items 1130 and 1131 from the tables built above. Inside, the use-labels check is
-    ' made against selcall record 1.
-    UpdateFilteredHomeStatusLabels(objTier, 1)
+    ' made against the selcall record found above.
+    UpdateFilteredHomeStatusLabels(objTier, lngSel)
 
 
     Return True

@@ -369,7 +369,7 @@ namespace Tiers.T8200
 
 			// The items are not visible until the use labels is enabled, but there may be some left over
 			// (This is particularly important for upgrading old terminals)
-			UpdateFilteredHomeStatusLabels(objTier, 1);
+			UpdateFilteredHomeStatusLabels(objTier, lngCurSel);
 		}
 
 		public bool GetListAvailableStatuses(Itier objTier, List<string> xComboItems, string strUIID, int lngRec)
