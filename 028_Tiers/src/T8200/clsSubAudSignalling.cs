@@ -212,6 +212,11 @@ namespace Tiers.T8200 {
             {
                 Iprovider objProvider = objTier.CurrentProvider;
 
+                if (!((IPartitionReader)objProvider).Items.Exists(40))
+                {
+                    return;
+                }
+
                 // Item 73 holds the labels as a ring of linked records. The links store zero-based
                 // record numbers, which is why the code writes record - 1.
                 IdbItem tblAlphaLabel = ((IPartitionReader)objProvider).Items[73];
@@ -380,6 +385,11 @@ namespace Tiers.T8200 {
             public void ReadProgSignallingLabels(Itier objTier)
             {
                 Iprovider objProvider = objTier.CurrentProvider;
+
+                if (!((IPartitionReader)objProvider).Items.Exists(40))
+                {
+                    return;
+                }
 
                 IdbField fldLabel = ((IPartitionReader)objProvider).Items[73].Fields["DSDBM_ALPHA_LABEL_LABEL"];
                 IdbItem tblSignalling = ((IPartitionReader)objProvider).Items[40];
