@@ -490,11 +490,11 @@ _Exit:
                     If (dblFreq_Tx <> 0 And (dblFreq_Tx > udtBandLimits.FreqMax Or dblFreq_Tx < udtBandLimits.FreqMin)) _
                         Or (dblFreq_Rx <> 0 And (dblFreq_Rx > udtBandLimits.FreqMax Or dblFreq_Rx < udtBandLimits.FreqMin)) Then
 
-                        ' A value within 10 MHz of the new band's limits on either the Tx or Rx
-                        ' side only gets a one-time notice. Farther values need confirmation and
-                        ' are then cleared.
-                        If (dblFreq_Tx <= udtBandLimits.FreqMax + 10000000 And dblFreq_Tx >= (udtBandLimits.FreqMin - 10000000)) _
-                            Or (dblFreq_Rx <= udtBandLimits.FreqMax + 10000000 And dblFreq_Rx >= (udtBandLimits.FreqMin - 10000000)) Then
+                        ' When both the Tx and Rx values (zero is blank) are within 10 MHz of the
+                        ' new band's limits, only a one-time notice is given. Farther values need
+                        ' confirmation and are then cleared.
+                        If (dblFreq_Tx = 0 Or (dblFreq_Tx <= udtBandLimits.FreqMax + 10000000 And dblFreq_Tx >= (udtBandLimits.FreqMin - 10000000))) _
+                            And (dblFreq_Rx = 0 Or (dblFreq_Rx <= udtBandLimits.FreqMax + 10000000 And dblFreq_Rx >= (udtBandLimits.FreqMin - 10000000))) Then
                             If blnValsOutOfRange = False Then
                                 strErrMessage = TerminalSupportSoftwareResources.Properties.Resources.YouHaveOneOrMoreTdmaChannelsWithFrequenciesFallingOutsideTheAllowableRangeForThisBand_Tk0__Tk1_ButFa
                                 objTier.Messenger.MsgBox(strErrMessage, MsgBoxStyle.Information, XpaCore.CommonGlobals.ConvertHzToMHz(udtBandLimits.FreqMin), XpaCore.CommonGlobals.ConvertHzToMHz(udtBandLimits.FreqMax))

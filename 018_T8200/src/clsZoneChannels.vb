@@ -1383,9 +1383,9 @@ Public Class clsZoneChannels
                (lngRxFreq <> 0 And (lngRxFreq > BandLimits.FreqMax Or lngRxFreq < BandLimits.FreqMin)) Then
 
               ' Out of band but within 10 MHz of a limit only informs, once per call. A record is
-              ' reset only when neither frequency is within 10 MHz.
-              If (lngTxFreq <= BandLimits.FreqMax + 10000000 And lngTxFreq >= BandLimits.FreqMin - 10000000) Or _
-                 (lngRxFreq <= BandLimits.FreqMax + 10000000 And lngRxFreq >= BandLimits.FreqMin - 10000000) Then
+              ' reset when either frequency (zero is unset) is farther than 10 MHz.
+              If (lngTxFreq = 0 Or (lngTxFreq <= BandLimits.FreqMax + 10000000 And lngTxFreq >= BandLimits.FreqMin - 10000000)) And _
+                 (lngRxFreq = 0 Or (lngRxFreq <= BandLimits.FreqMax + 10000000 And lngRxFreq >= BandLimits.FreqMin - 10000000)) Then
                 If blnOutBandFreqEntered = False Then
                   strMsg = TssResources.YouHaveOneOrMoreChannelsWithFrequenciesFallingOutsideTheAllowableRangeForThisBand_Tk0__Tk1_ButFallsW
                   objTier.Messenger.MsgBox(strMsg, vbInformation, CommonGlobals.ConvertHzToMHz(BandLimits.FreqMin), CommonGlobals.ConvertHzToMHz(BandLimits.FreqMax))

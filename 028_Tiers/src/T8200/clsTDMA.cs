@@ -633,8 +633,8 @@ namespace Tiers.T8200
                     // A channel within 10 MHz (10000000 Hz) of the band edges only triggers a
                     // one-time notice and keeps its frequencies. Farther values need confirmation
                     // and are then cleared.
-                    if ((Tx <= ChanBandInfo.FreqMax + 10000000 & Tx >= ChanBandInfo.FreqMin - 10000000) |
-                        (Rx <= ChanBandInfo.FreqMax + 10000000 & Rx >= ChanBandInfo.FreqMin - 10000000))
+                    if ((Tx == 0 | (Tx <= ChanBandInfo.FreqMax + 10000000 & Tx >= ChanBandInfo.FreqMin - 10000000)) &
+                        (Rx == 0 | (Rx <= ChanBandInfo.FreqMax + 10000000 & Rx >= ChanBandInfo.FreqMin - 10000000)))
                     {
                         if (!OutToleranceMessage)
                         {
