@@ -345,7 +345,8 @@ Friend Class clsTrunkedNetwork
     End Function
 
     ''' <summary>
-    ''' Rejects an empty sync sequence, or one equal to the SynD sequence of the same record.
+    ''' Rejects an empty sync sequence, one that is not hex within 0 to FFFF, or one equal to the
+    ''' SynD sequence of the same record.
     ''' </summary>
     Public Function ValidateSYNCSequence(ByRef objTier As Itier, ByVal strSYNCSequenceHex As String, _
         ByVal lngRecordNr As Integer) As Boolean
@@ -354,8 +355,8 @@ Friend Class clsTrunkedNetwork
         Dim strMessage As String = String.Empty
         Dim blnRetVal As Boolean = True
 
-        ' Only an empty value is rejected at this step.
-        If Len6(strSYNCSequenceHex) = 0 Then
+        ' An empty value, or one that is not hex within 0 to FFFF, is rejected at this step.
+        If Len6(strSYNCSequenceHex) = 0 OrElse Not IsSYNCSequenceInRange(strSYNCSequenceHex) Then
             strMessage = Properties.Resources.TheSyncSequenceMustBeAHexValueWithin0ToFfff
             objTier.Messenger.MsgBox(strMessage, MsgBoxStyle.Exclamation)
             blnRetVal = False
@@ -372,5 +373,21 @@ Friend Class clsTrunkedNetwork
 
         Return blnRetVal
 
+    End Function
+
+    ''' <summary>
+    ''' True when the text reads as hex, as SetSYNCSequence reads it, within 0 to FFFF.
+    ''' </summary>
+    Private Shared Function IsSYNCSequenceInRange(ByVal strHex As String) As Boolean
+        Try
+            Dim lngParsed As Integer = ToInt32(strHex, 16)
+            Return lngParsed >= 0 AndAlso lngParsed <= &HFFFF
+        Catch ex As FormatException
+            Return False
+        Catch ex As OverflowException
+            Return False
+        Catch ex As ArgumentException
+            Return False
+        End Try
     End Function
 End Class

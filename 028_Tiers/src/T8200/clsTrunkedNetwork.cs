@@ -338,7 +338,7 @@ public void GetSYNCSequence(Types.Iprovider Provider, int RecordNr)
 		public bool ValidateSYNCSequence(Types.Itier objTier, string strSYNCSequenceHex, int lngRecordNr)
 {
 			bool ValidateSYNCSequenceRet = default(bool);
-			if (string.IsNullOrEmpty(strSYNCSequenceHex))
+			if (string.IsNullOrEmpty(strSYNCSequenceHex) || !IsSYNCSequenceInRange(strSYNCSequenceHex))
 			{
 				objTier.Messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.TheSyncSequenceMustBeAHexValueWithin0ToFfff, MsgBoxStyle.Exclamation, new string[0]);
 				ValidateSYNCSequenceRet = false;
@@ -356,6 +356,27 @@ public void GetSYNCSequence(Types.Iprovider Provider, int RecordNr)
 			
 			ValidateSYNCSequenceRet = true;
 			return ValidateSYNCSequenceRet;
+}
+		
+		private static bool IsSYNCSequenceInRange(string strHex)
+{
+			try
+			{
+				int lngParsed = Convert.ToInt32(strHex, 16);
+				return lngParsed >= 0 && lngParsed <= 0xFFFF;
+			}
+			catch (FormatException)
+			{
+				return false;
+			}
+			catch (OverflowException)
+			{
+				return false;
+			}
+			catch (ArgumentException)
+			{
+				return false;
+			}
 }
 	}
 }
