@@ -475,7 +475,7 @@ Public Class clsZoneChannels
           End If
         End If
         'we also have to check if the deleted zone had the start-up channel stored in the zone.
-        If lngZoneNr = lngStartupZoneId Then
+        If lngZoneId = lngStartupZoneId Then
           fldStartupChannelGroup.ValueLong(1) = 0
           fldStartupZone.ValueLong(1) = fldStartupZone.DefaultValueLong
           fldStartupGroupUI.ValueString(1) = fldStartupGroupUI.DefaultValueString
@@ -505,9 +505,10 @@ Public Class clsZoneChannels
       objChannel.EmptyItemByFilterLong("ZoneID", lngZoneId, True)
 
       ' Only when a zone still exists at or after lngZoneNr. A matched home or preset channel then
-      ' takes the ChannelIDTracker of the first record of item 1123.
+      ' takes the ChannelIDTracker of the first channel of the zone now shown (item 5).
       If objProvider.Items(1119).RecordCount >= lngZoneNr Then
         UpdateFilteredChannels(objTier, lngZoneNr + 1, True)  'skip to the next zone record after deleted zone
+        objChannel = objProvider.Items(5)
         fldZoneChan = objProvider.Items(0).Fields
         If blnHomeChanMatched = True Then
           fldZoneChan("HomeChannel").ValueLong(1) = objChannel.Fields("ChannelIDTracker").ValueLong(1)
@@ -1882,18 +1883,19 @@ Public Class clsZoneChannels
   Public Function FinalValidateDistressFrequencies(ByRef objTier As ITier) As Boolean
     'Called on ExitProgram
     Dim bRtn As Boolean
-    ' Checks the transmit frequency of every record in item 1123. A maritime hit shows one message
-    ' and ends the loop with True, which also ends the beacon checks; a beacon hit returns False.
+    ' Checks the transmit frequency of every record in item 1123. A maritime hit shows one message,
+    ' once, and the beacon checks go on; a beacon hit returns False.
     Dim iLoop As Int32
     Dim strMsg As String = String.Empty
+    Dim blnMaritimeShown As Boolean = False
 
     bRtn = True     'preset as true
     Dim objChannelRaw As IdbItem = objTier.CurrentProvider.Items(1123)
     For iLoop = 1 To objChannelRaw.RecordCount
       strMsg = GetMaritimeFrequencyWarning(CommonGlobals.ConvertMHzToHz(objChannelRaw.Fields("ChannelTxFreqUI").ValueString(iLoop)))  'Frequency range check and warning
-      If strMsg <> vbNullString Then
+      If Not blnMaritimeShown AndAlso strMsg <> vbNullString Then
         objTier.Messenger.MsgBox(strMsg, MsgBoxStyle.Information)
-        Exit For
+        blnMaritimeShown = True
       End If
       strMsg = GetDistressBeaconFrequencyError(CommonGlobals.ConvertMHzToHz(objChannelRaw.Fields("ChannelTxFreqUI").ValueString(iLoop)))
       If strMsg <> vbNullString Then

@@ -362,9 +362,8 @@ namespace Tiers.T8200
                     {
                         presetChannelInZone = true;
                     }
-                    // lngZoneNr is compared with a startup zone ID here. Below, the check uses
-                    // lngZoneId.
-                    if (lngZoneNr == lngHomeZone)
+                    // lngZoneId is compared with the startup zone ID here, as in the check below.
+                    if (lngZoneId == lngHomeZone)
                     {
                         fldStartup.set_ValueLong(1, 0);
                         fldStartupZone.set_ValueLong(1, fldStartupZone.DefaultValueLong);
@@ -398,6 +397,7 @@ namespace Tiers.T8200
                     // After the zone is removed, the zone that follows it is shown. The home and
                     // preset channels are then moved to that zone's first channel.
                     UpdateFilteredChannels(objTier, lngZoneNr + 1);
+                    objChannels = objProvider.Items[5];
                     // Update the channel references
                     if (homeChannelInZone)
                     {
@@ -934,21 +934,22 @@ namespace Tiers.T8200
 
 
         /// <summary>
-        /// A maritime hit only shows a notice and ends the scan. Because of that early exit, later
-        /// channels are not checked for beacon frequencies.
+        /// A maritime hit only shows a notice, once, and the scan goes on. Later channels are
+        /// still checked for beacon frequencies.
         /// </summary>
         public bool FinalValidateDistressFrequencies(Itier objTier)
         {
             IdbItem channels = objTier.CurrentProvider.Items[1123];
+            bool maritimeShown = false;
             for (var x = 1; x <= channels.RecordCount; x++)
             {
                 string maritimeMsg = GetMaritimeFrequencyWarning(
                     CommonGlobals.ConvertMHzToHz(channels.Fields["ChannelTxFreqUI"].get_ValueString(x)));
 
-                if (!string.IsNullOrEmpty(maritimeMsg))
+                if (!maritimeShown && !string.IsNullOrEmpty(maritimeMsg))
                 {
                     objTier.Messenger.MsgBox(maritimeMsg, Microsoft.VisualBasic.MsgBoxStyle.Information);
-                    break;
+                    maritimeShown = true;
                 }
 
                 string errorMsg =
