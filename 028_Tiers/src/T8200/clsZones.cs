@@ -218,7 +218,11 @@ namespace Tiers.T8200
             int recNoTemp = channelsInZoneItem.FindMatch(new string[] { "ZoneID", "DSDBM_CHANNEL_CHANNEL_NUMBER" },
                 new object[] { zoneId, channelNumber });
 
-            int channelId = channelsInZoneItem.Fields["ChannelIDTracker"].ValueLong[recNoTemp];
+            int channelId = 0;
+            if (recNoTemp >= 1 && recNoTemp <= channelsInZoneItem.RecordCount)
+            {
+                channelId = channelsInZoneItem.Fields["ChannelIDTracker"].ValueLong[recNoTemp];
+            }
             
             return channelId;
         }
