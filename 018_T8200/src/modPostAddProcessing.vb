@@ -457,6 +457,7 @@ Module modPostAddProcessing
             ' For any zone except the first, the item 5 record only seeds the group channel copy
             ' and is deleted below; the first zone keeps it.
             If intNoFields <> 1 Then
+                Dim intSelectedZoneId As Integer = zoneItem.Fields.Item("ZoneID").ValueLong(intSelectedZoneRec)
 
                 If channelItem.Fields.Exists("DSDBM_CHANNEL_IS_INZONE_SCAN_MEMBER") Then
 
@@ -478,7 +479,7 @@ Module modPostAddProcessing
                         ' numbers of records still to be visited.
                         For Each intMatchingRecNr In itefItemTieGroupChanMatch.RecordNumbers.Reverse()
 
-                            If itefItemTieGroupChanMatch.Fields.Item("DSDBM_GROUP_CHANNEL_ZONE_ID").ValueLong(intMatchingRecNr) = intSelectedZoneRec Then
+                            If itefItemTieGroupChanMatch.Fields.Item("DSDBM_GROUP_CHANNEL_ZONE_ID").ValueLong(intMatchingRecNr) = intSelectedZoneId Then
 
 
                                 If itefItemTieGroupChanMatch.Fields.Item("DSDBM_GROUP_CHANNEL_NR").ValueLong(intMatchingRecNr) = lngChannelNr Then
@@ -490,7 +491,7 @@ Module modPostAddProcessing
                     Next
                 End If
 
-                channelItem.Fields.Item("ZoneID").ValueLong(intChanRec) = intSelectedZoneRec
+                channelItem.Fields.Item("ZoneID").ValueLong(intChanRec) = intSelectedZoneId
 
                 blnOLDDisplayMSGS = objTier.Messenger.DisplayMessages
                 ' Delete messages are shown only when a debugger is attached, and the old setting

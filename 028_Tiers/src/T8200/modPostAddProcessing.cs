@@ -512,6 +512,7 @@ namespace Tiers.T8200
                 // to maintain validity internally.
                 if (newRecordNumber != 1)
                 {
+                    int currentZoneId = zones.Fields["ZoneID"].get_ValueLong(zoneIndex);
                     if (channels.Fields.Exists("DSDBM_CHANNEL_IS_INZONE_SCAN_MEMBER"))
                     {
                         channels.Fields["DSDBM_CHANNEL_IS_INZONE_SCAN_MEMBER"].set_ValueLong(channelRecordNumber, 0);
@@ -520,7 +521,7 @@ namespace Tiers.T8200
                         {
                             foreach (int recordNumber in Enumerable.Reverse(item.RecordNumbers))
                             {
-                                if (item.Fields["DSDBM_GROUP_CHANNEL_ZONE_ID"].get_ValueLong(recordNumber) == zoneIndex &&
+                                if (item.Fields["DSDBM_GROUP_CHANNEL_ZONE_ID"].get_ValueLong(recordNumber) == currentZoneId &&
                                     item.Fields["DSDBM_GROUP_CHANNEL_NR"].get_ValueLong(recordNumber) == chanNr)
                                 {
                                     item.DeleteRecord(recordNumber);
@@ -529,7 +530,7 @@ namespace Tiers.T8200
                         }
                     }
 
-                    channels.Fields["ZoneID"].set_ValueLong(channelRecordNumber, zoneIndex);
+                    channels.Fields["ZoneID"].set_ValueLong(channelRecordNumber, currentZoneId);
                     Boolean messageStatus = tier.Messenger.DisplayMessages;
                     // Deletion messages are shown only under a debugger, so the user does not see
                     // a prompt for a record that was only used internally.
