@@ -544,9 +544,8 @@ Module modvalT8200FieldValidation
                 End If
 
             Case "CHANNELNETWORKID_T9K"
-                ' OkToChangeChannelNetwork gates only the clearing and rebuilding of this
-                ' channel's presets. The delegate check below runs either way. The case returns
-                ' True whenever the delegate accepts, whatever the preset steps returned.
+                ' OkToChangeChannelNetwork gates the clearing and rebuilding of this channel's
+                ' presets. A refusal rejects the change, otherwise the delegate decides.
                 blnValidChange = gobjLocalTier.GlobalPresets.OkToChangeChannelNetwork(tier, recordNr)
 
                 If blnValidChange Then
@@ -557,7 +556,7 @@ Module modvalT8200FieldValidation
 
                 ' The talkgroup profile follows the new channel network only after the delegate
                 ' accepts the value.
-                If Not delegateTier.Validator.ValidatingByUIID(uiid, value, recordNr) Then Return False
+                If Not blnValidChange OrElse Not delegateTier.Validator.ValidatingByUIID(uiid, value, recordNr) Then Return False
                 gobjLocalTier.Talkgroups.OnChangeChannelProfile(tier, uiid, value, recordNr)
                 Return True
 
@@ -568,7 +567,7 @@ Module modvalT8200FieldValidation
 
                 ' The old tone was read before any validation, so it reflects the record before
                 ' this edit. After this block UpdateCurrentSequencesForToneSwap receives both the
-                ' old and new tone, and it runs whether or not validation passed.
+                ' old and new tone, and it runs only when validation passed.
                 blnValidChange = delegateTier.Validator.ValidatingByUIID(uiid, value, recordNr)
 
                 If blnValidChange Then
@@ -586,7 +585,7 @@ Module modvalT8200FieldValidation
                     End If
                 End If
                 'ensure that numbers are stored using 2 digits
-                gobjLocalTier.SelcallNetworkPresets.UpdateCurrentSequencesForToneSwap(tier, uiid, lngOldValue, value)
+                If blnValidChange Then gobjLocalTier.SelcallNetworkPresets.UpdateCurrentSequencesForToneSwap(tier, uiid, lngOldValue, value)
 
             Case "TXFORMAT_T9K"
 
@@ -1359,9 +1358,12 @@ Module modvalT8200FieldValidation
 
             Case "SCANTXCHANNELSELECT_T9K", "SCANINCLCURRENTCHAN_T9K", "PRIORITYSCAN_T9K", "DUALPRIORITYSCAN_T9K",
                  "OFFHOOKSCAN_T9K", "CAPTUREDCHANPRISAMPLETIME_T9K", "SUBAUDSCANPRIORITY_T9K"
-                ' These scan parameters go only to the delegate validator. They are not copied to
-                ' the in-zone scan groups from this case.
+                ' These scan parameters go to the delegate validator. With ScanType 2, a valid
+                ' change is copied to the in-zone scan groups.
                 blnValidChange = delegateTier.Validator.ValidatingByUIID(uiid, value, recordNr)
+                If blnValidChange And tier.CurrentProvider.Items(16).Fields("ScanType").ValueLong(recordNr) = 2 Then
+                    Return ValidateInZoneScanGroup(tier, uiid, value, recordNr)
+                End If
             Case "DSDBM_LONEWORKER_STARTUP"
                 Return gobjLocalTier.LoneWorker.ValidateLoneWorkerStartupType(tier, recordNr, gobjLocalTier.MenuEdit, gobjLocalTier.KeySettings)
             Case "DSDBM_NETWORK_NAME_FOR_SERVICE_KIT"

@@ -609,8 +609,8 @@ namespace Tiers.T8200
 
                 case "CHANNELNETWORKID_T9K":
                     // The channel's presets are cleared and rebuilt only when the global presets
-                    // allow the network change. The generic validator still runs either way and
-                    // alone decides the result.
+                    // allow the network change. A refusal rejects the change, otherwise the
+                    // generic validator decides the result.
                     Valid = TierSupport.gobjLocalTier.GlobalPresets.OkToChangeChannelNetwork(tier, recordNumber);
                     if (Valid)
                     {
@@ -618,7 +618,7 @@ namespace Tiers.T8200
                         TierSupport.gobjLocalTier.Networks.UpdateSingleChannelPresets(tier, value, recordNumber);
                         TierSupport.gobjLocalTier.DTMF.ClearSingleChannelPresets(tier, recordNumber, 5);
                     }
-                    if (delegateTier.Validator.ValidatingByUIID(uiid, ref value, recordNumber) == false)
+                    if ((Valid == false) || (delegateTier.Validator.ValidatingByUIID(uiid, ref value, recordNumber) == false))
                     {
                         return false;
                     }
@@ -647,7 +647,10 @@ namespace Tiers.T8200
                             Valid = TierSupport.gobjLocalTier.AniDecode.OnChangeRepeatTone(tier, Convert.ToInt32(value), recordNumber);
                         }
                     }
-                    TierSupport.gobjLocalTier.SelcallNetworkPresets.UpdateCurrentSequencesForToneSwap(tier, uiid, Convert.ToString(varOldValue), Convert.ToString(value));
+                    if (Valid == true)
+                    {
+                        TierSupport.gobjLocalTier.SelcallNetworkPresets.UpdateCurrentSequencesForToneSwap(tier, uiid, Convert.ToString(varOldValue), Convert.ToString(value));
+                    }
                     break;
 
                 case "TXFORMAT_T9K":
@@ -1787,6 +1790,10 @@ namespace Tiers.T8200
                 case "CAPTUREDCHANPRISAMPLETIME_T9K":
                 case "SUBAUDSCANPRIORITY_T9K":
                     Valid = delegateTier.Validator.ValidatingByUIID(uiid, ref value, recordNumber);
+                    if ((Valid == true) && (((Types.IPartitionReader)tier.CurrentProvider).Items[(int)Types.dsdbm_items_main.DSDBM_SCAN_GROUP].Fields[Types.scn_scanList_Fields.ScanType.ToString()].get_ValueLong(recordNumber) == 2))
+                    {
+                        return ValidateInZoneScanGroup(tier, uiid, Convert.ToInt32(value), recordNumber);
+                    }
                     break;
 
                 case "DSDBM_LONEWORKER_STARTUP":
