@@ -125,7 +125,7 @@ Partial Module modBackwardsCompatibility
 
         ' Build collection for mapping so I don't hit the database for every fn key.
         colMap = New clsCol()
-        For lngLoop = 1 To arrMapTo.Length - 1
+        For lngLoop = 0 To arrMapTo.Length - 1
             ' The item is the value mapped to, the key is the value mapped from.
             colMap.Add(arrMapTo(lngLoop), CStr(arrMapFrom(lngLoop)), Nothing, Nothing)
         Next

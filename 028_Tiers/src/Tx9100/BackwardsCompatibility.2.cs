@@ -182,10 +182,9 @@ namespace Tiers.Tx9100 {
             // Unequal table lengths make the whole call do nothing, without an error.
             if (arrMapFrom.Length == arrMapTo.Length) {
                 clsCol objMap = new clsCol();
-                // The loop starts at 1, so the first pair of the two arrays is never added to the
-                // map; callers put a placeholder pair there. The map is keyed by the old value as
-                // a string and holds the new value.
-                for (int i = 1; i <= arrMapTo.Length - 1; i++) {
+                // Every pair of the two arrays is added to the map, starting at index 0. The map
+                // is keyed by the old value as a string and holds the new value.
+                for (int i = 0; i <= arrMapTo.Length - 1; i++) {
                     objMap.Add(arrMapTo[i], Convert.ToString(arrMapFrom[i]), null, null);
                 }
 
@@ -235,7 +234,7 @@ namespace Tiers.Tx9100 {
             if (arrMapFrom.Length == arrMapTo.Length) {
                 IdbPartition[] arrPartitions = { objDestProvider.TorsoPartition, objDestProvider.HeadPartition };
                 clsCol objMap = new clsCol();
-                // Unlike the function key remap, every pair is used here, starting at index 0.
+                // As in the function key remap, every pair is used here, starting at index 0.
                 // Values absent from the map are left unchanged.
                 for (int i = 0; i <= arrMapFrom.Length - 1; i++) {
                     objMap.Add(arrMapTo[i], Convert.ToString(arrMapFrom[i]), null, null);
