@@ -289,8 +289,8 @@ Partial Friend Module modBackwardsCompatibility
 
     ''' <summary>
     ''' Rescales the contrast level in record 1 of item 38 of each head partition, with the tier
-    ''' name choosing the mapping. On other tiers, 0-2 scale by 25 to 0, 25 and 50; 3, 4 and 5 give
-    ''' 54, 58 and 62; 6-10 scale by 5 to 30-50; and above 10 follows the TP9000 rule. Branches test
+    ''' name choosing the mapping. On other tiers, 0-2 scale by 25 to 0, 25 and 50; 3-10 give 54 to
+    ''' 81 in steps of 50/13; and above 10 follows the TP9000 rule. Branches test
     ''' in order, so exactly 2, 5 or 10 falls into the lower branch.
     ''' </summary>
     Private Sub NormaliseConrastLevel(ByVal tier As Itier, _
@@ -335,7 +335,8 @@ Partial Friend Module modBackwardsCompatibility
                   CInt(Round((objSrcIdentityPartition.Items.Item(38).Fields.Item("DSDBM_CONTRAST_LEVEL").ValueLong(1) - 2) * (50 / 13), 0) + 50)
             ElseIf (objSrcIdentityPartition.Items.Item(38).Fields.Item("DSDBM_CONTRAST_LEVEL").ValueLong(1) > 5) And (objSrcIdentityPartition.Items.Item(38).Fields.Item("DSDBM_CONTRAST_LEVEL").ValueLong(1) <= 10) Then
                 'Only slimline uses the values 5-10
-                objDestIdentityPartition.Items.Item(38).Fields.Item("DSDBM_CONTRAST_LEVEL").ValueLong(1) = CInt(objSrcIdentityPartition.Items.Item(38).Fields.Item("DSDBM_CONTRAST_LEVEL").ValueLong(1) * 5)
+                objDestIdentityPartition.Items.Item(38).Fields.Item("DSDBM_CONTRAST_LEVEL").ValueLong(1) = _
+                  CInt(Round((objSrcIdentityPartition.Items.Item(38).Fields.Item("DSDBM_CONTRAST_LEVEL").ValueLong(1) - 2) * (50 / 13), 0) + 50)
             Else
                 'The slim line uses the values 10-15
                 objDestIdentityPartition.Items.Item(38).Fields.Item("DSDBM_CONTRAST_LEVEL").ValueLong(1) = _
@@ -658,11 +659,11 @@ Partial Friend Module modBackwardsCompatibility
                 ' the first match.
                 objDestProvider.Items.Item(200).Fields.Item("DSDBM_NETWORK_APCO_INHIBIT_SRC_ID_1").ValueLong(lngNetworkRecord) = _
                     objSrcProvider.Items.Item(209).Fields.Item("DSDBM_NETWORK_APCO_INHIBIT_SRC_ID").ValueLong(lngInhibitRecords(0))
-                objDestProvider.Items.Item(200).Fields.Item("DSDBM_NETWORK_APCO_INHIBIT_SRC_ID_2").ValueLong(lngNetworkRecord) = _
+                If lngInhibitRecords.Length > 1 Then objDestProvider.Items.Item(200).Fields.Item("DSDBM_NETWORK_APCO_INHIBIT_SRC_ID_2").ValueLong(lngNetworkRecord) = _
                     objSrcProvider.Items.Item(209).Fields.Item("DSDBM_NETWORK_APCO_INHIBIT_SRC_ID").ValueLong(lngInhibitRecords(1))
-                objDestProvider.Items.Item(200).Fields.Item("DSDBM_NETWORK_APCO_INHIBIT_SRC_ID_3").ValueLong(lngNetworkRecord) = _
+                If lngInhibitRecords.Length > 2 Then objDestProvider.Items.Item(200).Fields.Item("DSDBM_NETWORK_APCO_INHIBIT_SRC_ID_3").ValueLong(lngNetworkRecord) = _
                     objSrcProvider.Items.Item(209).Fields.Item("DSDBM_NETWORK_APCO_INHIBIT_SRC_ID").ValueLong(lngInhibitRecords(2))
-                objDestProvider.Items.Item(200).Fields.Item("DSDBM_NETWORK_APCO_INHIBIT_SRC_ID_4").ValueLong(lngNetworkRecord) = _
+                If lngInhibitRecords.Length > 3 Then objDestProvider.Items.Item(200).Fields.Item("DSDBM_NETWORK_APCO_INHIBIT_SRC_ID_4").ValueLong(lngNetworkRecord) = _
                     objSrcProvider.Items.Item(209).Fields.Item("DSDBM_NETWORK_APCO_INHIBIT_SRC_ID").ValueLong(lngInhibitRecords(3))
 
             End If

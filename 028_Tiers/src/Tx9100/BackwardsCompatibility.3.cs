@@ -234,7 +234,7 @@ namespace Tiers.Tx9100
             else if (tier.CurrentTierInfo.TierName != "TP9000" && CommonGlobals.Round(srcHead.Items[CommonGlobals.ItemTypes.ChannelUnit].Fields[TiersConfigConstants.ContrastLevel].get_ValueLong(1), 0) > 2 && CommonGlobals.Round(srcHead.Items[CommonGlobals.ItemTypes.ChannelUnit].Fields[TiersConfigConstants.ContrastLevel].get_ValueLong(1), 0) <= 5)
                 destHead.Items[CommonGlobals.ItemTypes.ChannelUnit].Fields[TiersConfigConstants.ContrastLevel].set_ValueLong(1, Convert.ToInt32(CommonGlobals.Round((srcHead.Items[CommonGlobals.ItemTypes.ChannelUnit].Fields[TiersConfigConstants.ContrastLevel].get_ValueLong(1) - 2) * (50.0 / 13), 0)) + 50);
             else if (tier.CurrentTierInfo.TierName != "TP9000" && CommonGlobals.Round(srcHead.Items[CommonGlobals.ItemTypes.ChannelUnit].Fields[TiersConfigConstants.ContrastLevel].get_ValueLong(1), 0) > 5 && CommonGlobals.Round(srcHead.Items[CommonGlobals.ItemTypes.ChannelUnit].Fields[TiersConfigConstants.ContrastLevel].get_ValueLong(1), 0) <= 10)
-                destHead.Items[CommonGlobals.ItemTypes.ChannelUnit].Fields[TiersConfigConstants.ContrastLevel].set_ValueLong(1, (int)(srcHead.Items[CommonGlobals.ItemTypes.ChannelUnit].Fields[TiersConfigConstants.ContrastLevel].get_ValueLong(1) * 5));
+                destHead.Items[CommonGlobals.ItemTypes.ChannelUnit].Fields[TiersConfigConstants.ContrastLevel].set_ValueLong(1, Convert.ToInt32(CommonGlobals.Round((srcHead.Items[CommonGlobals.ItemTypes.ChannelUnit].Fields[TiersConfigConstants.ContrastLevel].get_ValueLong(1) - 2) * (50.0 / 13), 0)) + 50);
             else
                 destHead.Items[CommonGlobals.ItemTypes.ChannelUnit].Fields[TiersConfigConstants.ContrastLevel].set_ValueLong(1, Convert.ToInt32(CommonGlobals.Round((srcHead.Items[CommonGlobals.ItemTypes.ChannelUnit].Fields[TiersConfigConstants.ContrastLevel].get_ValueLong(1) - 10) * (50.0 / 13), 0)) + 50);
 
@@ -465,9 +465,12 @@ namespace Tiers.Tx9100
                     // The first four matching ids are copied into the four fixed slots on the
                     // network record. Any further ids are not carried over.
                     objDestProvider.Items[CommonGlobals.ItemTypes.BasicNetwork].Fields[TiersConfigConstants.NetworkApcoInhibitSrcId1].set_ValueLong(i, objSrcProvider.Items[CommonGlobals.ItemTypes.ApcoInhibitUninhibit].Fields[TiersConfigConstants.NetworkApcoInhibitSrcId].get_ValueLong(hits[0]));
-                    objDestProvider.Items[CommonGlobals.ItemTypes.BasicNetwork].Fields[TiersConfigConstants.NetworkApcoInhibitSrcId2].set_ValueLong(i, objSrcProvider.Items[CommonGlobals.ItemTypes.ApcoInhibitUninhibit].Fields[TiersConfigConstants.NetworkApcoInhibitSrcId].get_ValueLong(hits[1]));
-                    objDestProvider.Items[CommonGlobals.ItemTypes.BasicNetwork].Fields[TiersConfigConstants.NetworkApcoInhibitSrcId3].set_ValueLong(i, objSrcProvider.Items[CommonGlobals.ItemTypes.ApcoInhibitUninhibit].Fields[TiersConfigConstants.NetworkApcoInhibitSrcId].get_ValueLong(hits[2]));
-                    objDestProvider.Items[CommonGlobals.ItemTypes.BasicNetwork].Fields[TiersConfigConstants.NetworkApcoInhibitSrcId4].set_ValueLong(i, objSrcProvider.Items[CommonGlobals.ItemTypes.ApcoInhibitUninhibit].Fields[TiersConfigConstants.NetworkApcoInhibitSrcId].get_ValueLong(hits[3]));
+                    if (hits.Length > 1)
+                        objDestProvider.Items[CommonGlobals.ItemTypes.BasicNetwork].Fields[TiersConfigConstants.NetworkApcoInhibitSrcId2].set_ValueLong(i, objSrcProvider.Items[CommonGlobals.ItemTypes.ApcoInhibitUninhibit].Fields[TiersConfigConstants.NetworkApcoInhibitSrcId].get_ValueLong(hits[1]));
+                    if (hits.Length > 2)
+                        objDestProvider.Items[CommonGlobals.ItemTypes.BasicNetwork].Fields[TiersConfigConstants.NetworkApcoInhibitSrcId3].set_ValueLong(i, objSrcProvider.Items[CommonGlobals.ItemTypes.ApcoInhibitUninhibit].Fields[TiersConfigConstants.NetworkApcoInhibitSrcId].get_ValueLong(hits[2]));
+                    if (hits.Length > 3)
+                        objDestProvider.Items[CommonGlobals.ItemTypes.BasicNetwork].Fields[TiersConfigConstants.NetworkApcoInhibitSrcId4].set_ValueLong(i, objSrcProvider.Items[CommonGlobals.ItemTypes.ApcoInhibitUninhibit].Fields[TiersConfigConstants.NetworkApcoInhibitSrcId].get_ValueLong(hits[3]));
                 }
             }
             return true;
