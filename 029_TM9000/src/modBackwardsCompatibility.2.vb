@@ -299,6 +299,7 @@ Partial Module modBackwardsCompatibility
                     ' replace it rather than being added to it.
                     objDestProvider.ClearItemValues(DSDBM_ITEM_CUSTOM_LABELS, True)
                     eu.CopyToItem(objDestProvider.Items(DSDBM_ITEM_CUSTOM_LABELS))
+                    eu = Nothing
                 End If
                 gobjLocalTier.MenuEdit.RebuildMenu(objDestProvider)
 
@@ -424,8 +425,8 @@ Partial Module modBackwardsCompatibility
 
                 ' The second mapping runs only if the first returned True, and either failure
                 ' stops the downgrade.
-                blnReturn = MapDatabaseChangesDB315ToDB302(tier, objSrcProvider, objDestProvider)
-                If blnReturn Then blnReturn = MapDatabaseChangesDB316ToDB315(tier, objSrcProvider, objDestProvider)
+                blnReturn = MapDatabaseChangesDB316ToDB315(tier, objSrcProvider, objDestProvider)
+                If blnReturn Then blnReturn = MapDatabaseChangesDB315ToDB302(tier, objSrcProvider, objDestProvider)
                 If Not blnReturn Then Return False
                 With objDestProvider.Items(DSDBM_ITEM_ALPHA_LABELS).Fields("DSDBM_ALPHA_LABEL_TYPE")
                     .ReplaceLong(44, 0)
@@ -1553,6 +1554,7 @@ Partial Module modBackwardsCompatibility
             'Clear any local temp data again
             _trunkedPreambleLengths.Clear()
             _DSDBM_APCO_ENHANCED_LSM_ADJACENT_CHANNEL_FILTER = Nothing
+            eu = Nothing
             gobjLocalTier.EsnBackwardsCompatibility.ClearEsnInformation()
         End If
 

@@ -334,6 +334,7 @@ namespace Tiers.Tx9100
 					{
 						destProvider.ClearItemValues(214, true);
 						TempSiteMembers.CopyToItem(destProvider.Items[214]);
+						TempSiteMembers = null;
 					}
 					TierSupport.gobjLocalTier.Menu.RebuildMenu(destProvider);
 					break;
@@ -485,10 +486,10 @@ namespace Tiers.Tx9100
 					}
 					// The 315->302 mapping runs only if the 316->315 mapping succeeded. The first
 					// failure ends the step.
-					nativeMethodResult = MapDatabaseChangesDB315ToDB302(tier, sourceProvider, destProvider);
+					nativeMethodResult = MapDatabaseChangesDB316ToDB315(tier, sourceProvider, destProvider);
 					if (nativeMethodResult)
 					{
-						nativeMethodResult = MapDatabaseChangesDB316ToDB315(tier, sourceProvider, destProvider);
+						nativeMethodResult = MapDatabaseChangesDB315ToDB302(tier, sourceProvider, destProvider);
 					}
 					if (!nativeMethodResult)
 					{
@@ -1809,6 +1810,7 @@ namespace Tiers.Tx9100
 				// Clears the static carry-over state so that the next chain starts empty.
 				_trunkedPreambleLengths.Clear();
 				_DSDBM_APCO_ENHANCED_LSM_ADJACENT_CHANNEL_FILTER = null;
+				TempSiteMembers = null;
 				TierSupport.gobjLocalTier.EsnBackwardsCompatibility.ClearEsnInformation();
 			}
 			return nativeMethodResult;
