@@ -233,7 +233,8 @@ Friend Class clsDatabaseLog
             Dim tmpLastLogEntry As Integer = tier.CurrentProvider.Items(DatabaseItemNumber.DSDBM_CURRENT_LOG).Fields( _
                 "DSDBM_LAST_LOG_ENTRY").ValueLong(1) + 1
             With tier.CurrentProvider.Items(DatabaseItemNumber.DSDBM_TASK_AND_SKF_LOG)
-                For i As Integer = 1 To .RecordCount
+                ' Walks backwards, so a deletion does not shift an entry still to be checked.
+                For i As Integer = .RecordCount To 1 Step -1
                     If .Fields("DSDBM_LOG_ENTITY_REFERENCE").ValueLong(i) = nNextEntityRecordNumber - 1 Then
                         .DeleteRecord(i)
 

@@ -321,8 +321,8 @@ namespace Tiers.Tx9100
                         // 1.
                         if (logItem.Fields["DSDBM_LOG_ENTITY_REFERENCE"].get_ValueLong(i) == (oppositeNextFreeEntityIndex - 1))
                         {
-                            // After a deletion later records shift down, and i moves on, so an
-                            // entry right after a deleted one is not checked in this pass.
+                            // After a deletion later records shift down, so i is stepped back
+                            // below to check the entry that moved into this slot.
                             logItem.DeleteRecord(i);  // entity is dying, delete all log entries that refer to it
 
                             // Deletions at or before the write position move the pointer back so
@@ -331,6 +331,8 @@ namespace Tiers.Tx9100
                             {
                                 nextFreeLogEntryIndex--;    // be careful about the new current log entry pointer
                             }
+
+                            i--;
                         }
                     }
 
