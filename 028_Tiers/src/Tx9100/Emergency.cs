@@ -1327,8 +1327,8 @@ namespace Tiers.Tx9100
             emergencyItem.Fields["CalloutType"].set_ValueLong(recordNumber, manualResponseEnabled
                 ? (int)pscvem_calloutCyclingOption_t.PSCVEM_CALLOUTCYCLINGOPTION_Continuous
                 : (int)pscvem_calloutCyclingOption_t.PSCVEM_CALLOUTCYCLINGOPTION_None);
-            // Record 1 of the callout number is reset rather than the record being validated.
-            emergencyItem.Fields["CalloutNumber"].ResetToDefault(1);
+            // The callout number of the record being validated is reset.
+            emergencyItem.Fields["CalloutNumber"].ResetToDefault(recordNumber);
 
             IdbField repeatIntervalField = emergencyItem.Fields["CalloutRepeatInterval"];
             // With manual response on, the repeat interval is forced to 10000; otherwise it
