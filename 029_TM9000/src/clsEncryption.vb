@@ -379,7 +379,7 @@ Public Class clsEncryption
         End If
 
         alngItems(0) = Types.TM9000Items.ItemNETWORK
-        aszKeyRefernces(0) = "DSDBM_NETWORK_APCO_ENCRYPT_KEY_REFERENCE"
+        aszKeyRefernces(0) = "DSDBM_NETWORK_APCO_USER_DATA_ENCRYPT_KEY_REFERENCE"
 
         alngItems(1) = Types.TM9000Items.ItemNETWORK
         aszKeyRefernces(1) = "DSDBM_NETWORK_APCO_INDIVIDUAL_ENCRYPT_KEY_REFERENCE"

@@ -415,7 +415,7 @@ namespace Tiers.Tx9100
             // Item and field tables run in parallel. Entry i of lngItem holds the item for field
             // name i of strEkRef.
             lngItem[0] = 200;
-            strEkRef[0] = "DSDBM_NETWORK_APCO_ENCRYPT_KEY_REFERENCE";
+            strEkRef[0] = "DSDBM_NETWORK_APCO_USER_DATA_ENCRYPT_KEY_REFERENCE";
             lngItem[1] = 200;
             strEkRef[1] = "DSDBM_NETWORK_APCO_INDIVIDUAL_ENCRYPT_KEY_REFERENCE";
             lngItem[2] = 200;
@@ -675,10 +675,13 @@ namespace Tiers.Tx9100
                 }
             } while (blnDupExists);
 
-            // If the record number is already used as a reference, the next free reference is
-            // taken. Otherwise the record number plus the clash count is used, e.g. 3 + 1 = 4.
+            // If the record number, or the record number plus the clash count, is already used as
+            // a reference, the next free reference is taken. Otherwise the record number plus the
+            // clash count is used, e.g. 3 + 1 = 4.
             if (provider.Items[222].FindMatchesLong("DSDBM_APCO_ENCRYPT_KEY_REFERENCE",
-                lngIndex, ref lngArray))
+                    lngIndex, ref lngArray) ||
+                provider.Items[222].FindMatchesLong("DSDBM_APCO_ENCRYPT_KEY_REFERENCE",
+                    lngIndex + i, ref lngArray))
             {
                 lngNewRef = d["DSDBM_APCO_ENCRYPT_KEY_REFERENCE"]
                     .GetNextAvailableId(lngRecordNr);
