@@ -49,7 +49,7 @@ namespace Tiers.Tx9100
                         xarComboItems.Add(objProvider.Items[cKMFProfileItemNr].Fields[cKMFProfileID].get_ValueLong(xlngCounter).ToString());
                     }
                     //The first item is an empty string
-                    xarComboItems[0] = string.Empty;
+                    xarComboItems.Insert(0, string.Empty);
                 }
             }
             //Action taken by caller
@@ -146,10 +146,9 @@ namespace Tiers.Tx9100
             // The tracker gets the same ID, because sorting by the tracker decides where the new
             // record ends up.
             xobjKMFProfileIDTrackerField.set_ValueLong(xlngCounter, xlngRecordNr);
-            // The new record is made current before the sort, using its position at that moment,
-            // the last record.
-            tier.CurrentProvider.get_Field(cCurrentKMFProfileID).set_ValueLong(1, xlngCounter);
+            // The new record is made current after the sort, using the position its ID ends up at.
             tier.CurrentProvider.Items[cKMFProfileItemNr].SortValuesByField(new string[] { cKMFProfileIDTracker });
+            tier.CurrentProvider.get_Field(cCurrentKMFProfileID).set_ValueLong(1, xobjKMFProfileIDField.FindLong(xlngRecordNr));
             currentProvider.UpdateUIOnFieldChange = blnTempUpdateUIOnFieldChange;
             return true;
         }
