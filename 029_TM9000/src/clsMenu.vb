@@ -151,9 +151,9 @@ Public Class clsMenu
                 lngInsertionRecordNumber = InsertSiblingEntry(objBannerMenu, objAPCOMenu, lngBlankLineAfterSecondaryRecordNumber, "OTAR", _
                                 uichwm_menuActionId_t.UICHWM_FM_OTAR_TOPLEVEL, False, uichwm_menuLabelId_t.DSDBM_APCO_MENU_CLEAR_SET_KEYS, False)
             End If
-            ' A return of -1 from the OTAR insertion is taken as a failed insert, and the two
-            ' child entries are then skipped.
-            If (-1 <> lngInsertionRecordNumber) Then
+            ' A return of -1 from the OTAR insertion is taken as a failed insert, and 0 as no
+            ' insert at all; the two child entries are then skipped.
+            If (lngInsertionRecordNumber > 0) Then
                 ' Rekey Request goes under the new OTAR entry, and Change Keyset is placed beside
                 ' it at the same level.
                 AppendChildEntry(objBannerMenu, objAPCOMenu, lngInsertionRecordNumber, "Rekey Request", uichwm_menuActionId_t.UICHWM_FM_OTAR_REKEY_REQUEST, _
@@ -473,7 +473,7 @@ Public Class clsMenu
     Public Function IsTerminalRepeaterItemEnabled(ByVal provider As Iprovider) As Boolean
         ' The menu action is checked on record 1 of the APCO menu, under the main radio screen.
         Const recordNumber As Integer = 1
-        Return IsMenuActionEnabled(provider, DSDBM_APCO_MENU, recordNumber, uichwm_menuActionId_t.UICHWM_MAIN_RADIO_SCREEN, uichwm_menuActionId_t.UICHWM_REMOTE_RADIO_PROGRAMMING_ENABLE)
+        Return IsMenuActionEnabled(provider, DSDBM_APCO_MENU, recordNumber, uichwm_menuActionId_t.UICHWM_MAIN_RADIO_SCREEN, uichwm_menuActionId_t.UICHWM_REPEATER_ON)
     End Function
 
     Public Function GetMenuId(ByVal menuStructure As IdbItem, ByVal recordNumber As Integer) As Integer

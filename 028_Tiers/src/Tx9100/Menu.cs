@@ -206,7 +206,7 @@ namespace Tiers.Tx9100
                 // At this stage, we have creted the otar child node and also the three new child nodes. We now have to check if 
                 // we have failed otar insert sibling node which cause this function to return <0 value and cannot create got the chilren
                 // we skip the children creation
-                if (lngOtarParentId != -1)
+                if (lngOtarParentId > 0)
                 {
                     // rekey request needs to be shown first as its the no 'Next'
                     AppendChildEntry(localPartition, popupPartition, lngOtarParentId,
@@ -609,7 +609,7 @@ namespace Tiers.Tx9100
         {
             // The window-id enum value is cast to an action id so it can be passed as the parent
             // window argument.
-            return IsMenuActionEnabled(provider, dsdbm_items_head.DSDBM_APCO_MENU_ITEMS, (int)YES_NO_ENUM.IS_YES, (uichwm_menuActionId_t)uichwm_menuWindowId_t.uichwmMENU_APCO_USER_FEATURES, uichwm_menuActionId_t.uichwmACTION_THROUGH_THE_AIR_FORMATTING);
+            return IsMenuActionEnabled(provider, dsdbm_items_head.DSDBM_APCO_MENU_ITEMS, (int)YES_NO_ENUM.IS_YES, (uichwm_menuActionId_t)uichwm_menuWindowId_t.uichwmMENU_APCO_USER_FEATURES, uichwm_menuActionId_t.uichwmACTION_TERMINAL_REPEATER_CONTROL);
         }
         #endregion
 
