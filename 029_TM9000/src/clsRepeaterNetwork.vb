@@ -375,6 +375,7 @@ Public Class clsRepeaterNetwork
         lngProfileId = objTier.CurrentProvider.Field("NetworkId").ValueLong(lngNetworkRecNr)
 
         blnIsSuccess = True
+        objTier.CurrentProvider.Items(238).EmptyItemByFilterLong("DSDBM_TERMINAL_REPEATER_CHANNEL_PROFILE_ID", lngProfileId, True)
         Return SetVirtualRepeaterChannelListView(objTier, lngProfileId)
     End Function
 
@@ -519,8 +520,10 @@ Public Class clsRepeaterNetwork
                 Else
 
                     'VB_PW 893 - Validate that the repeater channel frequency is not also defined as a broadcast channel
+                    ' The channels in Items(238) of the repeater profiles found in Items(200) are checked.
                     If .Items(200).FindMatchesLong("DSDBM_NETWORK_MODULATION_TYPE", 6, arrBcChRecord) Then
-                        For Each lngTxRecordNr In arrBcChRecord
+                        Dim repeaterProfileIds = arrBcChRecord.Select(Function(r) objTier.CurrentProvider.Items(200).Fields("DSDBM_NETWORK_APCO_PROFILE_ID").ValueLong(r)).ToArray()
+                        For Each lngTxRecordNr In objTier.CurrentProvider.Items(238).RecordNumbers.Where(Function(r) repeaterProfileIds.Contains(objTier.CurrentProvider.Items(238).Fields("DSDBM_TERMINAL_REPEATER_CHANNEL_PROFILE_ID").ValueLong(r)))
 
                             lngProfileId = .Items(238).Fields("DSDBM_TERMINAL_REPEATER_CHANNEL_PROFILE_ID").ValueLong(lngTxRecordNr)
                             struFrequency = .Items(238).Fields("DSDBM_TERMINAL_REPEATER_CHANNEL_FREQ_UI").ValueString(lngTxRecordNr)

@@ -227,6 +227,7 @@ namespace Tiers.Tx9100
 			IdbItem dbiWizardVar = objProvider.Items[1107];
 			int lngCurrentNetworkNr = (int)dbiWizardVar.Fields["CurrentNetworkNr"].get_ValueLong(1);
 			int lngProfileId = (int)objProvider.get_Field("NetworkId").get_ValueLong(lngCurrentNetworkNr);
+			objProvider.Items[238].EmptyItemByFilterLong("DSDBM_TERMINAL_REPEATER_CHANNEL_PROFILE_ID", lngProfileId, true);
 			return SetVirtualRepeaterChannelListView(objTier, lngProfileId);
 		}
 
@@ -350,11 +351,12 @@ namespace Tiers.Tx9100
 					if (!areFrequenciesOk)
 						return false;
 
-					// Modulation type 6 is searched in item 200, but the matched indexes are used
-					// as record numbers in item 238.
+					// Modulation type 6 is searched in item 200, and the channels in item 238 of
+					// the matched profiles are checked.
 					if (objProvider.Items[200].FindMatchesLong("DSDBM_NETWORK_MODULATION_TYPE", 6, ref arrRepeatAudioProfileIndexArray1))
 					{
-						foreach (int lngIndex in arrRepeatAudioProfileIndexArray1)
+						int[] arrRepeaterProfileIds = arrRepeatAudioProfileIndexArray1.Select(i => (int)objProvider.Items[200].Fields["DSDBM_NETWORK_APCO_PROFILE_ID"].get_ValueLong(i)).ToArray();
+						foreach (int lngIndex in objProvider.Items[238].RecordNumbers.Where(r => arrRepeaterProfileIds.Contains((int)objProvider.Items[238].Fields["DSDBM_TERMINAL_REPEATER_CHANNEL_PROFILE_ID"].get_ValueLong(r))))
 						{
 							lngProfileId = (int)objProvider.Items[238].Fields["DSDBM_TERMINAL_REPEATER_CHANNEL_PROFILE_ID"].get_ValueLong(lngIndex);
 							strFrequencyOrFreqMenu = (string)objProvider.Items[238].Fields["DSDBM_TERMINAL_REPEATER_CHANNEL_FREQ_UI"].get_ValueString(lngIndex);
