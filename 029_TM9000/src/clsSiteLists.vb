@@ -1050,6 +1050,7 @@ Class clsSiteLists
                     Else
                         'no other Protected Trunk is using the Site List associated with our Profile.
                         'copy the new site list to the virtual Protected Trunk Site List field to be used in case we need to revert our selection.
+                        relatedVirtualProtectedSiteListIndex = provider.Items(dsdbm_items_main.DSDBM_APCO_PROTECTED_TRUNKED_PROFILE_ITEM).Fields("DSDBM_APCO_VIRTUAL_PROTECTED_SITE_LIST_ID").FindLong(.Items(dsdbm_items_main.DSDBM_APCO_TRUNKED_NETWORK_ITEM).Fields("DSDBM_APCO_TRUNKED_SITE_LIST_ID").ValueLong(recordNumber))
                         If relatedVirtualProtectedSiteListIndex <> -1 Then
                             ' Kept in the profile's virtual field so that the selection can be
                             ' reverted later.

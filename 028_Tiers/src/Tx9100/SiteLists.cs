@@ -837,9 +837,13 @@ namespace Tiers.Tx9100
                         objTier.Messenger.MsgBox(message, Microsoft.VisualBasic.MsgBoxStyle.Exclamation, new[] { siteListLabel.ToString() });
                         return false;
                     }
-                    else if (protectedListRecord != -1)
+                    else
                     {
-                        nProvider.Items[(int)Garteno.DataSchema.dsdbm_items_main.dsdbm_item_apco_virtual_protected_site_list].Fields["DSDBM_APCO_VIRTUAL_PROTECTED_SITE_LIST_ID"].set_ValueLong(protectedListRecord, siteListRecord);
+                        protectedListRecord = (int)nProvider.Items[(int)Garteno.DataSchema.dsdbm_items_main.dsdbm_item_apco_virtual_protected_site_list].Fields["DSDBM_APCO_VIRTUAL_PROTECTED_SITE_LIST_ID"].FindLong(nProvider.Items[(int)Garteno.DataSchema.dsdbm_items_main.dsdbm_item_apco_trunked].Fields["DSDBM_APCO_TRUNKED_SITE_LIST_ID"].get_ValueLong(recordNumber));
+                        if (protectedListRecord != -1)
+                        {
+                            nProvider.Items[(int)Garteno.DataSchema.dsdbm_items_main.dsdbm_item_apco_virtual_protected_site_list].Fields["DSDBM_APCO_VIRTUAL_PROTECTED_SITE_LIST_ID"].set_ValueLong(protectedListRecord, siteListRecord);
+                        }
                     }
                 }
 
