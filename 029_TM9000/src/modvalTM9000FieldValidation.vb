@@ -581,7 +581,8 @@ Module modvalTM9000FieldValidation
 
             Case "GROUPID_T9K" ' Item (Scan Group Id field)
 
-                If gobjLocalTier.ScanGroups.OnChangeScanGroupID(tier, uiid, value, recordNr) Then
+                blnValid = gobjLocalTier.ScanGroups.OnChangeScanGroupID(tier, uiid, value, recordNr)
+                If blnValid Then
                     blnValid = delegateTier.Validator.ValidatingByUIID(uiid, value, recordNr)
                 End If
 

@@ -631,10 +631,11 @@ namespace Tiers.Tx9100
 
                 #region case "GROUPID_T9K":
                 case "GROUPID_T9K":
-                    // allowSave is still true from its default. If the scan-group check fails, the
-                    // delegate is skipped and the key settings are updated anyway. Only a delegate
-                    // rejection stops that update.
-                    if (TierSupport.gobjLocalTier.ScanGroups.OnChangeScanGroupID(tier, uiid, value, recordNr))
+                    // If the scan-group check fails, the delegate is skipped and the edit is
+                    // rejected. The key settings are updated only when both the scan-group check
+                    // and the delegate accept.
+                    allowSave = TierSupport.gobjLocalTier.ScanGroups.OnChangeScanGroupID(tier, uiid, value, recordNr);
+                    if (allowSave)
                         allowSave = delegateTier.Validator.ValidatingByUIID(uiid, ref value, recordNr); //#65470
                     if (!allowSave) break;
                     TierSupport.gobjLocalTier.KeySettings.OnChangeScanGroupID(tier, uiid, value, recordNr);
