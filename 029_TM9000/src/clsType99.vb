@@ -478,7 +478,7 @@ Friend Class clsType99
         'append padding default items if required
         While vlngField.Count < lngExpectedVectorCount
             'add extra element with predefined default
-            vlngField.Add(vlngDefault(vlngField.Count - 1))
+            vlngField.Add(vlngDefault(vlngField.Count))
         End While
 
         'remove superfluous items entries, if required

@@ -221,8 +221,8 @@ namespace Tiers.Tx9100
 			while ((vlngField.Count < lngExpectedVectorCount)) {
 				// Pads from the default list at the same position, e.g. growing from 4 to 16 takes
 				// defaults 4 through 15; the default list must hold at least the expected count.
-				// An empty list indexes -1 here.
-				vlngField.Add(vlngDefault[vlngField.Count - 1]);
+				// An empty list starts from default 0.
+				vlngField.Add(vlngDefault[vlngField.Count]);
 			}
 			while ((vlngField.Count > lngExpectedVectorCount)) {
 				vlngField.Remove(vlngField.Count - 1);
