@@ -35,6 +35,7 @@ Module modvalChannels
         Dim lngCounter As Integer
         Dim lngMsgConstant As Integer
         Dim strMessage As String = String.Empty
+        Dim blnMaritimeWarned As Boolean = False
 
         ' The result is True unless a preset sequence check fails or a Tx frequency is a distress
         ' frequency.
@@ -49,10 +50,10 @@ Module modvalChannels
                 ' 156525000. CDbl follows the current culture.
                 lngMsgConstant = CInt(CDbl(.Field("TxFreq_t9k").ValueString(lngCounter)) * 1000000)
                 strMessage = GetMaritimeFrequencyWarning(lngMsgConstant)
-                If strMessage <> Nothing Then
-                    ' A maritime frequency only informs the user; it does not fail validation.
+                If strMessage <> Nothing AndAlso Not blnMaritimeWarned Then
+                    ' A maritime frequency only informs the user, once; it does not fail validation.
                     objTier.Messenger.MsgBox(strMessage, MsgBoxStyle.Information)
-                    Exit For
+                    blnMaritimeWarned = True
                 End If
                 lngMsgConstant = CInt(CDbl(.Field("TxFreq_t9k").ValueString(lngCounter)) * 1000000)
                 strMessage = GetDistressBeaconFrequencyError(lngMsgConstant)

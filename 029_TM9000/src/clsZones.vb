@@ -215,6 +215,7 @@ Public Class clsZones
         Dim xResult As Boolean
         Dim xRecordNr As Integer
         Dim xMessage As String = String.Empty
+        Dim blnMaritimeWarned As Boolean = False
 
         xResult = True
 
@@ -228,10 +229,10 @@ Public Class clsZones
                     xMessage = GetMaritimeFrequencyWarning(Convert.ToInt32(Convert.ToDouble(objTier.CurrentProvider.Items(1123).Fields("ChannelTxFreqUI").ValueString(xRecordNr)) * 1000000.0))
                     ' In Visual Basic an empty string equals Nothing, so String.Empty from the
                     ' check means no match.
-                    If xMessage <> Nothing Then
-                        ' The maritime range only warns and does not make validation fail.
+                    If xMessage <> Nothing AndAlso Not blnMaritimeWarned Then
+                        ' The maritime range only warns, once, and does not make validation fail.
                         objTier.Messenger.MsgBox(xMessage, MsgBoxStyle.Information)
-                        Exit For
+                        blnMaritimeWarned = True
                     End If
 
                     xMessage = GetDistressBeaconFrequencyError(Convert.ToInt32(Convert.ToDouble(.Fields("ChannelTxFreqUI").ValueString(xRecordNr)) * 1000000.0))
@@ -380,16 +381,16 @@ Public Class clsZones
     End Sub
 
     ''' <summary>
-    ''' Fails at the first CibChannelBlockRec value in item 7 that exceeds limit, since num &gt;
-    ''' limit + 1 is the same as value &gt; limit. For example, with limit 16 a value of 16 passes
-    ''' and 17 fails.
+    ''' Fails at the first CibChannelBlockRec value in item 7 that reaches limit, since num &gt;
+    ''' limit is the same as value &gt;= limit. For example, with limit 16 a value of 15 passes
+    ''' and 16 fails.
     ''' </summary>
     Public Overridable Function CheckMaxZonesBackwardsCompatibility(ByVal provider As Iprovider, ByVal messenger As ITransMessage, ByVal limit As Integer) As Boolean
         With provider.Items(7).Fields("CibChannelBlockRec")
             'check overall channels
             For Each channelIndex As Integer In .RecordNumbers
                 Dim num As Integer = .ValueLong(channelIndex) + 1
-                If num > limit + 1 Then
+                If num > limit Then
                     messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.TheTargetDatabaseVersionOnlySupportsUpTo_ZonesPleaseDeleteTheExtraZones, MsgBoxStyle.Exclamation, limit.ToString)
                     Return False
                 End If

@@ -155,14 +155,15 @@ namespace Tiers.Tx9100
 			string strMessage = string.Empty;
 			IdbItem objDESTItem1123;
 			objDESTItem1123 = objTier.CurrentProvider.Items[1123];
+			bool blnMaritimeWarned = false;
 			for (int i = 1; (i <= objDESTItem1123.RecordCount); i++) {
 				// Frequencies are converted from MHz text to Hz, e.g. "156.8" becomes 156800000;
-				// non-numeric text throws. A maritime hit only informs and ends the scan, so later
-				// channels skip the beacon check.
+				// non-numeric text throws. A maritime hit only informs, once per scan, and the
+				// beacon check still runs for every channel.
 				strMessage = this.GetMaritimeFrequencyWarning(System.Convert.ToInt32(System.Convert.ToDouble(objTier.CurrentProvider.Items[1123].Fields["ChannelTxFreqUI"].get_ValueString(i)) * 1E+06));
-				if (string.IsNullOrEmpty(strMessage) == false) {
+				if (string.IsNullOrEmpty(strMessage) == false && !blnMaritimeWarned) {
 					objTier.Messenger.MsgBox(strMessage, MsgBoxStyle.Information);
-					break;
+					blnMaritimeWarned = true;
 				}
 				// A beacon-band hit blocks saving, unlike the maritime warning.
 				strMessage = this.GetDistressBeaconFrequencyError(System.Convert.ToInt32(System.Convert.ToDouble(objDESTItem1123.Fields["ChannelTxFreqUI"].get_ValueString(i)) * 1E+06));
@@ -272,10 +273,10 @@ namespace Tiers.Tx9100
 		{
 			IdbField zoneIndexes = provider.Items[7].Fields["CibChannelBlockRec"];
 			foreach (int i in zoneIndexes.RecordNumbers) {
-				// Stored values are 0-based, so 1 is added; the check allows values up to limit +
-				// 1 before refusing.
+				// Stored values are 0-based, so 1 is added; the check allows values up to limit
+				// before refusing.
 				int zoneNumber = zoneIndexes.get_ValueLong(i) + 1;
-				if (zoneNumber > (limit + 1)) {
+				if (zoneNumber > limit) {
 					messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.TheTargetDatabaseVersionOnlySupportsUpTo_ZonesPleaseDeleteTheExtraZones, MsgBoxStyle.Exclamation, limit.ToString());
 					return false;
 				}
