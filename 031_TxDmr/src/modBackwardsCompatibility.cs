@@ -947,16 +947,15 @@ namespace TxDmr
 
         /// <summary>
         /// Pads or trims a vector to exactly expectedVectorCount. When padding, each new slot is
-        /// filled from the default vector at the index just before the current count; so growing
-        /// from 4 to 6 appends defaultValue[3] and then defaultValue[4]. An empty vector would
-        /// index defaultValue[-1].
+        /// filled from the default vector at the current count; so growing from 4 to 6 appends
+        /// defaultValue[4] and then defaultValue[5].
         /// </summary>
         private static void CorrectFieldCount(ComVectorLib1.VLong fieldToCorrect, int expectedVectorCount, ComVectorLib1.VLong defaultValue)
         {
             // expand if required
             while (fieldToCorrect.Count < expectedVectorCount)
             {
-                fieldToCorrect.Add(defaultValue[fieldToCorrect.Count - 1]);
+                fieldToCorrect.Add(defaultValue[fieldToCorrect.Count]);
             }
 
             // shrink if required

@@ -695,13 +695,13 @@ namespace Tiers.TxDmr
 		/// </summary>
 		private static void CorrectFieldCount(VLong fieldToCorrect, int expectedVectorCount, VLong defaultValue)
 		{
-			// Padding reads the default value at index Count - 1, so growing a vector from 3
-			// entries adds the defaults at indexes 2, 3 and so on. Starting from an empty vector
-			// reads index -1.
+			// Padding reads the default value at index Count, so growing a vector from 3
+			// entries adds the defaults at indexes 3, 4 and so on. Starting from an empty vector
+			// reads index 0.
 			while (fieldToCorrect.Count < expectedVectorCount)
 			{
 				// SR:456642 - 0021 - use sequential default values
-				fieldToCorrect.Add(defaultValue[fieldToCorrect.Count - 1]);
+				fieldToCorrect.Add(defaultValue[fieldToCorrect.Count]);
 			}
 			while (fieldToCorrect.Count > expectedVectorCount)
 			{
