@@ -57,10 +57,11 @@ namespace Tiers.TxDmr
             {
                 return false;
             }
+            newValue = (int)newValueObject;
 
-            // The old value is read from record 1 whatever recordNumber is, but the new value is
-            // written to recordNumber below.
-            var oldValue = (iohp_portable3WayAssignment_t)dsdbmSelectorSettings.Fields["DSDBM_3WAY_SELECTOR_ASSIGNMENT"].get_ValueLong(1);
+            // The old value is read from recordNumber, the same record the new value is
+            // written to below.
+            var oldValue = (iohp_portable3WayAssignment_t)dsdbmSelectorSettings.Fields["DSDBM_3WAY_SELECTOR_ASSIGNMENT"].get_ValueLong(recordNumber);
             iohp_portable3WayAssignment_t newValue3Way = (iohp_portable3WayAssignment_t)newValue;
 
             if (ChangingFromKeypadLockAction(oldValue, newValue3Way))
