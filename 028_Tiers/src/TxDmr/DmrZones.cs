@@ -157,7 +157,8 @@ namespace Tiers.TxDmr
             // Assignment records are deleted only after every check has passed, so a rejected
             // deletion leaves the data unchanged.
             int[] assignedZoneMatches =
-                dmrZoneAssignmentItem.Fields[DSDBM_MPT_DMR_ZONESRow.DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_ZONE_NAMEColumn.Name].FindMatchesString(zoneName);
+                dmrZoneAssignmentItem.Fields[DSDBM_MPT_DMR_ZONESRow.DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_ZONE_NAMEColumn.Name].FindMatchesString(zoneName)
+                    .Where(record => dmrZoneAssignmentItem.Fields["DSDBM_MATRIX_NETWORK_ID"].get_ValueLong(record) == networkId).ToArray();
 
             // Deleting from the highest record number down keeps the remaining matched record
             // numbers valid. For matches 2, 5 and 9, deleting 2 first would shift 5 and 9 down by
