@@ -529,7 +529,7 @@ namespace TxDmr
             }
 
             var castProvider = provider;
-            thisMPTNetId = castProvider.Items[106].Fields["DSDBM_MPT_NETWORK_IDTRACKER"].get_ValueLong(1);
+            thisMPTNetId = castProvider.Items[106].Fields["DSDBM_MPT_NETWORK_IDTRACKER"].get_ValueLong(castProvider.Items[1107].Fields["DSDBM_CURRENT_MPT_NETWORK_ID"].get_ValueLong(1));
             IdbItem fleetIdentitiesItem = castProvider.Items[157];
             IdbItem fleetsItem = castProvider.Items[1157];
 
@@ -547,8 +547,8 @@ namespace TxDmr
 
             fleetsItem.EmptyItem(true);
             // The table is emptied first, so after the copy it holds only the fleet ranges of the
-            // network in record 1 of the tracker. Without the empty step, rows from earlier reads
-            // would stay alongside the new ones.
+            // current network. Without the empty step, rows from earlier reads would stay
+            // alongside the new ones.
             fleetIdentitiesItem.CopyToItemByFilterLong(fleetsItem, "DSDBM_MPT1327_FLEET_NETWORK_ID", thisMPTNetId);
         }
 

@@ -471,8 +471,9 @@ namespace Tiers.TxDmr
                 return;
             }
 
-            // The network id is taken from the first network record.
-            intMptNetworkId = provider.Items[(int)DatabaseItemNumbers.dsdbm_MPT_NET].Fields["DSDBM_MPT_NETWORK_IDTRACKER"].get_ValueLong(1);
+            // The network id is taken from the current network record.
+            var currentMptNetworkIdRecordNumber = provider.Items[(int)DatabaseItemNumbers.dsdbm_CUR_MPT].Fields["DSDBM_CURRENT_MPT_NETWORK_ID"].get_ValueLong(1);
+            intMptNetworkId = provider.Items[(int)DatabaseItemNumbers.dsdbm_MPT_NET].Fields["DSDBM_MPT_NETWORK_IDTRACKER"].get_ValueLong(currentMptNetworkIdRecordNumber);
 
             var mptFleetNetworkItem = provider.Items[Mpt1327FleetNetworkItemNumber];
             var mptFleetNetworkRawItem = provider.Items[Mpt1327FleetNetworkTierItemNumber];
@@ -633,6 +634,10 @@ namespace Tiers.TxDmr
 
             // For example, if the stop is raised to 25 and the next range starts at 20, the next
             // range now starts at 26.
+            if (lngRecordNr < tierMpt1327FleetRangeItem.RecordCount && newPrefixStop >= tierMpt1327FleetRangeItem.Fields["DSDBM_MPT1327_PREFIX_STOP"].get_ValueLong(lngRecordNr + 1))
+            {
+                return false;
+            }
             if (lngRecordNr < tierMpt1327FleetRangeItem.RecordCount && newPrefixStop >= tierMpt1327FleetRangeItem.Fields["DSDBM_MPT1327_PREFIX_START"].get_ValueLong(lngRecordNr + 1))
             {
                 tierMpt1327FleetRangeItem.Fields["DSDBM_MPT1327_PREFIX_START"].set_ValueLong(lngRecordNr + 1, newPrefixStop + 1);
