@@ -86,7 +86,7 @@ namespace Tiers.TxDmr
 
 
             // Reads the trunked left selection key that is already stored, not newValue. If it is
-            // currently keypad lock, the conventional key is set to keypad lock once the user
+            // currently keypad lock, the conventional key is cleared to unset once the user
             // confirms.
             if (tier.CurrentProvider.get_Field("DSDBM_MPT_LSK_ACCESS_MENU").get_ValueLong(1) == (int) uichwm_mptLskAccessMenu_t.PM_QUICK_ACCESS_KEYPAD_LOCK)
             {
@@ -98,7 +98,7 @@ namespace Tiers.TxDmr
                 }
                 else
                 {
-                    tier.CurrentProvider.get_Field("DSDBM_CONV_LSK_ACCESS_MENU").set_ValueLong(1, (int) uichwm_convLskAccessMenu_t.PM_CONV_LSK_ACCESS_KEYPAD_LOCK);
+                    tier.CurrentProvider.get_Field("DSDBM_CONV_LSK_ACCESS_MENU").set_ValueLong(1, (int) uichwm_convLskAccessMenu_t.PM_CONV_LSK_ACCESS_LEFT_KEY_UNSET);
                 }
             }
             return true;
