@@ -391,7 +391,7 @@ namespace Tiers.TxDmr
 			// A non-zero ident here makes the first ident already on this prefix be reused for the
 			// assignment. Otherwise a new prefix/ident record is added, even if that pair already
 			// exists.
-			if (talkgroupIndividualIdent.ValueLong[recordNumber] != 0)
+			if (identField.ValueLong[recordNumber] != 0)
 			{
 				IEnumerable<int> talkgroupIdents = talkgroupIndividual.RecordNumbers.Where(record => (talkgroupIndividualPrefix.ValueLong[record] == prefix && talkgroupIndividualIdent.ValueLong[record] != 0)).Select(record => talkgroupIndividualIdent.ValueLong[record]);
 				if (talkgroupIdents.Any())
@@ -404,9 +404,8 @@ namespace Tiers.TxDmr
             int newTalkgroupIndividulRecordNumber = talkgroupIndividual.AddRecord();
 
             talkgroupIndividualPrefix.ValueLong[newTalkgroupIndividulRecordNumber] = prefix;
-            // The ident is read from the talkgroup-individual table at the assignment's record
-            // number, not from the assignment table.
-            talkgroupIndividualIdent.ValueLong[newTalkgroupIndividulRecordNumber] = talkgroupIndividualIdent.ValueLong[recordNumber];
+            // The ident is read from the assignment table at the assignment's record number.
+            talkgroupIndividualIdent.ValueLong[newTalkgroupIndividulRecordNumber] = identField.ValueLong[recordNumber];
         }
 
         public void GetIndividualTalkgroupIdentComboItems(Iprovider provider, List<string> combo, int recordNumber)
