@@ -16,10 +16,10 @@ namespace Tiers.TxDmr
             var localItems = provider.Items[(int)ItemNo.DSDBM_LOCALS];
             var sioItems = provider.Items[(int)ItemNo.DSDBM_SIO];
 
-            // Because || short-circuits, once one field reports a reset the later fields are not
-            // cleared in this call.
-            if (ClearAction(localItems.Fields["DigitalIOInputActivationAction"], (int)uicm_digitalInputAction_t.UICM_DIGITAL_INPUT_ACTION_RADIO_CHECK, (int)uicm_digitalInputAction_t.UICM_DIGITAL_INPUT_ACTION_UNDEFINED) ||
-                ClearAction(localItems.Fields["DigitalIOInputDeactivationAction"], (int)uicm_digitalInputAction_t.UICM_DIGITAL_INPUT_ACTION_RADIO_CHECK, (int)uicm_digitalInputAction_t.UICM_DIGITAL_INPUT_ACTION_UNDEFINED) ||
+            // Because | does not short-circuit, every field is cleared in this call even when an
+            // earlier field reports a reset.
+            if (ClearAction(localItems.Fields["DigitalIOInputActivationAction"], (int)uicm_digitalInputAction_t.UICM_DIGITAL_INPUT_ACTION_RADIO_CHECK, (int)uicm_digitalInputAction_t.UICM_DIGITAL_INPUT_ACTION_UNDEFINED) |
+                ClearAction(localItems.Fields["DigitalIOInputDeactivationAction"], (int)uicm_digitalInputAction_t.UICM_DIGITAL_INPUT_ACTION_RADIO_CHECK, (int)uicm_digitalInputAction_t.UICM_DIGITAL_INPUT_ACTION_UNDEFINED) |
                 ClearAction(sioItems.Fields["DigitalIOOutputAction"], (int)itsp_mobileOutputAction_t.IOHP_MOBILE_DIGITAL_OUTPUT_ACTION_THSD_INDICATION, (int)itsp_mobileOutputAction_t.IOHP_MOBILE_DIGITAL_OUTPUT_ACTION_RSSI))
             {
                 messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.ThsdProgrammableIoActionsHaveBeenReset, MsgBoxStyle.Information);
