@@ -62,9 +62,13 @@ namespace Tiers.TxDmr
 		{
 			if (TierSupport.gobjLocalTier.FleetIdentity.GetDiallingScheme(tier.CurrentProvider, recordNumber) == dsdbm_diallingScheme_t.Mpt1327Standard)
 			{
-				// The range comes from a delegate and is used without a null check, so the fleet
-				// lookup has to find a match whenever this runs.
+				// The range comes from a delegate and is null when the fleet lookup finds no match.
 				Range<int> range = getRange();
+				if (value != 0 && range == null)
+				{
+					tier.Messenger.MsgBox(Resources.PrefixMustLieWithinAFleetRange, MsgBoxStyle.Exclamation);
+					return false;
+				}
 				// A value of zero means unset and is accepted without a range check.
 				if (value != 0 && range.Includes(value) == false)
 				{
