@@ -49,7 +49,7 @@ namespace Tiers.TxDmr
         public bool FinalValidatePresetCalls(Itier tier)
         {
             // Any preset call with no call string (a null match) fails the final validation.
-            if (tier.CurrentProvider.Items[(int)ItemNo.DSDBM_SIMULCAST_NETWORK_IDENTITY].CountMatchesString("DSDBM_MPT_PRESET_CALL_STRING", null) > 0)
+            if (tier.CurrentProvider.Items[(int)ItemNo.CALL_TYPE_PRESET].CountMatchesString("DSDBM_MPT_PRESET_CALL_STRING", null) > 0)
             {
                 tier.Messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.OneOrMorePresetCallsHaveNoCallStringDefined, MsgBoxStyle.Exclamation);
                 return false;
