@@ -1555,7 +1555,7 @@ namespace Tiers.TxDmr
             int trunkedRowCount = torsoSelectors.Count(row => row.DSDBM_SELECTOR_SETTINGS_TYPE == iohp_portableSelectorSettings_t.EMPTY);
             if (trunkedRowCount > 1)
             {
-                var rowsToBeModified = torsoSelectors.Skip(1);
+                var rowsToBeModified = torsoSelectors.Where(row => row.DSDBM_SELECTOR_SETTINGS_TYPE == iohp_portableSelectorSettings_t.EMPTY).Skip(1);
                 foreach (var row in rowsToBeModified)
                 {
                     row.DSDBM_SELECTOR_SETTINGS_TYPE = iohp_portableSelectorSettings_t.TRUNKED;
