@@ -526,9 +526,7 @@ namespace TxDmr
          // passes only if "3" is listed.
          if (!field.ComboIndexArray.Contains(value.ToString()))
          {
-            // The label for the message is looked up with value as an index into ComboItemArray.
-            // It is read only when the value is not listed.
-            tier.Messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.ValueNoValidForField, MsgBoxStyle.Exclamation, new[] { field.ComboItemArray[value], field.FieldName });
+            tier.Messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.ValueNoValidForField, MsgBoxStyle.Exclamation, new[] { value.ToString(), field.FieldName });
             return false;
          }
          return true;

@@ -508,13 +508,13 @@ namespace Tiers.TxDmr
 
         /// <summary>
         /// Checks a numeric value against the field's combo index strings. Any value that is not
-        /// listed is refused with a warning that shows the item text and the field name.
+        /// listed is refused with a warning that shows the value and the field name.
         /// </summary>
         private static Boolean ValidateComboValue(Itier tier, IdbField field, Int32 value)
         {
             if (!field.ComboIndexArray.Contains(value.ToString()))
             {
-                tier.Messenger.MsgBox(Resources.ValueNoValidForField, Microsoft.VisualBasic.MsgBoxStyle.Exclamation, field.ComboItemArray[value], field.FieldName);
+                tier.Messenger.MsgBox(Resources.ValueNoValidForField, Microsoft.VisualBasic.MsgBoxStyle.Exclamation, value.ToString(), field.FieldName);
                 return false;
             }
             return true;
