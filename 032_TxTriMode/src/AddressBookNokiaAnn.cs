@@ -83,9 +83,11 @@ namespace TxTriMode
 			if(parentRadioIdentType == dsdbm_mptAddressBookEntry_t.DSDBM_ENTRY_INDIVIDUAL)
 			{
 				var radioOptionsItem = tier.CurrentProvider.Items[(int)dsdbm_items_main.DSDBM_RADIO_OPTIONS];
-				// Convert.ToInt32 throws on a non-numeric string, so the text is expected to be
-				// numeric before this point.
-				return TierSupport.gobjLocalTier.Ann.ValidateNokiaFleet(tier, radioOptionsItem, Convert.ToInt32(newValue),
+				// Non-numeric text is rejected; null is taken as 0.
+				int fleetValue;
+				if (!int.TryParse(newValue, out fleetValue) && newValue != null)
+					return false;
+				return TierSupport.gobjLocalTier.Ann.ValidateNokiaFleet(tier, radioOptionsItem, fleetValue,
 					"DSDBM_ADDRESS_BOOK_MPT_ANN_LEAD", "DSDBM_ADDRESS_BOOK_MPT_ANN_PREFIX", "DSDBM_ADDRESS_BOOK_MPT_ANN_UIID", recordNumberOfNetworkRecord,
 					recordNumber, true);
 			}
@@ -161,10 +163,13 @@ namespace TxTriMode
 						// The network ID and label go into the message so the user can tell which
 						// network's Nokia settings failed.
 						var errorportion = string.Format(TerminalSupportSoftwareResources.Properties.Resources.TheNokiaSettingsForNetwork_AreNotValid, mptNetworkId, networkLabel);
-						// ANN prefix and fleet are stored as strings; Convert.ToInt32 throws if
-						// either is not numeric. The last argument is true for groups.
-						var result = TierSupport.gobjLocalTier.Ann.ValidateNokiaEntry(tier, networkRecordNum, annLead, Convert.ToInt32( annPrefix),
-							Convert.ToInt32(annFleet), annUnitID,
+						// ANN prefix and fleet are stored as strings; blank or non-numeric text counts
+						// as 0, as the pre-write stores it. The last argument is true for groups.
+						int prefixValue, fleetValue;
+						int.TryParse(annPrefix, out prefixValue);
+						int.TryParse(annFleet, out fleetValue);
+						var result = TierSupport.gobjLocalTier.Ann.ValidateNokiaEntry(tier, networkRecordNum, annLead, prefixValue,
+							fleetValue, annUnitID,
 							(parentRadioIdentType == dsdbm_mptAddressBookEntry_t.DSDBM_ENTRY_GROUP));
 						// The network-specific heading is placed on a line above the validator's
 						// own message.

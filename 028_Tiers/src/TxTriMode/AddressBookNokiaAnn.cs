@@ -56,11 +56,16 @@ namespace Tiers.TxTriMode
 
             if (entryType == dsdbm_mptAddressBookEntry_t.dsdbm_mptAddressBookEntry_individual)
             {
-                // newValue must be a valid integer string; Convert.ToInt32 throws on non-numeric
-                // text and returns 0 for null.
+                // newValue must be a valid integer string; non-numeric text is rejected and null
+                // is taken as 0.
+                int fleetValue;
+                if (!int.TryParse(newValue, out fleetValue) && newValue != null)
+                {
+                    return false;
+                }
                 return TierSupport.gobjLocalTier.Ann.ValidateNokiaFleet(tier,
                                                               tier.CurrentProvider.Items[(int)dsdbm_items_main.DSDBM_MPT_D_RU_PARAMETERS],
-                                                              Convert.ToInt32(newValue),
+                                                              fleetValue,
                                                               DSDBM_ADDRESS_BOOK_MPT_FIXED.DSDBM_ADDRESS_BOOK_MPT_ANN_LEAD,
                                                               DSDBM_ADDRESS_BOOK_MPT_FIXED.DSDBM_ADDRESS_BOOK_MPT_ANN_PREFIX,
                                                               DSDBM_ADDRESS_BOOK_MPT_FIXED.DSDBM_ADDRESS_BOOK_MPT_ANN_UIID,
@@ -140,13 +145,16 @@ namespace Tiers.TxTriMode
                 string networkDescriptionMessage = String.Format(Resources.TheNokiaSettingsForNetwork_AreNotValid,
                                                      networkId,
                                                      networkDescription);
-                // The stored ANN prefix and fleet strings are converted to integers. Non-numeric
-                // text throws instead of giving a validation failure.
+                // The stored ANN prefix and fleet strings are converted to integers. Blank or
+                // non-numeric text counts as 0.
+                int prefixValue, fleetValue;
+                int.TryParse(prefixAddressBookEntry, out prefixValue);
+                int.TryParse(fleet, out fleetValue);
                 var nokiaAnnValidationStatus = TierSupport.gobjLocalTier.Ann.ValidateNokiaEntry(tier,
                                                                                       networkRecordNumber,
                                                                                       lead,
-                                                                                      Convert.ToInt32(prefixAddressBookEntry),
-                                                                                      Convert.ToInt32(fleet),
+                                                                                      prefixValue,
+                                                                                      fleetValue,
                                                                                       unitId,
                                                                                       entryType == dsdbm_mptAddressBookEntry_t.dsdbm_mptAddressBookEntry_group,
                                                                                       false);
