@@ -67,9 +67,14 @@ namespace Tiers.TxTriMode
             // other entry type is accepted without a check.
             if (convType == dsdbm_fleetType_t.FLEETTYPE_PORTABLE)
             {
-                // A non-numeric newValue makes Convert.ToInt32 throw here, so no message box is
-                // shown.
-                return TierSupport.gobjLocalTier.Ann.ValidateNokiaFleet(tier, tier.CurrentProvider.Items[(int)dsdbm_items_main.DSDBM_ITEM_NUM_NOKIA_ADDRESSING], Convert.ToInt32(newValue),
+                // A non-numeric newValue is rejected with a message box; null is taken as 0.
+                int fleetValue;
+                if (!int.TryParse(newValue, out fleetValue) && newValue != null)
+                {
+                    tier.Messenger.MsgBox(Resources.ValueNoValidForField, MsgBoxStyle.Exclamation, newValue, tier.Messenger.GetFieldLabel("DSDBM_MPT1327_CONVERSION_ANN_FLEET"));
+                    return false;
+                }
+                return TierSupport.gobjLocalTier.Ann.ValidateNokiaFleet(tier, tier.CurrentProvider.Items[(int)dsdbm_items_main.DSDBM_ITEM_NUM_NOKIA_ADDRESSING], fleetValue,
                     "DSDBM_MPT1327_CONVERSION_ANN_LEAD", "DSDBM_MPT1327_CONVERSION_ANN_PREFIX", "DSDBM_MPT1327_CONVERSION_ANN_UIID", recordNumber, recordNumber, true);
             }
             return convType == dsdbm_fleetType_t.FLEETTYPE_MOBILE
