@@ -800,7 +800,7 @@ namespace Tiers.TxTriMode
                     // changes, using the fleet and prefix field names given here.
                     TierSupport.gobjLocalTier.Ann.FormatAnnFleet(_primaryTier, recordNumber, 
                         "DSDBM_ADDRESS_BOOK_MPT_ANN_FLEET", "DSDBM_ADDRESS_BOOK_MPT_ANN_PREFIX",
-                        dsdbm_items_main.DSDBM_MPT1327_CONVERSION);
+                        dsdbm_items_main.DSDBM_ADDRESS_BOOK_MPT_ENTRY);
                     break;
                 case "DSDBM_MPT1327_CONVERSION_ANN_PREFIX":
                     // The same record number is passed for both record arguments.
