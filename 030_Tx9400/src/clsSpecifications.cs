@@ -126,7 +126,8 @@ namespace Tx9400
         public int GetLimit(Itier tier, int itemNumber)
         {
             // Enhanced terminals and items not in the lookup use the database MaxRecords.
-            if (_limitLookup.ContainsKey(itemNumber) && !IsEnhanced(tier))
+            if (_limitLookup.ContainsKey(itemNumber) && !IsEnhanced(tier)
+                && _limitLookup[itemNumber].RecordLimit != USE_DATABASE_LIMIT)
             {
                 return _limitLookup[itemNumber].RecordLimit;
             }
