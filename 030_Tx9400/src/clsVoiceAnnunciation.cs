@@ -102,9 +102,10 @@ namespace Tx9400
             tagsToMatch.Enqueue(Resources.Channel);
             tagsToMatch.Enqueue(Convert.ToString(channelNumber));
 
-            // A null or empty path from the finder clears this record's slot and returns true. In
-            // that case the English fallback is skipped.
-            bool result = AssignAnnunciationToChannel(tier, itemNumber, recordNumber, AnnunciationFileFinder.GetPathOfBestMatchingFile(tagsToMatch), false);
+            // A null or empty path from the finder counts as no file found, so the English
+            // fallback is tried.
+            string fileName = AnnunciationFileFinder.GetPathOfBestMatchingFile(tagsToMatch);
+            bool result = !String.IsNullOrEmpty(fileName) && AssignAnnunciationToChannel(tier, itemNumber, recordNumber, fileName, false);
 
             // If no file found eg. due to localization, try an English text default
             if (!result)

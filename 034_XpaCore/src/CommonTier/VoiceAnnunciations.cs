@@ -109,9 +109,9 @@ namespace XpaCore.CommonTier
             fileNameParts.Enqueue(Resources.Channel);
             fileNameParts.Enqueue(Convert.ToString(channelNumber));
 
-            var defaultAnnunciationAssigned = AssignAnnunciationToChannel(tier, itemNumber, recordNumber,
-                                                                          AnnunciationFileFinder.GetPathOfBestMatchingFile(fileNameParts),
-                                                                          false);
+            var fileName = AnnunciationFileFinder.GetPathOfBestMatchingFile(fileNameParts);
+            var defaultAnnunciationAssigned = !string.IsNullOrEmpty(fileName) &&
+                                              AssignAnnunciationToChannel(tier, itemNumber, recordNumber, fileName, false);
 
             // The lookup is tried first with the localised "Channel" word, then with the English
             // name. For example, channel 5 is looked up as Channel + "5", then as CHANNEL + "5".
