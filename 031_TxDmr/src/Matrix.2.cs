@@ -394,7 +394,7 @@ namespace TxDmr
             // An ident of 0 on this record, or no nonzero ident under the new prefix, adds a new
             // prefix record carrying this record's ident. Otherwise the assignment takes the first
             // nonzero ident already stored for the prefix.
-            if (identField.get_ValueLong(recordNumber) != 0)
+            if (targetIdentField.get_ValueLong(recordNumber) != 0)
             {
                 // This query selects ident values, not record numbers.
                 IEnumerable<int> prefixRecordNumbers =
@@ -409,7 +409,7 @@ namespace TxDmr
             }
             int newRecordNumber = matrixTalkgroupIndividualPrefixesItem.AddRecord();
             prefixField.set_ValueLong(newRecordNumber, prefix);
-            identField.set_ValueLong(newRecordNumber, identField.get_ValueLong(recordNumber));
+            identField.set_ValueLong(newRecordNumber, targetIdentField.get_ValueLong(recordNumber));
         }
         public void GetIndividualTalkgroupIdentComboItems(Iprovider provider, List<string> combo, int recordNumber)
         {
