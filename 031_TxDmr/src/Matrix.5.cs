@@ -205,7 +205,7 @@ namespace TxDmr {
                     // narrows them by the workgroup's raw hidden state.
                     return c.elementType != 3;
                 }).Where(c => {
-                    return !TierSupport.gobjLocalTier.DmrWorkgroups.IsRawWorkgroupHidden(provider, c.assignmentWorkgroupName, c.assignmentNetworkId);
+                    return TierSupport.gobjLocalTier.DmrWorkgroups.IsRawWorkgroupHidden(provider, c.assignmentWorkgroupName, c.assignmentNetworkId);
                 }).Select(c => {
                     return c.assignmentRecord;
                 });
