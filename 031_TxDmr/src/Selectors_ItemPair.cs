@@ -81,15 +81,16 @@ namespace TxDmr
             var multifunctionBtns = ((IPartitionReader)tier.CurrentProvider).Items[(int)dsdbm_items_main.DSDBM_ITEM_MULTIFUNCTION_BUTTON_ASSIGNMENTS];
             object newValue_objectValue = newValue;
 
-            // The base tier may change the boxed value, but newValue, which is stored later, keeps
-            // the original int.
+            // The base tier may change the boxed value, and newValue, which is stored later, takes
+            // that value.
             if (!delegateTier.Validator.ValidatingByUIID(ModConstants.cDSDBM_3WAY_SELECTOR_ASSIGNMENT_UIID, ref newValue_objectValue, recordNumber))
             {
                 return false;
             }
+            newValue = Convert.ToInt32(newValue_objectValue);
 
-            // The old value always comes from record 1, whatever recordNumber is.
-            var oldValue = (iohp_portable3WayAssignment_t)multifunctionBtns.Fields[ModConstants.cDSDBM_3WAY_SELECTOR_ASSIGNMENT_FIELD].get_ValueLong(1);
+            // The old value comes from the record given by recordNumber.
+            var oldValue = (iohp_portable3WayAssignment_t)multifunctionBtns.Fields[ModConstants.cDSDBM_3WAY_SELECTOR_ASSIGNMENT_FIELD].get_ValueLong(recordNumber);
             var newValueIOHP = (iohp_portable3WayAssignment_t)newValue;
             // Key lock is shared with the trunked 3-way selector, so leaving it sets the trunked
             // selectors to inactive and entering it sets them to keylock-volume, after the user
