@@ -701,6 +701,11 @@ namespace TxDmr
             }
 
 
+            if ((lngRecordNr < fleetStructureItem.RecordCount) && ((newPrefixStop >= MaxMPT1327Prefix) || (newPrefixStop >= fleetStructureItem.Fields["DSDBM_MPT1327_PREFIX_STOP"].get_ValueLong(lngRecordNr + 1))))
+            {
+                return false;
+            }
+
             if ((lngRecordNr < fleetStructureItem.RecordCount) && (newPrefixStop >= fleetStructureItem.Fields["DSDBM_MPT1327_PREFIX_START"].get_ValueLong(lngRecordNr + 1)))
             {
                 // If the new stop reaches the next record's start, that start is pushed to one
