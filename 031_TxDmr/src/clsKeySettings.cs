@@ -219,15 +219,15 @@ namespace TxDmr {
         }
       }
 
-      // This checks the stored conventional value, not newValue. If that value is still
-      // CLEAR_WACS, the user is asked again, and a Yes sets the trunked key to POSITION_RADIO.
-      if ( tier.CurrentProvider.get_Field("DSDBM_CONV_LSK_ACCESS_MENU").get_ValueLong(1) == (int) pcapps_mptLskAccessMenu_t.PCAPPS_MPT_LSK_ACCESS_MENU_CLEAR_WACS ) {
+      // This checks the stored conventional value. If that value is CLEAR_WACS and another value
+      // is picked, the user is asked, and a Yes unassigns the trunked key.
+      if ( newValue != (int) pcapps_mptLskAccessMenu_t.PCAPPS_MPT_LSK_ACCESS_MENU_CLEAR_WACS && tier.CurrentProvider.get_Field("DSDBM_CONV_LSK_ACCESS_MENU").get_ValueLong(1) == (int) pcapps_mptLskAccessMenu_t.PCAPPS_MPT_LSK_ACCESS_MENU_CLEAR_WACS ) {
         string msg = string.Format(TerminalSupportSoftwareResources.Properties.Resources.ThisWillForceTrunkedLSKToBeUnassigned, Environment.NewLine);
         if (tier.Messenger.MsgBox(msg, MsgBoxStyle.YesNo | MsgBoxStyle.Information) == MsgBoxResult.No) {
           return false;
         } else {
           // unassign the trunked lsk
-          tier.CurrentProvider.get_Field("DSDBM_MPT_LSK_ACCESS_MENU").set_ValueLong(1, (int) pcapps_mptLskAccessMenu_t.PCAPPS_MPT_LSK_ACCESS_MENU_POSITION_RADIO);
+          tier.CurrentProvider.get_Field("DSDBM_MPT_LSK_ACCESS_MENU").set_ValueLong(1, (int) pcapps_mptLskAccessMenu_t.PCAPPS_MPT_LSK_ACCESS_MENU_NONE);
         }
       
       }
@@ -267,7 +267,7 @@ namespace TxDmr {
 
       // This reads the stored trunked value, not newValue. While keypad lock is still stored,
       // picking another value asks to set the conventional key to NONE.
-      if ( tier.CurrentProvider.get_Field("DSDBM_MPT_LSK_ACCESS_MENU").get_ValueLong(1) == (int) uichwm_mptLskAccessMenu_t.PCAPPS_MPT_LSK_ACCESS_MENU_KEYPAD_LOCK ) {
+      if ( newValue != uichwm_mptLskAccessMenu_t.PCAPPS_MPT_LSK_ACCESS_MENU_KEYPAD_LOCK && tier.CurrentProvider.get_Field("DSDBM_MPT_LSK_ACCESS_MENU").get_ValueLong(1) == (int) uichwm_mptLskAccessMenu_t.PCAPPS_MPT_LSK_ACCESS_MENU_KEYPAD_LOCK ) {
         msg = string.Format(TerminalSupportSoftwareResources.Properties.Resources.ThisWillForceConventionalLSKToBeUnassigned, Environment.NewLine);
         if (tier.Messenger.MsgBox(msg, MsgBoxStyle.YesNo | MsgBoxStyle.Information) == MsgBoxResult.No) {
           return false;
