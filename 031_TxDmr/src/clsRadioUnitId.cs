@@ -38,7 +38,7 @@ namespace TxDmr {
                 }
             }
             // Null means the network's prefix falls in no fleet map record. Callers must handle
-            // this; ValidationCallLimit does not check for it and would throw on Includes.
+            // this; ValidationCallLimit refuses a non-zero limit for it.
             return null;
         }
 
@@ -76,6 +76,10 @@ namespace TxDmr {
                 Range<int> range = getRange();
                 // Zero is always accepted as "not set"; only a non-zero value is checked against
                 // the fleet range before the general field validation runs.
+                if (value != 0 && range == null) {
+                    tier.Messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.PrefixMustLieWithinAFleetRange, MsgBoxStyle.Exclamation);
+                    return false;
+                }
                 if (value != 0 && !range.Includes(value)) {
                     int prefix = tier.CurrentProvider.Items[Criteria.DmrNetworksItemNumber].Fields["DSDBM_MPT_FLEET_NUMBER_PREFIX"].get_ValueLong(recordNumber);
                     tier.Messenger.MsgBox(string.Format(TerminalSupportSoftwareResources.Properties.Resources.The_Tk0_MustLieWithinTheApplicableFleetRangeForTheSpecifiedPrefix, tier.Messenger.GetFieldLabel(uiid), range.Min, range.Max, prefix), MsgBoxStyle.Exclamation);
