@@ -315,12 +315,11 @@ namespace TxDmr
 
         public void OnDeleteTrunkedNetwork(Itier tier, Itier delegateTier, int recordNumber)
         {
-            delegateTier.Validator.DeleteRecords((int)dsdbm_items_main.DSDBM_MPT_NETWORKS, new[] { recordNumber });
-
             var p = tier.CurrentProvider;
-            // The tracker ID is read from recordNumber after the delete call above has already
-            // run.
+            // The tracker ID is read from recordNumber before the delete call below runs.
             int networkIdTracker = (int)p.Items[(int)dsdbm_items_main.DSDBM_MPT_NETWORKS].Fields["DSDBM_MPT_NETWORK_IDTRACKER"].get_ValueLong(recordNumber);
+
+            delegateTier.Validator.DeleteRecords((int)dsdbm_items_main.DSDBM_MPT_NETWORKS, new[] { recordNumber });
 
             foreach (var i in _rawMappings.Keys)
                 if (p.Items.Exists((int)i))

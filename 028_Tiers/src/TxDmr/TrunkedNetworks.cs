@@ -375,14 +375,13 @@ namespace Tiers.TxDmr
         /// <param name="recordNumber"></param>
         public void OnDeleteTrunkedNetwork(Types.Itier tier, Types.Itier delegateTier, int recordNumber)
         {
-            // The network record is deleted before its id tracker is read at the same record
-            // number.
-            delegateTier.Validator.DeleteRecords((int) dsdbm_items_main.DSDBM_MPT_NETWORKS, new int[] { recordNumber });
-
             Types.Iprovider objProvider = tier.CurrentProvider;
 
-            // Records in every mapped item whose network id equals this value are emptied.
+            // Records in every mapped item whose network id equals this value are emptied. The id
+            // tracker is read before the network record is deleted.
             int networkId = objProvider.Items[(int)dsdbm_items_main.DSDBM_MPT_NETWORKS].Fields[dsdbm_mpt_networks.DSDBM_MPT_NETWORK_IDTRACKER].get_ValueLong(recordNumber);
+
+            delegateTier.Validator.DeleteRecords((int) dsdbm_items_main.DSDBM_MPT_NETWORKS, new int[] { recordNumber });
 
             foreach (dsdbm_items_main item in _rawMappings.Keys)
             {
