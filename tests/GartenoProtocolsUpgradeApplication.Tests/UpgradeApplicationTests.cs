@@ -216,6 +216,37 @@ namespace GartenoProtocolsUpgradeApplication.Tests
         }
 
         [Fact]
+        public void AfterACancelledPowerCycleTheNextOneWaitsForTheRadioToRestart()
+        {
+            var radio = StartRadio();
+            var commander = Commander(radio);
+            var bootCode = SRecordFile("QMA2B_1.0.0.1", 0, 0x100);
+            commander.UseUnprotectedUpgradeMode = true;
+            var attempts = 0;
+            var powerCycled = false;
+            bool? resetAfterPowerCycle = null;
+            commander.PowerCycleRequired += (s, e) =>
+            {
+                Thread.Sleep(200);
+                if (attempts++ == 0)
+                {
+                    e.Data.Cancel();
+                    return;
+                }
+                e.Data.RadioResetOccured += (s2, e2) => resetAfterPowerCycle = powerCycled;
+                Thread.Sleep(1000);
+                powerCycled = true;
+                radio.PowerCycle();
+            };
+
+            commander.Upload(bootCode);
+            commander.Upload(bootCode);
+
+            Assert.True(resetAfterPowerCycle);
+            Assert.Contains("QMA2B_1.0.0.1", Report(commander));
+        }
+
+        [Fact]
         public void AnFpgaImageIsNotLoadedUnlessTheUserConfirms()
         {
             var commander = Commander(StartRadio());
@@ -246,6 +277,18 @@ namespace GartenoProtocolsUpgradeApplication.Tests
             Assert.True(reported.WaitOne(5000));
             Assert.Equal(new[] { "QMA2A_1.0.0.0" }, skipped.AlreadyLoaded);
             Assert.Equal(new[] { "QXY1A_1.0.0.0" }, skipped.Unauthorised);
+        }
+
+        [Fact]
+        public void AnUploadGoesToItsOwnRadioWhenASecondCommanderWasBuiltLater()
+        {
+            var first = Commander(StartRadio());
+            var second = Commander(StartRadio());
+
+            first.Upload(SRecordFile("QMA2A_1.0.0.1", 0x10000, 0x100));
+
+            Assert.Contains("QMA2A_1.0.0.1", Report(first));
+            Assert.Contains("QMA2A_1.0.0.0", Report(second));
         }
 
         private RadioStandIn StartRadio(params string[] options)
