@@ -122,6 +122,22 @@ namespace GartenoTerminalsLoginManager.Tests
         }
 
         [Fact]
+        public void ATimedOutResetLeavesNoReadBehind()
+        {
+            var radio = new Radio { ResetReply = "" };
+            var port = new ScriptedPort(radio.Answer);
+            using (var login = new LoginFactory().CreateLogin<ProgrammingMode>(port))
+            {
+                Assert.False(login.TryReset(300));
+                Assert.Equal(-1, port.ReadTimeout);
+
+                radio.ResetReply = "v";
+                login.Reset();
+                Assert.Equal(0, port.BytesToRead);
+            }
+        }
+
+        [Fact]
         public void ResetWaitsForTheLoginPrompt()
         {
             var port = new ScriptedPort(new Radio().Answer);
