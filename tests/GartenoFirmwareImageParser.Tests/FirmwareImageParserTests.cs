@@ -177,6 +177,12 @@ namespace GartenoFirmwareImageParser.Tests
         }
 
         [Fact]
+        public void NetworkIdInHexadecimalIsReadAsHexadecimal()
+        {
+            Assert.Equal(0x1F, Build(Component("Q1234_5", 16).Replace("NTId ; 3", "NTId ; 0x1F")).Single().TargetNetworkId);
+        }
+
+        [Fact]
         public void FactoryRefusesABadRecordOrUnfinishedComponent()
         {
             var good = Component("Q1234_5", 16);
