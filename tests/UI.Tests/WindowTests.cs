@@ -178,6 +178,17 @@ namespace UI.Tests
         }
 
         [Fact]
+        public void ClosingThePasswordPromptOfSaveAsSavesNothing()
+        {
+            Open(InFolder("TM8100.m8p"));
+            Answers.Then(d => Press(d, Resources.OK));
+            Answers.Then(d => d.Close());
+            Command(Resources.SaveAs);
+            Assert.True(Answers.AllAnswered);
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
         public void ANewTM8200FileIsSavedAndOpensAgain()
         {
             // A TM8200 file, made by the engine as the command line makes one, opened; then File New,
