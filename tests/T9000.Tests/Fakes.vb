@@ -79,6 +79,7 @@ Friend Class FakeMessenger
             Case "CreateTier" : Return Nothing
             Case "GetFieldLabel" : Return args(0)
             Case "get_DisplayMessages" : Return True
+            Case "RefreshGridByUIID" : Return Nothing
         End Select
         Return NotCalled(name)
     End Function
@@ -246,6 +247,9 @@ Friend Class FakeField
             Case "get_ItemID" : Return _item.Number
             Case "get_MappingID" : Return MappingID
             Case "ResetToDefault" : Value(CInt(args(0))) = Nothing : Return Nothing
+            Case "FindLong"
+                Dim index = Values.FindIndex(Function(v) v IsNot Nothing AndAlso CInt(v) = CInt(args(0)))
+                Return If(index < 0, -1, index + 1)
         End Select
         Return NotCalled(name)
     End Function

@@ -25,6 +25,29 @@ Public Class TransformTests
     End Sub
 
     <Fact>
+    Public Sub NetworkSignallingId_OfASelcallNetworkIsTheSignalSystemIdItPointsTo()
+        Dim db As New FakeDb()
+        Dim networks = db.AddItem(21, 1, "SignallingType", "SignallingPointer", "EmergencyPointer", "NetworkSignallingID")
+        networks.Field("NetworkSignallingID").MappingID = 547
+        networks.Field("SignallingType")(1) = 1
+        Dim selcalls = db.AddItem(29, 2, "SelcallID", "SignalSystemId")
+        selcalls.Field("SelcallID")(1) = 1
+        selcalls.Field("SignalSystemId")(1) = 5
+        selcalls.Field("SelcallID")(2) = 2
+        selcalls.Field("SignalSystemId")(2) = 7
+        Dim owner = DelegateOfTM8200(db, New FakeMessenger()).ProviderOwner
+        Dim shown = networks.Field("NetworkSignallingID").Proxy
+
+        networks.Field("NetworkSignallingID")(1) = 7
+        Assert.True(owner.TransformFromUI(db.Provider, shown, 1))
+        Assert.Equal(1, CInt(networks.Field("SignallingPointer")(1)))
+
+        networks.Field("NetworkSignallingID")(1) = 0
+        Assert.True(owner.TransformToUI(db.Provider, shown, 1))
+        Assert.Equal(7, CInt(networks.Field("NetworkSignallingID")(1)))
+    End Sub
+
+    <Fact>
     Public Sub UnmappedField_IsNotTransformed()
         Dim db As New FakeDb()
         Dim item = db.AddItem(21, 1, "Other")

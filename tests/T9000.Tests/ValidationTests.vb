@@ -77,6 +77,29 @@ Public Class ValidationTests
         Assert.False(tier.Validator.FormValidationByFormName("usrctlProgIO9000"))
     End Sub
 
+    <Fact>
+    Public Sub FormValidation_DtmfPresetsStayWhenTheUserKeepsABlankSequence()
+        Dim db As New FakeDb()
+        Dim msg As New FakeMessenger()
+        db.AddItem(0, 1, "CurrentDTMFNr")
+        db.Field("CurrentDTMFNr")(1) = 1
+        db.AddItem(64, 1, "DTMFNetworkSigSystemID")
+        db.Field("DTMFNetworkSigSystemID")(1) = 3
+        Dim presets = db.AddItem(65, 3, "DTMFChannelPresetSeqSigSysID", "DTMFChannelPresetSequenceUI")
+        presets.Field("DTMFChannelPresetSeqSigSysID")(2) = 3
+        presets.Field("DTMFChannelPresetSequenceUI")(2) = "123"
+        presets.Field("DTMFChannelPresetSeqSigSysID")(3) = 3
+        presets.Field("DTMFChannelPresetSequenceUI")(3) = "456"
+        Dim grid = db.AddItem(1098, 2, "DTMFPresetSequence")
+        grid.Field("DTMFPresetSequence")(1) = "123"
+        Dim tier = PrimaryTM8100(db, msg)
+        msg.Answers.Enqueue(MsgBoxResult.No)
+
+        Assert.False(tier.Validator.FormValidationByFormName("usrctlDTMF"))
+        Assert.Single(msg.Prompts)
+        Assert.Equal({"123", "456"}, Enumerable.Range(2, presets.RecordCount - 1).Select(Function(r) CStr(presets.Field("DTMFChannelPresetSequenceUI")(r))))
+    End Sub
+
     Private Shared Sub SetPriorities(db As FakeDb, p1 As Integer, p2 As Integer, p3 As Integer)
         db.Field("PTTPriority1_t9k")(1) = p1
         db.Field("PTTPriority2_t9k")(1) = p2
