@@ -96,6 +96,20 @@ namespace Tiers.Tests
             Assert.Contains("TMAB32-H6*:0-9999", error.Message);
         }
 
+        [Fact]
+        public void ASectionWithoutRadioOptionsSuitsEveryRadioWhateverTheSectionBeforeIt()
+        {
+            string folder = Path.Combine(Path.GetTempPath(), "Tiers.Tests", Guid.NewGuid().ToString("N"));
+            Directory.CreateDirectory(folder);
+            File.WriteAllText(Path.Combine(folder, "cal.dat"), string.Join("\r\n",
+                "[ctfRxTestFreqs]", "Bands=Default", "Models=Default", "HWversStart=0", "HWversStop=9999", "RadioOptions=01", "F0=400000000",
+                "[ctfTxTestFreqs]", "Bands=Default", "Models=Default", "HWversStart=0", "HWversStop=9999", "F0=410000000"));
+
+            var parameters = new clsCalibrationParameters(folder, new[] { "cal" });
+
+            Assert.Equal("410000000", parameters.GetTable("H5", "TMAB32-H500", 0, "ctfTxTestFreqs", "Default")["F0"]);
+        }
+
         /// <summary>
         /// A folder holding cal.xml: the TMA STD radios of bands H5 and H6 and the FreqMin of their
         /// band limits, given by values.
