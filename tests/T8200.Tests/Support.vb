@@ -84,6 +84,11 @@ Friend Class TM8200Data
         Return Add(uiid, 0, 32, min, max, CStr(defaultValue), mapping)
     End Function
 
+    ''' <summary>Adds a number list field (type 10) to the last item added.</summary>
+    Function NumberList(uiid As String, Optional mapping As Integer = 0) As TM8200Data
+        Return Add(uiid, 10, 16, 0, 65535, "0", mapping)
+    End Function
+
     ''' <summary>Adds a text field (type 11) to the last item added.</summary>
     Function Text(uiid As String, Optional defaultValue As String = "", Optional mapping As Integer = 0) As TM8200Data
         Return Add(uiid, 11, 8, 0, 0, defaultValue, mapping)
