@@ -39,6 +39,41 @@ Public Class ValidationTests
     End Sub
 
     <Fact>
+    Public Sub FieldValidation_RefusesASyncSequenceThatIsNotHexWithinFfff()
+        Dim host As New Host()
+        Dim tier = TM8200.Tier(New TM8200Data().Item(125, "DSDBM_MPT_DATA_PARAMS").Text("DSDBM_MPT_NETWORK_SYND_SEQUENCE_HEX").Provider(host), host)
+
+        Dim tooLarge As Object = "12345"
+        Assert.False(tier.Validator.ValidatingByUIID("DSDBM_MPT_NETWORK_SYNC_SEQUENCE_HEX", tooLarge, 1))
+        Assert.Equal(Resources.TheSyncSequenceMustBeAHexValueWithin0ToFfff, host.Prompts.Single())
+
+        Dim largest As Object = "FFFF"
+        Assert.True(tier.Validator.ValidatingByUIID("DSDBM_MPT_NETWORK_SYNC_SEQUENCE_HEX", largest, 1))
+        Assert.Single(host.Prompts)
+    End Sub
+
+    ''' <summary>
+    ''' A band change clears, after asking, a channel frequency more than 10 MHz outside the new band
+    ''' (here B1, 136 to 174 MHz), even when the other frequency of the channel is in the band.
+    ''' </summary>
+    <Fact>
+    Public Sub FieldValidation_ABandChangeClearsAFarOutRxFrequencyBesideAnInBandTx()
+        Dim host As New Host()
+        Dim provider = New TM8200Data().
+            Item(1107, "DSDBM_INDEX").Field("CurrentZoneNr", 1).
+            Item(1119, "DSDBM_ZONE", uiids:=False).Field("ZoneID", 1).
+            Item(5, "DSDBM_CHANNELS").Field("ZoneID", 1).Text("ChannelTxFreqUI", "150.000000").Text("ChannelRxFreqUI", "450.000000").Field("NoiseBlanker").
+            Item(1123, "DSDBM_CHANNELS_IN_ZONE", initial:=0, uiids:=False).Field("ZoneID").Text("ChannelTxFreqUI").Text("ChannelRxFreqUI").Field("NoiseBlanker").
+            Provider(host)
+        Dim tier = TM8200.Tier(provider, host)
+
+        Assert.True(New Global.T8200.clsZoneChannels().OnChangeBand(tier, CInt(XpaCore.pcapps_radiobands_t.PCAPPS_B1), 1, False))
+        Assert.Equal(Resources.YouHaveOneOrMoreChannelsOrTrunkedChannelBlocksWithFrequenciesFallingOutsideTheRangeDefinedByTheNewBa, host.Prompts.Single())
+        Assert.Equal("000.000000", provider.Items(5).Fields("ChannelRxFreqUI").ValueString(1))
+        Assert.Equal("150.000000", provider.Items(5).Fields("ChannelTxFreqUI").ValueString(1))
+    End Sub
+
+    <Fact>
     Public Sub FormValidation_FleetParametersNeedAnIdentWithAnEmergencyPrefix()
         Dim host As New Host()
         Dim provider = New TM8200Data().
@@ -54,6 +89,21 @@ Public Class ValidationTests
         provider.Field("DSDBM_MPT_PRIME_EMERGENCY_ADDRESS_IDENT").ValueLong(1) = 3
         Assert.True(tier.Validator.FormValidationByFormName("usrctlMPTFleetParameters"))
         Assert.Single(host.Prompts)
+    End Sub
+
+    ''' <summary>
+    ''' A channel on a maritime distress frequency only gets a notice; a later channel on a distress
+    ''' beacon frequency (406.0 to 406.1 MHz) is still refused.
+    ''' </summary>
+    <Fact>
+    Public Sub FinalValidation_RefusesABeaconFrequencyAfterAMaritimeOne()
+        Dim host As New Host()
+        Dim provider = New TM8200Data().Item(1123, "DSDBM_CHANNELS_IN_ZONE", initial:=2, uiids:=False).Text("ChannelTxFreqUI", "156.800000").Provider(host)
+        provider.Items(1123).Fields("ChannelTxFreqUI").ValueString(2) = "406.050000"
+        Dim tier = TM8200.Tier(provider, host)
+
+        Assert.False(New Global.T8200.clsZoneChannels().FinalValidateDistressFrequencies(tier))
+        Assert.Equal(2, host.Prompts.Count)
     End Sub
 
     <Fact>
