@@ -90,4 +90,17 @@ Public Class ValidationTests
         Assert.True(tier.Validator.ValidatingByUIID("DSDBM_APCO_MENU_ENABLED", disabled, 1))
     End Sub
 
+    <Fact>
+    Public Sub DistressFrequencies_RefusesABeaconFrequencyAfterAMaritimeOne()
+        Dim host As New TM9000Host()
+        Dim provider = New TM8200Data().Item(1123, "DSDBM_CHANNELS_UI", initial:=2).Text("ChannelTxFreqUI").Provider(host)
+        provider.Items(1123).Fields("ChannelTxFreqUI").ValueString(1) = "156.800000"
+        provider.Items(1123).Fields("ChannelTxFreqUI").ValueString(2) = "406.050000"
+        Dim tier = TM9000.Tier(provider, host)
+        Dim zones As New Global.TM9000.clsZones()
+
+        Assert.False(zones.FinalValidateDistressFrequencies(tier))
+        Assert.Equal({zones.GetMaritimeFrequencyWarning(156800000), zones.GetDistressBeaconFrequencyError(406050000)}, host.Prompts)
+    End Sub
+
 End Class
