@@ -103,4 +103,23 @@ Public Class ValidationTests
         Assert.Equal({zones.GetMaritimeFrequencyWarning(156800000), zones.GetDistressBeaconFrequencyError(406050000)}, host.Prompts)
     End Sub
 
+    <Fact>
+    Public Sub FieldValidation_ANewKeyReferenceFollowsIntoEveryNetworkReference()
+        Dim host As New TM9000Host()
+        Dim provider = New TM8200Data().
+            Item(222, "DSDBM_APCO_ENCRYPT_KEY").Field("DSDBM_APCO_ENCRYPT_KEY_REFERENCE", 1).
+            Item(200, "DSDBM_CHANNEL_PROFILES").Field("DSDBM_NETWORK_APCO_ENCRYPT_KEY_REFERENCE", 1).Field("DSDBM_NETWORK_APCO_INDIVIDUAL_ENCRYPT_KEY_REFERENCE", 1).Field("DSDBM_NETWORK_APCO_GPS_ENCRYPT_KEY_REFERENCE", 1).Field("DSDBM_NETWORK_APCO_USER_DATA_ENCRYPT_KEY_REFERENCE", 1).
+            Item(202, "DSDBM_TALKGROUP_MEMBERS").Field("DSDBM_TALKGROUP_ENCRYPT_KEY_REFERENCE", 1).
+            Item(230, "DSDBM_APCO_TRUNKED").Field("DSDBM_APCO_TRUNKED_PATCH_DYNAMIC_ENCRYPT_KEY_REFERENCE", 1).Field("DSDBM_APCO_TRUNKED_PATCH_SUPERGROUP_ENCRYPT_KEY_REFERENCE", 1).
+            Provider(host)
+        Dim tier = TM9000.Tier(provider, host)
+
+        Dim reference As Object = 5
+        Assert.True(tier.Validator.ValidatingByUIID("DSDBM_APCO_ENCRYPT_KEY_REFERENCE", reference, 1))
+
+        Dim networkReferences = {"", "_INDIVIDUAL", "_GPS", "_USER_DATA"}.Select(Function(kind) provider.Items(200).Fields("DSDBM_NETWORK_APCO" & kind & "_ENCRYPT_KEY_REFERENCE").ValueLong(1))
+        Assert.Equal({5, 5, 5, 5}, networkReferences)
+        Assert.Empty(host.Prompts)
+    End Sub
+
 End Class
