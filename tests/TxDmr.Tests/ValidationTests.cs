@@ -24,5 +24,32 @@ namespace TxDmr.Tests
 
             Assert.Equal(string.Format(Resources.The_Tk0_CannotBeGreaterThan_Tk1_ForTheChosen_Tk2_Value, Resources.DmrNetworkCode, 3, "DMR Model"), Assert.Single(host.Prompts));
         }
+
+        [Fact]
+        public void FieldValidation_RefusesACallLimitWhenTheNetworksPrefixLiesInNoFleetRange()
+        {
+            var host = new Host();
+            Itier tier = host.Start("TM9300");
+            // An MPT1327 network whose fleet number prefix (50) lies in no range of the fleet map.
+            tier.CurrentProvider.Items[20153].Fields["DSDBM_MPT_DIALLING_SCHEME"].set_ValueLong(1, (int)dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_MPT1327);
+            tier.CurrentProvider.Items[115].Fields["DSDBM_MPT_FLEET_NUMBER_PREFIX"].set_ValueLong(1, 50);
+
+            object limit = 100;
+            Assert.False(tier.Validator.ValidatingByUIID("DSDBM_MPT_INDIVIDUAL_CALL_MIN_UI", ref limit, 1));
+
+            Assert.Equal(Resources.PrefixMustLieWithinAFleetRange, Assert.Single(host.Prompts));
+        }
+
+        [Fact]
+        public void FieldValidation_RefusesAnUnlistedMatrixElementTypeWithAMessage()
+        {
+            var host = new Host();
+            Itier tier = host.Start("TM9300");
+
+            object type = 99;
+            Assert.False(tier.Validator.ValidatingByUIID("DSDBM_MATRIX_ELEMENT_TYPE", ref type, 1));
+
+            Assert.Equal(string.Format(Resources.ValueNoValidForField, "99", "DSDBM_MATRIX_ELEMENT_TYPE"), Assert.Single(host.Prompts));
+        }
     }
 }
