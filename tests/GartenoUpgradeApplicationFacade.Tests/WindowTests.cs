@@ -145,6 +145,33 @@ namespace GartenoUpgradeApplicationFacade.Tests
             Assert.Empty(_errors);
         }
 
+        [Fact]
+        public void TheDeviceConfigurationWindowAsksToSaveADeletedRowAfterAWrite()
+        {
+            Ui.Handle(_window, "MenuDeviceConfigurationAdvanced_Click");
+            var window = Ui.Field<Form>(_window, "_deviceConfigurationForm");
+            Func<BindingListView<MultiDeviceConfigBindingSource>> rows = () => (BindingListView<MultiDeviceConfigBindingSource>) window.GetType()
+                .GetProperty("Devices", BindingFlags.Instance | BindingFlags.NonPublic).GetValue(window, null);
+            Ui.Handle(window, "newToolStripMenuItem_Click");
+            Ui.Handle(window, "addDeviceToolStripMenuItem_Click");
+            Ui.Handle(window, "addDeviceToolStripMenuItem_Click");
+            var file = Path.Combine(_folder, "two.dcf");
+            _dialogs.Then(d => Dialogs.Enter(d, file));
+            Ui.Handle(window, "saveConfigAsToolStripMenuItem_Click");
+
+            // A row deleted, then the remaining one written to its radio: opening a file asks first.
+            var grid = Ui.Field<DataGridView>(window, "_dataGridViewMultiDeviceConfig");
+            grid.CurrentCell = grid.Rows[1].Cells.Cast<DataGridViewCell>().First(c => c.Visible);
+            Ui.Handle(window, "deleteDeviceToolStripMenuItem_Click");
+            Ui.Handle(window, "UpgradeFacade_WrittenToDevice", new Garteno.Utilities.EventArgs<MultiDeviceConfigBindingSource>(rows().Single()));
+            _dialogs.Then(d => Dialogs.Press(d, DialogResult.No));
+            _dialogs.Then(d => Dialogs.Enter(d, file));
+            Ui.Handle(window, "openToolStripMenuItem_Click");
+            Assert.Equal(2, rows().Count);
+            Assert.True(_dialogs.AllAnswered);
+            Assert.Empty(_dialogs.Unexpected);
+        }
+
         private void Report()
         {
             var reports = _reports;
