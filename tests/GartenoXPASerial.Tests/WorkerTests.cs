@@ -101,6 +101,22 @@ namespace GartenoXPASerial.Tests
         }
 
         [Fact]
+        public void AQueuedCommandThatGetsNoReplyIsReportedThroughQueueError()
+        {
+            var port = new ScriptedPort(w => "");
+            using (var worker = new Worker(port, "COM3"))
+            {
+                var errors = new SemaphoreSlim(0);
+                worker.QueueError += (s, e) => errors.Release();
+                worker.CommandTimeout = 300;
+
+                worker.AddQueueCmd("slider", "a1\r", '-');
+                Assert.True(errors.Wait(5000));
+                Assert.Equal("a1\r", port.Written);
+            }
+        }
+
+        [Fact]
         public void BinaryDataIsEscapedOnTheWayOutAndUnescapedOnTheWayBack()
         {
             // DLE (0x10) escapes CR, DLE, '>' and '^'; the last byte sent is always CR.
