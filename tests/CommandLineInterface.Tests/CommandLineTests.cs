@@ -38,6 +38,24 @@ namespace CommandLineInterface.Tests
         }
 
         [Fact]
+        public void ATagValueStartingWithADashIsSetAndSavedToAFileInTheCurrentFolder()
+        {
+            var current = Directory.GetCurrentDirectory();
+            Directory.SetCurrentDirectory(Folder);
+            try
+            {
+                Assert.Equal(0, Run("-L", "TM8100.m8p", "-SETTAG", Label, "-Depot", "2", "-S", "dash.m8p"));
+            }
+            finally
+            {
+                Directory.SetCurrentDirectory(current);
+            }
+
+            Assert.Equal(0, Run("-L", InFolder("dash.m8p"), "-GETTAG", Label, "2"));
+            Assert.Contains("UIID:" + Label + " Record Number:2 Value:-Depot", Output);
+        }
+
+        [Fact]
         public void APasswordProtectedFileLoadsOnlyWithItsPassword()
         {
             var saved = InFolder("protected.m8p");
