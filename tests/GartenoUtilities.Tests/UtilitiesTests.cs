@@ -25,5 +25,14 @@ namespace GartenoUtilities.Tests
             Assert.Equal("01AB FF10", text);
             Assert.Equal(new byte[] { 0x01, 0xAB, 0xFF, 0x10 }, format.Parse(text));
         }
+
+        [Fact]
+        public void ASynchronisedQueueEmptiedByFindAndRemoveFirstWaitsOnDequeue()
+        {
+            var queue = new SynchronisedQueue<string>("test");
+            queue.Enqueue("only");
+            Assert.Equal("only", queue.FindAndRemoveFirst(s => s == "only"));
+            Assert.Null(queue.Dequeue(100));
+        }
     }
 }
