@@ -69,9 +69,9 @@ namespace TxDmr
                 }
             }
 
-            // Handled grids, MDC1200 included, return false here, while the explicit return true
-            // cases return true; only unknown grids reach the shared handler and use its result.
-            return !result ? delegateTier.ProviderOwner.PostDeleteProcessing(provider, gridId, uiid, deletedRecordNumber) : false;
+            // Handled grids, MDC1200 included, return true here, as do the explicit return true
+            // cases; only unknown grids reach the shared handler and use its result.
+            return !result ? delegateTier.ProviderOwner.PostDeleteProcessing(provider, gridId, uiid, deletedRecordNumber) : true;
         }
     }
 }

@@ -38,11 +38,11 @@ namespace Tiers.TxDmr
                     TierSupport.gobjLocalTier.Bluetooth.PostDeleteProcessing(provider);
                     return true;
                 case "MDC1200":
-                    // MDC1200 runs the delegate delete processing itself, then breaks out, so the
-                    // method returns false and the delegate is not called a second time.
+                    // MDC1200 runs the delegate delete processing itself, then returns true as
+                    // handled, so the delegate is not called a second time.
                     delegateTier.ProviderOwner.PostDeleteProcessing(provider, gridId, uiid, deletedRecordNumber);
                     TierSupport.gobjLocalTier.MDC1200.PostDeleteMDC1200SignallingSystem(tier);
-                    break;
+                    return true;
                 case "DmrTier2":
                     TierSupport.gobjLocalTier.DmrConventionalProfiles.OnPostDeleteProcessing(provider, deletedRecordNumber);
                     return true;
