@@ -64,7 +64,7 @@ namespace TxDmr
                         TerminalSupportSoftwareResources.Properties.Resources.
                             The_Tk0_CannotBeGreaterThan_Tk1_ForTheChosen_Tk2_ValueDoYouWishToContinueAndResetThe_Tk0_ToItsDefaul,
                         Microsoft.VisualBasic.MsgBoxStyle.YesNo | Microsoft.VisualBasic.MsgBoxStyle.Information,
-                        braInfoMessageArgs);
+                        new[] { fieldName, curMaximumValue.ToString(), dependentFieldName, ((Types.IPartitionReader)tier.CurrentProvider).Items[itemNum].Fields[fieldId].DefaultValueLong.ToString() });
                
                     if (response == Microsoft.VisualBasic.MsgBoxResult.Yes)
                     {

@@ -39,10 +39,10 @@ namespace Tiers.TxDmr
 
                 if (reset)
                 {
-                    // The reset prompt always uses the arguments built above; itemNum and recordNr
-                    // must be valid when reset is true, since the defaults of -1 are used as they
-                    // are.
-                    if (tier.Messenger.MsgBox(resetMessage, MsgBoxStyle.YesNo | MsgBoxStyle.Information, args) == MsgBoxResult.Yes)
+                    // The reset prompt takes its own arguments, the field's default last; itemNum
+                    // and recordNr must be valid when reset is true, since the defaults of -1 are
+                    // used as they are.
+                    if (tier.Messenger.MsgBox(resetMessage, MsgBoxStyle.YesNo | MsgBoxStyle.Information, fieldName, curMaximumValue.ToString(), dependentFieldName, tier.CurrentProvider.Items[itemNum].Fields[fieldId].DefaultValueLong.ToString()) == MsgBoxResult.Yes)
                     {
                         tier.CurrentProvider.Items[itemNum].Fields[fieldId].ResetToDefault(recordNr);
                         return true;
