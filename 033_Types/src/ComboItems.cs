@@ -145,15 +145,18 @@ namespace Types
 		}
 
 		/// <summary>
-		/// Index advances only as items are taken, so the order is kept, but a skipped duplicate
-		/// still shifts where the later items go.
+		/// Index advances only as items are taken, so the order is kept and a skipped duplicate
+		/// does not shift where the later items go.
 		/// </summary>
 		public new void InsertRange(int index, IEnumerable<KeyValuePair<string, string>> collection)
 		{
 			foreach (KeyValuePair<string, string> item in collection)
 			{
-				Insert(index, item);
-				index++;
+				if (!_keys.ContainsKey(item.Key))
+				{
+					Insert(index, item);
+					index++;
+				}
 			}
 		}
 
