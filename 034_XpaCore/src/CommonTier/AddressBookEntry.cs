@@ -267,6 +267,11 @@ namespace XpaCore.CommonTier
             var callIdListId = callIdFkr.GetParentRelationship().GetItems(provider).First().Key;
             var callIi = callIdFkr.GetChildRelationship(callIdListId).GetItems(provider).First().Key;
 
+            // Setup Phone call default reference to first value in drop-down
+            var phoneCallFkr = new PhoneCallForeignKeyRelationship();
+            var phoneCallListId = phoneCallFkr.GetParentRelationship().GetItems(provider).First().Key;
+            var phoneCallIi = phoneCallFkr.GetChildRelationship(phoneCallListId).GetItems(provider).First().Key;
+
             foreach (int recordNumber in addressBookP25Entries.RecordNumbers)
             {
                 // Each type keeps its own stored selection. Only the fields that do not belong to
@@ -286,8 +291,8 @@ namespace XpaCore.CommonTier
 
                 if (entryType != dsdbm_p25AddressBookEntry_t.DSDBM_P25_PROPERTIES_ENTRY_TYPE_PHONE)
                 {
-                    addressBookP25Entries.Fields["DSDBM_ADDRESS_BOOK_P25_AND_CONV_PHONE_CALL_SET_ID"].set_ValueLong(recordNumber, callIdListId);
-                    addressBookP25Entries.Fields["DSDBM_ADDRESS_BOOK_P25_AND_CONV_PHONE_CALL_ID"].set_ValueLong(recordNumber, callIi);
+                    addressBookP25Entries.Fields["DSDBM_ADDRESS_BOOK_P25_AND_CONV_PHONE_CALL_SET_ID"].set_ValueLong(recordNumber, phoneCallListId);
+                    addressBookP25Entries.Fields["DSDBM_ADDRESS_BOOK_P25_AND_CONV_PHONE_CALL_ID"].set_ValueLong(recordNumber, phoneCallIi);
                 }
             }
         }
