@@ -426,7 +426,7 @@ namespace XpaCore.CommonTier
         internal virtual bool UpdateMptTrunkedChannelConfigurationForBrazilCompliance(Iprovider provider, pcapps_radiobands_t band)
         {
             // If no MPT trunked network exists, nothing is changed and false is returned.
-            if (_mptTrunkedNetworks.TrunkedNetworkExists(provider))
+            if (_mptTrunkedNetworks != null && _mptTrunkedNetworks.TrunkedNetworkExists(provider))
             {
                 var torso = provider.Torso();
 
