@@ -299,7 +299,9 @@ namespace XpaCore.CommonTier
                 .Where(c=>LegacyCustomStringFields.ContainsKey(c.id))
                 .Where(c => LegacyCustomStringFields[c.id] == uiid)
                 .Select(c=>c.record)
-                .First();
+                .FirstOrDefault();
+            // Record numbers are one-based, so 0 means the info string record does not exist.
+            if (recordNumber == 0) return;
             if (newValue == infoStrings.Fields["DSDBM_INFO_STRINGS_STRING"].get_ValueString(recordNumber))
             {
                 // the new value matches the base -so blank the custom string
