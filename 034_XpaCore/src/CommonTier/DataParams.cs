@@ -228,8 +228,9 @@ namespace XpaCore.CommonTier
 
         public bool ValidateSYND(Itier tier, string syndSequenceHex, int recordNr)
         {
-            // An empty string is rejected here because it cannot be converted to a number.
-            if (syndSequenceHex.Length == 0)
+            // An empty string, non-hex text or a value above FFFF is rejected here because it
+            // cannot be stored as a SYND sequence.
+            if (syndSequenceHex.Length == 0 || !IsSyndHexInRange(syndSequenceHex))
             {
                 string message = Resources.TheSyndSequenceMustBeAHexValueWithin0ToFfff;
                 tier.Messenger.MsgBox(message, MsgBoxStyle.Exclamation);
@@ -442,6 +443,27 @@ namespace XpaCore.CommonTier
         {
             var presetSdmsItem = destProvider.Items[dsdbm_tableid_t.DSDBM_TABLEID_MPT_PRESET_SDM];
             TruncatePresetSdms(destProvider, messenger, trunkedNetworks, presetSdmsItem, networkIdUiid);
+        }
+
+        private static bool IsSyndHexInRange(string hex)
+        {
+            try
+            {
+                int value = Convert.ToInt32(hex, 16);
+                return value >= 0 && value <= 0xFFFF;
+            }
+            catch (FormatException)
+            {
+                return false;
+            }
+            catch (OverflowException)
+            {
+                return false;
+            }
+            catch (ArgumentException)
+            {
+                return false;
+            }
         }
 
         private int MaxLengthForTextType(dsdbm_dmrTextType_t textType)
