@@ -148,8 +148,8 @@ namespace XpaCore.CommonTier.DmrConventional
             // find a spare system id
             int newRecord = dmrTier2Id.RecordCount; // the theory here is that the new record is always inserted at the end of the list
             // Enumerable.Range takes a start and a count, not an end. With Min 1 and Max 10 the
-            // candidates are 1 to 10, but with Min 5 and Max 10 they are 5 to 14.
-            var allPossible = Enumerable.Range((int)dmrTier2Id.Min, (int)dmrTier2Id.Max);
+            // candidates are 1 to 10, and with Min 5 and Max 10 they are 5 to 10.
+            var allPossible = Enumerable.Range((int)dmrTier2Id.Min, (int)dmrTier2Id.Max - (int)dmrTier2Id.Min + 1);
             // The new record is left out so that its own default value does not count as taken.
             var actual = dmrTier2Id.RecordNumbers.Where(record => record != newRecord).Select(record => dmrTier2Id.get_ValueLong(record));
             var availables = allPossible.Except(actual);
