@@ -325,12 +325,12 @@ namespace XpaCore.CommonTier
 
             var columnHelpers = BuildColumnImportHelpers(tier, data, itemId);
 
-            // First() throws if no header matched a field of the item. Only the first matched
-            // column decides whether the sheet counts as empty.
-            var firstColumn = columnHelpers.First();
+            // There is no first column if no header matched a field of the item. Only the first
+            // matched column decides whether the sheet counts as empty.
+            var firstColumn = columnHelpers.FirstOrDefault();
 
             //Ignore empty cells (and a blank spreadsheet).
-            if (firstColumn.Values.IsEmpty())
+            if (firstColumn == null || firstColumn.Values.IsEmpty())
             {
                 return ValidationResult.Success();
             }
