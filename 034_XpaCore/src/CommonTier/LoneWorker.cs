@@ -305,13 +305,13 @@ namespace XpaCore.CommonTier
         }
 
         /// <summary>
-        /// Only fails when startup is selectable but no menu item or function key for lone worker
-        /// exists on the matching side; any other startup type passes.
+        /// Only fails when startup is not selectable but a menu item or function key for lone worker
+        /// exists on the matching side; a selectable startup type passes.
         /// </summary>
         public bool ValidateLoneWorkerStartupType(Itier tier, int recordNumber, Menu menu, FunctionKeys functionKeys)
         {
             const uichlw_loneworkerStartup_t SELECTABLE = uichlw_loneworkerStartup_t.uichlw_SELECTABLE;
-            if (GetStartupType(tier.CurrentProvider, recordNumber) != SELECTABLE)
+            if (GetStartupType(tier.CurrentProvider, recordNumber) == SELECTABLE)
             {
                 return true;
             }
