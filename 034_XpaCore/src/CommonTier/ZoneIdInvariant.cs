@@ -53,18 +53,24 @@ namespace XpaCore.CommonTier
         public virtual void CorrectSortOrderAndSequence(Iprovider provider)
         {
             var items = provider.Items[(int)dsdbm_items_main.DSDBM_ZONES];
-            // This query is also deferred. Any() and the foreach below each re-read the ZoneID
-            // field, so the loop sees values that earlier SwapZoneIds calls have already changed.
+            // This query is also deferred. The foreach below reads each record's current ZoneID
+            // before swapping, so it sees values that earlier SwapZoneIds calls have already changed.
             IEnumerable<ZoneIdAndRecordNumber> recordsThatDontMatch = RecordsThatDoNotMatch(items);
 
             if (recordsThatDontMatch.Any())
             {
-                foreach (var record in recordsThatDontMatch)
+                foreach (var record in recordsThatDontMatch.ToList())
                 {
+                    int currentZoneId = items.Fields["ZoneID"].get_ValueLong(record.RecordNumber);
+                    if (currentZoneId == record.RecordNumber)
+                    {
+                        continue;
+                    }
+
                     // Each mismatch swaps its ZoneID with its record number everywhere. For
                     // example, if record 2 holds ZoneID 5, every reference to 5 becomes 2 and
                     // every reference to 2 becomes 5.
-                    SwapZoneIds(provider, record.ZoneId, record.RecordNumber);
+                    SwapZoneIds(provider, currentZoneId, record.RecordNumber);
                 }
             }
 
