@@ -40,7 +40,7 @@ namespace XpaCore
             }
 
             //Final record
-            if (toSplit[wordStartIndex] == '"')
+            if (wordStartIndex < toSplit.Length && toSplit[wordStartIndex] == '"')
             {
                 ++wordStartIndex;
                 wordLength = toSplit.Length - wordStartIndex - 1;
