@@ -51,9 +51,9 @@ namespace XpaCore.XslFoGenerator
             sb.Append(string.Format("<fo:{0}", _objectName));
             foreach (string key in _attrubutes.Keys)
             {
-                // Attribute values are written without XML escaping, so they must not contain
-                // quotes or ampersands. Each attribute is followed by a trailing space.
-                sb.Append(string.Format(" {0}=\"{1}\" ", key, _attrubutes[key]));
+                // Attribute values are XML-escaped when written. Each attribute is followed by a
+                // trailing space.
+                sb.Append(string.Format(" {0}=\"{1}\" ", key, SecurityElement.Escape(_attrubutes[key])));
             }
             sb.Append(">" + Environment.NewLine);
             foreach (FoObject child in _children)
