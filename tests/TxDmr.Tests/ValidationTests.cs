@@ -26,6 +26,23 @@ namespace TxDmr.Tests
         }
 
         [Fact]
+        public void FieldValidation_AsksToResetAnLaAboveTheMaximumOfTheNewNetworkModel()
+        {
+            var host = new Host();
+            Itier tier = host.Start("TM9300");
+            // A network identity of the large network model with an LA of 8, which the tiny model does not allow.
+            IdbItem identities = tier.CurrentProvider.Items[2001];
+            identities.AddRecord();
+            identities.Fields["DSDBM_DMR_MODEL"].set_ValueLong(1, (int)dsdbm_dmrNetworkModel_t.DSDBM_LARGE);
+            identities.Fields["DSDBM_DMR_LA"].set_ValueLong(1, 8);
+
+            object model = (int)dsdbm_dmrNetworkModel_t.DSDBM_TINY;
+            Assert.False(tier.Validator.ValidatingByUIID("DSDBM_DMR_MODEL", ref model, 1));
+
+            Assert.Equal(string.Format(Resources.The_Tk0_CannotBeGreaterThan_Tk1_ForTheChosen_Tk2_ValueDoYouWishToContinueAndResetThe_Tk0_ToItsDefaul, Resources.DmrLa, 3, "DMR Model", identities.Fields["DSDBM_DMR_LA"].DefaultValueLong), Assert.Single(host.Prompts));
+        }
+
+        [Fact]
         public void FieldValidation_RefusesACallLimitWhenTheNetworksPrefixLiesInNoFleetRange()
         {
             var host = new Host();
