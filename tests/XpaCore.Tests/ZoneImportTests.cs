@@ -51,6 +51,15 @@ namespace XpaCore.Tests
             Assert.Equal("Everything north", import.Groups.Item["GroupLabel"].get_ValueString(1));
         }
 
+        [Fact]
+        public void ABlankVersionSheetIsIgnored()
+        {
+            var import = new Import(Sheet(Resources.ScanGroupsDependent, new[] { "Zone ID", "Scan group label" }), Sheet(Resources.Version));
+            import.Memory.Add(1035, "Customer data", "DSDBM_CUSTOMER_DATA_VIRTUAL_CHANNEL_TABLE_VERSION").AddRecord();
+
+            Assert.True(import.Run(), string.Join(" | ", import.Messenger.Messages));
+        }
+
         /// <summary>
         /// A workbook of two zones (three channels, one scan group in the first) with the given
         /// scan-group settings sheet, and a memory tier with the items, labels and grids the
@@ -64,11 +73,11 @@ namespace XpaCore.Tests
             public readonly MemoryItem Channels;
             public readonly MemoryItem Groups;
 
-            public Import(string dependentSheet)
+            public Import(string dependentSheet, string versionSheet = null)
             {
                 var workbook = Path.Combine(Path.GetTempPath(), "ZoneImportTests.xml");
                 File.WriteAllText(workbook, Workbook(
-                    Sheet(Resources.Version, new[] { "Version" }),
+                    versionSheet ?? Sheet(Resources.Version, new[] { "Version" }),
                     Sheet("Zones", new[] { "Zone label", "Zone ID" }, new[] { "North", "1" }, new[] { "South", "2" }),
                     Sheet(Resources.Channels, new[] { "Zone", "Zone ID", "Channel label" },
                         new[] { "1", "1", "Depot" }, new[] { "1", "1", "Yard" }, new[] { "2", "2", "Harbour" }),
