@@ -114,7 +114,8 @@ namespace Tx9400
                 tagsToMatch.Enqueue("CHANNEL");
                 tagsToMatch.Enqueue(Convert.ToString(channelNumber));
 
-                result = AssignAnnunciationToChannel(tier, itemNumber, recordNumber, AnnunciationFileFinder.GetPathOfBestMatchingFile(tagsToMatch), false);
+                fileName = AnnunciationFileFinder.GetPathOfBestMatchingFile(tagsToMatch);
+                result = !String.IsNullOrEmpty(fileName) && AssignAnnunciationToChannel(tier, itemNumber, recordNumber, fileName, false);
             }
 
             // The file name column is refreshed only on success. A failed add leaves both the slot

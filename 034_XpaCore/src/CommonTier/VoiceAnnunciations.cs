@@ -124,9 +124,9 @@ namespace XpaCore.CommonTier
                 fileNameParts.Enqueue("CHANNEL"); // fall back to the English file name
                 fileNameParts.Enqueue(Convert.ToString(channelNumber));
 
-                defaultAnnunciationAssigned = AssignAnnunciationToChannel(tier, itemNumber, recordNumber,
-                                                                          AnnunciationFileFinder.GetPathOfBestMatchingFile(fileNameParts),
-                                                                          false);
+                fileName = AnnunciationFileFinder.GetPathOfBestMatchingFile(fileNameParts);
+                defaultAnnunciationAssigned = !string.IsNullOrEmpty(fileName) &&
+                                              AssignAnnunciationToChannel(tier, itemNumber, recordNumber, fileName, false);
             }
 
 
