@@ -58,6 +58,7 @@ namespace XpaCore.Tests
         public readonly List<Dictionary<string, object>> Records = new List<Dictionary<string, object>>();
         public readonly Dictionary<string, IdbField> FieldsByName = new Dictionary<string, IdbField>(StringComparer.OrdinalIgnoreCase);
         public readonly IdbItem Item;
+        public int Id;
         private readonly string _description;
 
         public MemoryItem(string description, params string[] fields)
@@ -74,6 +75,7 @@ namespace XpaCore.Tests
         public IEnumerable<int> get_RecordNumbers() { return Enumerable.Range(1, Records.Count).ToList(); }
         public int get_MaxRecords() { return 1000; }
         public string get_Description() { return _description; }
+        public int get_ItemID() { return Id; }
         public IcolDbFields get_Fields() { return Fake.Of<IcolDbFields>(new MemoryFields(this)); }
         public IdbField get_Item(string key) { return FieldsByName[key]; }
         public void EmptyItem(bool rebuildIdTrackers) { Records.Clear(); }
@@ -105,6 +107,19 @@ namespace XpaCore.Tests
         public void EmptyItemByFilterLong(string field, int value, bool rebuildIdTrackers)
         {
             Records.RemoveAll(r => Convert.ToInt32(r.ContainsKey(field) ? r[field] : 0) == value);
+        }
+
+        public int SortValuesByField(string[] fieldIds)
+        {
+            var sorted = Records.OrderBy(r => 0);
+            foreach (var field in fieldIds)
+            {
+                sorted = sorted.ThenBy(r => Convert.ToInt32(r.ContainsKey(field) ? r[field] : 0));
+            }
+            var list = sorted.ToList();
+            Records.Clear();
+            Records.AddRange(list);
+            return 0;
         }
 
         private void CopyRecord(int record, IdbItem destination)
@@ -156,6 +171,14 @@ namespace XpaCore.Tests
         public void set_ValueLong(int record, int value) { _item.Records[record - 1][_uiid] = value; }
         public string get_ValueString(int record) { return Convert.ToString(Get(record) ?? string.Empty); }
         public void set_ValueString(int record, string value) { _item.Records[record - 1][_uiid] = value; }
+
+        public void SwapValuesLong(int a, int b)
+        {
+            foreach (var record in _item.get_RecordNumbers().Where(r => get_ValueLong(r) == a || get_ValueLong(r) == b).ToList())
+            {
+                set_ValueLong(record, get_ValueLong(record) == a ? b : a);
+            }
+        }
     }
 
     /// <summary>
@@ -178,7 +201,7 @@ namespace XpaCore.Tests
 
         public MemoryItem Add(int number, string description, params string[] fields)
         {
-            return ItemsByNumber[number] = new MemoryItem(description, fields);
+            return ItemsByNumber[number] = new MemoryItem(description, fields) { Id = number };
         }
 
         public IcolDbItems get_Items() { return Fake.Of<IcolDbItems>(new MemoryItems(this)); }
