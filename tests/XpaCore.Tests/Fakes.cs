@@ -171,6 +171,7 @@ namespace XpaCore.Tests
         public void set_ValueLong(int record, int value) { _item.Records[record - 1][_uiid] = value; }
         public string get_ValueString(int record) { return Convert.ToString(Get(record) ?? string.Empty); }
         public void set_ValueString(int record, string value) { _item.Records[record - 1][_uiid] = value; }
+        public int FindLong(int value) { return _item.get_RecordNumbers().Where(r => get_ValueLong(r) == value).DefaultIfEmpty(-1).First(); }
 
         public void SwapValuesLong(int a, int b)
         {
@@ -213,6 +214,8 @@ namespace XpaCore.Tests
         public bool DoesFieldExist(string fieldId) { return ItemsByNumber.Values.Any(i => i.FieldsByName.ContainsKey(fieldId)); }
         public void Commit() { Committed = true; }
         public void Rollback() { RolledBack = true; }
+        public void RemoveAnnunciation(int slotId) { }
+        public string GetVoiceAnnunciationFileName(int slotNumber) { return string.Empty; }
     }
 
     internal sealed class MemoryItems
