@@ -42,6 +42,18 @@ namespace XpaCore.Tests
             }
         }
 
+        [Fact]
+        public void APictureInAFolderWithAnAmpersandKeepsItsPathInTheDocument()
+        {
+            var picture = Path.Combine(Path.GetTempPath(), "R&D", "banner.png");
+            var page = new A4Page();
+            page.AddChild(new FoBlock().AddChild(new FoExternalGraphic(picture)));
+
+            var document = System.Xml.Linq.XDocument.Parse(page.GetDocument());
+
+            Assert.Equal(picture, document.Descendants().Single(e => e.Name.LocalName == "external-graphic").Attribute("src").Value);
+        }
+
         private static FoTableRow Row(string left, string right)
         {
             var row = new FoTableRow();
