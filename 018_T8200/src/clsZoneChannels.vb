@@ -965,7 +965,7 @@ Public Class clsZoneChannels
     objItem = objProvider.Items(70)
     With objItem.Fields("DSDBM_BCD_ZONE")
       For lngLoop = 1 To .RecordCount
-        If .ValueString(lngLoop) = lngCurrZone Then .ValueString(lngLoop) = CStr(lngValue)
+        If .ValueString(lngLoop) = CStr(lngCurrZone) Then .ValueString(lngLoop) = CStr(lngValue)
       Next
     End With
 

@@ -33,6 +33,7 @@ Module modPostDeleteProcessing
                     gobjLocalTier.ThreeWaySelector.OnPostDeleteZone(objTier)
                 End If
                 gobjLocalTier.ZoneIdInvariant.CorrectSortOrderAndSequence(objProvider)
+                objTier.Messenger.RefreshGridByUIID("ZoneLabel")
             Case "TrunkChannelBlocks"
                 Result = gobjLocalTier.TrunkedChannelBlocks.AfterDeleteTrunkedChannelBlock(objTier, lngDeletedRecordNr)
                 ' Marks the delete as done so the delegate is not called.

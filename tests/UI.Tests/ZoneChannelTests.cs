@@ -46,6 +46,49 @@ namespace UI.Tests
         }
 
         [Fact]
+        public void DeletingTheFirstTM8200ZoneMakesTheOtherZoneOneWithItsChannelAndGroup()
+        {
+            OpenNew("TM8200", "m82p");
+            ShowPage("usrctlZones");
+            var navigator = Field<Control>("fldNavZone");
+            Dialogs.All<Button>(navigator).Single(b => b.Name == "cmdAdd").PerformClick();
+            var grid = Dialogs.All<DataGridView>(Field<Control>("fldGridZones")).Single();
+            grid.CurrentCell = grid[0, 0];
+            Answers.Then(d => Dialogs.Press(d, DialogResult.Yes));
+            Dialogs.All<Button>(navigator).Single(b => b.Name == "cmdDelete").PerformClick();
+            Assert.Equal(new[] { "Channel@1" }, Labels("1123.ChannelLabel").Zip(Labels("1123.ZoneID"), (l, z) => l + "@" + z));
+            Assert.Equal(new object[] { 1 }, Labels("1016.ZoneID"));
+            Assert.Equal("1", Convert.ToString(grid[0, 0].Value));
+            SaveAndOpen("Deleted.m82p");
+            Assert.Equal(new object[] { "Zone 2" }, Labels("ZoneLabel"));
+            Assert.Equal(new object[] { "Channel" }, Labels("ChannelLabel"));
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
+        public void AMovedTM9480ZoneTakesItsChannelsGroupsAndMembers()
+        {
+            OpenNew("TM9480", "m9480p");
+            ShowPage("usrctlZonesApco");
+            Command(Resources.MainWindow_Add);
+            var zones = Field<fldGridField>("fldGridZones");
+            var grid = Dialogs.All<DataGridView>(zones).Single();
+            grid.CurrentCell = grid[0, 0];
+            Dialogs.All<Button>(zones).Single(b => b.Text == Resources.MoveDown).PerformClick();
+            Assert.Equal(new object[] { "Zone 2", "Zone1" }, Labels("ZoneLabel"));
+            Assert.Equal(new[] { "Channel@1", "Channel1@2" }, Labels("1123.ChannelLabel").Zip(Labels("1123.ZoneID"), (l, z) => l + "@" + z));
+            // The added zone's in-zone scan group and its member, the zone's channel.
+            Assert.Equal(new[] { "In-Zone@1", "@2" }, Labels("1016.GroupLabel").Zip(Labels("1016.ZoneID"), (l, z) => l + "@" + z));
+            var inZone = Labels("1016.GroupIDTracker")[Array.IndexOf(Labels("1016.GroupLabel"), "In-Zone")];
+            Assert.Equal(new object[] { 1 }, Labels("1018.GroupIDTracker").Zip(Labels("1018.DSDBM_GROUP_CHANNEL_ZONE_ID"), Tuple.Create).Where(m => Equals(m.Item1, inZone)).Select(m => m.Item2));
+            SaveAndOpen("Moved.m9480p");
+            Assert.Equal(new[] { "Channel@1", "Channel1@2" }, Labels("1123.ChannelLabel").Zip(Labels("1123.ZoneID"), (l, z) => l + "@" + z));
+            // The channel information block has the added zone's channel (by its ID) in zone 1 too.
+            Assert.Contains(Labels("1123.ChannelIDTracker")[0] + "@1", Labels("7.CibChannelID").Zip(Labels("7.DSDBM_CIB_ZONE_ID"), (i, z) => i + "@" + z));
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
         public void AZoneIsAddedOnATM8200FileOpenedFromDisk()
         {
             OpenNew("TM8200", "m82p");

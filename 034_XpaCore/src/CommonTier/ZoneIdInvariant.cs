@@ -132,6 +132,13 @@ namespace XpaCore.CommonTier
             SwapFieldValuesIntegerIfExists(provider, dsdbm_items_main.DSDBM_CORRESPONDING_CHANNELS_UI, "ZoneID", zoneIdA, zoneIdB);
             SwapFieldValuesIntegerIfExists(provider, dsdbm_items_main.DSDBM_QUICK_TXRX_UI, "ZoneID", zoneIdA, zoneIdB);
             SwapFieldValuesIntegerIfExists(provider, dsdbm_items_main.DSDBM_TGRP_HOME_CHANNELS_UI, "ZoneID", zoneIdA, zoneIdB);
+            SwapFieldValuesIntegerIfExists(provider, dsdbm_items_main.DSDBM_CHANNELS, "ZoneID", zoneIdA, zoneIdB);
+            SwapFieldValuesIntegerIfExists(provider, dsdbm_items_main.DSDBM_ITEM_CHANNELS_IN_ZONE, "ZoneID", zoneIdA, zoneIdB);
+            SwapFieldValuesIntegerIfExists(provider, dsdbm_items_main.DSDBM_GROUP, "ZoneID", zoneIdA, zoneIdB);
+            SwapFieldValuesIntegerIfExists(provider, dsdbm_items_main.DSDBM_SCAN_GROUPS_ALL, "ZoneID", zoneIdA, zoneIdB);
+            SwapFieldValuesIntegerIfExists(provider, dsdbm_items_main.DSDBM_GROUP_MEMBER, "DSDBM_GROUP_CHANNEL_ZONE_ID", zoneIdA, zoneIdB);
+            SwapFieldValuesIntegerIfExists(provider, dsdbm_items_main.dsdbm_temp_group_member_rec_vote, "DSDBM_GROUP_CHANNEL_ZONE_ID", zoneIdA, zoneIdB);
+            SwapFieldValuesIntegerIfExists(provider, dsdbm_items_main.dsdbm_temp_group_member_rec_delete, "DSDBM_GROUP_CHANNEL_ZONE_ID", zoneIdA, zoneIdB);
             SwapFieldValuesIntegerIfExists(provider, dsdbm_items_main.DSDBM_CMBD_UI, "DSDBM_GROUP_CHANNEL_ZONE_ID", zoneIdA, zoneIdB);
             SwapFieldValuesIntegerIfExists(provider, dsdbm_items_main.DSDBM_CMBD_TCS_UI, "DSDBM_GROUP_CHANNEL_ZONE_ID", zoneIdA, zoneIdB);
             SwapFieldValuesIntegerIfExists(provider, dsdbm_items_main.DSDBM_CMBD_UTRR_UI, "DSDBM_GROUP_CHANNEL_ZONE_ID", zoneIdA, zoneIdB);
