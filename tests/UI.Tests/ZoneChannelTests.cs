@@ -89,6 +89,22 @@ namespace UI.Tests
         }
 
         [Fact]
+        public void DeletingTheMiddleOfThreeTM9000ZonesKeepsTheOtherZonesChannels()
+        {
+            OpenNew("TM9000", "m91p");
+            ShowPage("usrctlZonesApco");
+            Command(Resources.MainWindow_Add);
+            Command(Resources.MainWindow_Add);
+            var grid = Dialogs.All<DataGridView>(Field<fldGridField>("fldGridZones")).Single();
+            grid.CurrentCell = grid[0, 1];
+            Answers.Then(d => Dialogs.Press(d, DialogResult.Yes));
+            Dialogs.All<Button>(Field<Control>("fldNavZone")).Single(b => b.Name == "cmdDelete").PerformClick();
+            Assert.Empty(Answers.Unexpected);
+            Assert.Equal(new object[] { "Zone1", "Zone 3" }, Labels("ZoneLabel"));
+            Assert.Equal(new[] { "Channel1@1", "Channel@2" }, Labels("1123.ChannelLabel").Zip(Labels("1123.ZoneID"), (l, z) => l + "@" + z));
+        }
+
+        [Fact]
         public void AZoneIsAddedOnATM8200FileOpenedFromDisk()
         {
             OpenNew("TM8200", "m82p");
