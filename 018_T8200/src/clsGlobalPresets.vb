@@ -1443,7 +1443,7 @@ Public Class clsGlobalPresets
 
             If .Items(dsdbm_items_main.ditm_dtmf_channel_presets).FindMatchesLong("DTMFChannelPresetSeqSigSysID", lngSigSys, lngMatches) Then
                 Dim strFields As String() = New String() {"DTMFChannelPresetSequenceUI"}
-                vntValues = CType(.Items(dsdbm_items_main.ditm_dtmf_channel_presets).GetValuesAtRecNums(lngMatches, strFields(0)), Object())
+                vntValues = .Items(dsdbm_items_main.ditm_dtmf_channel_presets).GetValuesAtRecNums(lngMatches, strFields(0))
                 For intI = LBound(lngMatches) To UBound(lngMatches)
                     strSequence = CStr(vntValues(intI))
                     ' Presets with an empty sequence are not offered.

@@ -812,7 +812,7 @@ Module modComboItems
                     If .Items(65).FindMatchesLong("DTMFChannelPresetSeqSigSysID", lngDTMFDefSigSysID, alngRecNums) = True Then
                         ' The returned values line up with alngRecNums by index, which is why the
                         ' loop runs over the bounds of alngRecNums.
-                        astrValues = CType(.Items(65).GetValuesAtRecNums(alngRecNums, "DTMFChannelPresetSequenceUI"), Object())
+                        astrValues = .Items(65).GetValuesAtRecNums(alngRecNums, "DTMFChannelPresetSequenceUI")
 
                         For lngSubItem = 0 To VB6ArrayMethods.UBound6(alngRecNums, 1)
                             strPresetSeq = CStr(astrValues(lngSubItem))
