@@ -111,8 +111,7 @@ namespace TxDmr
 
         public bool GenerateQuickRefCard(String path, int tierDeviceId = 0)
         {
-            // This passes the zero value of the PortableType enumeration.
-            return new TxDmrQuickReferenceCard().Generate(this, path, (DeviceId)tierDeviceId, (PortableType)0);
+            return new TxDmrQuickReferenceCard().Generate(this, path, (DeviceId)tierDeviceId, PortableType.TPA);
         }
 
         public Itier TierByMappingID(int dataType)
