@@ -160,7 +160,7 @@ namespace TxTriMode
                 {
                     if (_delegateTier != null)
                     {
-                        ((IDisposable)_delegateTier).Dispose();
+                        _delegateTier.Dispose();
                         _delegateTier = null;
                     }
                     mod9000BandLimits.DisposeBandLimits();
