@@ -8,7 +8,7 @@ using Resources = TerminalSupportSoftwareResources.Properties.Resources;
 namespace UI.Tests
 {
     /// <summary>
-    /// Values set on a page of a new file are saved, read back and shown on reopen (issue 34).
+    /// Values set on a page of a new file are saved, read back and shown on reopen.
     /// </summary>
     public class PageValueTests : MainWindow
     {
