@@ -32,7 +32,7 @@ Public Class PreProgramTests
         Dim provider = Configuration(host, antiCloning:=1)
         Dim tier = TM9000.Tier(provider, host)
 
-        Assert.False(tier.Validator.RunPreProgramValidation(DirectCast(provider, IProviderReader(Of IPartitionReader)), host.Radio))
+        Assert.False(tier.Validator.RunPreProgramValidation(provider, host.Radio))
 
         Assert.Equal(Resources.AnticloningIsEnabledForThisDataTheDataCanOnlyBeProgrammedToARadioWithMatchingSerialNumber, host.Prompts.Single())
     End Sub
@@ -45,7 +45,7 @@ Public Class PreProgramTests
         Dim tier = TM9000.Tier(provider, host)
         Assert.Equal({Resources.DisableP25TrunkingServicesByRemovingAnyP25TrunkingProfiles, Resources.RemoveAllEncryptionKeys}, tier.Validator.GetRequiredFeatures().Select(Function(f) f.Hint))
 
-        Assert.False(tier.Validator.RunPreProgramValidation(DirectCast(provider, IProviderReader(Of IPartitionReader)), host.Radio))
+        Assert.False(tier.Validator.RunPreProgramValidation(provider, host.Radio))
 
         Assert.Equal(Resources.TheCurrentConfigurationContainsOneOrMoreUnlicensedFeatures, host.TodoLists.Single())
         Assert.Equal(Resources.TheCurrentConfigurationContainsOneOrMoreUnlicensedFeatures, host.Prompts.Single())

@@ -24,7 +24,7 @@ namespace Tx9400.Tests
             tier.CurrentProvider.get_Field("DSDBM_VOICE_ANNUNCIATION").set_ValueLong(1, 1);
             Assert.Equal(new[] { Resources.DisableVoiceAnnunciationByClearingTheVoiceAnnunciationField }, tier.Validator.GetRequiredFeatures().Select(f => f.Hint));
 
-            Assert.False(tier.Validator.RunPreProgramValidation((IProviderReader<IPartitionReader>)tier.CurrentProvider, host.Radio));
+            Assert.False(tier.Validator.RunPreProgramValidation(tier.CurrentProvider, host.Radio));
 
             Assert.Equal(Resources.TheCurrentConfigurationContainsOneOrMoreUnlicensedFeatures + ": " + Resources.DisableVoiceAnnunciationByClearingTheVoiceAnnunciationField, Assert.Single(host.TodoLists));
         }

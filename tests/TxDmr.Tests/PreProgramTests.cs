@@ -20,7 +20,7 @@ namespace TxDmr.Tests
             tier.CurrentProvider.Items[106].Fields["DSDBM_TRUNKED_NETWORK_TYPE"].set_ValueLong(1, (int)dsdbm_dmrNetworkType_t.DSDBM_DMR_TRUNKED);
             Assert.Equal(new[] { Resources.RemoveDMRAndDualModeTrunkedNetworks }, tier.Validator.GetRequiredFeatures().Select(f => f.Hint));
 
-            Assert.False(tier.Validator.RunPreProgramValidation((IProviderReader<IPartitionReader>)tier.CurrentProvider, null));
+            Assert.False(tier.Validator.RunPreProgramValidation(tier.CurrentProvider, null));
 
             Assert.Equal(Resources.TheCurrentConfigurationContainsOneOrMoreUnlicensedFeatures + ": " + Resources.RemoveDMRAndDualModeTrunkedNetworks, Assert.Single(host.TodoLists));
             Assert.Equal(Resources.TheCurrentConfigurationContainsOneOrMoreUnlicensedFeatures, Assert.Single(host.Prompts));

@@ -26,7 +26,7 @@ namespace TxTriMode.Tests
                 .Provider(host);
             var tier = TriMode.Tier(provider, host);
 
-            Assert.False(tier.Validator.RunPreProgramValidation((IProviderReader<IPartitionReader>)provider, host.Radio));
+            Assert.False(tier.Validator.RunPreProgramValidation(provider, host.Radio));
 
             Assert.Equal(Resources.RemoveMPTTrunkedNetworks, Assert.Single(host.Hints));
             Assert.Equal(Resources.TheCurrentConfigurationContainsOneOrMoreUnlicensedFeatures, Assert.Single(host.Prompts));
