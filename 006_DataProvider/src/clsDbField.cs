@@ -1626,66 +1626,66 @@ public class clsDbField : IdbField
         {
             case VType.vtNone:
                 this.mvlTemp = new VLong();
-                this.mvlTemp.OptionBase = CVOptBase.svOptBase1;
+                this.mvlTemp.OptionBase = CVOptBase.optBaseOne;
                 this.mvlShadow = new VLong();
-                this.mvlShadow.OptionBase = CVOptBase.svOptBase1;
+                this.mvlShadow.OptionBase = CVOptBase.optBaseOne;
                 this.mvsTemp = new VString();
-                this.mvsTemp.OptionBase = CVOptBase.svOptBase1;
+                this.mvsTemp.OptionBase = CVOptBase.optBaseOne;
                 this.mvsShadow = new VString();
-                this.mvsShadow.OptionBase = CVOptBase.svOptBase1;
+                this.mvsShadow.OptionBase = CVOptBase.optBaseOne;
                 this.mvvlTemp = new VVLong();
-                this.mvvlTemp.OptionBase = CVOptBase.svOptBase1;
+                this.mvvlTemp.OptionBase = CVOptBase.optBaseOne;
                 this.mvvlShadow = new VVLong();
-                this.mvvlShadow.OptionBase = CVOptBase.svOptBase1;
+                this.mvvlShadow.OptionBase = CVOptBase.optBaseOne;
 
 
                 this.mvlTemp.Add(-1);
                 this.mvsTemp.Add("Undefined");
                 this.mvvlTemp.Add(new VLong());
-                this.mvvlTemp[1].OptionBase = CVOptBase.svOptBase0;
+                this.mvvlTemp[1].OptionBase = CVOptBase.optBaseZero;
 
                 this.mvdTemp = new VDouble();
-                this.mvdTemp.OptionBase = CVOptBase.svOptBase1;
+                this.mvdTemp.OptionBase = CVOptBase.optBaseOne;
                 this.mvdShadow = new VDouble();
-                this.mvdShadow.OptionBase = CVOptBase.svOptBase1;
+                this.mvdShadow.OptionBase = CVOptBase.optBaseOne;
                 this.mvvdShadow = new VVDouble();
-                this.mvvdShadow.OptionBase = CVOptBase.svOptBase1;
+                this.mvvdShadow.OptionBase = CVOptBase.optBaseOne;
 
                 this.mvvdTemp = new VVDouble();
-                this.mvvdTemp.OptionBase = CVOptBase.svOptBase1;
+                this.mvvdTemp.OptionBase = CVOptBase.optBaseOne;
                 this.mvvdTemp.Add(new VDouble());
-                this.mvvdTemp[1].OptionBase = CVOptBase.svOptBase1;
+                this.mvvdTemp[1].OptionBase = CVOptBase.optBaseOne;
 
                 break;
             case VType.vtLong:
                 this.mvlTemp = new VLong();
-                this.mvlTemp.OptionBase = CVOptBase.svOptBase1;
+                this.mvlTemp.OptionBase = CVOptBase.optBaseOne;
                 this.mvlShadow = new VLong();
-                this.mvlShadow.OptionBase = CVOptBase.svOptBase1;
+                this.mvlShadow.OptionBase = CVOptBase.optBaseOne;
                 break;
             case VType.vtStr:
                 this.mvsTemp = new VString();
-                this.mvsTemp.OptionBase = CVOptBase.svOptBase1;
+                this.mvsTemp.OptionBase = CVOptBase.optBaseOne;
                 this.mvsShadow = new VString();
-                this.mvsShadow.OptionBase = CVOptBase.svOptBase1;
+                this.mvsShadow.OptionBase = CVOptBase.optBaseOne;
                 break;
             case VType.vtDouble:
                 this.mvdTemp = new VDouble();
-                this.mvdTemp.OptionBase = CVOptBase.svOptBase1;
+                this.mvdTemp.OptionBase = CVOptBase.optBaseOne;
                 this.mvdShadow = new VDouble();
-                this.mvdShadow.OptionBase = CVOptBase.svOptBase1;
+                this.mvdShadow.OptionBase = CVOptBase.optBaseOne;
                 break;
             case VType.vtLongList:
                 this.mvvlTemp = new VVLong();
-                this.mvvlTemp.OptionBase = CVOptBase.svOptBase1;
+                this.mvvlTemp.OptionBase = CVOptBase.optBaseOne;
                 this.mvvlShadow = new VVLong();
-                this.mvvlShadow.OptionBase = CVOptBase.svOptBase1;
+                this.mvvlShadow.OptionBase = CVOptBase.optBaseOne;
                 break;
             case VType.vtDoubleList:
                 this.mvvdTemp = new VVDouble();
-                this.mvvdTemp.OptionBase = CVOptBase.svOptBase1;
+                this.mvvdTemp.OptionBase = CVOptBase.optBaseOne;
                 this.mvvdShadow = new VVDouble();
-                this.mvvdShadow.OptionBase = CVOptBase.svOptBase1;
+                this.mvvdShadow.OptionBase = CVOptBase.optBaseOne;
                 break;
         }
     }
@@ -1830,7 +1830,7 @@ public class clsDbField : IdbField
         IConvertible
 
     {
-        arrNumericArray.OptionBase = CVOptBase.svOptBase0;
+        arrNumericArray.OptionBase = CVOptBase.optBaseZero;
 
         if (!XpaCore.CommonGlobals.EqualsIgnoreCaseInvariant(strValues, CommonConstants.None))
         {

@@ -1124,12 +1124,12 @@ namespace DataProvider
 					field.mvsTemp.Add(field.DataType == eDataType.Label ? text.TrimEnd('\0') : text);
 					break;
 				case VType.vtLongList:
-					var numbers = new VLong { OptionBase = CVOptBase.svOptBase0 };
+					var numbers = new VLong { OptionBase = CVOptBase.optBaseZero };
 					numbers.AddRange(elements.Select(e => (int)e));
 					field.mvvlTemp.Add(numbers);
 					break;
 				case VType.vtDoubleList:
-					var doubles = new VDouble { OptionBase = CVOptBase.svOptBase0 };
+					var doubles = new VDouble { OptionBase = CVOptBase.optBaseZero };
 					doubles.AddRange(elements.Select(e => (double)e));
 					field.mvvdTemp.Add(doubles);
 					break;

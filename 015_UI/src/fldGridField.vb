@@ -1847,7 +1847,7 @@ Namespace UI
             ' create as many rows as needed
             For iCol = 0 To 5
                 vntVal = New VString
-                vntVal.OptionBase = CVOptBase.cvOptOneBased
+                vntVal.OptionBase = CVOptBase.optBaseOne
 
                 m_GridDetails.Add(vntVal, CStr(iCol))
             Next iCol

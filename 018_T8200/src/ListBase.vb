@@ -70,7 +70,7 @@ Public MustInherit Class ListBase
         listItems = tier.CurrentProvider.Items(ListItem)
         memberItems = tier.CurrentProvider.Items(MembersItem)
         labels.Sorted = True
-        labels.OptionBase = CVOptBase.One
+        labels.OptionBase = CVOptBase.optBaseOne
 
         With listItems
             For Index = 1 To .RecordCount
@@ -219,7 +219,7 @@ Public MustInherit Class ListBase
         members = provider.Items(MembersItem)
 
         labels.Sorted = True
-        labels.OptionBase = CVOptBase.One
+        labels.OptionBase = CVOptBase.optBaseOne
 
         For Index = 1 To members.RecordCount
 

@@ -270,7 +270,7 @@ Public Class Startup
                 ' FindCibRec searches 1-based and returns -1 on no match, which leaves the stored
                 ' channel unchanged. CInt needs the group UI text to be numeric for channel
                 ' start-up.
-                value = gobjLocalTier.CibTable.FindCibRec(tier, UIValue, CInt(group), CVOptBase.eCVOB1)
+                value = gobjLocalTier.CibTable.FindCibRec(tier, UIValue, CInt(group), CVOptBase.optBaseOne)
                 If value <> -1 Then
                     ' Back to 0-based before storing: record 5 is stored as 4.
                     startupRec.Fields("DSDBM_STARTUP_CHANNEL").ValueLong(1) = CType(value - 1, Integer)

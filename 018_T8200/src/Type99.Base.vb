@@ -78,7 +78,7 @@ Public MustInherit Class Type99Base
 		sortedTones.Sorted = True
 		' Sorting keeps the tones ascending so that neighbours can be compared, and one-based
 		' indexing means the entries run from 1 to 16.
-		sortedTones.OptionBase = ComVectorLib1.CVOptBase.CVOneBased
+		sortedTones.OptionBase = ComVectorLib1.CVOptBase.optBaseOne
 
 		With tier.CurrentProvider
 			type99Nr = .Field("CurrentType99Nr").ValueLong(1)

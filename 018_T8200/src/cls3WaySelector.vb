@@ -476,7 +476,7 @@ Public Class cls3WaySelector
         ' Sorted and 1-based, so (1) is the smallest zone id and (Count) is the largest, whatever
         ' order the zone records are stored in.
         configuredZoneIdList.Sorted = True
-        configuredZoneIdList.OptionBase = CVOptBase.cv1_Base
+        configuredZoneIdList.OptionBase = CVOptBase.optBaseOne
 
         Dim index As Integer
         For index = 1 To zoneInfoItem.RecordCount

@@ -11,7 +11,7 @@ Public Class clsCIB
     Public Function FindCibRec(objTier As Itier,
                                lngZoneId As Integer,
                                lngChannelNumber As Integer,
-                               Optional ByVal eBase As CVOptBase = CVOptBase.cvBase1) As Integer
+                               Optional ByVal eBase As CVOptBase = CVOptBase.optBaseOne) As Integer
 
         Return FindCibRecord(objTier.CurrentProvider, lngZoneId, lngChannelNumber, eBase)
     End Function
@@ -24,12 +24,12 @@ Public Class clsCIB
     Public Function FindCibRecord(provider As Iprovider,
                                   lngZoneId As Integer,
                                   lngChannelNumber As Integer,
-                                  Optional ByVal eBase As CVOptBase = CVOptBase.cvBase1) As Integer
+                                  Optional ByVal eBase As CVOptBase = CVOptBase.optBaseOne) As Integer
 
         Dim lngPos As Integer
         FindCibRecord = -1
         If FindRecord(provider.Items(7), lngZoneId, lngChannelNumber, lngPos) Then
-            If eBase = CVOptBase.cvBase0 Then
+            If eBase = CVOptBase.optBaseZero Then
                 lngPos -= 1
             End If
             FindCibRecord = lngPos

@@ -460,7 +460,7 @@ Public Class clsGlobalPresets
 
         Dim lngSigSys As Integer = SigSysOfRecord(objItemGlobalPresets, lngGPRecordNr, objTier)
 
-        Dim lngRec As Integer = objTier.CurrentProvider.Items(dsdbm_items_main.ditm_network_signalling_formats).FindRecNumOfId("SignalSystemId", lngSigSys, ComVectorLib1.CVOptBase.eCVOOneBased)
+        Dim lngRec As Integer = objTier.CurrentProvider.Items(dsdbm_items_main.ditm_network_signalling_formats).FindRecNumOfId("SignalSystemId", lngSigSys, ComVectorLib1.CVOptBase.optBaseOne)
 
 
         If lngRec = -1 Then
@@ -819,7 +819,7 @@ Public Class clsGlobalPresets
                     Dim lngSigSys As Integer = SigSysOfRecord(objItemGlobalPresets, lngRecordNumber, objTier)
 
                     lngTempRec4 = Provider.Items(dsdbm_items_main.ditm_network_signalling_formats).FindRecNumOfId( _
-                    "SignalSystemId", lngSigSys, ComVectorLib1.CVOptBase.eCVOOneBased)
+                    "SignalSystemId", lngSigSys, ComVectorLib1.CVOptBase.optBaseOne)
 
                     If lngTempRec4 = -1 Then
                         strMsg = TssResources.SelcallRecordNumberNotSet
@@ -1226,7 +1226,7 @@ Public Class clsGlobalPresets
                 Case pscmgp_globalPresetsChannelType_t.pscm_globalpresetschan_type_channels_Current, pscmgp_globalPresetsChannelType_t.pscm_globalpresetschan_type_channels_Only
                     ' FindCibRec gives a zero-based record. It is stored as is, and read here with
                     ' +1.
-                    lngChannelO = gobjLocalTier.CibTable.FindCibRec(objTier, lngZone, lngGroupNum, ComVectorLib1.CVOptBase.eCVOZeroBased)
+                    lngChannelO = gobjLocalTier.CibTable.FindCibRec(objTier, lngZone, lngGroupNum, ComVectorLib1.CVOptBase.optBaseZero)
 
                     lngGlobalChannelID = objTier.CurrentProvider.Items(dsdbm_items_main.ditm_channel_info_blocks).Fields("CibChannelID").ValueLong(lngChannelO + 1)
                     objItemGlobalPresets.Fields(cFIELD_DEFAULT_CHANNEL).ValueLong(lngTempRec) = lngChannelO
@@ -1569,7 +1569,7 @@ Public Class clsGlobalPresets
             lngSigSys = SigSysOfRecord(globalPresets, lngGPRecNo, objTier)
 
             lngRecNo = objTier.CurrentProvider.Items(dsdbm_items_main.ditm_network_signalling_formats).FindRecNumOfId("SignalSystemId", _
-                    lngSigSys, ComVectorLib1.CVOptBase.eCVOOneBased)
+                    lngSigSys, ComVectorLib1.CVOptBase.optBaseOne)
             If lngRecNo = -1 Then
                 Return Nothing
             End If

@@ -1473,7 +1473,7 @@ Public Class clsKeySettings
             myKeyList(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_CHANNEL_PRESET_CALL
             ' Parameter 1 text such as "Preset 1" is turned back into a zero-based index. This
             ' reverses the "Preset " & (param1 + 1) written by GetTorsoFnKeyCombo.
-            myKeyList(FnKeyActions.actShort).param1 = GetParamIdFromString(strParam1, CVOptBase.cVOptBase0)
+            myKeyList(FnKeyActions.actShort).param1 = GetParamIdFromString(strParam1, CVOptBase.optBaseZero)
             myKeyList(FnKeyActions.actShort).param2 = intParam2
             myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
@@ -1486,7 +1486,7 @@ Public Class clsKeySettings
          Case 19
             ' Sequence parameter 1 is parsed with base 1, unlike the presets, because
             ' GetTorsoFnKeyCombo writes "Sequence " & param1 without adding 1.
-            intParam1 = GetParamIdFromString(strParam1, CVOptBase.cVOptBase1)
+            intParam1 = GetParamIdFromString(strParam1, CVOptBase.optBaseOne)
             myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
             myKeyList(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_INITATE_DTMF_PATCH_CALL_REQUEST
             myKeyList(FnKeyActions.actShort).param1 = intParam1
@@ -1620,13 +1620,13 @@ Public Class clsKeySettings
          Case 36
             myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
             myKeyList(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_MPT_PRESET_CALL
-            myKeyList(FnKeyActions.actShort).param1 = GetParamIdFromString(strParam1, CVOptBase.cVOptBase0)
+            myKeyList(FnKeyActions.actShort).param1 = GetParamIdFromString(strParam1, CVOptBase.optBaseZero)
             myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
          Case 17
             myKeyList(FnKeyActions.actShort).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
             myKeyList(FnKeyActions.actShort).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_NETWORK_FREE_FORM_PRESET_CALL
-            myKeyList(FnKeyActions.actShort).param1 = GetParamIdFromString(strParam1, CVOptBase.cVOptBase0)
+            myKeyList(FnKeyActions.actShort).param1 = GetParamIdFromString(strParam1, CVOptBase.optBaseZero)
             myKeyList(FnKeyActions.actShort).param2 = intParam2
             myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
 
@@ -1644,7 +1644,7 @@ Public Class clsKeySettings
             intChan = fldParam2.ValueLong(1)
             ' The channel is stored as the zero-based channel block record for the zone and
             ' channel pair.
-            myKeyList(FnKeyActions.actShort).param1 = gobjLocalTier.CibTable.FindCibRec(objTier, intZone, intChan, CVOptBase.cVOptBase0)
+            myKeyList(FnKeyActions.actShort).param1 = gobjLocalTier.CibTable.FindCibRec(objTier, intZone, intChan, CVOptBase.optBaseZero)
             myKeyList(FnKeyActions.actShort).param2 = intParam2
 
          Case 21

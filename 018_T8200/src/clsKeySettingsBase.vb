@@ -313,7 +313,7 @@ Public MustInherit Class clsKeySettingsBase
         Dim match As Match = Regex.Match(parameterValue, "^.+?(\d+)$")
         If match.Success Then
             Dim value As Integer = CInt(match.Groups(1).Captures(0).Value)
-            If base = ComVectorLib1.CVOptBase.ePtOB_N0 Then
+            If base = ComVectorLib1.CVOptBase.optBaseZero Then
                 value -= 1
             End If
 

@@ -114,7 +114,7 @@ Friend Class clsMDC1200
 
         Dim lngSigSysIDs As New VLong
         lngSigSysIDs.Sorted = True
-        lngSigSysIDs.OptionBase = CVOptBase.OptionBase1
+        lngSigSysIDs.OptionBase = CVOptBase.optBaseOne
         Dim objItemMDC As IdbItem = objTier.CurrentProvider.Items(146)
         Dim lngRec As Integer
         'Get the next first unused ID.

@@ -459,10 +459,10 @@ Friend Class clsMDCANILists
             xarSortedItems2 = New VString
 
             xarSortedItems1.Sorted = True
-            xarSortedItems1.OptionBase = CVOptBase.Base1
+            xarSortedItems1.OptionBase = CVOptBase.optBaseOne
 
             xarSortedItems2.Sorted = True
-            xarSortedItems2.OptionBase = CVOptBase.Base1
+            xarSortedItems2.OptionBase = CVOptBase.optBaseOne
 
             ' for each ANI list build a key that is the label & record number
             For lngListRecNr = 1 To objItemANIList.RecordCount

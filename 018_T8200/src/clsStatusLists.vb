@@ -705,11 +705,11 @@ Public Class clsStatusLists
         ' Get the size of the sub list for the current status id list
 
         objLists = provider.Items(XpaCore.dsdbm_items_main.DSDBM_STATUSLIST_SET)
-        lngItr = objLists.FindRecNumOfId("DSDBM_STATUSLIST_SET_ID", listId, ComVectorLib1.CVOptBase.OptionBase1)
+        lngItr = objLists.FindRecNumOfId("DSDBM_STATUSLIST_SET_ID", listId, ComVectorLib1.CVOptBase.optBaseOne)
         lngStatusListSubListSize = objLists.Fields("DSDBM_STATUSLIST_SET_SUBLIST_SIZE").ValueLong(lngItr)
 
         larMemberLabels = New ComVectorLib1.VString
-        larMemberLabels.OptionBase = ComVectorLib1.CVOptBase.OptionBase1
+        larMemberLabels.OptionBase = ComVectorLib1.CVOptBase.optBaseOne
 
         ' Add the sub list members
 

@@ -673,7 +673,7 @@ Public Class clsZoneChannels
 
     ' The label's 0-based id is searched against the zones' first-label ids. Example: ids {5, 12,
     ' 20} and a group label at record 15 search with 14 and give zone 2.
-    lngZoneId = FindZoneId(vlSort, lngSourceRecordNr - 1, CVOptBase.cvBase1)
+    lngZoneId = FindZoneId(vlSort, lngSourceRecordNr - 1, CVOptBase.optBaseOne)
 
     'Assign the zone ID
     objGroup.Fields("ZoneID").ValueLong(lngGroupAliasRec) = lngZoneId
@@ -1717,7 +1717,7 @@ Public Class clsZoneChannels
     Dim lngLoop As Integer
 
     For lngLoop = 1 To fldZoneId.RecordCount
-      lngCibRec = gobjLocalTier.CibTable.FindCibRec(objTier, fldZoneId.ValueLong(lngLoop), fldChanNum.ValueLong(lngLoop), CVOptBase.cvBase1)
+      lngCibRec = gobjLocalTier.CibTable.FindCibRec(objTier, fldZoneId.ValueLong(lngLoop), fldChanNum.ValueLong(lngLoop), CVOptBase.optBaseOne)
       If lngCibRec <> -1 Then
         ' Stores in each cib record the 0-based record in item 5 of its zone and channel. Channels
         ' without a cib record are skipped.
@@ -1854,7 +1854,7 @@ Public Class clsZoneChannels
   Private Function FindZoneId( _
       ByRef vlSort As VLong, _
       ByVal lngSrcRec As Int32, _
-      Optional ByVal eBase As CVOptBase = CVOptBase.cvBase1) As Int32
+      Optional ByVal eBase As CVOptBase = CVOptBase.optBaseOne) As Int32
 
     ' Returns how many sorted entries are not greater than lngSrcRec, which is a 1-based position;
     ' cvBase0 subtracts one. Example: entries {5, 12, 20} and 14 give 2 (1 in base 0). A value
@@ -1868,7 +1868,7 @@ Public Class clsZoneChannels
       If lngResult > lngSrcRec Then Exit For
     Next
 
-    If eBase = CVOptBase.cvBase0 Then
+    If eBase = CVOptBase.optBaseZero Then
       lngLoop -= 1
     End If
 

@@ -843,7 +843,7 @@ Module modBackwardsCompatibility
         For DTMFPresetRecIndex = 0 To DTMFChannelPresetCount - 1
             channelPresetCallPointers(DTMFPresetRecIndex) = New VLong
             With channelPresetCallPointers(DTMFPresetRecIndex)
-                .Sorted = False : .Unique = False : .OptionBase = CVOptBase.CVOptBase_Zero : .Capacity = 200
+                .Sorted = False : .Unique = False : .OptionBase = CVOptBase.optBaseZero : .Capacity = 200
             End With
         Next DTMFPresetRecIndex
         ' For each preset system, lists the zero-based positions of its sequence records in item
@@ -984,7 +984,7 @@ Module modBackwardsCompatibility
             For lngBurstCountIndex = 0 To 5
                 arrBurstInd(selcSigRec, lngBurstCountIndex) = New VLong
                 With arrBurstInd(selcSigRec, lngBurstCountIndex)
-                    .Sorted = False : .Unique = False : .OptionBase = CVOptBase.CVOptBase_Zero
+                    .Sorted = False : .Unique = False : .OptionBase = CVOptBase.optBaseZero
                     Select Case lngBurstCountIndex
                         Case 0 : .Capacity = 5
                         Case 1 : .Capacity = 2
@@ -1068,7 +1068,7 @@ Module modBackwardsCompatibility
 
         GetSelcallPresetsForDeletion = New VLong
         With GetSelcallPresetsForDeletion
-            .Capacity = 100 : .Sorted = False : .Unique = False : .OptionBase = CVOptBase.CVOptBase_Zero
+            .Capacity = 100 : .Sorted = False : .Unique = False : .OptionBase = CVOptBase.optBaseZero
         End With
 
         'Test for TX and Status calls in selcall and set flag if found
@@ -1146,7 +1146,7 @@ Module modBackwardsCompatibility
         'Building presetChanToAddrbook fast look-up table and initialize values to 0 for entry
         vlRecordForPreset = New VLong
         With vlRecordForPreset
-            .Capacity = 100 : .Sorted = False : .Unique = False : .OptionBase = CVOptBase.CVOptBase_Zero
+            .Capacity = 100 : .Sorted = False : .Unique = False : .OptionBase = CVOptBase.optBaseZero
         End With
 
         ' One entry per item 76 record, indexed by zero-based position. 0 means no owner was
@@ -1253,7 +1253,7 @@ Module modBackwardsCompatibility
 
         selcallAddressList = New VLong
         With selcallAddressList
-            .Capacity = 100 : .Sorted = True : .Unique = False : .OptionBase = CVOptBase.CVOptBase_Zero
+            .Capacity = 100 : .Sorted = True : .Unique = False : .OptionBase = CVOptBase.optBaseZero
         End With
 
         Dim varAddressEntry As Types.IdbItem
@@ -1295,7 +1295,7 @@ Module modBackwardsCompatibility
 
         lookupSelcallId = New VLong
         With lookupSelcallId
-            .Sorted = False : .Unique = False : .Capacity = 26 : .OptionBase = CVOptBase.CVOptBase_Zero
+            .Sorted = False : .Unique = False : .Capacity = 26 : .OptionBase = CVOptBase.optBaseZero
         End With
         With dbField
             For rowIndex = 1 To .RecordCount
@@ -1438,7 +1438,7 @@ Module modBackwardsCompatibility
         ' Store Enabled Indicators, to write later
         enabledInd = New VLong
         With enabledInd
-            .Capacity = 100 : .Sorted = False : .OptionBase = CVOptBase.CVOptBase_Zero
+            .Capacity = 100 : .Sorted = False : .OptionBase = CVOptBase.optBaseZero
         End With
         enabIndSource = src.Items(4).Fields("EnabledFlag")
         For initRecLoop = 1 To enabIndSource.RecordCount

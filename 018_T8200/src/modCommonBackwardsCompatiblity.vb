@@ -154,7 +154,7 @@ Public Module modCommonBackwardsCompatiblity
                                                            "DSDBM_MPT_GPIO_OP_MODE"}
 
                 ' The returned record number is 1-based, the same as ValueLong indexing.
-                gIOLocation = itmGpio.FindRecNumOfId("DigitalIOInputPinID", ioPin, CVOptBase.cvOptBase1)
+                gIOLocation = itmGpio.FindRecNumOfId("DigitalIOInputPinID", ioPin, CVOptBase.optBaseOne)
                 For inputItrLoopControlVariableObsoleteFollowing2StatementsForCodeCoverage = 0 To gFieldsToSetGlobalDefaults.Length - 1
                     With itmGpio.Fields(gFieldsToSetGlobalDefaults(inputItrLoopControlVariableObsoleteFollowing2StatementsForCodeCoverage))
                         .ValueLong(gIOLocation) = CInt(.DefaultRecordValue(gIOLocation))

@@ -357,7 +357,7 @@ Friend Module modvalType99
         With vTh
             ' vTh is sorted, and the loop below compares each entry only with the one before it.
             .Sorted = True
-            .OptionBase = CVOptBase.compatibleWithVB6
+            .OptionBase = CVOptBase.optBaseZero
         End With
         record = provider.Field("CurrentType99Nr").ValueLong(1)
         type99 = provider.Items(37)

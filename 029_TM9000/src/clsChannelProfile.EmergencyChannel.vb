@@ -321,7 +321,7 @@ Partial Public Class clsChannelProfile
             Dim itmChannelProfile As IdbItem
 
             'Get the cib record number for the IDs: to fetch the channel's network id
-            lngCibRecId = gobjLocalTier.CibTable.FindCibRec(objTier, lngZoneId, lngChanNr, CVOptBase.CVOptBase0)
+            lngCibRecId = gobjLocalTier.CibTable.FindCibRec(objTier, lngZoneId, lngChanNr, CVOptBase.optBaseZero)
 
             ' FindCibRec is asked for a zero-based index (CVOptBase0), and adding 1 turns it into
             ' the record number used here, so index 4 reads record 5. The value read is a network
@@ -339,7 +339,7 @@ Partial Public Class clsChannelProfile
 
             '==========component========
             'step1 : get the signalling type from the channel's network
-            lngRecNr = itmCibTable.FindRecNumOfId("NetworkId", lngNetworkRec, CVOptBase.CVOptBase1)
+            lngRecNr = itmCibTable.FindRecNumOfId("NetworkId", lngNetworkRec, CVOptBase.optBaseOne)
             'find the network details for that channel
             strSignallingType = .Field("SignallingType").ValueLong(lngNetworkRec)
 

@@ -353,7 +353,7 @@ Partial Public Class clsChannelProfile
             If (IsValueAllowedByTrunkingRestrictions(tier, "DSDBM_TALKGROUP_ID", talkGroupId, recordNumber) = False) Then
                 ' The set name is only looked up to build the message. This lookup uses option
                 ' base 1, so the index it returns is a 1-based record number.
-                Dim talkGroupSetIdIndex As Integer = dsdbm_items_main_Table.Items(dsdbm_items_main.Talkgroup_Setup_List).FindRecNumOfId("DSDBM_TALKGROUP_SET_ID", talkGroupSetId, ComVectorLib1.CVOptBase.CVbOPTION_BASE1)
+                Dim talkGroupSetIdIndex As Integer = dsdbm_items_main_Table.Items(dsdbm_items_main.Talkgroup_Setup_List).FindRecNumOfId("DSDBM_TALKGROUP_SET_ID", talkGroupSetId, ComVectorLib1.CVOptBase.optBaseOne)
                 Dim talkGroupSetName As String = dsdbm_items_main_Table.Items(dsdbm_items_main.Talkgroup_Setup_List).Fields("DSDBM_TALKGROUP_SET_VFIELD_LABEL").ValueString(talkGroupSetIdIndex)
                 Return ValidationResult.Failure(String.Format(TerminalSupportSoftwareResources.Properties.Resources.TalkgroupIdNotInRange, talkGroupId, talkGroupSetName))
             End If

@@ -532,7 +532,7 @@ Partial Public Class clsChannelProfile
                         intNetworkID = .Items(ItemNumbers.CHANNELPROFILES).Fields(DSDBM_GROUP_MEMBERS_FieldNames.NetworkIdTracker).ValueLong(channelsArray(i))
                         'Look for the shared channel first
                         channelItemNum = ItemNumbers.DSDBM_NETWORKS_CHANNEL
-                        intChannelRecord = .Items(channelItemNum).FindRecNumOfId(DSDBM_NETWORKS_CHANNEL_FieldNames.ChannelIDTracker, CInt(sigType(i)), ComVectorLib1.CVOptBase.cvOptBase1)
+                        intChannelRecord = .Items(channelItemNum).FindRecNumOfId(DSDBM_NETWORKS_CHANNEL_FieldNames.ChannelIDTracker, CInt(sigType(i)), ComVectorLib1.CVOptBase.optBaseOne)
                         'If it's not shared then it's an in-zone channel
                         If intChannelRecord = -1 Then
                             channelItemNum = ItemNumbers.DSDBM_SCAN_CHANNEL_LIST

@@ -2054,13 +2054,13 @@ Public Class clsProgIO
                 lngZone = Provider.Field("DSDBM_PRESET_ZONE_ID").ValueLong(1)
                 lngValue = Provider.Field(DerivedFieldID).ValueLong(1)
                 ' Base 0.
-                lngValue = modTierSupport.gobjLocalTier.CibTable.FindCibRec(objTier, lngZone, lngValue, ComVectorLib1.CVOptBase.BASE_0)
+                lngValue = modTierSupport.gobjLocalTier.CibTable.FindCibRec(objTier, lngZone, lngValue, ComVectorLib1.CVOptBase.optBaseZero)
             Case "0.DSDBM_HOME_CHANNEL_NR"
                 strAction = XpaResource.HomeChannel
                 lngZone = Provider.Field("DSDBM_HOME_ZONE_ID").ValueLong(1)
                 lngValue = Provider.Field(DerivedFieldID).ValueLong(1)
                 ' Base 0.
-                lngValue = modTierSupport.gobjLocalTier.CibTable.FindCibRec(objTier, lngZone, lngValue, ComVectorLib1.CVOptBase.BASE_0)
+                lngValue = modTierSupport.gobjLocalTier.CibTable.FindCibRec(objTier, lngZone, lngValue, ComVectorLib1.CVOptBase.optBaseZero)
             Case Else
                 strAction = String.Empty
         End Select

@@ -188,7 +188,7 @@ Module modCommonBackwardsCompatiblity
                     strFields = New String() {"DigitalIOInputDirection", "DigitalIOInputActiveState", "DigitalIOInputDebounceTime", "DSDBM_MPT_GPIO_OP_MODE"}
                     ' The input is found by pin ID rather than by record number, because record
                     ' numbers and IDs can differ.
-                    lDeadRecordIndex = .FindRecNumOfId("DigitalIOInputPinID", lPinId, ComVectorLib1.CVOptBase.cvOptBase1)
+                    lDeadRecordIndex = .FindRecNumOfId("DigitalIOInputPinID", lPinId, ComVectorLib1.CVOptBase.optBaseOne)
                     For lPinIndex = 0 To strFields.Length - 1
                         With .Fields(strFields(lPinIndex))
                             .ValueLong(lDeadRecordIndex) = CInt(.DefaultRecordValue(lDeadRecordIndex))

@@ -214,7 +214,7 @@ namespace TxTriMode
 
             // The lambda lets the address book look up CIB records through the local tier with the
             // EasyAccess option.
-            gobjLocalTier.AddressBookEntry.OnPreWriteProcessing(provider, (LabelUtil)gobjLocalTier.AlphaLabelUtil, (zProviderIndex, zFieldIndex, RecordCount) => gobjLocalTier.Cib.FindCibRecord(zProviderIndex, zFieldIndex, RecordCount, CVOptBase.CVOptEasyAccess));
+            gobjLocalTier.AddressBookEntry.OnPreWriteProcessing(provider, (LabelUtil)gobjLocalTier.AlphaLabelUtil, (zProviderIndex, zFieldIndex, RecordCount) => gobjLocalTier.Cib.FindCibRecord(zProviderIndex, zFieldIndex, RecordCount, CVOptBase.optBaseOne));
 
             gobjLocalTier.CustomerData.OnPreWriteProcessing(provider);
 

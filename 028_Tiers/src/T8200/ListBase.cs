@@ -79,7 +79,7 @@ namespace Tiers.T8200
             IdbItem membersItem = tier.CurrentProvider.Items[(int)MembersItem];
 
             vCV.Sorted = true;
-            vCV.OptionBase = CVOptBase.cvObase1;
+            vCV.OptionBase = CVOptBase.optBaseOne;
 
             // Build a sorted key per list record: upper-cased label followed by the record number
             // padded to 10 characters, so sorting is case-insensitive and the record can be
@@ -200,7 +200,7 @@ namespace Tiers.T8200
             var vCV = new VString();
 
             vCV.Sorted = ShouldSortMembersByLabel(provider);
-            vCV.OptionBase = CVOptBase.cvObase1;
+            vCV.OptionBase = CVOptBase.optBaseOne;
 
             // Record numbers are one-based, so the loop runs from 1 to RecordCount inclusive.
             for (int member = 1; member <= memberItem.RecordCount; member++)

@@ -543,7 +543,7 @@ namespace Tiers.T8200
                             case (int)CommonGlobals.channelType_t.Conventional:
                                 // Conventional channels are found through the CIB table by zone
                                 // and first pointer.
-                                recordNum = TierSupport.gobjLocalTier.CibTable.FindCibRec(tier, zoneId, pointer1, CVOptBase.CV_SORTOPT_REC_NUMBER);
+                                recordNum = TierSupport.gobjLocalTier.CibTable.FindCibRec(tier, zoneId, pointer1, CVOptBase.optBaseOne);
                                 name = tier.CurrentProvider.Items[dsdbmItem_t.DSDBM_CHANNEL_LABELS].Fields[dsdbmField_t.DSDBM_CIB_CHAN_LABEL].get_ValueString(recordNum);
                                 break;
                             case (int)CommonGlobals.channelType_t.Group:

@@ -226,7 +226,7 @@ namespace Tiers.T8200
                     {
                         // Throws if the shown group text is not numeric. A result of -1 means no
                         // channel record matched.
-                        recordNumber = TierSupport.gobjLocalTier.CibTable.FindCibRec(tier, zoneId, Convert.ToInt32(groupNumberUi), CVOptBase.CVRecsSingle);
+                        recordNumber = TierSupport.gobjLocalTier.CibTable.FindCibRec(tier, zoneId, Convert.ToInt32(groupNumberUi), CVOptBase.optBaseOne);
                         if (recordNumber != -1)
                         {
                             startupValues.Fields["DSDBM_STARTUP_CHANNEL"].ValueLong(1, (recordNumber - 1));

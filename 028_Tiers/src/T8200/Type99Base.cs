@@ -142,7 +142,7 @@ namespace Tiers.T8200
             toneFreq.Sorted = true;
             // Base one: the first tone is at index 1, so the check loop starts at 2 and compares
             // with index 1.
-            toneFreq.OptionBase = CVOptBase.CV_OP_BASE_ONE;
+            toneFreq.OptionBase = CVOptBase.optBaseOne;
 
             // Get the current provider
             Iprovider objCurrentProvider = tier.CurrentProvider;

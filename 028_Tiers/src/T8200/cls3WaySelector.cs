@@ -461,7 +461,7 @@ namespace Tiers.T8200
             // Sorted with option base one, so index 1 is the lowest zone ID and Count is the
             // highest valid index. Both switch branches below depend on this.
             foundZoneIds.Sorted = true;
-            foundZoneIds.OptionBase = CVOptBase.ebase_One;
+            foundZoneIds.OptionBase = CVOptBase.optBaseOne;
 
             for (i = 1; i <= zonesItem.RecordCount; i++)
             {

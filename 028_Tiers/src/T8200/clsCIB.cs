@@ -24,7 +24,7 @@ namespace Tiers.T8200
         /// <param name="lngChannelNumber">Channel number to locate.</param>
         /// <param name="eBase">Whether to return 0 based record number (ie, the record id) or not (the actual record number).</param>
         /// <returns>Channel record number</returns>
-        public int FindCibRec(Itier objTier, int lngZoneId, int lngChannelNumber, CVOptBase eBase = CVOptBase.CVOptValue1)
+        public int FindCibRec(Itier objTier, int lngZoneId, int lngChannelNumber, CVOptBase eBase = CVOptBase.optBaseOne)
         {
             // Thin wrapper that resolves the provider from the tier.
             return this.FindCibRecord(objTier.CurrentProvider, lngZoneId, lngChannelNumber, eBase);
@@ -38,12 +38,12 @@ namespace Tiers.T8200
         /// <param name="lngChannelNumber">Channel number to locate.</param>
         /// <param name="eBase">Whether to return 0 based record number (ie, the record id) or not (the actual record number).</param>
         /// <returns>Channel record number</returns>
-        public int FindCibRecord(Iprovider provider, int lngZoneId, int lngChannelNumber, CVOptBase eBase = CVOptBase.CVOptValue1)
+        public int FindCibRecord(Iprovider provider, int lngZoneId, int lngChannelNumber, CVOptBase eBase = CVOptBase.optBaseOne)
         {
             int recNumb = 0;
             if (FindRecord(provider.Items[(int)dsdbm_items_main.DSDBM_ITEM_CONVENTIONAL_INFO_BANK], lngZoneId, lngChannelNumber, ref recNumb))
             {
-                if (eBase == CVOptBase.CVOptValue0)
+                if (eBase == CVOptBase.optBaseZero)
                 {
                     // CVOptValue0 turns the 1-based record number into a 0-based id; the -1 "not
                     // found" value is returned unchanged for both bases.

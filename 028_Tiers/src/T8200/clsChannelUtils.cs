@@ -296,7 +296,7 @@ namespace Tiers.T8200
                         // The CIB record number is looked up again from the zone and channel
                         // number; with CVOptValue1 the result is 1-based, matching the field
                         // accessors.
-                        lngCibRecord = TierSupport.gobjLocalTier.CibTable.FindCibRecord(Provider, lngZoneId, lngChannelNumber, CVOptBase.CVOptValue1);
+                        lngCibRecord = TierSupport.gobjLocalTier.CibTable.FindCibRecord(Provider, lngZoneId, lngChannelNumber, CVOptBase.optBaseOne);
                         // A CIB channel record counts as hidden only when HiddenChannel equals
                         // exactly 1.
                         blnHiddenChannel = Provider.Items[(int)dsdbm_items_main.DSDBM_ITEM_CIB_CHANNEL].Fields["HiddenChannel"].get_ValueLong(lngCibRecord) == 1;

@@ -317,7 +317,7 @@ namespace Tiers.T8200
 
 			//Get the Txformat of the Signal System
 			int signalSystemID = SigSysOfRecord(objItemGlobalPresets, lngGPRecordNr, objTier);
-			int sigSysRec = objTier.CurrentProvider.Items[(int)dsdbm_items_main.D3_0_DSDBM_SIGNAL_SYSTEMS_TM].FindRecNumOfId("SignalSystemId", signalSystemID, CVOptBase.OptBase1);
+			int sigSysRec = objTier.CurrentProvider.Items[(int)dsdbm_items_main.D3_0_DSDBM_SIGNAL_SYSTEMS_TM].FindRecNumOfId("SignalSystemId", signalSystemID, CVOptBase.optBaseOne);
 			if (sigSysRec == -1) {
 				return false;
 			}
@@ -580,7 +580,7 @@ namespace Tiers.T8200
 						return;
 					channelSigSys = SigSysOfRecord(globalPresets, lngRecordNumber, objTier);
 
-					signalSystemRecordNumber = Provider.Items[(int)dsdbm_items_main.D3_0_DSDBM_SIGNAL_SYSTEMS_TM].FindRecNumOfId("SignalSystemId", channelSigSys, CVOptBase.OptBase1);
+					signalSystemRecordNumber = Provider.Items[(int)dsdbm_items_main.D3_0_DSDBM_SIGNAL_SYSTEMS_TM].FindRecNumOfId("SignalSystemId", channelSigSys, CVOptBase.optBaseOne);
 					if (signalSystemRecordNumber == -1) {
 						string message = TerminalSupportSoftwareResources.Properties.Resources.SelcallRecordNumberNotSet;
 						objTier.Messenger.MsgBox(message, MsgBoxStyle.Exclamation);
@@ -1163,7 +1163,7 @@ namespace Tiers.T8200
 
 			if (string.IsNullOrEmpty(strTxFormat)) {
 				sigSys = SigSysOfRecord(globalPresets, lngGPRecNo, objTier);
-				sigSysRec = objTier.CurrentProvider.Items[(int)dsdbm_items_main.D3_0_DSDBM_SIGNAL_SYSTEMS_TM].FindRecNumOfId("SignalSystemId", sigSys, CVOptBase.OptBase1);
+				sigSysRec = objTier.CurrentProvider.Items[(int)dsdbm_items_main.D3_0_DSDBM_SIGNAL_SYSTEMS_TM].FindRecNumOfId("SignalSystemId", sigSys, CVOptBase.optBaseOne);
 				if (sigSysRec == -1) {
 					// failed to find the selcall in the table, if they have chosen Selcall, then 
 					// script needs to be changed.

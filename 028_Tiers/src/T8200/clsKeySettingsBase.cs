@@ -360,14 +360,14 @@ namespace Tiers.T8200
 				{
 					// The display string is parsed back into an index. "Preset 3" with cvBase0
 					// gives 2, which matches the +1 applied when the value was displayed.
-					data[(int) actionType].param1 = GetParamIdFromString(param1, CVOptBase.cvBase0);
+					data[(int) actionType].param1 = GetParamIdFromString(param1, CVOptBase.optBaseZero);
 					data[(int) actionType].param2 = paramToSet;
 					break;
 				}
 
 				case pcapps_functionKey_t.ConventionalSecureOrClear:
 				{
-					param1ToSet = GetParamIdFromString(param1, CVOptBase.cvBase1);
+					param1ToSet = GetParamIdFromString(param1, CVOptBase.optBaseOne);
 					data[(int) actionType].param1 = param1ToSet;
 					data[(int) actionType].param2 = paramToSet;
 					break;
@@ -375,7 +375,7 @@ namespace Tiers.T8200
 
 				case pcapps_functionKey_t.GroupSelect:
 				{
-					param1ToSet = GetParamIdFromString(param1, CVOptBase.cvBase1);
+					param1ToSet = GetParamIdFromString(param1, CVOptBase.optBaseOne);
 					data[(int) actionType].param1 = param1ToSet;
 					data[(int) actionType].param2 = paramToSet;
 					break;
@@ -450,13 +450,13 @@ namespace Tiers.T8200
 				}
 				case pcapps_functionKey_t.NoneStealthGroup:
 				{
-					data[(int) actionType].param1 = GetParamIdFromString(param1, CVOptBase.cvBase0);
+					data[(int) actionType].param1 = GetParamIdFromString(param1, CVOptBase.optBaseZero);
 					break;
 				}
 
 				case pcapps_functionKey_t.NoneStealthChannelOrZoneChannel:
 				{
-					data[(int) actionType].param1 = GetParamIdFromString(param1, CVOptBase.cvBase0);
+					data[(int) actionType].param1 = GetParamIdFromString(param1, CVOptBase.optBaseZero);
 					data[(int) actionType].param2 = paramToSet;
 					break;
 				}
@@ -467,7 +467,7 @@ namespace Tiers.T8200
 					int cibChannel = param2;
 					// The CIB block and channel shown to the user are converted back into a
 					// zero-based channel table record.
-					data[(int) actionType].param1 = TierSupport.gobjLocalTier.CibTable.FindCibRec(tier, cibBlock, cibChannel, CVOptBase.cvBase0);
+					data[(int) actionType].param1 = TierSupport.gobjLocalTier.CibTable.FindCibRec(tier, cibBlock, cibChannel, CVOptBase.optBaseZero);
 					data[(int) actionType].param2 = paramToSet;
 					break;
 				}
@@ -828,7 +828,7 @@ namespace Tiers.T8200
 			if (matches.Success)
 			{
 				int parameter = (Convert.ToInt32(matches.Groups[1].Captures[0].Value));
-				if (@base == CVOptBase.cvBase0)
+				if (@base == CVOptBase.optBaseZero)
 				{
 					// With cvBase0 the one-based display number is made zero-based. For example,
 					// "Preset 1" gives 0.

@@ -206,7 +206,7 @@ namespace Tiers.T8200
 						// The zone and channel texts are converted with Convert.ToInt32, so an
 						// empty or non-numeric value throws here. FormValidateBcdEvents rejects
 						// empty values and should run first.
-						objBCDEvents.Fields["DSDBM_BCD_RECORD_NUMBER"].set_ValueLong(i, TierSupport.gobjLocalTier.CibTable.FindCibRec(tier, Convert.ToInt32(objBCDEvents.Fields["DSDBM_BCD_ZONE"].get_ValueString(i)), Convert.ToInt32(objBCDEvents.Fields["DSDBM_BCD_CHANNEL"].get_ValueString(i)), CVOptBase.CVOptNone));
+						objBCDEvents.Fields["DSDBM_BCD_RECORD_NUMBER"].set_ValueLong(i, TierSupport.gobjLocalTier.CibTable.FindCibRec(tier, Convert.ToInt32(objBCDEvents.Fields["DSDBM_BCD_ZONE"].get_ValueString(i)), Convert.ToInt32(objBCDEvents.Fields["DSDBM_BCD_CHANNEL"].get_ValueString(i)), CVOptBase.optBaseOne));
 						break;
 
 					case uiprio_bcdIndexType_t.UIPRIO_BCD_INDEX_TYPE_STATUS:

@@ -443,11 +443,11 @@ namespace Tiers.T8200
                 }
             }
             IdbItem items = provider.Items[(int) dsdbm_items_main.STATUS_LIST_SET];
-            int lngRecordNumberFromID = items.FindRecNumOfId("DSDBM_STATUSLIST_SET_ID", listId, CVOptBase.cvOneBase);
+            int lngRecordNumberFromID = items.FindRecNumOfId("DSDBM_STATUSLIST_SET_ID", listId, CVOptBase.optBaseOne);
             int lngSubListSize =
                 items.Fields["DSDBM_STATUSLIST_SET_SUBLIST_SIZE"].ValueLong[lngRecordNumberFromID];
 
-            VString networkList = new VString{OptionBase = CVOptBase.cvOneBase};
+            VString networkList = new VString{OptionBase = CVOptBase.optBaseOne};
             // Assumes the sublist size is no larger than the number of members in this list; other
             // handlers keep it within that bound. A sublist size of 0 skips this loop, so every
             // member goes through the optional label sort.

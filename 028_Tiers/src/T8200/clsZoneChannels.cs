@@ -914,7 +914,7 @@ namespace Tiers.T8200
         /// zone number. With CV0b the count is reduced by one to give a 0-based index. Example:
         /// references {0, 5, 9} and lngSrcRec 6 give 2.
         /// </summary>
-        private int FindZoneId(VLong vlSort, int lngSrcRec, CVOptBase eBase = CVOptBase.CV1b)
+        private int FindZoneId(VLong vlSort, int lngSrcRec, CVOptBase eBase = CVOptBase.optBaseOne)
         {
             var a = 0;
             for (a = 0; a <= vlSort.Count - 1; a++)
@@ -925,7 +925,7 @@ namespace Tiers.T8200
                     break;
                 }
             }
-            if (eBase == CVOptBase.CV0b)
+            if (eBase == CVOptBase.optBaseZero)
             {
                 a--;
             }

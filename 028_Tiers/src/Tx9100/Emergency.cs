@@ -88,20 +88,20 @@ namespace Tiers.Tx9100
                         int channelNumber = provider.Items[EmergencyItemId].Fields["DSDBM_53_CHANNEL_NUMBER"].get_ValueLong(otherRecNr);
                         // The zone and channel number of the other network's dedicated channel are
                         // turned into a channel ID, which is then looked up in both channel items.
-                        int channelId = TierSupport.gobjLocalTier.CibTable.FindCibRec(tier, zoneId, channelNumber, CVOptBase.OneBased);
+                        int channelId = TierSupport.gobjLocalTier.CibTable.FindCibRec(tier, zoneId, channelNumber, CVOptBase.optBaseOne);
                         bool channelInProfile = false;
 
                         // The T9k channel item is tried first and the general channel item only
                         // when that lookup fails or points at another network; either match means
                         // the channel belongs to this profile.
-                        int channelRecNr = provider.Items[ChannelT9kItemId].FindRecNumOfId("ChannelIDTracker", channelId, CVOptBase.OneBased);
+                        int channelRecNr = provider.Items[ChannelT9kItemId].FindRecNumOfId("ChannelIDTracker", channelId, CVOptBase.optBaseOne);
                         if (channelRecNr != -1 && provider.get_Field("ChannelNetworkID_t9k").get_ValueLong(channelRecNr) == intCurrentNetworkRecNr)
                         {
                             channelInProfile = true;
                         }
                         else
                         {
-                            channelRecNr = provider.Items[ChannelItemId].FindRecNumOfId("ChannelIDTracker", channelId, CVOptBase.OneBased);
+                            channelRecNr = provider.Items[ChannelItemId].FindRecNumOfId("ChannelIDTracker", channelId, CVOptBase.optBaseOne);
                             if (channelRecNr != -1 && provider.get_Field("1123.ChannelNetworkIdUI").get_ValueLong(channelRecNr) == intCurrentNetworkRecNr)
                             {
                                 channelInProfile = true;

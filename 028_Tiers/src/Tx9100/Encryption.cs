@@ -719,7 +719,7 @@ namespace Tiers.Tx9100
                 return;
             }
 
-            VString keyList = new VString {Sorted = true, OptionBase = CVOptBase.FirstElement};
+            VString keyList = new VString {Sorted = true, OptionBase = CVOptBase.optBaseOne};
 
             int keyNum = 1;
             // The number is right-justified in 10 characters: 1 becomes nine spaces then "1".
