@@ -510,7 +510,7 @@ public class clsDbField : IdbField
         }
     }
 
-    public int FindDouble(double dblFind, CVSearchDirection sdDirection = CVSearchDirection.svSearchForward)
+    public int FindDouble(double dblFind, CVSearchDirection sdDirection = CVSearchDirection.searchForward)
     {
         switch (this.mVType)
         {
@@ -551,7 +551,7 @@ public class clsDbField : IdbField
 
     public int FindLong(int lngFind)
     {
-        return this.FindLong(lngFind, CVSearchDirection.svSearchForward);
+        return this.FindLong(lngFind, CVSearchDirection.searchForward);
     }
 
     public bool FindMatchesDouble(double dblFind, ref int[] lngRecs)
@@ -687,7 +687,7 @@ public class clsDbField : IdbField
 
     public int FindString(string strFind)
     {
-        return this.FindString(strFind, CVSearchDirection.svSearchForward);
+        return this.FindString(strFind, CVSearchDirection.searchForward);
     }
 
     public int FindString(string strFind, CVSearchDirection sdDirection)

@@ -7,39 +7,7 @@ namespace ComVectorLib1
     public enum CVSearchDirection
     {
         searchForward,
-        searchReverse,
-
-        // The same two values under the names callers use.
-        svSearchForward = searchForward,
-        CVSearchForward = searchForward,
-        CVSEARCH_DIRECTION_FORWARDS = searchForward,
-        CVSearchDirectionForward = searchForward,
-        CVSearchDirForward = searchForward,
-        CVForward = searchForward,
-        cvForward = searchForward,
-        cvForwards = searchForward,
-        Forward = searchForward,
-        dirForward = searchForward,
-        eCVSDForward = searchForward,
-        SD_INCREASE_INDEX = searchForward,
-        CVF_DOWN = searchForward,
-        cVSrchBelow = searchForward,
-        cvSearchDirectionFromTopToBottom = searchForward,
-        CVC_All = searchForward,
-        CVSearchKey = searchForward,
-        CVFindExact = searchForward,
-        CVFindTop = searchForward,
-        CVSearchFirst = searchForward,
-        CV_SearchDirectionFirst = searchForward,
-        cvFindMatch = searchForward,
-        kBeginning = searchForward,
-
-        cvBackward = searchReverse,
-        cvBackwards = searchReverse,
-        eCVSDBackward = searchReverse,
-        CVSearchDirectionBackward = searchReverse,
-        CVSearchDirection_Backward = searchReverse,
-        VecSearchFromEnd = searchReverse
+        searchReverse
     }
 
     /// <summary>

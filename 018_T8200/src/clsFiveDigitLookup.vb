@@ -114,7 +114,7 @@ Friend Class clsFiveDigitLookup
                             ' Rows with no access string are skipped. The -1 turns the 1-based
                             ' NETWORK_ID back into the MPT network ID. An entry whose network is
                             ' not found stays where it is.
-                            lngBaseRecord = objMPTNetItem.Fields("DSDBM_MPT_NETWORKS_ID").FindLong((objNetworksField.ValueLong(lngRecord) - 1), CVSearchDirection.cvSearchForward)
+                            lngBaseRecord = objMPTNetItem.Fields("DSDBM_MPT_NETWORKS_ID").FindLong((objNetworksField.ValueLong(lngRecord) - 1), CVSearchDirection.searchForward)
                             If lngBaseRecord <> -1 Then
 
                                 With objMPTNetItem
@@ -688,7 +688,7 @@ Friend Class clsFiveDigitLookup
                 strDuplicate1 = strFleetDigit & Mid(strOldAccessString, 2, 1) & If(lngNewHighLimit > 99, mcstrSuffix2, mcstrSuffix1)
                 strDuplicate2 = strFleetDigit & Mid(strOldAccessString, 2, 1) & mcstrSuffix1
                 strAccessStringSingle = strFleetDigit & Mid(strOldAccessString, 2, 1) & mcstrSuffix2
-                If fld2DigitIDField.FindString(strDuplicate2, CVSearchDirection.cvSearchForward) = -1 And fld2DigitIDField.FindString(strAccessStringSingle, CVSearchDirection.cvSearchForward) = -1 Then
+                If fld2DigitIDField.FindString(strDuplicate2, CVSearchDirection.searchForward) = -1 And fld2DigitIDField.FindString(strAccessStringSingle, CVSearchDirection.searchForward) = -1 Then
                     fld2DigitIDField.ValueString(lngRec) = strDuplicate1
                 Else
                     fld2DigitIDField.ValueString(lngRec) = GetDefaultAccessString(objTier, lngRec, lngValue, lngNewHighLimit, strDuplicate1)
@@ -797,7 +797,7 @@ Friend Class clsFiveDigitLookup
         strComparitor2 = strFirstTwoDigitsOnly & mcstrSuffix2
         If strAccessString Like strPattern Then
             ' The search covers every row, including lngRec itself.
-            If fld2DigitAccessStringField.FindString(strComparitor1, CVSearchDirection.cvSearchForward) = -1 And fld2DigitAccessStringField.FindString(strComparitor2, CVSearchDirection.cvSearchForward) = -1 Then
+            If fld2DigitAccessStringField.FindString(strComparitor1, CVSearchDirection.searchForward) = -1 And fld2DigitAccessStringField.FindString(strComparitor2, CVSearchDirection.searchForward) = -1 Then
                 blnAccessStringIsValid = True
             Else
                 blnAccessStringIsValid = False
@@ -837,7 +837,7 @@ Friend Class clsFiveDigitLookup
             strFleetTypePrefix = Left(strSuggested, 2)
             strComparitor1 = strFleetTypePrefix & mcstrSuffix1
             strComparitor2 = strFleetTypePrefix & mcstrSuffix2
-            If objFiveDigItem.Fields("DSDBM_MPT_5_DIGIT_LOOKUP_ACCESS_STRING").FindString(strComparitor1, CVSearchDirection.cvSearchForward) = -1 And objFiveDigItem.Fields("DSDBM_MPT_5_DIGIT_LOOKUP_ACCESS_STRING").FindString(strComparitor2, CVSearchDirection.cvSearchForward) = -1 Then
+            If objFiveDigItem.Fields("DSDBM_MPT_5_DIGIT_LOOKUP_ACCESS_STRING").FindString(strComparitor1, CVSearchDirection.searchForward) = -1 And objFiveDigItem.Fields("DSDBM_MPT_5_DIGIT_LOOKUP_ACCESS_STRING").FindString(strComparitor2, CVSearchDirection.searchForward) = -1 Then
                 Return strSuggested
             End If
 
@@ -851,7 +851,7 @@ Friend Class clsFiveDigitLookup
             strComparitor1 = strFleetTypePrefix & CStr(intFleetNumber) & mcstrSuffix1
             strComparitor2 = strFleetTypePrefix & CStr(intFleetNumber) & mcstrSuffix2
             strDefaultAccessString = If(lngHighest > 99, strComparitor2, strComparitor1)
-        Loop Until objFiveDigItem.Fields("DSDBM_MPT_5_DIGIT_LOOKUP_ACCESS_STRING").FindString(strComparitor1, CVSearchDirection.cvSearchForward) = -1 And objFiveDigItem.Fields("DSDBM_MPT_5_DIGIT_LOOKUP_ACCESS_STRING").FindString(strComparitor2, CVSearchDirection.cvSearchForward) = -1
+        Loop Until objFiveDigItem.Fields("DSDBM_MPT_5_DIGIT_LOOKUP_ACCESS_STRING").FindString(strComparitor1, CVSearchDirection.searchForward) = -1 And objFiveDigItem.Fields("DSDBM_MPT_5_DIGIT_LOOKUP_ACCESS_STRING").FindString(strComparitor2, CVSearchDirection.searchForward) = -1
         Return strDefaultAccessString
 
     End Function

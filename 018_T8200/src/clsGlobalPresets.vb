@@ -2454,7 +2454,7 @@ Public Class clsGlobalPresets
         lngGroupId = objTier.CurrentProvider.Field(dsdbm_items_main.ditm_GROUP_MEMBER & ".GroupIDTracker").ValueLong(lngRecordNr)
         With objTier.CurrentProvider.Items(dsdbm_items_main.ditm_groups)
             ' The group is found by its tracked ID, not by its record number.
-            lngTempRec4 = .Fields("GroupIDTracker").FindLong(lngGroupId, ComVectorLib1.CVSearchDirection.eCVSDForward)
+            lngTempRec4 = .Fields("GroupIDTracker").FindLong(lngGroupId, ComVectorLib1.CVSearchDirection.searchForward)
             lngGroup = .Fields("DSDBM_GROUP_GROUP_NUMBER_UI").ValueLong(lngTempRec4)
             lngZone = .Fields(cFIELD_ZONE_ID).ValueLong(lngTempRec4)
         End With
@@ -3270,13 +3270,13 @@ Public Class clsGlobalPresets
 
         ' Visible channels are searched first. A result of -1 sends the search to the hidden
         ' channels item, searched backwards, and -1 is returned when neither item has the ID.
-        lngTemp = objField.FindLong(lngChannelId, ComVectorLib1.CVSearchDirection.eCVSDForward)
+        lngTemp = objField.FindLong(lngChannelId, ComVectorLib1.CVSearchDirection.searchForward)
 
         If lngTemp >= 0 Then
             lngNetworkRec = gobjLocalTier.ChannelUtils.GetChannelNetworkRec(objTier, lngTemp, dsdbm_items_main.ditm_channels)
         Else
             objItem = objTier.CurrentProvider.Items(dsdbm_items_main.ditm_hidden_channels)
-            lngTemp = objItem.Fields("ChannelIDTracker").FindLong(lngChannelId, ComVectorLib1.CVSearchDirection.eCVSDBackward)
+            lngTemp = objItem.Fields("ChannelIDTracker").FindLong(lngChannelId, ComVectorLib1.CVSearchDirection.searchReverse)
             ' once again we should never have the case where not found in hidden channels
             If lngTemp = -1 Then
                 lngNetworkRec = -1
@@ -3725,7 +3725,7 @@ Public Class clsGlobalPresets
         For i = 1 To objItemGlobalPresets.RecordCount
             If objItemGlobalPresets.Fields(cFIELD_SIGNALLING_TYPE).ValueLong(i) = pscvgp_globalPresetsSignallingType_t.pscvgp_selcall Then
                 intSigSys = SigSysOfRecord(objItemGlobalPresets, i, objTier)
-                intSigSysRec = objItemSigSysFormat.Fields("SignalSystemId").FindLong(intSigSys, ComVectorLib1.CVSearchDirection.eCVSDBackward)
+                intSigSysRec = objItemSigSysFormat.Fields("SignalSystemId").FindLong(intSigSys, ComVectorLib1.CVSearchDirection.searchReverse)
                 If Not intSigSysRec = -1 Then
                     strTxFormat = objItemSigSysFormat.Fields("DerivedTxFormat").ValueString(intSigSysRec)
                     strRxFormat = objItemSigSysFormat.Fields("DerivedRxFormat").ValueString(intSigSysRec)

@@ -1557,7 +1557,7 @@ Public Class clsKeySettings
             myKeyList(FnKeyActions.actShort).Label = FunctionKeyComboLabels(fldFk, opMode)(lngFnKeyValue)
             ' FindString gives a record number or -1. A match is made zero-based; no match leaves
             ' param1 as nullRawAction set it.
-            lngSrchrecord = objProvider.Items(80).Fields("DSDBM_GLOBAL_PRESET_NAME").FindString(strParam1, CVSearchDirection.cVSrchBelow)
+            lngSrchrecord = objProvider.Items(80).Fields("DSDBM_GLOBAL_PRESET_NAME").FindString(strParam1, CVSearchDirection.searchForward)
             If lngSrchrecord <> -1 Then
                lngSrchrecord = lngSrchrecord - 1
                myKeyList(FnKeyActions.actShort).param1 = lngSrchrecord

@@ -1181,7 +1181,7 @@ Friend Class clsMDCANILists
         For lngIDNr = lngStart To lngMax
             strHexNumber = ConvertNumericToHex(lngIDNr, True)
             strHexNumber = Right(String6(4, 48) & strHexNumber, 4)
-            If objItem.Fields(strIdField).FindString(strHexNumber, CVSearchDirection.Forward) = -1 Then
+            If objItem.Fields(strIdField).FindString(strHexNumber, CVSearchDirection.searchForward) = -1 Then
                 ' NOT FOUND USE THIS OUT SIDE OF THIS FUNCTION
                 GenerateHexANIID = lngIDNr
                 strHexValue = strHexNumber

@@ -156,7 +156,7 @@ Public Class clsMenu
 
         'it will be grouped in the net menu
         'search for array pos
-        lngI = objMenuRelations.Fields("DSDBM_MENU_WINDOW_ID").FindLong(uichwm_menuActionId_t.UICHWM_IDM_FUNC_G, ComVectorLib1.CVSearchDirection.CVSearchKey)
+        lngI = objMenuRelations.Fields("DSDBM_MENU_WINDOW_ID").FindLong(uichwm_menuActionId_t.UICHWM_IDM_FUNC_G, ComVectorLib1.CVSearchDirection.searchForward)
 
         If Not lngI = -1 Then
             lngI = FindDescendantMenuId(objMenuRelations, uichwm_menuActionId_t.UICHWM_IDM_NET_CHANNEL, lngI)
@@ -175,7 +175,7 @@ Public Class clsMenu
 
         'it will be grouped in the options menu
         'search for array pos
-        lngI = objMenuRelations.Fields("DSDBM_MENU_WINDOW_ID").FindLong(uichwm_menuActionId_t.UICHWM_IDM_FuncMisc, ComVectorLib1.CVSearchDirection.CVSearchKey)
+        lngI = objMenuRelations.Fields("DSDBM_MENU_WINDOW_ID").FindLong(uichwm_menuActionId_t.UICHWM_IDM_FuncMisc, ComVectorLib1.CVSearchDirection.searchForward)
 
         If Not lngI = -1 Then
             lngI = FindDescendantMenuId(objMenuRelations, uichwm_menuActionId_t.UICHWM_IDM_Net, lngI)
@@ -204,7 +204,7 @@ Public Class clsMenu
 
         'remove crossband repeater trunking item
 
-        lngI = objMenuRelations.Fields("DSDBM_MENU_WINDOW_ID").FindLong(uichwm_menuActionId_t.UICHWM_IDM_FUNC_G, ComVectorLib1.CVSearchDirection.CVSearchKey)
+        lngI = objMenuRelations.Fields("DSDBM_MENU_WINDOW_ID").FindLong(uichwm_menuActionId_t.UICHWM_IDM_FUNC_G, ComVectorLib1.CVSearchDirection.searchForward)
         If Not lngI = 0 Then
 
             lngMenuId = FindDescendantMenuId(objMenuRelations, uichwm_menuActionId_t.UICHWM_IDM_CROSSBAND_REPEATER, lngI)
@@ -216,7 +216,7 @@ Public Class clsMenu
 
         'remove change trunk item
 
-        lngI = objMenuRelations.Fields("DSDBM_MENU_WINDOW_ID").FindLong(uichwm_menuActionId_t.UICHWM_IDM_FuncMisc, ComVectorLib1.CVSearchDirection.CVSearchKey)
+        lngI = objMenuRelations.Fields("DSDBM_MENU_WINDOW_ID").FindLong(uichwm_menuActionId_t.UICHWM_IDM_FuncMisc, ComVectorLib1.CVSearchDirection.searchForward)
 
         If Not lngI = 0 Then
             lngMenuId = FindDescendantMenuId(objMenuRelations, uichwm_menuActionId_t.UICHWM_IDM_NET_CHANGE, lngI)
@@ -242,7 +242,7 @@ Public Class clsMenu
 
         'remove talkaround
 
-        lngI = objMenuRelations.Fields("DSDBM_MENU_WINDOW_ID").FindLong(uichwm_menuActionId_t.UICHWM_IDM_FUNC_G, ComVectorLib1.CVSearchDirection.CVSearchKey)
+        lngI = objMenuRelations.Fields("DSDBM_MENU_WINDOW_ID").FindLong(uichwm_menuActionId_t.UICHWM_IDM_FUNC_G, ComVectorLib1.CVSearchDirection.searchForward)
         If Not lngI = 0 Then
 
             lngMenuId = FindDescendantMenuId(objMenuRelations, uichwm_menuActionId_t.UICHWM_IDM_REPEATER_TALKAROUND, lngI)
@@ -254,7 +254,7 @@ Public Class clsMenu
 
         'remove GPS setting
 
-        lngI = objMenuRelations.Fields("DSDBM_MENU_WINDOW_ID").FindLong(uichwm_menuActionId_t.UICHWM_IDM_FuncMisc, ComVectorLib1.CVSearchDirection.CVSearchKey)
+        lngI = objMenuRelations.Fields("DSDBM_MENU_WINDOW_ID").FindLong(uichwm_menuActionId_t.UICHWM_IDM_FuncMisc, ComVectorLib1.CVSearchDirection.searchForward)
 
         If Not lngI = 0 Then
             lngMenuId = FindDescendantMenuId(objMenuRelations, uichwm_menuActionId_t.UICHWM_IDM_SETUP_GPS_SET, lngI)
@@ -295,7 +295,7 @@ Public Class clsMenu
         'if the admin combo exists is in front of the talkaround item
 
         'search for array pos
-        lngI = objMenuRelations.Fields("DSDBM_MENU_WINDOW_ID").FindLong(uichwm_menuActionId_t.UICHWM_IDM_FUNC_G, ComVectorLib1.CVSearchDirection.CVSearchKey)
+        lngI = objMenuRelations.Fields("DSDBM_MENU_WINDOW_ID").FindLong(uichwm_menuActionId_t.UICHWM_IDM_FUNC_G, ComVectorLib1.CVSearchDirection.searchForward)
 
         If Not lngI = 0 Then
             lngNew = FindDescendantMenuId(objMenuRelations, uichwm_menuActionId_t.UICHWM_IDM_NET_CHANNEL, lngI)
@@ -314,7 +314,7 @@ Public Class clsMenu
 
 
             'find where to place the gps set item (in Misc Menu)
-            lngI = objMenuRelations.Fields("DSDBM_MENU_WINDOW_ID").FindLong(uichwm_menuActionId_t.UICHWM_IDM_FuncMisc, ComVectorLib1.CVSearchDirection.CVSearchKey)
+            lngI = objMenuRelations.Fields("DSDBM_MENU_WINDOW_ID").FindLong(uichwm_menuActionId_t.UICHWM_IDM_FuncMisc, ComVectorLib1.CVSearchDirection.searchForward)
 
             lngNew = FindDescendantMenuId(objMenuRelations, uichwm_menuActionId_t.UICHWM_IDM_NET_CHANGE, lngI)
             If Not lngNew = 0 Then
@@ -358,7 +358,7 @@ Public Class clsMenu
 
         'it will be grouped in the Info menu
         'search for array pos
-        lngI = objMenuRelations.Fields("DSDBM_MENU_WINDOW_ID").FindLong(uichwm_menuActionId_t.UICHWM_IDM_FUNC_G, ComVectorLib1.CVSearchDirection.CVSearchKey)
+        lngI = objMenuRelations.Fields("DSDBM_MENU_WINDOW_ID").FindLong(uichwm_menuActionId_t.UICHWM_IDM_FUNC_G, ComVectorLib1.CVSearchDirection.searchForward)
 
         If Not lngI = 0 Then
             lngNew = FindDescendantMenuId(objMenuRelations, uichwm_menuActionId_t.UICHWM_IDM_INFO_CHANNEL, lngI)
@@ -371,7 +371,7 @@ Public Class clsMenu
 
         'it will be grouped in the options menu
         'search for array pos
-        lngI = objMenuRelations.Fields("DSDBM_MENU_WINDOW_ID").FindLong(uichwm_menuActionId_t.UICHWM_IDM_FuncMisc, ComVectorLib1.CVSearchDirection.CVSearchKey)
+        lngI = objMenuRelations.Fields("DSDBM_MENU_WINDOW_ID").FindLong(uichwm_menuActionId_t.UICHWM_IDM_FuncMisc, ComVectorLib1.CVSearchDirection.searchForward)
 
         If Not lngI = 0 Then
             lngNew = FindDescendantMenuId(objMenuRelations, uichwm_menuActionId_t.UICHWM_IDM_INFO_CHANNEL, lngI)
@@ -384,7 +384,7 @@ Public Class clsMenu
 
         'it will be grouped in the Function menu
         'search for array pos
-        lngI = objMenuRelations.Fields("DSDBM_MENU_WINDOW_ID").FindLong(uichwm_menuActionId_t.UICHWM_IDM_FUNC_G, ComVectorLib1.CVSearchDirection.CVSearchKey)
+        lngI = objMenuRelations.Fields("DSDBM_MENU_WINDOW_ID").FindLong(uichwm_menuActionId_t.UICHWM_IDM_FUNC_G, ComVectorLib1.CVSearchDirection.searchForward)
 
         If Not lngI = 0 Then
             lngNew = FindDescendantMenuId(objMenuRelations, uichwm_menuActionId_t.UICHWM_IDM_Info, lngI)
@@ -396,7 +396,7 @@ Public Class clsMenu
         End If
 
         'search for array pos
-        lngI = objMenuRelations.Fields("DSDBM_MENU_WINDOW_ID").FindLong(uichwm_menuActionId_t.UICHWM_IDM_FuncMisc, ComVectorLib1.CVSearchDirection.CVSearchKey)
+        lngI = objMenuRelations.Fields("DSDBM_MENU_WINDOW_ID").FindLong(uichwm_menuActionId_t.UICHWM_IDM_FuncMisc, ComVectorLib1.CVSearchDirection.searchForward)
 
         If Not lngI = 0 Then
             lngNew = FindDescendantMenuId(objMenuRelations, uichwm_menuActionId_t.UICHWM_IDM_INFO_EQUIPMENT, lngI)
@@ -420,7 +420,7 @@ Public Class clsMenu
         objMenuRelations = objProvider.HeadPartition.Items.Item(5) 'Menu
 
         'Function Menu
-        lngI = objMenuRelations.Fields("DSDBM_MENU_WINDOW_ID").FindLong(uichwm_menuActionId_t.UICHWM_IDM_FUNC_G, ComVectorLib1.CVSearchDirection.CVSearchKey)
+        lngI = objMenuRelations.Fields("DSDBM_MENU_WINDOW_ID").FindLong(uichwm_menuActionId_t.UICHWM_IDM_FUNC_G, ComVectorLib1.CVSearchDirection.searchForward)
 
         If Not lngI = 0 Then
             lngMenuId = FindDescendantMenuId(objMenuRelations, uichwm_menuActionId_t.UICHWM_IDM_INFO_MULTI_HEAD, lngI)
@@ -439,7 +439,7 @@ Public Class clsMenu
         End If
 
         'Options
-        lngI = objMenuRelations.Fields("DSDBM_MENU_WINDOW_ID").FindLong(uichwm_menuActionId_t.UICHWM_IDM_FuncMisc, ComVectorLib1.CVSearchDirection.CVSearchKey)
+        lngI = objMenuRelations.Fields("DSDBM_MENU_WINDOW_ID").FindLong(uichwm_menuActionId_t.UICHWM_IDM_FuncMisc, ComVectorLib1.CVSearchDirection.searchForward)
 
         If Not lngI = 0 Then
             lngMenuId = FindDescendantMenuId(objMenuRelations, uichwm_menuActionId_t.UICHWM_IDM_INFO_MULTI_HEAD, lngI)
@@ -481,7 +481,7 @@ Public Class clsMenu
         'find where to place the fn 5 and fn 6 item
         'it will be grouped in the net menu
         'search for array pos
-        lngI = objMenuRelations.Fields("DSDBM_MENU_WINDOW_ID").FindLong(uichwm_menuActionId_t.UICHWM_IDM_FUNC_G, ComVectorLib1.CVSearchDirection.CVSearchKey)
+        lngI = objMenuRelations.Fields("DSDBM_MENU_WINDOW_ID").FindLong(uichwm_menuActionId_t.UICHWM_IDM_FUNC_G, ComVectorLib1.CVSearchDirection.searchForward)
 
         If Not lngI = -1 Then
             lngI = FindDescendantMenuId(objMenuRelations, uichwm_menuActionId_t.UICHWM_IDM_FUNC_4, lngI)
@@ -503,7 +503,7 @@ Public Class clsMenu
 
         'it will be grouped in the options menu
         'search for array pos
-        lngI = objMenuRelations.Fields("DSDBM_MENU_WINDOW_ID").FindLong(uichwm_menuActionId_t.UICHWM_IDM_FuncMisc, ComVectorLib1.CVSearchDirection.CVSearchKey)
+        lngI = objMenuRelations.Fields("DSDBM_MENU_WINDOW_ID").FindLong(uichwm_menuActionId_t.UICHWM_IDM_FuncMisc, ComVectorLib1.CVSearchDirection.searchForward)
 
         If Not lngI = -1 Then
             lngI = FindDescendantMenuId(objMenuRelations, uichwm_menuActionId_t.UICHWM_IDM_FUNC_4, lngI)
@@ -545,7 +545,7 @@ Public Class clsMenu
             End With
         End With
 
-        lngI = objMenuRelations.Fields("DSDBM_MENU_WINDOW_ID").FindLong(uichwm_menuActionId_t.UICHWM_IDM_FUNC_G, ComVectorLib1.CVSearchDirection.CVSearchKey)
+        lngI = objMenuRelations.Fields("DSDBM_MENU_WINDOW_ID").FindLong(uichwm_menuActionId_t.UICHWM_IDM_FUNC_G, ComVectorLib1.CVSearchDirection.searchForward)
 
         If lngI <> -1 Then
             posDGNA = FindDescendantMenuId(objMenuRelations, uichwm_menuActionId_t.UICHWM_IDM_FUNC_M, lngI)

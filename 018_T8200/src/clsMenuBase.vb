@@ -540,7 +540,7 @@ Public MustInherit Class clsMenuBase
       Next
       For lngMenu5Index = 2 To .RecordCount
         'Lookup whether entry was enabled before running the upgrade.
-        i = colMenuPaths.Find(BacktrackPathMenuIDs(objPartition, lngMenu5Index), CVSearchDirection.CVSearchDirectionForward)
+        i = colMenuPaths.Find(BacktrackPathMenuIDs(objPartition, lngMenu5Index), CVSearchDirection.searchForward)
         ' Paths are built from label ids, so a record is matched even when the rebuilt table
         ' places it at another record number; with duplicate paths, the first saved state wins.
         If i > -1 Then
@@ -550,7 +550,7 @@ Public MustInherit Class clsMenuBase
         'Reapply custom menu strings
         If .Fields.Exists("DSDBM_CUSTOM_MENU_LABEL_DEFINED") Then
           ' Look up if we stored a custom label for the menu item at hand.
-          lngLabelIndex = colCustomLabelDefinedFlag.Find(.Fields("DSDBM_MENU_LABEL_ID").ValueLong(lngMenu5Index), CVSearchDirection.CVSearchDirectionForward)
+          lngLabelIndex = colCustomLabelDefinedFlag.Find(.Fields("DSDBM_MENU_LABEL_ID").ValueLong(lngMenu5Index), CVSearchDirection.searchForward)
           If lngLabelIndex <> -1 Then
             .Fields("DSDBM_CUSTOM_MENU_LABEL_DEFINED").ValueLong(lngMenu5Index) = 1
             .Fields("DSDBM_MENU_STRING").ValueString(lngMenu5Index) = colCustomStrings(lngLabelIndex)
@@ -1304,7 +1304,7 @@ Public MustInherit Class clsMenuBase
     '** V16
     'check that the menu item has been removed at the database upgrade if removed, add a Send To menu item
     ' Put a menu entry in for send to if it doesn't exist.
-    lngRec = objMenu4.Fields("DSDBM_MENU_ENTRY_POINT_ID").FindLong(uichwm_menuActionId_t.UICHWM_DIRECT_PCMODE_PAGE_GROUP_ID, CVSearchDirection.CVSearchDirectionBackward)
+    lngRec = objMenu4.Fields("DSDBM_MENU_ENTRY_POINT_ID").FindLong(uichwm_menuActionId_t.UICHWM_DIRECT_PCMODE_PAGE_GROUP_ID, CVSearchDirection.searchReverse)
 
     ' Nothing is added when no entry point for the Send To group exists; only the last such
     ' entry point is checked.

@@ -389,7 +389,7 @@ Module modvalT8200DeleteRecord
 
         ' Find returns -1 when the value is not in UsedIDs, and the Remove below is skipped in
         ' that case.
-        lngChannelIdTrackerIndex = CType(objIdTracker.UsedIDs, ComVectorLib1.SearchableVector(Of Integer)).Find(lngChannelIdTrackerValue, ComVectorLib1.CVSearchDirection.cvSearchDirectionFromTopToBottom)
+        lngChannelIdTrackerIndex = CType(objIdTracker.UsedIDs, ComVectorLib1.SearchableVector(Of Integer)).Find(lngChannelIdTrackerValue, ComVectorLib1.CVSearchDirection.searchForward)
 
         ' Remove Used tracker
         If lngChannelIdTrackerIndex <> -1 Then

@@ -148,7 +148,7 @@ Module modChannels
         Dim channelNetID As Integer
         channelNetID = field.ValueLong(recordNumber)
         ' -1 means no network carries this id; the stored reference is then left unchanged.
-        itemRecord = provider.Items(21).Fields("NetworkIDTracker").FindLong(channelNetID, CVSearchDirection.CV_SearchDirectionFirst)
+        itemRecord = provider.Items(21).Fields("NetworkIDTracker").FindLong(channelNetID, CVSearchDirection.searchForward)
         If itemRecord <> -1 Then
             'to ensure consistent logic of converting 8300 to xtl
             itemRecord = itemRecord - 1

@@ -558,7 +558,7 @@ Module modPostAddProcessing
 
             intChannelNumber = provider.Field("5.ChannelIDTracker").ValueLong(lngCurrent)
 
-            If NewRecordsChannels.Find(intChannelNumber, ComVectorLib1.CVSearchDirection.cvFindMatch) = -1 Then Exit For
+            If NewRecordsChannels.Find(intChannelNumber, ComVectorLib1.CVSearchDirection.searchForward) = -1 Then Exit For
 
         Next
 

@@ -269,8 +269,8 @@ Friend Class clsType99
                         xUpgradeNetId = xT99NetIdField.ValueLong(xRecordIndex)
 
                         'search record
-                        If xItem21_t99NetIdField.FindLong(xUpgradeNetId, CVSearchDirection.cvForwards) = -1 And _
-                           xItem21_t99NetIdField.FindLong(xUpgradeNetId, CVSearchDirection.cvBackwards) = -1 Then
+                        If xItem21_t99NetIdField.FindLong(xUpgradeNetId, CVSearchDirection.searchForward) = -1 And _
+                           xItem21_t99NetIdField.FindLong(xUpgradeNetId, CVSearchDirection.searchReverse) = -1 Then
                             '   cvBackwards   Search from the highest-numbered record toward the lowest.
                             ' Network Id not remaining in table 20 : delete record
                             .DeleteRecord(xRecordIndex)
@@ -366,10 +366,10 @@ Friend Class clsType99
                     xItem20NetId = xItem20NetIdField.ValueLong(xItem20Index)
 
                     'Search record
-                    xItem37Index = Item37.Fields("T99NetworkID").FindLong(xItem20NetId, CVSearchDirection.cvForwards)
+                    xItem37Index = Item37.Fields("T99NetworkID").FindLong(xItem20NetId, CVSearchDirection.searchForward)
                     ' The backward search is the fallback when the forward search reports -1.
                     If xItem37Index = -1 Then
-                        xItem37Index = Item37.Fields("T99NetworkID").FindLong(xItem20NetId, CVSearchDirection.cvBackwards)
+                        xItem37Index = Item37.Fields("T99NetworkID").FindLong(xItem20NetId, CVSearchDirection.searchReverse)
                     End If
 
                     If xItem37Index <> -1 Then
@@ -567,9 +567,9 @@ Friend Class clsType99
 
         ' The position is returned through lngIndex. A value of -1 there, with a False result,
         ' means not found.
-        lngIndex = vlngVector.Find(lngSearchFor, CVSearchDirection.cvForwards)
+        lngIndex = vlngVector.Find(lngSearchFor, CVSearchDirection.searchForward)
         If lngIndex = -1 Then
-            lngIndex = vlngVector.Find(lngSearchFor, CVSearchDirection.cvBackwards)
+            lngIndex = vlngVector.Find(lngSearchFor, CVSearchDirection.searchReverse)
 
         End If
 

@@ -53,7 +53,7 @@ namespace Types
 
         string FieldName { get; set; }
 
-        int FindDouble(double dblFind, CVSearchDirection sdDirection = CVSearchDirection.svSearchForward);
+        int FindDouble(double dblFind, CVSearchDirection sdDirection = CVSearchDirection.searchForward);
 
         int FindLong(int lngFind, CVSearchDirection sdDirection);
 

@@ -167,7 +167,7 @@ namespace Tiers.T8100
             int iNetworkPointer = field.get_ValueLong(recordNumber);
             // The picker value is matched against NetworkIDTracker to find the network's 1-based
             // record number.
-            int iNetworkRecordNumber = provider.Items[21].Fields["NetworkIDTracker"].FindLong(iNetworkPointer, CVSearchDirection.CVFindExact);
+            int iNetworkRecordNumber = provider.Items[21].Fields["NetworkIDTracker"].FindLong(iNetworkPointer, CVSearchDirection.searchForward);
             
             //  -1 means the network was not found.
             if (iNetworkRecordNumber != -1)

@@ -440,7 +440,7 @@ namespace Tiers.T8100
             for (count = 1;count <= provider.Items[5].RecordCount;count++)
             {
                 foundChannel = provider.get_Field("5.ChannelIDTracker").get_ValueLong(count);
-                if (channelList.Find(foundChannel, ComVectorLib1.CVSearchDirection.dirForward) == -1)
+                if (channelList.Find(foundChannel, ComVectorLib1.CVSearchDirection.searchForward) == -1)
                 {
                     break;
                 }

@@ -175,7 +175,7 @@ namespace Tiers.T8200
 
             // FindLong gives -1 when the service menu description is not in the tree. The search
             // starts from the first record.
-            iRec = (int)pMenuDefaultList.Fields["DSDBM_MENU_WINDOW_ID"].FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_SERVICE, ComVectorLib1.CVSearchDirection.CVSEARCH_DIRECTION_FORWARDS);
+            iRec = (int)pMenuDefaultList.Fields["DSDBM_MENU_WINDOW_ID"].FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_SERVICE, ComVectorLib1.CVSearchDirection.searchForward);
             if (iRec != -1)
             {
                 // A result of 0 from FindDescendantMenuId means the anchor was not found below
@@ -196,7 +196,7 @@ namespace Tiers.T8200
 
             // The call menu is handled separately from the service menu. A miss in one does not
             // stop the other.
-            iRec = (int)pMenuDefaultList.Fields["DSDBM_MENU_WINDOW_ID"].FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_CALL, ComVectorLib1.CVSearchDirection.CVSEARCH_DIRECTION_FORWARDS);
+            iRec = (int)pMenuDefaultList.Fields["DSDBM_MENU_WINDOW_ID"].FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_CALL, ComVectorLib1.CVSearchDirection.searchForward);
             if (iRec != -1)
             {
                 iRec = FindDescendantMenuId(pMenuDefaultList, uichwm_menuActionId_t.UICHWM_MAID_MENU_SELECT_MODE_CSQ, iRec);
@@ -224,7 +224,7 @@ namespace Tiers.T8200
 
             pMenuDefaultList = objProvider.HeadPartition.Items[(int)cMapItemData.CDDB_ITEM_MMI_MENU_TREE];
 
-            iRec = (int)pMenuDefaultList.Fields["DSDBM_MENU_WINDOW_ID"].FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_SERVICE, ComVectorLib1.CVSearchDirection.CVSEARCH_DIRECTION_FORWARDS);
+            iRec = (int)pMenuDefaultList.Fields["DSDBM_MENU_WINDOW_ID"].FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_SERVICE, ComVectorLib1.CVSearchDirection.searchForward);
             if (iRec != -1)
             {
                 iMenuId = FindDescendantMenuId(pMenuDefaultList, uichwm_menuActionId_t.UICHWM_MAID_MENU_RADIO_INFO_CROSSBAND, iRec);
@@ -234,7 +234,7 @@ namespace Tiers.T8200
                 }
             }
 
-            iRec = (int)pMenuDefaultList.Fields["DSDBM_MENU_WINDOW_ID"].FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_CALL, ComVectorLib1.CVSearchDirection.CVSEARCH_DIRECTION_FORWARDS);
+            iRec = (int)pMenuDefaultList.Fields["DSDBM_MENU_WINDOW_ID"].FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_CALL, ComVectorLib1.CVSearchDirection.searchForward);
             if (iRec != -1)
             {
                 iMenuId = FindDescendantMenuId(pMenuDefaultList, uichwm_menuActionId_t.UICHWM_MAID_MENU_CALL_CHANGENETWORK, iRec);
@@ -257,7 +257,7 @@ namespace Tiers.T8200
 
             pMenuDefaultList = objProvider.HeadPartition.Items[(int)cMapItemData.CDDB_ITEM_MMI_MENU_TREE];
 
-            iRec = (int)pMenuDefaultList.Fields["DSDBM_MENU_WINDOW_ID"].FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_SERVICE, ComVectorLib1.CVSearchDirection.CVSEARCH_DIRECTION_FORWARDS);
+            iRec = (int)pMenuDefaultList.Fields["DSDBM_MENU_WINDOW_ID"].FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_SERVICE, ComVectorLib1.CVSearchDirection.searchForward);
             if (iRec != -1)
             {
                 iMenuId = FindDescendantMenuId(pMenuDefaultList, uichwm_menuActionId_t.UICHWM_MAID_MENU_RADIO_INFO_REPEATER_TALKAROUND, iRec);
@@ -267,7 +267,7 @@ namespace Tiers.T8200
                 }
             }
 
-            iRec = (int)pMenuDefaultList.Fields["DSDBM_MENU_WINDOW_ID"].FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_CALL, ComVectorLib1.CVSearchDirection.CVSEARCH_DIRECTION_FORWARDS);
+            iRec = (int)pMenuDefaultList.Fields["DSDBM_MENU_WINDOW_ID"].FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_CALL, ComVectorLib1.CVSearchDirection.searchForward);
             if (iRec != -1)
             {
                 iMenuId = FindDescendantMenuId(pMenuDefaultList, uichwm_menuActionId_t.UICHWM_MAID_MENU_RADIO_INFO_GPS_INFO, iRec);
@@ -293,7 +293,7 @@ namespace Tiers.T8200
             pRadioSettingsList = MenuItems[(int)cMapItemData.CDDB_ITEM_MMI_MENU_RAW_MENU];
             pMenuDefaultList = MenuItems[(int)cMapItemData.CDDB_ITEM_MMI_MENU_TREE];
 
-            iRec = (int)pMenuDefaultList.Fields["DSDBM_MENU_WINDOW_ID"].FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_SERVICE, ComVectorLib1.CVSearchDirection.CVSEARCH_DIRECTION_FORWARDS);
+            iRec = (int)pMenuDefaultList.Fields["DSDBM_MENU_WINDOW_ID"].FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_SERVICE, ComVectorLib1.CVSearchDirection.searchForward);
             if (iRec != -1)
             {
                 int iMenuBaseId;
@@ -320,7 +320,7 @@ namespace Tiers.T8200
                 {
                     // iRec is reused for the call menu here, so it no longer points at the service
                     // menu after this line.
-                    iRec = (int)pMenuDefaultList.Fields["DSDBM_MENU_WINDOW_ID"].FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_CALL, ComVectorLib1.CVSearchDirection.CVSEARCH_DIRECTION_FORWARDS);
+                    iRec = (int)pMenuDefaultList.Fields["DSDBM_MENU_WINDOW_ID"].FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_CALL, ComVectorLib1.CVSearchDirection.searchForward);
 
                     iMenuBaseId = (iRec != -1) ? FindDescendantMenuId(pMenuDefaultList, uichwm_menuActionId_t.UICHWM_MAID_MENU_CALL_CHANGENETWORK, iRec) : 0;
                     if (iMenuBaseId != 0)
@@ -332,7 +332,7 @@ namespace Tiers.T8200
                 }
                 else
                 {
-                    iRec = (int)pMenuDefaultList.Fields["DSDBM_MENU_WINDOW_ID"].FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_CALL, ComVectorLib1.CVSearchDirection.CVSEARCH_DIRECTION_FORWARDS);
+                    iRec = (int)pMenuDefaultList.Fields["DSDBM_MENU_WINDOW_ID"].FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_CALL, ComVectorLib1.CVSearchDirection.searchForward);
 
                     iMenuBaseId = (iRec != -1) ? FindDescendantMenuId(pMenuDefaultList, uichwm_menuActionId_t.UICHWM_MAID_MENU_CALL_CHANGENETWORK, iRec) : 0;
                     if (iMenuBaseId != 0)
@@ -360,7 +360,7 @@ namespace Tiers.T8200
             iRec = (int)pMenuDefaultList.
                 Fields["DSDBM_MENU_WINDOW_ID"].
                 FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_SERVICE,
-                        ComVectorLib1.CVSearchDirection.CVSEARCH_DIRECTION_FORWARDS);
+                        ComVectorLib1.CVSearchDirection.searchForward);
 
             if (iRec != -1)
             {
@@ -383,7 +383,7 @@ namespace Tiers.T8200
             iRec = (int)pMenuDefaultList.
                Fields["DSDBM_MENU_WINDOW_ID"].
                FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_CALL,
-                       ComVectorLib1.CVSearchDirection.CVSEARCH_DIRECTION_FORWARDS);
+                       ComVectorLib1.CVSearchDirection.searchForward);
 
             if (iRec != -1)
             {
@@ -407,7 +407,7 @@ namespace Tiers.T8200
              iRec = (int)pMenuDefaultList.
                 Fields["DSDBM_MENU_WINDOW_ID"].
                 FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_SERVICE,
-                        ComVectorLib1.CVSearchDirection.CVSEARCH_DIRECTION_FORWARDS);
+                        ComVectorLib1.CVSearchDirection.searchForward);
 
             if (iRec != -1)
             {
@@ -428,7 +428,7 @@ namespace Tiers.T8200
             iRec = (int)pMenuDefaultList.
                Fields["DSDBM_MENU_WINDOW_ID"].
                FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_CALL,
-                       ComVectorLib1.CVSearchDirection.CVSEARCH_DIRECTION_FORWARDS);
+                       ComVectorLib1.CVSearchDirection.searchForward);
 
             if (iRec != -1)
             {
@@ -464,7 +464,7 @@ namespace Tiers.T8200
 
             pMenuDefaultList = objProvider.HeadPartition.Items[(int)cMapItemData.CDDB_ITEM_MMI_MENU_TREE];
 
-            iRec = (int)pMenuDefaultList.Fields["DSDBM_MENU_WINDOW_ID"].FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_SERVICE, ComVectorLib1.CVSearchDirection.CVSEARCH_DIRECTION_FORWARDS);
+            iRec = (int)pMenuDefaultList.Fields["DSDBM_MENU_WINDOW_ID"].FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_SERVICE, ComVectorLib1.CVSearchDirection.searchForward);
             if (iRec != -1)
             {
                 iMenuId = FindDescendantMenuId(pMenuDefaultList, uichwm_menuActionId_t.UICHWM_MAID_MENU_RADIO_INFO_MULTIHEAD, iRec);
@@ -482,7 +482,7 @@ namespace Tiers.T8200
 
             }
 
-             iRec = (int)pMenuDefaultList.Fields["DSDBM_MENU_WINDOW_ID"].FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_CALL, ComVectorLib1.CVSearchDirection.CVSEARCH_DIRECTION_FORWARDS);
+             iRec = (int)pMenuDefaultList.Fields["DSDBM_MENU_WINDOW_ID"].FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_CALL, ComVectorLib1.CVSearchDirection.searchForward);
             if (iRec != -1)
             {
                 iMenuId = FindDescendantMenuId(pMenuDefaultList, uichwm_menuActionId_t.UICHWM_MAID_MENU_RADIO_INFO_MULTIHEAD, iRec);
@@ -513,7 +513,7 @@ namespace Tiers.T8200
             pMenuDefaultList = MenuItems[(int)cMapItemData.CDDB_ITEM_MMI_MENU_TREE];
             int iRec;
 
-            iRec = (int)pMenuDefaultList.Fields["DSDBM_MENU_WINDOW_ID"].FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_SERVICE, ComVectorLib1.CVSearchDirection.CVSEARCH_DIRECTION_FORWARDS);
+            iRec = (int)pMenuDefaultList.Fields["DSDBM_MENU_WINDOW_ID"].FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_SERVICE, ComVectorLib1.CVSearchDirection.searchForward);
             if (iRec != -1)
             {
                 int iMenuId = FindDescendantMenuId(pMenuDefaultList, uichwm_menuActionId_t.UICHWM_MAID_MENU_RADIO_INFO_FLIP, iRec);
@@ -531,7 +531,7 @@ namespace Tiers.T8200
                 }
             }
 
-            iRec = (int)pMenuDefaultList.Fields["DSDBM_MENU_WINDOW_ID"].FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_CALL, ComVectorLib1.CVSearchDirection.CVSEARCH_DIRECTION_FORWARDS);
+            iRec = (int)pMenuDefaultList.Fields["DSDBM_MENU_WINDOW_ID"].FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_CALL, ComVectorLib1.CVSearchDirection.searchForward);
             if (iRec != -1)
             {
                 int iMenuId = FindDescendantMenuId(pMenuDefaultList, uichwm_menuActionId_t.UICHWM_MAID_MENU_RADIO_INFO_FLIP, iRec);
@@ -566,7 +566,7 @@ namespace Tiers.T8200
 
             iRec = (int)pMenuDefaultList.Fields["DSDBM_MENU_WINDOW_ID"].
                             FindLong((int)uichwm_menuActionId_t.UICHWM_MAID_MENU_DESCRIPTION_SERVICE,
-                            ComVectorLib1.CVSearchDirection.CVSEARCH_DIRECTION_FORWARDS);
+                            ComVectorLib1.CVSearchDirection.searchForward);
 
             if (iRec != -1)
             {

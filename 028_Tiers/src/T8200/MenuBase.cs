@@ -1493,7 +1493,7 @@ namespace Tiers.T8200
             var tblMenuEntryPoints = headPartition.Items[(int) dsdbm_items_head.DSDBM_MENU_STRUCTURE_ENTRIES];
             var tblMenu = headPartition.Items[(int) dsdbm_items_head.DSDBM_MENU_STRUCTURE_RAW];
 
-            int lngSendToBranch = tblMenuEntryPoints.Fields["DSDBM_MENU_ENTRY_POINT_ID"].FindLong((int)uichwm_menuActionId_t.uichwm_SEND_TO, CVSearchDirection.VecSearchFromEnd);
+            int lngSendToBranch = tblMenuEntryPoints.Fields["DSDBM_MENU_ENTRY_POINT_ID"].FindLong((int)uichwm_menuActionId_t.uichwm_SEND_TO, CVSearchDirection.searchReverse);
             
             if (lngSendToBranch > 0)
             {

@@ -543,7 +543,7 @@ namespace Tiers.T8200
                 IdbItem objItem = provider.Items[(int)dsdbm_items_main.DSDBM_ITEM_CIB_CHANNEL];
                 // FindLong returns a negative value when the id is absent; that case also triggers
                 // the fallback below.
-                lngRec = objItem.Fields["ChannelIDTracker"].FindLong(lngChannelIdLong, CVSearchDirection.CVForward);
+                lngRec = objItem.Fields["ChannelIDTracker"].FindLong(lngChannelIdLong, CVSearchDirection.searchForward);
                 // These reads run before the lngRec < 0 check, so a missing id reads with a
                 // negative record number and the values are then overwritten by the fallback.
                 lngZone = objItem.Fields["ZoneID"].get_ValueLong(lngRec);

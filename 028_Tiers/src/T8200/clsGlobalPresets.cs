@@ -1760,7 +1760,7 @@ namespace Tiers.T8200
 			// First we need to get what channel this was associated with to check for signalling, get group and zone
 			int scanGroupMemberTracker = objTier.CurrentProvider.get_Field((int)dsdbm_items_main.D1_4_SCAN_GROUP_MEMBERS + ".GroupIDTracker").get_ValueLong(lngRecordNr);
 			IdbItem scanGroup = objTier.CurrentProvider.Items[(int)dsdbm_items_main.D1_4_SCAN_GROUPS];
-			int scanGroupRec = scanGroup.Fields["GroupIDTracker"].FindLong(scanGroupMemberTracker, CVSearchDirection.Forward);
+			int scanGroupRec = scanGroup.Fields["GroupIDTracker"].FindLong(scanGroupMemberTracker, CVSearchDirection.searchForward);
 			int groupNr = scanGroup.Fields["DSDBM_GROUP_GROUP_NUMBER_UI"].get_ValueLong(scanGroupRec);
 			int zoneID = scanGroup.Fields["ZoneID"].get_ValueLong(scanGroupRec);
 			int groupChannel = objTier.CurrentProvider.get_Field((int)dsdbm_items_main.D1_4_SCAN_GROUP_MEMBERS + ".GroupChannelUI").get_ValueLong(lngRecordNr);
@@ -2303,7 +2303,7 @@ namespace Tiers.T8200
 		{
 			int networkRecNo = 0;
 			IdbField channelIdField = objTier.CurrentProvider.Items[(int)dsdbm_items_main.D1_4_CHANNELS].Fields["ChannelIDTracker"];
-			int channelRecNo = channelIdField.FindLong(lngChannelId, CVSearchDirection.Forward);
+			int channelRecNo = channelIdField.FindLong(lngChannelId, CVSearchDirection.searchForward);
 
 			if (channelRecNo >= 0) {
 				networkRecNo = TierSupport.gobjLocalTier.ChannelUtils.GetChannelNetworkRec(objTier, channelRecNo, (int)dsdbm_items_main.D1_4_CHANNELS);

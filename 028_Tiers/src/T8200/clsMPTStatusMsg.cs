@@ -244,7 +244,7 @@ namespace Tiers.T8200
                     lngFirstRec = lngLabelRecord;
                     // Only the first label of a network's run is linked from the network record.
                     // The rest are reached through the next and previous chain.
-                    var lngOnePlus = objNetID.FindLong(lngNet, CVSearchDirection.CVSearchFirst);
+                    var lngOnePlus = objNetID.FindLong(lngNet, CVSearchDirection.searchForward);
                     if (lngOnePlus != -1)
                     {
                         objNetLabel.set_ValueLong(lngOnePlus, lngLabelRecord - 1);

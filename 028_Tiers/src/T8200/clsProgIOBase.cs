@@ -251,7 +251,7 @@ namespace Tiers.T8200
 
 							//check if we have already used it.  If we have, ask the user that it is what they really want to do.
 							string zoneAndBlock = Zone + ":" + Channel;
-							int actIndex = KnownZoneChannelCombinations.Find(zoneAndBlock, CVSearchDirection.CVSearchDirForward);
+							int actIndex = KnownZoneChannelCombinations.Find(zoneAndBlock, CVSearchDirection.searchForward);
 							if (actIndex != -1)
 							{
 								// Duplicates do not fail right away. The user is asked once, after
@@ -279,7 +279,7 @@ namespace Tiers.T8200
 
 							//check if we have already used it.  If we have, ask the user that it is what they really want to do.
 							int bcdEvtStatusAsInt = Convert.ToInt32(bcdEvtStatus);
-							int bcdActIndex = KnownStatuses.Find(bcdEvtStatusAsInt, CVSearchDirection.CVSearchDirForward);
+							int bcdActIndex = KnownStatuses.Find(bcdEvtStatusAsInt, CVSearchDirection.searchForward);
 							if (bcdActIndex != -1)
 							{
 								blnMultiSelected = true;

@@ -19,7 +19,7 @@ namespace Tiers.T8200
 			IdbItem groupsItem = provider.Items[115];
 			// Finds the dialling scheme through this group row's network id: the first fleet
 			// identity row with that network id gives the scheme.
-			int dialingScheme = groupsItem.Fields["DSDBM_MPT_DIALLING_SCHEME"].get_ValueLong(groupsItem.Fields["DSDBM_MPT_FLEET_ID_NETWORK_ID"].FindLong(provider.Items[121].Fields["DSDBM_MPT_GROUPS_NETWORK_ID"].get_ValueLong(recordNr), CVSearchDirection.CVSearchForward));
+			int dialingScheme = groupsItem.Fields["DSDBM_MPT_DIALLING_SCHEME"].get_ValueLong(groupsItem.Fields["DSDBM_MPT_FLEET_ID_NETWORK_ID"].FindLong(provider.Items[121].Fields["DSDBM_MPT_GROUPS_NETWORK_ID"].get_ValueLong(recordNr), CVSearchDirection.searchForward));
 			// The number is shown only for rows not in prefix/ident mode, and the prefix and ident
 			// UI fields are then cleared so that only one form shows. Under scheme 1 the field is
 			// blank.
@@ -41,7 +41,7 @@ namespace Tiers.T8200
 		public  void  SetOwnGroupNumber(Iprovider provider, string derivedFieldId, int recordNr)
 		{
 			IdbItem groupsItem = provider.Items[115];
-			int dialingScheme = groupsItem.Fields["DSDBM_MPT_DIALLING_SCHEME"].get_ValueLong(groupsItem.Fields["DSDBM_MPT_FLEET_ID_NETWORK_ID"].FindLong(provider.Items[121].Fields["DSDBM_MPT_GROUPS_NETWORK_ID"].get_ValueLong(recordNr), CVSearchDirection.CVSearchForward));
+			int dialingScheme = groupsItem.Fields["DSDBM_MPT_DIALLING_SCHEME"].get_ValueLong(groupsItem.Fields["DSDBM_MPT_FLEET_ID_NETWORK_ID"].FindLong(provider.Items[121].Fields["DSDBM_MPT_GROUPS_NETWORK_ID"].get_ValueLong(recordNr), CVSearchDirection.searchForward));
 			if (dialingScheme != 1)
 			{
 				int fleetHighGroup = provider.get_Field(derivedFieldId).get_ValueLong(recordNr);
@@ -58,7 +58,7 @@ namespace Tiers.T8200
 		public  void  GetOwnGroupPrefix(Iprovider Provider, string DerivedFieldID, int RecordNr)
 		{
 			IdbItem OwnGroups2 = Provider.Items[115];
-			Int32 DialingScheme = System.Convert.ToInt32(OwnGroups2.Fields["DSDBM_MPT_DIALLING_SCHEME"].get_ValueLong(OwnGroups2.Fields["DSDBM_MPT_FLEET_ID_NETWORK_ID"].FindLong(((IdbField) Provider.Items[121].Fields["DSDBM_MPT_GROUPS_NETWORK_ID"]).get_ValueLong(RecordNr), CVSearchDirection.CVSearchForward)));
+			Int32 DialingScheme = System.Convert.ToInt32(OwnGroups2.Fields["DSDBM_MPT_DIALLING_SCHEME"].get_ValueLong(OwnGroups2.Fields["DSDBM_MPT_FLEET_ID_NETWORK_ID"].FindLong(((IdbField) Provider.Items[121].Fields["DSDBM_MPT_GROUPS_NETWORK_ID"]).get_ValueLong(RecordNr), CVSearchDirection.searchForward)));
 			if (DialingScheme != 1)
 			{
 				// In prefix/ident mode the stored prefix is shown and the stored group number is
@@ -104,7 +104,7 @@ namespace Tiers.T8200
 		public  void  GetOwnGroupIdent(Iprovider Provider, string DerivedFieldID, int RecordNr)
 		{
 			IdbItem OwnGroups2 = Provider.Items[115];
-			Int32 DialingScheme = System.Convert.ToInt32(OwnGroups2.Fields["DSDBM_MPT_DIALLING_SCHEME"].get_ValueLong(OwnGroups2.Fields["DSDBM_MPT_FLEET_ID_NETWORK_ID"].FindLong(((IdbField) Provider.Items[121].Fields["DSDBM_MPT_GROUPS_NETWORK_ID"]).get_ValueLong(RecordNr), CVSearchDirection.CVSearchForward)));
+			Int32 DialingScheme = System.Convert.ToInt32(OwnGroups2.Fields["DSDBM_MPT_DIALLING_SCHEME"].get_ValueLong(OwnGroups2.Fields["DSDBM_MPT_FLEET_ID_NETWORK_ID"].FindLong(((IdbField) Provider.Items[121].Fields["DSDBM_MPT_GROUPS_NETWORK_ID"]).get_ValueLong(RecordNr), CVSearchDirection.searchForward)));
 			if (DialingScheme != 1)
 			{
 				IdbItem OwnGroups3 = Provider.Items[121];
@@ -124,7 +124,7 @@ namespace Tiers.T8200
 		public  void  SetOwnGroupIdent(Iprovider Provider, string DerivedFieldID, int RecordNr)
 		{
 			IdbItem OwnGroups2 = Provider.Items[115];
-			Int32 DialingScheme = System.Convert.ToInt32(OwnGroups2.Fields["DSDBM_MPT_DIALLING_SCHEME"].get_ValueLong(OwnGroups2.Fields["DSDBM_MPT_FLEET_ID_NETWORK_ID"].FindLong(((IdbField) Provider.Items[121].Fields["DSDBM_MPT_GROUPS_NETWORK_ID"]).get_ValueLong(RecordNr), CVSearchDirection.CVSearchForward)));
+			Int32 DialingScheme = System.Convert.ToInt32(OwnGroups2.Fields["DSDBM_MPT_DIALLING_SCHEME"].get_ValueLong(OwnGroups2.Fields["DSDBM_MPT_FLEET_ID_NETWORK_ID"].FindLong(((IdbField) Provider.Items[121].Fields["DSDBM_MPT_GROUPS_NETWORK_ID"]).get_ValueLong(RecordNr), CVSearchDirection.searchForward)));
 			if (DialingScheme != 1)
 			{
 				Int32 OwnGroupIdent = System.Convert.ToInt32(((IdbField) Provider.get_Field(DerivedFieldID)).get_ValueLong(RecordNr));

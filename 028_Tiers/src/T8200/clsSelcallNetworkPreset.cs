@@ -434,7 +434,7 @@ namespace Tiers.T8200
             // Check for duplicate sequences
             string strSeqTemp = GetFreeFormatSequenceFromBursts(objTier, lngRecordNr, strUIID, ref varValue, false);
 
-            if (iProvider.get_Field(gobjLocalTier.SelcallUtils.GetSequenceFieldId(strUIID)).FindString(strSeqTemp, CVSearchDirection.kBeginning) != -1)
+            if (iProvider.get_Field(gobjLocalTier.SelcallUtils.GetSequenceFieldId(strUIID)).FindString(strSeqTemp, CVSearchDirection.searchForward) != -1)
             {
                 strMessage = Resources.SelcallSequencesOfAParticularTypeMustBeUniqueWithinTheSelcallSystemPleaseEnterAUniqueSequence;
                 objTier.Messenger.MsgBox(strMessage, MsgBoxStyle.Exclamation);

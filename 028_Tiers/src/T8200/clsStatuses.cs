@@ -1213,7 +1213,7 @@ namespace Tiers.T8200
 			Iprovider objProvider = objTier.CurrentProvider;
 			// The search covers every row, including the one being edited, so re-entering a row's
 			// own unchanged label is rejected.
-			if ((objProvider.Items[1131].Fields["DSDBM_HOME_PROGIO_STATUS_LABEL"].FindString(strLabel, CVSearchDirection.CVFindTop) != -1) || (objProvider.Items[1130].Fields["DSDBM_HOME_STATUS_LABEL"].FindString(strLabel, CVSearchDirection.CVFindTop) != -1))
+			if ((objProvider.Items[1131].Fields["DSDBM_HOME_PROGIO_STATUS_LABEL"].FindString(strLabel, CVSearchDirection.searchForward) != -1) || (objProvider.Items[1130].Fields["DSDBM_HOME_STATUS_LABEL"].FindString(strLabel, CVSearchDirection.searchForward) != -1))
 			{
 				string strText = TerminalSupportSoftwareResources.Properties.Resources.TheLabel_Tk0_HasBeenUsedAsAStatusLabelOrADigitalOutputControlStatusLabelPleaseEnterAUniqueLabelForTh;
 				objTier.Messenger.MsgBox(strText, MsgBoxStyle.Exclamation, strLabel);
@@ -1225,7 +1225,7 @@ namespace Tiers.T8200
 		public bool EnabledStateUseLabels(Itier objTier, int lngRec)
 		{
 			Iprovider objProvider = objTier.CurrentProvider;
-			int lngEnableFlag = objProvider.Items[29].Fields["DSDBM_SELCALL_USE_STATUS_LABELS"].FindLong((int)dsdbm_enable_t.dsdbm_enable_enabled, CVSearchDirection.CVFindTop);
+			int lngEnableFlag = objProvider.Items[29].Fields["DSDBM_SELCALL_USE_STATUS_LABELS"].FindLong((int)dsdbm_enable_t.dsdbm_enable_enabled, CVSearchDirection.searchForward);
 			// The caller may enable labels only when no record has them enabled, or when this
 			// record is the enabled one. This keeps at most one enabled record.
 			return ((lngEnableFlag == lngRec) | (lngEnableFlag == -1));

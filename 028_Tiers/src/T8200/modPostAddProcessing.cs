@@ -661,7 +661,7 @@ namespace Tiers.T8200
             // until a free ID is found. The loop is skipped when table 1016 is empty.
             while (provider.Items[1016].RecordCount != 0 && scanGroups.Fields["GroupIDTracker"].FindLong(nextAvailableRxId) != -1)
             {
-                recordNumber = rxIdbField.UnusedIDs.Find(nextAvailableRxId, CVSearchDirection.SD_INCREASE_INDEX);
+                recordNumber = rxIdbField.UnusedIDs.Find(nextAvailableRxId, CVSearchDirection.searchForward);
                 if (recordNumber != -1)
                 {
                     rxIdbField.UnusedIDs.Remove(recordNumber);
@@ -675,7 +675,7 @@ namespace Tiers.T8200
 
             scanGroups.Fields["GroupIDTracker"].set_ValueLong(newRecordNumber, nextAvailableRxId);
 
-            recordNumber = rxIdbField.UnusedIDs.Find(nextAvailableRxId, CVSearchDirection.SD_INCREASE_INDEX);
+            recordNumber = rxIdbField.UnusedIDs.Find(nextAvailableRxId, CVSearchDirection.searchForward);
             if (recordNumber != -1)
             {
                 rxIdbField.UnusedIDs.Remove(recordNumber);
@@ -702,13 +702,13 @@ namespace Tiers.T8200
             // The group number comes from the channel-number pool, so it is marked used there too
             // and a later channel cannot take it.
             scanGroups.Fields["DSDBM_GROUP_GROUP_NUMBER_UI"].set_ValueLong(newRecordNumber, lastChannelInZone);
-            recordNumber = channelField.UnusedIDs.Find(lastChannelInZone, CVSearchDirection.SD_INCREASE_INDEX);
+            recordNumber = channelField.UnusedIDs.Find(lastChannelInZone, CVSearchDirection.searchForward);
             if (recordNumber != -1)
             {
                 channelField.UnusedIDs.Remove(recordNumber);
             }
 
-            recordNumber = channelField.UsedIDs.Find(lastChannelInZone, CVSearchDirection.SD_INCREASE_INDEX);
+            recordNumber = channelField.UsedIDs.Find(lastChannelInZone, CVSearchDirection.searchForward);
             if (recordNumber == -1)
             {
                 channelField.UsedIDs.Add(lastChannelInZone);
@@ -753,7 +753,7 @@ namespace Tiers.T8200
             Int32 nextChannel = cibField.UnusedIDs[0];
             cibField.UnusedIDs.Remove(0);
 
-            Int32 unusedIndex = changeField.UnusedIDs.Find(nextChannel, CVSearchDirection.SD_INCREASE_INDEX);
+            Int32 unusedIndex = changeField.UnusedIDs.Find(nextChannel, CVSearchDirection.searchForward);
             if (unusedIndex != -1)
             {
                 changeField.UnusedIDs.Remove(unusedIndex);
@@ -1238,7 +1238,7 @@ namespace Tiers.T8200
             // The walk starts at the zone's first CIB record and relies on the sort by zone and
             // channel number. It ends at the first channel not already in the group, or at the
             // last CIB record of the zone, which is then reused as a duplicate.
-            int recordFound = CibItem.Fields["DSDBM_CIB_ZONE_ID"].FindLong(currentZoneID, CVSearchDirection.SD_INCREASE_INDEX);
+            int recordFound = CibItem.Fields["DSDBM_CIB_ZONE_ID"].FindLong(currentZoneID, CVSearchDirection.searchForward);
 
             //Now finding the next availale channel in the current zone
             for (int index = recordFound; index <= CibItem.RecordCount; index++)
@@ -1256,7 +1256,7 @@ namespace Tiers.T8200
                     chanNumber = CibItem.Fields["DSDBM_CIB_CHANNEL_NUMBER"].get_ValueLong(index);
 
                     //If we find a CN/Channel which is not a member of group, break out
-                    if (chanNumbers.Find(chanNumber, CVSearchDirection.SD_INCREASE_INDEX) == -1)
+                    if (chanNumbers.Find(chanNumber, CVSearchDirection.searchForward) == -1)
                     {
                         break;
                     }

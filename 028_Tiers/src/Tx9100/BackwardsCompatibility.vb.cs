@@ -68,52 +68,52 @@ namespace Tiers.Tx9100 {
                 // set here wins over the shifted value for that record. Only the record that
                 // FindLong returns is rewritten. A result of 0 or less means the label was not
                 // found, and nothing is written.
-                tmpRetVal_set = srcternalString.FindLong(145, ComVectorLib1.CVSearchDirection.CVF_DOWN); // Services
+                tmpRetVal_set = srcternalString.FindLong(145, ComVectorLib1.CVSearchDirection.searchForward); // Services
                 if ((tmpRetVal_set > 0)) {
                     destternalString.set_ValueLong(tmpRetVal_set, 106);
                 }
                 
-                tmpRetVal_set = srcternalString.FindLong(157, ComVectorLib1.CVSearchDirection.CVF_DOWN); // Security
+                tmpRetVal_set = srcternalString.FindLong(157, ComVectorLib1.CVSearchDirection.searchForward); // Security
                 if ((tmpRetVal_set > 0)) {
                     destternalString.set_ValueLong(tmpRetVal_set, 107);
                 }
                 
-                tmpRetVal_set = srcternalString.FindLong(161, ComVectorLib1.CVSearchDirection.CVF_DOWN); // Security/Advanced
+                tmpRetVal_set = srcternalString.FindLong(161, ComVectorLib1.CVSearchDirection.searchForward); // Security/Advanced
                 if ((tmpRetVal_set > 0)) {
                     destternalString.set_ValueLong(tmpRetVal_set, 108);
                 }
                 
-                tmpRetVal_set = srcternalString.FindLong(164, ComVectorLib1.CVSearchDirection.CVF_DOWN); // Radio Settings/Extra Features
+                tmpRetVal_set = srcternalString.FindLong(164, ComVectorLib1.CVSearchDirection.searchForward); // Radio Settings/Extra Features
                 if ((tmpRetVal_set > 0)) {
                     destternalString.set_ValueLong(tmpRetVal_set, 111);
                 }
                 
-                tmpRetVal_set = srcternalString.FindLong(26, ComVectorLib1.CVSearchDirection.CVF_DOWN); // Radio Settings/Alert Settings
+                tmpRetVal_set = srcternalString.FindLong(26, ComVectorLib1.CVSearchDirection.searchForward); // Radio Settings/Alert Settings
                 if ((tmpRetVal_set > 0)) {
                     destternalString.set_ValueLong(tmpRetVal_set, 118);
                 }
                 
-                tmpRetVal_set = srcternalString.FindLong(32, ComVectorLib1.CVSearchDirection.CVF_DOWN); // Radio Settings/Display Settings
+                tmpRetVal_set = srcternalString.FindLong(32, ComVectorLib1.CVSearchDirection.searchForward); // Radio Settings/Display Settings
                 if ((tmpRetVal_set > 0)) {
                     destternalString.set_ValueLong(tmpRetVal_set, 112);
                 }
                 
-                tmpRetVal_set = srcternalString.FindLong(36, ComVectorLib1.CVSearchDirection.CVF_DOWN); // Radio Settings/Radio Info
+                tmpRetVal_set = srcternalString.FindLong(36, ComVectorLib1.CVSearchDirection.searchForward); // Radio Settings/Radio Info
                 if ((tmpRetVal_set > 0)) {
                     destternalString.set_ValueLong(tmpRetVal_set, 113);
                 }
                 
-                tmpRetVal_set = srcternalString.FindLong(37, ComVectorLib1.CVSearchDirection.CVF_DOWN); // Radio Settings/Radio Info/Key Settings
+                tmpRetVal_set = srcternalString.FindLong(37, ComVectorLib1.CVSearchDirection.searchForward); // Radio Settings/Radio Info/Key Settings
                 if ((tmpRetVal_set > 0)) {
                     destternalString.set_ValueLong(tmpRetVal_set, 114);
                 }
                 
-                tmpRetVal_set = srcternalString.FindLong(42, ComVectorLib1.CVSearchDirection.CVF_DOWN); // Radio Setting/Radio Info/Version Info
+                tmpRetVal_set = srcternalString.FindLong(42, ComVectorLib1.CVSearchDirection.searchForward); // Radio Setting/Radio Info/Version Info
                 if ((tmpRetVal_set > 0)) {
                     destternalString.set_ValueLong(tmpRetVal_set, 115);
                 }
                 
-                tmpRetVal_set = srcternalString.FindLong(178, ComVectorLib1.CVSearchDirection.CVF_DOWN); // Diagnostics
+                tmpRetVal_set = srcternalString.FindLong(178, ComVectorLib1.CVSearchDirection.searchForward); // Diagnostics
                 if ((tmpRetVal_set > 0)) {
                     destternalString.set_ValueLong(tmpRetVal_set, 117);
                 }

@@ -48,7 +48,7 @@ namespace Tiers.Tx9100
             objMenuApcoItem = (IdbItem)partition.Items[MenuItemsIndex];
 
             // Get the menu window id
-            lngSrcWindowId = objMenuApcoItem.Fields["DSDBM_MENU_WINDOW_ID"].FindLong<int>((int)uichwm_menuWindowId_t.uichwmMENU_APCO_USER_FEATURES, CVSearchDirection.CVC_All);
+            lngSrcWindowId = objMenuApcoItem.Fields["DSDBM_MENU_WINDOW_ID"].FindLong<int>((int)uichwm_menuWindowId_t.uichwmMENU_APCO_USER_FEATURES, CVSearchDirection.searchForward);
 
             // Determine if GPS Info option has actually  been added to the menu
             if (lngSrcWindowId != 0)
@@ -93,7 +93,7 @@ namespace Tiers.Tx9100
             objMenuApcoItem = (IdbItem)partition.Items[MenuItemsIndex];
 
             // Get the menu window id
-            lngSrcWindowId = objMenuApcoItem.Fields["DSDBM_MENU_WINDOW_ID"].FindLong<int>((int)uichwm_menuWindowId_t.uichwmMENU_APCO_USER_FEATURES, CVSearchDirection.CVC_All);
+            lngSrcWindowId = objMenuApcoItem.Fields["DSDBM_MENU_WINDOW_ID"].FindLong<int>((int)uichwm_menuWindowId_t.uichwmMENU_APCO_USER_FEATURES, CVSearchDirection.searchForward);
 
             // Determine if GPS Info option has actually  been added to the menu
             if (lngSrcWindowId != 0)
@@ -146,7 +146,7 @@ namespace Tiers.Tx9100
             IdbItem localPartition = (IdbItem)headPartition.Items[MenuItemsIndex];
 
             // Getting the Main Menu windows id from the database
-            int mainMenuWindowId = localPartition.Fields["DSDBM_MENU_WINDOW_ID"].FindLong<int>((int)uichwm_menuWindowId_t.uichwmMENU_APCO_USER_FEATURES, CVSearchDirection.CVC_All);
+            int mainMenuWindowId = localPartition.Fields["DSDBM_MENU_WINDOW_ID"].FindLong<int>((int)uichwm_menuWindowId_t.uichwmMENU_APCO_USER_FEATURES, CVSearchDirection.searchForward);
             if (mainMenuWindowId != 0)
             {
                 // Getting the index id's of the two items from the database table
@@ -188,7 +188,7 @@ namespace Tiers.Tx9100
             IdbItem localPartition = (IdbItem)headPartition.Items[MenuItemsIndex];
             IdbItem popupPartition = (IdbItem)headPartition.Items[PopupMenuItemsIndex];
 
-            int mainMenuWindowId = localPartition.Fields["DSDBM_MENU_WINDOW_ID"].FindLong<int>(((int)uichwm_menuWindowId_t.uichwmMENU_APCO_USER_FEATURES), CVSearchDirection.CVC_All);
+            int mainMenuWindowId = localPartition.Fields["DSDBM_MENU_WINDOW_ID"].FindLong<int>(((int)uichwm_menuWindowId_t.uichwmMENU_APCO_USER_FEATURES), CVSearchDirection.searchForward);
 
             if (mainMenuWindowId != 0)
             {
@@ -228,7 +228,7 @@ namespace Tiers.Tx9100
             IdbPartition headPartition = ((IProviderReader<IdbPartition>)objDestProvider).HeadPartition;
             IdbItem localPartition = (IdbItem)headPartition.Items[MenuItemsIndex];
 
-            int mainMenuWindowId = localPartition.Fields["DSDBM_MENU_WINDOW_ID"].FindLong<int>(((int)uichwm_menuWindowId_t.uichwmMENU_APCO_USER_FEATURES), CVSearchDirection.CVC_All);
+            int mainMenuWindowId = localPartition.Fields["DSDBM_MENU_WINDOW_ID"].FindLong<int>(((int)uichwm_menuWindowId_t.uichwmMENU_APCO_USER_FEATURES), CVSearchDirection.searchForward);
 
             if (mainMenuWindowId != 0)
             {
@@ -258,7 +258,7 @@ namespace Tiers.Tx9100
             IdbPartition headPartition = ((IProviderReader<IdbPartition>)objDestProvider).HeadPartition;
             IdbItem localPartition = (IdbItem)headPartition.Items[MenuItemsIndex];
 
-            int windowId = localPartition.Fields["DSDBM_MENU_WINDOW_ID"].FindLong<int>(((int)uichwm_menuWindowId_t.uichwmMENU_APCO_USER_FEATURES), CVSearchDirection.CVC_All);
+            int windowId = localPartition.Fields["DSDBM_MENU_WINDOW_ID"].FindLong<int>(((int)uichwm_menuWindowId_t.uichwmMENU_APCO_USER_FEATURES), CVSearchDirection.searchForward);
             if (windowId != 0)
             {
                 int menuId;
@@ -290,7 +290,7 @@ namespace Tiers.Tx9100
             IdbPartition headPartition = ((IProviderReader<IdbPartition>)objDestProvider).HeadPartition;
             IdbItem localPartition = (IdbItem)headPartition.Items[MenuItemsIndex];
 
-            int windowId = localPartition.Fields["DSDBM_MENU_WINDOW_ID"].FindLong<int>(((int)uichwm_menuWindowId_t.uichwmMENU_APCO_USER_FEATURES), CVSearchDirection.CVC_All);
+            int windowId = localPartition.Fields["DSDBM_MENU_WINDOW_ID"].FindLong<int>(((int)uichwm_menuWindowId_t.uichwmMENU_APCO_USER_FEATURES), CVSearchDirection.searchForward);
             if (windowId != 0)
             {
                 // Only the single demo-key item is removed. Its parent entries are left as they

@@ -132,9 +132,9 @@ namespace Tiers.Tx9100
             // removes records whose network ID no network pointer refers to.
             for (i = objItem.RecordCount; (i >= 1); i = (i - 1)) {
                 lngProfileId = objNetworkId.get_ValueLong(i);
-                if (((objNetworkPointerDisplay.FindLong(lngProfileId, CVSearchDirection.cvForward) 
+                if (((objNetworkPointerDisplay.FindLong(lngProfileId, CVSearchDirection.searchForward) 
                             == -1) 
-                            && (objNetworkPointerDisplay.FindLong(lngProfileId, CVSearchDirection.cvBackward) 
+                            && (objNetworkPointerDisplay.FindLong(lngProfileId, CVSearchDirection.searchReverse) 
                             == -1))) {
                     objItem.DeleteRecord(i);
                 }
@@ -177,9 +177,9 @@ namespace Tiers.Tx9100
 			objItem37.EmptyItem(true);
 			for (i = 1; (i <= objNetworkPointerDisplay.RecordCount); i = (i + 1)) {
 				lngProfileId = objNetworkPointerDisplay.get_ValueLong(i);
-				lngRecord37 = this.Item37.Fields["T99NetworkID"].FindLong(lngProfileId, CVSearchDirection.cvForward);
+				lngRecord37 = this.Item37.Fields["T99NetworkID"].FindLong(lngProfileId, CVSearchDirection.searchForward);
 				if ((lngRecord37 == -1)) {
-					lngRecord37 = this.Item37.Fields["T99NetworkID"].FindLong(lngProfileId, CVSearchDirection.cvBackward);
+					lngRecord37 = this.Item37.Fields["T99NetworkID"].FindLong(lngProfileId, CVSearchDirection.searchReverse);
 				}
 				if ((lngRecord37 != -1)) {
 					lngRecord = objItem37.AddRecord();
@@ -263,9 +263,9 @@ namespace Tiers.Tx9100
 		{
 			// The forward search is tried first and the backward one only if it fails, so any
 			// match anywhere is found.
-			lngIndex = vlngVector.Find(lngSearchFor, CVSearchDirection.cvForward);
+			lngIndex = vlngVector.Find(lngSearchFor, CVSearchDirection.searchForward);
 			if ((lngIndex == -1)) {
-				lngIndex = vlngVector.Find(lngSearchFor, CVSearchDirection.cvBackward);
+				lngIndex = vlngVector.Find(lngSearchFor, CVSearchDirection.searchReverse);
 			}
             return (lngIndex != -1);
 		}

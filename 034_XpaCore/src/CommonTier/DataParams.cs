@@ -110,7 +110,7 @@ namespace XpaCore.CommonTier
                     beginNr = nrAdded;
 
                     //set the reference
-                    int networkNr = fldNetIdMPT.FindLong(t1, CVSearchDirection.CVSearchDirection_Backward);
+                    int networkNr = fldNetIdMPT.FindLong(t1, CVSearchDirection.searchReverse);
                     if (networkNr != -1)
                     {
                         // Label record numbers are one-based in the provider but stored
