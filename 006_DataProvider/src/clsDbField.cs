@@ -65,7 +65,7 @@ public class clsDbField : IdbField
 
     public VLong mAvailableIDTrackerIDs;
 
-    private VType mVType = VType.vtNone;
+    private VType mVType = VType.VTUndefined;
 
 
     public VLong mvlShadow;
@@ -194,7 +194,7 @@ public class clsDbField : IdbField
     {
         switch (this.mVType)
         {
-            case VType.vtLong:
+            case VType.VTLong:
                 if (modProjectGlobals.DoesDoubleFitInLong(dblFind))
                 {
                     return this.mvlTemp.CountMatches(Convert.ToInt32(dblFind));
@@ -203,9 +203,9 @@ public class clsDbField : IdbField
                 {
                     break;
                 }
-            case VType.vtStr:
+            case VType.VTString:
                 return this.mvsTemp.CountMatches(Convert.ToString(dblFind));
-            case VType.vtDouble:
+            case VType.VTDouble:
                 return this.mvdTemp.CountMatches(dblFind);
             default:
                 break;
@@ -217,11 +217,11 @@ public class clsDbField : IdbField
     {
         switch (this.mVType)
         {
-            case VType.vtLong:
+            case VType.VTLong:
                 return this.mvlTemp.CountMatches(lngFind);
-            case VType.vtStr:
+            case VType.VTString:
                 return this.mvsTemp.CountMatches(Convert.ToString(lngFind));
-            case VType.vtDouble:
+            case VType.VTDouble:
                 return this.mvdTemp.CountMatches(System.Convert.ToDouble(lngFind));
             default:
                 break;
@@ -237,7 +237,7 @@ public class clsDbField : IdbField
         if (strFind == null) { strFind = string.Empty; }
         switch (this.mVType)
         {
-            case VType.vtLong:
+            case VType.VTLong:
                 if (IsNumeric(strFind) && Convert.ToDouble(strFind) % 1 == 0 && modProjectGlobals.DoesDoubleFitInLong(Convert.ToDouble(strFind)))
                 {
                     return this.mvlTemp.CountMatches(Convert.ToInt32(Convert.ToDouble(strFind)));
@@ -246,9 +246,9 @@ public class clsDbField : IdbField
                 {
                     break;
                 }
-            case VType.vtStr:
+            case VType.VTString:
                 return this.mvsTemp.CountMatches(strFind);
-            case VType.vtDouble:
+            case VType.VTDouble:
                 if (IsNumeric(strFind))
                 {
                     return this.mvdTemp.CountMatches(Convert.ToDouble(strFind));
@@ -303,18 +303,18 @@ public class clsDbField : IdbField
                         // side effects, so the result is the same as with &&.
                         if (modProjectGlobals.DoesDoubleFitInLong(this.mdblMax) & modProjectGlobals.DoesDoubleFitInLong(this.mdblMin) & modProjectGlobals.DoesDoubleFitInLong(dblDefaultValue))
                         {
-                            this.SetType(VType.vtLong);
+                            this.SetType(VType.VTLong);
                         }
                         else
                         {
-                            this.SetType(VType.vtDouble);
+                            this.SetType(VType.VTDouble);
                         }
                         break;
                     }
                 case eDataType.String:
                 case eDataType.Label:
                     {
-                        this.SetType(VType.vtStr);
+                        this.SetType(VType.VTString);
                         break;
                     }
                 case eDataType.Bool:
@@ -324,11 +324,11 @@ public class clsDbField : IdbField
                     {
                         if (modProjectGlobals.DoesDoubleFitInLong(this.mdblMax) & modProjectGlobals.DoesDoubleFitInLong(this.mdblMin) & modProjectGlobals.DoesDoubleFitInLong(dblDefaultValue))
                         {
-                            this.SetType(VType.vtLongList);
+                            this.SetType(VType.VTNumList);
                         }
                         else
                         {
-                            this.SetType(VType.vtDoubleList);
+                            this.SetType(VType.VTDoubleList);
                         }
                         break;
                     }
@@ -371,20 +371,20 @@ public class clsDbField : IdbField
         }
         switch (this.mVType)
         {
-            case VType.vtLong:
+            case VType.VTLong:
                 // Convert.ToInt32 throws if the record default text is not an integer.
                 this.set_ValueLong(recordNumber, (hasRecordDefaults ? Convert.ToInt32(recordDefault) : this.DefaultValueLong));
                 break;
-            case VType.vtStr:
+            case VType.VTString:
                 this.set_ValueString(recordNumber, (hasRecordDefaults ? recordDefault : this.DefaultValueString));
                 break;
-            case VType.vtDouble:
+            case VType.VTDouble:
                 this.set_ValueDouble(recordNumber, (hasRecordDefaults ? Convert.ToDouble(recordDefault) : this.DefaultValueDouble));
                 break;
-            case VType.vtLongList:
+            case VType.VTNumList:
                 this.set_ValueNumList(recordNumber, this.DefaultValueNumList);
                 break;
-            case VType.vtDoubleList:
+            case VType.VTDoubleList:
                 this.set_ValueDblList(recordNumber, this.DefaultValueDoubleList);
                 break;
             default:
@@ -413,14 +413,14 @@ public class clsDbField : IdbField
                     {
                         switch (this.mVType)
                         {
-                            case VType.vtLongList:
+                            case VType.VTNumList:
                             {
                                 var nums = new VLong();
                                 BuildNumericArrayFromString(nums, Convert.ToString(this.mvntDefaultValue), v => Convert.ToInt32(v));
                                 this._defaultValue = nums;
                                 break;
                             }
-                            case VType.vtDoubleList:
+                            case VType.VTDoubleList:
                             {
                                 var nums = new VDouble();
                                 BuildNumericArrayFromString(nums, Convert.ToString(this.mvntDefaultValue), v => Convert.ToDouble(v));
@@ -446,14 +446,14 @@ public class clsDbField : IdbField
                         }
                         switch (this.mVType)
                         {
-                            case VType.vtLongList:
+                            case VType.VTNumList:
                             {
                                 var nums = new VLong();
                                 BuildNumericArrayFromString(nums, this._defaultArrayValueString, v => Convert.ToInt32(v));
                                 this._defaultValue = nums;
                                 break;
                             }
-                            case VType.vtDoubleList:
+                            case VType.VTDoubleList:
                             {
                                 var nums = new VDouble();
                                 BuildNumericArrayFromString(nums, this._defaultArrayValueString, v => Convert.ToDouble(v));
@@ -514,7 +514,7 @@ public class clsDbField : IdbField
     {
         switch (this.mVType)
         {
-            case VType.vtLong:
+            case VType.VTLong:
                 if (modProjectGlobals.DoesDoubleFitInLong(dblFind))
                 {
                     return this.mvlTemp.Find(Convert.ToInt32(dblFind), sdDirection);
@@ -523,9 +523,9 @@ public class clsDbField : IdbField
                 {
                     break;
                 }
-            case VType.vtStr:
+            case VType.VTString:
                 return this.mvsTemp.Find(Convert.ToString(dblFind), sdDirection);
-            case VType.vtDouble:
+            case VType.VTDouble:
                 return this.mvdTemp.Find(dblFind, sdDirection);
             default:
                 break;
@@ -537,11 +537,11 @@ public class clsDbField : IdbField
     {
         switch (this.mVType)
         {
-            case VType.vtLong:
+            case VType.VTLong:
                 return this.mvlTemp.Find(lngFind, sdDirection);
-            case VType.vtStr:
+            case VType.VTString:
                 return this.mvsTemp.Find(Convert.ToString(lngFind), sdDirection);
-            case VType.vtDouble:
+            case VType.VTDouble:
                 return this.mvdTemp.Find(Convert.ToDouble(lngFind), sdDirection);
             default:
                 break;
@@ -558,7 +558,7 @@ public class clsDbField : IdbField
     {
         switch (this.mVType)
         {
-            case VType.vtLong:
+            case VType.VTLong:
                 if (modProjectGlobals.DoesDoubleFitInLong(dblFind))
                 {
                     return this.mvlTemp.FindMatches(Convert.ToInt32(dblFind), out lngRecs);
@@ -567,9 +567,9 @@ public class clsDbField : IdbField
                 {
                     break;
                 }
-            case VType.vtStr:
+            case VType.VTString:
                 return this.mvsTemp.FindMatches(Convert.ToString(dblFind), out lngRecs);
-            case VType.vtDouble:
+            case VType.VTDouble:
                 return this.mvdTemp.FindMatches(dblFind, out lngRecs);
             default:
                 break;
@@ -581,11 +581,11 @@ public class clsDbField : IdbField
     {
         switch (this.mVType)
         {
-            case VType.vtLong:
+            case VType.VTLong:
                 return this.mvlTemp.FindMatches(lngFind, out lngRecs);
-            case VType.vtStr:
+            case VType.VTString:
                 return this.mvsTemp.FindMatches(Convert.ToString(lngFind), out lngRecs);
-            case VType.vtDouble:
+            case VType.VTDouble:
                 return this.mvdTemp.FindMatches(Convert.ToDouble(lngFind), out lngRecs);
             default:
                 break;
@@ -608,7 +608,7 @@ public class clsDbField : IdbField
     {
         switch (this.mVType)
         {
-            case VType.vtLong:
+            case VType.VTLong:
                 if (modProjectGlobals.DoesDoubleFitInLong(dblMin) & modProjectGlobals.DoesDoubleFitInLong(dblMax))
                 {
                     return this.mvlTemp.FindMatchesRange(Convert.ToInt32(dblMin), Convert.ToInt32(dblMax), out lngRecs);
@@ -617,11 +617,11 @@ public class clsDbField : IdbField
                 {
                     break;
                 }
-            case VType.vtStr:
+            case VType.VTString:
                 {
                     break;
                 }
-            case VType.vtDouble:
+            case VType.VTDouble:
                 return this.mvdTemp.FindMatchesRange(Convert.ToDouble(dblMin), Convert.ToDouble(dblMax), out lngRecs);
         }
         return false;
@@ -631,13 +631,13 @@ public class clsDbField : IdbField
     {
         switch (this.mVType)
         {
-            case VType.vtLong:
+            case VType.VTLong:
                 return this.mvlTemp.FindMatchesRange(lngMin, lngMax, out lngRecs);
-            case VType.vtStr:
+            case VType.VTString:
                 {
                     break;
                 }
-            case VType.vtDouble:
+            case VType.VTDouble:
                 return this.mvdTemp.FindMatchesRange(Convert.ToDouble(lngMin), Convert.ToDouble(lngMax), out lngRecs);
         }
         return false;
@@ -659,7 +659,7 @@ public class clsDbField : IdbField
         if (strFind == null) { strFind = string.Empty; }
         switch (this.mVType)
         {
-            case VType.vtLong:
+            case VType.VTLong:
                 if (IsNumeric(strFind) && Convert.ToDouble(strFind) % 1 == 0 && modProjectGlobals.DoesDoubleFitInLong(Convert.ToDouble(strFind)))
                 {
                     return this.mvlTemp.FindMatches(Convert.ToInt32(Convert.ToDouble(strFind)), out lngRecs);
@@ -668,9 +668,9 @@ public class clsDbField : IdbField
                 {
                     break;
                 }
-            case VType.vtStr:
+            case VType.VTString:
                 return this.mvsTemp.FindMatches(strFind, out lngRecs);
-            case VType.vtDouble:
+            case VType.VTDouble:
                 if (IsNumeric(strFind))
                 {
                     return this.mvdTemp.FindMatches(Convert.ToDouble(strFind), out lngRecs);
@@ -695,7 +695,7 @@ public class clsDbField : IdbField
         if (strFind == null) { strFind = string.Empty; }
         switch (this.mVType)
         {
-            case VType.vtLong:
+            case VType.VTLong:
                 if (IsNumeric(strFind) && Convert.ToDouble(strFind) % 1 == 0 && modProjectGlobals.DoesDoubleFitInLong(Convert.ToDouble(strFind)))
                 {
                     return this.mvlTemp.Find(Convert.ToInt32(Convert.ToDouble(strFind)), sdDirection);
@@ -704,9 +704,9 @@ public class clsDbField : IdbField
                 {
                     break;
                 }
-            case VType.vtStr:
+            case VType.VTString:
                 return this.mvsTemp.Find(strFind, sdDirection);
-            case VType.vtDouble:
+            case VType.VTDouble:
                 if (IsNumeric(strFind))
                 {
                     return this.mvdTemp.Find(Convert.ToDouble(strFind), sdDirection);
@@ -888,16 +888,16 @@ public class clsDbField : IdbField
     {
         switch (this.mVType)
         {
-            case VType.vtLong:
+            case VType.VTLong:
                 if (modProjectGlobals.DoesDoubleFitInLong(dblFind) & modProjectGlobals.DoesDoubleFitInLong(dblReplace))
                 {
                     this.mvlTemp.Replace(Convert.ToInt32(dblFind), Convert.ToInt32(dblReplace));
                 }
                 break;
-            case VType.vtStr:
+            case VType.VTString:
                 this.mvsTemp.Replace(Convert.ToString(dblFind), Convert.ToString(dblReplace));
                 break;
-            case VType.vtDouble:
+            case VType.VTDouble:
                 this.mvdTemp.Replace(dblFind, dblReplace);
                 break;
         }
@@ -907,13 +907,13 @@ public class clsDbField : IdbField
     {
         switch (this.mVType)
         {
-            case VType.vtLong:
+            case VType.VTLong:
                 this.mvlTemp.Replace(lngFind, lngReplace);
                 break;
-            case VType.vtStr:
+            case VType.VTString:
                 this.mvsTemp.Replace(Convert.ToString(lngFind), Convert.ToString(lngReplace));
                 break;
-            case VType.vtDouble:
+            case VType.VTDouble:
                 this.mvdTemp.Replace(Convert.ToDouble(lngFind), Convert.ToDouble(lngReplace));
                 break;
         }
@@ -925,16 +925,16 @@ public class clsDbField : IdbField
         if (strReplace == null) { strReplace = string.Empty; }
         switch (this.mVType)
         {
-            case VType.vtLong:
+            case VType.VTLong:
                 if (IsNumeric(strFind) & IsNumeric(strReplace))
                 {
                     this.mvlTemp.Replace(Convert.ToInt32(strFind), Convert.ToInt32(strReplace));
                 }
                 break;
-            case VType.vtStr:
+            case VType.VTString:
                 this.mvsTemp.Replace(strFind, strReplace);
                 break;
-            case VType.vtDouble:
+            case VType.VTDouble:
                 if (IsNumeric(strFind) & IsNumeric(strReplace))
                 {
                     this.mvdTemp.Replace(Convert.ToDouble(strFind), Convert.ToDouble(strReplace));
@@ -961,15 +961,15 @@ public class clsDbField : IdbField
         {
             switch (this.mVType)
             {
-                case VType.vtLong:
+                case VType.VTLong:
                     return this.mvlTemp.Count;
-                case VType.vtStr:
+                case VType.VTString:
                     return this.mvsTemp.Count;
-                case VType.vtDouble:
+                case VType.VTDouble:
                     return this.mvdTemp.Count;
-                case VType.vtLongList:
+                case VType.VTNumList:
                     return this.mvvlTemp.Count;
-                case VType.vtDoubleList:
+                case VType.VTDoubleList:
                     return this.mvvdTemp.Count;
                 default:
                     return -1;
@@ -987,9 +987,9 @@ public class clsDbField : IdbField
         {
             switch (this.mVType)
             {
-                case VType.vtNone:
+                case VType.VTUndefined:
                     return this.mvvdTemp[1];
-                case VType.vtDoubleList:
+                case VType.VTDoubleList:
                     return this.mvvdTemp[lngRecordNr];
             }
         }
@@ -1005,7 +1005,7 @@ public class clsDbField : IdbField
     {
         switch (this.mVType)
         {
-            case VType.vtDoubleList:
+            case VType.VTDoubleList:
                 this.mvvdTemp[lngRecordNr] = value;
                 break;
         }
@@ -1023,11 +1023,11 @@ public class clsDbField : IdbField
         {
             switch (this.mVType)
             {
-                case VType.vtNone:
+                case VType.VTUndefined:
                     return this.mvdTemp[1];
-                case VType.vtLong:
+                case VType.VTLong:
                     return this.mvlTemp[lngRecordNr];
-                case VType.vtStr:
+                case VType.VTString:
                     strVal = this.mvsTemp[lngRecordNr];
                     if ((IsNumeric(strVal)))
                     {
@@ -1037,7 +1037,7 @@ public class clsDbField : IdbField
                     {
                         break;
                     }
-                case VType.vtDouble:
+                case VType.VTDouble:
                     return this.mvdTemp[lngRecordNr];
             }
 
@@ -1061,16 +1061,16 @@ public class clsDbField : IdbField
         oldValue = -1;
         switch (this.mVType)
         {
-            case VType.vtNone:
+            case VType.VTUndefined:
                 break;
-            case VType.vtLong:
+            case VType.VTLong:
                 if ((modProjectGlobals.DoesDoubleFitInLong(value)))
                 {
                     oldValue = this.mvlTemp[lngRecordNr];
                     this.mvlTemp[lngRecordNr] = Convert.ToInt32(value);
                 }
                 break;
-            case VType.vtStr:
+            case VType.VTString:
                 strVal = this.mvsTemp[lngRecordNr];
                 if ((IsNumeric(strVal)))
                 {
@@ -1078,7 +1078,7 @@ public class clsDbField : IdbField
                 }
                 this.mvsTemp[lngRecordNr] = Convert.ToString(value);
                 break;
-            case VType.vtDouble:
+            case VType.VTDouble:
                 oldValue = this.mvdTemp[lngRecordNr];
                 this.mvdTemp[lngRecordNr] = value;
                 break;
@@ -1087,9 +1087,9 @@ public class clsDbField : IdbField
         {
             switch (this.mVType)
             {
-                case VType.vtLong:
-                case VType.vtStr:
-                case VType.vtDouble:
+                case VType.VTLong:
+                case VType.VTString:
+                case VType.VTDouble:
                     // Convert.ToInt32 rounds to the nearest even number, so 2.5 is tracked as ID
                     // 2.
                     this.ChangeValue(System.Convert.ToInt32(oldValue), Convert.ToInt32(value));
@@ -1136,13 +1136,13 @@ public class clsDbField : IdbField
         {
             switch (this.mVType)
             {
-                case VType.vtNone:
+                case VType.VTUndefined:
                     return this.mvlTemp[1];
-                case VType.vtLong:
+                case VType.VTLong:
                     // Only this branch checks the range first; the others depend on the catch
                     // below.
                     return ((!this.mvlTemp.IsInRange(lngRecordNr)) ? 0 : this.mvlTemp[lngRecordNr]);
-                case VType.vtStr:
+                case VType.VTString:
                     strVal = this.mvsTemp[lngRecordNr];
                     if ((IsNumeric(strVal)))
                     {
@@ -1152,7 +1152,7 @@ public class clsDbField : IdbField
                     {
                         break;
                     }
-                case VType.vtDouble:
+                case VType.VTDouble:
                     dblVal = this.mvdTemp[lngRecordNr];
                     if ((modProjectGlobals.DoesDoubleFitInLong(dblVal)))
                     {
@@ -1185,9 +1185,9 @@ public class clsDbField : IdbField
         {
             switch (this.mVType)
             {
-                case VType.vtNone:
+                case VType.VTUndefined:
                     break;
-                case VType.vtLong:
+                case VType.VTLong:
                     if ((this.mvlTemp.IsInRange(lngRecordNr)))
                     {
                         oldValue = this.mvlTemp[lngRecordNr];
@@ -1198,7 +1198,7 @@ public class clsDbField : IdbField
                         return;
                     }
                     break;
-                case VType.vtStr:
+                case VType.VTString:
                     strVal = this.mvsTemp[lngRecordNr];
                     if ((IsNumeric(strVal)))
                     {
@@ -1206,7 +1206,7 @@ public class clsDbField : IdbField
                     }
                     this.mvsTemp[lngRecordNr] = Convert.ToString(value);
                     break;
-                case VType.vtDouble:
+                case VType.VTDouble:
                     oldValue = Convert.ToInt32(this.mvdTemp[lngRecordNr]);
                     this.mvdTemp[lngRecordNr] = value;
                     break;
@@ -1215,9 +1215,9 @@ public class clsDbField : IdbField
             {
                 switch (this.mVType)
                 {
-                    case VType.vtLong:
-                    case VType.vtStr:
-                    case VType.vtDouble:
+                    case VType.VTLong:
+                    case VType.VTString:
+                    case VType.VTDouble:
                         this.ChangeValue(oldValue, value);
                         break;
                 }
@@ -1245,9 +1245,9 @@ public class clsDbField : IdbField
         {
             switch (this.mVType)
             {
-                case VType.vtNone:
+                case VType.VTUndefined:
                     return this.mvvlTemp[1];
-                case VType.vtLongList:
+                case VType.VTNumList:
                     return this.mvvlTemp[lngRecordNr];
             }
         }
@@ -1264,7 +1264,7 @@ public class clsDbField : IdbField
         {
             switch (this.mVType)
             {
-                case VType.vtLongList:
+                case VType.VTNumList:
                     this.mvvlTemp[lngRecordNr] = value;
                     break;
             }
@@ -1294,13 +1294,13 @@ public class clsDbField : IdbField
         {
             switch (this.mVType)
             {
-                case VType.vtNone:
+                case VType.VTUndefined:
                     return this.mvsTemp[1];
-                case VType.vtLong:
+                case VType.VTLong:
                     return Convert.ToString(this.mvlTemp[lngRecordNr]);
-                case VType.vtStr:
+                case VType.VTString:
                     return ((!this.mvsTemp.IsInRange(lngRecordNr)) ? string.Empty : this.mvsTemp[lngRecordNr]);
-                case VType.vtDouble:
+                case VType.VTDouble:
                     return Convert.ToString(this.mvdTemp[lngRecordNr]);
             }
         }
@@ -1320,18 +1320,18 @@ public class clsDbField : IdbField
         if (value == null) { value = string.Empty; }
         switch (this.mVType)
         {
-            case VType.vtNone:
+            case VType.VTUndefined:
                 break;
-            case VType.vtLong:
+            case VType.VTLong:
                 if (IsNumeric(value) && modProjectGlobals.DoesDoubleFitInLong(Convert.ToDouble(value)))
                 {
                     this.mvlTemp[lngRecordNr] = Convert.ToInt32(value);
                 }
                 break;
-            case VType.vtStr:
+            case VType.VTString:
                 this.mvsTemp[lngRecordNr] = value;
                 break;
-            case VType.vtDouble:
+            case VType.VTDouble:
                 if ((IsNumeric(value)))
                 {
                     this.mvdTemp[lngRecordNr] = Convert.ToDouble(value);
@@ -1573,19 +1573,19 @@ public class clsDbField : IdbField
         }
         switch (this.mVType)
         {
-            case VType.vtLong:
+            case VType.VTLong:
                 this.mvlTemp.Empty();
                 break;
-            case VType.vtStr:
+            case VType.VTString:
                 this.mvsTemp.Empty();
                 break;
-            case VType.vtDouble:
+            case VType.VTDouble:
                 this.mvdTemp.Empty();
                 break;
-            case VType.vtLongList:
+            case VType.VTNumList:
                 this.mvvlTemp.Empty();
                 break;
-            case VType.vtDoubleList:
+            case VType.VTDoubleList:
                 this.mvvdTemp.Empty();
                 break;
         }
@@ -1595,19 +1595,19 @@ public class clsDbField : IdbField
     {
         switch (this.mVType)
         {
-            case VType.vtLong:
+            case VType.VTLong:
                 this.mvlShadow.Empty();
                 break;
-            case VType.vtStr:
+            case VType.VTString:
                 this.mvsShadow.Empty();
                 break;
-            case VType.vtDouble:
+            case VType.VTDouble:
                 this.mvdShadow.Empty();
                 break;
-            case VType.vtLongList:
+            case VType.VTNumList:
                 this.mvvlShadow.Empty();
                 break;
-            case VType.vtDoubleList:
+            case VType.VTDoubleList:
                 this.mvvdShadow.Empty();
                 break;
         }
@@ -1619,12 +1619,12 @@ public class clsDbField : IdbField
     /// Temp and Shadow pair, leaving any earlier vectors in place. All record vectors are
     /// one-based.
     /// </summary>
-    private void SetType(VType vectorType = VType.vtNone)
+    private void SetType(VType vectorType = VType.VTUndefined)
     {
         this.mVType = vectorType;
         switch (this.mVType)
         {
-            case VType.vtNone:
+            case VType.VTUndefined:
                 this.mvlTemp = new VLong();
                 this.mvlTemp.OptionBase = CVOptBase.optBaseOne;
                 this.mvlShadow = new VLong();
@@ -1657,31 +1657,31 @@ public class clsDbField : IdbField
                 this.mvvdTemp[1].OptionBase = CVOptBase.optBaseOne;
 
                 break;
-            case VType.vtLong:
+            case VType.VTLong:
                 this.mvlTemp = new VLong();
                 this.mvlTemp.OptionBase = CVOptBase.optBaseOne;
                 this.mvlShadow = new VLong();
                 this.mvlShadow.OptionBase = CVOptBase.optBaseOne;
                 break;
-            case VType.vtStr:
+            case VType.VTString:
                 this.mvsTemp = new VString();
                 this.mvsTemp.OptionBase = CVOptBase.optBaseOne;
                 this.mvsShadow = new VString();
                 this.mvsShadow.OptionBase = CVOptBase.optBaseOne;
                 break;
-            case VType.vtDouble:
+            case VType.VTDouble:
                 this.mvdTemp = new VDouble();
                 this.mvdTemp.OptionBase = CVOptBase.optBaseOne;
                 this.mvdShadow = new VDouble();
                 this.mvdShadow.OptionBase = CVOptBase.optBaseOne;
                 break;
-            case VType.vtLongList:
+            case VType.VTNumList:
                 this.mvvlTemp = new VVLong();
                 this.mvvlTemp.OptionBase = CVOptBase.optBaseOne;
                 this.mvvlShadow = new VVLong();
                 this.mvvlShadow.OptionBase = CVOptBase.optBaseOne;
                 break;
-            case VType.vtDoubleList:
+            case VType.VTDoubleList:
                 this.mvvdTemp = new VVDouble();
                 this.mvvdTemp.OptionBase = CVOptBase.optBaseOne;
                 this.mvvdShadow = new VVDouble();
@@ -1775,23 +1775,23 @@ public class clsDbField : IdbField
 
         switch (newVersion.VectorType)
         {
-            case VType.vtLong:
+            case VType.VTLong:
                 this.mvlShadow.CopyTo(fld.mvlShadow);
                 this.mvlTemp.CopyTo(fld.mvlTemp);
                 break;
-            case VType.vtStr:
+            case VType.VTString:
                 this.mvsShadow.CopyTo(fld.mvsShadow);
                 this.mvsTemp.CopyTo(fld.mvsTemp);
                 break;
-            case VType.vtDouble:
+            case VType.VTDouble:
                 this.mvdShadow.CopyTo(fld.mvdShadow);
                 this.mvdTemp.CopyTo(fld.mvdTemp);
                 break;
-            case VType.vtLongList:
+            case VType.VTNumList:
                 this.mvvlShadow.CopyTo(fld.mvvlShadow);
                 this.mvvlTemp.CopyTo(fld.mvvlTemp);
                 break;
-            case VType.vtDoubleList:
+            case VType.VTDoubleList:
                 this.mvvdShadow.CopyTo(fld.mvvdShadow);
                 this.mvvdTemp.CopyTo(fld.mvvdTemp);
                 break;
@@ -1878,15 +1878,15 @@ public class clsDbField : IdbField
     {
         switch (this.mVType)
         {
-            case VType.vtLong:
+            case VType.VTLong:
                 return this.mvlTemp[recordNumber] == Convert.ToInt32(this.DefaultValue);
-            case VType.vtStr:
+            case VType.VTString:
                 return this.mvsTemp[recordNumber] == Convert.ToString(this.DefaultValue);
-            case VType.vtDouble:
+            case VType.VTDouble:
                 return this.mvdTemp[recordNumber] == Convert.ToDouble(this.DefaultValue);
-            case VType.vtLongList:
+            case VType.VTNumList:
                 return this.mvvlTemp[recordNumber].SequenceEqual((VLong)this.DefaultValue);
-            case VType.vtDoubleList:
+            case VType.VTDoubleList:
                 return this.mvvdTemp[recordNumber].SequenceEqual((VDouble)this.DefaultValue);
         }
         throw new InvalidOperationException(TerminalSupportSoftwareResources.NotTranslated.Exception_UnrecognizedFieldType);
@@ -1908,7 +1908,7 @@ public class clsDbField : IdbField
     public int GetNextAvailableId(int recordToIgnore = -1, int valueToDisallow = -1, IEnumerable<int> validValues = null)
     {
         IdbField fld = this;
-        if ((fld.VectorType != VType.vtLong || fld.Step != 1))
+        if ((fld.VectorType != VType.VTLong || fld.Step != 1))
         {
             throw new NotSupportedException(TerminalSupportSoftwareResources.NotTranslated.Exception_MethodOnlySupportedForLong);
         }
@@ -2005,15 +2005,15 @@ public class clsDbField : IdbField
     {
         switch (this.mVType)
         {
-            case VType.vtLong:
+            case VType.VTLong:
                 return this.mvlTemp;
-            case VType.vtStr:
+            case VType.VTString:
                 return this.mvsTemp;
-            case VType.vtDouble:
+            case VType.VTDouble:
                 return this.mvdTemp;
-            case VType.vtLongList:
+            case VType.VTNumList:
                 return this.mvvlTemp;
-            case VType.vtDoubleList:
+            case VType.VTDoubleList:
                 return this.mvvdTemp;
         }
         throw new ArgumentException();
@@ -2026,7 +2026,7 @@ public class clsDbField : IdbField
     /// </summary>
     public void SwapValuesLong(int a, int b)
     {
-        if (this.mVType != VType.vtLong) { throw new InvalidOperationException(); }
+        if (this.mVType != VType.VTLong) { throw new InvalidOperationException(); }
         var vector = this.mvlTemp;
         if ((vector is object))
         {
@@ -2049,7 +2049,7 @@ public class clsDbField : IdbField
 
     public void SwapValuesString(string a, string b)
     {
-        if (this.mVType != VType.vtStr) { throw new InvalidOperationException(); }
+        if (this.mVType != VType.VTString) { throw new InvalidOperationException(); }
         var vector = this.mvsTemp;
 
         if ((vector is object))
@@ -2071,18 +2071,18 @@ public class clsDbField : IdbField
 
         switch (this.VectorType)
         {
-            case VType.vtLong:
+            case VType.VTLong:
                 return this.SetDestinationValues(objDestField);
-            case VType.vtStr:
+            case VType.VTString:
                 this.mvsTemp.CopyTo(objDestField.mvsTemp);
                 break;
-            case VType.vtDouble:
+            case VType.VTDouble:
                 this.mvdTemp.CopyTo(objDestField.mvdTemp);
                 break;
-            case VType.vtLongList:
+            case VType.VTNumList:
                 this.mvvlTemp.CopyTo(objDestField.mvvlTemp);
                 break;
-            case VType.vtDoubleList:
+            case VType.VTDoubleList:
                 this.mvvdTemp.CopyTo(objDestField.mvvdTemp);
                 break;
         }

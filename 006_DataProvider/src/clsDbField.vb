@@ -97,9 +97,9 @@ Public Class clsDbField
             arrNumericArray.Capacity = mlngMaxElements
             For lngCounter = LBound6(marrElements, 1) To UBound6(marrElements, 1)
                 Select Case mVType
-                    Case VType.vLong
+                    Case VType.VTLong
                         Call arrNumericArray.Add(CInt(marrElements(lngCounter)))
-                    Case VType.vDouble
+                    Case VType.VTDouble
                         Call arrNumericArray.Add(CDbl(marrElements(lngCounter)))
                     Case Else
                         ' Nothing to do.
@@ -150,9 +150,9 @@ Public Class clsDbField
 
     Public Function CountMatchesDouble(ByVal dblFind As Double) As Integer Implements IdbField.CountMatchesDouble
         Select Case mVType
-            Case VType.vDouble
+            Case VType.VTDouble
                 Return mvdTemp.CountMatches(dblFind)
-            Case VType.vLong
+            Case VType.VTLong
                 ' A value outside Integer range cannot match a whole-number record. It gives -1 to
                 ' set it apart from 0 matches.
                 If modProjectGlobals.doesDoubleFitInLong(dblFind) Then
@@ -170,9 +170,9 @@ Public Class clsDbField
 
     Public Function CountMatchesLong(ByVal lngFind As Integer) As Integer Implements IdbField.CountMatchesLong
         Select Case mVType
-            Case VType.vLong
+            Case VType.VTLong
                 Return mvlTemp.CountMatches(lngFind)
-            Case VType.vDouble
+            Case VType.VTDouble
                 Return mvdTemp.CountMatches(lngFind)
             Case VType.vchar
                 Return mvsTemp.CountMatches(CStr(lngFind))
@@ -190,13 +190,13 @@ Public Class clsDbField
         Select Case mVType
             Case VType.vchar
                 Return mvsTemp.CountMatches(strFind)
-            Case VType.vLong
+            Case VType.VTLong
                 If IsNumeric(strFind) Then
                     Return mvlTemp.CountMatches(CInt(strFind))
                 Else
                     Return -1
                 End If
-            Case VType.vDouble
+            Case VType.VTDouble
                 If IsNumeric(strFind) Then
                     Return mvdTemp.CountMatches(CDbl(strFind))
                 Else
@@ -229,15 +229,15 @@ Public Class clsDbField
             Select Case mlngDatatype
                 Case 0, 3, 15
                     If doesDoubleFitInLong(mdblMax) And doesDoubleFitInLong(mdblMin) And doesDoubleFitInLong(dblTmp) Then
-                        Call SetType(VType.vLong)
+                        Call SetType(VType.VTLong)
                     Else
-                        Call SetType(VType.vDouble)
+                        Call SetType(VType.VTDouble)
                     End If
                 Case 1 'Exponent
                     If doesDoubleFitInLong(gExponent(8 * mlngLength)) Then
-                        Call SetType(VType.vLong)
+                        Call SetType(VType.VTLong)
                     Else
-                        Call SetType(VType.vDouble)
+                        Call SetType(VType.VTDouble)
                     End If
                 Case 2, 11, 12
                     Call SetType(VType.vchar)
@@ -287,9 +287,9 @@ Public Class clsDbField
 
     Public Sub ResetToDefault(ByVal recordNumber As Integer) Implements IdbField.ResetToDefault
         Select Case mVType
-            Case VType.vLong
+            Case VType.VTLong
                 Me.ValueLong(recordNumber) = Me.DefaultValueLong
-            Case VType.vDouble
+            Case VType.VTDouble
                 Me.ValueDouble(recordNumber) = CDbl(Me.DefaultValue)
             Case VType.vchar
                 Me.ValueString(recordNumber) = Me.DefaultValueString
@@ -404,9 +404,9 @@ Public Class clsDbField
 
     Public Function FindDouble(ByVal dblFind As Double, Optional ByVal sdDirection As CVSearchDirection = CVSearchDirection.cvSearchUp) As Integer Implements IdbField.FindDouble
         Select Case mVType
-            Case VType.vDouble
+            Case VType.VTDouble
                 Return mvdTemp.Find(dblFind, sdDirection)
-            Case VType.vLong
+            Case VType.VTLong
                 If modProjectGlobals.doesDoubleFitInLong(dblFind) Then
                     Return mvlTemp.Find(CInt(dblFind), sdDirection)
                 Else
@@ -421,9 +421,9 @@ Public Class clsDbField
 
     Public Function FindLong(ByVal lngFind As Integer, ByVal sdDirection As CVSearchDirection) As Integer
         Select Case mVType
-            Case VType.vLong
+            Case VType.VTLong
                 Return mvlTemp.Find(lngFind, sdDirection)
-            Case VType.vDouble
+            Case VType.VTDouble
                 Return mvdTemp.Find(lngFind, sdDirection)
             Case VType.vchar
                 Return mvsTemp.Find(CStr(lngFind), sdDirection)
@@ -438,9 +438,9 @@ Public Class clsDbField
 
     Public Function FindMatchesDouble(ByVal dblFind As Double, ByRef lngRecs() As Integer) As Boolean Implements IdbField.FindMatchesDouble
         Select Case mVType
-            Case VType.vDouble
+            Case VType.VTDouble
                 Return mvdTemp.FindMatches(dblFind, lngRecs)
-            Case VType.vLong
+            Case VType.VTLong
                 If modProjectGlobals.doesDoubleFitInLong(dblFind) Then
                     Return mvlTemp.FindMatches(CInt(dblFind), lngRecs)
                 Else
@@ -455,9 +455,9 @@ Public Class clsDbField
 
     Public Function FindMatchesLong(ByVal lngFind As Integer, ByRef lngRecs() As Integer) As Boolean
         Select Case mVType
-            Case VType.vLong
+            Case VType.VTLong
                 Return mvlTemp.FindMatches(lngFind, lngRecs)
-            Case VType.vDouble
+            Case VType.VTDouble
                 Return mvdTemp.FindMatches(CDbl(lngFind), lngRecs)
             Case VType.vchar
                 Return mvsTemp.FindMatches(CStr(lngFind), lngRecs)
@@ -475,9 +475,9 @@ Public Class clsDbField
 
     Public Function FindMatchesRangeDouble(ByVal dblMin As Integer, ByVal dblMax As Integer, ByRef lngRecs() As Integer) As Boolean Implements IdbField.FindMatchesRangeDouble
         Select Case mVType
-            Case VType.vDouble
+            Case VType.VTDouble
                 Return mvdTemp.FindMatchesRange(CDbl(dblMin), CDbl(dblMax), lngRecs)
-            Case VType.vLong
+            Case VType.VTLong
                 If modProjectGlobals.doesDoubleFitInLong(dblMin) And modProjectGlobals.doesDoubleFitInLong(dblMax) Then
                     Return mvlTemp.FindMatchesRange(dblMin, dblMax, lngRecs)
                 Else
@@ -492,9 +492,9 @@ Public Class clsDbField
 
     Public Function FindMatchesRangeLong(ByVal lngMin As Integer, ByVal lngMax As Integer, ByRef lngRecs() As Integer) As Boolean
         Select Case mVType
-            Case VType.vLong
+            Case VType.VTLong
                 Return mvlTemp.FindMatchesRange(lngMin, lngMax, lngRecs)
-            Case VType.vDouble
+            Case VType.VTDouble
                 Return mvdTemp.FindMatchesRange(CDbl(lngMin), CDbl(lngMax), lngRecs)
             Case VType.vchar
                 Return False       'Cannot do this on a string
@@ -517,13 +517,13 @@ Public Class clsDbField
         Select Case mVType
             Case VType.vchar
                 Return mvsTemp.FindMatches(strFind, lngRecs)
-            Case VType.vLong
+            Case VType.VTLong
                 If IsNumeric(strFind) Then
                     Return mvlTemp.FindMatches(CInt(strFind), lngRecs)
                 Else
                     Return False
                 End If
-            Case VType.vDouble
+            Case VType.VTDouble
                 If IsNumeric(strFind) Then
                     Return mvdTemp.FindMatches(CDbl(strFind), lngRecs)
                 Else
@@ -545,13 +545,13 @@ Public Class clsDbField
         Select Case mVType
             Case VType.vchar
                 Return mvsTemp.Find(strFind, sdDirection)
-            Case VType.vLong
+            Case VType.VTLong
                 If IsNumeric(strFind) Then
                     Return mvlTemp.Find(CInt(strFind), sdDirection)
                 Else
                     Return -1
                 End If
-            Case VType.vDouble
+            Case VType.VTDouble
                 If IsNumeric(strFind) Then
                     Return mvdTemp.Find(CDbl(strFind), sdDirection)
                 Else
@@ -720,9 +720,9 @@ Public Class clsDbField
 
     Public Sub ReplaceDouble(ByVal dblFind As Double, ByVal dblReplace As Double) Implements IdbField.ReplaceDouble
         Select Case mVType
-            Case VType.vDouble
+            Case VType.VTDouble
                 mvdTemp.Replace(dblFind, dblReplace)
-            Case VType.vLong
+            Case VType.VTLong
                 ' Whole-number fields skip the replace when either value is outside Integer range.
                 If modProjectGlobals.doesDoubleFitInLong(dblFind) And modProjectGlobals.doesDoubleFitInLong(dblReplace) Then
                     Call mvlTemp.Replace(CInt(dblFind), CInt(dblReplace))
@@ -734,9 +734,9 @@ Public Class clsDbField
 
     Public Sub ReplaceLong(ByVal lngFind As Integer, ByVal lngReplace As Integer) Implements IdbField.ReplaceLong
         Select Case mVType
-            Case VType.vLong
+            Case VType.VTLong
                 Call mvlTemp.Replace(lngFind, lngReplace)
-            Case VType.vDouble
+            Case VType.VTDouble
                 mvdTemp.Replace(CDbl(lngFind), CDbl(lngReplace))
             Case VType.vchar
                 Call mvsTemp.Replace(CStr(lngFind), CStr(lngReplace))
@@ -753,12 +753,12 @@ Public Class clsDbField
         Select Case mVType
             Case VType.vchar
                 Call mvsTemp.Replace(strFind, strReplace)
-            Case VType.vLong
+            Case VType.VTLong
                 ' A non-numeric find or replace text leaves a numeric field unchanged.
                 If IsNumeric(strFind) And IsNumeric(strReplace) Then
                     Call mvlTemp.Replace(CInt(strFind), CInt(strReplace))
                 End If
-            Case VType.vDouble
+            Case VType.VTDouble
                 If IsNumeric(strFind) And IsNumeric(strReplace) Then
                     Call mvdTemp.Replace(CDbl(strFind), CDbl(strReplace))
                 End If
@@ -780,11 +780,11 @@ Public Class clsDbField
     Public ReadOnly Property RecordCount() As Integer Implements IdbField.RecordCount
         Get
             Select Case Me.mVType
-                Case VType.vLong
+                Case VType.VTLong
                     Return mvlTemp.Count
                 Case VType.vchar
                     Return mvsTemp.Count
-                Case VType.vDouble
+                Case VType.VTDouble
                     Return mvdTemp.Count
                 Case VType.vNumList
                     Return mvvlTemp.Count
@@ -824,9 +824,9 @@ Public Class clsDbField
             Dim strVal As String = String.Empty
             Try
                 Select Case mVType
-                    Case VType.vDouble
+                    Case VType.VTDouble
                         Return mvdTemp(lngRecordNr)
-                    Case VType.vLong
+                    Case VType.VTLong
                         Return mvlTemp(lngRecordNr)
                     Case VType.vchar
                         strVal = mvsTemp(lngRecordNr)
@@ -846,10 +846,10 @@ Public Class clsDbField
             Dim strVal As String = String.Empty
             lngOldIDValue = -1.0
             Select Case mVType
-                Case VType.vDouble
+                Case VType.VTDouble
                     lngOldIDValue = mvdTemp(lngRecordNr)
                     mvdTemp(lngRecordNr) = dblVal
-                Case VType.vLong
+                Case VType.VTLong
                     If modProjectGlobals.doesDoubleFitInLong(dblVal) Then
                         mvlTemp(lngRecordNr) = CInt(dblVal)
                     End If
@@ -864,7 +864,7 @@ Public Class clsDbField
 
             If mblnUpdatesOtherFields Then
                 Select Case mVType
-                    Case VType.vLong, VType.vchar, VType.vDouble
+                    Case VType.VTLong, VType.vchar, VType.VTDouble
                         ' CInt rounds to the nearest integer with ties to even, so a decimal of
                         ' 2.5 is tracked as ID 2.
                         ChangeValue(CInt(lngOldIDValue), CInt(dblVal))
@@ -889,14 +889,14 @@ Public Class clsDbField
             Dim strVal As String = String.Empty
             Try
                 Select Case mVType
-                    Case VType.vLong
+                    Case VType.VTLong
                         ' An out-of-range record returns Nothing, which for Integer is 0, not -1.
                         If mvlTemp.IsInRange(lngRecordNr) = False Then
                             Return Nothing
                         Else
                             Return mvlTemp(lngRecordNr)
                         End If
-                    Case VType.vDouble
+                    Case VType.VTDouble
                         dblVal = mvdTemp(lngRecordNr)
                         If modProjectGlobals.doesDoubleFitInLong(dblVal) Then
                             Return CInt(dblVal)
@@ -920,7 +920,7 @@ Public Class clsDbField
             lngOldIDValue = -1
             Try
                 Select Case mVType
-                    Case VType.vLong
+                    Case VType.VTLong
                         ' Writing outside the records does nothing. No tracker change and no UI
                         ' update follow.
                         If mvlTemp.IsInRange(lngRecordNr) = False Then
@@ -929,7 +929,7 @@ Public Class clsDbField
                             lngOldIDValue = mvlTemp(lngRecordNr)
                             mvlTemp(lngRecordNr) = lngVal
                         End If
-                    Case VType.vDouble
+                    Case VType.VTDouble
                         lngOldIDValue = CInt(mvdTemp(lngRecordNr))
                         mvdTemp(lngRecordNr) = lngVal
                     Case VType.vchar
@@ -943,7 +943,7 @@ Public Class clsDbField
 
                 If mblnUpdatesOtherFields Then
                     Select Case mVType
-                        Case VType.vLong, VType.vchar, VType.vDouble
+                        Case VType.VTLong, VType.vchar, VType.VTDouble
                             Call ChangeValue(lngOldIDValue, lngVal)
                         Case Else
                             ' Do nothing.
@@ -1008,9 +1008,9 @@ Err_ValueNumList:
                         Else
                             Return mvsTemp(lngRecordNr)
                         End If
-                    Case VType.vLong
+                    Case VType.VTLong
                         Return CStr(mvlTemp.Item(lngRecordNr))
-                    Case VType.vDouble
+                    Case VType.VTDouble
                         Return CStr(mvdTemp.Item(lngRecordNr))
                     Case VType.vNone
                         Return mvsTemp.Item(1)
@@ -1027,7 +1027,7 @@ Err_ValueNumList:
             Select Case mVType
                 Case VType.vchar
                     mvsTemp(lngRecordNr) = strVal
-                Case VType.vLong
+                Case VType.VTLong
                     If IsNumeric(strVal) Then
                         dblNewIDValue = CDbl(strVal)
                         ' The text is first checked as a Double so that text beyond Integer range
@@ -1036,7 +1036,7 @@ Err_ValueNumList:
                             mvlTemp(lngRecordNr) = CInt(strVal)
                         End If
                     End If
-                Case VType.vDouble
+                Case VType.VTDouble
                     If IsNumeric(strVal) Then
                         mvdTemp(lngRecordNr) = CDbl(strVal)
                     End If
@@ -1225,11 +1225,11 @@ Err_ValueNumList:
         End If
 
         Select Case mVType
-            Case VType.vLong
+            Case VType.VTLong
                 mvlTemp.Empty()
             Case VType.vchar
                 mvsTemp.Empty()
-            Case VType.vDouble
+            Case VType.VTDouble
                 mvdTemp.Empty()
             Case VType.vNumList
                 mvvlTemp.Empty()
@@ -1244,11 +1244,11 @@ Err_ValueNumList:
     ''' </summary>
     Friend Sub EraseAll()
         Select Case mVType
-            Case VType.vLong
+            Case VType.VTLong
                 mvlShadow.Empty()
             Case VType.vchar
                 mvsShadow.Empty()
-            Case VType.vDouble
+            Case VType.VTDouble
                 mvdShadow.Empty()
             Case VType.vNumList
                 mvvlShadow.Empty()
@@ -1265,7 +1265,7 @@ Err_ValueNumList:
     Private Sub SetType(Optional ByVal newVectorType As VType = Types.VType.vNone)
         mVType = newVectorType
         Select Case mVType
-            Case VType.vLong
+            Case VType.VTLong
                 mvlTemp = New VLong
                 mvlTemp.OptionBase = 1
                 mvlShadow = New VLong
@@ -1280,7 +1280,7 @@ Err_ValueNumList:
                 mvvlTemp.OptionBase = 1
                 mvvlShadow = New VVLong
                 mvvlShadow.OptionBase = 1
-            Case VType.vDouble
+            Case VType.VTDouble
                 mvdTemp = New VDouble
                 mvdTemp.OptionBase = 1
                 mvdShadow = New VDouble
@@ -1384,7 +1384,7 @@ Err_ValueNumList:
             defaultField.Validation = DecodeRegEx(Me.mstrValidation)
 
             Select Case defaultField.VectorType
-                Case VType.vLong
+                Case VType.VTLong
                     mvlShadow.CopyTo(.mvlShadow)
                     mvlTemp.CopyTo(.mvlTemp)
                 Case VType.vchar
@@ -1393,7 +1393,7 @@ Err_ValueNumList:
                 Case VType.vNumList
                     mvvlShadow.CopyTo(.mvvlShadow)
                     mvvlTemp.CopyTo(.mvvlTemp)
-                Case VType.vDouble
+                Case VType.VTDouble
                     mvdShadow.CopyTo(.mvdShadow)
                     mvdTemp.CopyTo(.mvdTemp)
                 Case VType.vDblList
@@ -1448,9 +1448,9 @@ Err_ValueNumList:
 
     Public Function IsDefault(ByVal recordNumber As Integer) As Boolean Implements IdbField.IsDefault
         Select Case mVType
-            Case VType.vDouble
+            Case VType.VTDouble
                 Return mvdTemp(recordNumber) = CDbl(DefaultValue)
-            Case VType.vLong
+            Case VType.VTLong
                 Return mvlTemp(recordNumber) = CInt(DefaultValue)
             Case VType.vchar
                 Return mvsTemp(recordNumber) = CStr(DefaultValue)
@@ -1482,7 +1482,7 @@ Err_ValueNumList:
         Dim field As IdbField = Me
         ' Only a whole-number field with a step of exactly 1 has one candidate per integer in Min
         ' to Max.
-        If field.VectorType <> VType.vLong OrElse field.Step <> 1.0 Then
+        If field.VectorType <> VType.VTLong OrElse field.Step <> 1.0 Then
             Throw New NotSupportedException(TerminalSupportSoftwareResources.NotTranslated.Exception_MethodOnlySupportedForLong)
         End If
 
@@ -1571,11 +1571,11 @@ Err_ValueNumList:
     ''' </summary>
     Friend Function CastVectorToReorderableVector() As IReorderableVector
         Select Case mVType
-            Case VType.vDouble
+            Case VType.VTDouble
                 Return mvdTemp
             Case VType.vDblList
                 Return mvvdTemp
-            Case VType.vLong
+            Case VType.VTLong
                 Return mvlTemp
             Case VType.vNumList
                 Return mvvlTemp
@@ -1592,7 +1592,7 @@ Err_ValueNumList:
     ''' </summary>
     Public Overloads Sub SwapValuesLong(ByVal firstValue As Integer, ByVal secondValue As Integer) Implements IdbField.SwapValuesLong
 
-        If mVType <> VType.vLong Then
+        If mVType <> VType.VTLong Then
             Throw New InvalidOperationException()
         End If
 
@@ -1628,13 +1628,13 @@ Err_ValueNumList:
         End If
 
         Select Case VectorType
-            Case VType.vLong
+            Case VType.VTLong
                 Return SetDestinationValues(objDestField)
             Case VType.vchar
                 mvsTemp.CopyTo(objDestField.mvsTemp)
             Case VType.vNumList
                 mvvlTemp.CopyTo(objDestField.mvvlTemp)
-            Case VType.vDouble
+            Case VType.VTDouble
                 mvdTemp.CopyTo(objDestField.mvdTemp)
             Case VType.vDblList
                 mvvdTemp.CopyTo(objDestField.mvvdTemp)

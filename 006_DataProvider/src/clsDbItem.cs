@@ -235,7 +235,7 @@ namespace DataProvider
 		{
 			foreach (IdbField field in Fields)
 			{
-				if (!fieldNamesToIgnore.Any(n => IsNamed(field, n)) && field.VectorType != VType.vtNone)
+				if (!fieldNamesToIgnore.Any(n => IsNamed(field, n)) && field.VectorType != VType.VTUndefined)
 				{
 					field.ResetToDefault(recordNumber, true);
 				}
@@ -268,7 +268,7 @@ namespace DataProvider
 			int records = Fields.Cast<IdbField>().Select(f => f.RecordCount).DefaultIfEmpty(0).Max();
 			foreach (clsDbField field in Fields)
 			{
-				while (field.VectorType != VType.vtNone && field.RecordCount < records)
+				while (field.VectorType != VType.VTUndefined && field.RecordCount < records)
 				{
 					InsertDefault(field, field.RecordCount + 1, true);
 				}
@@ -314,7 +314,7 @@ namespace DataProvider
 			foreach (IdbField key in fields)
 			{
 				IdbField field = key;
-				order = field.VectorType == VType.vtStr
+				order = field.VectorType == VType.VTString
 					? order.ThenBy(r => field.get_ValueString(r), field.NaturalSort ? (IComparer<string>)new XpaCore.NaturalSortComparer() : StringComparer.Ordinal)
 					: order.ThenBy(r => field.get_ValueDouble(r));
 			}
@@ -529,7 +529,7 @@ namespace DataProvider
 
 		private static bool Equal(IdbField field, int record, object value, bool ignoreCase)
 		{
-			if (field.VectorType == VType.vtStr)
+			if (field.VectorType == VType.VTString)
 			{
 				return string.Equals(field.get_ValueString(record), Convert.ToString(value), ignoreCase ? StringComparison.OrdinalIgnoreCase : StringComparison.Ordinal);
 			}
@@ -538,7 +538,7 @@ namespace DataProvider
 
 		private static int Compare(IdbField field, int record, object value)
 		{
-			if (field.VectorType == VType.vtStr)
+			if (field.VectorType == VType.VTString)
 			{
 				return string.CompareOrdinal(field.get_ValueString(record), Convert.ToString(value));
 			}
@@ -701,7 +701,7 @@ namespace DataProvider
 		/// </summary>
 		public void CopyNonDefaultsToItem(IdbItem objDestItem)
 		{
-			CopyRecordsToItem(objDestItem, RecordNumbers.Where(r => Fields.Cast<IdbField>().Any(f => f.VectorType != VType.vtNone && !f.IsDefault(r))).ToArray(), string.Empty);
+			CopyRecordsToItem(objDestItem, RecordNumbers.Where(r => Fields.Cast<IdbField>().Any(f => f.VectorType != VType.VTUndefined && !f.IsDefault(r))).ToArray(), string.Empty);
 		}
 
 		/// <summary>
@@ -781,15 +781,15 @@ namespace DataProvider
 		{
 			switch (field.VectorType)
 			{
-				case VType.vtLong:
+				case VType.VTLong:
 					return field.mvlTemp;
-				case VType.vtStr:
+				case VType.VTString:
 					return field.mvsTemp;
-				case VType.vtDouble:
+				case VType.VTDouble:
 					return field.mvdTemp;
-				case VType.vtLongList:
+				case VType.VTNumList:
 					return field.mvvlTemp;
-				case VType.vtDoubleList:
+				case VType.VTDoubleList:
 					return field.mvvdTemp;
 			}
 			return null;
@@ -799,15 +799,15 @@ namespace DataProvider
 		{
 			switch (field.VectorType)
 			{
-				case VType.vtLong:
+				case VType.VTLong:
 					return field.mvlShadow;
-				case VType.vtStr:
+				case VType.VTString:
 					return field.mvsShadow;
-				case VType.vtDouble:
+				case VType.VTDouble:
 					return field.mvdShadow;
-				case VType.vtLongList:
+				case VType.VTNumList:
 					return field.mvvlShadow;
-				case VType.vtDoubleList:
+				case VType.VTDoubleList:
 					return field.mvvdShadow;
 			}
 			return null;
@@ -855,13 +855,13 @@ namespace DataProvider
 		{
 			switch (field.VectorType)
 			{
-				case VType.vtLong:
+				case VType.VTLong:
 					return field.get_ValueLong(record);
-				case VType.vtDouble:
+				case VType.VTDouble:
 					return field.get_ValueDouble(record);
-				case VType.vtLongList:
+				case VType.VTNumList:
 					return field.get_ValueNumList(record);
-				case VType.vtDoubleList:
+				case VType.VTDoubleList:
 					return field.get_ValueDblList(record);
 			}
 			return field.get_ValueString(record);
@@ -880,20 +880,20 @@ namespace DataProvider
 			}
 			switch (field.VectorType)
 			{
-				case VType.vtLong:
-				case VType.vtDouble:
+				case VType.VTLong:
+				case VType.VTDouble:
 					// -1 is no ID, so setting the default frees none.
-					values.Insert(recordNumber - 1, field.VectorType == VType.vtLong ? (object)(-1) : -1.0);
+					values.Insert(recordNumber - 1, field.VectorType == VType.VTLong ? (object)(-1) : -1.0);
 					field.ResetToDefault(recordNumber, useRecordDefaults);
 					break;
-				case VType.vtStr:
+				case VType.VTString:
 					values.Insert(recordNumber - 1, string.Empty);
 					field.ResetToDefault(recordNumber, useRecordDefaults);
 					break;
-				case VType.vtLongList:
+				case VType.VTNumList:
 					values.Insert(recordNumber - 1, Copy(field.DefaultValueNumList ?? new VLong()));
 					break;
-				case VType.vtDoubleList:
+				case VType.VTDoubleList:
 					values.Insert(recordNumber - 1, Copy(field.DefaultValueDoubleList ?? new VDouble()));
 					break;
 			}
@@ -909,7 +909,7 @@ namespace DataProvider
 			{
 				return;
 			}
-			if (field.mblnUpdatesOtherFields && field.VectorType == VType.vtLong)
+			if (field.mblnUpdatesOtherFields && field.VectorType == VType.VTLong)
 			{
 				int id = field.mvlTemp[recordNumber];
 				int used = field.mUsedIDTrackerIDs.Find(id);
@@ -929,19 +929,19 @@ namespace DataProvider
 		{
 			switch (destination.VectorType)
 			{
-				case VType.vtLong:
+				case VType.VTLong:
 					destination.set_ValueLong(destinationRecord, source.get_ValueLong(sourceRecord));
 					break;
-				case VType.vtDouble:
+				case VType.VTDouble:
 					destination.set_ValueDouble(destinationRecord, source.get_ValueDouble(sourceRecord));
 					break;
-				case VType.vtStr:
+				case VType.VTString:
 					destination.set_ValueString(destinationRecord, source.get_ValueString(sourceRecord));
 					break;
-				case VType.vtLongList:
+				case VType.VTNumList:
 					destination.set_ValueNumList(destinationRecord, (VLong)Copy(source.get_ValueNumList(sourceRecord)));
 					break;
-				case VType.vtDoubleList:
+				case VType.VTDoubleList:
 					destination.set_ValueDblList(destinationRecord, (VDouble)Copy(source.get_ValueDblList(sourceRecord) ?? new VDouble()));
 					break;
 			}
@@ -1003,7 +1003,7 @@ namespace DataProvider
 			int records = fields.Count == 0 ? 0 : fields[0].RecordCount;
 			foreach (clsDbField field in Fields.Cast<clsDbField>().Where(f => f.Derived))
 			{
-				while (field.VectorType != VType.vtNone && field.RecordCount < records)
+				while (field.VectorType != VType.VTUndefined && field.RecordCount < records)
 				{
 					InsertDefault(field, field.RecordCount + 1, true);
 				}
@@ -1014,7 +1014,7 @@ namespace DataProvider
 
 		private IEnumerable<clsDbField> RadioFields
 		{
-			get { return Fields.Cast<clsDbField>().Where(f => !f.Derived && f.VectorType != VType.vtNone); }
+			get { return Fields.Cast<clsDbField>().Where(f => !f.Derived && f.VectorType != VType.VTUndefined); }
 		}
 
 		private static bool IsString(clsDbField field)
@@ -1068,13 +1068,13 @@ namespace DataProvider
 		{
 			if (!HasElements(field))
 			{
-				long value = field.VectorType == VType.vtDouble ? (long)Math.Round(field.get_ValueDouble(record)) : field.get_ValueLong(record);
+				long value = field.VectorType == VType.VTDouble ? (long)Math.Round(field.get_ValueDouble(record)) : field.get_ValueLong(record);
 				BinData.WriteBits(value, field.mlngLength);
 				return;
 			}
 			List<long> elements = IsString(field)
 				? field.get_ValueString(record).Select(c => (long)c).ToList()
-				: (field.VectorType == VType.vtDoubleList
+				: (field.VectorType == VType.VTDoubleList
 					? field.get_ValueDblList(record).Select(d => (long)Math.Round(d)).ToList()
 					: field.get_ValueNumList(record).Select(n => (long)n).ToList());
 			int count = Math.Min(elements.Count, field.mlngMaxElements);
@@ -1101,7 +1101,7 @@ namespace DataProvider
 			if (!HasElements(field))
 			{
 				long value = data.ReadBits(field.mlngLength, signed);
-				if (field.VectorType == VType.vtDouble)
+				if (field.VectorType == VType.VTDouble)
 				{
 					field.AddValueDouble(value);
 				}
@@ -1119,16 +1119,16 @@ namespace DataProvider
 			}
 			switch (field.VectorType)
 			{
-				case VType.vtStr:
+				case VType.VTString:
 					string text = new string(elements.Select(c => (char)c).ToArray());
 					field.mvsTemp.Add(field.DataType == eDataType.Label ? text.TrimEnd('\0') : text);
 					break;
-				case VType.vtLongList:
+				case VType.VTNumList:
 					var numbers = new VLong { OptionBase = CVOptBase.optBaseZero };
 					numbers.AddRange(elements.Select(e => (int)e));
 					field.mvvlTemp.Add(numbers);
 					break;
-				case VType.vtDoubleList:
+				case VType.VTDoubleList:
 					var doubles = new VDouble { OptionBase = CVOptBase.optBaseZero };
 					doubles.AddRange(elements.Select(e => (double)e));
 					field.mvvdTemp.Add(doubles);

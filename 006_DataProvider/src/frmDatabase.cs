@@ -244,26 +244,26 @@ namespace DataProvider
 								var items = new System.Text.StringBuilder();
 								switch (field.VectorType)
 								{
-									case VType.vtNum:
+									case VType.VTLong:
 										// Record indices in the mv*Temp vectors are 1-based, so
 										// grid row 0 maps to element 1; CommitCurrentItemData
 										// writes back with the same +1 offset.
 										table.Rows[dataRowIndex][sIndex] = df.mvlTemp[dataRowIndex + 1];
 										break;
-									case VType.vtStr:
+									case VType.VTString:
 										table.Rows[dataRowIndex][sIndex] = df.mvsTemp[dataRowIndex + 1];
 										break;
-									case VType.vtNumList:
+									case VType.VTNumList:
 										for (var i2 = 0; i2 <= ((VLong) df.mvvlTemp[dataRowIndex + 1]).Count - 1; i2++)
 											items.Append(((VLong) df.mvvlTemp[dataRowIndex + 1])[i2] + ",");
 										table.Rows[dataRowIndex][sIndex] = items.ToString().TrimEnd(',');
 										break;
-									case VType.vtDoubleList:
+									case VType.VTDoubleList:
 										for (var i2 = 0; i2 <= ((VDouble) df.mvvdTemp[dataRowIndex + 1]).Count - 1; i2++)
 											items.Append(((VDouble) df.mvvdTemp[dataRowIndex + 1])[i2] + ",");
 										table.Rows[dataRowIndex][sIndex] = items.ToString().TrimEnd(',');
 										break;
-									case VType.vtDbl:
+									case VType.VTDouble:
 										table.Rows[dataRowIndex][sIndex] = df.mvdTemp[dataRowIndex + 1];
 										break;
 								}
@@ -439,7 +439,7 @@ namespace DataProvider
 						string itemValue = ((currentCell.Value != null ? currentCell.Value.ToString() : string.Empty));
 						switch (f.VectorType)
 						{
-							case VType.vtNum:
+							case VType.VTLong:
 								// Empty or non-numeric text is rejected: the cell is reset to the
 								// field's default and nothing is stored.
 								int newLong;
@@ -451,10 +451,10 @@ namespace DataProvider
 								}
 								f.set_ValueLong(currentCell.RowIndex + 1, newLong);
 								break;
-							case VType.vtStr:
+							case VType.VTString:
 								f.set_ValueString(currentCell.RowIndex + 1, itemValue);
 								break;
-							case VType.vtNumList:
+							case VType.VTNumList:
 								string[] commaSeparatedData = itemValue.Split(ELEM_SEPARATOR);
 								var valueList = new VLong();
 								valueList.Capacity = commaSeparatedData.Length;
@@ -476,7 +476,7 @@ namespace DataProvider
 								}
 								f.set_ValueNumList(currentCell.RowIndex + 1, valueList);
 								break;
-							case VType.vtDoubleList:
+							case VType.VTDoubleList:
 								string[] commaSeparatedData2 = itemValue.Split(ELEM_SEPARATOR);
 								var valueList2 = new VDouble();
 								valueList2.Capacity = commaSeparatedData2.Length;
@@ -495,7 +495,7 @@ namespace DataProvider
 								}
 								f.set_ValueDblList(currentCell.RowIndex + 1, valueList2);
 								break;
-							case VType.vtDbl:
+							case VType.VTDouble:
 								double newDouble;
 								if (!Double.TryParse(itemValue, out newDouble))
 								{

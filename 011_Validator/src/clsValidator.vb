@@ -101,7 +101,7 @@ Public Class clsValidator
 
 
         ' ASCII fields skip numeric checks; every field then goes through text checks.
-        If Not (mobjTier.CurrentProvider.field(uiid).VectorType = VType.ASCII) AndAlso _
+        If Not (mobjTier.CurrentProvider.field(uiid).VectorType = VType.VTString) AndAlso _
            Not GeneralNumericFieldValidation(uiid, value) Then
             Return False
         End If
@@ -167,7 +167,7 @@ ErrorHandler:
 
             strLabelDescription = mobjTier.Messenger.GetFieldLabel(uiid)
 
-            If .VectorType = VType.ASCII Then
+            If .VectorType = VType.VTString Then
                 ' A Max of zero or less means no length limit; Min is always enforced.
                 If .Max > 0 And value.Length > .Max Then
                     mobjTier.Messenger.MsgBox(Validation_TheIsTooLong, cERRORSTYLE, strLabelDescription)

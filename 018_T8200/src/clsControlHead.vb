@@ -180,7 +180,7 @@ Friend Class clsControlHead
 			
 			' If either field has VectorType vNotUsed, nothing is copied and nothing is thrown.
 			' Fields of different types throw ArgumentException, and so do unhandled types.
-			If (objField.VectorType <> VType.vNotUsed) And (objTorsoField.VectorType <> VType.vNotUsed) Then
+			If (objField.VectorType <> VType.VTUndefined) And (objTorsoField.VectorType <> VType.VTUndefined) Then
 				If objField.VectorType <> objTorsoField.VectorType Then
 					Throw New ArgumentException
 				End If
@@ -188,12 +188,12 @@ Friend Class clsControlHead
 				Select Case objTorsoField.VectorType
 					' The same record number is used on both sides; the head field is the source
 					' and the torso field is the target.
-					Case VType.vDouble : objTorsoField.ValueDouble(lngRecordNr) = objField.ValueDouble(lngRecordNr)
-					Case VType.vDoubleList : objTorsoField.ValueDblList(lngRecordNr) = objField.ValueDblList(lngRecordNr)
-					Case VType.vLong : objTorsoField.ValueLong(lngRecordNr) = objField.ValueLong(lngRecordNr)
-					Case VType.vLongList : objTorsoField.ValueNumList(lngRecordNr) = objField.ValueNumList(lngRecordNr)
-					Case VType.vString : objTorsoField.ValueString(lngRecordNr) = objField.ValueString(lngRecordNr)
-					Case VType.vNotUsed
+					Case VType.VTDouble : objTorsoField.ValueDouble(lngRecordNr) = objField.ValueDouble(lngRecordNr)
+					Case VType.VTDoubleList : objTorsoField.ValueDblList(lngRecordNr) = objField.ValueDblList(lngRecordNr)
+					Case VType.VTLong : objTorsoField.ValueLong(lngRecordNr) = objField.ValueLong(lngRecordNr)
+					Case VType.VTNumList : objTorsoField.ValueNumList(lngRecordNr) = objField.ValueNumList(lngRecordNr)
+					Case VType.VTString : objTorsoField.ValueString(lngRecordNr) = objField.ValueString(lngRecordNr)
+					Case VType.VTUndefined
 						'DO NOTHING
 					Case Else
 						Throw New ArgumentException
@@ -220,7 +220,7 @@ Friend Class clsControlHead
 			objTorsoField = torsoPartition.Field(strTorsoFieldName)
 			objField = headPartition.Field(strHeadFieldName)
 			
-			If (objTorsoField.VectorType <> VType.vNotUsed) And (objField.VectorType <> VType.vNotUsed) Then
+			If (objTorsoField.VectorType <> VType.VTUndefined) And (objField.VectorType <> VType.VTUndefined) Then
 				If objTorsoField.VectorType <> objField.VectorType Then
 					Throw New ArgumentException
 				End If
@@ -228,12 +228,12 @@ Friend Class clsControlHead
 				Select Case objField.VectorType
 					' The torso field is the source and the head field is the target, at the same
 					' record number on both sides.
-					Case VType.vDouble : objField.ValueDouble(lngRecordNr) = objTorsoField.ValueDouble(lngRecordNr)
-					Case VType.vDoubleList : objField.ValueDblList(lngRecordNr) = objTorsoField.ValueDblList(lngRecordNr)
-					Case VType.vLong : objField.ValueLong(lngRecordNr) = objTorsoField.ValueLong(lngRecordNr)
-					Case VType.vLongList : objField.ValueNumList(lngRecordNr) = objTorsoField.ValueNumList(lngRecordNr)
-					Case VType.vString : objField.ValueString(lngRecordNr) = objTorsoField.ValueString(lngRecordNr)
-					Case VType.vNotUsed
+					Case VType.VTDouble : objField.ValueDouble(lngRecordNr) = objTorsoField.ValueDouble(lngRecordNr)
+					Case VType.VTDoubleList : objField.ValueDblList(lngRecordNr) = objTorsoField.ValueDblList(lngRecordNr)
+					Case VType.VTLong : objField.ValueLong(lngRecordNr) = objTorsoField.ValueLong(lngRecordNr)
+					Case VType.VTNumList : objField.ValueNumList(lngRecordNr) = objTorsoField.ValueNumList(lngRecordNr)
+					Case VType.VTString : objField.ValueString(lngRecordNr) = objTorsoField.ValueString(lngRecordNr)
+					Case VType.VTUndefined
 						'DO NOTHING
 					Case Else
 						Throw New ArgumentException

@@ -142,9 +142,9 @@ Public Class clsScanGroups
 		vntFieldValue = Nothing
 		With objField
 			Select Case .VectorType
-				Case VType.CVStaticVector
+				Case VType.VTLong
                     lngFieldValue = .ValueLong(RecordNr)
-				Case VType.CVDynamicFlexVector
+				Case VType.VTString
 					vntFieldValue = .ValueString(RecordNr)
 					If IsNumeric(vntFieldValue) Then
 						lngFieldValue = CInt(vntFieldValue)
@@ -189,9 +189,9 @@ Public Class clsScanGroups
 				' Get the channel number form UI field
                 With objField
                     Select Case .VectorType
-                        Case VType.CVStaticVector
+                        Case VType.VTLong
                             lngFieldValue = .ValueLong(RecordNr)
-                        Case VType.CVDynamicFlexVector
+                        Case VType.VTString
                             vntFieldValue = .ValueString(RecordNr)
                             If IsNumeric(vntFieldValue) Then
                                 lngFieldValue = CInt(vntFieldValue)
@@ -256,9 +256,9 @@ Public Class clsScanGroups
 
 		With Provider.Field(DerivedFieldID)
 			Select Case .VectorType
-				Case VType.CVStaticVector
+				Case VType.VTLong
                     .ValueLong(RecordNr) = lngFieldValue
-                Case VType.CVDynamicFlexVector
+                Case VType.VTString
                     .ValueString(RecordNr) = lngFieldValue
             End Select
 		End With

@@ -425,9 +425,9 @@ Module modvalT8200FieldValidation
                 Dim dbfLabel As Types.IdbField = tier.CurrentProvider.Field(uiid)
 
                 Select Case dbfLabel.VectorType
-                    Case VType.xpaLong
+                    Case VType.VTLong
                         lngOldValue = dbfLabel.ValueLong(recordNr)
-                    Case VType.xpaString
+                    Case VType.VTString
                         lngOldValue = dbfLabel.ValueString(recordNr)
                 End Select
 

@@ -238,10 +238,10 @@ Public Class clsScanGroups
         ' unchanged.
         With provider.Field(derivedFieldID)
             Select Case .VectorType
-                Case VType.Long
+                Case VType.VTLong
                     .ValueLong(recordNr) = lngChannelNr
 
-                Case VType.String
+                Case VType.VTString
                     .ValueString(recordNr) = CStr(lngChannelNr)
 
             End Select
@@ -288,9 +288,9 @@ Public Class clsScanGroups
 
         With provider.Field(derivedFieldID)
             Select Case .VectorType
-                Case VType.Long
+                Case VType.VTLong
                     lngChannelNr = .ValueLong(recordNr)
-                Case VType.String
+                Case VType.VTString
                     value = .ValueString(recordNr)
                     ' Non-numeric text counts as channel 0.
                     If IsNumeric(value) Then
@@ -327,9 +327,9 @@ Public Class clsScanGroups
                 lngZoneId = provider.Field("DSDBM_53_ZONE_ID").ValueLong(recordNr)
                 With provider.Field(derivedFieldID)
                     Select Case .VectorType
-                        Case VType.Long
+                        Case VType.VTLong
                             lngChannelNr = .ValueLong(recordNr)
-                        Case VType.String
+                        Case VType.VTString
                             value = .ValueString(recordNr)
                             If IsNumeric(value) Then
                                 lngChannelNr = CInt(value)

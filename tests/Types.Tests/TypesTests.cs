@@ -16,7 +16,7 @@ namespace Types.Tests
                 ["ChannelNumber"] = new object[] { 1, 2, 3 },
                 ["Label"] = new object[] { "North", "South", "West" },
                 ["ToneHex"] = new object[] { 255, 16, 0 },
-            }, new Dictionary<string, VType> { ["ToneHex"] = VType.vtLong }),
+            }, new Dictionary<string, VType> { ["ToneHex"] = VType.VTLong }),
         });
 
         [Fact]

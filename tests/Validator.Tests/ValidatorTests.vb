@@ -12,7 +12,7 @@ Public Class ValidatorTests
 
     Private Function NewValidator(ByVal item As IdbItem, Optional ByVal exclusive As Integer() = Nothing) As Ivalidator
         Dim fields As New Dictionary(Of String, IdbField) From {
-            {"Label", Fake.Field(VType.ASCII, 2, 8, 0, "ABCDEFGHIJKLMNOPQRSTUVWXYZ ")},
+            {"Label", Fake.Field(VType.VTString, 2, 8, 0, "ABCDEFGHIJKLMNOPQRSTUVWXYZ ")},
             {"Power", Fake.Field(VType.VTLong, 0, 50, 5, "0123456789", "W")},
             {"Colour", Fake.Field(VType.VTLong, 0, 255, 1, "0123456789")},
             {"ANR", Fake.Field(VType.VTLong, 0, 1, 1, "01", values:=exclusive)}}

@@ -36,7 +36,7 @@ namespace Tiers.CalTmaTpa
         {
             IdbItem item = provider.Items[(int)itemNumber];
 
-            if (item[sourceFieldName].VectorType == VType.VT_I4 && item[destinationFieldName].VectorType == VType.VT_I4)
+            if (item[sourceFieldName].VectorType == VType.VTLong && item[destinationFieldName].VectorType == VType.VTLong)
                 item[destinationFieldName].set_ValueLong(1, item[sourceFieldName].get_ValueLong(1));
             else
                 throw new ArgumentException(NotTranslated.Exception_UnrecognizedFieldType);
@@ -57,7 +57,7 @@ namespace Tiers.CalTmaTpa
             while (destinationItem.RecordCount < recordNumber)
                 destinationItem.AddRecord();
 
-            if (sourceField.VectorType == VType.VT_ARRAY_R8)
+            if (sourceField.VectorType == VType.VTDoubleList)
             {   // Handle a source VDouble extracting from the source and writing to the destination.
                 // The list is indexed by suffix position, so it must hold at least as many entries
                 // as there are suffixes.
@@ -68,15 +68,15 @@ namespace Tiers.CalTmaTpa
                 {
                     IdbField destinationField = destinationItem[destinationFieldPrefix + destinationFieldSuffixes[i]];
 
-                    if (destinationField.VectorType == VType.VT_R8)
+                    if (destinationField.VectorType == VType.VTDouble)
                         destinationField.set_ValueDouble(recordNumber, setToDefaultIfZero && (values[i] == 0) ? destinationField.DefaultValueDouble : values[i]);
-                    else if (destinationField.VectorType == VType.VT_I4)
+                    else if (destinationField.VectorType == VType.VTLong)
                         destinationField.set_ValueLong(recordNumber, Convert.ToInt32(setToDefaultIfZero && (values[i] == 0) ? destinationField.DefaultValueLong : values[i]));
                     else
                         throw new ArgumentException(NotTranslated.Exception_UnrecognizedFieldType);
                 }
             }
-            else if (sourceField.VectorType == VType.VT_ARRAY_I4)
+            else if (sourceField.VectorType == VType.VTNumList)
             {   // Handle a source VLong extracting from the source and writing to the destination.
                 VLong values = sourceField.get_ValueNumList(recordNumber);
 
@@ -84,9 +84,9 @@ namespace Tiers.CalTmaTpa
                 {
                     IdbField destinationField = destinationItem[destinationFieldPrefix + destinationFieldSuffixes[i]];
 
-                    if (destinationField.VectorType == VType.VT_R8)
+                    if (destinationField.VectorType == VType.VTDouble)
                         destinationField.set_ValueDouble(recordNumber, Convert.ToDouble(setToDefaultIfZero && values[i] == 0 ? destinationField.DefaultValueDouble : values[i]));
-                    else if (destinationField.VectorType == VType.VT_I4)
+                    else if (destinationField.VectorType == VType.VTLong)
                         destinationField.set_ValueLong(recordNumber, setToDefaultIfZero && (values[i] == 0) ? destinationField.DefaultValueLong : values[i]);
                     else
                         throw new ArgumentException(NotTranslated.Exception_UnrecognizedFieldType);
@@ -108,7 +108,7 @@ namespace Tiers.CalTmaTpa
 
             // This is the reverse of GetCalibrationVirtualsFromRawField: the suffix order here
             // sets the order of elements in the raw list.
-            if (destinationField.VectorType == VType.VT_ARRAY_R8)
+            if (destinationField.VectorType == VType.VTDoubleList)
             {
                 VDouble values = new VDouble();
                 values.Capacity = sourceFieldSuffixes.Length;
@@ -117,9 +117,9 @@ namespace Tiers.CalTmaTpa
                 {
                     IdbField sourceField = sourceItem[sourceFieldPrefix + suffix];
 
-                    if (sourceField.VectorType == VType.VT_R8)
+                    if (sourceField.VectorType == VType.VTDouble)
                         values.Add(sourceField.get_ValueDouble(recordNumber));
-                    else if (sourceField.VectorType == VType.VT_I4)
+                    else if (sourceField.VectorType == VType.VTLong)
                         values.Add(Convert.ToDouble(sourceField.get_ValueLong(recordNumber)));
                     else
                         throw new ArgumentException(NotTranslated.Exception_UnrecognizedFieldType);
@@ -127,7 +127,7 @@ namespace Tiers.CalTmaTpa
 
                 destinationField.set_ValueDblList(recordNumber, values);
             }
-            else if (destinationField.VectorType == VType.VT_ARRAY_I4)
+            else if (destinationField.VectorType == VType.VTNumList)
             {
                 VLong values = new VLong();
                 values.Capacity = sourceFieldSuffixes.Length;
@@ -138,9 +138,9 @@ namespace Tiers.CalTmaTpa
 
                     // Double sources are rounded with banker's rounding when packed into an
                     // integer list.
-                    if (sourceField.VectorType == VType.VT_R8)
+                    if (sourceField.VectorType == VType.VTDouble)
                         values.Add(Convert.ToInt32(sourceField.get_ValueDouble(recordNumber)));
-                    else if (sourceField.VectorType == VType.VT_I4)
+                    else if (sourceField.VectorType == VType.VTLong)
                         values.Add(sourceField.get_ValueLong(recordNumber));
                     else
                         throw new ArgumentException(NotTranslated.Exception_UnrecognizedFieldType);
@@ -158,7 +158,7 @@ namespace Tiers.CalTmaTpa
             IdbItem destinationItem = provider.Items[(int)destinationItemNumber];
             IdbField destinationField = destinationItem[destinationFieldName];
 
-            if (sourceField.VectorType == VType.VT_ARRAY_R8)
+            if (sourceField.VectorType == VType.VTDoubleList)
             {
                 VDouble sourceValues = sourceField.get_ValueDblList(1);
 
@@ -169,16 +169,16 @@ namespace Tiers.CalTmaTpa
 
                 for (int i = 0; i <= sourceValues.Count - 1; i++)
                 {
-                    if (destinationField.VectorType == VType.VT_R8)
+                    if (destinationField.VectorType == VType.VTDouble)
                         destinationField.set_ValueDouble(i + 1, sourceValues[i]);
-                    else if (destinationField.VectorType == VType.VT_I4)
+                    else if (destinationField.VectorType == VType.VTLong)
                         destinationField.set_ValueLong(i + 1, Convert.ToInt32(sourceValues[i]));
                     else
                         throw new ArgumentException(NotTranslated.Exception_UnrecognizedFieldType);
                 }
             }
 
-            else if (sourceField.VectorType == VType.VT_ARRAY_I4)
+            else if (sourceField.VectorType == VType.VTNumList)
             {
                 VLong sourceValues = sourceField.get_ValueNumList(1);
 
@@ -187,7 +187,7 @@ namespace Tiers.CalTmaTpa
 
                 // An integer source can only fill integer virtual fields. Any other destination
                 // type throws.
-                if (destinationField.VectorType == VType.VT_I4)
+                if (destinationField.VectorType == VType.VTLong)
                 {
                     for (int i = 0; i <= sourceValues.Count - 1; i++)
                         destinationField.set_ValueLong(i + 1, sourceValues[i]);
@@ -205,7 +205,7 @@ namespace Tiers.CalTmaTpa
             IdbField sourceField = sourceItem[sourceFieldName];
             IdbField destinationField = provider.Items[(int)destinationItemNumber][destinationFieldName];
 
-            if (destinationField.VectorType == VType.VT_ARRAY_I4)
+            if (destinationField.VectorType == VType.VTNumList)
             {
                 VLong values = new VLong();
                 values.Capacity = sourceField.RecordCount;
@@ -214,9 +214,9 @@ namespace Tiers.CalTmaTpa
                 // deleted record shifts every later element down by one.
                 foreach (int recordNumber in sourceField.RecordNumbers)
                 {
-                    if (sourceField.VectorType == VType.VT_I4)
+                    if (sourceField.VectorType == VType.VTLong)
                         values.Add(sourceField.get_ValueLong(recordNumber));
-                    else if (sourceField.VectorType == VType.VT_R8)
+                    else if (sourceField.VectorType == VType.VTDouble)
                         values.Add(Convert.ToInt32(sourceField.get_ValueDouble(recordNumber)));
                     else
                         throw new ArgumentException(NotTranslated.Exception_UnrecognizedFieldType);
@@ -224,16 +224,16 @@ namespace Tiers.CalTmaTpa
 
                 destinationField.set_ValueNumList(1, values);
             }
-            else if (destinationField.VectorType == VType.VT_ARRAY_R8)
+            else if (destinationField.VectorType == VType.VTDoubleList)
             {
                 VDouble values = new VDouble();
                 values.Capacity = sourceField.RecordCount;
 
                 foreach (int recordNumber in sourceField.RecordNumbers)
                 {
-                    if (sourceField.VectorType == VType.VT_I4)
+                    if (sourceField.VectorType == VType.VTLong)
                         values.Add(Convert.ToDouble(sourceField.get_ValueLong(recordNumber)));
-                    else if (sourceField.VectorType == VType.VT_R8)
+                    else if (sourceField.VectorType == VType.VTDouble)
                         values.Add(sourceField.get_ValueDouble(recordNumber));
                     else
                         throw new ArgumentException(NotTranslated.Exception_UnrecognizedFieldType);

@@ -464,10 +464,10 @@ namespace Tiers.T8200
                     switch (f.VectorType)
                     {
                         // give value to get_ValueXyz depending on field type
-                        case Types.VType.eLong:
+                        case Types.VType.VTLong:
                             varOldValue = f.get_ValueLong(recordNumber);
                             break;
-                        case Types.VType.eString:
+                        case Types.VType.VTString:
                             varOldValue = f.get_ValueString(recordNumber);
                             break;
                         default:
