@@ -628,7 +628,7 @@ namespace UI {
 
 		private String GetUiidForMaxtrixDimension(Types.MatrixDimension dimension) {
 			switch (dimension) {
-				case Types.MatrixDimension.workgroup:
+				case Types.MatrixDimension.WORKGROUP:
 					return "DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME";
 				default:
 					return "DSDBM_VIRTUAL_MATRIX_ZONE_NAME";
@@ -644,7 +644,7 @@ namespace UI {
 
 			// A workgroup's record number is its column index. A zone's record comes from its row
 			// through the paste helper.
-			var record = this._currentEditingDimension == Types.MatrixDimension.workgroup ?
+			var record = this._currentEditingDimension == Types.MatrixDimension.WORKGROUP ?
 							_dataGridView.CurrentCell.ColumnIndex :
 							this._dmrPasteSupport.GetZoneRecord(_dataGridView.CurrentCell.RowIndex);
 
@@ -720,10 +720,10 @@ namespace UI {
 					// Row 0 of column 0 is the corner cell. Only zone rows (index 4 and up) and
 					// workgroup names on row 0 can be renamed.
 					if (column == 0 && row > BandUiids.Count() - 1) {
-						this.StartEditingCell(Types.MatrixDimension.zone);
+						this.StartEditingCell(Types.MatrixDimension.ZONE);
 					}
 					if (column > 0 && row == 0) {
-						this.StartEditingCell(Types.MatrixDimension.workgroup);
+						this.StartEditingCell(Types.MatrixDimension.WORKGROUP);
 					}
 				}
 				this._dataGridView.InvalidateCell(this._dataGridView.SelectedCells[0]);
@@ -1146,9 +1146,9 @@ namespace UI {
 				if (object.ReferenceEquals(sender, this._moveUpToolStripMenuItem)) {
 					// This turns the grid row into a zone record and the one next to it. Example:
 					// with 4 bands, moving row 5 up swaps record 2 with record 1.
-					this.SwapDimensionalMember(Types.MatrixDimension.zone, this._dataGridView.CurrentCell.RowIndex - BandUiids.Count() + 1, this._dataGridView.CurrentCell.RowIndex - BandUiids.Count());
+					this.SwapDimensionalMember(Types.MatrixDimension.ZONE, this._dataGridView.CurrentCell.RowIndex - BandUiids.Count() + 1, this._dataGridView.CurrentCell.RowIndex - BandUiids.Count());
 				} else {
-					this.SwapDimensionalMember(Types.MatrixDimension.zone, this._dataGridView.CurrentCell.RowIndex - BandUiids.Count() + 1, this._dataGridView.CurrentCell.RowIndex - BandUiids.Count() + 2);
+					this.SwapDimensionalMember(Types.MatrixDimension.ZONE, this._dataGridView.CurrentCell.RowIndex - BandUiids.Count() + 1, this._dataGridView.CurrentCell.RowIndex - BandUiids.Count() + 2);
 				}
 			}
 
@@ -1156,15 +1156,15 @@ namespace UI {
 				if (object.ReferenceEquals(sender, this._moveUpToolStripMenuItem)) {
 					// For workgroups, the column index is the record number, so the swap is with
 					// the column next to it.
-					this.SwapDimensionalMember(Types.MatrixDimension.workgroup, this._dataGridView.CurrentCell.ColumnIndex, this._dataGridView.CurrentCell.ColumnIndex - 1);
+					this.SwapDimensionalMember(Types.MatrixDimension.WORKGROUP, this._dataGridView.CurrentCell.ColumnIndex, this._dataGridView.CurrentCell.ColumnIndex - 1);
 				} else {
-					this.SwapDimensionalMember(Types.MatrixDimension.workgroup, this._dataGridView.CurrentCell.ColumnIndex, this._dataGridView.CurrentCell.ColumnIndex + 1);
+					this.SwapDimensionalMember(Types.MatrixDimension.WORKGROUP, this._dataGridView.CurrentCell.ColumnIndex, this._dataGridView.CurrentCell.ColumnIndex + 1);
 				}
 			}
 		}
 
 		private void SwapDimensionalMember(Types.MatrixDimension dimension, Int32 position1, Int32 position2) {
-			modProjectGlobals.TransformerInterface.SwapRecords(dimension == Types.MatrixDimension.workgroup ? 2007 : 2006, position1, position2);
+			modProjectGlobals.TransformerInterface.SwapRecords(dimension == Types.MatrixDimension.WORKGROUP ? 2007 : 2006, position1, position2);
 			// The rows and columns stay in place and the refresh pulls the swapped values from the
 			// store.
 			this._dataGridView.Refresh();

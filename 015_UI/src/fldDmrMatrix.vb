@@ -465,7 +465,7 @@ Namespace UI
 
         Private Function GetUiidForMaxtrixDimension(dimension As Types.MatrixDimension) As String
             Select Case dimension
-                Case Types.MatrixDimension.Column
+                Case Types.MatrixDimension.WORKGROUP
                     Return "DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME"
                 Case Else
                     ' Any dimension other than Column resolves to the zone name field.
@@ -483,7 +483,7 @@ Namespace UI
 
             Dim UIID As String = GetUiidForMaxtrixDimension(_currentEditingDimension)
 
-            Dim recordNumber As Integer = If(_currentEditingDimension = Types.MatrixDimension.Column,
+            Dim recordNumber As Integer = If(_currentEditingDimension = Types.MatrixDimension.WORKGROUP,
                                              _dataGridView.CurrentCell.ColumnIndex,
                                              _dmrPasteSupport.GetZoneRecord(_dataGridView.CurrentCell.RowIndex))
             oldValue = CStr(TransformerInterface.GetValueByUIID(UIID, recordNumber))
@@ -561,10 +561,10 @@ Namespace UI
                 ' (column 0) and workgroup names (row 0).
                 If _dataGridView.SelectedCells.Count = 1 Then
                     If columnIndex = 0 AndAlso rowIndex > BandUiids.Count - 1 Then
-                        StartEditingCell(Types.MatrixDimension.Row)
+                        StartEditingCell(Types.MatrixDimension.ZONE)
                     End If
                     If columnIndex > 0 AndAlso rowIndex = 0 Then
-                        StartEditingCell(Types.MatrixDimension.Column)
+                        StartEditingCell(Types.MatrixDimension.WORKGROUP)
                     End If
                 End If
                 _dataGridView.InvalidateCell(_dataGridView.SelectedCells(0))
@@ -999,9 +999,9 @@ Namespace UI
                 If sender Is _moveUpToolStripMenuItem Then
                     ' Zone swaps use record numbers: row 4 is record 1, so the current row minus 3
                     ' is swapped with the record before or after it.
-                    SwapDimensionalMember(Types.MatrixDimension.Row, _dataGridView.CurrentCell.RowIndex - BandUiids.Length + 1, _dataGridView.CurrentCell.RowIndex - BandUiids.Length)
+                    SwapDimensionalMember(Types.MatrixDimension.ZONE, _dataGridView.CurrentCell.RowIndex - BandUiids.Length + 1, _dataGridView.CurrentCell.RowIndex - BandUiids.Length)
                 Else
-                    SwapDimensionalMember(Types.MatrixDimension.Row, _dataGridView.CurrentCell.RowIndex - BandUiids.Length + 1, _dataGridView.CurrentCell.RowIndex - BandUiids.Length + 2)
+                    SwapDimensionalMember(Types.MatrixDimension.ZONE, _dataGridView.CurrentCell.RowIndex - BandUiids.Length + 1, _dataGridView.CurrentCell.RowIndex - BandUiids.Length + 2)
                 End If
             End If
 
@@ -1009,15 +1009,15 @@ Namespace UI
                 If sender Is _moveUpToolStripMenuItem Then
                     ' Column index and workgroup record are the same, so headings swap with the
                     ' neighbouring record.
-                    SwapDimensionalMember(Types.MatrixDimension.Column, _dataGridView.CurrentCell.ColumnIndex, _dataGridView.CurrentCell.ColumnIndex - 1)
+                    SwapDimensionalMember(Types.MatrixDimension.WORKGROUP, _dataGridView.CurrentCell.ColumnIndex, _dataGridView.CurrentCell.ColumnIndex - 1)
                 Else
-                    SwapDimensionalMember(Types.MatrixDimension.Column, _dataGridView.CurrentCell.ColumnIndex, _dataGridView.CurrentCell.ColumnIndex + 1)
+                    SwapDimensionalMember(Types.MatrixDimension.WORKGROUP, _dataGridView.CurrentCell.ColumnIndex, _dataGridView.CurrentCell.ColumnIndex + 1)
                 End If
             End If
         End Sub
 
         Private Sub SwapDimensionalMember(dimension As Types.MatrixDimension, position1 As Integer, position2 As Integer)
-            TransformerInterface.SwapRecords(If(dimension = Types.MatrixDimension.Column, 2007, 2006), position1, position2)
+            TransformerInterface.SwapRecords(If(dimension = Types.MatrixDimension.WORKGROUP, 2007, 2006), position1, position2)
             ' The data is swapped but the current cell stays where it was. The refresh redraws the
             ' swapped values from the store.
             _dataGridView.Refresh()

@@ -128,7 +128,7 @@ namespace TxDmr
                 return false;
             }
 
-            if (!TierSupport.gobjLocalTier.Matrix.IsNewDimensionMemberNameValid(tier, MatrixDimension.Workgroup, value))
+            if (!TierSupport.gobjLocalTier.Matrix.IsNewDimensionMemberNameValid(tier, MatrixDimension.WORKGROUP, value))
             {
                 return false;
             }
@@ -136,7 +136,7 @@ namespace TxDmr
             // The old name must be read before anything is renamed, because every update below
             // finds its records by the old name.
             var oldName = tier.CurrentProvider.Items[(int)VirtualItemNumber].Fields["DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME"].get_ValueString(recordNr);
-            TierSupport.gobjLocalTier.Matrix.UpdateAssignmentDimensionMemberNames(tier.CurrentProvider, MatrixDimension.Workgroup, oldName, value);
+            TierSupport.gobjLocalTier.Matrix.UpdateAssignmentDimensionMemberNames(tier.CurrentProvider, MatrixDimension.WORKGROUP, oldName, value);
 
             UpdateSubscriptionWorkgroupNames(tier.CurrentProvider, oldName, value);
 

@@ -116,12 +116,12 @@ namespace TxDmr
         public bool OnChangeZoneName(Itier tier, int recordNr, string value)
         {
             value = value.Trim();
-            if (gobjLocalTier.Matrix.IsNewDimensionMemberNameValid(tier, MatrixDimension.Zone, value))
+            if (gobjLocalTier.Matrix.IsNewDimensionMemberNameValid(tier, MatrixDimension.ZONE, value))
             {
                 // The old name must be read before anything is renamed, because every update below
                 // searches for the old name.
                 string originalName = tier.CurrentProvider.Items[(Int32)this.VirtualItemNumber].Fields["DSDBM_VIRTUAL_MATRIX_ZONE_NAME"].get_ValueString(recordNr);
-                gobjLocalTier.Matrix.UpdateAssignmentDimensionMemberNames(tier.CurrentProvider, MatrixDimension.Zone, originalName, value);
+                gobjLocalTier.Matrix.UpdateAssignmentDimensionMemberNames(tier.CurrentProvider, MatrixDimension.ZONE, originalName, value);
 
                 // Selector position names are only kept on portables, which matches the checks in
                 // ValidateDeleteZone.

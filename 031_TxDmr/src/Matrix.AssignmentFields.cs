@@ -99,7 +99,7 @@ namespace TxDmr
             IdbItem matrixZonesItem = provider.Items[2006];
             // The default name comes from the next free name in the zones dimension. The new zone
             // is also tied to the network that is currently selected.
-            String defaultZoneName = GetNextDimensionalMemberDefaultName(provider, MatrixDimension.ZonesDimension);
+            String defaultZoneName = GetNextDimensionalMemberDefaultName(provider, MatrixDimension.ZONE);
             matrixZonesItem.Fields["DSDBM_VIRTUAL_MATRIX_ZONE_NAME"].set_ValueString(newZoneRecordNumber, defaultZoneName);
             matrixZonesItem.Fields["DSDBM_MPT_DMR_ZONES_NETWORK_ID"].set_ValueLong(newZoneRecordNumber, ((MptDmrTrunkedNetworks)TierSupport.gobjLocalTier.TrunkedNetworks).GetCurrentNetworkId(provider));
         }
@@ -108,7 +108,7 @@ namespace TxDmr
             IdbItem mptWorkgroupsItem = provider.Items[2007];
             // The default name comes from the next free name in the workgroups dimension. The new
             // workgroup is also tied to the network that is currently selected.
-            String defaultWorkgroupName = GetNextDimensionalMemberDefaultName(provider, MatrixDimension.WorkgroupsDimension);
+            String defaultWorkgroupName = GetNextDimensionalMemberDefaultName(provider, MatrixDimension.WORKGROUP);
             mptWorkgroupsItem.Fields["DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME"].set_ValueString(newWorkgroupRecordNumber, defaultWorkgroupName);
             mptWorkgroupsItem.Fields["DSDBM_WORKGROUPS_NETWORK_ID"].set_ValueLong(newWorkgroupRecordNumber, ((MptDmrTrunkedNetworks)TierSupport.gobjLocalTier.TrunkedNetworks).GetCurrentNetworkId(provider));
         }

@@ -525,7 +525,7 @@ namespace TxDmr
         {
             var workgroupRowZero = TierSupport.gobjLocalTier.DmrWorkgroups.DimensionNameRowZero(tier.CurrentProvider);
             var zoneRowZero = TierSupport.gobjLocalTier.DmrZones.DimensionNameRowZero(tier.CurrentProvider);
-            var invalidName = dimension == MatrixDimension.Workgroup ? workgroupRowZero : zoneRowZero;
+            var invalidName = dimension == MatrixDimension.WORKGROUP ? workgroupRowZero : zoneRowZero;
             // The row-zero name is compared ignoring case, so any casing of the reserved name is
             // rejected, while the from-selector text is only rejected on an exact match.
             if (name.ToUpper() == invalidName.ToUpper() || name == TerminalSupportSoftwareResources.FromSelector)
@@ -535,8 +535,8 @@ namespace TxDmr
                 return false;
             }
 
-            var targetTable = dimension == MatrixDimension.Workgroup ? XpaCore.dsdbm_items_main.DSDBM_VIRTUAL_MATRIX_WORKGROUP : XpaCore.dsdbm_items_main.DSDBM_VIRTUAL_MATRIX_ZONE;
-            var targetField = dimension == MatrixDimension.Workgroup ? "DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME" : "DSDBM_VIRTUAL_MATRIX_ZONE_NAME";
+            var targetTable = dimension == MatrixDimension.WORKGROUP ? XpaCore.dsdbm_items_main.DSDBM_VIRTUAL_MATRIX_WORKGROUP : XpaCore.dsdbm_items_main.DSDBM_VIRTUAL_MATRIX_ZONE;
+            var targetField = dimension == MatrixDimension.WORKGROUP ? "DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME" : "DSDBM_VIRTUAL_MATRIX_ZONE_NAME";
             // A name is invalid when it is null, empty or whitespace, longer than the field's Max
             // length, or already used in the table ignoring case.
             bool isValid = !(String.IsNullOrWhiteSpace(name) || (name.Length > tier.CurrentProvider.Items[(int)targetTable].Fields[targetField].Max) ||                     
@@ -547,7 +547,7 @@ namespace TxDmr
 
             if (!isValid)
             {
-                tier.Messenger.MsgBox(dimension == MatrixDimension.Workgroup ? 
+                tier.Messenger.MsgBox(dimension == MatrixDimension.WORKGROUP ? 
                     TerminalSupportSoftwareResources.InvalidMatrixWorkgroupName : TerminalSupportSoftwareResources.InvalidMatrixZoneName, 
                     Microsoft.VisualBasic.MsgBoxStyle.Exclamation);
             }
@@ -573,10 +573,10 @@ namespace TxDmr
             var trunkingMatrix = provider.Items[(int)XpaCore.dsdbm_items_main.DSDBM_VIRTUAL_MATRIX_ASSIGNMENT];
             var matrixAssignment = provider.Items[(int)XpaCore.dsdbm_items_main.DSDBM_MATRIX_ASSIGNMENT];
 
-            var assignmentField = dimension == MatrixDimension.Workgroup ? 
+            var assignmentField = dimension == MatrixDimension.WORKGROUP ? 
                 "DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_WORKGROUP_NAME" : 
                 "DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_ZONE_NAME";
-            var crossMappingField = dimension == MatrixDimension.Workgroup ? 
+            var crossMappingField = dimension == MatrixDimension.WORKGROUP ? 
                 "DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_CROSS_MAPPING_WORKGROUP" :
                 "DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_CROSS_MAPPING_ZONE";
 

@@ -277,11 +277,11 @@ namespace TxDmr
         private string GetNextDimensionalMemberDefaultName(Iprovider provider, MatrixDimension dimension)
         {
             // Workgroup names come from item 2007 and zone names from item 2006.
-            int itemIndex = (dimension == MatrixDimension.Workgroup ? 2007 : 2006);
-            string fieldName = (dimension == MatrixDimension.Workgroup ? "DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME" : "DSDBM_VIRTUAL_MATRIX_ZONE_NAME");
+            int itemIndex = (dimension == MatrixDimension.WORKGROUP ? 2007 : 2006);
+            string fieldName = (dimension == MatrixDimension.WORKGROUP ? "DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME" : "DSDBM_VIRTUAL_MATRIX_ZONE_NAME");
 
             List<string> listOfLabels = new List<string>();
-            listOfLabels.AddRange(dimension == MatrixDimension.Workgroup ? _listOfWorkgroupLabels : _listOfZoneLabels);
+            listOfLabels.AddRange(dimension == MatrixDimension.WORKGROUP ? _listOfWorkgroupLabels : _listOfZoneLabels);
 
             var labelField = provider.Items[itemIndex].Fields[fieldName];
 

@@ -7,16 +7,5 @@ namespace Types
   {
     WORKGROUP,
     ZONE,
-
-    // The same values under the names callers use: workgroups are the matrix columns, zones
-    // its rows.
-    Workgroup = WORKGROUP,
-    workgroup = WORKGROUP,
-    WorkgroupsDimension = WORKGROUP,
-    Column = WORKGROUP,
-    Zone = ZONE,
-    zone = ZONE,
-    ZonesDimension = ZONE,
-    Row = ZONE,
   }
 }

@@ -124,7 +124,7 @@ namespace Tiers.TxDmr
                 return false;
             }
 
-            if (!TierSupport.gobjLocalTier.Matrix.IsNewDimensionMemberNameValid(tier, MatrixDimension.Workgroup, value))
+            if (!TierSupport.gobjLocalTier.Matrix.IsNewDimensionMemberNameValid(tier, MatrixDimension.WORKGROUP, value))
             {
                 return false;
             }
@@ -134,7 +134,7 @@ namespace Tiers.TxDmr
             string oldName = tier.CurrentProvider.Items[(int)VirtualItemNumber].Fields["DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME"].get_ValueString(recordNr);
 
             TierSupport.gobjLocalTier.Matrix.UpdateAssignmentDimensionMemberNames(tier.CurrentProvider,
-                MatrixDimension.Workgroup, oldName, value);
+                MatrixDimension.WORKGROUP, oldName, value);
 
             UpdateSubscriptionWorkgroupNames(tier.CurrentProvider, oldName, value);
 

@@ -116,7 +116,7 @@ namespace Tiers.TxDmr
 		{
 			var matrixZoneItem = provider.Items[2006];
 			// A new zone gets the next default name and belongs to the network currently selected.
-			matrixZoneItem.Fields["DSDBM_VIRTUAL_MATRIX_ZONE_NAME"].ValueString[newZoneRecordNumber] = GetNextDimensionalMemberDefaultName(provider, MatrixDimension.Zone);
+			matrixZoneItem.Fields["DSDBM_VIRTUAL_MATRIX_ZONE_NAME"].ValueString[newZoneRecordNumber] = GetNextDimensionalMemberDefaultName(provider, MatrixDimension.ZONE);
 			matrixZoneItem.Fields["DSDBM_MPT_DMR_ZONES_NETWORK_ID"].ValueLong[newZoneRecordNumber] = TierSupport.gobjLocalTier.TrunkedNetworks.GetCurrentNetworkId(provider);
 		}
 		#endregion
@@ -128,7 +128,7 @@ namespace Tiers.TxDmr
 			var workgroupItem = provider.Items[2007];
 			// A new workgroup gets the next default name and belongs to the network currently
 			// selected.
-			workgroupItem.Fields["DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME"].ValueString[newWorkgroupRecordNumber] = GetNextDimensionalMemberDefaultName(provider, MatrixDimension.Workgroup);
+			workgroupItem.Fields["DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME"].ValueString[newWorkgroupRecordNumber] = GetNextDimensionalMemberDefaultName(provider, MatrixDimension.WORKGROUP);
 			workgroupItem.Fields["DSDBM_WORKGROUPS_NETWORK_ID"].ValueLong[newWorkgroupRecordNumber] = TierSupport.gobjLocalTier.TrunkedNetworks.GetCurrentNetworkId(provider);
 		}
 		#endregion

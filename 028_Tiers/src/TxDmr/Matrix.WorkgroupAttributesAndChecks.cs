@@ -38,10 +38,10 @@ namespace Tiers.TxDmr {
             // rewrite every record that holds the old name or those records would become orphaned.
             IdbItem matrixAssignmentItem = provider.Items[2005];
             IdbItem crossMappingItem = provider.Items[171];
-            String matrixAssignmentFieldName = (dimension == MatrixDimension.Workgroup) ?
+            String matrixAssignmentFieldName = (dimension == MatrixDimension.WORKGROUP) ?
                 "DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_WORKGROUP_NAME" :
                 "DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_ZONE_NAME";
-            String crossMappingFieldName = (dimension == MatrixDimension.Workgroup) ?
+            String crossMappingFieldName = (dimension == MatrixDimension.WORKGROUP) ?
                 "DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_CROSS_MAPPING_WORKGROUP" :
                 "DSDBM_VIRTUAL_MATRIX_ASSIGNMENT_CROSS_MAPPING_ZONE";
 

@@ -251,10 +251,10 @@ namespace Tiers.TxDmr
 
 		private string GetNextDimensionalMemberDefaultName( Iprovider provider, MatrixDimension dimension )
 		{
-			int targetItemIndex = dimension == MatrixDimension.Workgroup ? 2007 : 2006;
-			string targetFieldName = dimension == MatrixDimension.Workgroup ? "DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME" : "DSDBM_VIRTUAL_MATRIX_ZONE_NAME";
+			int targetItemIndex = dimension == MatrixDimension.WORKGROUP ? 2007 : 2006;
+			string targetFieldName = dimension == MatrixDimension.WORKGROUP ? "DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME" : "DSDBM_VIRTUAL_MATRIX_ZONE_NAME";
 			var potentialNames = new List<string>();
-			potentialNames.AddRange( dimension == MatrixDimension.Workgroup ? _listOfWorkgroupLabels : _listOfZoneLabels );
+			potentialNames.AddRange( dimension == MatrixDimension.WORKGROUP ? _listOfWorkgroupLabels : _listOfZoneLabels );
 
 			var labelField = provider.Items[targetItemIndex].Fields[targetFieldName];
 			var existingLabelsInUse = from record in labelField.RecordNumbers

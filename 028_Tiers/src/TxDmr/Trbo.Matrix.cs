@@ -483,7 +483,7 @@ namespace Tiers.TxDmr
             string workgroupsDimensionNameRowZero = TierSupport.gobjLocalTier.DmrWorkgroups.DimensionNameRowZero(tier.CurrentProvider);
             string zonesDimensionNameRowZero = TierSupport.gobjLocalTier.DmrZones.DimensionNameRowZero(tier.CurrentProvider);
 
-            string dimensionNameRowZero = dimension == MatrixDimension.Workgroup
+            string dimensionNameRowZero = dimension == MatrixDimension.WORKGROUP
                                               ? workgroupsDimensionNameRowZero
                                               : zonesDimensionNameRowZero;
 
@@ -497,9 +497,9 @@ namespace Tiers.TxDmr
             }
 
             // Names are checked against the virtual table of the chosen dimension only.
-            IdbItem item = dimension == MatrixDimension.Workgroup ? ((IPartitionReader)tier.CurrentProvider).Items[(int)dsdbm_items_main.DSDBM_VIRTUAL_MATRIX_WORKGROUP]
+            IdbItem item = dimension == MatrixDimension.WORKGROUP ? ((IPartitionReader)tier.CurrentProvider).Items[(int)dsdbm_items_main.DSDBM_VIRTUAL_MATRIX_WORKGROUP]
                                                                   : ((IPartitionReader)tier.CurrentProvider).Items[(int)dsdbm_items_main.DSDBM_VIRTUAL_MATRIX_ZONE];
-            string field = dimension == MatrixDimension.Workgroup ? Fields.DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME : Fields.DSDBM_VIRTUAL_MATRIX_ZONE_NAME;
+            string field = dimension == MatrixDimension.WORKGROUP ? Fields.DSDBM_VIRTUAL_MATRIX_WORKGROUP_NAME : Fields.DSDBM_VIRTUAL_MATRIX_ZONE_NAME;
 
             // The name must be non-blank and no longer than the schema's field maximum. It must
             // also be unused, compared ignoring case; FindMatchIgnoreCase returning below 1 means
@@ -508,7 +508,7 @@ namespace Tiers.TxDmr
                             (name.Length <= item.Fields[field].Max) && item.FindMatchIgnoreCase(field, name, MatchType.Default) < 1;
 
             if (!isValid)
-                tier.Messenger.MsgBox(dimension == MatrixDimension.Workgroup ? Resources.InvalidMatrixWorkgroupName : Resources.InvalidMatrixZoneName,
+                tier.Messenger.MsgBox(dimension == MatrixDimension.WORKGROUP ? Resources.InvalidMatrixWorkgroupName : Resources.InvalidMatrixZoneName,
                     MsgBoxStyle.Exclamation);
 
             return isValid;
