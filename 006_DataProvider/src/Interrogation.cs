@@ -590,7 +590,7 @@ namespace DataProvider
         /// </summary>
         public string PhoenixCommand(string command, string additionalErrorText = "")
         {
-            if (modProjectGlobals.Phoenix_State == ePhoenix_Radio_State.Phoenix_Radio_Connected)
+            if (modProjectGlobals.Phoenix_State == ePhoenix_Radio_State.ePhoenix_Radio_CCTM)
             {
                 Worker mobjWorkerReference = mobjWorker;
 
@@ -602,7 +602,7 @@ namespace DataProvider
                     }
                 }
 
-                if (modProjectGlobals.Phoenix_State == ePhoenix_Radio_State.Phoenix_Radio_Connected)
+                if (modProjectGlobals.Phoenix_State == ePhoenix_Radio_State.ePhoenix_Radio_CCTM)
                 {
                     string resp = _radioComms.PhoenixCommand(this, command, mobjWorker, additionalErrorText);
                     if (string.IsNullOrEmpty(resp))
@@ -629,7 +629,7 @@ namespace DataProvider
 
             // The baud rate is set directly to 19200 on every slider command, ignoring BaudRate.
             mobjWorker.BaudRate = 19200;
-            if (modProjectGlobals.Phoenix_State == ePhoenix_Radio_State.Phoenix_Radio_Connected)
+            if (modProjectGlobals.Phoenix_State == ePhoenix_Radio_State.ePhoenix_Radio_CCTM)
             {
                 // A queue closed by EndSlider refuses commands until a later timer tick removes
                 // it, so adding is retried for up to two seconds; then the error is reported. Each
@@ -714,7 +714,7 @@ namespace DataProvider
                 DumpOutTheCommPort = InitialiseComms();
                 if (!DumpOutTheCommPort)
                 {
-                    modProjectGlobals.Phoenix_State = ePhoenix_Radio_State.Phoenix_Radio_UnKnown;
+                    modProjectGlobals.Phoenix_State = ePhoenix_Radio_State.ePhoenix_Radio_Unknown;
                     // Uses the global message object, not _transMessage, so it relies on gobjMsg
                     // having been assigned.
                     modProjectGlobals.gobjMsg.MsgBox(Resources.cal_RadioInUnknownState, MsgBoxStyle.Exclamation);
@@ -732,7 +732,7 @@ namespace DataProvider
             {
                 if (!ReturnValue)
                 {
-                    modProjectGlobals.Phoenix_State = ePhoenix_Radio_State.Phoenix_Radio_UnKnown;
+                    modProjectGlobals.Phoenix_State = ePhoenix_Radio_State.ePhoenix_Radio_Unknown;
                     modProjectGlobals.gobjMsg.MsgBox(Resources.cal_RadioInUnknownState, MsgBoxStyle.Exclamation);
                 }
                 this.CloseComms();

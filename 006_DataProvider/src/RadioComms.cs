@@ -1476,19 +1476,19 @@ namespace DataProvider
 
             switch ((ePhoenix_Radio_State) newState)
             {
-                case ePhoenix_Radio_State.STATE_RADIO_NORMAL:
+                case ePhoenix_Radio_State.ePhoenix_Radio_Ready:
                 {
                     //Going into normal mode so just disconnect
                     if (ConnectToRadio(objInterrogator, worker, false))
                     {
-                        modProjectGlobals.Phoenix_State = ePhoenix_Radio_State.STATE_RADIO_NORMAL;
+                        modProjectGlobals.Phoenix_State = ePhoenix_Radio_State.ePhoenix_Radio_Ready;
                         bResult = true;
                     }
                     // This 6 second pause runs even when the disconnect failed.
                     Thread.Sleep(6000);
                     break;
                 }
-                case ePhoenix_Radio_State.STATE_RADIO_PROGRAMMING:
+                case ePhoenix_Radio_State.ePhoenix_Radio_CCTM:
                 {
                     eResultCode = SendCommand(objInterrogator, "^", "v", clngRESET_TIMEOUT, ref strResult, worker);
                     switch (eResultCode)
@@ -1517,7 +1517,7 @@ namespace DataProvider
                                     break;
 
                                 bResult = true;
-                                modProjectGlobals.Phoenix_State = ePhoenix_Radio_State.STATE_RADIO_PROGRAMMING;
+                                modProjectGlobals.Phoenix_State = ePhoenix_Radio_State.ePhoenix_Radio_CCTM;
                                 break;
                             default:
                                 RadioReturnedError(eResultCode);
@@ -1553,7 +1553,7 @@ namespace DataProvider
             worker.ClearInBuffer();
 
             // only send the command if the radio is in program mode
-            if (modProjectGlobals.Phoenix_State == ePhoenix_Radio_State.STATE_RADIO_PROGRAMMING)
+            if (modProjectGlobals.Phoenix_State == ePhoenix_Radio_State.ePhoenix_Radio_CCTM)
             {
                 result = strCommand + '\r';
                 reply = '\r' + "-";
@@ -1566,7 +1566,7 @@ namespace DataProvider
                         break;
                     case eRadioResult.ERROR_RPI_TIMEOUT:
                         strResult = string.Empty;
-                        modProjectGlobals.Phoenix_State = ePhoenix_Radio_State.STATE_RADIO_UNKNOWN;
+                        modProjectGlobals.Phoenix_State = ePhoenix_Radio_State.ePhoenix_Radio_Unknown;
                         modProjectGlobals.gobjMsg.MsgBox(Properties.Resources.cal_RadioInUnknownState, MsgBoxStyle.Exclamation);
                         break;
                     case eRadioResult.ERROR_CMD_OK:
@@ -1839,7 +1839,7 @@ namespace DataProvider
 
             // In programming state, every error is shown as a short message with no safe-mode
             // advice, and true is returned.
-            if (modProjectGlobals.Phoenix_State == ePhoenix_Radio_State.STATE_RADIO_PROGRAMMING)
+            if (modProjectGlobals.Phoenix_State == ePhoenix_Radio_State.ePhoenix_Radio_CCTM)
             {
                 switch (eResultCode)
                 {

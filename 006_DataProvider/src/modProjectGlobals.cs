@@ -33,7 +33,7 @@ namespace DataProvider
 		/// </summary>
 		public static int glngOverrideBaudRate;
 
-		public static ePhoenix_Radio_State Phoenix_State = ePhoenix_Radio_State.STATE_RADIO_UNKNOWN;
+		public static ePhoenix_Radio_State Phoenix_State = ePhoenix_Radio_State.ePhoenix_Radio_Unknown;
 
 		public static bool DoesDoubleFitInLong(double value)
 		{

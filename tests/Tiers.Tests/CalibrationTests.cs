@@ -32,7 +32,7 @@ namespace Tiers.Tests
                 tier.CurrentProvider.get_Field("DSDBM_PCA_FIELD_ADC_VSUPPLY_REF").set_ValueString(1, "13.8");
 
                 Assert.True(tier.Validator.PermissionToOpenFormByFormName("usrctlDigitalCalADC"), string.Join("; ", host.Messages));
-                Assert.Equal(ePhoenix_Radio_State.ePhoenix_Radio_State_Control, host.Messenger.PhoenixRadioState);
+                Assert.Equal(ePhoenix_Radio_State.ePhoenix_Radio_CCTM, host.Messenger.PhoenixRadioState);
                 Assert.True(tier.Validator.ExecuteByTriggerID("CALIBRATEADCREFERENCE", 1));
 
                 // The radio read 13.57 V of the 13.8 V supply until it was given the offset.

@@ -44,7 +44,7 @@ namespace UI.Tests
         /// </summary>
         private void LeaveTestMode(GartenoUpgradeApplicationFacade.Tests.RadioStandIn radio)
         {
-            Assert.True(((ITransMessage)Engine).ChangePhoenixRadioState(ePhoenix_Radio_State.ePhoenix_Radio_State_Target, radio.Port, true));
+            Assert.True(((ITransMessage)Engine).ChangePhoenixRadioState(ePhoenix_Radio_State.ePhoenix_Radio_Ready, radio.Port, true));
         }
 
         [Fact]
@@ -57,7 +57,7 @@ namespace UI.Tests
                 Assert.Equal("TMB", Transformer.TierName);
 
                 ShowPage("usrctlDigitalCalADC");
-                Assert.Equal(ePhoenix_Radio_State.ePhoenix_Radio_State_Control, ((ITransMessage)Engine).PhoenixRadioState);
+                Assert.Equal(ePhoenix_Radio_State.ePhoenix_Radio_CCTM, ((ITransMessage)Engine).PhoenixRadioState);
                 var instructions = Dialogs.All<TextBox>(Field<Control>("FldCalInstructions1")).Single();
                 Assert.Equal("1) " + Transformer.GetInstructions("DSDBM_PCA_FIELD_ADC_INSTRUCTIONS").First(), instructions.Text);
 
@@ -82,7 +82,7 @@ namespace UI.Tests
             {
                 Interrogate(radio);
                 ShowPage("usrctlCalTCXO");
-                Assert.Equal(ePhoenix_Radio_State.ePhoenix_Radio_State_Control, ((ITransMessage)Engine).PhoenixRadioState);
+                Assert.Equal(ePhoenix_Radio_State.ePhoenix_Radio_CCTM, ((ITransMessage)Engine).PhoenixRadioState);
 
                 Answers.Then(d => Press(d, "OK"));
                 Dialogs.All<Button>(Field<Control>("CalibrateTCXO")).Single().PerformClick();

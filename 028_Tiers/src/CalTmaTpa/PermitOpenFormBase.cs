@@ -42,8 +42,8 @@ namespace Tiers.CalTmaTpa
                     // User probably cancelled from the errors dialog.
                     return false;
                 }
-                else if (messenger.PhoenixRadioState == ePhoenix_Radio_State.ePhoenix_Radio_State_Control &&
-                         PreviousMessengerState != ePhoenix_Radio_State.ePhoenix_Radio_State_Control)
+                else if (messenger.PhoenixRadioState == ePhoenix_Radio_State.ePhoenix_Radio_CCTM &&
+                         PreviousMessengerState != ePhoenix_Radio_State.ePhoenix_Radio_CCTM)
                 {
                     // Just established communications with the radio.
 
@@ -78,7 +78,7 @@ namespace Tiers.CalTmaTpa
                 // This is an extra check that asserts the radio that we are calibrating is the same
                 // one that is attached. Without this, you cannot open the calibration form if the attached
                 // radio has a sufficiently low power output.
-                if (desiredState == ePhoenix_Radio_State.ePhoenix_Radio_State_Control)
+                if (desiredState == ePhoenix_Radio_State.ePhoenix_Radio_CCTM)
                 {
                     // Check that the band of the radio matches the selected tier.
 

@@ -70,11 +70,11 @@ namespace Tiers.CalTmaTpa
             {
                 // Throw this message only when closing Specifications form. 
                 // No need to show message when launching form by clicking the node because only Specifications page is launched first then data transfered to radio.
-                if (closingForm && messenger.PhoenixRadioState == Types.ePhoenix_Radio_State.EPHOENIX_RADIO_ON)
+                if (closingForm && messenger.PhoenixRadioState == Types.ePhoenix_Radio_State.ePhoenix_Radio_CCTM)
                 {
                     messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.cal_UnableToPerformTestShutdownCommandsForThisRadio, MsgBoxStyle.Exclamation);
                     executePath = messenger.GetSetting("CommPort");
-                    messenger.ChangePhoenixRadioState(Types.ePhoenix_Radio_State.EPHOENIX_RADIO_OFF, executePath, false);
+                    messenger.ChangePhoenixRadioState(Types.ePhoenix_Radio_State.ePhoenix_Radio_Ready, executePath, false);
                 }
             }
 

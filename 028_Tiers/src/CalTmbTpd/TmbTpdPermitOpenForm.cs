@@ -22,7 +22,7 @@ namespace Tiers.CalTmbTpd
 					case "USRCTLDIGITALCALADC":
 					case "USRCTLCALDATADIGITAL":
                     case "USRCTLCALDATADIGITALPORTABLE":
-                        requiredState = ePhoenix_Radio_State.PHOENIX_RADIO_STATE_RECEIVE;
+                        requiredState = ePhoenix_Radio_State.ePhoenix_Radio_CCTM;
 						break;
 						
                     case "USRCTLCALHPMCLAMPPOWER":
@@ -30,7 +30,7 @@ namespace Tiers.CalTmbTpd
                     case "USRCTLCALFINALGATEBIAS1":
                     case "USRCTLCALFINALGATEBIAS2":
                     case "USRCTLCALTXDRIVERBIASLIMIT":
-                        requiredState = ePhoenix_Radio_State.PHOENIX_RADIO_STATE_RECEIVE;
+                        requiredState = ePhoenix_Radio_State.ePhoenix_Radio_CCTM;
 						break;
 						
 					default:

@@ -114,7 +114,7 @@ namespace Tiers.CalTmbTpd
             if (!bResult)
             {
                 //if the radio state is Phoenix_Radio_State_Programming_Mode and the form is being closed, we will need to turn the radio off
-                if (closingForm && objTM.PhoenixRadioState == ePhoenix_Radio_State.Phoenix_Radio_State_Programming_Mode)
+                if (closingForm && objTM.PhoenixRadioState == ePhoenix_Radio_State.ePhoenix_Radio_CCTM)
                 {
                     sMessage = TerminalSupportSoftwareResources.Properties.Resources.cal_UnableToPerformTestShutdownCommandsForThisRadio;
                     objTM.MsgBox(sMessage, Microsoft.VisualBasic.MsgBoxStyle.Exclamation);
@@ -124,7 +124,7 @@ namespace Tiers.CalTmbTpd
 
                     //The user should never be allowed to close the form without turning the power amplifier off
                     //This might get called as the form is opening, in which case we would exit programming.
-                    objTM.ChangePhoenixRadioState(ePhoenix_Radio_State.Phoenix_Radio_State_Powered_Off, strPort, false);
+                    objTM.ChangePhoenixRadioState(ePhoenix_Radio_State.ePhoenix_Radio_Ready, strPort, false);
                 }
             }
             // Allow Parent to respond to special needs
