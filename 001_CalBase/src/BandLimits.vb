@@ -134,7 +134,7 @@ Public Class BandLimits
         Next I
 
         'Band not found
-        Throw New ArgumentException(Properties.Resources.cal_TheSpecifiedFrequencyRangesDoNotCorrespondToAnyKnownBandTheDefaultBandWillBeUsed)
+        Return impRetval
     End Function
 
     Public Function GetBandLimitsByComboBoxPosition(ByVal lngPositionInComboBox As Integer) As ChanBandLimits _
