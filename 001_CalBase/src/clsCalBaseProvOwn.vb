@@ -41,7 +41,7 @@ Public Class clsCalBaseProvOwn
 
     Private Sub IproviderOwner_GetCurrentFrequencyRanges(ByRef RxMin As Integer, ByRef RxMax As Integer, ByRef TxMin As Integer, ByRef TxMax As Integer, ByRef Divisor As String) Implements IproviderOwner.GetCurrentFrequencyRanges
         ' The band is taken from record 1 of the current provider's Band_t9k_cal field.
-        IProviderOwner_GetFrequencyRanges(_primaryTier.BandLimits.GetBandLimitsByComboBoxPosition(ByVal6(_primaryTier.CurrentProvider.Field("Band_t9k_cal").ValueLong(1))).BandType, RxMin, RxMax, TxMin, TxMax, Divisor)
+        IProviderOwner_GetFrequencyRanges(ByVal6(_primaryTier.CurrentProvider.Field("Band_t9k_cal").ValueLong(1)), RxMin, RxMax, TxMin, TxMax, Divisor)
     End Sub
    
     ''' <summary>
