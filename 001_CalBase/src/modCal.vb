@@ -54,6 +54,7 @@ Module modCal
       TempVital(2) = Provider.Field("1210.DB_TX_POWER_CONTROL_VS_FREQUENCY_2").ValueLong(recordNr)
       TempVital(3) = Provider.Field("1210.DB_TX_POWER_CONTROL_VS_FREQUENCY_3").ValueLong(recordNr)
       TempVital(4) = Provider.Field("1210.DB_TX_POWER_CONTROL_VS_FREQUENCY_4").ValueLong(recordNr)
+      Provider.Field("40.DB_TX_POWER_CONTROL_VS_FREQUENCY").ValueNumList(recordNr) = TempVital
     End If
 
   End Sub
