@@ -71,12 +71,13 @@ Friend Module modValCalAD6521
             Return
         End If
 
-        regOffset = CShort(Int(((supplyVoltage * 1000) - val0) / delta))
+        Dim stepCount As Double = Int(((supplyVoltage * 1000) - val0) / delta)
         ' Register values outside -24 to 25 are rejected before anything is written to the radio.
-        If ((regOffset < -24) Or (regOffset > 25)) Then
+        If ((stepCount < -24) Or (stepCount > 25)) Then
             tier.Messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.cal_Ad6521VoltageReferenceCalibrationFailedBecauseOfAnOutOfRangeReferenceCalibrationRegisterValueThe, MsgBoxStyle.Critical)
             Return
         End If
+        regOffset = CShort(stepCount)
 
         'Set Reference Calibration Register and turn on Reference
         varReply = tier.Messenger.PhoenixCommand(45, CStr(regOffset))
