@@ -63,8 +63,12 @@ Module modvalCalMute
         'need to check is digital product
         If IsDigitalProduct(tier.CurrentTierInfo.TierName) Then
             Row = tier.CalParameters.GetTableForConnectedRadio(tier, "SquelchCalibrationAlgorithm")
-            If Row IsNot Nothing Then testFreq = Row.Item("RxTestFreqPtr")
-            tier.CurrentProvider.Field("MuteTestFreq").ValueString(1) = ConvertHzToMHz(testFreq) & " MHz"
+            If Row IsNot Nothing Then
+                testFreq = Row.Item("RxTestFreqPtr")
+                tier.CurrentProvider.Field("MuteTestFreq").ValueString(1) = ConvertHzToMHz(testFreq) & " MHz"
+            Else
+                tier.Messenger.MsgBox(String.Format(TerminalSupportSoftwareResources.Properties.Resources.cal_MuteTestFrequencyFor_Tk0_NotFound, tierToBeCalibrated), MsgBoxStyle.Critical + MsgBoxStyle.OkOnly)
+            End If
         Else
             'THIS ROUTINE IS DUPLICATED FOR K5 AND K0. SO FIRST BRANCH ON RADIO TYPE
             'get test freq prt for radios download and find out if radio is normal or extended band.
