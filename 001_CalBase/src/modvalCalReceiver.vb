@@ -170,6 +170,9 @@ Friend Module modvalCalReceiver
 
                 'set AGC 0 = test frequency, AGC 1 = test frequency and AGC 0 = 10dB
                 result = tier.Messenger.PhoenixCommand(101, tblTxTestFreqs.Item("F0") & " " & intTestFreq & " 0", "")
+                If Not VB6Methods.IsArray6(result) Then
+                    Exit Sub
+                End If
             Else
 
                 'search for max RSSI level with available AGC settings and set rx freq
