@@ -92,12 +92,12 @@ Public Class clsClampPower
       CType(myLocalProvider, IPartitionReader).Field("HPM_CLAMP_TARGET_POWER_F" & CType(i - 1, String)).ValueString(1) = dicTemp("MaxPowerLevelF" & CType(i - 1, String)) & " W"
     Next
 
-    mblnReceiveMode = True
     vntReturn = CType(tier, Itier).Messenger.PhoenixCommand(32, "", "")
 
     If IsArray6(vntReturn) = False Then
       Exit Sub
     End If
+    mblnReceiveMode = True
 
     vntReturn = CType(tier, Itier).Messenger.PhoenixCommand(304, "0", "")
 
