@@ -60,7 +60,7 @@ Public Module ExternalObjectsHelpers
     If RealControl IsNot Nothing Then Return RealControl.Parent
 
     Dim ControlType As Type = control.GetType.BaseType
-    While ControlType.Namespace <> "System.Windows.Controls"
+    While ControlType IsNot Nothing AndAlso ControlType.Namespace <> "System.Windows.Controls"
       ControlType = ControlType.BaseType
     End While
 
