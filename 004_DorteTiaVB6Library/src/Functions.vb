@@ -57,21 +57,23 @@ Friend Module Functions
   Public Function RemoveDictionaryValue(Of K, V)(dict As Dictionary(Of K, V), value As V) As Boolean
 
     Dim key As K = Nothing
+    Dim found As Boolean = False
     For Each Item In dict
       If Item.Value.Equals(value) Then
         key = Item.Key
+        found = True
         Exit For
       End If
     Next
 
-    If key IsNot Nothing Then dict.Remove(key)
-    Return key IsNot Nothing
+    If found Then dict.Remove(key)
+    Return found
 
   End Function
 
   Public Function DeleteBeforeSubstring(text As String, substring As String) As String
     Dim i = text.IndexOf(substring)
-    If i >= 0 Then text = text.Substring(i + 1)
+    If i >= 0 Then text = text.Substring(i)
     Return text
   End Function
 
@@ -145,7 +147,7 @@ Friend Module Functions
     If Not type.IsArray Then
       Select Case type.Name.ToLower
         Case "integer", "long", "single", "double", "byte", "decimal", "short"
-          result = CByte(0)
+          result = Activator.CreateInstance(type)
         Case "boolean"
           result = False
         Case "date"
