@@ -153,19 +153,19 @@ Public Class VB6App
             End If
             Return
         End If
-        ' Bit 2 takes precedence. Bit 16 asks for the file to be overwritten on the first write in
-        ' the process.
-        If (LogMode And 2) = 2 Then
-            LogToFile(logBuffer, eventType, (LogMode And 16) = 16)
-        ElseIf (LogMode And 3) = 3 Then
+        ' Mode 3 selects the event log; otherwise bit 2 selects a file. Bit 16 asks for the file to
+        ' be overwritten on the first write in the process.
+        If (LogMode And 3) = 3 Then
             LogToEventLog(logBuffer, eventType)
+        ElseIf (LogMode And 2) = 2 Then
+            LogToFile(logBuffer, eventType, (LogMode And 16) = 16)
         End If
     End Sub
 
     Private Sub LogToEventLog(ByVal logBuffer As String, Optional ByVal eventType As Integer = EventLogEntryType.Information)
         Try
             Dim logMsg As String = $"The VB Application identified by the event source logged this Application {Info.Title}: Thread ID: {ThreadID.ToString()} ,Logged: {logBuffer}"
-            Dim eventLogger As New EventLog
+            Using eventLogger As New EventLog
 
             ' Creating an event source needs administrative rights. Any failure here or in
             ' WriteEntry is swallowed, so LogEvent never throws for event-log output.
@@ -176,6 +176,7 @@ Public Class VB6App
             ' eventType must match an EventLogEntryType value, such as 1 Error, 2 Warning or 4
             ' Information. The event ID is always 1.
             eventLogger.WriteEntry(logMsg, CType(eventType, EventLogEntryType), 1)
+            End Using
         Catch
         End Try
     End Sub
@@ -206,7 +207,7 @@ Public Class VB6App
         End If
 
         Dim msg As String = String.Format("{0} Application {1}: Thread ID: {2} ,Logged: {3}",
-            CType(eventType, EventLogEntryType).ToString().PadRight(11), logname, ThreadID.ToString(), logBuffer)
+            CType(eventType, EventLogEntryType).ToString().PadRight(11), Info.Title, ThreadID.ToString(), logBuffer)
 
         ' The file opens in append mode and is created if it does not exist.
         Using w As System.IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter(logname, True)
