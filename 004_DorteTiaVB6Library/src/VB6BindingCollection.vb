@@ -36,7 +36,9 @@ Public Class VB6BindingCollection
     bind.DataFormat = dataFormat
     bind.Key = Key
     Me.bindings.Add(bind)
-    Me.UpdateControl(bind)
+    If Me.Recordset IsNot Nothing AndAlso Me.Recordset.State <> ADODB.ObjectStateEnum.adStateClosed AndAlso Not Me.Recordset.BOF AndAlso Not Me.Recordset.EOF Then
+      Me.UpdateControl(bind)
+    End If
     Return bind
   End Function
 
@@ -113,10 +115,11 @@ Public Class VB6BindingCollection
     End Get
     Set(ByVal value As IVB6DataSource)
       Me.m_RealDataSource = value
-      ' In design mode, or when the source is Nothing, Recordset keeps its previous value and no
-      ' refresh runs.
+      ' In design mode Recordset keeps its previous value and no refresh runs. When the source is
+      ' Nothing, Recordset is cleared and no refresh runs.
       If VB6Utils.IsDesignMode Then
       ElseIf value Is Nothing Then
+        Me.Recordset = Nothing
       Else
         ' A source whose underlying recordset is not ADODB leaves Recordset Nothing, which turns
         ' every update into a no-op.
