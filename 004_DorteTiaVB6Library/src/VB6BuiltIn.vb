@@ -598,10 +598,10 @@ Public Class VB6Screen
                 ' deal with global mouse pointer
                 If value = VBRUN.MousePointerConstants.vbHourglass OrElse value = VBRUN.MousePointerConstants.vbArrowHourglass Then
                     Application.UseWaitCursor = True
-                ElseIf (value = VBRUN.MousePointerConstants.vbArrow OrElse value = VBRUN.MousePointerConstants.vbDefault) AndAlso System.Windows.Forms.Application.UseWaitCursor Then
-                    ' the cursor was set by this property
-                    System.Windows.Forms.Application.UseWaitCursor = False
                 Else
+                    ' the wait cursor was set by this property
+                    If System.Windows.Forms.Application.UseWaitCursor Then System.Windows.Forms.Application.UseWaitCursor = False
+
                     ' iterate forms
                     For Each vForm As Form In VB6SpecialMethods.ClientOpenForms
                         Dim vb6Form As VB6Form = TryCast(vForm, VB6Form)
