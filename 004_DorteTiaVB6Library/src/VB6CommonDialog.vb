@@ -105,14 +105,18 @@ Public Class VB6CommonDialog
             ' and the cdlOFNNoChangeDir restore are not updated here.
             Dim sb As New System.Text.StringBuilder()
             Dim i As Integer
-            ' Explorer style gives the first file's full path, then the bare names of the others
-            ' separated by NUL. For example C:\a\x.txt and C:\a\y.txt give "C:\a\x.txt" & NUL &
-            ' "y.txt".
+            ' Explorer style gives the directory, then the bare names of all files separated by
+            ' NUL. For example C:\a\x.txt and C:\a\y.txt give "C:\a" & NUL & "x.txt" & NUL &
+            ' "y.txt". A single selected file gives its full path.
             If (Flags And VB6CommonDialogFlags.cdlOFNExplorer) <> 0 Then
-                sb.Append(dlg.FileNames(0))
-                For i = 1 To dlg.FileNames.Length - 1
-                    sb.Append(ControlChars.NullChar).Append(System.IO.Path.GetFileName(dlg.FileNames(i)))
-                Next
+                If dlg.FileNames.Length = 1 Then
+                    sb.Append(dlg.FileNames(0))
+                Else
+                    sb.Append(System.IO.Path.GetDirectoryName(dlg.FileNames(0)))
+                    For i = 0 To dlg.FileNames.Length - 1
+                        sb.Append(ControlChars.NullChar).Append(System.IO.Path.GetFileName(dlg.FileNames(i)))
+                    Next
+                End If
             Else
                 ' Old style gives the directory, then every file's short name including the first,
                 ' each preceded by a space. Short names hold no spaces, so the result can be split
@@ -144,7 +148,7 @@ Public Class VB6CommonDialog
     Public Sub ShowSave()
         Dim dlg As New SaveFileDialog()
         InitializeFileDialog(dlg)
-        dlg.CheckFileExists = ((Flags And VB6CommonDialogFlags.cdlOFNCreatePrompt) <> 0)
+        dlg.CreatePrompt = ((Flags And VB6CommonDialogFlags.cdlOFNCreatePrompt) <> 0)
         dlg.OverwritePrompt = ((Flags And VB6CommonDialogFlags.cdlOFNOverwritePrompt) <> 0)
         If Not ShowCommonDialog(dlg) Then Exit Sub
         ProcessFileResult(dlg)
@@ -208,7 +212,7 @@ Public Class VB6CommonDialog
         ' Case-insensitive comparison, done only when DefaultExt is non-empty. The flag was
         ' cleared in InitializeFileDialog, so it reflects this call only.
         If DefaultExt.Length > 0 AndAlso _
-            System.IO.Path.GetExtension(FileName).ToLower() <> DefaultExt.ToLower() Then
+            System.IO.Path.GetExtension(FileName).TrimStart("."c).ToLower() <> DefaultExt.TrimStart("."c).ToLower() Then
 
             ' turn on the cdlOFNExtensionDifferent flag
             Flags = Flags Or VB6CommonDialogFlags.cdlOFNExtensionDifferent
