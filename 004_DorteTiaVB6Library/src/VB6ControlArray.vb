@@ -226,6 +226,7 @@ Public Class VB6ControlArray(Of T As IVB6Component)
       If n.HasChildren AndAlso parentForm IsNot Nothing Then
         parentForm.Refresh()
       End If
+      n.Dispose()
     ElseIf TypeOf ctl Is VB6Menu Then
       Dim n As VB6Menu = TryCast(CObj(ctl), VB6Menu)
       ' remove the menu from the parent menu itemd
