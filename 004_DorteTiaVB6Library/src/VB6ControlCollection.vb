@@ -250,12 +250,13 @@ Public Class VB6ControlCollection
         ' Parent.
         Dim ctrl = TryCast(comp, Control)
         If ctrl IsNot Nothing Then
+            Dim ownerForm As Form = ctrl.FindForm()
             ' remove the control from the collection
             ctrl.Parent.Controls.Remove(ctrl)
             ' refresh the form, if necessary
             If ctrl.HasChildren Then
                 ' refresh the form's work area
-                ctrl.FindForm().Refresh()
+                ownerForm.Refresh()
             End If
         ElseIf TypeOf comp Is IVB6HasParentForm Then
             ' this should be a menu
