@@ -73,8 +73,8 @@ Public Class VB6Forms
             Return ret
         Else
             If Not Me.IncludeNetForms Then
-                ' Returns the live list itself, so callers see later additions and removals.
-                Return LoadedForms
+                ' Returns a copy of the list, so callers can unload forms while enumerating.
+                Return New List(Of Form)(LoadedForms)
             Else
                 Dim ret As New List(Of Form)
                 ret.AddRange(LoadedForms)
