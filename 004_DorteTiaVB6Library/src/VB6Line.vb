@@ -122,13 +122,15 @@ Public Class VB6Line
                 ' circle is centred on its end point.
                 Dim width As Single = Me.BorderWidth / 2
 
-                gr.FillEllipse(New SolidBrush(Me.BorderColor), _
-                               x1 - width, y1 - width, _
-                               CInt(Me.BorderWidth), CInt(Me.BorderWidth))
+                Using endBrush As New SolidBrush(Me.BorderColor)
+                    gr.FillEllipse(endBrush, _
+                                   x1 - width, y1 - width, _
+                                   CInt(Me.BorderWidth), CInt(Me.BorderWidth))
 
-                gr.FillEllipse(New SolidBrush(Me.BorderColor), _
-                               x2 - width, y2 - width, _
-                               CInt(Me.BorderWidth), CInt(Me.BorderWidth))
+                    gr.FillEllipse(endBrush, _
+                                   x2 - width, y2 - width, _
+                                   CInt(Me.BorderWidth), CInt(Me.BorderWidth))
+                End Using
 
             End If
 
