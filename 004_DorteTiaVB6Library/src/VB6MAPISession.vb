@@ -56,10 +56,11 @@ Public Class VB6MAPISession
 
   ''' <summary>
   ''' Any non-empty password set in the property grid differs from this empty default. It is
-  ''' therefore serialized as text into the designer-generated code.
+  ''' not serialized into the designer-generated code.
   ''' </summary>
   <Category("Behavior"), _
-      DefaultValue("")> _
+      DefaultValue(""), _
+      DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)> _
   Public Property Password() As String
     Get
       Return Control.Password
