@@ -86,7 +86,7 @@ Public Class VB6MSComm
   End Property
 
   <Category("Behavior"), _
-      DefaultValue(GetType(HandshakingConstants), "0")> _
+      DefaultValue(GetType(HandshakeConstants), "0")> _
   Public Property Handshaking() As HandshakeConstants
     Get
       Return Control.Handshaking
