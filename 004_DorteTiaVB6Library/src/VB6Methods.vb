@@ -76,9 +76,9 @@ Public Module VB6Methods
 
       ' ReverseDayMonth returns Nothing when the text doesn't look like a date, so check before
       ' calling IsDate again.
-      value = ReverseDayMonth(value)
-      If value IsNot Nothing AndAlso IsDate(value) Then
-         Return CDate(value)
+      Dim reversed As String = ReverseDayMonth(value)
+      If reversed IsNot Nothing AndAlso IsDate(reversed) Then
+         Return CDate(reversed)
       End If
 
       If IsNumeric(value) Then
@@ -145,7 +145,7 @@ Public Module VB6Methods
       Dim ptr As IntPtr = Marshal.AllocHGlobal(Len(source))
 
       ' copy the source structure into it.
-      Marshal.StructureToPtr(source, ptr, True)
+      Marshal.StructureToPtr(source, ptr, False)
 
       ' copy the memory data into the destination structure
       dest = Marshal.PtrToStructure(ptr, GetType(TDest))
@@ -398,7 +398,8 @@ Public Module VB6Methods
       Dim byteValue As Byte() = TryCast(value, Byte())
       If byteValue IsNot Nothing Then
          ' the Byte() overload of StrConv returns the Unicode or Ansi equivalent of a byte array
-         byteValue = StrConv6(byteValue, convType, localeID)
+         Dim converted As Byte() = StrConv6(byteValue, convType, localeID)
+         If converted IsNot Nothing Then byteValue = converted
 
          ' if the result has an odd number of bytes and vbFromUnicode was requested, return the Byte() array
          If byteValue.Length Mod 2 <> 0 And (convType And VBA.VbStrConv.vbFromUnicode) <> 0 Then
@@ -573,7 +574,7 @@ Public Module VB6Methods
    Public Function FileDateTime6(ByVal pathName As String) As DateTime
       ' add support for directories
       If Directory.Exists(pathName) Then
-         If Path.IsPathRooted(pathName) Then
+         If Path.IsPathRooted(pathName) AndAlso Path.GetDirectoryName(pathName) Is Nothing Then
             FileNotFound(Nothing)
          End If
          Return Directory.GetCreationTime(pathName)
