@@ -186,9 +186,9 @@ Public Class VB6StdDataFormat
             Case StdFormat.FormatType.fmtCustom
             ' Unchanged
             Case StdFormat.FormatType.fmtCheckbox
-                ' value must not be Nothing here, because Equals is called on it; only the
-                ' CheckBoxConstants values match, so any other value unformats to True.
-                If value.Equals(VBRUN.CheckBoxConstants.vbGrayed) Then
+                ' Nothing unformats to DBNull; otherwise only the CheckBoxConstants values match,
+                ' so any other value unformats to True.
+                If value Is Nothing OrElse value.Equals(VBRUN.CheckBoxConstants.vbGrayed) Then
                     value = DBNull.Value
                 ElseIf value.Equals(VBRUN.CheckBoxConstants.vbUnchecked) Then
                     value = False
@@ -198,7 +198,7 @@ Public Class VB6StdDataFormat
             Case StdFormat.FormatType.fmtBoolean
                 ' NullValue is tested first, so when NullValue and FalseValue are equal the result
                 ' is DBNull; any unmatched value becomes True.
-                If NullValue IsNot Nothing AndAlso NullValue.Equals(value) Then
+                If value Is Nothing OrElse (NullValue IsNot Nothing AndAlso NullValue.Equals(value)) Then
                     value = DBNull.Value
                 ElseIf FalseValue IsNot Nothing AndAlso FalseValue.Equals(value) Then
                     value = False
