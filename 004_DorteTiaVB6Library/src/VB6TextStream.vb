@@ -53,15 +53,14 @@ Public Class VB6TextStream
                             Optional ByVal format As Scripting.Tristate = Scripting.Tristate.TristateFalse)
         'open file
         m_FileStream = File.Open(fileName, IOMode2FileMode(ioMode, create), IOMode2FileAccess(ioMode))
-        CreateStreamReaderAndWriter(ioMode)
+        CreateStreamReaderAndWriter(ioMode, format = Scripting.Tristate.TristateTrue)
     End Sub
 
     Public ReadOnly Property AtEndOfLine() As Boolean
         Get
             Dim c = Me.m_StreamReader.Peek()
-            ' Only a carriage return (13) counts; at end of stream Peek gives -1, so this is
-            ' False.
-            Return c = 13
+            ' A carriage return (13) counts; at end of stream Peek gives -1, which also counts.
+            Return c = 13 OrElse c = -1
         End Get
     End Property
 
@@ -154,6 +153,8 @@ Public Class VB6TextStream
     Private Function IOMode2FileMode(ByVal mode As Scripting.IOMode, ByVal create As Boolean) As FileMode
         If mode = Scripting.IOMode.ForAppending Then
             Return FileMode.Append
+        ElseIf mode = Scripting.IOMode.ForWriting Then
+            Return IIf(create, FileMode.Create, FileMode.Truncate)
         Else
             Return IIf(create, FileMode.OpenOrCreate, FileMode.Open)
         End If
