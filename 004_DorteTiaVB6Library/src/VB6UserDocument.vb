@@ -149,6 +149,7 @@ Public Class VB6UserDocument : Inherits VB6UserControl
             ' sends it, so each call produces its own print job.
             Printer6.PaintPicture(bmp, 0, 0, bmp.Width, bmp.Height)
             Printer6.EndDoc()
+            bmp.Dispose()
         End Using
     End Sub
 
