@@ -327,12 +327,12 @@ Public Structure VB6Variant
 				Case VariantType.Object
 					Select Case Me.VarType
 						' Empty against an object falls through to the TypeMismatch below, and
-						' so does an object against an Object, Currency or Error subtype.
+						' so does an object against an Object or Error subtype.
 						Case VariantType.Empty
 							' nop
 						Case VariantType.String, VariantType.Char
 							Return CompareTo(VBMigrationPartner_Support.CStr6(var.GetStringValue()))
-						Case VariantType.Boolean, VariantType.Byte, VariantType.Decimal, VariantType.Short, VariantType.Integer, VariantType.Long, VariantType.Single, VariantType.Double, VariantType.Date
+						Case VariantType.Boolean, VariantType.Byte, VariantType.Decimal, VariantType.Currency, VariantType.Short, VariantType.Integer, VariantType.Long, VariantType.Single, VariantType.Double, VariantType.Date
 							Return CompareTo(VBMigrationPartner_Support.CDbl6(var.GetNumericValue()))
 					End Select
 			End Select
@@ -656,13 +656,13 @@ Public Structure VB6Variant
 			Case VariantType.Empty
 				Return 0.0
 
-			Case VariantType.Boolean, VariantType.Integer, VariantType.Single, VariantType.Short, VariantType.Double, VariantType.Decimal, VariantType.Byte, VariantType.Long
+			Case VariantType.Boolean, VariantType.Integer, VariantType.Single, VariantType.Short, VariantType.Double, VariantType.Decimal, VariantType.Currency, VariantType.Byte, VariantType.Long
 				Return CDbl(Me.Value)
 
 			Case VariantType.Date
-				' TimeSpan.Days keeps whole days only and truncates toward zero. For example,
-				' 1 Jan 1900 06:00 gives 2.
-				Return CDate(Me.Value).Subtract(New Date(1899, 12, 30)).Days
+				' The serial keeps the time of day as its fraction. For example,
+				' 1 Jan 1900 06:00 gives 2.25.
+				Return VBMigrationPartner_Support.DateToDouble6(Me.Value)
 
 			Case VariantType.String
 				Return CDbl(Me.Value)
@@ -675,7 +675,7 @@ Public Structure VB6Variant
 
 	Public Function ToDate() As Date
 		Select Case VarType
-			Case VariantType.Boolean, VariantType.Integer, VariantType.Single, VariantType.Short, VariantType.Double, VariantType.Decimal, VariantType.Byte, VariantType.Long
+			Case VariantType.Boolean, VariantType.Integer, VariantType.Single, VariantType.Short, VariantType.Double, VariantType.Decimal, VariantType.Currency, VariantType.Byte, VariantType.Long
 				' The number is a day offset from 30 Dec 1899 and its fraction is the time.
 				' For example, 1.5 gives 31 Dec 1899 12:00.
 				Return New Date(1899, 12, 30).AddDays(CDbl(Me.Value))
@@ -857,7 +857,7 @@ Public Structure VB6Variant
 				Return var
 
 			Case VariantType.Empty
-				Return CShort(1)
+				Return CShort(-1)
 
 			Case VariantType.Boolean
 				Return Not CBool(var.Value)
@@ -866,7 +866,7 @@ Public Structure VB6Variant
 				Return Not CByte(var.Value)
 
 			Case VariantType.Integer
-				Return Not CShort(var.Value)
+				Return Not CInt(var.Value)
 
 			Case VariantType.Long
 				Return Not CInt(var.Value)
@@ -1244,11 +1244,11 @@ Public Structure VB6Variant
 				Return CStr(var.Value) + str
 			Case VariantType.Date
 				' Non-numeric text leaves the Select and reaches the TypeMismatch below. For
-				' numeric text both separators are deleted before CDbl, so "1,000" adds 1000
-				' days.
+				' numeric text the current group separator is deleted before CDbl, so "1,000"
+				' adds 1000 days where the comma groups digits.
 				If VB6Methods.IsNumeric6(str) Then
-					' remove group & decimal separators (with any locale setting)
-					str = str.Replace(".", "").Replace(",", "")
+					' remove group separators (with any locale setting)
+					str = str.Replace(System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberGroupSeparator, "")
 					Return CDate(var.Value).AddDays(CDbl(str))
 				End If
 			Case Else
@@ -1307,8 +1307,7 @@ Public Structure VB6Variant
 			Case VariantType.Currency, VariantType.Decimal
 				Return CDec(var.Value) + var2
 			Case VariantType.Date
-				' A Date on the right contributes only its whole-day serial, because ToNumber
-				' drops the time of day.
+				' A Date on the right contributes its serial, including the time of day.
 				Return CDate(var.Value).AddDays(var2.ToNumber)
 			Case VariantType.String
 				' For a String on the left, a String on the right concatenates: "2" + "3"
@@ -1470,7 +1469,7 @@ Public Structure VB6Variant
 				Return CDec(var.Value) - var2
 			Case VariantType.Date
 				' var2 is subtracted as a day count, so the result is always a Date. A Date on
-				' the right shifts the date back by its whole-day serial.
+				' the right shifts the date back by its serial, including the time of day.
 				Return CDate(var.Value).AddDays(-var2.ToNumber)
 			Case Else
 				VB6Errors.TypeMismatch(Nothing)
@@ -1509,9 +1508,8 @@ Public Structure VB6Variant
 			Case VariantType.Null
 				Return var
 			Case VariantType.Empty
-				' Unlike the wider overloads, Empty times a Byte returns the Empty variant
-				' itself rather than a typed zero.
-				Return var
+				' Like the wider overloads, Empty times a Byte returns a typed zero.
+				Return 0 * num
 			Case VariantType.Short, VariantType.Boolean
 				Return CShort(var.Value) * CShort(num)
 			Case VariantType.Byte
@@ -2119,8 +2117,10 @@ Public Structure VB6Variant
 			Case VariantType.Null
 				Return var
 			Case VariantType.Empty
-				' Empty ^ Empty raises error 6. Empty raised to any other value gives 0.0.
+				' Empty ^ Empty raises error 6. Empty raised to zero gives 1.0, and to any
+				' other value 0.0.
 				If var2.VarType = VariantType.Empty Then Err.Raise(6)
+				If var2.IsNumeric AndAlso CDbl(var2.Value) = 0.0 Then Return New VB6Variant(1.0)
 				res = New VB6Variant(0.0)
 				Return res
 			Case Else
@@ -2994,9 +2994,9 @@ Public Structure VB6Variant
 
 	Public Shared Operator Or(ByVal var As VB6Variant, ByVal num As Double) As VB6Variant
 		If num = -1 Then
-			' All bits set returns Boolean True, not the number -1. Zero returns var
+			' All bits set returns the number -1. Zero returns var
 			' unchanged, and Null Or 0 stays Null.
-			Return True
+			Return -1
 		ElseIf var.IsNull OrElse num = 0 Then
 			Return var
 		Else
