@@ -1172,13 +1172,13 @@ Public Module VBMigrationPartner_Support
     ''' <exclude/>
     <VB6Signature("VB6.GetPictureType6", "6 ")>
     Public Function GetPictureType6(ByVal image As System.Drawing.Image) As VBRUN.PictureTypeConstants
-        If image.RawFormat Is Imaging.ImageFormat.Bmp OrElse image.RawFormat Is Imaging.ImageFormat.MemoryBmp Then
+        If image.RawFormat.Equals(Imaging.ImageFormat.Bmp) OrElse image.RawFormat.Equals(Imaging.ImageFormat.MemoryBmp) Then
             Return VBRUN.PictureTypeConstants.vbPicTypeBitmap
-        ElseIf image.RawFormat Is Imaging.ImageFormat.Icon Then
+        ElseIf image.RawFormat.Equals(Imaging.ImageFormat.Icon) Then
             Return VBRUN.PictureTypeConstants.vbPicTypeIcon
-        ElseIf image.RawFormat Is Imaging.ImageFormat.Wmf Then
+        ElseIf image.RawFormat.Equals(Imaging.ImageFormat.Wmf) Then
             Return VBRUN.PictureTypeConstants.vbPicTypeMetafile
-        ElseIf image.RawFormat Is Imaging.ImageFormat.Emf Then
+        ElseIf image.RawFormat.Equals(Imaging.ImageFormat.Emf) Then
             Return VBRUN.PictureTypeConstants.vbPicTypeEMetafile
         Else
             Return VBRUN.PictureTypeConstants.vbPicTypeNone
@@ -1396,7 +1396,7 @@ Public Module VBMigrationPartner_Support
     ''' <exclude/>
     <VB6Signature("VB6.FromOleColor6")>
     Public Function FromOleColor6(ByVal value As Long) As System.Drawing.Color
-        Return FromOleColor6(CInt(value And &HFFFFFFFF))
+        Return FromOleColor6(CInt(((value And &HFFFFFFFFL) Xor &H80000000L) - &H80000000L))
     End Function
 
     ''' <exclude/>
