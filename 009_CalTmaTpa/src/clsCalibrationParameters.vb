@@ -144,7 +144,7 @@ Public Class clsCalibrationParameters
                 End If
             Next
 
-            If isHighest Then
+            If isHighest AndAlso Not matchingTable.ContainsKey(highCandidate.GetParameterName) Then
                 ' Add parameter with most specific value
                 If printTable Then
                     currentTable.Add(highCandidate.GetParameterName())

@@ -119,10 +119,10 @@ namespace Tiers.CalTmaTpa
                         blnAdd = false;
                     }
                 }
-                if (blnAdd)
+                if (blnAdd && !matchList.ContainsKey(param1.GetParameterName()))
                 {
                     if (printTable) vTmpVString.Add(param1.GetParameterName());
-                    // Two surviving entries with the same name and weight make Add throw.
+                    // Of two surviving entries with the same name and weight, the first one loaded is kept.
                     matchList.Add(param1.GetParameterName(), param1.GetValue());
                 }
             }
