@@ -38,9 +38,8 @@ Module modvalCalMoveSense
 
                 retObj = objTier.Messenger.PhoenixCommand(803)
 
-                strParts = SplitString(retObj(0), " ")
-
                 If IsArray6(retObj) Then
+                    strParts = SplitString(retObj(0), " ")
                     ' Eighth space-separated token of the first reply element is kept as the
                     ' temperature reading.
                     colTempADCReadings.Add(strParts(7))
