@@ -1,3 +1,4 @@
+Imports System.Linq
 Imports Types
 Imports TerminalSupportSoftwareResources.Properties.Resources
 Imports XpaCore
@@ -66,9 +67,9 @@ Public Class clsValidator
             strGroupDescription = .Items(itemId).Description
             intMinRecords = .Items(itemId).MinRecords
 
-            ' Deletion is refused only when the count equals the minimum exactly; how many
-            ' records recordNumbers would remove is not compared here.
-            If .Items(itemId).RecordCount = intMinRecords Then
+            ' Deletion is refused when removing the records in recordNumbers would leave
+            ' fewer than the minimum.
+            If .Items(itemId).RecordCount - recordNumbers.Count() < intMinRecords Then
                 ' With a minimum of zero the refusal is silent.
                 If intMinRecords <> 0 Then
                     If intMinRecords = 1 Then
@@ -251,7 +252,7 @@ ErrorHandler:
                         ' "units".
                         asArgs = {strLabelDescription, ConvertIfRequired(.Min, validatingHex), ConvertIfRequired(.Max, validatingHex), If(.Units <> "units", " " & .Units.ToString, String.Empty)}
                         isValid = False
-                    ElseIf CInt(value) Mod CInt(.Step) <> 0 Then
+                    ElseIf CDec(dblValue) Mod CDec(.Step) <> 0 Then
                         strErrorMessage = Info_MustHaveStepOf
                         asArgs = {strLabelDescription, ConvertIfRequired(.Step, validatingHex)}
                         isValid = False
