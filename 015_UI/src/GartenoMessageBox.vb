@@ -67,9 +67,9 @@ Public Class GartenoMessageBox
                     Throw New ArgumentOutOfRangeException()
             End Select
 
-            ' With no parent, the owner is the last form in OpenForms, so CenterParent centres the
-            ' dialog over it.
-            If messageBox.Parent Is Nothing Then
+            ' With no parent and at least one open form, the owner is the last form in OpenForms,
+            ' so CenterParent centres the dialog over it.
+            If messageBox.Parent Is Nothing AndAlso Application.OpenForms.Count > 0 Then
                 Dim result As DialogResult = messageBox.ShowDialog(Application.OpenForms(Application.OpenForms.Count - 1))
                 ' Every answer is logged together with the message text.
                 XpaCore.UserLog.LogPrompt(message, result)
