@@ -39,8 +39,19 @@ namespace UI
                     IntPtr lastWindowHandle = GetOpenClipboardWindow();
                     int ProcessID = 0;
                     // Resolves the process that owns the window holding the clipboard open.
-                    GetWindowThreadProcessId(lastWindowHandle, ref ProcessID);
-                    whoHasTheClipboard = Process.GetProcessById(ProcessID).ProcessName;
+                    if (lastWindowHandle != IntPtr.Zero && GetWindowThreadProcessId(lastWindowHandle, ref ProcessID) != 0 && ProcessID != 0)
+                    {
+                        try
+                        {
+                            whoHasTheClipboard = Process.GetProcessById(ProcessID).ProcessName;
+                        }
+                        catch (ArgumentException)
+                        {
+                        }
+                        catch (InvalidOperationException)
+                        {
+                        }
+                    }
                 }
                 MsgBoxResult answer = (MsgBoxResult)0;
                 modProjectGlobals.TransformerInterface.OnMsgBox(

@@ -38,10 +38,15 @@ Public Class SmartClipboard
             ' other application.
             If System.Environment.OSVersion.Platform <> PlatformID.Unix Then
                 Dim lastWindowHandle As IntPtr = GetOpenClipboardWindow()
-                Dim ProcessID As Integer
+                Dim ProcessID As Integer = 0
                 ' Resolves the process that owns the window holding the clipboard open.
-                GetWindowThreadProcessId(lastWindowHandle, ProcessID)
-                whoHasTheClipboard = Process.GetProcessById(ProcessID).ProcessName
+                If lastWindowHandle <> IntPtr.Zero AndAlso GetWindowThreadProcessId(lastWindowHandle, ProcessID) <> 0 AndAlso ProcessID <> 0 Then
+                    Try
+                        whoHasTheClipboard = Process.GetProcessById(ProcessID).ProcessName
+                    Catch ex As ArgumentException
+                    Catch ex As InvalidOperationException
+                    End Try
+                End If
             End If
             TransformerInterface.OnMsgBox _
                 (String.Format(TerminalSupportSoftwareResources.Properties.Resources.ClipboardBlocked, whoHasTheClipboard), _
