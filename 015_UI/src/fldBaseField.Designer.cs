@@ -198,7 +198,7 @@ namespace UI
 		}
 		public virtual string GetTextValue()
 		{
-			return this.GetValue().ToString();
+			return Convert.ToString(this.GetValue());
 		}
 		public virtual bool GetVisible()
 		{

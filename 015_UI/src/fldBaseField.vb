@@ -326,7 +326,7 @@ Public Class fldBaseField
     End Function
 
     Friend Overridable Function Ifield_GetTextValue() As String Implements Ifield.GetTextValue
-        Return Ifield_GetValue().ToString
+        Return Convert.ToString(Ifield_GetValue())
     End Function
 
     Friend Overridable Function Ifield_GetVisible() As Boolean Implements Ifield.GetVisible
