@@ -65,6 +65,7 @@ namespace UI {
 			_isVisible = true;
 			if (HideWhenDisabled)
 				Hide();
+			Label1.Visible = true;
 			Combo1.Visible = true;
 			Combo1.Enabled = false;
 			Label1.Enabled = true;

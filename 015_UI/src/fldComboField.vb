@@ -62,6 +62,7 @@ Partial Class fldComboField
     ''' </summary>
     Friend Overrides Sub Ifield_SetDisabled()
         blnIsVisible = True
+        Label1.Visible = True
         Combo1.Visible = True
         Combo1.Enabled = False
         Label1.Enabled = True
