@@ -337,7 +337,7 @@ namespace UI
         }
 
         /// <summary>
-        /// Clipboard text with a line break means rows. A single cell takes a paste only while in
+        /// Clipboard text with a line break or a tab means rows. A single cell takes a paste only while in
         /// edit mode, and rows are accepted only when the grid can add records and any pending cell
         /// edit validates.
         /// </summary>
@@ -350,7 +350,7 @@ namespace UI
             }
 
             var canpaste = false;
-            var canpaterows = Clipboard.GetText().Contains(System.Environment.NewLine);
+            var canpaterows = Clipboard.GetText().Contains(System.Environment.NewLine) || Clipboard.GetText().Contains("\t");
 
             if (this.grid.SelectedCells.Count == 1 && !canpaterows)
             {
@@ -557,6 +557,11 @@ namespace UI
         /// <param name="recordNumber">The record number.</param>
         public void SetEnabledDisabledState(List<List<bool>> arrEnabledDisabledState, int recordNumber)
         {
+            if (this._wholeGridDisabled)
+            {
+                return;
+            }
+
             this.EnabledStates = arrEnabledDisabledState;
 
             // Force a refresh.
@@ -2126,9 +2131,7 @@ namespace UI
                             // instead of clearing the selection.
                             if (this.grid.Rows.Count > 0 && this.grid.Columns.Count > 0)
                             {
-                                // SetSelectedRow expects one-based numbers and ignores 0, so this
-                                // call changes no selection.
-                                this.SetSelectedRow(0);
+                                this.SetSelectedRow(1);
                             }
                         }
                     }
@@ -2265,7 +2268,7 @@ namespace UI
 
         private void grid_CellKeyPress(object sender, KeyPressEventArgs e)
         {
-            if (ModifierKeys == Keys.Control & e.KeyChar == 'z')
+            if (ModifierKeys == Keys.Control & e.KeyChar == (char)26)
             {
                 this.RevertCurrentCell();
                 return;
@@ -2309,22 +2312,22 @@ namespace UI
                 // Marks the action as coming from the keyboard so the add, repeat and delete
                 // handlers act on this grid and do not pass the action to ParentGrid.
                 this._hasFiredKey = true;
-                if (ch == this.GetAcceleratorKeyFromText(this.cmdAdd.Text, 'a') && (this.ButtonAdd || this.AddDeleteViaPageNavigator))
+                if (ch == char.ToUpperInvariant(this.GetAcceleratorKeyFromText(this.cmdAdd.Text, 'a')) && (this.ButtonAdd || this.AddDeleteViaPageNavigator))
                 {
                     // Add button [ALT + A]
                     this.Add();
                 }
-                else if (ch == this.GetAcceleratorKeyFromText(this.cmdRepeat.Text, 'r') && (this.ButtonRepeat || this.RepeatViaPageNavigator))
+                else if (ch == char.ToUpperInvariant(this.GetAcceleratorKeyFromText(this.cmdRepeat.Text, 'r')) && (this.ButtonRepeat || this.RepeatViaPageNavigator))
                 {
                     // Repeat button [ALT + R]
                     this.Repeat();
                 }
-                else if (ch == this.GetAcceleratorKeyFromText(this.cmdInsert.Text, 'i') && this.ButtonInsert)
+                else if (ch == char.ToUpperInvariant(this.GetAcceleratorKeyFromText(this.cmdInsert.Text, 'i')) && this.ButtonInsert)
                 {
                     // Insert button [ALT + I]
                     this.Insert();
                 }
-                else if (ch == this.GetAcceleratorKeyFromText(this.cmdDelete.Text, 'd'))
+                else if (ch == char.ToUpperInvariant(this.GetAcceleratorKeyFromText(this.cmdDelete.Text, 'd')))
                 {
                     // Delete button [ALT + D]
                     if (this.ButtonDelete || this.AllowUserToDeleteRows)
@@ -2339,8 +2342,7 @@ namespace UI
 
         /// <summary>
         /// Returns the character after the first ampersand, or defaultKey when there is none or it
-        /// is last. For "&amp;Add" the key is 'A'. The comparison with Keys.KeyCode letters is
-        /// case-sensitive, so the default lower-case keys only match letters found in captions.
+        /// is last. For "&amp;Add" the key is 'A'.
         /// </summary>
         private char GetAcceleratorKeyFromText(string text, char defaultKey)
         {

@@ -233,9 +233,9 @@ Namespace UI
         End Function
 
         ''' <summary>
-        ''' Multi-line clipboard text is treated as records to import and needs Add, either through
-        ''' the button or the page navigator. A cell being edited must first pass validation.
-        ''' Single-line text can only be pasted into the one selected cell while it is in edit mode.
+        ''' Clipboard text with a newline or a tab is treated as records to import and needs Add,
+        ''' either through the button or the page navigator. A cell being edited must first pass
+        ''' validation. Other text can only be pasted into the one selected cell while it is in edit mode.
         ''' </summary>
         Private Function AllowPaste() As Boolean
             If _wholeGridDisabled Then
@@ -246,7 +246,7 @@ Namespace UI
 
             Dim isGridData As Boolean
 
-            isGridData = Clipboard.GetText.Contains(Environment.NewLine)
+            isGridData = Clipboard.GetText.Contains(Environment.NewLine) OrElse Clipboard.GetText.Contains(vbTab)
 
             If grid.SelectedCells.Count = 1 And Not isGridData Then
                 ' paste into the specific cell
@@ -403,6 +403,9 @@ Namespace UI
         ''' any row.
         ''' </summary>
         Private Sub igrid_SetEnabledDisabledState(ByVal arrEnabledDisabledState As System.Collections.Generic.List(Of System.Collections.Generic.List(Of Boolean)), ByVal recordNumber As Integer) Implements Igrid.SetEnabledDisabledState
+            If _wholeGridDisabled Then
+                Return
+            End If
             EnabledStates = arrEnabledDisabledState
             If recordNumber > 0 Then
                 grid.InvalidateRow(recordNumber - 1)
@@ -445,7 +448,7 @@ Namespace UI
             Dim Column As IXpaDataGridViewColumn
             Dim DataGridViewIDTrackerColumn As XpaDataGridViewIDTrackerColumn
 
-            If ((RecordNr >= 0) AndAlso (RecordNr <= grid.Rows.Count)) Then
+            If ((RecordNr > 0) AndAlso (RecordNr <= grid.Rows.Count)) Then
 
                 For Each Column In grid.Columns
                     If Column.UIID = UIID Then
@@ -793,7 +796,7 @@ Namespace UI
                 Case "checkbox"
                     col = New DataGridViewCheckBoxColumn
                 Case Else
-                    Throw New ArgumentException("Unknown colunm type {0}", GridDetailsValue(eDetails.eType, grid.Columns.Count))
+                    Throw New ArgumentException(String.Format("Unknown colunm type {0}", columnType))
             End Select
 
             With col
@@ -1772,7 +1775,7 @@ Namespace UI
                             End If
                             Me.Igrid_SetSelectedRow(newRowIndex)
                         ElseIf (grid.Rows.Count > 0) And (grid.Columns.Count > 0) Then
-                            Me.Igrid_SetSelectedRow(0)
+                            Me.Igrid_SetSelectedRow(1)
                         End If
                     End If
                 End If
@@ -1918,7 +1921,7 @@ Namespace UI
         End Sub
 
         Private Sub grid_CellKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles grid.CellKeyPress
-            If (System.Windows.Forms.Control.ModifierKeys = Keys.Control And e.KeyChar = "z") Then
+            If (System.Windows.Forms.Control.ModifierKeys = Keys.Control And e.KeyChar = ChrW(26)) Then
                 RevertCurrentCell()
             Else
                 m_FormatEdit.NoTextBoxKeypress(e.KeyChar)
@@ -1956,11 +1959,11 @@ Namespace UI
                 e.SuppressKeyPress = True
                 _hasFiredKey = True ' set the flag
 
-                If key = GetAcceleratorKeyFromText(cmdAdd.Text, "a"c) AndAlso (ButtonAdd OrElse AddDeleteViaPageNavigator) Then
+                If key = Char.ToUpperInvariant(GetAcceleratorKeyFromText(cmdAdd.Text, "a"c)) AndAlso (ButtonAdd OrElse AddDeleteViaPageNavigator) Then
                     Add()
-                ElseIf key = GetAcceleratorKeyFromText(cmdRepeat.Text, "r"c) AndAlso (ButtonRepeat OrElse RepeatViaPageNavigator) Then
+                ElseIf key = Char.ToUpperInvariant(GetAcceleratorKeyFromText(cmdRepeat.Text, "r"c)) AndAlso (ButtonRepeat OrElse RepeatViaPageNavigator) Then
                     Repeat()
-                ElseIf key = GetAcceleratorKeyFromText(cmdDelete.Text, "d"c) Then
+                ElseIf key = Char.ToUpperInvariant(GetAcceleratorKeyFromText(cmdDelete.Text, "d"c)) Then
                     If ButtonDelete OrElse AllowUserToDeleteRows Then
                         Delete(Nothing)
                     End If
@@ -2204,6 +2207,9 @@ Namespace UI
         ''' Index, so the selection follows the moved record. A current row is required.
         ''' </summary>
         Private Sub MoveUpButton_Click(sender As Object, e As EventArgs) Handles MoveUpButton.Click
+            If grid.CurrentRow Is Nothing Then
+                Return
+            End If
             UserLog.LogInfo("Moving record {0} up.", grid.CurrentRow.Index + 1)
             TransformerInterface.MoveRecordUpByGridId(Me.ID, grid.CurrentRow.Index + 1)
             If ButtonAdd Then
@@ -2216,6 +2222,9 @@ Namespace UI
         ''' Record n becomes n + 1, which is the old Index + 2 in one-based terms.
         ''' </summary>
         Private Sub MoveDownButton_Click(sender As Object, e As EventArgs) Handles MoveDownButton.Click
+            If grid.CurrentRow Is Nothing Then
+                Return
+            End If
             UserLog.LogInfo("Moving record {0} down.", grid.CurrentRow.Index + 1)
             TransformerInterface.MoveRecordDownByGridId(Me.ID, grid.CurrentRow.Index + 1)
             If ButtonAdd Then
