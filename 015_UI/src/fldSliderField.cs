@@ -404,6 +404,9 @@ namespace UI
 			_isVisible = true;
 			Text1.Visible = true;
 			Text1.Enabled = false;
+			Slider1.Visible = true;
+			cmdUp.Visible = true;
+			cmdDown.Visible = true;
 			Slider1.Enabled = false;
 			UpdateTextboxVisualState();
 			cmdUp.Enabled = false;

@@ -213,6 +213,9 @@ Partial Friend Class fldSliderField
         _isVisible = True
         Text1.Visible = True
         Text1.Enabled = False
+        Slider1.Visible = True
+        cmdUp.Visible = True
+        cmdDown.Visible = True
         Slider1.Enabled = False
         Me.UpdateTextboxVisualState()
         cmdUp.Enabled = False
