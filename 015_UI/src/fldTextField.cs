@@ -116,7 +116,7 @@ namespace UI
 
         private void ButtonBrowse_Click(object sender, EventArgs e)
         {
-            OpenFileDialog fileBrowser = new OpenFileDialog();
+            using OpenFileDialog fileBrowser = new OpenFileDialog();
             // Filter holds a resource key, not a filter string; the dialog filter is looked up
             // from the resources under that key.
             fileBrowser.Filter = new System.Resources.ResourceManager(typeof(Resources)).GetString(_filter);

@@ -108,7 +108,7 @@ Namespace UI
     ''' <param name="sender">The control that triggered this event</param>
     ''' <param name="e">Describes the event that occurred</param>
     Private Sub ButtonBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonBrowse.Click
-        Dim browser As New OpenFileDialog
+        Using browser As New OpenFileDialog
         Dim rm As New System.Resources.ResourceManager(GetType(TerminalSupportSoftwareResources.Properties.Resources))
         ' Filter holds a resource name, not a filter string; the dialog filter is the resource
         ' text stored under that name.
@@ -126,6 +126,7 @@ Namespace UI
                 Text1.Text = oldValue
             End If
         End If
+        End Using
     End Sub
 
     Protected Overrides Sub OnDisplayUiid(ByVal sender As Object, ByVal eventArgs As EventArgs(Of String()))
@@ -134,9 +135,9 @@ Namespace UI
 
     Friend Overrides Function Ifield_GetEditOperations() As eEditFlags
         If (Text1.SelectionLength > 0) Then
-            ' With a selection, copy and delete are always offered and cut only when editable.
+            ' With a selection, copy is always offered and cut and delete only when editable.
             ' With no selection, only paste is offered, and only when editable.
-            Return (If(m_ReadOnly, eEditFlags.eNONE, eEditFlags.eCUT) Or eEditFlags.eCOPY Or eEditFlags.eDELETE)
+            Return (If(m_ReadOnly, eEditFlags.eNONE, eEditFlags.eCUT Or eEditFlags.eDELETE) Or eEditFlags.eCOPY)
         ElseIf (Not m_ReadOnly) Then
             Return eEditFlags.ePASTE
         Else
