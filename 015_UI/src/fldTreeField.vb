@@ -298,7 +298,7 @@ Friend Class fldTreeField
 
         ' The record is written only when the text differs. A rejected write cancels the edit so
         ' the label reverts.
-        If String.Compare(args.Label, strOldText) <> 0 Then
+        If args.Label IsNot Nothing AndAlso String.Compare(args.Label, strOldText) <> 0 Then
             If Not TransformerInterface.SetValueByUIID(mstrLabelUiid, args.Label, lngSelectedRecord, False, False, True) Then
                 args.CancelEdit = True
             End If
