@@ -312,12 +312,12 @@ Namespace ProviderInfo
             If intLineCount >= intFileUBound Then
                 ' processTiersTable leaves the cursor just past the blank line that ends the
                 ' table. At or beyond the last index there is no room for a TIER block.
-                Err.Raise(0, "", "data corrupt: no tier details for supported tiers")
+                Throw New Exception("data corrupt: no tier details for supported tiers")
             End If
 
             'Must have at least one tier
             If mcolTiers.Count = 0 Then
-                Err.Raise(0, "", "data corrupt: no tiers supported by product")
+                Throw New Exception("data corrupt: no tiers supported by product")
             End If
 
             ' Do...Loop While runs once before testing, which the check above makes safe.
