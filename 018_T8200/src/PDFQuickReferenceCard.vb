@@ -127,16 +127,16 @@ Public Class PDFQuickReferenceCard
                  iohp_portable3WayAssignment_t.DSDBM_3WAY_ASSIGN_ZONES
 
                 autoTalkGroupTable.AddBodyRow(CreateTextTableRow(String.Format(
-                    Position_Tk0_ & ": " &
-                    Resolve3wsPositionDisplayName(tier, 1), "A"), True))
+                    Position_Tk0_ & ": ", "A") &
+                    Resolve3wsPositionDisplayName(tier, 1), True))
 
                 autoTalkGroupTable.AddBodyRow(CreateTextTableRow(String.Format(
-                    Position_Tk0_ & ": " &
-                    Resolve3wsPositionDisplayName(tier, 2), "B"), True))
+                    Position_Tk0_ & ": ", "B") &
+                    Resolve3wsPositionDisplayName(tier, 2), True))
 
                 autoTalkGroupTable.AddBodyRow(CreateTextTableRow(String.Format(
-                    Position_Tk0_ & ": " &
-                    Resolve3wsPositionDisplayName(tier, 3), "C"), True))
+                    Position_Tk0_ & ": ", "C") &
+                    Resolve3wsPositionDisplayName(tier, 3), True))
 
             ' No position rows here, so the row gets a fixed height with its text at the
             ' bottom. This keeps the labels below it at a steady offset from the picture.

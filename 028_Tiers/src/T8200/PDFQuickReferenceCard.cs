@@ -111,12 +111,11 @@ namespace Tiers.T8200
                 case iohp_portable3WayAssignment_t.iohp_portable3WayAssignment_4AB_Groups:
                 case iohp_portable3WayAssignment_t.iohp_portable3WayAssignment_AB_Zones:
                     {
-                        // Position_Tk0_ is a format string with a {0} slot. It is concatenated
-                        // with the resolved name first and then formatted, so "A" fills the slot
-                        // and braces in the name would be read as format items.
-                        table.AddBodyRow(CreateTextTableRow(String.Format(Resources.Position_Tk0_ + ": " + Resolve3wsPositionDisplayName(tier, 1), "A"), true));
-                        table.AddBodyRow(CreateTextTableRow(String.Format(Resources.Position_Tk0_ + ": " + Resolve3wsPositionDisplayName(tier, 2), "B"), true));
-                        table.AddBodyRow(CreateTextTableRow(String.Format(Resources.Position_Tk0_ + ": " + Resolve3wsPositionDisplayName(tier, 3), "C"), true));
+                        // Position_Tk0_ is a format string with a {0} slot that "A" fills; the
+                        // resolved name is appended after formatting.
+                        table.AddBodyRow(CreateTextTableRow(String.Format(Resources.Position_Tk0_ + ": ", "A") + Resolve3wsPositionDisplayName(tier, 1), true));
+                        table.AddBodyRow(CreateTextTableRow(String.Format(Resources.Position_Tk0_ + ": ", "B") + Resolve3wsPositionDisplayName(tier, 2), true));
+                        table.AddBodyRow(CreateTextTableRow(String.Format(Resources.Position_Tk0_ + ": ", "C") + Resolve3wsPositionDisplayName(tier, 3), true));
                     }
                     break;
 
