@@ -1074,7 +1074,7 @@ Public Class clsANN
 
                 ' Check if Group Call Minimum is within bound. Default to minimum
                 ' if the stored value is less than the minimum.
-                If .Fields("DSDBM_MPT_GROUP_CALL_MIN_UI").ValueLong(lngRecordNr) <> 0 Then
+                If .Fields("DSDBM_MPT_GROUP_CALL_MIN_UI").ValueLong(mptNetworkRecord) <> 0 Then
                     ' A group call limit of 0 means unset and is left as it is.
                     ResetOutOfBoundsField(.Fields("DSDBM_MPT_GROUP_CALL_MIN_UI"), mptNetworkRecord,
                                       lngMinGAddress, lngMaxGAddress, lngMinGAddress)
@@ -1082,7 +1082,7 @@ Public Class clsANN
 
                 ' Check if Group Call Maximum is within bound. Default to maximum
                 ' if the stored value is more than the maximum.
-                If .Fields("DSDBM_MPT_GROUP_CALL_MAX_UI").ValueLong(lngRecordNr) <> 0 Then
+                If .Fields("DSDBM_MPT_GROUP_CALL_MAX_UI").ValueLong(mptNetworkRecord) <> 0 Then
                     ResetOutOfBoundsField(.Fields("DSDBM_MPT_GROUP_CALL_MAX_UI"), mptNetworkRecord, lngMinGAddress, lngMaxGAddress, lngMaxGAddress)
                 End If
             End With
