@@ -702,6 +702,11 @@ Friend Class clsAcquisition
         Dim lItemAddedData As IdbItem
         Dim lItemPreferredData As IdbItem
 
+        ' OnPostRead raises no id when there is no trunked MPT network, so none is lowered here.
+        If Not gobjLocalTier.MPT.TrunkedNetworkExists(provider) Then
+            Exit Sub
+        End If
+
         ' Both the stored item and the virtual item must exist, although only the stored item is
         ' changed.
         If (provider.Items.Exists(eDsdbmItem.DSDBM_ACQUISITION_AUTHORISATION_ItemId) AndAlso provider.Items.Exists(eDsdbmItem.DSDBM_VIRTUAL_ACQUISITION_AUTHORISATION_ItemId)) Then
@@ -790,6 +795,12 @@ Friend Class clsAcquisition
         lNicID = provider.Items(eDsdbmItem.DSDBM_INDEX_ItemId).Fields("DSDBM_CURRENT_DMR_NIC_ID").ValueLong(1)
 
         lItemIdentityCodes = provider.Items(eDsdbmItem.DSDBM_VIRTUAL_NETWORKS_ItemId)
+
+        ' With no networks there is no record to map the current NIC index to.
+        If lItemIdentityCodes.RecordCount = 0 Then
+            Exit Sub
+        End If
+
         lNicID = lItemIdentityCodes.Fields("DSDBM_DMR_NETWORK_IDENTITY_CODES_UID").ValueLong(lNicID)
 
         ' Update the non-persistent, virtual items on the UI

@@ -477,6 +477,11 @@ namespace Tiers.T8200
 
         public void OnPreWrite(Iprovider provider)
         {
+            if (!TierSupport.gobjLocalTier.MPT.TrunkedNetworkExists(provider))
+            {
+                return;
+            }
+
             if (provider.Items.Exists(122) && provider.Items.Exists(1222))
             {
                 IdbItem ACQ_Table = provider.Items[122];
@@ -538,6 +543,9 @@ namespace Tiers.T8200
             {
                 return;
             }
+
+            if (provider.Items[2001].RecordCount == 0)
+                return;
 
             int defaultNicId = provider.Items[1107].Fields["DSDBM_CURRENT_DMR_NIC_ID"].get_ValueLong(1);
             int nicId = provider.Items[2001].Fields["DSDBM_DMR_NETWORK_IDENTITY_CODES_UID"].get_ValueLong(defaultNicId);
