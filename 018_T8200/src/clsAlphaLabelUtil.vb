@@ -74,6 +74,8 @@ Public Class clsAlphaLabelUtil
 
         lngStringLength = Len6(strString)
 
+        If lngStringLength <= lngLen Then Return strString
+
         For lngIndex = Len6(strString) To 1 Step -1
 
             strChar = Mid(strString, lngIndex, 1)

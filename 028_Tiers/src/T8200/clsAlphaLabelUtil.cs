@@ -63,6 +63,9 @@ namespace Tiers.T8200
             string strTemp = string.Empty;
             lngLoopCount = strString.Length;
 
+            if (lngSubLength <= lngLen)
+                return strString;
+
             for (lngLoopCount = strString.Length; lngLoopCount >= 1; lngLoopCount += -1)
             {
                 strTemp = Microsoft.VisualBasic.Strings.Mid(strString, lngLoopCount, 1);
