@@ -201,5 +201,9 @@ Partial Friend Class clsAudibleIndicators
 			End if
 			Return True
       End Function
+
+      Public Overrides Function GetHashCode() As Integer
+         Return Toneset.GetHashCode() Xor (IndicatorId.GetHashCode() << 8) Xor (OptionId.GetHashCode() << 16)
+      End Function
    End Class
 End Class
