@@ -162,8 +162,8 @@ Partial Friend Class clsAudibleIndicators
       Dim strCadence As String = String.Empty
       With objTier
          lngProgDataRec = getProgDataRecForDerivedField(objTier, strDerivedFieldID)
-         ' 0 means no progdata record matched, and the derived field keeps its old value.
-         If lngProgDataRec = 0 Then
+         ' -1 means no progdata record matched, and the derived field keeps its old value.
+         If lngProgDataRec = -1 Then
             Exit Sub
          End If
 
@@ -195,7 +195,7 @@ Partial Friend Class clsAudibleIndicators
       Dim strCadence As String = String.Empty
       With objTier
          lngProgDataRec = getProgDataRecForDerivedField(objTier, strDerivedFieldID)
-         If lngProgDataRec = 0 Then
+         If lngProgDataRec = -1 Then
             Exit Sub
          End If
 
@@ -221,7 +221,7 @@ Partial Friend Class clsAudibleIndicators
 
    ''' <summary>
    ''' Finds the progdata record for the current toneset and this indicator, and returns its
-   ''' ProgIndex. Returns 0 when neither the toneset nor the generic toneset has a match.
+   ''' ProgIndex. Returns -1 when neither the toneset nor the generic toneset has a match.
    ''' </summary>
    Private Function getProgDataRecForDerivedField(ByVal objTier As Itier, ByVal strDerivedFieldID As String) As Integer
       Dim lngProgDataRecord As Integer
@@ -244,6 +244,8 @@ Partial Friend Class clsAudibleIndicators
             ' Any nonzero record number counts as a match.
             If lngProgDataRecord Then
                lngProgDataRecord = .Fields("ProgIndex").ValueLong(lngProgDataRecord)
+            Else
+               lngProgDataRecord = -1
             End If
          End With
       End With

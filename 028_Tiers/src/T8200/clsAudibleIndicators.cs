@@ -257,10 +257,9 @@ namespace Tiers.T8200
         public void GetCadence(Types.Itier objTier, string strDerivedFieldID, int lngRec)
         {
             // Reads one indicator's cadence mask into the derived string field, one character per
-            // tone. If no ProgData record is found, or its ProgIndex is 0, the derived field is
-            // left unchanged.
+            // tone. If no ProgData record is found, the derived field is left unchanged.
             int lngProgDataRecord = GetProgDataRecForDerivedField(objTier, strDerivedFieldID);
-            if (lngProgDataRecord == 0) return;
+            if (lngProgDataRecord == -1) return;
 
             Types.Iprovider objProv = objTier.CurrentProvider;
             Types.IdbItem objItem = objProv.Items[DSDBM_AUDIBLE_INDICSId];
@@ -283,7 +282,7 @@ namespace Tiers.T8200
         public void SetCadence(Types.Itier objTier, string strDerivedFieldID, int lngRec)
         {
             int lngProgDataRecord = GetProgDataRecForDerivedField(objTier, strDerivedFieldID);
-            if (lngProgDataRecord == 0) return;
+            if (lngProgDataRecord == -1) return;
 
             Types.Iprovider objProv = objTier.CurrentProvider;
             string binaryCadence = objProv.get_Field(strDerivedFieldID).get_ValueString(lngRec);
@@ -305,7 +304,7 @@ namespace Tiers.T8200
         }
 
         /// <summary>
-        /// Returns the ProgIndex of the ProgData record for the derived field, or 0 when nothing
+        /// Returns the ProgIndex of the ProgData record for the derived field, or -1 when nothing
         /// matches. A match for the chosen tone set wins over one stored for all tone sets.
         /// </summary>
         private int GetProgDataRecForDerivedField(Types.Itier objTier, string strDerivedFieldID)
@@ -339,6 +338,10 @@ namespace Tiers.T8200
             if (indicatorRecord != 0)
             {
                 indicatorRecord = audibleIndicatorList.Fields["ProgIndex"].get_ValueLong(indicatorRecord);
+            }
+            else
+            {
+                indicatorRecord = -1;
             }
             return indicatorRecord;
         }
