@@ -311,8 +311,8 @@ Public Class clsChannelUtils
                 ' listed.
                 If Not blnIncludeHiddenChannels Then
                     lngChanNumber = CInt(objFldChannelNumber.ValueLong(lngChanNr))
-                    lngCibRec = gobjLocalTier.CibTable.FindCibRec(objTier, lngZoneId, lngChanNumber)  'Use the Overload for Cib Collection
-                    blnCibEntryHidden = (Provider.Items(1123).Fields("HiddenChannel").ValueLong(lngCibRec) = 1)
+                    lngCibRec = Provider.Items(1123).FindMatchBinary({cFIELD_ZONE_ID_GROUPS_IN_ZONE, "DSDBM_CHANNEL_CHANNEL_NUMBER"}, {lngZoneId, lngChanNumber})  'Channel record for this zone and channel number
+                    blnCibEntryHidden = (lngCibRec > 0) AndAlso (Provider.Items(1123).Fields("HiddenChannel").ValueLong(lngCibRec) = 1)
 
                     If Not blnCibEntryHidden Then
                         'we found one! so...

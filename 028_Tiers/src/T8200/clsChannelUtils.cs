@@ -293,10 +293,8 @@ namespace Tiers.T8200
                         lngCibRecord = i;
                         lngChannelNumber = channelFld.get_ValueLong(lngCibRecord);
 
-                        // The CIB record number is looked up again from the zone and channel
-                        // number; with CVOptValue1 the result is 1-based, matching the field
-                        // accessors.
-                        lngCibRecord = TierSupport.gobjLocalTier.CibTable.FindCibRecord(Provider, lngZoneId, lngChannelNumber, CVOptBase.optBaseOne);
+                        // The channel record is looked up from the zone and channel number.
+                        lngCibRecord = Provider.Items[(int)dsdbm_items_main.DSDBM_ITEM_CIB_CHANNEL].FindMatchBinary(new string[] { "ZoneID", "DSDBM_CHANNEL_CHANNEL_NUMBER" }, new object[] { lngZoneId, lngChannelNumber });
                         // A CIB channel record counts as hidden only when HiddenChannel equals
                         // exactly 1.
                         blnHiddenChannel = Provider.Items[(int)dsdbm_items_main.DSDBM_ITEM_CIB_CHANNEL].Fields["HiddenChannel"].get_ValueLong(lngCibRecord) == 1;
