@@ -20,12 +20,12 @@ Friend Class clsControlHead
 		'UPGRADE_NOTE: Object ObjItemTorso may not be destroyed until it is garbage collected. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6E35BFF6-CD74-4B09-9689-3E1A43DF8969"'
 		Dim ObjItemTorso As IdbItem
 		If headPartition IsNot Nothing Then
-			' This copies head item 3 into torso item 3, from head to torso. The torso item is
+			' This copies torso item 3 into head item 3, from torso to head. The head item is
 			' emptied first so the copy starts from an empty item.
-			ObjItemTorso = torsoPartition.Items(3)
+			ObjItemTorso = headPartition.Items(3)
 			ObjItemTorso.EmptyItem(True)
 			
-			headPartition.Items(3).CopyToItem(ObjItemTorso)
+			torsoPartition.Items(3).CopyToItem(ObjItemTorso)
 		End If
 		
 	End Sub
