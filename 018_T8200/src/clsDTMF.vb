@@ -1059,6 +1059,15 @@ Friend Class clsDTMF
         lngParentId = -1
         lngPreviousAzure = -1
 
+        'Reset the preset pointers of the dtmf channels; channels with presets are set again below.
+        With objProvider.Items(5)
+            For lngNewChanRec = 1 To .RecordCount
+                If objProvider.Items(21).Fields("SignallingType").ValueLong(.Fields("ChannelNetworkId").ValueLong(lngNewChanRec) + 1) = 2 Then
+                    .Fields("DSDBM_CHANNEL_PRESET_CALL_POINTER").ValueLong(lngNewChanRec) = 0
+                End If
+            Next
+        End With
+
         lngCount = objProvider.Items(1129).RecordCount
 
         For lngRecVisPreset = 1 To lngCount
