@@ -122,12 +122,12 @@ Public Class clsFleetIdentity : Inherits XpaCore.CommonTier.FleetIdentity
                 EnableOtherDiallingSchemeFields(objTier)
                 objTier.CurrentProvider.Field("DSDBM_MPT_FLEET_NUMBER_PREFIX").ResetToDefault(lngRecordNr)
                 objTier.CurrentProvider.Field("DSDBM_MPT_FLEET_INDIVIDUAL_NUM").ResetToDefault(lngRecordNr)
-                ' Scheme 3 caps individual numbers at 79, so the high number is set to that cap
-                ' instead of the default.
-                objTier.CurrentProvider.Field("DSDBM_MPT_FLEET_HIGH_INDIVIDUAL_NUM").ValueLong(lngRecordNr) = 79
 
                 'Need to validate the low individual value against high in case it has default values.
                 Dim result As Boolean = ValidateFleetHighIndividualNum(objTier, 79, lngRecordNr, lngValue)
+                ' Scheme 3 caps individual numbers at 79, so the high number is set to that cap
+                ' instead of the default.
+                objTier.CurrentProvider.Field("DSDBM_MPT_FLEET_HIGH_INDIVIDUAL_NUM").ValueLong(lngRecordNr) = 79
                 objTier.CurrentProvider.Field("DSDBM_MPT_FLEET_GROUP_NUMBER").ResetToDefault(lngRecordNr)
                 With objTier.CurrentProvider.Field("DSDBM_MPT_FLEET_HIGH_GROUP_NUMBER")
                     .ResetToDefault(lngRecordNr)
@@ -539,7 +539,7 @@ Public Class clsFleetIdentity : Inherits XpaCore.CommonTier.FleetIdentity
             ' A nonzero high group number must still fit the window that the new group number
             ' implies.
             If lngBasedOnFieldOldValue <> 0 Then
-                Dim fleetIndividualNumBaseIdent As Integer = gobjLocalTier.MPT.BaseIdent(newValue)
+                Dim fleetIndividualNumBaseIdent As Integer = gobjLocalTier.MPT.GroupBaseIdent(newValue)
                 fleetIndividualNumBaseIdent = 8100 - fleetIndividualNumBaseIdent
 
                 lngFPLowerBound = 90
