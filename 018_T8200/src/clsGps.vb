@@ -67,6 +67,7 @@ Public Class clsGps
     Public Sub SetResponseChannels(tier As Types.Itier, provider As Types.Iprovider, derivedFieldId As String, recordNumber As Integer)
         If provider.Field("69.GPSPollResponseChannelType").ValueLong(1) = 0 Then
             provider.Field("69.DSDBM_GPSPOLL_RESPONSE_CHANNEL_NR").ValueLong(1) = 0
+            provider.Field("69.GPSPollResponseChannel").ValueLong(1) = 0
         Else
             Dim iZone As Integer
             Dim iChannelId As Integer

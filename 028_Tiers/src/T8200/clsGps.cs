@@ -34,10 +34,10 @@ namespace Tiers.T8200 {
     }
 
     public void SetResponseChannels(Itier tier, Iprovider provider, string derivedFieldId, int recordNumber) {
-      // With channel type 0 only the channel number is cleared, and the stored
-      // GPSPollResponseChannel is left as it was.
+      // With channel type 0 the channel number and the stored GPSPollResponseChannel are cleared.
       if (provider.get_Field("69.GPSPollResponseChannelType").get_ValueLong(1) == 0) {
         provider.get_Field("69.DSDBM_GPSPOLL_RESPONSE_CHANNEL_NR").set_ValueLong(1, 0);
+        provider.get_Field("69.GPSPollResponseChannel").set_ValueLong(1, 0);
         return;
       }
 
