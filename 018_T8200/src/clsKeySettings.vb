@@ -465,10 +465,10 @@ Public Class clsKeySettings
          '--- Set Range to Check ---
          If StrComp(strFormName, "usrctlKeySettings", vbBinaryCompare) = 0 Then
             FKLoRec = 1            ' Normal Function Keys
-            FKHiRec = 4
+            FKHiRec = 6
          ElseIf StrComp(strFormName, "usrctlMPTKeySettings", vbBinaryCompare) = 0 Then
-            FKLoRec = 5            ' MPT Emergency Function Keys
-            FKHiRec = 8
+            FKLoRec = 7            ' MPT Emergency Function Keys
+            FKHiRec = lngNumRecs
          Else
             FKLoRec = 1
             FKHiRec = lngNumRecs
@@ -1411,9 +1411,9 @@ Public Class clsKeySettings
       Next
 
       strParam1 = fldParam1.ValueString(1)
-      ' This is the key's index within a group of four, (lngRec - 1) Mod 4. For example, key 7
-      ' gives 2, and keys 1 and 5 both give 0.
-      intParam2 = (lngRec - 1) Mod 4
+      ' This is the zero-based key record, lngRec - 1. For example, key 7
+      ' gives 6, and key 1 gives 0.
+      intParam2 = lngRec - 1
       'Get the Function Key combination value.
       lngFnKeyValue = fldFk.ValueLong(1)
 
@@ -2644,6 +2644,13 @@ Public Class clsKeySettings
                      myProgActions(FnKeyActions.actUp).actionType = rdclcm_proxyActionType_t.rdclcm_torsoAction
                      myProgActions(FnKeyActions.actUp).torsoAction = uicmpa_radioProgrammableActionType_t.UICMPA_ACTION_DIGITAL_OUTPUT_LINE
                      myProgActions(FnKeyActions.actUp).Label = "Action Digital Output Line"
+                     myProgActions(FnKeyActions.actUp).param1 = fldParam1.ValueLong(lngUpID)
+                     myProgActions(FnKeyActions.actUp).param2 = fldParam2.ValueLong(lngUpID)
+                     Dim lngDownID As Integer = tblFnKey.Fields("FnKeyDownActionID").ValueLong(lngRec)
+                     If lngDownID <> 0 Then
+                        myProgActions(FnKeyActions.actDown).param1 = fldParam1.ValueLong(lngDownID)
+                        myProgActions(FnKeyActions.actDown).param2 = fldParam2.ValueLong(lngDownID)
+                     End If
                End Select
             End If
 
@@ -2742,9 +2749,9 @@ Public Class clsKeySettings
 
    Private Function GetFunctionKeyMode(provider As Iprovider, strUIID As String) As rdclcm_uiOpMode_t
       Dim intFnKeyNumber As Integer
-      ' The third character is the key number, e.g. "FK3Parameter1" gives 3. It is used as the
+      ' The key number is taken from the UIID, e.g. "FK3Parameter1" gives 3. It is used as the
       ' record number in table 15.
-      intFnKeyNumber = CInt(Mid(strUIID, 3, 1))
+      intFnKeyNumber = GetFunctionKeyNumberByUiid(strUIID)
       Return provider.Items(15).Fields("DSDBM_FN_KEY_OP_MODE").ValueLong(intFnKeyNumber)
    End Function
 
