@@ -183,8 +183,8 @@ Public MustInherit Class clsKeySettingsBase
             'even if we can't represent it in the common tier. We do this by not deleting it from the head or torso, and incrementing the 
             'head and torso proxy identifiers (DSDBM_FN_PROXY_ID and DSDBM_TORSO_FN_PROXY_ID) to make a space for the new items to be created
             'to represent the common tier data, in the head and torso. 
-            Dim newHeadProxyId As Integer = tblHeadFnProxy.Fields("DSDBM_FN_PROXY_ID").ValueLong(tblHeadFnProxy.RecordCount - 1)
-            Dim newTorsoProxyId As Integer = tblTorsoFnProxy.Fields("DSDBM_TORSO_FN_PROXY_ID").ValueLong(tblTorsoFnProxy.RecordCount - 1)
+            Dim newHeadProxyId As Integer = If(tblHeadFnProxy.RecordCount > 0, tblHeadFnProxy.Fields("DSDBM_FN_PROXY_ID").ValueLong(tblHeadFnProxy.RecordCount), 0)
+            Dim newTorsoProxyId As Integer = If(tblTorsoFnProxy.RecordCount > 0, tblTorsoFnProxy.Fields("DSDBM_TORSO_FN_PROXY_ID").ValueLong(tblTorsoFnProxy.RecordCount), 0)
             ' Starts above the larger of the two existing ids. SetActionsToDb increments before
             ' use, so with head 5 and torso 7 this gives 8 and the first new proxy gets id 9. When
             ' the items were cleared, lngProxyId stays 0 and the first id is 1.
@@ -274,12 +274,14 @@ Public MustInherit Class clsKeySettingsBase
         ' Only torso programmable action proxies resolve here. Other proxy types return the null
         ' action.
         If lngProxyType = HDR_FN_PROXY_TYPE_TORSO_PROG_ACT Then
-            objTorsoAction.actionType = rdclcm_proxyActionType_t.pactype_torsoProgAction
             i = tblTorsoFnProxy.FindMatchBinary(New String() {FD_TORSO_FN_PROXY_OP_MODE, FD_TORSO_FN_PROXY_ID}, _
                                                                New Object() {lngMode, lngFunctionID})
-            objTorsoAction.torsoAction = tblTorsoFnProxy.Fields(FD_FN_PROXY_ACTION_TYPE).ValueLong(i)
-            objTorsoAction.param1 = tblTorsoFnProxy.Fields(FD_FN_PROXY_ACTION_P1).ValueLong(i)
-            objTorsoAction.param2 = tblTorsoFnProxy.Fields(FD_FN_PROXY_ACTION_P2).ValueLong(i)
+            If i <> 0 Then
+                objTorsoAction.actionType = rdclcm_proxyActionType_t.pactype_torsoProgAction
+                objTorsoAction.torsoAction = tblTorsoFnProxy.Fields(FD_FN_PROXY_ACTION_TYPE).ValueLong(i)
+                objTorsoAction.param1 = tblTorsoFnProxy.Fields(FD_FN_PROXY_ACTION_P1).ValueLong(i)
+                objTorsoAction.param2 = tblTorsoFnProxy.Fields(FD_FN_PROXY_ACTION_P2).ValueLong(i)
+            End If
 
         End If
         Return objTorsoAction
@@ -858,6 +860,14 @@ Public MustInherit Class clsKeySettingsBase
             upField.ValueLong(record) = 0
             shortPressField.ValueLong(record) = 0
             longPressField.ValueLong(record) = 0
+        Next
+
+        ' Remaining references move down by the number of deleted proxy records below them.
+        For Each keyRecord In fnKeyItem.RecordNumbers
+            For Each refField As Types.IdbField In New Types.IdbField() {downField, upField, shortPressField, longPressField}
+                Dim reference As Integer = refField.ValueLong(keyRecord)
+                refField.ValueLong(keyRecord) = reference - proxyRecordsToDelete.Count(Function(r) r <= reference)
+            Next
         Next
 
     End Sub

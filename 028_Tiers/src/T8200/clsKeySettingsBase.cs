@@ -664,8 +664,8 @@ namespace Tiers.T8200
 			{
 				// When the tables are not cleared, new proxy IDs continue above the highest last
 				// ID found in either the head or the torso proxy table.
-				var headFnProxyId = tblHeadFnProxy.Fields["DSDBM_FN_PROXY_ID"].ValueLong[tblHeadFnProxy.RecordCount - 1];
-				var torsoFnProxyId = tblTorsoFnProxy.Fields["DSDBM_TORSO_FN_PROXY_ID"].ValueLong[tblTorsoFnProxy.RecordCount - 1];
+				var headFnProxyId = tblHeadFnProxy.Fields["DSDBM_FN_PROXY_ID"].ValueLong[tblHeadFnProxy.RecordCount];
+				var torsoFnProxyId = tblTorsoFnProxy.Fields["DSDBM_TORSO_FN_PROXY_ID"].ValueLong[tblTorsoFnProxy.RecordCount];
 				lngProxyId = headFnProxyId > torsoFnProxyId ? headFnProxyId + 1 : torsoFnProxyId + 1;
 			}
 
@@ -762,8 +762,12 @@ namespace Tiers.T8200
 			// Backhouse action.
 			if (headFnProxy.Fields["DSDBM_FN_PROXY_TYPE"].ValueLong[rec] == 1)
 			{
-				rawData.actionType = rdclcm_proxyActionType_t.t_radio;
 				var torsoActionRec = torsoFnProxy.FindMatchBinary(new[] { "DSDBM_TORSO_FN_PROXY_OP_MODE", "DSDBM_TORSO_FN_PROXY_ID" }, new object[] { mode, id });
+				if (torsoActionRec == 0)
+				{
+					return rawData;
+				}
+				rawData.actionType = rdclcm_proxyActionType_t.t_radio;
 				rawData.torsoAction = (uicmpa_radioProgrammableActionType_t)torsoFnProxy.Fields["DSDBM_FN_PROXY_ACTION_TYPE"].ValueLong[torsoActionRec];
 				rawData.param1 = torsoFnProxy.Fields["DSDBM_FN_PROXY_ACTION_P1"].ValueLong[torsoActionRec];
 				rawData.param2 = torsoFnProxy.Fields["DSDBM_FN_PROXY_ACTION_P2"].ValueLong[torsoActionRec];
