@@ -272,7 +272,7 @@ Friend Class clsMDCANILists
         '  This method removes all members of this ani list and
         '  dereferences it from the network list.
 
-        Dim blnReferenced As Boolean = False
+        Dim blnReferenced As Boolean = True
         Dim bLvlDisableUpdateUi As Boolean
         Dim objItemANIMEMBERS As Types.IdbItem
         Dim objItemANILIST As Types.IdbItem
@@ -332,30 +332,37 @@ Friend Class clsMDCANILists
                 ' Members are removed only when no network blocked the delete. The match array is
                 ' walked from its upper bound down so that, if deleting a record shifts the ones
                 ' after it, the record numbers still to be deleted stay valid.
-                If blnReferenced AndAlso objItemANIMEMBERS.FindMatchesLong("DSDBM_MDC_ANI_MEMBER_LIST_SET_ID", lngANILISTSETID, lngArray) Then
-                    'Yes, need to delete member records:
-                    For lngANILISTSETIDNDX = UBound6(lngArray, 1) To LBound6(lngArray, 1) Step -1
-                        objItemANIMEMBERS.DeleteRecord(lngArray(lngANILISTSETIDNDX))
-                    Next lngANILISTSETIDNDX
-
-                    lngATGCurrentNr = .Field("1107.DSDBM_CURRENT_MDC_ANILIST_SET_ID").ValueLong(1)
-
-                    ' After the delete the view moves to a neighbouring list. The last record
-                    ' steps back and any other steps forward: with 3 lists and record 3 current it
-                    ' shows record 2, and with record 1 current it also shows record 2.
-                    If lngATGCurrentNr = objItemANILIST.RecordCount Then
-                        lngATGCurrentNr = lngATGCurrentNr - 1
-                    Else
-                        lngATGCurrentNr = lngATGCurrentNr + 1
+                If blnReferenced Then
+                    If objItemANIMEMBERS.FindMatchesLong("DSDBM_MDC_ANI_MEMBER_LIST_SET_ID", lngANILISTSETID, lngArray) Then
+                        'Yes, need to delete member records:
+                        For lngANILISTSETIDNDX = UBound6(lngArray, 1) To LBound6(lngArray, 1) Step -1
+                            objItemANIMEMBERS.DeleteRecord(lngArray(lngANILISTSETIDNDX))
+                        Next lngANILISTSETIDNDX
                     End If
 
-                    lngNewRecordSet = objItemANILIST.Fields("DSDBM_MDC_ANI_LIST_SET_ID").ValueLong(lngATGCurrentNr)
-                    GetVirtualANIIDView(objTier, lngNewRecordSet)
+                    If objItemANILIST.RecordCount > 1 Then
+                        lngATGCurrentNr = .Field("1107.DSDBM_CURRENT_MDC_ANILIST_SET_ID").ValueLong(1)
 
-                    ' Networks still carrying the deleted list's label or ID are redirected to the
-                    ' replacement list found above.
-                    objItemNET.Fields("DSDBM_NETWORK_ANILIST_LABEL").ReplaceString(strANILISTSETLABEL, strTransistionLABEL)
-                    objItemNET.Fields("DSDBM_NETWORK_MDC_ANI_LIST_ID").ReplaceLong(lngANILISTSETID, lngTransistionANILISTSETID)
+                        ' After the delete the view moves to a neighbouring list. The last record
+                        ' steps back and any other steps forward: with 3 lists and record 3 current it
+                        ' shows record 2, and with record 1 current it also shows record 2.
+                        If lngATGCurrentNr = objItemANILIST.RecordCount Then
+                            lngATGCurrentNr = lngATGCurrentNr - 1
+                        Else
+                            lngATGCurrentNr = lngATGCurrentNr + 1
+                        End If
+
+                        lngNewRecordSet = objItemANILIST.Fields("DSDBM_MDC_ANI_LIST_SET_ID").ValueLong(lngATGCurrentNr)
+                        GetVirtualANIIDView(objTier, lngNewRecordSet)
+
+                        ' Networks still carrying the deleted list's label or ID are redirected to the
+                        ' replacement list found above.
+                        objItemNET.Fields("DSDBM_NETWORK_ANILIST_LABEL").ReplaceString(strANILISTSETLABEL, strTransistionLABEL)
+                        objItemNET.Fields("DSDBM_NETWORK_MDC_ANI_LIST_ID").ReplaceLong(lngANILISTSETID, lngTransistionANILISTSETID)
+                    Else
+                        ' No list remains; the deleted list's members are gone, so the view empties.
+                        GetVirtualANIIDView(objTier, lngANILISTSETID)
+                    End If
                 End If
 
                 .UpdateUIOnFieldChange = bLvlDisableUpdateUi
@@ -791,7 +798,7 @@ Friend Class clsMDCANILists
 
         ' Input is left-padded with zeros to four characters before conversion, so "1A" and "001A"
         ' name the same ID.
-        strHexValue = CStr(varValue).PadLeft(4, "0"c)
+        strHexValue = CStr(varValue).ToUpper().PadLeft(4, "0"c)
         numericANIID = ConvertHexToNumericInteger(strHexValue)
         strCurrentHexValue = objTier.CurrentProvider.Items(1150).Fields("DSDBM_MDC_VIRTUAL_ANI_ID_HEX").ValueString(lngRecordNr)
         varValue = varValue.ToString().ToUpper()
