@@ -123,7 +123,7 @@ Friend Class clsMPTConvChannels
                 lngFldZn = .Item("DSDBM_CIB_ZONE_ID")
             End With
             With objProvider.Items(16).Fields
-                lngFldAccNo = .Item("DSDBM_GROUP_GROUP_NUMBER")
+                lngFldAccNo = .Item("DSDBM_GROUP_GROUP_NUMBER_UI")
                 lngFldGrpZn = .Item("ZoneID")
             End With
 
@@ -212,8 +212,8 @@ Friend Class clsMPTConvChannels
                         Case 2 'group
                             With IdDbItemGroups
                                 ' Groups are matched on the UI group number. OnPostRead filled the
-                                ' id from DSDBM_GROUP_GROUP_NUMBER, so both fields must hold the
-                                ' same number for a preset to be found again.
+                                ' id from DSDBM_GROUP_GROUP_NUMBER_UI, so the same field is
+                                ' searched for a preset to be found again.
                                 lngChGroupRec = .FindMatch(New String() {"ZoneID", "DSDBM_GROUP_GROUP_NUMBER_UI"}, New Object() {lngZoneID, lngChGroupAccId}, 0)
                                 ' Turns the one-based match into the zero-based position that
                                 ' OnPostRead adds 1 back to. A result of zero or below is stored

@@ -77,7 +77,7 @@ namespace Tiers.T8200
                 IdbField chanZoneIdCol = cibFields["DSDBM_CIB_ZONE_ID"];
 
                 IcolDbFields groupFields = objProvider.Items[16].Fields;
-                IdbField groupNrCol = groupFields["DSDBM_GROUP_GROUP_NUMBER"];
+                IdbField groupNrCol = groupFields["DSDBM_GROUP_GROUP_NUMBER_UI"];
                 IdbField groupZoneIdCol = groupFields["ZoneID"];
 
                 int recCount = cibChans.RecordCount;
