@@ -198,7 +198,7 @@ Public Class clsMPTStatusMsg
         Dim iCurrentNetworkId As Integer = objProvider.Items(1107).Fields("DSDBM_CURRENT_MPT_NETWORK_ID").ValueLong(1) 'GetMPTStatuses
         Dim compressStatusList As Boolean = (objProvider.Items(130).Fields("DSDBM_MPT_DESP_QUEUE_REQUESTS_TREATED_AS_STATUS").ValueLong(iCurrentNetworkId) = 1)
 
-        Dim UnusedIds As ComVectorLib1.VLong = objProvider.Items(126).Fields("DSDBM_MPT_STATUS_IDTRACKER").UnusedIDs
+        Dim UnusedIds As ComVectorLib1.VLong = objProvider.Items(1226).Fields("DSDBM_MPT_STATUS_IDTRACKER").UnusedIDs
 
         ' When queue requests are not status, 0 and the maximum are removed from the free list
         ' returned by UnusedIDs.
