@@ -346,14 +346,14 @@ Partial Public Class clsMessageLists
             End With
 
             If DeleteIsValid Then
-                ' The list delete is allowed only when member records for the list are found and
-                ' removed.
+                ' Any member records for the list are removed before the list delete is allowed.
                 If .Items(dsdbm_items_main.MessageLists).FindMatchesLong("DSDBM_APCO_MESSAGEID_MEMBER_SET_ID", lngMessageListSetID, MessageIDsToBeDeleted) Then
                     ' delete all the Message IDs for this Message List
                     ' start from the last record to the first record
                     For lngIndex = UBound6(MessageIDsToBeDeleted, 1) To LBound6(MessageIDsToBeDeleted, 1) Step -1
                         .Items(dsdbm_items_main.MessageLists).DeleteRecord(MessageIDsToBeDeleted(lngIndex))
                     Next
+                End If
 
                     lngMessageListSetRecordNr = .Field("1107.DSDBM_APCO_CURRENT_MESSAGELIST_SET_RECORD").ValueLong(1)
 
@@ -370,7 +370,6 @@ Partial Public Class clsMessageLists
                     GetVirtualMessageIDView(objTier, lngMessageListSetID)
 
                     OnValidateDeleteMessageList = True
-                End If
             End If
 
             .UpdateUIOnFieldChange = blnPrevious

@@ -330,6 +330,7 @@ namespace Tiers.T8200
           {
             objItem.DeleteRecord(i);
           }
+        }
 
           // Set the layout view to the next position
           int lngMessgeListSetCurrPos = Convert.ToInt32(objProvider.get_Field("1107.DSDBM_APCO_CURRENT_MESSAGELIST_SET_RECORD").get_ValueLong(1));
@@ -351,7 +352,6 @@ namespace Tiers.T8200
 
           GetVirtualMessageIDView(objTier, lngSetID);
           retval = true;
-        }
       }
 
       objProvider.UpdateUIOnFieldChange = initialUpdateUIOnFieldChangeStatus;
