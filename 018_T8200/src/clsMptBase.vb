@@ -140,6 +140,9 @@ Public Class clsMptBase
                                                                          ByVal networkRecordNumber As Integer) As Integer
         'Retrieve Group Base Ident for the current MPT Network Record
         Dim groupBaseIdentNumber As Integer = GetGroupBaseIdent(provider, networkRecordNumber)
+        If groupBaseIdentNumber = NO_FLEET_IDENT Then
+            Return groupBaseIdentNumber
+        End If
         
         'If High Fleet Number is less than 100 the number of digits used by the Group Number
         ' (also known as Group Call Number) is two. If it is greater than or equal to 100
@@ -159,6 +162,9 @@ Public Class clsMptBase
 
         'Retrieve Group Base Ident for the current MPT Network Record
         Dim groupBaseIdentNumber As Integer = GetGroupBaseIdent(provider, networkRecordNumber)
+        If groupBaseIdentNumber = NO_FLEET_IDENT Then
+            Return groupBaseIdentNumber
+        End If
 
         Dim fieldNumDigits As IdbField = DirectCast(provider, IPartitionReader).Items(dbi.DSDBM_ITEMS_HEAD_MPT_FLEET).Fields(dbi.DSDBM_MPT_GROUP_NUMBER_DIGITS)
         ' Option Strict Off lets the Long field value be assigned directly to the enum.
