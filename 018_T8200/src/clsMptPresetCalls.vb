@@ -405,8 +405,8 @@ Friend Class clsMptPresetCalls
             ' record.
             objDb38AlphaLabelRefItemField.ValueLong(lngPresetItemId) = lngrec - 1
 
-            ' The preset call's label may be a calling-party number.
-            strLabel = db38AlphaLabelItem.Fields("DSDBM_ALPHA_LABEL_LABEL").ValueString(lngPresetItemId)
+            ' The preset call's call string may be a calling-party number.
+            strLabel = db38MptPresetCallLookupItem.Fields("DSDBM_MPT_PRESET_CALL_STRING").ValueString(lngrec)
             val = False
             If IsNumeric(strLabel) Then
                 val = True
