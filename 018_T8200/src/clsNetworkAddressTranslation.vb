@@ -367,7 +367,7 @@ Public Class clsNetworkAddressTranslation
                 dbiNetParams = .Items(XpaCore.DsdbmItems.NETWORK_PARAMETERS)
                 strMsg = TerminalSupportSoftwareResources.Properties.Resources.ThisNatListIsInUseByAtLeastOneChannelProfileDoYouWishToContinueAndResetTheseReferencesToNone
 
-                For lngNetParamsRecord = 0 To dbiNetParams.RecordCount
+                For lngNetParamsRecord = 1 To dbiNetParams.RecordCount
                     If dbiNetParams.Fields("DSDBM_NETWORK_APCO_NAT_LIST_SET_ID").ValueLong(lngNetParamsRecord) = lngNATListId Then
                         ' Asks once, at the first reference, before anything has changed.
                         ' Declining returns False with no reference reset. After Yes, every
