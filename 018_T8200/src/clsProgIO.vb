@@ -149,16 +149,17 @@ Friend Class clsProgIO
                         lngModePrev = .Items(1108).Fields("DSDBM_DIGIO_OP_MODE").ValueLong(lngPos)    'DTS331
                         strModePrev = ModeString(lngModePrev)       'DTS331    TRY112
 
-                        ' The conflict message is set here, before the mode check. Any other pin
-                        ' with the same action and direction therefore already fails, and the
-                        ' Select below only assigns the same message again. The loop does not
-                        ' stop, so the last conflicting pin is the one reported.
-                        strDefaultMsg = TerminalSupportSoftwareResources.Properties.Resources.CannotSetProgammableIoPin_Tk0_To_Tk1_InMode_Tk2_ThisSettingConflictsWithProgrammableIoPin_Tk3_SetTo_T
+                        ' The conflict message is set here when both pins are in the same mode.
+                        ' The Select below adds the cases where either pin is in mode 0 (All).
+                        ' The loop does not stop, so the last conflicting pin is the one reported.
+                        If lngModePrev = lngNewDigMode Then
+                            strDefaultMsg = TerminalSupportSoftwareResources.Properties.Resources.CannotSetProgammableIoPin_Tk0_To_Tk1_InMode_Tk2_ThisSettingConflictsWithProgrammableIoPin_Tk3_SetTo_T
 
-                        ' Message arguments, in order: this pin, new action, new mode name, other
-                        ' pin, other action, other mode name.
-                        strMsgArgs = New String() {.Field("DigitalIOPin").ValueString(lngRec), vntValue.ToString, strModeNew, .Field("DigitalIOPin").ValueString(lngPos), strActionPrev, _
-                            strModePrev} ' DTS331
+                            ' Message arguments, in order: this pin, new action, new mode name, other
+                            ' pin, other action, other mode name.
+                            strMsgArgs = New String() {.Field("DigitalIOPin").ValueString(lngRec), vntValue.ToString, strModeNew, .Field("DigitalIOPin").ValueString(lngPos), strActionPrev, _
+                                strModePrev} ' DTS331
+                        End If
 
                         'TRY112  Now check that the pins are in the right mode too.
                         Select Case lngModePrev
