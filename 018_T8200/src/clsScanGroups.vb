@@ -791,6 +791,10 @@ Public Class clsScanGroups
                     ' CInt needs the power-up group text to be numeric when the power-up type is
                     ' 2.
                     lngCurStartupGroup = CInt(objStartupGroup.ValueString(1))
+                    lngGroup = rsVirtualZone.FindMatch(New String() {"ZoneId", "DSDBM_GROUP_GROUP_NUMBER_UI"}, New Object() {lngCurStartupZone, lngCurStartupGroup}, 0)
+                    If lngGroup > 0 Then
+                        lngStartupTrackerId = rsVirtualZone.Fields("GroupIDTracker").ValueLong(lngGroup)
+                    End If
                 End If
             End If
 
@@ -1265,7 +1269,7 @@ Public Class clsScanGroups
             arrlngGroupMem(lngGroupIdx, lngNetworkRecord) = aobjGrpMemberChRecNumField.ValueLong(counter)
         Next
 		' Terminates the last group's row, since the loop never reaches a group change for it.
-		If lngNetworkRecord <= 48 Then
+		If lngGroupIdx <> -1 AndAlso lngNetworkRecord <= 48 Then
             arrlngGroupMem(lngGroupIdx, lngNetworkRecord + 1) = -1
         End If
         'Reduce the number of channel to one by zone
@@ -1404,7 +1408,7 @@ Public Class clsScanGroups
                 intWriteIdx = objMemberGroup.ValueLong(intCount)
                 objFirstMember.ValueLong(intWriteIdx + 1) = lngGroup - 1
                 objFirstBlkMem.ValueLong(intWriteIdx + 1) = lngGroup - 1
-                blnIsProgGrp = objGroups.Fields.Item("DSDBM_PROG_GROUP_ENABLED").ValueLong(intWriteIdx + 1) = 1
+                blnIsProgGrp = objGroups.Fields.Exists("DSDBM_PROG_GROUP_ENABLED") AndAlso objGroups.Fields.Item("DSDBM_PROG_GROUP_ENABLED").ValueLong(intWriteIdx + 1) = 1
             End If
             intMemberCount = intMemberCount + 1
             If intCount < intRecCount Then
@@ -1991,6 +1995,12 @@ Public Class clsScanGroups
             End If
 
             alngMembers = CountMembers(rsActiveGroups, .Items.Item(1019), If(lngGroupID <> -1, lngGroupID, lngCurrentGroupId))
+            If lngGroupID <> -1 AndAlso lngGroupID <> lngCurrentGroupId AndAlso rsVirtualGroups.Fields.Exists("DSDBM_PROG_GROUP_ENABLED") Then
+                lngRecord = rsActiveGroups.Fields.Item("GroupIDTracker").FindLong(lngGroupID)
+                If lngRecord <> -1 Then
+                    alngMembers(lngRecord - 1) = mclngNumProgGroups
+                End If
+            End If
             ' CountMembers returns one slot more than there are groups, hence UBound - 1.
             For lngIndex = 0 To UBound6(alngMembers, 1) - 1
                 lngTotal = lngTotal + alngMembers(lngIndex)
@@ -2058,6 +2068,12 @@ Public Class clsScanGroups
                     alngCounts(lngRecordKey - 1) = alngCounts(lngRecordKey - 1) + 1
                     lngPrevGroup = CInt(strGroupKey)
                 Next counter
+                If lngPrevGroup <> -1 AndAlso rsGroups.Fields.Exists("DSDBM_PROG_GROUP_ENABLED") Then
+                    lngRecordKey = CInt(collGroups.Item(CStr(lngPrevGroup)))
+                    If rsGroups.Fields.Item("DSDBM_PROG_GROUP_ENABLED").ValueLong(lngRecordKey) = 1 OrElse lngGroupID = lngPrevGroup Then
+                        alngCounts(lngRecordKey - 1) = mclngNumProgGroups
+                    End If
+                End If
             End With
         End If
 
@@ -2372,7 +2388,7 @@ Private Sub CopyToListOrder(ByVal objGroups As Types.IdbItem, ByVal objMembers A
                         UpdateGroupMemberRefs = True
                     End If
                 End If
-                If ((blnUpdPri1 Or blnUpdPri2 Or blnUpdPreset) And enumMsg = MsgBoxResult.No) And objChannelRecNr.RecordCount <> 1 Then 
+                If ((blnUpdPri1 Or blnUpdPri2 Or blnUpdPreset) And (enumMsg = MsgBoxResult.No Or Not blnUpdPreset)) And objChannelRecNr.RecordCount <> 1 Then 
                     strMsg = Resources.ThisGroupMemberChannelIsInUseAsAPriorityScanChannelOrPresetTxChannelUpdatingItHereWillAlsoUpdateTheP1
                     If objTier.Messenger.MsgBox(strMsg, vbYesNo Or vbInformation) = MsgBoxResult.Yes Then
                         UpdateGroupMemberRefs = True
