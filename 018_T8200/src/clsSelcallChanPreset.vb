@@ -584,7 +584,7 @@ Friend Class clsSelcallChanPreset
         ' If error then check update value in Fixed format burst, if update true then update 
         ' Other update the other boxes
 
-        If bOldPreset Or bolError Then
+        If bOldPreset Or bOldFiltered Or bolError Then
             If String.IsNullOrEmpty(vntValue) Then
 
                 blnValidateFail = True
@@ -1290,7 +1290,7 @@ Friend Class clsSelcallChanPreset
                                 ' the wrong length is accepted only as 0 to 15, V or Q for one S,
                                 ' and as 0 to 99, VV or QQ for two S.
                                 If strBurst = vbNullString Then
-                                ElseIf (Convert.ToInt32(strBurst) >= 0 And Convert.ToInt32(strBurst) <= 15) Or (StrComp(strBurst, "V") = 0 Or StrComp(strBurst, "Q") = 0) Then
+                                ElseIf (IsNumeric(strBurst) AndAlso (Convert.ToInt32(strBurst) >= 0 And Convert.ToInt32(strBurst) <= 15)) Or (StrComp(strBurst, "V") = 0 Or StrComp(strBurst, "Q") = 0) Then
                                 Else
                                     bInValid = True
                                     strMsg = TerminalSupportSoftwareResources.Properties.Resources.TheStatusBurst_Tk0_InTheCallDiallingSequenceForSelcallSystem_Tk1_IsInvalidTheValueMustBeBetween0And1
@@ -1510,6 +1510,11 @@ Friend Class clsSelcallChanPreset
         Dim lngSeqType As Integer
 
         lngRecNr = FindCallDiallingFixedFormRecord(objFixedBursts, effbtType, lngSigSysId) + 1
+
+        ' With no burst of this type yet, the new one is appended so that record 1 keeps its place.
+        If lngRecNr = 1 Then
+            lngRecNr = objFixedBursts.RecordCount + 1
+        End If
 
         If lngRecNr > objFixedBursts.RecordCount + 1 Then
             lngRecNr = lngRecNr - 1
@@ -2144,7 +2149,7 @@ Friend Class clsSelcallChanPreset
             If objItem76.Fields("DSDBM_SELCALL_FIXED_FORMAT_SEQ_TYPE").ValueLong(lngPresetCall) = 221 Then
                 lngPresetChanRec = objPresetChanRec.ValueLong(lngPresetCall)
                 objPresetPointer.ValueLong(lngPresetChanRec) = lngPresetCall - 1
-                lngSelcallRec = lngPresetChanRec
+                lngSelcallRec = objTier.CurrentProvider.Items(29).Fields("SignalSystemId").ValueLong(lngPresetChanRec)
 
                 With objItem76
                     strSequence = .Fields("RepeaterBurstSeq").ValueString(lngPresetCall)
