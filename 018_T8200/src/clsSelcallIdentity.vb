@@ -204,15 +204,15 @@ Friend Class clsSelcallIdentity
         With DirectCast(objTier.CurrentProvider, Types.IPartitionReader).Items(29)
 
             With .Fields("DSDBM_SELCALL_DIALLING_REPEATER_BURST")
-                .ValueString(lngRec) = Replace(.ValueString(lngRec), strNewCharacter, strOldCharacter)
+                .ValueString(lngRec) = Replace(.ValueString(lngRec), strOldCharacter, strNewCharacter)
             End With
 
             With .Fields("DSDBM_SELCALL_DIALLING_CALLER_ID_BURST")
-                .ValueString(lngRec) = Replace(.ValueString(lngRec), strNewCharacter, strOldCharacter)
+                .ValueString(lngRec) = Replace(.ValueString(lngRec), strOldCharacter, strNewCharacter)
             End With
 
             With .Fields("DSDBM_SELCALL_DIALLING_TX_CALL_BURST")
-                .ValueString(lngRec) = Replace(.ValueString(lngRec), strNewCharacter, strOldCharacter)
+                .ValueString(lngRec) = Replace(.ValueString(lngRec), strOldCharacter, strNewCharacter)
             End With
 
         End With

@@ -136,13 +136,13 @@ class clsSelcallIdentity
 
         Types.IdbField repeaterBurstField = selcallDiallingTable.Fields["DSDBM_SELCALL_DIALLING_REPEATER_BURST"];
         // Start 1 and count -1 make every occurrence get replaced, not just the first.
-        repeaterBurstField.set_ValueString(lngRec, Strings.Replace(repeaterBurstField.get_ValueString(lngRec), newTone, oldTone, 1, -1, CompareMethod.Binary));
+        repeaterBurstField.set_ValueString(lngRec, Strings.Replace(repeaterBurstField.get_ValueString(lngRec), oldTone, newTone, 1, -1, CompareMethod.Binary));
 
         Types.IdbField callerIdBurstField = selcallDiallingTable.Fields["DSDBM_SELCALL_DIALLING_CALLER_ID_BURST"];
-        callerIdBurstField.set_ValueString(lngRec, Strings.Replace(callerIdBurstField.get_ValueString(lngRec), newTone, oldTone, 1, -1, CompareMethod.Binary));
+        callerIdBurstField.set_ValueString(lngRec, Strings.Replace(callerIdBurstField.get_ValueString(lngRec), oldTone, newTone, 1, -1, CompareMethod.Binary));
 
         Types.IdbField txCallBurstField = selcallDiallingTable.Fields["DSDBM_SELCALL_DIALLING_TX_CALL_BURST"];
-        txCallBurstField.set_ValueString(lngRec, Strings.Replace(txCallBurstField.get_ValueString(lngRec), newTone, oldTone, 1, -1, CompareMethod.Binary));
+        txCallBurstField.set_ValueString(lngRec, Strings.Replace(txCallBurstField.get_ValueString(lngRec), oldTone, newTone, 1, -1, CompareMethod.Binary));
     }
 }
 
