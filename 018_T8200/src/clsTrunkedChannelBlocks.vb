@@ -537,7 +537,7 @@ Friend Class clsTrunkedChannelBlocks
                 strRange = String.Empty
             End If
             If Not strTrkSpacing = Nothing Then
-                If InStr(strRange, "|") > 0 Then strTrkSpacing &= ", " Else strTrkSpacing &= " or "
+                If strRange <> Nothing Then strTrkSpacing &= ", " Else strTrkSpacing &= " or "
             End If
             'PN: All the other products record minimum and maximum frequencies in MHz as MHz seems to be the right resolution.
             'Only T8000 records frequencies in hertz. However we store divisors in kHz - the "conversion" is a bit laboured.
@@ -883,7 +883,7 @@ Friend Class clsTrunkedChannelBlocks
     ''' </summary>
     Function AfterDeleteTrunkedChannelBlock(ByRef objTier As Itier, lngDeletedRec As Integer) As Boolean
         With objTier.CurrentProvider.Items.Item(dsdbm_items_main.DSDBM_ITEM_MPT_TEMP_TRUNKED_CHANNEL_BLOCK)
-            If lngDeletedRec <= .RecordCount Then
+            If lngDeletedRec > 1 AndAlso lngDeletedRec <= .RecordCount Then
                 If .Fields.Item("DSDBM_MPT_TRK_START_CHANNEL_UI").ValueLong(lngDeletedRec) > .Fields.Item("DSDBM_MPT_TRK_STOP_CHANNEL_UI").ValueLong(lngDeletedRec - 1) + 1 Then
                     .Fields.Item("DSDBM_MPT_TRK_STOP_CHANNEL_UI").ValueLong(lngDeletedRec - 1) = .Fields.Item("DSDBM_MPT_TRK_START_CHANNEL_UI").ValueLong(lngDeletedRec) - 1
                     objTier.Messenger.RefreshGridByUIID("DSDBM_MPT_TRK_START_CHANNEL_UI")
