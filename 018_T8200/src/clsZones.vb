@@ -86,8 +86,8 @@ Public Class clsZones
         Dim lngCounter As Integer
 
         With objProvider.Items(1123)
+            xComboItems.Clear()
             If .FindMatchesLong("ZoneID", lngZoneId, lngMatches) = True Then
-                xComboItems.Clear()
                 For lngCounter = 0 To VB6ArrayMethods.UBound6(lngMatches, 1)
                     ' Channel numbers are added in the order FindMatchesLong returns the matches.
                     xComboItems.Add(CStr(.Fields("DSDBM_CHANNEL_CHANNEL_NUMBER").ValueLong(lngMatches(lngCounter))))
