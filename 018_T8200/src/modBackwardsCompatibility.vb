@@ -453,6 +453,7 @@ Module modBackwardsCompatibility
                         burstCount = eFixedFormatBurstCount.effbStatusCount
                     Case eFixedFormatBurstType.effbtRepeaterAccessTones
                         BurstType_Id = 42
+                        burstCount = eFixedFormatBurstCount.effbRepeaterCount
                     Case eFixedFormatBurstType.effbtLeadInTones
                         BurstType_Id = 47
                         burstCount = eFixedFormatBurstCount.effbRepeaterCount
@@ -653,9 +654,9 @@ Module modBackwardsCompatibility
         ' and one column per burst type.  From there, we can then map the old table to the new table.
         Dim lngSigID As Integer
         Dim lngBurstType As Integer
-        ' Block number from the position. For example, 71 gives Fix(69 / 51) = 1, which is the
+        ' Block number from the position. For example, 71 gives Fix(70 / 51) = 1, which is the
         ' second selcall entry and row 1 of arrlngOffsets.
-        lngSigID = Fix((lngRec - 2) / 51)
+        lngSigID = Fix((lngRec - 1) / 51)
         ' Position within the block, 1 to 51. For example, 71 gives 20, which falls in the status
         ' range 18 to 41.
         Select Case (lngRec - 1) Mod 51 + 1
@@ -753,16 +754,17 @@ Module modBackwardsCompatibility
                 If VB6ArrayMethods.UBound6(lngFoundPresets) <> .RecordCount - 1 Then
                     'One or more channels with preset calls is present, the prog selcall list will also need to be processed
                     blnRemoveChannelPresetsOnly = True
-                    ReDim lngChanWithPresets(.RecordCount - (VB6ArrayMethods.UBound6(lngFoundPresets) + 1))
+                    ReDim lngChanWithPresets(.RecordCount - (VB6ArrayMethods.UBound6(lngFoundPresets) + 1) - 1)
                     Dim lngCurrentChanWithPresetsIndex As Integer = 0
                     Dim lngCurrentFoundPresetsIndex As Integer = 0
-                    For lngChanRecIndex As Integer = 0 To .RecordCount - 1
+                    For lngChanRecIndex As Integer = 1 To .RecordCount
+                        Dim lngNextFound As Integer = If(lngCurrentFoundPresetsIndex <= VB6ArrayMethods.UBound6(lngFoundPresets), lngFoundPresets(lngCurrentFoundPresetsIndex), .RecordCount + 1)
                         Select Case lngChanRecIndex
-                            Case Is < lngFoundPresets(lngCurrentFoundPresetsIndex)
+                            Case Is < lngNextFound
                                 lngChanWithPresets(lngCurrentChanWithPresetsIndex) = lngChanRecIndex
                                 lngCurrentChanWithPresetsIndex = lngCurrentChanWithPresetsIndex + 1
 
-                            Case lngFoundPresets(lngCurrentFoundPresetsIndex)
+                            Case lngNextFound
                                 lngCurrentFoundPresetsIndex = lngCurrentFoundPresetsIndex + 1
 
                         End Select
@@ -857,6 +859,7 @@ Module modBackwardsCompatibility
 
         'Check if Channel has reference to invalid preset call, clear if found
         For lngChannel = 0 To VB6ArrayMethods.UBound6(arrChanWithPresets)
+            If arrChanWithPresets(lngChannel) = -1 Then Continue For
             lngPresetAddress = channelPresetCallPtr.Fields("DSDBM_CHANNEL_PRESET_CALL_POINTER").ValueLong(arrChanWithPresets(lngChannel))
             ' Pointers into item 73 are zero-based, hence the + 1. Only lists whose first label is
             ' of type 5 are walked.
