@@ -28,8 +28,10 @@ Module modPhoenixCommon
             With provider
                 blnInvalidRecordNr = lngChannelRecordNr < 1 Or lngChannelRecordNr > .Field("ChannelID_t9k").RecordCount
 
-                lngChannelNetworkID = .Field("ChannelNetworkId_t9k").ValueLong(lngChannelRecordNr)
-                lngNetworkRecordCount = .Field("NetworkID").RecordCount
+                If Not blnInvalidRecordNr Then
+                    lngChannelNetworkID = .Field("ChannelNetworkId_t9k").ValueLong(lngChannelRecordNr)
+                    lngNetworkRecordCount = .Field("NetworkID").RecordCount
+                End If
 
                 ' Scans in record order and stops at the first match, so duplicate NetworkID
                 ' values resolve to the lowest record number.
@@ -55,7 +57,9 @@ Module modPhoenixCommon
         Dim lngResult As Integer
 
         lngNetworkRecordNr = GetChannelNetworkRecordNr(provider, lngChannelRecordNr)
-        lngSigType = provider.Items(21).Fields("SignallingType").ValueLong(lngNetworkRecordNr)
+        If lngNetworkRecordNr <> -1 Then
+            lngSigType = provider.Items(21).Fields("SignallingType").ValueLong(lngNetworkRecordNr)
+        End If
         If lngSigType <> 0 Then
             lngResult = provider.Items(21).Fields("NetworkSignallingID").ValueLong(lngNetworkRecordNr)
         End If
