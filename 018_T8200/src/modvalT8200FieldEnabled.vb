@@ -191,7 +191,7 @@ Module modvalT8200FieldEnabled
                 Return gobjLocalTier.GlobalPresets.GetEnabledState(objTier, strUIID, lngRecordNr)
             Case "DSDBM_DTMF_NETWORK_CALL_DIALLING_TYPE", "DSDBM_DTMF_NETWORK_INTERTONE_TX_HOLD_TIME"
                 Return objTier.CurrentProvider.Items(64).Fields("DSDBM_DTMF_NETWORK_CALL_DIALLING_ENABLED").ValueLong(lngRecordNr) = 1
-            Case "DSDBM_PATCH_DIAL_LINE_CAPTURE_SEQUENCE", "DSDBM_PATCH_DIAL_LINE_RELEASE_SEQUENCE", "DSDBM_DTMF_PATCH_CALL_DIALLING_TYPE"
+            Case "DSDBM_DTMF_PATCH_CALL_DIALLING_TYPE"
                 Return objTier.CurrentProvider.Items(67).Fields("DSDBM_DTMF_PATCH_CALL_DIALLING_ENABLED").ValueLong(lngRecordNr) = 1
             Case "DSDBM_DTMF_PATCH_INTERTONE_TX_HOLD_TIME"
                 Return gobjLocalTier.PatchCalls.IsDtmfOverdialEnabled(objTier.CurrentProvider, lngRecordNr)
@@ -239,7 +239,7 @@ Module modvalT8200FieldEnabled
                     If (objTier.CurrentProvider.Field("16.ScanDefaultTxChannel").ValueLong(lngRecordNr) = 2) Then
                         Return False
                     Else
-                        Return delegateTier.Validator.GetEnabledStatebyUIID(strUIID, lngRecordNr)
+                        Return blnEnabled AndAlso delegateTier.Validator.GetEnabledStatebyUIID(strUIID, lngRecordNr)
                     End If
                 Else
                     Return False
