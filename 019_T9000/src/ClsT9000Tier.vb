@@ -30,9 +30,10 @@ Public Class clsT9000Tier
         ' Activate needs Itier_Initialize to have created these objects first. The provider owner
         ' is set up before the user interface and the validator.
         Call mobjProvOwner.Initialize(Me, Nothing)
-        Call mobjUserInterface.InitialiseUserInterface(Me)
+        flgOK = mobjUserInterface.InitialiseUserInterface(Me)
+        If Not flgOK Then Return False
         Call mobjTierValidator.Initialize(Me, Nothing, mobjValidator)
-        Return True
+        Return flgOK
     End Function
 
 
@@ -81,12 +82,8 @@ Public Class clsT9000Tier
         End If
 
         ' The user interface is created for both primary and delegate tiers. Only a primary tier
-        ' initialises it here.
+        ' initialises it, through Activate below.
         mobjUserInterface = New TierUI(tierRepository.SourceDatPath)
-
-        If Not isDelegate Then
-            If Not mobjUserInterface.InitialiseUserInterface(Me) Then Return False
-        End If
 
         mobjTierValidator = New cT9000TierValidator
 
