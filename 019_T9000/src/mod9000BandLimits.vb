@@ -141,7 +141,7 @@ Public Module mod9000BandLimits
         m_BandLimits(0).Display = cA4_DESC
         m_BandLimits(0).Divisor = "6250|5000|3125|2500"
         m_BandLimits(0).BaseProcessFreqA = 0.256
-        m_BandLimits(0).BaseProcessFreqB = 0.048
+        m_BandLimits(0).BaseProcessFreqB = 0.256
 
         'Sub band rx
         ReDim m_BandLimits(0).RxSubBands(0)
