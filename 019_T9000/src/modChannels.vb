@@ -356,7 +356,7 @@ Module modChannels
             ' to build the message.
             If networkIndex > provider.Items("21").RecordCount Then
                 networkIndex = 1
-                Throw New ArgumentException("Error processing channel: " & provider.Field("5.ChannelIDTracker").ValueLong(networkIndex) & ", network: " & RepeaterSigNetID & " not found." & Environment.NewLine & "Using network: " & provider.Field("21.NetworkPointer").ValueLong(networkIndex) & " for this channel")
+                Throw New ArgumentException("Error processing channel: " & provider.Field("5.ChannelIDTracker").ValueLong(FieldIndex) & ", network: " & RepeaterSigNetID & " not found." & Environment.NewLine & "Using network: " & provider.Field("21.NetworkPointer").ValueLong(networkIndex) & " for this channel")
             End If
             ' Only signalling type 1 networks have selcall bursts. For any other type the pointer
             ' is cleared.
