@@ -178,9 +178,12 @@ Module modComboItems
 
         'Remove all actually used values from the combo
         For row = 1 To fld.RecordCount
-            ' Every record's ID is removed, RecordNr's own included.
-            idx = xComboItems.IndexOf(fld.ValueLong(row))
-            If idx >= 0 Then xComboItems.RemoveAt(idx)
+            ' The record being edited is skipped so its current ID stays in the list. Every other
+            ' record's ID is removed.
+            If row <> RecordNr Then
+                idx = xComboItems.IndexOf(fld.ValueLong(row))
+                If idx >= 0 Then xComboItems.RemoveAt(idx)
+            End If
         Next row
 
     End Sub
