@@ -263,12 +263,12 @@ Module modCommonGlobals
                 ' absent from strFormat therefore form separate runs, both counted in slot 0.
                 If strLastChar <> strThisChar Then
                     'New character
-                    burstPosMax(intThisCharType) = lngTextPos
                     ' Closes the run that just ended before the new one starts. On the first
                     ' character the count is still 0, so nothing is recorded.
                     If burstLenMax(intLastCharType) < lngBurstCount Then
                         'Found a new pattern, so replace the max count.
                         burstLenMax(intLastCharType) = lngBurstCount
+                        burstPosMax(intLastCharType) = lngTextPos - lngBurstCount
                     End If
                     'Count the number of occurrences of this character in the format.
                     burstCount(intThisCharType) += 1
@@ -287,6 +287,7 @@ Module modCommonGlobals
             If burstLenMax(intLastCharType) < lngBurstCount Then
                 'Found a new pattern, so replace the max count.
                 burstLenMax(intLastCharType) = lngBurstCount
+                burstPosMax(intLastCharType) = strText.Length + 1 - lngBurstCount
             End If
         End If
 
@@ -363,7 +364,7 @@ Module modCommonGlobals
                     Optional ByRef LowerBound As Integer = 0) As Object()
 
         'Split the Text into substrings
-        Dim strVals() As String = Text.Split(New String() {Delimiter}, StringSplitOptions.None) '(split the string into String Array)
+        Dim strVals() As String = Split(Text, Delimiter, Limit, CompareMethod) '(split the string into String Array)
 
         Dim objVals As New List(Of Object)()
         'VB.NET arrays are, by default, 0 based. If you specify zero as the lower bound,
@@ -450,7 +451,7 @@ Module modCommonGlobals
             Round = Fix(dblV)
             ' Only the first dropped digit decides, and a tie moves away from zero: 12.5 becomes
             ' 13 and -12.5 becomes -13, while 12.45 stays 12 because 10 * 0.45 truncates to 4.
-            If Math.Abs(Fix(10 * (dblV - Round))) > 4 Then Round += Math.Sign(Round)
+            If Math.Abs(Fix(10 * (dblV - Round))) > 4 Then Round += Math.Sign(dblV)
 
             If lngDecimalPower <> 1 Then
                 Round = Round / lngDecimalPower
