@@ -36,10 +36,11 @@ Module modControlStatus
                 Next
 
                 ' No item 29 record has this signal system, so the loop ends one past RecordCount.
-                ' The sub then returns, and the item 32 records after this one are not copied into
-                ' 1111 or 1115.
+                ' This record is skipped and the item 32 records after it are still copied into
+                ' 1111 and 1115. The next record looks its system up again.
                 If lngCount2 > provider.Items.Item("29").RecordCount Then
-                    Exit Sub
+                    lngOldSigSys = -1
+                    Continue For
                 End If
                 lngOldSigSys = lngSigSys
 
@@ -60,8 +61,8 @@ Module modControlStatus
                 .Fields("Tx").ValueLong(lngSelcall) = Items32.Fields("Tx").ValueLong(lngCount)
 
             End With
-            ' Only rows whose system sits at item 29 position 1 are shown in the 1115 grid.
-            If lngCount2 = 1 Then
+            ' Only rows whose system sits at the current selcall's item 29 position are shown in the 1115 grid.
+            If lngCount2 = provider.Field("1107.CurrentSelcallNumber").ValueLong(1) Then
                 With provider.Items("1115")
                     lngSelcall = .AddRecord()
                     .Fields("SelcallId").ValueLong(lngSelcall) = lngCount2
