@@ -88,9 +88,9 @@ Module modData
         Dim strString As String
         strString = provider.Field("9.DataIdentity").ValueString(RecordNr)
 
-        ' Only a value of exactly eight spaces is shown as empty. Any other value is passed to the
-        ' grid as stored.
-        If strString = "        " Then strString = String.Empty ' Make sure the string is for 8 chars.
+        ' Only a value of exactly eight spaces or eight String6(8, 0) characters is shown as empty.
+        ' Any other value is passed to the grid as stored.
+        If strString = "        " OrElse strString = String6(8, 0) Then strString = String.Empty ' Make sure the string is for 8 chars.
         provider.Field(DerivedFieldID).ValueString(RecordNr) = strString
 
 
