@@ -54,7 +54,9 @@ Module modPhoenixCommon
         lngNetworkRecordNr = GetChannelNetworkRecordNr(provider, lngChannelRecordNr)
 
         'Not all networks have a signalling system
-        lngSignallingType = provider.Items(21).Fields("SignallingType").ValueLong(lngNetworkRecordNr)
+        If lngNetworkRecordNr > 0 Then
+            lngSignallingType = provider.Items(21).Fields("SignallingType").ValueLong(lngNetworkRecordNr)
+        End If
         ' Any nonzero type counts as having a signalling system; zero leaves the result at 0.
         If lngSignallingType Then
             lngSigSysId = provider.Items(21).Fields("NetworkSignallingID").ValueLong(lngNetworkRecordNr)
