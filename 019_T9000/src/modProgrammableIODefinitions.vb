@@ -122,11 +122,11 @@ Friend Module modProgrammableIODefinitions
 
     Public Function GetDigitalIOActiveStateID(ByVal strActiveState As String, ByVal objMessenger As ITransMessage) As Integer
 
-        ' Compares with the resource text as stored. Any other string, including an empty one,
-        ' gives 2.
-        If strActiveState = Properties.Resources.Low Then
+        ' Compares with the resource text as stored and as translated. Any other string, including
+        ' an empty one, gives 2.
+        If strActiveState = Properties.Resources.Low OrElse strActiveState = objMessenger.Translate(Properties.Resources.Low) Then
             Return 0
-        ElseIf strActiveState = Properties.Resources.High Then
+        ElseIf strActiveState = Properties.Resources.High OrElse strActiveState = objMessenger.Translate(Properties.Resources.High) Then
             Return 1
         Else
             Return 2
