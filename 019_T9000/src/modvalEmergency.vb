@@ -54,10 +54,8 @@ Module modvalEmergency
             ' with True.
             If CInt(vntValue) = 0 Then  'we are turning off em
                 lngCurrentNetworkID = .Field("NetworkID").ValueLong(lngRecordNr)
-                ' This reset runs before the conflict check below, so it stays applied even
-                ' when the disable is refused. It is indexed by the network ID, not by
-                ' lngRecordNr.
-                .Field("SIBTTxCyclingEnabled_t9k").ValueLong(lngCurrentNetworkID) = 0  'make sure the tx cycling enabled box gets reset
+                ' The tx cycling reset runs after the conflict check below, so it is applied
+                ' only when the disable is accepted. It is indexed by lngRecordNr.
                 For lngLoop = 1 To .Field("EmChannelType").RecordCount
 
                     If lngLoop <> lngRecordNr Then 'make sure we do not check the current network, it will always be enabled at this point
@@ -98,6 +96,7 @@ Module modvalEmergency
 
                 Next lngLoop
 
+                .Field("SIBTTxCyclingEnabled_t9k").ValueLong(lngRecordNr) = 0  'make sure the tx cycling enabled box gets reset
 
                 ' This runs only when no other network depends on a channel here. It clears
                 ' the dedicated-channel setup and sets cycling type 2.
@@ -119,8 +118,11 @@ Module modvalEmergency
         Dim strMessage As String = String.Empty
 
         With objTier.CurrentProvider
-            ' vntValue is not read, so the same check runs whether ANI is being turned on or
-            ' off.
+            ' Turning ANI off is always accepted. The check below runs only when ANI is
+            ' being turned on.
+            If CInt(vntValue) = 0 Then
+                Return bValidated
+            End If
             eSignallingType = .Field("SignallingType").ValueLong(lngRecordNr)
             lngSignallingID = .Field("NetworkSignallingID").ValueLong(lngRecordNr)
             Select Case eSignallingType

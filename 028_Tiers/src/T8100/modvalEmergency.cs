@@ -66,9 +66,6 @@ namespace Tiers.T8100
             if (Convert.ToInt32(vntValue) == 0)
             {
                 lngCurrentNetworkID = (int)objProvider.Fields["NetworkID"].get_ValueLong(lngRecordNr);
-                // Transmit cycling for this network is cleared before the dedicated-channel check,
-                // so it stays cleared even if the check below refuses the change.
-                objProvider.Fields["SIBTTxCyclingEnabled_t9k"].set_ValueLong(lngCurrentNetworkID, 0);
                 for (lngCounter = 1; lngCounter <= objProvider.Fields["EmChannelType"].RecordCount; lngCounter++)
                 {
                     // Skips the record being edited and looks only at other emergency-enabled
@@ -99,6 +96,7 @@ namespace Tiers.T8100
                 // Reached only when no other record uses a channel of this network as its
                 // dedicated emergency channel; the emergency settings of this record are then
                 // reset, with cycling type set to 2.
+                objProvider.Fields["SIBTTxCyclingEnabled_t9k"].set_ValueLong(lngRecordNr, 0);
                 objProvider.Fields["EmChannelType"].set_ValueLong(lngRecordNr, 0);
                 objProvider.Fields["EmChannel"].set_ValueLong(lngRecordNr, 0);
                 objProvider.Fields["EmCalloutType"].set_ValueLong(lngRecordNr, 0);
