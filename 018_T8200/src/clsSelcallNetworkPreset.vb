@@ -378,7 +378,7 @@ Friend Class clsSelcallNetworkPreset
                 End If
             ElseIf InStr(objProvider.Field("TxFormat_t9k").ValueString(lngSelcallSystemID), "S") > 0 Then
                 If Not StrComp(strBeforeSequence, "V") = 0 And Not StrComp(strBeforeSequence, "Q") = 0 Then
-                    If CInt(varValue) > 15 And Not (strBeforeSequence = Nothing) Then
+                    If (Not IsNumeric(varValue) OrElse CInt(varValue) > 15) And Not (strBeforeSequence = Nothing) Then
                         strError = Properties.Resources.ThereIsOnly1SInTheTxFormatSoTheStatusValueMustBe015VOrQ
                         objTier.Messenger.MsgBox(strError, vbOKOnly + vbExclamation)
                         Return False

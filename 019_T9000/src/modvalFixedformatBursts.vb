@@ -36,7 +36,8 @@ Module modvalFixedformatBursts
                                                         Fields("SignalSystemId").ValueLong( _
                                                             objProvider.Field("CurrentSelcallNumber").ValueLong(1))
         ' The system being left has its stored rows removed first, so the copy below replaces them
-        ' rather than adding a second set. An id of 0 skips the removal but not the copy.
+        ' rather than adding a second set. An id of 0 skips the removal but not the copy. The same
+        ' system skips both, so its stored rows are kept and reloaded once.
         If lngCurrentSignalSystemId <> 0 And lngCurrentSignalSystemId <> lngSigSystemId Then
             itmFixedFormat.EmptyItemByFilterLong("FixedFormatSigSystemID", lngCurrentSignalSystemId, False)
         End If
@@ -61,12 +62,14 @@ Module modvalFixedformatBursts
         objProvider.UpdateUIOnFieldChange = False
         'Cycle through the FixedFormatBurstTable reading all records into the Filtered lists
 
-        CopyFixedFormRecordsToUnFiltered(itmFixedFormat, itmRepeaterSeq, lngCurrentSignalSystemId, True)
-        CopyFixedFormRecordsToUnFiltered(itmFixedFormat, itmGroupSeq, lngCurrentSignalSystemId, True)
-        CopyFixedFormRecordsToUnFiltered(itmFixedFormat, itmTXCallSeq, lngCurrentSignalSystemId, True)
-        CopyFixedFormRecordsToUnFiltered(itmFixedFormat, itmStatusSeq, lngCurrentSignalSystemId, True)
-        CopyFixedFormRecordsToUnFiltered(itmFixedFormat, itmInhibitToneSeq, lngCurrentSignalSystemId, True)
-        CopyFixedFormRecordsToUnFiltered(itmFixedFormat, itmLeadInToneSeq, lngCurrentSignalSystemId, True)
+        If lngCurrentSignalSystemId <> lngSigSystemId Then
+            CopyFixedFormRecordsToUnFiltered(itmFixedFormat, itmRepeaterSeq, lngCurrentSignalSystemId, True)
+            CopyFixedFormRecordsToUnFiltered(itmFixedFormat, itmGroupSeq, lngCurrentSignalSystemId, True)
+            CopyFixedFormRecordsToUnFiltered(itmFixedFormat, itmTXCallSeq, lngCurrentSignalSystemId, True)
+            CopyFixedFormRecordsToUnFiltered(itmFixedFormat, itmStatusSeq, lngCurrentSignalSystemId, True)
+            CopyFixedFormRecordsToUnFiltered(itmFixedFormat, itmInhibitToneSeq, lngCurrentSignalSystemId, True)
+            CopyFixedFormRecordsToUnFiltered(itmFixedFormat, itmLeadInToneSeq, lngCurrentSignalSystemId, True)
+        End If
                                          
         If itmFixedFormat.FindMatchesLong("FixedFormatSigSystemID", lngSigSystemId, lngRecordNumbers) Then
             For lngRecordNumber = LBound(lngRecordNumbers) To UBound(lngRecordNumbers)
@@ -467,7 +470,8 @@ Module modvalFixedformatBursts
                 ' With one S, V and Q are accepted, and any value above 15 is rejected.
                 If StrComp(Value, "V") <> 0 And StrComp(Value, "Q") <> 0 Then
                     Dim varStatus() As String
-                    If Value > 15 Then
+                    Dim dblStatus As Double
+                    If Not Double.TryParse(Value, dblStatus) OrElse dblStatus > 15 Then
                         strLogEvent = Resources.ThereIsOnly1SInTheTxFormatSoTheStatusValueMustBe015OrOneOfTheFollowingCharacters_Tk0_
                         ReDim varStatus(0)
                         varStatus(0) = GetAllowedChar(objProvider.Items(dsdbm_items_main.cpciSelcallStatusSeqUnFiltered).Fields("BurstSequence").Validation)

@@ -73,16 +73,19 @@ namespace Tiers.T8100
             var allowUpdateonEvent = provider.UpdateUIOnFieldChange;
             provider.UpdateUIOnFieldChange = false;
 
-            // Before loading the record's sequences, whatever the grids currently show for the
+            // Before loading another system's sequences, whatever the grids currently show for the
             // current selcall system is saved into the fixed form item and blanked in the grids.
             // Without this, edits made under the previous selection would be lost, and leftover
             // rows would show under the new one.
-            CopyFixedFormRecordsToUnFiltered(fixedFormItem, repeaterItem, currSelcallID, true);
-            CopyFixedFormRecordsToUnFiltered(fixedFormItem, callerIdItem, currSelcallID, true);
-            CopyFixedFormRecordsToUnFiltered(fixedFormItem, txCallItem, currSelcallID, true);
-            CopyFixedFormRecordsToUnFiltered(fixedFormItem, statusItem, currSelcallID, true);
-            CopyFixedFormRecordsToUnFiltered(fixedFormItem, repeaterAccessItem, currSelcallID, true);
-            CopyFixedFormRecordsToUnFiltered(fixedFormItem, leadInItem, currSelcallID, true);
+            if (currSelcallID != recordSelcall)
+            {
+                CopyFixedFormRecordsToUnFiltered(fixedFormItem, repeaterItem, currSelcallID, true);
+                CopyFixedFormRecordsToUnFiltered(fixedFormItem, callerIdItem, currSelcallID, true);
+                CopyFixedFormRecordsToUnFiltered(fixedFormItem, txCallItem, currSelcallID, true);
+                CopyFixedFormRecordsToUnFiltered(fixedFormItem, statusItem, currSelcallID, true);
+                CopyFixedFormRecordsToUnFiltered(fixedFormItem, repeaterAccessItem, currSelcallID, true);
+                CopyFixedFormRecordsToUnFiltered(fixedFormItem, leadInItem, currSelcallID, true);
+            }
             
             if (fixedFormItem.FindMatchesLong("FixedFormatSigSystemID", recordSelcall, ref matches))
                 foreach (int m in matches)
@@ -519,7 +522,7 @@ namespace Tiers.T8100
 				case 1:
 					if (Strings.StrComp(Value, "V", CompareMethod.Binary) != 0
 						&& Strings.StrComp(Value, "Q", CompareMethod.Binary) != 0
-						&& System.Convert.ToDouble(Value) > 0xF)
+						&& (!double.TryParse(Value, out double status) || status > 0xF))
 					{
 						msg = Resources.ThereIsOnly1SInTheTxFormatSoTheStatusValueMustBe015OrOneOfTheFollowingCharacters_Tk0_;
 						columns = new string[]{ GetAllowedChar(provider.Items[ModvalIdBursts.StatusBurst].Fields["BurstSequence"].Validation)};

@@ -398,7 +398,7 @@ namespace Tiers.T8200
                     // With one S position, the numeric value must be 0..15. For example, 16 is
                     // rejected, while V and Q are accepted. Convert.ToInt32 expects decimal text
                     // here.
-                    if (Strings.StrComp(strStatusCheck, "V", CompareMethod.Binary) != 0 & Strings.StrComp(strStatusCheck, "Q", CompareMethod.Binary) != 0 && !string.IsNullOrEmpty(strStatusCheck) && Convert.ToInt32(varValue) > 15)
+                    if (Strings.StrComp(strStatusCheck, "V", CompareMethod.Binary) != 0 & Strings.StrComp(strStatusCheck, "Q", CompareMethod.Binary) != 0 && !string.IsNullOrEmpty(strStatusCheck) && (!Information.IsNumeric(varValue) || Convert.ToInt32(varValue) > 15))
                     {
                         strMessage = Resources.ThereIsOnly1SInTheTxFormatSoTheStatusValueMustBe015VOrQ;
                         objTier.Messenger.MsgBox(strMessage, MsgBoxStyle.Exclamation);
