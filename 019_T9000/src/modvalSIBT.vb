@@ -85,7 +85,6 @@ Module modvalSIBT
                 ' The network number comes from record 1 of CurrentNetworkNr and selects which
                 ' channels are affected.
                 iNetworkNr = .CurrentProvider.Field(Config_Descriptors.CurrentNetworkNr).ValueLong(1)
-                .CurrentProvider.Field(Config_Descriptors.SIBTTxCyclingEnabled_t9k).ValueLong(iNetworkNr) = 0
 
                 ' Check if SIBT is enabled on any channels associated with the network
                 For iRecordNr = 1 To .CurrentProvider.Field(Config_Descriptors.ChannelID_t9k).RecordCount() Step 1
@@ -104,6 +103,10 @@ Module modvalSIBT
 
                     End If
                 Next
+
+                If bAllowToChange Then
+                    .CurrentProvider.Field(Config_Descriptors.SIBTTxCyclingEnabled_t9k).ValueLong(iNetworkNr) = 0
+                End If
 
                 ' This runs only after Yes. If no channel on the network had SIBT on, there is no
                 ' prompt and nothing to clear.
