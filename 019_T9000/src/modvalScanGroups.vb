@@ -156,6 +156,7 @@ Module modvalScanGroups
                                         ' reset stays either way.
                                         .ResetToDefault(lngRecordNr)
 
+                                        lngNewValue = .ValueLong(lngRecordNr)
                                         ValidateScanGroup(objTier, "PriorityScan_t9k", lngNewValue, lngRecordNr)
 
                                     End With
@@ -164,6 +165,7 @@ Module modvalScanGroups
 
                                         .ResetToDefault(lngRecordNr)
 
+                                        lngNewValue = .ValueLong(lngRecordNr)
                                         ValidateScanGroup(objTier, "DualPriorityScan_t9k", lngNewValue, lngRecordNr)
 
                                     End With

@@ -81,12 +81,11 @@ namespace Tiers.T8100
                                 {
                                     // Each reset is followed by a recursive check so the side
                                     // effects of the reset value, such as nuisance delete flags,
-                                    // are applied too. The value passed is lngCurrRec, which is
-                                    // still 0 here, not the reset value.
+                                    // are applied too. The value passed is the reset value.
                                     prov.Field("PriorityScan_t9k").ResetToDefault(lngRecordNr);
-                                    ValidateScanGroup(objTier, "PriorityScan_t9k", lngCurrRec, lngRecordNr);
+                                    ValidateScanGroup(objTier, "PriorityScan_t9k", prov.Field("PriorityScan_t9k").ValueLong[lngRecordNr], lngRecordNr);
                                     prov.Field("DualPriorityScan_t9k").ResetToDefault(lngRecordNr);
-                                    ValidateScanGroup(objTier, "DualPriorityScan_t9k", lngCurrRec, lngRecordNr);
+                                    ValidateScanGroup(objTier, "DualPriorityScan_t9k", prov.Field("DualPriorityScan_t9k").ValueLong[lngRecordNr], lngRecordNr);
                                 }
                                 else
                                 {
