@@ -699,7 +699,7 @@ Module modvalSelcall
         Next lngBurstRecordNr
 
         For lngFreeFormStatusBurstNr = 1 To pPro.Items("49").RecordCount
-            If lngSignallingSystemRecord = pPro.Items(49).Fields("FreeFormSigSysID").ValueLong(lngFreeFormStatusBurstNr) Then
+            If lngSignallingSystem = pPro.Items(49).Fields("FreeFormSigSysID").ValueLong(lngFreeFormStatusBurstNr) Then
                 lngBurstRecordNr = lngFreeFormStatusBurstNr
                 strFreeFormStatusSequence = pPro.Field("49.FreeFormStatus_UI").ValueString(lngBurstRecordNr)
 
@@ -885,7 +885,7 @@ Module modvalSelcall
 
             Case 1
                 If StrComp(strStatusBurst, "V") <> 0 And StrComp(strStatusBurst, "Q") <> 0 Then
-                    If CInt(strStatusBurst) > 15 Then
+                    If Not IsNumeric(strStatusBurst) OrElse CInt(strStatusBurst) > 15 Then
                         blnCleanUpErr = True
                     End If
                 End If

@@ -896,7 +896,7 @@ namespace Tiers.T8100
                     {
                         // A single status digit above 15 triggers cleanup; V and Q are accepted as
                         // they are.
-                        if (Convert.ToInt32(strStatusBurst) > 15)
+                        if (!Information.IsNumeric(strStatusBurst) || Convert.ToInt32(strStatusBurst) > 15)
                         {
                             blnCleanUpErr = true;
                         }
