@@ -59,14 +59,14 @@ Module modvalSelcallToneSets
         If objIdbItem.FindMatchesLong("FixedFormatSigSystemID", lngSigSystemID, alngArray) Then
 
             For lngStartRecordSequence = LBound(alngArray) To UBound(alngArray)
-                lngBurstType = objIdbItem.Fields("FixedFormatBurstType").ValueLong(lngStartRecordSequence)
+                lngBurstType = objIdbItem.Fields("FixedFormatBurstType").ValueLong(alngArray(lngStartRecordSequence))
                 ' Don't produce warning messages for status tones
                 If lngBurstType = eFixedFormatBurstType.effbtStatus Then
                     ' Status bursts are skipped entirely: no prompt, and their sequence is not
                     ' rewritten.
                     Continue For
                 End If
-                strSequence = objIdbItem.Fields("UGBurstSeq").ValueString(lngStartRecordSequence)
+                strSequence = objIdbItem.Fields("UGBurstSeq").ValueString(alngArray(lngStartRecordSequence))
                 If InStr(strSequence, strRepeatToneValue) > 0 And objResponse = MsgBoxResult.Retry Then
                     objResponse = objTier.Messenger.MsgBox(strTitle, MsgBoxStyle.Information + MsgBoxStyle.YesNo, strRepeatToneValue, strSelcallRepeatTone)
                     If objResponse = MsgBoxResult.No Then
@@ -107,7 +107,7 @@ Module modvalSelcallToneSets
                         End If
                     Next
                     ' Update Tone Matrix Bursts.
-                    objIdbItem.Fields("UGBurstSeq").ValueString(lngStartRecordSequence) = strTemp
+                    objIdbItem.Fields("UGBurstSeq").ValueString(alngArray(lngStartRecordSequence)) = strTemp
                 End If
             Next lngStartRecordSequence
         End If
@@ -123,7 +123,7 @@ Module modvalSelcallToneSets
 
                 For lngSequenceNr = 1 To .RecordCount
                     strTemp = .ValueString(lngSequenceNr)
-                    If InStr(strTemp, strRepeatToneValue) > 0 And objResponse = MsgBoxResult.Abort Then
+                    If InStr(strTemp, strRepeatToneValue) > 0 And objResponse = MsgBoxResult.Retry Then
                         objResponse = objTier.Messenger.MsgBox(strTitle, MsgBoxStyle.Information + MsgBoxStyle.YesNo, strRepeatToneValue, strSelcallRepeatTone)
                         If objResponse = MsgBoxResult.No Then
                             Return False
