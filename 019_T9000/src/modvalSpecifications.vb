@@ -25,10 +25,10 @@ Module modvalSpecifications
         With objTier.CurrentProvider
             For iRecordNr = 1 To .Field(Config_Descriptors.ChannelID_t9k).RecordCount Step 1
 
-                ' The string is converted to a whole number before scaling. For example,
-                ' "151.200000" becomes 151 and then 151000000.
-                TxFreq = CInt(.Field(Config_Descriptors.TxFreq_t9k).ValueString(iRecordNr)) * 1000000
-                RxFreq = CInt(.Field(Config_Descriptors.RxFreq_t9k).ValueString(iRecordNr)) * 1000000
+                ' The string is scaled to Hz before conversion to a whole number. For example,
+                ' "151.200000" becomes 151200000.
+                TxFreq = CInt(CDbl(.Field(Config_Descriptors.TxFreq_t9k).ValueString(iRecordNr)) * 1000000)
+                RxFreq = CInt(CDbl(.Field(Config_Descriptors.RxFreq_t9k).ValueString(iRecordNr)) * 1000000)
 
                 ' A zero frequency means the channel is unset and never counts as out of range.
                 ' Cleared channels become "000.000000", which reads back as 0.
@@ -41,7 +41,7 @@ Module modvalSpecifications
                         If objTier.Messenger.MsgBox(msg, MsgBoxStyle.YesNo Or MsgBoxStyle.Information) = MsgBoxResult.No Then
                             ' Answering No exits before any frequency has been reset.
                             bReturnValue = False
-                            Exit For
+                            Return bReturnValue
                         Else
                             bOutOfRange = True
                         End If
