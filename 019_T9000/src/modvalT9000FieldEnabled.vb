@@ -77,7 +77,7 @@ Module modvalT9000FieldEnabled
                 Case "SCANDEFAULTTXCHANNEL_T9K"
                     GetEnabledStateByUIID = (.Field("GroupType_t9k").ValueLong(lngRecordNr) = cpcvgr_Scan)
 
-                Case "PRIORITYSCAN_T9K", "DUALPRIORITYSCAN_T9K"
+                Case "PRIORITYSCAN_T9K"
                     GetEnabledStateByUIID = (.Field("GroupType_t9k").ValueLong(lngRecordNr) = cpcvgr_Scan)
 
                 Case "REVOTEONPTTRELEASE", "VOTEWITHSIGNALLING", "GROUPVOTINGLEADINDELAY_T9K",

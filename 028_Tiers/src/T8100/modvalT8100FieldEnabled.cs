@@ -102,7 +102,6 @@ namespace Tiers.T8100
 					returnValue = provider.get_Field("GroupType_t9k").get_ValueLong(recordNumber) == 0;
 					break;
 				case "PRIORITYSCAN_T9K":
-				case "DUALPRIORITYSCAN_T9K":
 					returnValue = provider.get_Field("GroupType_t9k").get_ValueLong(recordNumber) == 0;
 					break;
 				case "REVOTEONPTTRELEASE":
@@ -289,6 +288,7 @@ namespace Tiers.T8100
 					returnValue = provider.get_Field("ScanDefaultTxChannel_t9k").get_ValueLong(recordNumber) == 0 & provider.get_Field("GroupType_t9k").get_ValueLong(recordNumber) == 0;
 					break;
 				case "PRIORITY1CHANNEL_T9K":
+				case "DUALPRIORITYSCAN_T9K":
 				case "NUISANCEDELETEPRIORITY1CHANNELS":
 				case "DELETEPRIORITYCHANNELS_T9K":
 					var priorityscanOption = (cpcvgr_priorityChannelOption_t)provider.get_Field("PriorityScan_t9k").get_ValueLong(recordNumber);
