@@ -533,7 +533,7 @@ Module modvalT9000FieldValidation
                                 .Field("EmCalloutNumber").ResetToDefault(recordNr)
                             End If
                         Case Is = 2    'Macro Call
-                            If .Field("EmCalloutNumber").ValueLong(recordNr) = 1 Then ValidateRepeatInterval1(tier, "EmCalloutRepeatInterval", recordNr)
+                            If .Field("EmCalloutNumber").ValueLong(recordNr) = 1 Then TestBln = ValidateRepeatInterval1(tier, "EmCalloutRepeatInterval", recordNr)
                     End Select
 
                 Case "EMCALLOUTNUMBER"
