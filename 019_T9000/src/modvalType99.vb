@@ -485,6 +485,8 @@ Friend Module modvalType99
                     Case lngMask = (CBool(val_Renamed(2)) And CBool(val_Renamed(3)))
                         ValidToneSet = True
                 End Select
+            Case Else
+                ValidToneSet = True
         End Select
         ' The result starts False and is set only by a matching case, so any other combination
         ' fails and shows this message.

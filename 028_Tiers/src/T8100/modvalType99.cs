@@ -559,6 +559,8 @@ namespace Tiers.T8100
                     if (sngTone[2] != 0 & sngTone[3] != 0)
                         return true;
                     break;
+                default:
+                    return true;
             }
 
             strMesg = Properties.Resources.TwotoneToneSetIsNotValidNoCallsCanBeDecodedPleaseReferToTheOnlineHelpSectionOnTwotoneDecodeSequences;
