@@ -116,6 +116,8 @@ Friend Module modvalTM9000FormValidation
             Case "USRCTLPROGIO8200"
                 If gobjLocalTier.ProgIO.ValidateProgIOForm(tier) Then
                     Return gobjLocalTier.ProgIO.FormValidateBcdEvents(tier)
+                Else
+                    Return False
                 End If
 
             Case "USRCTLPTTAPCO"
