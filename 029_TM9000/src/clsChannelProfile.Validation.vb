@@ -351,8 +351,8 @@ Partial Public Class clsChannelProfile
             lngProfileID = .Field("NetworkID").ValueLong(intCurrentNetwork)
 
             'now copy the raw inihibits into the virtual inhibit table
+            .ClearItemValues(ItemNumbers.DSDBM_NETWORKS_APCO_VIRTUAL_INHIBITS, True)
             If .Items(ItemNumbers.DSDBM_NETWORKS_APCO_INHIBITS).Fields(DSDBM_NETWORKS_APCO_INHIBITS_FieldNames.DSDBM_APCO_INHIBIT_PROFILE_ID).FindMatchesLong(lngProfileID, arrRecords) Then
-                .ClearItemValues(ItemNumbers.DSDBM_NETWORKS_APCO_VIRTUAL_INHIBITS, True)
                 For Each lngRawInhibitRecord In arrRecords
                     lngNewVirtualRecord = .Items(ItemNumbers.DSDBM_NETWORKS_APCO_VIRTUAL_INHIBITS).AddRecordWithoutDefaults()
                     .Items(ItemNumbers.DSDBM_NETWORKS_APCO_VIRTUAL_INHIBITS).Fields(DSDBM_NETWORKS_APCO_VIRTUAL_INHIBITS_FieldNames.DSDBM_APCO_VIRTUAL_INHIBIT_PROFILE_ID).ValueLong(lngNewVirtualRecord) = lngProfileID
