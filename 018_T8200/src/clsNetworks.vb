@@ -1164,9 +1164,8 @@ Public Class clsNetworks
         blnCyclingANI = (objProvider.Items(53).Fields("CyclingANI").ValueLong(lngRec) <> CType(dsdbm_enable_t.DSDBM_DISABLED, Integer))
         Dim lngSigType As Integer = objProvider.Items(21).Fields("SignallingType").ValueLong(lngRec)
 
-        ' Only selcall and DTMF networks are checked here, so the mdc1200 branch further down
-        ' is never reached from this method.
-        If lngSigType <> CType(cpcvnw_networkType_t.CPCVNW_SELCALL_NETWORK, Integer) AndAlso lngSigType <> CType(cpcvnw_networkType_t.CPCVNW_DTMF_NETWORK, Integer) Then
+        ' Only selcall, DTMF and mdc1200 networks are checked here.
+        If lngSigType <> CType(cpcvnw_networkType_t.CPCVNW_SELCALL_NETWORK, Integer) AndAlso lngSigType <> CType(cpcvnw_networkType_t.CPCVNW_DTMF_NETWORK, Integer) AndAlso lngSigType <> CType(cpcvnw_networkType_t.CPCVNW_MDC1200_NETWORK, Integer) Then
             Return blnOkToContinue
         End If
 

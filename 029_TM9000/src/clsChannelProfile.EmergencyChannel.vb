@@ -441,10 +441,11 @@ Partial Public Class clsChannelProfile
             lngNetworkRec = .Items(21).Fields("SignallingType").ValueLong(lngRec)
 
             ' lngNetworkRec holds the network's SignallingType here, not a record number. Only
-            ' types 1 and 2 are checked further. Any other type returns True at once, before the
+            ' types 1, 2 and 4 are checked further. Any other type returns True at once, before the
             ' CyclingANI test.
             If lngNetworkRec <> 1 _
-               And lngNetworkRec <> 2 Then
+               And lngNetworkRec <> 2 _
+               And lngNetworkRec <> 4 Then
                 ' the sig type different from the above is not concerned
                 Exit Function
             End If

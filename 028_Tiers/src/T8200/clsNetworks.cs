@@ -1401,9 +1401,8 @@ namespace Tiers.T8200
             blnCyclingANI = (objProvider.Items[53].Fields["CyclingANI"].get_ValueLong(lngRec) != (int)dsdbm_enable_t.cpcv_false);
             int lngSigType = objProvider.Items[21].Fields["SignallingType"].get_ValueLong(lngRec);
 
-            // Only selcall and DTMF networks are checked here, so the mdc1200 branch further down
-            // is never reached from this method.
-            if (lngSigType != (int)cpcvnw_networkType_t.cpcvnw_selcall && lngSigType != (int)cpcvnw_networkType_t.cpcvnw_dtmf)
+            // Only selcall, DTMF and mdc1200 networks are checked here.
+            if (lngSigType != (int)cpcvnw_networkType_t.cpcvnw_selcall && lngSigType != (int)cpcvnw_networkType_t.cpcvnw_dtmf && lngSigType != (int)cpcvnw_networkType_t.cpcvnw_mdc1200)
                 return blnOkToContinue;
 
             int lngNetID = objProvider.Items[21].Fields["NetworkSignallingID"].get_ValueLong(lngRec);
