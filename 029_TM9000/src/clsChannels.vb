@@ -281,11 +281,11 @@ Exit_DeleteRecord:
         ' maxScanMembers stays 0 when no channel has the in-zone flag yet; the zone count
         ' below is then also 0, so the new channel passes. Otherwise the limit starts at 50
         ' and is replaced by MaxGroupMembers when a ScanType 2 record exists.
+        scanTypeRecord = scanGroupsItem.Fields("ScanType").FindLong(2)
         If channelItem.Fields("DSDBM_CHANNEL_IS_INZONE_SCAN_MEMBER").FindMatchesLong(1, scanInZoneMembers) Then
             'If there is at least one in-zone scan scanGroup, methods must respond to the InZoneScan field
             ' NOT being 1: if any such in-zone scanGroup is being monitored, otherwise channel may be added
             ' even when it should not
-            scanTypeRecord = scanGroupsItem.Fields("ScanType").FindLong(2)
             maxScanMembers = 50
 
             If scanTypeRecord <> -1 Then
@@ -305,9 +305,11 @@ Exit_DeleteRecord:
             Exit Sub
         End If
 
-        groupItem = tier.CurrentProvider.Items(dsdbm_items_main.dsdbm_item_scan_groups)
-        scanGroupTracker = groupItem.Fields("GroupIDTracker").ValueLong(scanTypeRecord)
-        memberSummary = gobjLocalTier.ScanGroups.GetScanGroupMemberSummary(tier.CurrentProvider, scanGroupTracker)
+        If scanTypeRecord <> -1 Then
+            groupItem = tier.CurrentProvider.Items(dsdbm_items_main.dsdbm_item_scan_groups)
+            scanGroupTracker = groupItem.Fields("GroupIDTracker").ValueLong(scanTypeRecord)
+            memberSummary = gobjLocalTier.ScanGroups.GetScanGroupMemberSummary(tier.CurrentProvider, scanGroupTracker)
+        End If
 
 
         ' A trunked channel joining a group with no trunked members is refused only when
@@ -316,14 +318,14 @@ Exit_DeleteRecord:
         ' For example, with a limit of 4, 4 conventional members and 1 trunked, a fifth
         ' conventional channel is refused because 4 >= 4.
         If IsTrunkingChannelRecord(tier, newChannelRecord) Then
-            If memberSummary.TrunkedChannelCount = 0 Then
+            If scanTypeRecord <> -1 AndAlso memberSummary.TrunkedChannelCount = 0 Then
                 If memberSummary.ConventionalChannelCount > memberSummary.MaximumConventionalChannels Then
                     channelItem.Fields("DSDBM_CHANNEL_IS_INZONE_SCAN_MEMBER").ValueLong(newChannelRecord) = 0
                     Exit Sub
                 End If
             End If
         Else
-            If memberSummary.TrunkedChannelCount > 0 Then
+            If scanTypeRecord <> -1 AndAlso memberSummary.TrunkedChannelCount > 0 Then
                 If memberSummary.ConventionalChannelCount >= memberSummary.MaximumConventionalChannels Then
                     channelItem.Fields("DSDBM_CHANNEL_IS_INZONE_SCAN_MEMBER").ValueLong(newChannelRecord) = 0
                     Exit Sub
@@ -1918,7 +1920,7 @@ NextZoneChannel:
                 If (.Fields("PTTInhibitIsIndicatedToUser1").ValueLong(1) = 0) Or (.Fields("PTTInhibitIsIndicatedToUser2").ValueLong(1) = 0 Or (.Fields("PTTInhibitIsIndicatedToUser3").ValueLong(1) = 0)) Then
                     If Not blnFinal Then
                         strMessage = TerminalSupportSoftwareResources.Properties.Resources.IfYouEnableChannelFreedIndicatorIndicatePttInhibitToUserForAllPttsWillAlsoBeEnabledDoYouWishToContin
-                        If MsgBox6(strMessage, MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.Critical) = MsgBoxResult.No Then
+                        If MsgBox6(strMessage, MsgBoxStyle.Question Or MsgBoxStyle.YesNo) = MsgBoxResult.No Then
                             Return False
                         End If
                     End If
