@@ -81,14 +81,14 @@ Public Class clsEmergency
                             If lngNetworksRdNr <> -1 Then
                                 ' The change is refused only when the other profile's emergency
                                 ' channel belongs to the profile being switched off.
-                                If .Field("ChannelNetworkID_t9k").ValueLong(lngNetworksRdNr) = lngRecordNr Then
+                                If gobjLocalTier.ChannelProfile.GetProfileRecordNrByID(objTier.CurrentProvider, .Field("ChannelNetworkID_t9k").ValueLong(lngNetworksRdNr)) = lngRecordNr Then
                                     blnEmFound = True
                                 End If
                             Else
                                 ' Try the channel which are DEDICATED and are in a trunk profile
                                 lngNetworksRdNr = .Items(cALL_CHANNELS_ITEM_NUMBER).FindRecNumOfId(cCHANNEL_ID_FIELD_NAME, lngEmergencyChannelID, CType(1, ComVectorLib1.CVOptBase))
                                 If lngNetworksRdNr <> -1 Then
-                                    If .Field("1123.ChannelNetworkIdUI").ValueLong(lngNetworksRdNr) = lngRecordNr Then
+                                    If gobjLocalTier.ChannelProfile.GetProfileRecordNrByID(objTier.CurrentProvider, .Field("1123.ChannelNetworkIdUI").ValueLong(lngNetworksRdNr)) = lngRecordNr Then
                                         blnEmFound = True
                                     End If
                                 End If
@@ -723,7 +723,7 @@ Public Class clsEmergency
                         Return False
                     ElseIf itemEmergency.Fields("DSDBM_EMERGENCY_DIAL_STRING").ValueString(profileRecordNumber).StartsWith("*") Then
                         'mmdt- 1402	MM3_EMER_SIGNALING_DTMF_TONE_INDEX should not be set for *Unit Dial String for TRUNKED
-                        Return True
+                        ' Accepted here; the dedicated channel check below still applies.
                     Else
                         tier.Messenger.MsgBox(ACalloutAndorCyclingPhaseOrUnitDialStringOrPstnDialStringMustBeSpecifiedToBeValid, MsgBoxStyle.Exclamation Or MsgBoxStyle.OkOnly)
                         Return False

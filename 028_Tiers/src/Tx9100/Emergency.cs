@@ -95,14 +95,14 @@ namespace Tiers.Tx9100
                         // when that lookup fails or points at another network; either match means
                         // the channel belongs to this profile.
                         int channelRecNr = provider.Items[ChannelT9kItemId].FindRecNumOfId("ChannelIDTracker", channelId, CVOptBase.optBaseOne);
-                        if (channelRecNr != -1 && provider.get_Field("ChannelNetworkID_t9k").get_ValueLong(channelRecNr) == intCurrentNetworkRecNr)
+                        if (channelRecNr != -1 && TierSupport.gobjLocalTier.ChannelProfile.GetProfileRecordNrByID(provider, provider.get_Field("ChannelNetworkID_t9k").get_ValueLong(channelRecNr)) == intCurrentNetworkRecNr)
                         {
                             channelInProfile = true;
                         }
                         else
                         {
                             channelRecNr = provider.Items[ChannelItemId].FindRecNumOfId("ChannelIDTracker", channelId, CVOptBase.optBaseOne);
-                            if (channelRecNr != -1 && provider.get_Field("1123.ChannelNetworkIdUI").get_ValueLong(channelRecNr) == intCurrentNetworkRecNr)
+                            if (channelRecNr != -1 && TierSupport.gobjLocalTier.ChannelProfile.GetProfileRecordNrByID(provider, provider.get_Field("1123.ChannelNetworkIdUI").get_ValueLong(channelRecNr)) == intCurrentNetworkRecNr)
                             {
                                 channelInProfile = true;
                             }
@@ -969,13 +969,12 @@ namespace Tiers.Tx9100
                             return false;
                         }
 
-                        if (trunkedNetworks["DSDBM_EMERGENCY_DIAL_STRING"].get_ValueString(networkRecNr).StartsWith("*"))
+                        // A "*" dial string is accepted here; the dedicated channel check below still applies.
+                        if (!trunkedNetworks["DSDBM_EMERGENCY_DIAL_STRING"].get_ValueString(networkRecNr).StartsWith("*"))
                         {
-                            return true;
+                            tier.Messenger.MsgBox(Resources.ACalloutAndorCyclingPhaseOrUnitDialStringOrPstnDialStringMustBeSpecifiedToBeValid, MsgBoxStyle.Exclamation);
+                            return false;
                         }
-
-                        tier.Messenger.MsgBox(Resources.ACalloutAndorCyclingPhaseOrUnitDialStringOrPstnDialStringMustBeSpecifiedToBeValid, MsgBoxStyle.Exclamation);
-                        return false;
                     }
                 }
             }
