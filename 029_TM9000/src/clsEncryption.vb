@@ -29,13 +29,15 @@ Public Class clsEncryption
           xarComboItems.Clear()
           xarComboItems.Add(String.Empty)
         Else
-          ' Key records are 1-based and appended after whatever the list already holds. This
-          ' branch does not clear it.
+          ' Key records are 1-based and appended after a single empty entry. This branch
+          ' clears the list first.
+          xarComboItems.Clear()
+          xarComboItems.Add(String.Empty)
           For i = 1 To .Items(Types.TM9000Items.ItemENCRYPTIONKEYLABEL).RecordCount
             xarComboItems.Add(.Items(Types.TM9000Items.ItemENCRYPTIONKEYLABEL).Fields("DSDBM_APCO_ENCRYPT_VFIELD_LABEL").ValueString(i))
           Next i
-          ' Entry 0 is overwritten with an empty string, not inserted, so the count stays at the
-          ' incoming count plus RecordCount.
+          ' Entry 0 is set to an empty string, not inserted, so the count stays at RecordCount
+          ' plus one.
           xarComboItems(0) = String.Empty
         End If
       End With

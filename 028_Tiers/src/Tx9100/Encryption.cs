@@ -48,8 +48,9 @@ namespace Tiers.Tx9100
                 }
                 else
                 {
-                    // Appends after whatever the list already holds. The list is not cleared on
-                    // this path.
+                    // Appends after a single empty entry. The list is cleared first.
+                    xarComboItems.Clear();
+                    xarComboItems.Add(string.Empty);
                     for (int lngRecord = 1;
                         lngRecord <= provider.Items[222].RecordCount;
                         lngRecord++)
