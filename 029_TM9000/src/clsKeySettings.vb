@@ -1168,6 +1168,13 @@ Public Class clsKeySettings
                             FK(1).actionType = ProxyTorsoAction
                             FK(1).torsoAction = RadioDigitalOutputLine
                             FK(1).Label = "Action Digital Output Line"
+                            FK(1).param1 = fldPara1.ValueLong(actionTypeListId)
+                            FK(1).param2 = fldPara2.ValueLong(actionTypeListId)
+                            Dim actionDownId = tblFnKey.Fields("FnKeyDownActionID").ValueLong(lngRec)
+                            If actionDownId <> 0 Then
+                                FK(0).param1 = fldPara1.ValueLong(actionDownId)
+                                FK(0).param2 = fldPara2.ValueLong(actionDownId)
+                            End If
                     End Select
                 End If
                 If actionLongPressId <> 0 Then
@@ -1177,8 +1184,8 @@ Public Class clsKeySettings
                             FK(3).actionType = ProxyTorsoAction
                             FK(3).torsoAction = RadioEmergencyMode
                             FK(3).Label = "Emergency Mode"
-                            FK(3).param1 = fldPara1.ValueLong(actionShortPressId)
-                            FK(3).param2 = fldPara2.ValueLong(actionShortPressId)
+                            FK(3).param1 = fldPara1.ValueLong(actionLongPressId)
+                            FK(3).param2 = fldPara2.ValueLong(actionLongPressId)
                     End Select
                 End If
 
@@ -1687,7 +1694,7 @@ Public Class clsKeySettings
             Case RadioPriorityCall
                 lngNewRec = tblDestProgActions.AddRecord()
                 tblDestFK.Fields("FnKeyShortPressActionID").ValueLong(lngRec) = lngNewRec
-                tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_APCO_ZONES_INCREMENT
+                tblDestProgActions.Fields("ProgrammableActionType").ValueLong(lngNewRec) = uicmpa_programmableActionType_t.pre_blue_APCO_PRIORITY_CALL
 
                 tblDestProgActions.Fields("Parameter1").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param1
                 tblDestProgActions.Fields("Parameter2").ValueLong(lngNewRec) = arrActions(FnKeyActions.actShort).param2

@@ -833,6 +833,14 @@ namespace Tiers.Tx9100
                             arrActions[(int)FnKeyActions.FNACTION_UP].actionType = Garteno.DataSchema.rdclcm_proxyActionType_t.rdclcm_proxyActionType_hip;
                             arrActions[(int)FnKeyActions.FNACTION_UP].torsoAction = Garteno.DataSchema.uicmpa_radioProgrammableActionType_t.uicmpa_radioProgrammableActionType_lineOutput;
                             arrActions[(int)FnKeyActions.FNACTION_UP].Label = "Action Digital Output Line";
+                            arrActions[(int)FnKeyActions.FNACTION_UP].param1 = objProgActFieldParameter1.get_ValueLong(lActionDown);
+                            arrActions[(int)FnKeyActions.FNACTION_UP].param2 = objProgActFieldParameter2.get_ValueLong(lActionDown);
+                            int lActionDownRecord = tblFnKey.Fields["FnKeyDownActionID"].get_ValueLong(lngRec);
+                            if (lActionDownRecord != 0)
+                            {
+                                arrActions[(int)FnKeyActions.FNACTION_DOWN].param1 = objProgActFieldParameter1.get_ValueLong(lActionDownRecord);
+                                arrActions[(int)FnKeyActions.FNACTION_DOWN].param2 = objProgActFieldParameter2.get_ValueLong(lActionDownRecord);
+                            }
                         }
                     }
 
