@@ -347,6 +347,8 @@ Friend Class clsMDC
         SrcSignallingSystemIds.Empty()
         SrcAniSequences.Empty()
         SrcEmergencySequences.Empty()
+        SrcStunSequences.Empty()
+        SrcReviveSequences.Empty()
         'If the source provider is of version 347, its MDC1200 Sequence data is already compliant to version 302
         If (version = 347) Then
             'Keep the right version
@@ -545,7 +547,7 @@ Friend Class clsMDC
         'This is used to verify, that the values are updated database core defaults.
         If Len6(Value) = 0 Then
             Value = tier.CurrentProvider.Items(146).Fields(UIID).DefaultValue
-        ElseIf Value IsNot tier.CurrentProvider.Items(146).Fields(UIID).DefaultValue Then
+        ElseIf Not Object.Equals(Value, tier.CurrentProvider.Items(146).Fields(UIID).DefaultValue) Then
             'If value differs from initial default value, display a message!
             'MDC values differ from initial default value, hence display message warning user.
             Dim strMessage As String = TerminalSupportSoftwareResources.Properties.Resources.YouAreTryingToChangeTheMdcProtocolConstantsDoYouWantToProceed

@@ -236,6 +236,8 @@ namespace Tiers.Tx9100
 			SrcSignallingSystemIds.Empty();
 			SrcAniSequences.Empty();
 			SrcEmergencySequences.Empty();
+			SrcStunSequences.Empty();
+			SrcReviveSequences.Empty();
 			// Only a 347 source is captured for a downgrade; any other version leaves SrcVersion
 			// at 0 and the cleared lists empty.
 			if (version == 347)
@@ -437,7 +439,7 @@ namespace Tiers.Tx9100
 			else
 			{
 				// value is changed - check first
-				if (object.ReferenceEquals(Value, tier.CurrentProvider.Items[146].Fields[UIID].DefaultValue))
+				if (object.Equals(Value, tier.CurrentProvider.Items[146].Fields[UIID].DefaultValue))
 				{
 					// it is the default value - do nothing - and no need to ask to confirm.
 				}
