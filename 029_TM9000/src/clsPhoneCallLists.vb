@@ -375,17 +375,23 @@ Friend Class clsPhoneCallLists
                 'Reads again are done with the next change statement below.
                 lngCurrentPhoneCallRecordNr = .Items(XpaCore.dsdbm_items_main.DSDBM_APCO_CURRENT_PHONE_CALL_LIST).Fields("DSDBM_APCO_CURRENT_PHONE_CALLLIST_SET_ID").ValueLong(1)
                 ' Picks a neighbour of the current record: the previous one when the current is
-                ' the last, otherwise the next one. Its set ID replaces the deleted ID in disabled
-                ' address book fields and is the list shown in the virtual view.
+                ' the last, otherwise the next one. When that neighbour is the list being deleted,
+                ' the current record is kept instead. Its set ID replaces the deleted ID in disabled
+                ' address book fields and is the list shown in the virtual view. When no other
+                ' list is left, nothing is replaced.
                 If lngCurrentPhoneCallRecordNr = .Items(XpaCore.dsdbm_items_main.DSDBM_APCO_PHONE_CALL_LISTS).RecordCount Then
                     lngCurrentPhoneCallRecordNr = lngCurrentPhoneCallRecordNr - 1
+                    If lngCurrentPhoneCallRecordNr = lngRecordNr Then lngCurrentPhoneCallRecordNr = lngRecordNr + 1
                 Else
                     lngCurrentPhoneCallRecordNr = lngCurrentPhoneCallRecordNr + 1
+                    If lngCurrentPhoneCallRecordNr = lngRecordNr Then lngCurrentPhoneCallRecordNr = lngRecordNr - 1
                 End If
 
                 'Reset Any ID Fields that reference the Deleted List
-                lngNewPhoneCallListSetID = .Items(XpaCore.dsdbm_items_main.DSDBM_APCO_PHONE_CALL_LISTS).Fields("DSDBM_APCO_PHONE_CALLLIST_SET_ID").ValueLong(lngCurrentPhoneCallRecordNr)
-                modTierSupport.gobjLocalTier.AddressBookEntry.UpdateAddressBookDisabledPhoneCallListIdFields(objTier.CurrentProvider, lngPhoneCallListSetID, lngNewPhoneCallListSetID)
+                If lngCurrentPhoneCallRecordNr >= 1 Then
+                    lngNewPhoneCallListSetID = .Items(XpaCore.dsdbm_items_main.DSDBM_APCO_PHONE_CALL_LISTS).Fields("DSDBM_APCO_PHONE_CALLLIST_SET_ID").ValueLong(lngCurrentPhoneCallRecordNr)
+                    modTierSupport.gobjLocalTier.AddressBookEntry.UpdateAddressBookDisabledPhoneCallListIdFields(objTier.CurrentProvider, lngPhoneCallListSetID, lngNewPhoneCallListSetID)
+                End If
 
                 'return true for auto delete of the record
                 GetVirtualPhoneCallIDView(objTier, lngNewPhoneCallListSetID)

@@ -254,13 +254,18 @@ internal class PhoneCallLists : T8200.ListBase
 		lngNewSelectionIndex = Provider.Items[((int)dsdbm_items_main.dsdbm_items_APCONavCurrentPhoneCallList_t)].Fields["DSDBM_APCO_CURRENT_PHONE_CALLLIST_SET_ID"].get_ValueLong(1);
 		if (lngNewSelectionIndex == Provider.Items[((int)dsdbm_items_main.dsdbm_items_APCOPhoneCallListScreen1_t)].RecordCount) {
 			lngNewSelectionIndex = (lngNewSelectionIndex - 1);
+			if (lngNewSelectionIndex == lngRecordNr) lngNewSelectionIndex = lngRecordNr + 1;
 		} else {
 			lngNewSelectionIndex = (lngNewSelectionIndex + 1);
+			if (lngNewSelectionIndex == lngRecordNr) lngNewSelectionIndex = lngRecordNr - 1;
 		}
 
 		// Fixup all the address book phone call screen's phone call sets that match the phone call list being deleted
-		int lngNewPcSetID = Provider.Items[((int)dsdbm_items_main.dsdbm_items_APCOPhoneCallListScreen1_t)].Fields["DSDBM_APCO_PHONE_CALLLIST_SET_ID"].get_ValueLong(lngNewSelectionIndex);
-		TierSupport.gobjLocalTier.AddressBookEntry.UpdateAddressBookDisabledPhoneCallListIdFields(objTier.CurrentProvider, lngPhoneCallListSetID, lngNewPcSetID);
+		int lngNewPcSetID = 0;
+		if (lngNewSelectionIndex >= 1) {
+			lngNewPcSetID = Provider.Items[((int)dsdbm_items_main.dsdbm_items_APCOPhoneCallListScreen1_t)].Fields["DSDBM_APCO_PHONE_CALLLIST_SET_ID"].get_ValueLong(lngNewSelectionIndex);
+			TierSupport.gobjLocalTier.AddressBookEntry.UpdateAddressBookDisabledPhoneCallListIdFields(objTier.CurrentProvider, lngPhoneCallListSetID, lngNewPcSetID);
+		}
 
 		GetVirtualPhoneCallIDView(objTier, lngNewPcSetID);
 
