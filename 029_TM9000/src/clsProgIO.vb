@@ -1965,7 +1965,7 @@ Public Class clsProgIO
                             .Field("TapOutType").ValueString(lngRecordNr) = array_t.Item(0)
                         ' For these points the second combo entry is taken, which is D in
                         ' GetProgIOAudioTapOutTypeCombo.
-                        Case enmTapPoints.TP01, enmTapPoints.TP02, enmTapPoints.TP03, enmTapPoints.TP04, enmTapPoints.TP05, enmTapPoints.TP07, enmTapPoints.TP10
+                        Case enmTapPoints.TP01, enmTapPoints.TP02, enmTapPoints.TP04, enmTapPoints.TP05, enmTapPoints.TP07, enmTapPoints.TP10
                             .Field("TapOutType").ValueString(lngRecordNr) = array_t.Item(1)
                         Case Else
                             .Field("TapOutType").ValueString(lngRecordNr) = array_t.Item(0)
