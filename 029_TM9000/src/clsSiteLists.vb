@@ -479,8 +479,8 @@ Class clsSiteLists
                 ' Every member matching the list, site and RFSS ID is deleted, so repeated records
                 ' with the same key go together.
                 If .Items(dsdbm_items_main.DSDBM_APCO_SITELIST_MEMBER_ITEM).FindMatches(New String() {"DSDBM_APCO_SITE_LIST_ID", "DSDBM_APCO_SITE_ID", "DSDBM_APCO_RFSS_ID"}, New Object() {intSiteListSetId, intSiteID, intRFSSID}, siteListNrs) Then
-                    For Each siteListMemberRecordNum In siteListNrs
-                        .Items(dsdbm_items_main.DSDBM_APCO_SITELIST_MEMBER_ITEM).DeleteRecord(siteListMemberRecordNum)
+                    For siteListMemberRecordNum = siteListNrs.Length - 1 To 0 Step -1
+                        .Items(dsdbm_items_main.DSDBM_APCO_SITELIST_MEMBER_ITEM).DeleteRecord(siteListNrs(siteListMemberRecordNum))
                     Next
                 End If
             End If

@@ -414,7 +414,7 @@ namespace Tiers.Tx9100
             // repeat within a list when the RFSS IDs differ.
             if (siteList.FindMatches(fields, new object[] { SiteListSetId, siteId, rfss }, ref EmptyRecs))
             {
-                foreach (var entry in EmptyRecs)
+                foreach (var entry in EmptyRecs.Reverse())
                 {
                     // Only the real member rows are removed here. The virtual row is left to the
                     // caller's delete.
