@@ -269,7 +269,7 @@ Partial Module modBackwardsCompatibility
         'NOTE: TID_MENU_LABEL_0 is an added menu item required for UICHWM to do 
         '       correct UICHWM TID labels translation.
 
-        col.Add(""", CStr(UICHWM_INVALID_MENULABEL_ID)")
+        col.Add("", CStr(UICHWM_INVALID_MENULABEL_ID))
         ' Texts may repeat across keys, as "RSSI" does below, because lookups go by ID and never
         ' by text.
         col.Add("Main menu", UICHWM_MAIN_MENU_ENTRY_POINT)

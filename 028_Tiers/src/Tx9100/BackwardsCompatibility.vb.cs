@@ -260,7 +260,7 @@ namespace Tiers.Tx9100 {
         /// to be distinct.
         /// </summary>
         static void PopulateTranslationCollectionIDIdx(Types.clsCol col) {
-            col.Add("\", CStr(UICHWM_INVALID_MENULABEL_ID)", null, null, null);
+            col.Add("", Convert.ToString(((Garteno.DataSchema.uichwm_menuLabelId_t)(0))), null, null);
             col.Add("Main menu", Convert.ToString(((Garteno.DataSchema.uichwm_menuLabelId_t)(143))), null, null);
             col.Add("Group select", Convert.ToString(((Garteno.DataSchema.uichwm_menuLabelId_t)(2))), null, null);
             col.Add("Channels", Convert.ToString(((Garteno.DataSchema.uichwm_menuLabelId_t)(4))), null, null);
