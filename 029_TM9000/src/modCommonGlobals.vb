@@ -363,9 +363,9 @@ Friend Module modCommonGlobals
                          Optional ByRef TargetType As VariantType = VariantType.String, Optional ByRef LowerBound As Integer = 0) _
       As Object()
 
-    ' StringSplitOptions.None keeps empty pieces, so "1,,2" split on "," yields three items. In
+    ' Empty pieces are kept, so "1,,2" split on "," yields three items. In
     ' Integer mode the empty piece makes Int32.Parse throw.
-    Dim split As String() = Text.Split(New String() {Delimiter}, StringSplitOptions.None)
+    Dim split As String() = Microsoft.VisualBasic.Strings.Split(Text, Delimiter, Limit, CompareMethod)
     Dim arr As New List(Of Object)
 
     If LowerBound = 1 Then
