@@ -513,7 +513,7 @@ Friend Module modvalTM9000FieldEnabled
                 ' These are always editable.
                 Return True
 
-            Case UCase$("DARAIgnoreSubaud"), UCase$("MuteOnFFSKReceiving"), UCase$("DataLeadInDelay"), UCase$("DataLeadOutDelay"), UCase$("DSDBM_DATA_APCO_CAI_CCDI_TYPE"), UCase$("DSDBM_DATA_APCO_CAI_CCDI_SAP_HEX"), UCase$("DSDBM_DATA_APCO_CAI_CCDI_DESTINATION_ADDR_STRING"), UCase$("DataTMBaudRate"), UCase$("DataTMFlowControl"), UCase$("DSDBM_DATA_APCO_CAI_CCDI_LEAD_IN_DELAY"), UCase$("DataIgnoreESC")
+            Case UCase$("DARAIgnoreSubaud"), UCase$("DSDBM_DATA_APCO_CAI_CCDI_TYPE"), UCase$("DSDBM_DATA_APCO_CAI_CCDI_SAP_HEX"), UCase$("DSDBM_DATA_APCO_CAI_CCDI_DESTINATION_ADDR_STRING"), UCase$("DataTMBaudRate"), UCase$("DataTMFlowControl"), UCase$("DSDBM_DATA_APCO_CAI_CCDI_LEAD_IN_DELAY"), UCase$("DataIgnoreESC")
                 Dim objChassisItem As Types.IdbItem = objTier.CurrentProvider.Items(9)
                 ' Both data options and CCDI must be 1 in record 1 of chassis item 9.
                 If objChassisItem.Fields("DataOptionsEnabled").ValueLong(1) = 1 And objChassisItem.Fields("DSDBM_DATA_CCDI_ENABLED").ValueLong(1) = 1 Then
