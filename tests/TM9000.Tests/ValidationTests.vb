@@ -122,4 +122,37 @@ Public Class ValidationTests
         Assert.Empty(host.Prompts)
     End Sub
 
+    ''' <summary>
+    ''' The four audio tap records of the Prog I/O screen (item 59).
+    ''' </summary>
+    Private Shared Function AudioTaps(host As TM9000Host) As Iprovider
+        Return New TM8200Data().
+            Item(59, "DSDBM_AUDIO_IO", initial:=4).Field("AudioIOTapIn").Field("AudioIOTapOut").
+                Text("TapInType", mapping:=758).Text("TapOutType", mapping:=758).Text("TapInUnmuteCondition", mapping:=758).Text("TapOutUnmuteCondition", mapping:=758).
+            Provider(host)
+    End Function
+
+    <Fact>
+    Public Sub FormValidation_RefusesAProgIOFormWithASpliceOnTheTapInOnly()
+        Dim host As New TM9000Host()
+        Dim provider = AudioTaps(host)
+        provider.Field("TapInType").ValueString(1) = Resources.ESplice
+        Dim tier = TM9000.Tier(provider, host)
+
+        Assert.False(tier.Validator.FormValidationByFormName("usrctlProgIO8200"))
+        Assert.Equal(Resources.IfATapTypeIsSetToSpliceThenTheCorrespondingInOrOutTapTypeMustBeSpliceBothTapPointsMustAlsoBeIdentica, host.Prompts.Single())
+    End Sub
+
+    <Fact>
+    Public Sub FieldValidation_TakesTapOutPointR3OnAudioRecord2()
+        Dim host As New TM9000Host()
+        Dim provider = AudioTaps(host)
+        Dim tier = TM9000.Tier(provider, host)
+
+        Dim r3 As Object = 3
+        Assert.True(tier.Validator.ValidatingByUIID("AudioIOTapOut", r3, 2))
+        Assert.Equal(3, provider.Field("AudioIOTapOut").ValueLong(2))
+        Assert.Empty(host.Prompts)
+    End Sub
+
 End Class

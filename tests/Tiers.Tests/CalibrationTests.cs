@@ -110,6 +110,22 @@ namespace Tiers.Tests
             Assert.Equal("410000000", parameters.GetTable("H5", "TMAB32-H500", 0, "ctfTxTestFreqs", "Default")["F0"]);
         }
 
+        [Fact]
+        public void AParameterGivenAlikeInTwoParameterFilesIsTakenFromTheFirst()
+        {
+            string folder = Path.Combine(Path.GetTempPath(), "Tiers.Tests", Guid.NewGuid().ToString("N"));
+            Directory.CreateDirectory(folder);
+            foreach (var file in new[] { "cal", "cal_digital" })
+            {
+                File.WriteAllText(Path.Combine(folder, file + ".dat"), string.Join("\r\n",
+                    "[ctfTxTestFreqs]", "Bands=Default", "Models=Default", "HWversStart=0", "HWversStop=9999", "F0=" + (file == "cal" ? "410000000" : "420000000")));
+            }
+
+            var parameters = new clsCalibrationParameters(folder, new[] { "cal", "cal_digital" });
+
+            Assert.Equal("410000000", parameters.GetTable("H5", "TMAB32-H500", 0, "ctfTxTestFreqs", "Default")["F0"]);
+        }
+
         /// <summary>
         /// A folder holding cal.xml: the TMA STD radios of bands H5 and H6 and the FreqMin of their
         /// band limits, given by values.

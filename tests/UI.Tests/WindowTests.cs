@@ -253,6 +253,25 @@ namespace UI.Tests
             Assert.Equal(records, grid.RowCount);
         }
 
+        [Fact]
+        public void AltAAndAltDAddAndDeleteAGridRecord()
+        {
+            Open(InFolder("TM8100.m8p"));
+            ShowPage("usrctlControlStatus");
+            int records = Transformer.GetRecordCountByUIID("ControlStatusValue");
+            var grid = Dialogs.All<DataGridView>(Field<Control>("ControlStatusGrid")).Single();
+            var keyDown = typeof(Control).GetMethod("OnKeyDown", System.Reflection.BindingFlags.NonPublic | System.Reflection.BindingFlags.Instance);
+
+            keyDown.Invoke(grid, new object[] { new KeyEventArgs(Keys.Alt | Keys.A) });
+            Assert.Equal(records + 1, Transformer.GetRecordCountByUIID("ControlStatusValue"));
+
+            grid.ClearSelection();
+            grid.Rows[records].Selected = true;
+            Window.SilentMode = true;
+            keyDown.Invoke(grid, new object[] { new KeyEventArgs(Keys.Alt | Keys.D) });
+            Assert.Equal(records, Transformer.GetRecordCountByUIID("ControlStatusValue"));
+        }
+
         [Theory]
         [InlineData("TM9300", "m93p", "usrctlChannelsDmr", "usrctlScanGroupsDmr", "fldPageNavigator1", "GroupLabel", "fldGridField1", new[] { 0, 1 })]
         [InlineData("TM9480", "m9480p", "usrctlChannelsTriMode", "usrctlScanGroupsTriMode", "fldPageNavigator1", "GroupLabel", "grdMembership", new[] { 1 })]

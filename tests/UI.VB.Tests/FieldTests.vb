@@ -19,4 +19,19 @@ Public Class FieldTests
         End Using
     End Sub
 
+    <Theory>
+    <InlineData("UI.fldComboField", "Label1")>
+    <InlineData("UI.fldSliderField", "Slider1")>
+    <InlineData("UI.fldSliderField", "cmdUp")>
+    <InlineData("UI.fldSliderField", "cmdDown")>
+    Public Sub AFieldHiddenAndThenDisabledShowsAllItsPartsAgain(fieldType As String, part As String)
+        Using control = DirectCast(Activator.CreateInstance(GetType(Global.UI.fldBaseField).Assembly.GetType(fieldType, True)), Control)
+            Dim field = DirectCast(control, Global.UI.Ifield)
+            field.SetInvisible()
+            field.SetDisabled()
+            Assert.True(field.GetVisible())
+            Assert.True(control.Controls.Find(part, True).Single().Visible)
+        End Using
+    End Sub
+
 End Class

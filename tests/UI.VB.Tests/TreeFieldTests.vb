@@ -42,6 +42,21 @@ Public Class TreeFieldTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ALabelEditEndedWithoutAChangeLeavesTheLabel()
+        SetGlobal("TransformerInterface", New ProxyGenerator().CreateInterfaceProxyWithoutTarget(Of Itransformer)(New Engine(Me)))
+        Using field As New Global.UI.fldTreeField() With {.CheckBoxUiid = Enabled, .LabelUiid = Label, .ChildUiid = Child, .NextUiid = Sibling}
+            _tree = field
+            _tree.LoadTree()
+            Dim view = DirectCast(field.Controls.Find("TreeView1", True).Single(), TreeView)
+            view.SelectedNode = view.Nodes(1)
+
+            ' An edit ended or cancelled with the text untouched comes with no label.
+            GetType(TreeView).GetMethod("OnAfterLabelEdit", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(view, {New NodeLabelEditEventArgs(view.Nodes(1))})
+            Assert.Equal("Settings", _values(Label & 2))
+        End Using
+    End Sub
+
     ''' <summary>The core's globals (modProjectGlobals, a Friend class of UI.Core) that the fields read.</summary>
     Private Shared Sub SetGlobal(name As String, value As Object)
         GetType(Global.UI.frmMain).Assembly.GetType("UI.modProjectGlobals").GetField(name, Reflection.BindingFlags.Static Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic).SetValue(Nothing, value)

@@ -15,6 +15,7 @@ Public Class ValidatorTests
             {"Label", Fake.Field(VType.VTString, 2, 8, 0, "ABCDEFGHIJKLMNOPQRSTUVWXYZ ")},
             {"Power", Fake.Field(VType.VTLong, 0, 50, 5, "0123456789", "W")},
             {"Colour", Fake.Field(VType.VTLong, 0, 255, 1, "0123456789")},
+            {"Offset", Fake.Field(VType.VTDouble, 0, 10, 0.5, "0123456789.")},
             {"ANR", Fake.Field(VType.VTLong, 0, 1, 1, "01", values:=exclusive)}}
         Dim validator As Ivalidator = New clsValidator()
         validator.Tier = Fake.Tier(fields, item, _messages, _calls)
@@ -51,6 +52,15 @@ Public Class ValidatorTests
     End Sub
 
     <Fact>
+    Public Sub AFractionalStepAcceptsItsMultiplesAndRefusesOtherValues()
+        Dim validator = NewValidator(Nothing)
+
+        Assert.True(validator.ValidatingByUIID("Offset", 2.5, 1))
+        Assert.False(validator.ValidatingByUIID("Offset", 2.3, 1))
+        Assert.Equal({String.Format(Resources.Info_MustHaveStepOf, "Offset label", 0.5.ToString())}, _messages)
+    End Sub
+
+    <Fact>
     Public Sub AHexValueIsCheckedAgainstItsRawFieldAndTheLimitsAreShownInHex()
         Dim validator = NewValidator(Nothing)
 
@@ -81,6 +91,13 @@ Public Class ValidatorTests
         Assert.True(NewValidator(Fake.Item("Zones", 1, 8, 3)).RequestDeleteRecords(3, {2, 3}))
         Assert.True(NewValidator(Nothing).FinalValidation())
         Assert.Equal({"DeleteRecords(3,2,3)", "RunFinalValidation()"}, _calls)
+    End Sub
+
+    <Fact>
+    Public Sub ADeleteOfSeveralRecordsThatWouldGoBelowTheMinimumIsRefused()
+        Assert.False(NewValidator(Fake.Item("Zones", 2, 8, 3)).RequestDeleteRecords(3, {1, 2}))
+        Assert.Equal({String.Format(Resources.Info_MinimumNumberAllowedIs, "Zones", "TM8200 mobile radio", "2")}, _messages)
+        Assert.Empty(_calls)
     End Sub
 
     <Fact>
