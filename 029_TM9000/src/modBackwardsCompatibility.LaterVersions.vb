@@ -597,7 +597,7 @@ Partial Friend Module modBackwardsCompatibility
         'been assigned as a function then present a dialog warning the backlighting will 
         'be lost.
 
-        If CType(gobjLocalTier.KeySettings, XpaCore.CommonTier.FunctionKeys).IsFunctionAssignedToKey(tier.CurrentProvider, _
+        If gobjLocalTier.KeySettings.IsFunctionAssignedToKey(tier.CurrentProvider, _
             pcapps_functionKey_t.PCAPPS_FK_BACKLIGHT_LEVEL) = True Then
 
             ' The backlight key check reads tier.CurrentProvider, not objSrcProvider.

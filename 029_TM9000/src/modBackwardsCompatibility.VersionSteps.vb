@@ -259,12 +259,12 @@ Partial Module modBackwardsCompatibility
 
                 ' Any one of these six function key assignments stops the downgrade. Or evaluates
                 ' all six lookups.
-                If DirectCast(gobjLocalTier.KeySettings, CommonTier.FunctionKeys).IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FK_DUAL_BODY_MODE) Or _
-                    DirectCast(gobjLocalTier.KeySettings, CommonTier.FunctionKeys).IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FK_SINGLE_BODY_MODE) Or _
-                    DirectCast(gobjLocalTier.KeySettings, CommonTier.FunctionKeys).IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FK_DUAL_SINGLE_BODY_MODE) Or _
-                    DirectCast(gobjLocalTier.KeySettings, CommonTier.FunctionKeys).IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FK_ACTIVE_RADIO_SELECTION) Or _
-                    DirectCast(gobjLocalTier.KeySettings, CommonTier.FunctionKeys).IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FK_GPS_DISPLAY_TOGGLE) Or _
-                    DirectCast(gobjLocalTier.KeySettings, CommonTier.FunctionKeys).IsFunctionAssignedToKey(tier.CurrentProvider, PCAPPS_FUNCTIONKEY_CHANNEL_SELECT_00) Then
+                If gobjLocalTier.KeySettings.IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FK_DUAL_BODY_MODE) Or _
+                    gobjLocalTier.KeySettings.IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FK_SINGLE_BODY_MODE) Or _
+                    gobjLocalTier.KeySettings.IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FK_DUAL_SINGLE_BODY_MODE) Or _
+                    gobjLocalTier.KeySettings.IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FK_ACTIVE_RADIO_SELECTION) Or _
+                    gobjLocalTier.KeySettings.IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FK_GPS_DISPLAY_TOGGLE) Or _
+                    gobjLocalTier.KeySettings.IsFunctionAssignedToKey(tier.CurrentProvider, PCAPPS_FUNCTIONKEY_CHANNEL_SELECT_00) Then
 
                     strCheck = TerminalSupportSoftwareResources.Properties.Resources.TheFollowingFunctionKeySettingsOfDualBodyModeSingleBodyModeDualsingleBodyModeSwitchActiveRadioGpsDisp
                     tier.Messenger.MsgBox(strCheck, MsgBoxStyle.Exclamation)
@@ -350,7 +350,7 @@ Partial Module modBackwardsCompatibility
                 ' On TP9000 a Lock Squelch Radio key stops the downgrade. Otherwise the security
                 ' lock setting is cleared in both the head and torso partitions.
                 If (tier.CurrentTierInfo.TierName = "TP9000") Then
-                    If DirectCast(gobjLocalTier.KeySettings, CommonTier.FunctionKeys).IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FK_RADIO_LOCK) Then
+                    If gobjLocalTier.KeySettings.IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FK_RADIO_LOCK) Then
                         Dim strCheck As String = TerminalSupportSoftwareResources.Properties.Resources.LockRadioForPortablesIsNotSupportedInThisDatabaseVersionRecheckTheFunctionKeysBeforeContinuing
                         tier.Messenger.MsgBox(strCheck, MsgBoxStyle.Exclamation)
                         Return False
@@ -437,7 +437,7 @@ Partial Module modBackwardsCompatibility
                 ' failure there returns with the destination already changed.
                 gobjLocalTier.MDC.DowngradeDatabaseTo302(DestKey, objDestProvider)
                 gobjLocalTier.MenuEdit.RebuildMenu(objDestProvider)
-                If DirectCast(gobjLocalTier.KeySettings, CommonTier.FunctionKeys).IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FK_BACKLIGHT_LEVEL) Then
+                If gobjLocalTier.KeySettings.IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FK_BACKLIGHT_LEVEL) Then
                     Dim strCheck As String
                     strCheck = TerminalSupportSoftwareResources.Properties.Resources.BacklightingLevelOnFunctionKeyIsNotSupportedInThisDatabaseVersionRecheckTheFunctionKeysBeforeContinu
                     tier.Messenger.MsgBox(strCheck, MsgBoxStyle.Exclamation)
@@ -469,13 +469,13 @@ Partial Module modBackwardsCompatibility
 
             Case "TM9000.0324->TM9000.0323", "TP9000.0324->TP9000.0323"
                 ' Either crossband function key, or band H4 in the source, stops the downgrade.
-                If DirectCast(gobjLocalTier.KeySettings, CommonTier.FunctionKeys).IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FK_CROSSBAND_HUNT_FORCE_TOGGLE) Then
+                If gobjLocalTier.KeySettings.IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FK_CROSSBAND_HUNT_FORCE_TOGGLE) Then
                     Dim strCheck As String
                     strCheck = TerminalSupportSoftwareResources.Properties.Resources.CrossbandHuntForceToggleOnFunctionKeyIsNotSupportedInThisDatabaseVersionRecheckTheFunctionKeysBefore
                     tier.Messenger.MsgBox(strCheck, MsgBoxStyle.Exclamation)
                     Return False
                 End If
-                If DirectCast(gobjLocalTier.KeySettings, CommonTier.FunctionKeys).IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FK_CROSSBAND_HUNT_TOGGLE) Then
+                If gobjLocalTier.KeySettings.IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FK_CROSSBAND_HUNT_TOGGLE) Then
                     Dim strCheck As String
                     strCheck = TerminalSupportSoftwareResources.Properties.Resources.CrossbandHuntToggleOnFunctionKeyIsNotSupportedInThisDatabaseVersionRecheckTheFunctionKeysBeforeConti
                     tier.Messenger.MsgBox(strCheck, MsgBoxStyle.Exclamation)
@@ -761,7 +761,7 @@ Partial Module modBackwardsCompatibility
                     .RebuildMenu(objDestProvider)
                 End With
 
-                If DirectCast(gobjLocalTier.KeySettings, CommonTier.FunctionKeys).IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FK_PA_SPEAKER_TOGGLE) Then
+                If gobjLocalTier.KeySettings.IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FK_PA_SPEAKER_TOGGLE) Then
                     Dim strCheck As String
                     strCheck = TerminalSupportSoftwareResources.Properties.Resources.PaSpeakerToggleIsntASupportedFunctionKeyActionInThisDatabaseVersionChangeTheFunctionKeyAssignedThisA
                     tier.Messenger.MsgBox(strCheck, MsgBoxStyle.Exclamation, CStr(intItemNumber))
@@ -874,7 +874,7 @@ Partial Module modBackwardsCompatibility
                     tier.Messenger.MsgBox(strCheck, MsgBoxStyle.Exclamation)
                 End If
 
-                If DirectCast(gobjLocalTier.KeySettings, CommonTier.FunctionKeys).IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FK_REPEATER_TOGGLE) Then
+                If gobjLocalTier.KeySettings.IsFunctionAssignedToKey(tier.CurrentProvider, pcapps_functionKey_t.PCAPPS_FK_REPEATER_TOGGLE) Then
                     Dim strCheck As String
                     strCheck = TerminalSupportSoftwareResources.Properties.Resources.TheFunctionKeyActionActivateRepeaterisNotSupportedInThisDatabaseVersionRecheckTheFunctionKeysBeforeCo
                     tier.Messenger.MsgBox(strCheck, MsgBoxStyle.Exclamation)
@@ -1123,7 +1123,7 @@ Partial Module modBackwardsCompatibility
             Case "TM9000.0432->TM9000.0431", "TP9000.0432->TP9000.0431"
                 gobjLocalTier.Data.WarnAboutUnsupportedIcmpFields(tier.Messenger, objSrcProvider)
 
-                If Not DirectCast(gobjLocalTier.KeySettings, CommonTier.FunctionKeys).ValidateConventionalOrP25FunctionKeyNotAssigned(tier.CurrentProvider, tier.Messenger, pcapps_functionKey_t.PCAPPS_FK_PATCH_CALL_REQ_RELEASE) Then
+                If Not gobjLocalTier.KeySettings.ValidateConventionalOrP25FunctionKeyNotAssigned(tier.CurrentProvider, tier.Messenger, pcapps_functionKey_t.PCAPPS_FK_PATCH_CALL_REQ_RELEASE) Then
                     Return False
                 End If
 
