@@ -150,7 +150,7 @@ Friend Module modvalTM9000FinalValidation
             Return False
         End If
         ' The cast throws if GPS is not a LocationServices object.
-        If Not CType(gobjLocalTier.GPS, XpaCore.CommonTier.LocationServices).FinalValidateGpsDisplayOptions(tier) Then
+        If Not gobjLocalTier.GPS.FinalValidateGpsDisplayOptions(tier) Then
             Return False
         End If
         ' Runs only after every check has passed.

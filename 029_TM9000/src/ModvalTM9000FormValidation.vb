@@ -131,7 +131,7 @@ Friend Module modvalTM9000FormValidation
 
             Case "USRCTLLOCATIONREPORTFORMATS"
                 ' The cast throws if GPS is not a LocationServices object.
-                Return CType(gobjLocalTier.GPS, XpaCore.CommonTier.LocationServices).ValidateOneOrMorePayloadCheckBoxIsTicked(tier)
+                Return gobjLocalTier.GPS.ValidateOneOrMorePayloadCheckBoxIsTicked(tier)
             Case Else
                 Return delegateTier.Validator.FormValidationByFormName(formName, closingForm, isParentNavigatorChange)
         End Select

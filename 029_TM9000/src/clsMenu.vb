@@ -414,7 +414,7 @@ Public Class clsMenu
 
 
         'Test for P25 NMEA profile
-        If Not (DirectCast(gobjLocalTier.ChannelProfile, ChannelProfile).AnyProfileSetToP25Nmea(objTier.CurrentProvider) AndAlso DirectCast(gobjLocalTier.GPS, LocationServices).IsP25NmeaOptionalExtensionsEnabled(objTier.CurrentProvider)) Then
+        If Not (DirectCast(gobjLocalTier.ChannelProfile, ChannelProfile).AnyProfileSetToP25Nmea(objTier.CurrentProvider) AndAlso gobjLocalTier.GPS.IsP25NmeaOptionalExtensionsEnabled(objTier.CurrentProvider)) Then
             ' Only position stamp services and GPSEXT are refused. GPS Info and Location Services
             ' pass this test.
             If lngMenuWindowId = uichwm_menuActionId_t.UICHWM_FM_GPS_POSITION_STAMP_SERVICES OrElse lngMenuWindowId = uichwm_menuActionId_t.UICHWM_FM_GPSEXT Then

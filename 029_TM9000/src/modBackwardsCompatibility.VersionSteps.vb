@@ -1370,7 +1370,7 @@ Partial Module modBackwardsCompatibility
                 blnReturn = gobjLocalTier.BackwardsCompatibility.EnsureEnumValuesSupported(objSrcProvider, objDestProvider, tier.Messenger, "DSDBM_CONV_QUICK_ACCESS_MENU")
 
             Case "TM9000.0475->TM9000.0476", "TP9000.0475->TP9000.0476"
-                DirectCast(gobjLocalTier.GPS, CommonTier.LocationServices).BackwardsCompatibilitySetPayloadFieldValues(objDestProvider)
+                gobjLocalTier.GPS.BackwardsCompatibilitySetPayloadFieldValues(objDestProvider)
                 blnReturn = True
 
             Case "TM9000.0477->TM9000.0476", "TP9000.0477->TP9000.0476"
@@ -1383,22 +1383,22 @@ Partial Module modBackwardsCompatibility
 
             Case "TM9000.0478->TM9000.0477", "TP9000.0478->TP9000.0477"
 
-                If Not DirectCast(gobjLocalTier.GPS, CommonTier.LocationServices).BackwardsCompatibilityCheckForMultipleReportingFormats(objSrcProvider, tier.Messenger, DirectCast(gobjLocalTier.ChannelProfile, CommonTier.ChannelProfile)) OrElse _
-                        Not DirectCast(gobjLocalTier.GPS, CommonTier.LocationServices).BackwardsCompatibilityCheckForP25NmeaOnTrunkedProfile(objSrcProvider, tier.Messenger, DirectCast(gobjLocalTier.ChannelProfile, CommonTier.ChannelProfile)) Then
+                If Not gobjLocalTier.GPS.BackwardsCompatibilityCheckForMultipleReportingFormats(objSrcProvider, tier.Messenger, DirectCast(gobjLocalTier.ChannelProfile, CommonTier.ChannelProfile)) OrElse _
+                        Not gobjLocalTier.GPS.BackwardsCompatibilityCheckForP25NmeaOnTrunkedProfile(objSrcProvider, tier.Messenger, DirectCast(gobjLocalTier.ChannelProfile, CommonTier.ChannelProfile)) Then
                     Return False
                 End If
-                DirectCast(gobjLocalTier.GPS, CommonTier.LocationServices).BackwardsCompatibilitySetGartenoSdmAvl(tier.CurrentProvider, objSrcProvider, objDestProvider, DirectCast(gobjLocalTier.ChannelProfile, CommonTier.ChannelProfile))
+                gobjLocalTier.GPS.BackwardsCompatibilitySetGartenoSdmAvl(tier.CurrentProvider, objSrcProvider, objDestProvider, DirectCast(gobjLocalTier.ChannelProfile, CommonTier.ChannelProfile))
 
                 ' The manual response menu state is read from the raw destination before the
                 ' location reporting is downgraded.
                 Dim blnMenuItemEnabled As Boolean = gobjLocalTier.MenuEdit.IsMenuItemEnabledInRaw(objDestProvider, uichwm_menuActionId_t.UICHWM_MENU_ACTION_ID_MANRESP_REPORTING)
-                DirectCast(gobjLocalTier.GPS, CommonTier.LocationServices).BackwardsCompatibilityDowngradeLocationReportingForManualResponse(objDestProvider, blnMenuItemEnabled)
+                gobjLocalTier.GPS.BackwardsCompatibilityDowngradeLocationReportingForManualResponse(objDestProvider, blnMenuItemEnabled)
 
                 blnReturn = True
 
             Case "TM9000.0477->TM9000.0478", "TP9000.0477->TP9000.0478"
                 Dim booManResponseEnabled As Boolean = gobjLocalTier.MenuEdit.IsMenuItemEnabledInRaw(objDestProvider, uichwm_menuActionId_t.UICHWM_MENU_ACTION_ID_MANRESP_REPORTING)
-                DirectCast(gobjLocalTier.GPS, CommonTier.LocationServices).BackwardsCompatibilityUpgradeLocationReportingForManualResponse(objDestProvider, booManResponseEnabled)
+                gobjLocalTier.GPS.BackwardsCompatibilityUpgradeLocationReportingForManualResponse(objDestProvider, booManResponseEnabled)
                 gobjLocalTier.ChannelProfile.BackwardsCompatibilitySetGpsReportingFormat(objDestProvider)
 
                 'An empty set of location settings can be saved in 478 upwards.
@@ -1455,7 +1455,7 @@ Partial Module modBackwardsCompatibility
 
             Case "TM9000.0484->TM9000.0483", "TP9000.0484->TP9000.0483"
 
-                If Not DirectCast(gobjLocalTier.GPS, CommonTier.LocationServices).BackwardsCompatibilityCheckDistanceSpeedRecords(objSrcProvider, tier.Messenger) Then
+                If Not gobjLocalTier.GPS.BackwardsCompatibilityCheckDistanceSpeedRecords(objSrcProvider, tier.Messenger) Then
                     Return False
                 Else
                     blnReturn = True
@@ -1466,15 +1466,15 @@ Partial Module modBackwardsCompatibility
                 blnReturn = True
 
             Case "TM9000.0485->TM9000.0484", "TP9000.0485->TP9000.0484"
-                If Not DirectCast(gobjLocalTier.GPS, CommonTier.LocationServices).BackwardsCompatibilityCheckReportTriggerProfiles(objSrcProvider, tier.Messenger) Then
+                If Not gobjLocalTier.GPS.BackwardsCompatibilityCheckReportTriggerProfiles(objSrcProvider, tier.Messenger) Then
                     Return False
                 End If
-                DirectCast(gobjLocalTier.GPS, CommonTier.LocationServices).BackwardsCompatibilityDowngradeFromReportTriggerProfiles(objDestProvider, objSrcProvider)
+                gobjLocalTier.GPS.BackwardsCompatibilityDowngradeFromReportTriggerProfiles(objDestProvider, objSrcProvider)
                 DirectCast(gobjLocalTier.ChannelProfile, CommonTier.ChannelProfile).BackwardsCompatibilityRenameNetworkFieldsToApco(objSrcProvider, objDestProvider)
                 blnReturn = True
 
             Case "TM9000.0484->TM9000.0485", "TP9000.0484->TP9000.0485"
-                DirectCast(gobjLocalTier.GPS, CommonTier.LocationServices).BackwardsCompatibilityUpgradeToReportTriggerProfiles(objSrcProvider, objDestProvider)
+                gobjLocalTier.GPS.BackwardsCompatibilityUpgradeToReportTriggerProfiles(objSrcProvider, objDestProvider)
                 DirectCast(gobjLocalTier.ChannelProfile, CommonTier.ChannelProfile).BackwardsCompatibilityRenameNetworkFieldsFromApco(objSrcProvider, objDestProvider)
                 blnReturn = True
 

@@ -1283,15 +1283,15 @@ Module modvalTM9000FieldValidation
 
             Case "DSDBM_GPS_DISPLAY_OPTION"
 
-                Return CType(gobjLocalTier.GPS, XpaCore.CommonTier.LocationServices).ValidateGpsDisplayOption(tier, value)
+                Return gobjLocalTier.GPS.ValidateGpsDisplayOption(tier, value)
 
             Case "DSDBM_UTM_ENABLED"
 
-                Return CType(gobjLocalTier.GPS, XpaCore.CommonTier.LocationServices).ValidateUTMConversion(tier, value)
+                Return gobjLocalTier.GPS.ValidateUTMConversion(tier, value)
 
             Case "DSDBM_GPS_NMEA_PAYLOAD_OPTIONAL_EXTENSIONS" 'PMR-33259
 
-                Return CType(gobjLocalTier.GPS, XpaCore.CommonTier.LocationServices).ValidateChangeOfOptionalExtensions(tier, gobjLocalTier.MenuEdit, gobjLocalTier.KeySettings, value, gobjLocalTier.ChannelProfile)
+                Return gobjLocalTier.GPS.ValidateChangeOfOptionalExtensions(tier, gobjLocalTier.MenuEdit, gobjLocalTier.KeySettings, value, gobjLocalTier.ChannelProfile)
 
             ' Any uiid not handled above is validated only by the shared validator.
             Case Else
