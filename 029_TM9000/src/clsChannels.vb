@@ -661,7 +661,7 @@ Exit_DeleteRecord:
                         ' Voting stays on only while every distinct member profile is
                         ' APCO_P25_Proj25; the first profile of another type ends the loop.
                         For Each profileId In scanGroupMemberProfileRecords.Distinct
-                            profileRecord = CType(gobjLocalTier.ChannelProfile, ChannelProfile).GetProfileRecordNrByID(tier.CurrentProvider, profileId)
+                            profileRecord = gobjLocalTier.ChannelProfile.GetProfileRecordNrByID(tier.CurrentProvider, profileId)
                             profileType = channelNetworkItem.Fields("DSDBM_NETWORK_MODULATION_TYPE").ValueLong(profileRecord)
                             If profileType <> cpapcv_networkModulationType_t.DSDBM_APCO_P25_CONV_NETWORK Then
                                 voteScanGroupRecord = False

@@ -378,7 +378,7 @@ Public Class clsMenu
     Public Function FinalValidateMenuItems(ByVal tier As Itier) As Boolean
 
         'If there is no p25 nmea profile then disable location services 
-        If Not DirectCast(gobjLocalTier.ChannelProfile, ChannelProfile).AnyProfileSetToP25Nmea(tier.CurrentProvider) Then
+        If Not gobjLocalTier.ChannelProfile.AnyProfileSetToP25Nmea(tier.CurrentProvider) Then
             ' The result of DisableLocationServices is not used here. This function returns False
             ' only through the lone worker check.
             DisableLocationServices(tier.CurrentProvider)
@@ -414,7 +414,7 @@ Public Class clsMenu
 
 
         'Test for P25 NMEA profile
-        If Not (DirectCast(gobjLocalTier.ChannelProfile, ChannelProfile).AnyProfileSetToP25Nmea(objTier.CurrentProvider) AndAlso gobjLocalTier.GPS.IsP25NmeaOptionalExtensionsEnabled(objTier.CurrentProvider)) Then
+        If Not (gobjLocalTier.ChannelProfile.AnyProfileSetToP25Nmea(objTier.CurrentProvider) AndAlso gobjLocalTier.GPS.IsP25NmeaOptionalExtensionsEnabled(objTier.CurrentProvider)) Then
             ' Only position stamp services and GPSEXT are refused. GPS Info and Location Services
             ' pass this test.
             If lngMenuWindowId = uichwm_menuActionId_t.UICHWM_FM_GPS_POSITION_STAMP_SERVICES OrElse lngMenuWindowId = uichwm_menuActionId_t.UICHWM_FM_GPSEXT Then

@@ -1374,11 +1374,11 @@ Partial Module modBackwardsCompatibility
                 blnReturn = True
 
             Case "TM9000.0477->TM9000.0476", "TP9000.0477->TP9000.0476"
-                DirectCast(gobjLocalTier.ChannelProfile, CommonTier.ChannelProfile).BackwardsCompatibilityHandleListRenamesToApco(objSrcProvider, objDestProvider)
+                gobjLocalTier.ChannelProfile.BackwardsCompatibilityHandleListRenamesToApco(objSrcProvider, objDestProvider)
                 blnReturn = True
 
             Case "TM9000.0476->TM9000.0477", "TP9000.0476->TP9000.0477"
-                DirectCast(gobjLocalTier.ChannelProfile, CommonTier.ChannelProfile).BackwardsCompatibilityHandleListRenamesFromApco(objSrcProvider, objDestProvider)
+                gobjLocalTier.ChannelProfile.BackwardsCompatibilityHandleListRenamesFromApco(objSrcProvider, objDestProvider)
                 blnReturn = True
 
             Case "TM9000.0478->TM9000.0477", "TP9000.0478->TP9000.0477"
@@ -1407,14 +1407,14 @@ Partial Module modBackwardsCompatibility
 
             Case "TM9000.0479->TM9000.0478", "TP9000.0479->TP9000.0478"
 
-                DirectCast(gobjLocalTier.ChannelProfile, CommonTier.ChannelProfile).BackwardsCompatibilityRenameStatusUpdateToApco(objSrcProvider, objDestProvider)
+                gobjLocalTier.ChannelProfile.BackwardsCompatibilityRenameStatusUpdateToApco(objSrcProvider, objDestProvider)
                 DirectCast(gobjLocalTier.ScanGroups, CommonTier.ScanGroups).ConvertScanGroupThresholdsBackwards(objSrcProvider, objDestProvider)
 
                 blnReturn = True
 
             Case "TM9000.0478->TM9000.0479", "TP9000.0478->TP9000.0479"
                 gobjLocalTier.DTMF.BackwardsCompatibilityRepairMissingDtmfSequences(objSrcProvider, objDestProvider, tier.Messenger)
-                DirectCast(gobjLocalTier.ChannelProfile, CommonTier.ChannelProfile).BackwardsCompatibilityRenameStatusUpdateFromApco(objSrcProvider, objDestProvider)
+                gobjLocalTier.ChannelProfile.BackwardsCompatibilityRenameStatusUpdateFromApco(objSrcProvider, objDestProvider)
                 DirectCast(gobjLocalTier.ScanGroups, CommonTier.ScanGroups).ConvertScanGroupThresholdsForwards(objSrcProvider, objDestProvider)
                 blnReturn = True
 
@@ -1462,7 +1462,7 @@ Partial Module modBackwardsCompatibility
                 End If
 
             Case "TM9000.0483->TM9000.0484", "TP9000.0483->TP9000.0484"
-                DirectCast(gobjLocalTier.ChannelProfile, CommonTier.ChannelProfile).BackwardsCompatibilityUpgradeSquelchDetectType(objDestProvider)
+                gobjLocalTier.ChannelProfile.BackwardsCompatibilityUpgradeSquelchDetectType(objDestProvider)
                 blnReturn = True
 
             Case "TM9000.0485->TM9000.0484", "TP9000.0485->TP9000.0484"
@@ -1470,12 +1470,12 @@ Partial Module modBackwardsCompatibility
                     Return False
                 End If
                 gobjLocalTier.GPS.BackwardsCompatibilityDowngradeFromReportTriggerProfiles(objDestProvider, objSrcProvider)
-                DirectCast(gobjLocalTier.ChannelProfile, CommonTier.ChannelProfile).BackwardsCompatibilityRenameNetworkFieldsToApco(objSrcProvider, objDestProvider)
+                gobjLocalTier.ChannelProfile.BackwardsCompatibilityRenameNetworkFieldsToApco(objSrcProvider, objDestProvider)
                 blnReturn = True
 
             Case "TM9000.0484->TM9000.0485", "TP9000.0484->TP9000.0485"
                 gobjLocalTier.GPS.BackwardsCompatibilityUpgradeToReportTriggerProfiles(objSrcProvider, objDestProvider)
-                DirectCast(gobjLocalTier.ChannelProfile, CommonTier.ChannelProfile).BackwardsCompatibilityRenameNetworkFieldsFromApco(objSrcProvider, objDestProvider)
+                gobjLocalTier.ChannelProfile.BackwardsCompatibilityRenameNetworkFieldsFromApco(objSrcProvider, objDestProvider)
                 blnReturn = True
 
             Case "TM9000.0486->TM9000.0485", "TP9000.0486->TP9000.0485"

@@ -155,7 +155,7 @@ Module modvalTM9000FieldValidation
                 lngNetworkId = tier.CurrentProvider.Field("NetworkId").ValueLong(lngNetworkNr)
 
                 lngPrimaryKey = tier.CurrentProvider.Items(200).Fields("DSDBM_NETWORK_APCO_PROFILE_ID").FindLong(lngNetworkId)
-                objChannelModulationType = CType(gobjLocalTier.ChannelProfile, XpaCore.CommonTier.ChannelProfile).GetModulationType(tier.CurrentProvider, lngPrimaryKey)
+                objChannelModulationType = gobjLocalTier.ChannelProfile.GetModulationType(tier.CurrentProvider, lngPrimaryKey)
 
                 ' Only trunked and terminal repeater profiles need follow-up work. Other
                 ' modulation types accept the change with no further refresh.
@@ -322,7 +322,7 @@ Module modvalTM9000FieldValidation
                 ' conventional, is validated by the shared validator alone. Every other
                 ' combination goes through ValidateSignallingOnPTTPress.
                 If CInt(value) = pcapps_signalOnPttPress_pcapps_signalOnPttPress_dynamicCC _
-                OrElse CType(gobjLocalTier.ChannelProfile, XpaCore.CommonTier.ChannelProfile).GetSignallingType(tier.CurrentProvider, recordNr) = cpcvnw_networkType_t.CPCVNW_APCO_NETWORK Then
+                OrElse gobjLocalTier.ChannelProfile.GetSignallingType(tier.CurrentProvider, recordNr) = cpcvnw_networkType_t.CPCVNW_APCO_NETWORK Then
                     Return delegateTier.Validator.ValidatingByUIID(uiid, value, recordNr)
                 End If
 
@@ -330,7 +330,7 @@ Module modvalTM9000FieldValidation
 
             Case "SIGNALLINGONPTTRELEASE_T9K" ' Item (Signalling On PTT Release field)
 
-                If CType(gobjLocalTier.ChannelProfile, XpaCore.CommonTier.ChannelProfile).GetSignallingType(tier.CurrentProvider, recordNr) = cpcvnw_networkType_t.CPCVNW_APCO_NETWORK Then
+                If gobjLocalTier.ChannelProfile.GetSignallingType(tier.CurrentProvider, recordNr) = cpcvnw_networkType_t.CPCVNW_APCO_NETWORK Then
 
                     ' Accept value for validation & update. Verification will be automatic if others must change
                     Return delegateTier.Validator.ValidatingByUIID(uiid, value, recordNr)
