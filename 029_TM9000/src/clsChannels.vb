@@ -25,7 +25,7 @@ Partial Public Class clsChannels
     ''' </summary>
     Public Overridable Function IsTrunkingChannel(provider As Iprovider, zoneId As Integer, channelNumber As Integer) As Boolean
         Dim channelProfileRecord = gobjLocalTier.Channels.GetChannelProfileRecordForChannel(provider, zoneId, channelNumber)
-        Return CType(gobjLocalTier.TrunkedNetwork, ChannelProfile).IsProfileTrunked(provider, channelProfileRecord)
+        Return gobjLocalTier.TrunkedNetwork.IsProfileTrunked(provider, channelProfileRecord)
     End Function
 
     ''' <summary>
@@ -36,7 +36,7 @@ Partial Public Class clsChannels
         If channelProfileRecord = -1 Then
             Return False
         Else
-            Return CType(gobjLocalTier.TrunkedNetwork, ChannelProfile).IsProfileTrunked(tier.CurrentProvider, channelProfileRecord)
+            Return gobjLocalTier.TrunkedNetwork.IsProfileTrunked(tier.CurrentProvider, channelProfileRecord)
         End If
     End Function
 
