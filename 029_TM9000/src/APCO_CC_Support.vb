@@ -134,7 +134,7 @@ Public Class ControlChannelLists
         Dim recordNumber As Integer = controlChannelListItem.RecordCount
         listID = controlChannelListItem.Fields("DSDBM_APCO_CONTROL_CHANNEL_LIST_ID").GetNextAvailableId(recordNumber, -1)
         controlChannelListItem.Fields("DSDBM_APCO_CONTROL_CHANNEL_LIST_ID").ValueLong(recordNumber) = listID
-        controlChannelListItem.Fields("DSDBM_CONTROL_CHANNEL_LIST_VFIELD_LABEL").ValueString(recordNumber) = CType(gobjLocalTier.AlphaLabelUtil, XpaCore.CommonTier.LabelUtil).GetNewLabel(recordNumber, controlChannelListItem, String.Format(TerminalSupportSoftwareResources.Properties.Resources.List_, listID), "DSDBM_CONTROL_CHANNEL_LIST_VFIELD_LABEL", TerminalSupportSoftwareResources.Properties.Resources.List_, TerminalSupportSoftwareResources.Properties.Resources.List_, recordNumber)
+        controlChannelListItem.Fields("DSDBM_CONTROL_CHANNEL_LIST_VFIELD_LABEL").ValueString(recordNumber) = gobjLocalTier.AlphaLabelUtil.GetNewLabel(recordNumber, controlChannelListItem, String.Format(TerminalSupportSoftwareResources.Properties.Resources.List_, listID), "DSDBM_CONTROL_CHANNEL_LIST_VFIELD_LABEL", TerminalSupportSoftwareResources.Properties.Resources.List_, TerminalSupportSoftwareResources.Properties.Resources.List_, recordNumber)
 
         controlChannelsItem = tier.CurrentProvider.Items(dsdbm_items_main.dsdbm_APCO_TRUNKED_CONTROL_CHANNEL_232)
         ' Each new list starts with one channel, so it never fails the empty-list check in
@@ -342,7 +342,7 @@ Public Class ControlChannelLists
         Dim labelPointerField As IdbField = provider.Items(dsdbm_items_main.dsdbm_APCO_TRUNKED_CONTROL_CHANNEL_232).Fields("DSDBM_APCO_TRUNKED_CC_LABEL_POINTER")
 
         ' First copy list labels
-        CType(gobjLocalTier.AlphaLabelUtil, XpaCore.CommonTier.LabelUtil).CopyLabelsToAlphaLabelItem(provider, provider.Items(dsdbm_items_main.dsdbm_APCO_CONTROL_CHANNEL_LIST_228), "DSDBM_CONTROL_CHANNEL_LIST_VFIELD_LABEL", "DSDBM_APCO_CONTROL_CHANNEL_LIST_LABEL_POINTER", dsdbm_alphaLabelType_t.DSDBM_ALT_APCO_TRUNKED_CONTROL_CHANNEL_LIST)
+        gobjLocalTier.AlphaLabelUtil.CopyLabelsToAlphaLabelItem(provider, provider.Items(dsdbm_items_main.dsdbm_APCO_CONTROL_CHANNEL_LIST_228), "DSDBM_CONTROL_CHANNEL_LIST_VFIELD_LABEL", "DSDBM_APCO_CONTROL_CHANNEL_LIST_LABEL_POINTER", dsdbm_alphaLabelType_t.DSDBM_ALT_APCO_TRUNKED_CONTROL_CHANNEL_LIST)
 
         ' Must label crossband control channels per list
         For Each listRecord As Integer In labelsItem.RecordNumbers

@@ -643,7 +643,7 @@ Module modvalTM9000FieldValidation
 
             Case "DSDBM_CONTROL_CHANNEL_LIST_VFIELD_LABEL"
 
-                Return CType(gobjLocalTier.AlphaLabelUtil, XpaCore.CommonTier.LabelUtil).IsLabelUnique(tier, 228, uiid, CStr(value), recordNr)
+                Return gobjLocalTier.AlphaLabelUtil.IsLabelUnique(tier, 228, uiid, CStr(value), recordNr)
 
             Case "DSDBM_APCO_CC_TX_FREQ_UI", "DSDBM_APCO_CC_RX_FREQ_UI" ' Item (Control Channel List Item TX Frequency UI field) (Control Channel List Item RX Frequency UI field)
 
