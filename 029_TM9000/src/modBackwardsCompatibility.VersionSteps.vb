@@ -1408,14 +1408,14 @@ Partial Module modBackwardsCompatibility
             Case "TM9000.0479->TM9000.0478", "TP9000.0479->TP9000.0478"
 
                 gobjLocalTier.ChannelProfile.BackwardsCompatibilityRenameStatusUpdateToApco(objSrcProvider, objDestProvider)
-                DirectCast(gobjLocalTier.ScanGroups, CommonTier.ScanGroups).ConvertScanGroupThresholdsBackwards(objSrcProvider, objDestProvider)
+                gobjLocalTier.ScanGroups.ConvertScanGroupThresholdsBackwards(objSrcProvider, objDestProvider)
 
                 blnReturn = True
 
             Case "TM9000.0478->TM9000.0479", "TP9000.0478->TP9000.0479"
                 gobjLocalTier.DTMF.BackwardsCompatibilityRepairMissingDtmfSequences(objSrcProvider, objDestProvider, tier.Messenger)
                 gobjLocalTier.ChannelProfile.BackwardsCompatibilityRenameStatusUpdateFromApco(objSrcProvider, objDestProvider)
-                DirectCast(gobjLocalTier.ScanGroups, CommonTier.ScanGroups).ConvertScanGroupThresholdsForwards(objSrcProvider, objDestProvider)
+                gobjLocalTier.ScanGroups.ConvertScanGroupThresholdsForwards(objSrcProvider, objDestProvider)
                 blnReturn = True
 
             Case "TM9000.0480->TM9000.0479", "TP9000.0480->TP9000.0479"
