@@ -385,7 +385,7 @@ Public Class clsMenu
         End If
 
         ' If any profile is set to no scroll, then disable Lone worker menu items
-        If Not gobjLocalTier.LoneWorker.FinalValidateLoneWorkerMenus(CType(gobjLocalTier.MenuEdit, CommonTier.Menu), tier) Then
+        If Not gobjLocalTier.LoneWorker.FinalValidateLoneWorkerMenus(gobjLocalTier.MenuEdit, tier) Then
             Return False
         End If
 

@@ -1383,11 +1383,11 @@ Partial Module modBackwardsCompatibility
 
             Case "TM9000.0478->TM9000.0477", "TP9000.0478->TP9000.0477"
 
-                If Not gobjLocalTier.GPS.BackwardsCompatibilityCheckForMultipleReportingFormats(objSrcProvider, tier.Messenger, DirectCast(gobjLocalTier.ChannelProfile, CommonTier.ChannelProfile)) OrElse _
-                        Not gobjLocalTier.GPS.BackwardsCompatibilityCheckForP25NmeaOnTrunkedProfile(objSrcProvider, tier.Messenger, DirectCast(gobjLocalTier.ChannelProfile, CommonTier.ChannelProfile)) Then
+                If Not gobjLocalTier.GPS.BackwardsCompatibilityCheckForMultipleReportingFormats(objSrcProvider, tier.Messenger, gobjLocalTier.ChannelProfile) OrElse _
+                        Not gobjLocalTier.GPS.BackwardsCompatibilityCheckForP25NmeaOnTrunkedProfile(objSrcProvider, tier.Messenger, gobjLocalTier.ChannelProfile) Then
                     Return False
                 End If
-                gobjLocalTier.GPS.BackwardsCompatibilitySetGartenoSdmAvl(tier.CurrentProvider, objSrcProvider, objDestProvider, DirectCast(gobjLocalTier.ChannelProfile, CommonTier.ChannelProfile))
+                gobjLocalTier.GPS.BackwardsCompatibilitySetGartenoSdmAvl(tier.CurrentProvider, objSrcProvider, objDestProvider, gobjLocalTier.ChannelProfile)
 
                 ' The manual response menu state is read from the raw destination before the
                 ' location reporting is downgraded.
