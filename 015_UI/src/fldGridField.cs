@@ -350,7 +350,8 @@ namespace UI
             }
 
             var canpaste = false;
-            var canpaterows = Clipboard.GetText().Contains(System.Environment.NewLine) || Clipboard.GetText().Contains("\t");
+            var clipboardText = Clipboard.GetText();
+            var canpaterows = clipboardText.Contains(System.Environment.NewLine) || clipboardText.Contains("\t");
 
             if (this.grid.SelectedCells.Count == 1 && !canpaterows)
             {

@@ -246,7 +246,8 @@ Namespace UI
 
             Dim isGridData As Boolean
 
-            isGridData = Clipboard.GetText.Contains(Environment.NewLine) OrElse Clipboard.GetText.Contains(vbTab)
+            Dim clipboardText As String = Clipboard.GetText
+            isGridData = clipboardText.Contains(Environment.NewLine) OrElse clipboardText.Contains(vbTab)
 
             If grid.SelectedCells.Count = 1 And Not isGridData Then
                 ' paste into the specific cell
