@@ -738,9 +738,9 @@ public class clsDbField : IdbField
 
     /// <summary>
     /// Builds the ID tracking lists for a field that names an ID-tracker UIID. If the field names
-    /// itself, it owns the lists and refills them with every value from Min to Max. Otherwise it
-    /// shares the lists of the named field in the partition, and both fields end up holding the
-    /// same VLong instances. Afterwards the field's own current values are moved from available to
+    /// itself, it owns the lists and refills them with every value from Min to Max, less the IDs of
+    /// the fields already sharing them. Otherwise it shares the lists of the named field in the
+    /// partition, and both fields end up holding the same VLong instances. Afterwards the field's own current values are moved from available to
     /// used, skipping -1, which means unset.
     /// </summary>
     public void InitialiseIdTracker(IdbPartition partition)
@@ -774,6 +774,17 @@ public class clsDbField : IdbField
                 // Fill assumes Min and Max are whole numbers inside the int range, because
                 // Convert.ToInt32 rounds or throws otherwise.
                 this.mAvailableIDTrackerIDs.Fill(Convert.ToInt32(this.mdblMin), Convert.ToInt32(this.mdblMax));
+                // The fields that already share these lists mark their IDs used again.
+                foreach (IdbItem item in partition.Items)
+                {
+                    foreach (IdbField field in item.Fields)
+                    {
+                        if (field != this && field is clsDbField other && other.mUsedIDTrackerIDs == this.mUsedIDTrackerIDs)
+                        {
+                            other.InitialiseIdTracker(partition);
+                        }
+                    }
+                }
             }
             else
             {

@@ -583,9 +583,9 @@ Public Class clsDbField
 
     ''' <summary>
     ''' Call this only while the field's records are being initialised. A field with no tracker UIID
-    ''' is left alone. The tracker field builds the available list from Min to Max. Every other
-    ''' field shares that field's two list objects, so a change made through any of them is seen by
-    ''' all.
+    ''' is left alone. The tracker field builds the available list from Min to Max, less the IDs of
+    ''' the fields already sharing it. Every other field shares that field's two list objects, so a
+    ''' change made through any of them is seen by all.
     ''' </summary>
     Public Sub InitialiseIdTracker(ByRef objProvider As IdbPartition) Implements IdbField.InitialiseIdTracker
         ' This method exists to initialise the ID Trackers and should not be called at any other time.
@@ -611,6 +611,15 @@ Public Class clsDbField
                 mUsedIDTrackerIDs.Sorted = True
 
                 mAvailableIDTrackerIDs.Fill(CInt(mdblMin), CInt(mdblMax))
+                ' The fields that already share these lists mark their IDs used again.
+                For Each objItem As IdbItem In objProvider.Items
+                    For Each objField As IdbField In objItem.Fields
+                        Dim otherField As clsDbField = TryCast(objField, clsDbField)
+                        If otherField IsNot Nothing AndAlso otherField IsNot Me AndAlso otherField.mUsedIDTrackerIDs Is mUsedIDTrackerIDs Then
+                            otherField.InitialiseIdTracker(objProvider)
+                        End If
+                    Next
+                Next
                 ' Case where we are the Tracker field itself.
             Else
                 ' Whichever field gets here before the tracker has lists creates them and hands

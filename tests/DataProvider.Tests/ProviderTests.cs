@@ -72,6 +72,28 @@ namespace DataProvider.Tests
             Assert.Equal("Channel 2", source.get_Field("ChannelLabel").get_ValueString(2));
         }
 
+        /// <summary>
+        /// A field of an earlier item that shares the channel ID tracker: the IDs it holds stay
+        /// used when the trackers are built again.
+        /// </summary>
+        [Fact]
+        public void IdsOfAFieldBeforeItsTrackerStayUsed()
+        {
+            var schema = Path.Combine(_folder, "TM8100_0001.dat");
+            File.WriteAllText(schema, File.ReadAllText(Path.Combine(TM8100.DataFolder, "TM8100_0001.dat"))
+                .Replace("0\tPresetChannel\tPresetChannel\t1\t0\t32\t0\t0\t0\t65535\t1\t0\t\t\t\t\t0\t\t0",
+                         "0\tPresetChannel\tPresetChannel\t1\t0\t32\t0\t0\t0\t65535\t1\t0\t\t\t\t\t0\tChannelID_t9k\t0"));
+            var provider = new clsProvider { TierKey = "TM8100.0001" };
+            provider.Initialise(_messenger.Object);
+            Assert.True(provider.ReadFile(TM8100.VersionOf(schema), TM8100.DataFile, "en", ""));
+
+            provider.get_Field("PresetChannel").set_ValueLong(1, 7);
+            provider.InitialiseIDTrackerLists();
+            var tracker = (clsDbField)provider.get_Field("ChannelID_t9k");
+            Assert.Equal(-1, tracker.UnusedIDs.Find(7));
+            Assert.NotEqual(-1, tracker.UsedIDs.Find(7));
+        }
+
         [Fact]
         public void RefusesAFileWithAnotherPasswordOrACorruptPacket()
         {

@@ -96,16 +96,19 @@ namespace DataProvider.Tests
         /// <summary>The schema version the provider reads, as the tier repository gives it.</summary>
         public static IversionInfo Version
         {
-            get
+            get { return VersionOf(Path.Combine(DataFolder, "TM8100_0001.dat")); }
+        }
+
+        /// <summary>The same schema version, read from the schema file given.</summary>
+        public static IversionInfo VersionOf(string schemaFile)
+        {
+            var version = new Dictionary<string, object>
             {
-                var version = new Dictionary<string, object>
-                {
-                    ["get_Version"] = "0001",
-                    ["get_ParentVersion"] = string.Empty,
-                    ["get_SchemaFile"] = Path.Combine(DataFolder, "TM8100_0001.dat"),
-                };
-                return new ProxyGenerator().CreateInterfaceProxyWithoutTarget<IversionInfo>(new Answers(version));
-            }
+                ["get_Version"] = "0001",
+                ["get_ParentVersion"] = string.Empty,
+                ["get_SchemaFile"] = schemaFile,
+            };
+            return new ProxyGenerator().CreateInterfaceProxyWithoutTarget<IversionInfo>(new Answers(version));
         }
 
         public static string DataFile
