@@ -34,5 +34,19 @@ namespace Garteno.DataSchema.Tests
             fields["DSDBM_APCO_VIRTUAL_MESSAGEID_LABEL"].Add("Six");
             Assert.Equal(new[] { 1, 2, 3, 4 }, table.Select(r => r.RecordNumber));
         }
+
+        [Fact]
+        public void AniBurstsAreReadFromTheirOwnTableNotTheCurrentOne()
+        {
+            var provider = Fake.Provider(new Dictionary<int, Types.IdbItem>
+            {
+                [1077] = Fake.Item(new Dictionary<string, List<object>> { ["DSDBM_SELCALL_ANI_ID"] = new List<object> { 1, 2 } }),
+                [1078] = Fake.Item(new Dictionary<string, List<object>> { ["DSDBM_SELCALL_ANI_ID"] = new List<object> { 7 } }),
+            });
+
+            var table = new DSDBM_SELCALL_ANI_BURSTS(provider.TorsoPartition);
+
+            Assert.Equal(new[] { 1, 2 }, table.Select(r => r.DSDBM_SELCALL_ANI_ID));
+        }
     }
 }

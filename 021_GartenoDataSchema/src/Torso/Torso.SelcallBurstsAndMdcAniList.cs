@@ -371,12 +371,12 @@ namespace Garteno.DataSchema.Torso
             public readonly Types.IdbField DSDBM_SELCALL_FREE_SEQUENCE;
             public readonly Types.IdbField DSDBM_SELCALL_ANI_ID;
             /// <summary>
-            /// The number 1078 is passed to the base constructor as the table identifier, along
+            /// The number 1077 is passed to the base constructor as the table identifier, along
             /// with the partition that holds the data. Every GetField call below looks up its
             /// column within that table.
             /// </summary>
             public DSDBM_SELCALL_ANI_BURSTS(Types.IdbPartition partition) 
-                : base(1078, partition)
+                : base(1077, partition)
             { 
                 // All fields must be assigned here, because they are readonly and the row
                 // properties dereference them. A name missing from the schema leaves a handle that
@@ -423,9 +423,9 @@ namespace Garteno.DataSchema.Torso
             public readonly Types.IdbField DSDBM_PCA_UPDATE_CHANNELS_FLAG;
             public readonly Types.IdbField DSDBM_SELCALL_ANI_ID;
             /// <summary>
-            /// The number 1078 is passed here as the table identifier, the same number
-            /// DSDBM_SELCALL_ANI_BURSTS passes. Both wrappers therefore resolve their columns
-            /// against table 1078 in the given partition.
+            /// The number 1078 is passed here as the table identifier, the one after the 1077
+            /// that DSDBM_SELCALL_ANI_BURSTS passes, so this wrapper resolves its columns against
+            /// table 1078 in the given partition.
             /// </summary>
             public DSDBM_SELCALL_ANI_BURSTS_CURRENT(Types.IdbPartition partition) 
                 : base(1078, partition)
