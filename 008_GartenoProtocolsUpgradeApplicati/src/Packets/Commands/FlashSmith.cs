@@ -111,9 +111,9 @@ namespace Garteno.Protocols.UpgradeApplication.Packets.Commands
             // six bytes.
             for (int i = 0; i < wordCount; i++)
             {
-                // Parsing replaces the composite, so blocks added before this call are dropped and
-                // the new fields are DataField rather than NumberField.
-                BlocksToManipulateField.AppendField(new DataField(true)
+                // Parsing replaces the composite, so blocks added before this call are dropped. The
+                // new fields are NumberField, as AddFlashBlockId makes them, so the ids read back.
+                BlocksToManipulateField.AppendField(new NumberField
                                             {
                                                 Name = "Flash Block",
                                                 Length = 2,
