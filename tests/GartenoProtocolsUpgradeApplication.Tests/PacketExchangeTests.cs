@@ -1,4 +1,12 @@
+using System;
+using System.Threading;
+using Garteno.Protocols.Layering;
+using Garteno.Protocols.UpgradeApplication.Commander;
+using Garteno.Protocols.UpgradeApplication.Layers;
+using Garteno.Protocols.UpgradeApplication.Packets;
 using Garteno.Protocols.UpgradeApplication.Packets.Commands;
+using Garteno.Protocols.UpgradeApplication.Packets.Fields;
+using Garteno.Protocols.UpgradeApplication.Packets.Responses;
 using Xunit;
 
 namespace GartenoProtocolsUpgradeApplication.Tests
@@ -19,6 +27,53 @@ namespace GartenoProtocolsUpgradeApplication.Tests
             received.Read(sent.ToArray(), 0);
 
             Assert.Equal(new uint[] { 5, 0x1234 }, received.FlashBlockIds);
+        }
+
+        [Fact]
+        public void AReplyTakenBeforeTheSenderStartsItsTimerStillStopsTheTimer()
+        {
+            var timer = new ManualTimer();
+            using (var transactor = new Transactor(null, new AnsweringLayer()))
+            {
+                Assert.IsType<RadioReady>(transactor.SendAndWait(new ConfirmReady(), timer));
+                Assert.False(timer.HasStarted);
+            }
+        }
+
+        /// <summary>
+        /// A link whose radio answers every packet with Radio Ready at once; the send returns only
+        /// after the waiting side has had time to take the answer.
+        /// </summary>
+        private sealed class AnsweringLayer : IUpgradeApplicationUpperLayer
+        {
+            public event EventHandler<PacketReceivedEventArgs<UpgradeApplicationPacket>> PacketHandler;
+
+            public BaudRate BaudRate { get; set; }
+            public bool Closed { get; private set; }
+
+            public void Send(UpgradeApplicationPacket packet)
+            {
+                PacketHandler(this, new PacketReceivedEventArgs<UpgradeApplicationPacket>(this, new RadioReady()));
+                Thread.Sleep(500);
+            }
+
+            public void StartReceive(int packetTimeout) { }
+            public void Open() { Closed = false; }
+            public void Close() { Closed = true; }
+            public void Dispose() { }
+        }
+
+        private sealed class ManualTimer : IPacketTimer
+        {
+            public event EventHandler<EventArgs> TimedOut { add { } remove { } }
+
+            public bool HasStarted { get; private set; }
+            public int TimeoutPeriod { get { return 2000; } }
+
+            public void StartTimer() { HasStarted = true; }
+            public void StopTimer() { HasStarted = false; }
+            public void ResetTimer() { HasStarted = true; }
+            public void Dispose() { }
         }
     }
 }

@@ -180,11 +180,12 @@ namespace Garteno.Protocols.UpgradeApplication.Commander
             DoDisposeCheck();
 
 
-            // The wait is queued on the thread pool before sending, so a fast reply is already
-            // picked up from the queue by a waiter.
+            // The timer is started before the wait is queued, so a waiter that takes a fast reply
+            // stops it. The wait is queued on the thread pool before sending, so a fast reply is
+            // already picked up from the queue by a waiter.
+            StartPacketTimer( timer );
             IAsyncResult myReply = BeginWaitOnReply();
             Send( packet );
-            StartPacketTimer( timer );
 
             // Both a packet timer, and the WaitOnReplyPacketQueue are 
             // being used to implement timeouts. The packet timer is the "interactive" one, that is, the one
