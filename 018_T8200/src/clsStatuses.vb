@@ -1105,8 +1105,8 @@ Friend Class clsStatuses
 
     sValPad = String.Empty
 
-    ' A disabled control status needs no Tx processing, so it always passes.
-    If value = pcapps_controlStatus_t.PCAPPS_CONTROL_STATUS_NO Then Return True
+    ' Turning Tx processing on needs no check, so it always passes.
+    If value = pcapps_controlStatus_t.PCAPPS_CONTROL_STATUS_YES Then Return True
 
     With objTier.CurrentProvider
       val = .Items(1115).Fields("ValueTracker").ValueLong(lngRec)
