@@ -803,8 +803,9 @@ Public Class clsZoneChannels
         objAlpha.Fields("DSDBM_ALPHA_LABEL_REF_ITEM_ID").ValueLong(lngLabelRef + 1) = lngCibRec - 1
       Next lngCibRec
       objCib = Nothing
-    Finally
+    Catch
       bRtn = False
+      Throw
     End Try
     Return bRtn
 

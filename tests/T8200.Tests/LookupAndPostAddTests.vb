@@ -29,4 +29,27 @@ Public Class LookupAndPostAddTests
         Assert.Single(host.Prompts)
     End Sub
 
+    ''' <summary>
+    ''' Building the alpha labels of a zone with one channel writes the null, zone and channel
+    ''' labels and reports success.
+    ''' </summary>
+    <Fact>
+    Public Sub AlphaLabels_AZoneWithAChannelIsBuiltAndReportedAsDone()
+        Dim host As New Host()
+        Dim provider = New TM8200Data().
+            Item(34, "DSDBM_SPECS", uiids:=False).Text("DSDBM_SPECS_TORSO_NAME").
+            Item(79, "DSDBM_GLOBAL_LIST", initial:=50, uiids:=False).Field("DSDBM_GLOBAL_LIST_POINTER").
+            Item(73, "DSDBM_ALPHA_LABEL", initial:=0, uiids:=False).Field("DSDBM_ALPHA_LABEL_ID").Text("DSDBM_ALPHA_LABEL_LABEL").Field("DSDBM_ALPHA_LABEL_NEXT_ITEM").Field("DSDBM_ALPHA_LABEL_PREV_ITEM").Field("DSDBM_ALPHA_LABEL_REF_ITEM_ID").Field("DSDBM_ALPHA_LABEL_TYPE").
+            Item(1119, "DSDBM_ZONE", uiids:=False).Field("ZoneID", 1).Text("ZoneLabel", "North").
+            Item(5, "DSDBM_CHANNELS", uiids:=False).Field("ZoneID", 1).Field("DSDBM_CHANNEL_CHANNEL_NUMBER", 1).Field("HiddenChannel").Text("ChannelLabel", "Depot").
+            Item(16, "DSDBM_GROUP", initial:=0, uiids:=False).Field("DSDBM_GROUP_LABEL_REF").Field("ScanType").Text("GroupLabel").Field("DSDBM_GROUP_GROUP_NUMBER_UI").Field("ZoneID").
+            Item(7, "DSDBM_CHANNEL_IN_ZONE", uiids:=False).Field("CibChannelBlockRec").Field("CibChannelRec").Field("DSDBM_CIB_CHANNEL_NUMBER", 1).Field("DSDBM_CIB_LABEL_REF").Field("DSDBM_CIB_ZONE_ID", 1).
+            Provider(host)
+        Dim tier = TM8200.Tier(provider, host)
+
+        Assert.True(New Global.T8200.clsZoneChannels().ConstructAlphaLabels(tier, provider))
+        Dim labels = provider.Items(73).Fields("DSDBM_ALPHA_LABEL_LABEL")
+        Assert.Equal({"INVALID", "North", "Depot"}, Enumerable.Range(1, labels.RecordCount).Select(Function(r) labels.ValueString(r)))
+    End Sub
+
 End Class
