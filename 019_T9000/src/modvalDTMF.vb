@@ -17,6 +17,7 @@ Module modvalDTMF
     ''' </summary>
     Public Function SetPresetFilteredGrid(ByRef objTier As Types.Itier) As Boolean
         Dim lngDeleteRecNr As Integer
+        Dim lngInsertRecNr As Integer
         Dim lngRecNr As Integer
         Dim lngCurrentDTMFID As Integer
         Dim lngCurrentSelectedDTMFRcrd As Integer
@@ -58,13 +59,16 @@ Module modvalDTMF
                 Next lngDeleteRecNr
 
                 ' The loop runs backwards because blank sequences are deleted from 1098 inside it.
-                ' As a result, sequences are appended to 65 in the reverse of their 1098 order.
+                ' Each sequence is therefore inserted ahead of those already copied, so 65 keeps
+                ' their 1098 order.
+                lngInsertRecNr = objPresetItem.RecordCount + 1
                 For lngRecNr = objSequenceItem.RecordCount To 1 Step -1
                     sq = objSequenceItem.Fields("DTMFPresetSequence").ValueString(lngRecNr)
                     ' Defined sequences are copied to the Preset filtered grid; empty or "Undefined"
                     ' sequences are deleted once the user agrees.
                     If sq <> vbNullString And StrComp(sq, "Undefined") <> 0 Then
-                        lngDeleteRecNr = objPresetItem.AddRecord
+                        objPresetItem.InsertRecord(lngInsertRecNr)
+                        lngDeleteRecNr = lngInsertRecNr
                         objPresetItem.Fields("DTMFChannelPresetSequenceUI").ValueString(lngDeleteRecNr) = objSequenceItem.Fields("DTMFPresetSequence").ValueString(lngRecNr)
                         objPresetItem.Fields("DTMFChannelPresetSeqSigSysID").ValueLong(lngDeleteRecNr) = lngCurrentDTMFID
                     Else

@@ -134,6 +134,13 @@ Friend Class FakeDb
             Case "get_UpdateUIOnFieldChange" : Return _updateUi
             Case "set_UpdateUIOnFieldChange" : _updateUi = CBool(args(0)) : Return Nothing
             Case "get_TierName" : Return "TM8100"
+            Case "ClearItemValues"
+                Dim item = Items(CInt(args(0)))
+                Do While item.RecordCount > 0
+                    item.DeleteRecord(item.RecordCount)
+                Loop
+                Return Nothing
+            Case "SortByUIID" : Return Nothing
         End Select
         Return NotCalled(name)
     End Function
@@ -196,6 +203,12 @@ Friend Class FakeItem
             Case "get_Item" : Return Fields(CStr(args(0))).Proxy
             Case "get_ItemID" : Return Number
             Case "AddRecord" : Return AddRecord()
+            Case "InsertRecord"
+                RecordCount += 1
+                For Each f In Fields.Values
+                    f.Values.Insert(CInt(args(0)) - 1, Nothing)
+                Next
+                Return Nothing
             Case "DeleteRecord" : DeleteRecord(CInt(args(0))) : Return True
         End Select
         Return NotCalled(name)

@@ -100,6 +100,29 @@ Public Class ValidationTests
         Assert.Equal({"123", "456"}, Enumerable.Range(2, presets.RecordCount - 1).Select(Function(r) CStr(presets.Field("DTMFChannelPresetSequenceUI")(r))))
     End Sub
 
+    <Fact>
+    Public Sub FormValidation_DtmfPresetsKeepTheirOrderWhenSavedAndShownAgain()
+        Dim db As New FakeDb()
+        Dim msg As New FakeMessenger()
+        db.AddItem(0, 1, "CurrentNetworkNr", "CurrentDTMFNr")
+        db.Field("CurrentDTMFNr")(1) = 1
+        db.AddItem(64, 1, "DTMFNetworkSigSystemID")
+        db.Field("DTMFNetworkSigSystemID")(1) = 3
+        Dim presets = db.AddItem(65, 1, "DTMFChannelPresetSeqSigSysID", "DTMFChannelPresetSequenceUI")
+        Dim grid = db.AddItem(1098, 3, "DTMFPresetSequence")
+        grid.Field("DTMFPresetSequence")(1) = "111"
+        grid.Field("DTMFPresetSequence")(2) = "222"
+        grid.Field("DTMFPresetSequence")(3) = "333"
+        Dim tier = PrimaryTM8100(db, msg)
+        Dim first As Object = 1
+
+        Assert.True(tier.Validator.FormValidationByFormName("usrctlDTMF"))
+        Assert.Equal({"111", "222", "333"}, presets.Field("DTMFChannelPresetSequenceUI").Values.Skip(1))
+
+        Assert.True(tier.Validator.ValidatingByUIID("CurrentDTMFNr", first, 1))
+        Assert.Equal({"111", "222", "333"}, grid.Field("DTMFPresetSequence").Values)
+    End Sub
+
     Private Shared Sub SetPriorities(db As FakeDb, p1 As Integer, p2 As Integer, p3 As Integer)
         db.Field("PTTPriority1_t9k")(1) = p1
         db.Field("PTTPriority2_t9k")(1) = p2

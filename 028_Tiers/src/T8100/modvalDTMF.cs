@@ -29,6 +29,7 @@ namespace Tiers.T8100
 			string strDTMFUserText = string.Empty;
 			
 			int lngFilteredRecordNr = 0;
+			int lngInsertRecordNr = 0;
 			
 			Types.IdbItem itmFilteredDTMFPresetRecord = null;
 			Types.IdbItem itmFilteredDTMFPresetSequence = null;
@@ -76,7 +77,9 @@ namespace Tiers.T8100
 					}
 				}
 				
-				//Get DTMF Preset Data and write to raw preset system
+				//Get DTMF Preset Data and write to raw preset system; the loop runs backwards, so each
+				//sequence is inserted ahead of those already written to keep the grid's order
+				lngInsertRecordNr = itmFilteredDTMFPresetRecord.RecordCount + 1;
 				for (lngCntr = itmFilteredDTMFPresetSequence.RecordCount; lngCntr >= 1; lngCntr += -1)
 				{
 					//Get string from list
@@ -85,7 +88,8 @@ namespace Tiers.T8100
 					//Dont set 'Undefined' or blank data as many be in grid on Import
 					if (! (String.IsNullOrEmpty(strTemp) | Strings.StrComp(strTemp, "Undefined", CompareMethod.Binary) == 0))
 					{
-						lngFilteredRecordNr = itmFilteredDTMFPresetRecord.AddRecord();
+						itmFilteredDTMFPresetRecord.InsertRecord(lngInsertRecordNr);
+						lngFilteredRecordNr = lngInsertRecordNr;
 						itmFilteredDTMFPresetRecord.Fields["DTMFChannelPresetSequenceUI"].set_ValueString(lngFilteredRecordNr, itmFilteredDTMFPresetSequence.Fields["DTMFPresetSequence"].get_ValueString(lngCntr));
 						itmFilteredDTMFPresetRecord.Fields["DTMFChannelPresetSeqSigSysID"].set_ValueLong(lngFilteredRecordNr, lngDTMFSigSysID);
 					}
