@@ -33,7 +33,8 @@ Module modvalSelcall
             itmNetLink = .Items(21)
             Dim fldCurrentSelcallNumber As IdbField = .Field("CurrentSelcallNumber")
             ' The system ID is read before any record is removed, because items 30 and 49 are
-            ' cleared by ID while items 31 and 48 are cleared by record number.
+            ' cleared by ID while items 31 and 48 and the control statuses are cleared by record
+            ' number.
             Dim lngSigSys = itmSelcalSig.Fields("SignalSystemId").ValueLong(recordNumber)
 
             ' Don't allow removal of a selcall system if it is one of those being used on a network.
@@ -62,7 +63,7 @@ Module modvalSelcall
             OnDeleteSelcallSystem(tier, recordNumber)
 
             '' Delete all the records from the control status fields
-            DeletedSelcallRecord(tier.CurrentProvider, recordNumber, lngSigSys)
+            DeletedSelcallRecord(tier.CurrentProvider, recordNumber, recordNumber)
 
             '' Delete the freeformat bursts associated with this selcall system's record.
             .Items(49).EmptyItemByFilterLong("FreeFormSigSysID", lngSigSys, True)

@@ -202,7 +202,13 @@ Friend Class FakeItem
             Case "get_Fields" : Return _fields
             Case "get_Item" : Return Fields(CStr(args(0))).Proxy
             Case "get_ItemID" : Return Number
-            Case "AddRecord" : Return AddRecord()
+            Case "AddRecord", "AddRecordWithoutDefaults" : Return AddRecord()
+            Case "get_RecordNumbers" : Return Enumerable.Range(1, RecordCount)
+            Case "EmptyItemByFilterLong"
+                For r = RecordCount To 1 Step -1
+                    If Fields(CStr(args(0)))(r) IsNot Nothing AndAlso CInt(Fields(CStr(args(0)))(r)) = CInt(args(1)) Then DeleteRecord(r)
+                Next
+                Return Nothing
             Case "InsertRecord"
                 RecordCount += 1
                 For Each f In Fields.Values

@@ -64,4 +64,42 @@ Public Class RecordRuleTests
         Assert.Equal(1, CInt(db.Field("CurrentNetworkNr")(1)))
     End Sub
 
+    <Fact>
+    Public Sub DeleteSelcall_DropsTheControlStatusesOfThatSelcallOnly()
+        Dim db As New FakeDb()
+        Dim msg As New FakeMessenger()
+        db.AddItem(0, 1, "CurrentSelcallNumber")
+        db.Field("CurrentSelcallNumber")(1) = 2
+        db.AddItem(21, 0, "SignallingType", "NetworkSignallingID")
+        Dim selcalls = db.AddItem(29, 3, "SignalSystemId")
+        ' System 2 was deleted before, so the systems at records 1 to 3 have IDs 1, 3 and 4.
+        selcalls.Field("SignalSystemId")(1) = 1
+        selcalls.Field("SignalSystemId")(2) = 3
+        selcalls.Field("SignalSystemId")(3) = 4
+        db.AddItem(31, 3, "Id")
+        db.AddItem(48, 3, "Id")
+        db.AddItem(49, 0, "FreeFormSigSysID")
+        Dim bursts = db.AddItem(30, 1, "FixedFormatSigSystemID", "FixedFormatBurstType", "UGBurstSeq")
+        bursts.Field("FixedFormatSigSystemID")(1) = 1
+        For Each number In {1104, 20415, 20416, 20417, 20418, 20419}
+            db.AddItem(number, 0, "BurstSequence")
+        Next
+        Dim columns = {"SelcallId", "ValueTracker", "Type", "Rx", "Tx"}
+        Dim all = db.AddItem(1111, 4, columns)
+        Dim selcallIds = {1, 2, 2, 3}
+        Dim values = {11, 21, 22, 31}
+        For r = 1 To 4
+            all.Field("SelcallId")(r) = selcallIds(r - 1)
+            all.Field("ValueTracker")(r) = values(r - 1)
+        Next
+        Dim grid = db.AddItem(1115, 0, columns)
+        Dim tier = PrimaryTM8100(db, msg)
+
+        Assert.True(tier.Validator.DeleteRecords(29, {2}))
+
+        Assert.Equal(New Object() {1, 2}, all.Field("SelcallId").Values.ToArray())
+        Assert.Equal(New Object() {11, 31}, all.Field("ValueTracker").Values.ToArray())
+        Assert.Equal(New Object() {31}, grid.Field("ValueTracker").Values.ToArray())
+    End Sub
+
 End Class

@@ -41,8 +41,8 @@ namespace Tiers.T8100
 			provider.Items[30].EmptyItemByFilterLong("FixedFormatSigSystemID", lngSigSysID, false);
 			
             modvalFixedformatBursts.OnDeleteSelcallSystem(tier, recordNumber);
-			// clean up control status from NetNav channels                   
-			modvalControlStatus.DeletedSelcallRecord(tier.CurrentProvider, recordNumber, lngSigSysID);
+			// clean up control status from NetNav channels; its rows are keyed by record number
+			modvalControlStatus.DeletedSelcallRecord(tier.CurrentProvider, recordNumber, recordNumber);
 			// clean up free format bursts that use this signalling system
 			provider.Items[49].EmptyItemByFilterLong("FreeFormSigSysID", lngSigSysID, true);
 			// if we just deleted the current signalling system then sort them out
