@@ -308,7 +308,10 @@ Module modvalControlStatus
 
             Next lngControlIndex
 
-            ' The display is rebuilt from the intermediate rows of the current selcall record.
+            ' The display is rebuilt from the intermediate rows of the selcall current after the
+            ' delete: the one moving into this record, or the one before when the last record goes,
+            ' as DeleteSelcall then sets CurrentSelcallNumber.
+            If selcallRecordNumber = provider.Items(29).RecordCount AndAlso selcallRecordNumber > 1 Then selcallRecordNumber -= 1
             provider.ClearItemValues(1115, True)
             For lngControlIndex = 1 To generatedItem.Fields("ValueTracker").RecordCount
                 If generatedItem.Fields("SelcallId").ValueLong(lngControlIndex) = selcallRecordNumber Then

@@ -66,18 +66,44 @@ Public Class RecordRuleTests
 
     <Fact>
     Public Sub DeleteSelcall_DropsTheControlStatusesOfThatSelcallOnly()
-        Dim db As New FakeDb()
-        Dim msg As New FakeMessenger()
-        db.AddItem(0, 1, "CurrentSelcallNumber")
-        db.Field("CurrentSelcallNumber")(1) = 2
-        db.AddItem(21, 0, "SignallingType", "NetworkSignallingID")
-        Dim selcalls = db.AddItem(29, 3, "SignalSystemId")
         ' System 2 was deleted before, so the systems at records 1 to 3 have IDs 1, 3 and 4.
-        selcalls.Field("SignalSystemId")(1) = 1
-        selcalls.Field("SignalSystemId")(2) = 3
-        selcalls.Field("SignalSystemId")(3) = 4
-        db.AddItem(31, 3, "Id")
-        db.AddItem(48, 3, "Id")
+        Dim db = SelcallsWithControlStatuses({1, 3, 4}, 2, {1, 2, 2, 3}, {11, 21, 22, 31})
+        Dim tier = PrimaryTM8100(db, New FakeMessenger())
+
+        Assert.True(tier.Validator.DeleteRecords(29, {2}))
+
+        Assert.Equal(New Object() {1, 2}, db.Items(1111).Field("SelcallId").Values.ToArray())
+        Assert.Equal(New Object() {11, 31}, db.Items(1111).Field("ValueTracker").Values.ToArray())
+        Assert.Equal(New Object() {31}, db.Items(1115).Field("ValueTracker").Values.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub DeleteLastSelcall_ShowsTheControlStatusesOfTheSelcallBefore()
+        Dim db = SelcallsWithControlStatuses({1, 2, 3}, 3, {1, 2, 3}, {11, 21, 31})
+        Dim tier = PrimaryTM8100(db, New FakeMessenger())
+
+        Assert.True(tier.Validator.DeleteRecords(29, {3}))
+
+        Assert.Equal(2, CInt(db.Field("CurrentSelcallNumber")(1)))
+        Assert.Equal(New Object() {2}, db.Items(1115).Field("SelcallId").Values.ToArray())
+        Assert.Equal(New Object() {21}, db.Items(1115).Field("ValueTracker").Values.ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' Selcall systems with the IDs ids, of which record current is the current one, and control
+    ''' status rows of the selcall records selcallIds holding values.
+    ''' </summary>
+    Private Shared Function SelcallsWithControlStatuses(ids As Integer(), current As Integer, selcallIds As Integer(), values As Integer()) As FakeDb
+        Dim db As New FakeDb()
+        db.AddItem(0, 1, "CurrentSelcallNumber")
+        db.Field("CurrentSelcallNumber")(1) = current
+        db.AddItem(21, 0, "SignallingType", "NetworkSignallingID")
+        Dim selcalls = db.AddItem(29, ids.Length, "SignalSystemId")
+        For r = 1 To ids.Length
+            selcalls.Field("SignalSystemId")(r) = ids(r - 1)
+        Next
+        db.AddItem(31, ids.Length, "Id")
+        db.AddItem(48, ids.Length, "Id")
         db.AddItem(49, 0, "FreeFormSigSysID")
         Dim bursts = db.AddItem(30, 1, "FixedFormatSigSystemID", "FixedFormatBurstType", "UGBurstSeq")
         bursts.Field("FixedFormatSigSystemID")(1) = 1
@@ -85,21 +111,13 @@ Public Class RecordRuleTests
             db.AddItem(number, 0, "BurstSequence")
         Next
         Dim columns = {"SelcallId", "ValueTracker", "Type", "Rx", "Tx"}
-        Dim all = db.AddItem(1111, 4, columns)
-        Dim selcallIds = {1, 2, 2, 3}
-        Dim values = {11, 21, 22, 31}
-        For r = 1 To 4
+        Dim all = db.AddItem(1111, selcallIds.Length, columns)
+        For r = 1 To selcallIds.Length
             all.Field("SelcallId")(r) = selcallIds(r - 1)
             all.Field("ValueTracker")(r) = values(r - 1)
         Next
-        Dim grid = db.AddItem(1115, 0, columns)
-        Dim tier = PrimaryTM8100(db, msg)
-
-        Assert.True(tier.Validator.DeleteRecords(29, {2}))
-
-        Assert.Equal(New Object() {1, 2}, all.Field("SelcallId").Values.ToArray())
-        Assert.Equal(New Object() {11, 31}, all.Field("ValueTracker").Values.ToArray())
-        Assert.Equal(New Object() {31}, grid.Field("ValueTracker").Values.ToArray())
-    End Sub
+        db.AddItem(1115, 0, columns)
+        Return db
+    End Function
 
 End Class

@@ -288,7 +288,10 @@ namespace Tiers.T8100
 			//refresh display items
 			provider.ClearItemValues(ProviderItem.ControlStatusDisplay, true);
 			
-			// The display is rebuilt from the intermediate rows of the current selcall record.
+			// The display is rebuilt from the intermediate rows of the selcall current after the
+			// delete: the one moving into this record, or the one before when the last record goes,
+			// as DeleteSelcall then sets CURRENTSELCALLNUMBER.
+			if (selcallRecordNumber == provider.Items[ProviderItem.SelcallVarient].RecordCount && selcallRecordNumber > 1) selcallRecordNumber--;
 			for (lngCntr1 = 1; lngCntr1 <= itemInterm.Fields["ValueTracker"].RecordCount; lngCntr1++)
 			{
 				if (itemInterm.Fields["SelcallId"].get_ValueLong(lngCntr1) == selcallRecordNumber)
