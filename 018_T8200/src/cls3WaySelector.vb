@@ -69,6 +69,10 @@ Public Class cls3WaySelector
 
             item = Nothing
 
+            ' The zone record takes the new id before the mode is applied, so positions are rebuilt
+            ' from the zone list as it will stand.
+            provider.Items(PCApps_Define.DSDBM_ZONE_INFO_MI).Fields("ZoneID").ValueLong(recordNumber) = newValue
+
             ' Positions may have just been renamed, so the zone assignment mode is applied again
             ' to keep them consistent with it.
             Dim assignment As iohp_portable3WayZoneAssignment_t = Get3WaySelectorZoneAssignment(objTier.CurrentProvider)

@@ -878,7 +878,8 @@ Public Class clsZoneChannels
 
     ' Replaces every reference to the zone id held at record lngRecordNr of item 1119 with
     ' lngValue. This covers channels, groups, group members, presets, function keys, cib and
-    ' selectors; item 1119 itself is not changed here.
+    ' selectors; item 1119 itself is changed here only by the 3-way selector step, which sets the
+    ' new id before it reapplies its zone assignment.
     Dim blnOk       As Boolean
     Dim lngLoop     As Int32
     Dim lngCount    As Int32

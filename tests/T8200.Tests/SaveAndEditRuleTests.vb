@@ -1,0 +1,38 @@
+Imports Xunit
+
+''' <summary>
+''' What the tier keeps consistent when the user edits zones and lookups and when the configuration
+''' is read and saved.
+''' </summary>
+Public Class SaveAndEditRuleTests
+
+    ''' <summary>
+    ''' The tier's own helpers (gobjLocalTier), which its read, save and validation steps call.
+    ''' </summary>
+    Private Shared Function LocalTier() As Object
+        Return GetType(Global.T8200.clsT8200Tier).Assembly.GetType("T8200.modTierSupport").GetProperty("gobjLocalTier").GetValue(Nothing)
+    End Function
+
+    ''' <summary>
+    ''' Under the manual zone assignment (2) the positions take the three smallest zone ids.
+    ''' </summary>
+    <Fact>
+    Public Sub ChangeZoneId_ThreeWaySelectorPositionsTakeTheNewId()
+        Dim host As New Host()
+        Dim positions = {"DSDBM_3WAY_SWITCH_VALUE_A", "DSDBM_3WAY_SWITCH_VALUE_B", "DSDBM_3WAY_SWITCH_VALUE_C"}
+        Dim provider = New TM8200Data().
+            Item(1119, "DSDBM_ZONE", initial:=3).Field("ZoneID").
+            Item(220, "DSDBM_PORTABLE_SELECTOR").Field("DSDBM_3WAY_SELECTOR_ZONE_ASSIGNMENT", 2).Field(positions(0)).Field(positions(1)).Field(positions(2)).
+            Provider(host)
+        Dim tier = TM8200.Tier(provider, host)
+        For record = 1 To 3
+            provider.Field("ZoneID").ValueLong(record) = record
+            provider.Field(positions(record - 1)).ValueLong(1) = record
+        Next
+
+        Call New Global.T8200.cls3WaySelector().OnChangeZoneId(tier, 7, 2)
+
+        Assert.Equal({1, 3, 7}, positions.Select(Function(p) provider.Field(p).ValueLong(1)))
+    End Sub
+
+End Class
