@@ -121,11 +121,14 @@ Friend Class clsANNInterfleet
             'Revert network ID
             If .Items.Exists(cITEM_IF_ANN) = True Then
                 objItemANN = .Items(cITEM_IF_ANN)
-                With objItemANN.Fields("DSDBM_MPT_ANN_INTERFLEET_NETWORK_ID")
-                    For lngRecord = 1 To .RecordCount
-                        .ValueLong(lngRecord) = .ValueLong(lngRecord) - 1
-                    Next lngRecord
-                End With
+                ' OnPostRead raised the ids by one only where a trunked network exists.
+                If gobjLocalTier.MPT.TrunkedNetworkExists(objTier.CurrentProvider) Then
+                    With objItemANN.Fields("DSDBM_MPT_ANN_INTERFLEET_NETWORK_ID")
+                        For lngRecord = 1 To .RecordCount
+                            .ValueLong(lngRecord) = .ValueLong(lngRecord) - 1
+                        Next lngRecord
+                    End With
+                End If
                 alngFieldNrs(0) = objItemANN.Fields("DSDBM_MPT_ANN_INTERFLEET_NETWORK_ID")
                 ' Records are saved ordered by network id.
                 objItemANN.SortValuesByField(

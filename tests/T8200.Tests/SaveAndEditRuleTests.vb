@@ -35,4 +35,26 @@ Public Class SaveAndEditRuleTests
         Assert.Equal({1, 3, 7}, positions.Select(Function(p) provider.Field(p).ValueLong(1)))
     End Sub
 
+    ''' <summary>
+    ''' Without a trunked network the interfleet network ids are not raised on read, so a read and a
+    ''' save leave them as stored.
+    ''' </summary>
+    <Fact>
+    Public Sub ReadAndSave_WithoutTrunkedNetworkKeepTheInterfleetNetworkIds()
+        Dim host As New Host()
+        Dim provider = New TM8200Data().
+            Item(106, "DSDBM_MPT_NETWORKS", initial:=0).Field("DSDBM_MPT_NETWORK_IDTRACKER").
+            Item(117, "DSDBM_MPT_ANN_INTERFLEET", initial:=2).Field("DSDBM_MPT_ANN_INTERFLEET_NETWORK_ID").
+            Item(1217, "DSDBM_MPT_ANN_INTERFLEET_TEMP", initial:=0, uiids:=False).Field("DSDBM_MPT_ANN_INTERFLEET_NETWORK_ID").
+            Provider(host)
+        Dim tier = TM8200.Tier(provider, host)
+        Dim ids = provider.Items(117).Fields("DSDBM_MPT_ANN_INTERFLEET_NETWORK_ID")
+        ids.ValueLong(2) = 1
+
+        LocalTier().ANNInterfleet.OnPostRead(tier)
+        LocalTier().ANNInterfleet.OnPreWrite(tier)
+
+        Assert.Equal({0, 1}, {ids.ValueLong(1), ids.ValueLong(2)})
+    End Sub
+
 End Class

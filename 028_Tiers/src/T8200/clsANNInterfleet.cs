@@ -160,12 +160,15 @@ namespace Tiers.T8200
 				IdbItem itm = src.Items[117];
 				
 				IdbField fld = itm.Fields["DSDBM_MPT_ANN_INTERFLEET_NETWORK_ID"];
-				for (int recNr = 1; recNr <= fld.RecordCount; recNr++) {
+				// OnPostRead added the one only where a trunked network exists.
+				if (TierSupport.gobjLocalTier.MPT.TrunkedNetworkExists(src)) {
+					for (int recNr = 1; recNr <= fld.RecordCount; recNr++) {
 					
-					// This undoes the +1 from OnPostRead so the stored IDs are zero-based again,
-					// e.g. a shown 3 is written as 2.
-					fld.set_ValueLong(recNr, fld.get_ValueLong(recNr) - 1);
+						// This undoes the +1 from OnPostRead so the stored IDs are zero-based again,
+						// e.g. a shown 3 is written as 2.
+						fld.set_ValueLong(recNr, fld.get_ValueLong(recNr) - 1);
 					
+					}
 				}
 				
 
