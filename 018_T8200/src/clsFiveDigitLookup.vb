@@ -567,9 +567,10 @@ Friend Class clsFiveDigitLookup
                 If blnPrompt = True Then
                     objFiveDigTempItem.Fields("DSDBM_MPT_5D_HIGH_NUM_UI").ValueLong(lngRec) = lngHighestValue
                     lngFleetType = objFiveDigTempItem.Fields("DSDBM_MPT_5_DIGIT_LOOKUP_FLEET_TYPE").ValueLong(lngRec)
-                    ' The access string is rebuilt from the row position in item 1328, so its
-                    ' fleet-number digit may change.
-                    objFiveDigTempItem.Fields("DSDBM_MPT_5_DIGIT_LOOKUP_ACCESS_STRING").ValueString(lngRec) = AccessString(lngHighestValue, lngFleetType, lngRec)
+                    ' The access string is rebuilt with the entry's own fleet-number digit, the
+                    ' second character of its access string: item 1328 has no padding rows, so the
+                    ' row position does not give that digit.
+                    objFiveDigTempItem.Fields("DSDBM_MPT_5_DIGIT_LOOKUP_ACCESS_STRING").ValueString(lngRec) = AccessString(lngHighestValue, lngFleetType, CInt(Mid(objFiveDigTempItem.Fields("DSDBM_MPT_5_DIGIT_LOOKUP_ACCESS_STRING").ValueString(lngRec), 2, 1)) + 1)
                 End If
             End If
         Next

@@ -57,4 +57,30 @@ Public Class SaveAndEditRuleTests
         Assert.Equal({0, 1}, {ids.ValueLong(1), ids.ValueLong(2)})
     End Sub
 
+    ''' <summary>
+    ''' Fleet 6040 leaves 20 idents above its base, so an individual entry's highest number may be
+    ''' at most 40 (or 220): both entries fail, and on Yes each takes the lowest, 20, keeping its
+    ''' fleet-number digit.
+    ''' </summary>
+    <Fact>
+    Public Sub DiallingSchemeChange_RepairedLookupEntriesKeepTheirFleetNumberDigits()
+        Dim host As New Host()
+        Dim provider = New TM8200Data().
+            Item(1107, "DSDBM_INDEX").Field("DSDBM_CURRENT_MPT_NETWORK_ID", 1).
+            Item(115, "DSDBM_MPT_NETWORK_PARAMS").Field("DSDBM_MPT_DIALLING_SCHEME").
+            Item(1328, "DSDBM_MPT_5_DIGIT_LOOKUP_TEMP", initial:=2).Field("DSDBM_MPT_5D_HIGH_NUM_UI", 85).Field("DSDBM_MPT_5_DIGIT_LOOKUP_FLEET_TYPE").Field("DSDBM_MPT_5_DIGIT_LOOKUP_FLEET", 6040).Text("DSDBM_MPT_5_DIGIT_LOOKUP_ACCESS_STRING").
+            Provider(host)
+        Dim tier = TM8200.Tier(provider, host)
+        Dim accessStrings = provider.Field("DSDBM_MPT_5_DIGIT_LOOKUP_ACCESS_STRING")
+        accessStrings.ValueString(1) = "230NN"
+        accessStrings.ValueString(2) = "250NN"
+        host.Answers.Enqueue(MsgBoxResult.Yes)
+
+        Assert.True(LocalTier().FiveDigitLookup.ValidateAllHighestFleetNumber(tier, 0))
+
+        Assert.Single(host.Prompts)
+        Assert.Equal({20, 20}, {provider.Field("DSDBM_MPT_5D_HIGH_NUM_UI").ValueLong(1), provider.Field("DSDBM_MPT_5D_HIGH_NUM_UI").ValueLong(2)})
+        Assert.Equal({"230NN", "250NN"}, {accessStrings.ValueString(1), accessStrings.ValueString(2)})
+    End Sub
+
 End Class
