@@ -1359,15 +1359,18 @@ Public Class clsFleetIdentity : Inherits XpaCore.CommonTier.FleetIdentity
                 'configuring but need to adjust each record in case more than one trunked network
                 'is being configured.  Reducing their value by one.
                 objInterFleetAnnounce = .Items(116)
-                With objInterFleetAnnounce.Fields("DSDBM_MPT_ANN_FLEET_NETWORK_ID")
-                    For intRecordNumber = 1 To .RecordCount
-                        ' Network ids in item 116 are lowered by one before every write, and
-                        ' OnPostRead raises them by one after every read. The two steps must stay
-                        ' paired, or ids drift by one on each save and load. Every record is
-                        ' adjusted because rows for more than one trunked network can be present.
-                        .ValueLong(intRecordNumber) = .ValueLong(intRecordNumber) - 1
-                    Next
-                End With
+                If gobjLocalTier.MPT.TrunkedNetworkExists(objTier.CurrentProvider) Then
+                    With objInterFleetAnnounce.Fields("DSDBM_MPT_ANN_FLEET_NETWORK_ID")
+                        For intRecordNumber = 1 To .RecordCount
+                            ' Network ids in item 116 are lowered by one before a write, and
+                            ' OnPostRead raises them by one after a read, both only where a trunked
+                            ' network exists. The two steps must stay paired, or ids drift by one on
+                            ' each save and load. Every record is adjusted because rows for more
+                            ' than one trunked network can be present.
+                            .ValueLong(intRecordNumber) = .ValueLong(intRecordNumber) - 1
+                        Next
+                    End With
+                End If
 
                 'DR14725 - "Sort" interfleet record(s)
                 objSortOrder(0) = objInterFleetAnnounce.Fields("DSDBM_MPT_ANN_FLEET_NETWORK_ID")

@@ -58,6 +58,28 @@ Public Class SaveAndEditRuleTests
     End Sub
 
     ''' <summary>
+    ''' Without a trunked network the fleet network ids are not raised on read, so a read and a save
+    ''' leave them as stored.
+    ''' </summary>
+    <Fact>
+    Public Sub ReadAndSave_WithoutTrunkedNetworkKeepTheFleetNetworkIds()
+        Dim host As New Host()
+        Dim provider = New TM8200Data().
+            Item(106, "DSDBM_MPT_NETWORKS", initial:=0).Field("DSDBM_MPT_NETWORK_IDTRACKER").
+            Item(116, "DSDBM_MPT_ANN_FLEET", initial:=2).Field("DSDBM_MPT_ANN_FLEET_NETWORK_ID").
+            Item(1216, "DSDBM_MPT_ANN_FLEET_TEMP", initial:=0, uiids:=False).Field("DSDBM_MPT_ANN_FLEET_NETWORK_ID").
+            Provider(host)
+        Dim tier = TM8200.Tier(provider, host)
+        Dim ids = provider.Items(116).Fields("DSDBM_MPT_ANN_FLEET_NETWORK_ID")
+        ids.ValueLong(2) = 1
+
+        LocalTier().FleetIdentity.OnPostRead(tier)
+        LocalTier().FleetIdentity.OnPreWrite(tier)
+
+        Assert.Equal({0, 1}, {ids.ValueLong(1), ids.ValueLong(2)})
+    End Sub
+
+    ''' <summary>
     ''' Fleet 6040 leaves 20 idents above its base, so an individual entry's highest number may be
     ''' at most 40 (or 220): both entries fail, and on Yes each takes the lowest, 20, keeping its
     ''' fleet-number digit.
