@@ -114,8 +114,9 @@ Friend Class clsMPTHuntingParams
     End Sub
 
     ''' <summary>
-    ''' Makes network IDs zero-based and sorts by network, but only when both the write and
-    ''' collection items exist. Each call subtracts one more.
+    ''' Makes network IDs zero-based where a trunked network exists (only then did OnPostRead make
+    ''' them one-based) and sorts by network, but only when both the write and collection items
+    ''' exist. Each such call subtracts one more.
     ''' </summary>
     Sub OnPreWrite(ByVal objTier As Itier)
 
@@ -132,12 +133,14 @@ Friend Class clsMPTHuntingParams
 
                 objWriteNormalHuntChanItem = .Items(DatabaseItem.DSDBM_MPT_NORMAL_HUNT_CHANNELS)
 
-                With objWriteNormalHuntChanItem.Fields("DSDBM_MPT_NORMAL_HUNT_CHANNELS_NETWORK_ID")
-                    For lngCount = 1 To .RecordCount
-                        .ValueLong(lngCount) = .ValueLong(lngCount) - 1
-                    Next lngCount
+                If gobjLocalTier.MPT.TrunkedNetworkExists(objTier.CurrentProvider) Then
+                    With objWriteNormalHuntChanItem.Fields("DSDBM_MPT_NORMAL_HUNT_CHANNELS_NETWORK_ID")
+                        For lngCount = 1 To .RecordCount
+                            .ValueLong(lngCount) = .ValueLong(lngCount) - 1
+                        Next lngCount
 
-                End With
+                    End With
+                End If
 
                 GroupField(0) = objWriteNormalHuntChanItem.Fields("DSDBM_MPT_NORMAL_HUNT_CHANNELS_NETWORK_ID")
                 objWriteNormalHuntChanItem.SortValuesByField(GroupField, -1)
@@ -155,10 +158,12 @@ Friend Class clsMPTHuntingParams
                 ' Despite its name, this holds the non-applicable channels' network ID field.
                 normalHuntChanNetworkIdElement = objWriteNonAppChanItem.Fields("DSDBM_MPT_NON_APPLICABLE_CHANS_NETWORK_ID")
 
-                For lngCount = 1 To normalHuntChanNetworkIdElement.RecordCount
-                    normalHuntChanNetworkIdElement.ValueLong(lngCount) = _
-                        normalHuntChanNetworkIdElement.ValueLong(lngCount) - 1
-                Next lngCount
+                If gobjLocalTier.MPT.TrunkedNetworkExists(objTier.CurrentProvider) Then
+                    For lngCount = 1 To normalHuntChanNetworkIdElement.RecordCount
+                        normalHuntChanNetworkIdElement.ValueLong(lngCount) = _
+                            normalHuntChanNetworkIdElement.ValueLong(lngCount) - 1
+                    Next lngCount
+                End If
 
                 GroupField(0) = objWriteNonAppChanItem.Fields("DSDBM_MPT_NON_APPLICABLE_CHANS_NETWORK_ID")
                 objWriteNonAppChanItem.SortValuesByField(GroupField, -1)

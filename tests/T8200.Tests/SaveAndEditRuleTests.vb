@@ -80,6 +80,32 @@ Public Class SaveAndEditRuleTests
     End Sub
 
     ''' <summary>
+    ''' Without a trunked network the hunt and non-applicable channel network ids are not raised on
+    ''' read, so a read and a save leave them as stored.
+    ''' </summary>
+    <Fact>
+    Public Sub ReadAndSave_WithoutTrunkedNetworkKeepTheHuntChannelNetworkIds()
+        Dim host As New Host()
+        Dim provider = New TM8200Data().
+            Item(106, "DSDBM_MPT_NETWORKS", initial:=0).Field("DSDBM_MPT_NETWORK_IDTRACKER").
+            Item(109, "DSDBM_MPT_NORMAL_HUNT_CHANNELS", initial:=2).Field("DSDBM_MPT_NORMAL_HUNT_CHANNELS_NETWORK_ID").
+            Item(1209, "DSDBM_MPT_NORMAL_HUNT_CHANNELS_TEMP", initial:=0, uiids:=False).Field("DSDBM_MPT_NORMAL_HUNT_CHANNELS_NETWORK_ID").
+            Item(110, "DSDBM_MPT_NON_APPLICABLE_CHANNELS", initial:=2).Field("DSDBM_MPT_NON_APPLICABLE_CHANS_NETWORK_ID").
+            Item(1210, "DSDBM_MPT_NON_APPLICABLE_CHANNELS_TEMP", initial:=0, uiids:=False).Field("DSDBM_MPT_NON_APPLICABLE_CHANS_NETWORK_ID").
+            Provider(host)
+        Dim tier = TM8200.Tier(provider, host)
+        Dim huntIds = provider.Items(109).Fields("DSDBM_MPT_NORMAL_HUNT_CHANNELS_NETWORK_ID")
+        Dim nonApplicableIds = provider.Items(110).Fields("DSDBM_MPT_NON_APPLICABLE_CHANS_NETWORK_ID")
+        huntIds.ValueLong(2) = 1
+        nonApplicableIds.ValueLong(2) = 1
+
+        LocalTier().MPTHuntingParams.OnPostRead(tier)
+        LocalTier().MPTHuntingParams.OnPreWrite(tier)
+
+        Assert.Equal({0, 1, 0, 1}, {huntIds.ValueLong(1), huntIds.ValueLong(2), nonApplicableIds.ValueLong(1), nonApplicableIds.ValueLong(2)})
+    End Sub
+
+    ''' <summary>
     ''' Fleet 6040 leaves 20 idents above its base, so an individual entry's highest number may be
     ''' at most 40 (or 220): both entries fail, and on Yes each takes the lowest, 20, keeping its
     ''' fleet-number digit.

@@ -97,11 +97,14 @@ namespace Tiers.T8200
 
                 // MPT Network ID Field on DSDBM_MPT_Chans Item
                 IdbField fldMPTChansNetworkID = mptChans.Fields["DSDBM_MPT_NORMAL_HUNT_CHANNELS_NETWORK_ID"];
-                // Reverses the post-read increment and sorts so each network's channels are
-                // contiguous on file.
-                for (int lngRec = 1; lngRec <= fldMPTChansNetworkID.RecordCount; lngRec++)
+                // Reverses the post-read increment, made only where a trunked network exists, and
+                // sorts so each network's channels are contiguous on file.
+                if (TierSupport.gobjLocalTier.MPT.TrunkedNetworkExists(prov))
                 {
-                    fldMPTChansNetworkID.set_ValueLong(lngRec, (fldMPTChansNetworkID.get_ValueLong(lngRec) - 1));
+                    for (int lngRec = 1; lngRec <= fldMPTChansNetworkID.RecordCount; lngRec++)
+                    {
+                        fldMPTChansNetworkID.set_ValueLong(lngRec, (fldMPTChansNetworkID.get_ValueLong(lngRec) - 1));
+                    }
                 }
 
                 mptChans.SortValuesByField("DSDBM_MPT_NORMAL_HUNT_CHANNELS_NETWORK_ID");
@@ -113,9 +116,12 @@ namespace Tiers.T8200
 
 				// MPT Network ID Field on DSDBM_MPT_Non Applicable Chans Item
 				IdbField fldMPTNonApplChansNetworkID = mptNonAppChansItem.Fields["DSDBM_MPT_NON_APPLICABLE_CHANS_NETWORK_ID"];
-				for (int lngRec = 1; lngRec <= fldMPTNonApplChansNetworkID.RecordCount; lngRec++)
+				if (TierSupport.gobjLocalTier.MPT.TrunkedNetworkExists(prov))
 				{
-					fldMPTNonApplChansNetworkID.set_ValueLong(lngRec, (fldMPTNonApplChansNetworkID.get_ValueLong(lngRec) - 1));
+					for (int lngRec = 1; lngRec <= fldMPTNonApplChansNetworkID.RecordCount; lngRec++)
+					{
+						fldMPTNonApplChansNetworkID.set_ValueLong(lngRec, (fldMPTNonApplChansNetworkID.get_ValueLong(lngRec) - 1));
+					}
 				}
 
 				mptNonAppChansItem.SortValuesByField("DSDBM_MPT_NON_APPLICABLE_CHANS_NETWORK_ID");
