@@ -85,8 +85,8 @@ namespace UI
 				{
 					items.Insert(0, value, value);
 				}
+				SetComboItems(items, value);
 			}
-			SetComboItems(items, value);
 		}
 
 		private void SetComboItems(Types.ComboItems items, string value)

@@ -976,6 +976,25 @@ namespace UI.Tests
         }
 
         [Fact]
+        public void TheTxChannelListOfAScanGroupAddedToATM9480FileCanBeEntered()
+        {
+            // The engine offers no choices for the added group's Tx channel; the list keeps what it shows.
+            OpenNew("TM9480", "m9480p");
+            ShowPage("usrctlScanGroupsTriMode");
+            Dialogs.All<Button>(Field<Control>("fldPageNavigator1")).Single(b => b.Name == "cmdAdd").PerformClick();
+            Application.DoEvents();
+            var list = Dialogs.All<ComboBox>(Field<Control>("ScanPresetTxChannel_t9k")).Single();
+            var tab = (TabPage)Field<Control>("ScanPresetTxChannel_t9k").Parent.Parent;
+            ((TabControl)tab.Parent).SelectedTab = tab;
+            string shown = list.Text;
+            list.Focus();
+            Application.DoEvents();
+            Assert.True(list.Focused);
+            Assert.Equal(shown, list.Text);
+            Assert.Empty(Answers.Unexpected);
+        }
+
+        [Fact]
         public void SaveWithTheFocusInTheStartupListOfANewTM8200FileWorks()
         {
             // A data start-up (0) has no start-up group; channel start-up is 1, as the tier reads it.
