@@ -163,14 +163,14 @@ namespace UI
                     ctrl is TabPage || 
                     ctrl is UserControl)
                 {
-                    blnResult = FrameHasVisibleFields(ctrl);
+                    blnResult |= FrameHasVisibleFields(ctrl);
                 }
                 else
                 {
                     var field = ctrl as Ifield;
                     if (field != null)
                     {
-                        blnResult = field.GetVisible();
+                        blnResult |= field.GetVisible();
                     }
                 }
             }
