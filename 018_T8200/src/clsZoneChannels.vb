@@ -803,8 +803,9 @@ Public Class clsZoneChannels
         objAlpha.Fields("DSDBM_ALPHA_LABEL_REF_ITEM_ID").ValueLong(lngLabelRef + 1) = lngCibRec - 1
       Next lngCibRec
       objCib = Nothing
-    Finally
+    Catch
       bRtn = False
+      Throw
     End Try
     Return bRtn
 
@@ -877,7 +878,8 @@ Public Class clsZoneChannels
 
     ' Replaces every reference to the zone id held at record lngRecordNr of item 1119 with
     ' lngValue. This covers channels, groups, group members, presets, function keys, cib and
-    ' selectors; item 1119 itself is not changed here.
+    ' selectors; item 1119 itself is changed here only by the 3-way selector step, which sets the
+    ' new id before it reapplies its zone assignment.
     Dim blnOk       As Boolean
     Dim lngLoop     As Int32
     Dim lngCount    As Int32

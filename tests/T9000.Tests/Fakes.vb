@@ -134,6 +134,13 @@ Friend Class FakeDb
             Case "get_UpdateUIOnFieldChange" : Return _updateUi
             Case "set_UpdateUIOnFieldChange" : _updateUi = CBool(args(0)) : Return Nothing
             Case "get_TierName" : Return "TM8100"
+            Case "ClearItemValues"
+                Dim item = Items(CInt(args(0)))
+                Do While item.RecordCount > 0
+                    item.DeleteRecord(item.RecordCount)
+                Loop
+                Return Nothing
+            Case "SortByUIID" : Return Nothing
         End Select
         Return NotCalled(name)
     End Function
@@ -195,7 +202,19 @@ Friend Class FakeItem
             Case "get_Fields" : Return _fields
             Case "get_Item" : Return Fields(CStr(args(0))).Proxy
             Case "get_ItemID" : Return Number
-            Case "AddRecord" : Return AddRecord()
+            Case "AddRecord", "AddRecordWithoutDefaults" : Return AddRecord()
+            Case "get_RecordNumbers" : Return Enumerable.Range(1, RecordCount)
+            Case "EmptyItemByFilterLong"
+                For r = RecordCount To 1 Step -1
+                    If Fields(CStr(args(0)))(r) IsNot Nothing AndAlso CInt(Fields(CStr(args(0)))(r)) = CInt(args(1)) Then DeleteRecord(r)
+                Next
+                Return Nothing
+            Case "InsertRecord"
+                RecordCount += 1
+                For Each f In Fields.Values
+                    f.Values.Insert(CInt(args(0)) - 1, Nothing)
+                Next
+                Return Nothing
             Case "DeleteRecord" : DeleteRecord(CInt(args(0))) : Return True
         End Select
         Return NotCalled(name)

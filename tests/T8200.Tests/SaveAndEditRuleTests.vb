@@ -1,0 +1,134 @@
+Imports Xunit
+
+''' <summary>
+''' What the tier keeps consistent when the user edits zones and lookups and when the configuration
+''' is read and saved.
+''' </summary>
+Public Class SaveAndEditRuleTests
+
+    ''' <summary>
+    ''' The tier's own helpers (gobjLocalTier), which its read, save and validation steps call.
+    ''' </summary>
+    Private Shared Function LocalTier() As Object
+        Return GetType(Global.T8200.clsT8200Tier).Assembly.GetType("T8200.modTierSupport").GetProperty("gobjLocalTier").GetValue(Nothing)
+    End Function
+
+    ''' <summary>
+    ''' Under the manual zone assignment (2) the positions take the three smallest zone ids.
+    ''' </summary>
+    <Fact>
+    Public Sub ChangeZoneId_ThreeWaySelectorPositionsTakeTheNewId()
+        Dim host As New Host()
+        Dim positions = {"DSDBM_3WAY_SWITCH_VALUE_A", "DSDBM_3WAY_SWITCH_VALUE_B", "DSDBM_3WAY_SWITCH_VALUE_C"}
+        Dim provider = New TM8200Data().
+            Item(1119, "DSDBM_ZONE", initial:=3).Field("ZoneID").
+            Item(220, "DSDBM_PORTABLE_SELECTOR").Field("DSDBM_3WAY_SELECTOR_ZONE_ASSIGNMENT", 2).Field(positions(0)).Field(positions(1)).Field(positions(2)).
+            Provider(host)
+        Dim tier = TM8200.Tier(provider, host)
+        For record = 1 To 3
+            provider.Field("ZoneID").ValueLong(record) = record
+            provider.Field(positions(record - 1)).ValueLong(1) = record
+        Next
+
+        Call New Global.T8200.cls3WaySelector().OnChangeZoneId(tier, 7, 2)
+
+        Assert.Equal({1, 3, 7}, positions.Select(Function(p) provider.Field(p).ValueLong(1)))
+    End Sub
+
+    ''' <summary>
+    ''' Without a trunked network the interfleet network ids are not raised on read, so a read and a
+    ''' save leave them as stored.
+    ''' </summary>
+    <Fact>
+    Public Sub ReadAndSave_WithoutTrunkedNetworkKeepTheInterfleetNetworkIds()
+        Dim host As New Host()
+        Dim provider = New TM8200Data().
+            Item(106, "DSDBM_MPT_NETWORKS", initial:=0).Field("DSDBM_MPT_NETWORK_IDTRACKER").
+            Item(117, "DSDBM_MPT_ANN_INTERFLEET", initial:=2).Field("DSDBM_MPT_ANN_INTERFLEET_NETWORK_ID").
+            Item(1217, "DSDBM_MPT_ANN_INTERFLEET_TEMP", initial:=0, uiids:=False).Field("DSDBM_MPT_ANN_INTERFLEET_NETWORK_ID").
+            Provider(host)
+        Dim tier = TM8200.Tier(provider, host)
+        Dim ids = provider.Items(117).Fields("DSDBM_MPT_ANN_INTERFLEET_NETWORK_ID")
+        ids.ValueLong(2) = 1
+
+        LocalTier().ANNInterfleet.OnPostRead(tier)
+        LocalTier().ANNInterfleet.OnPreWrite(tier)
+
+        Assert.Equal({0, 1}, {ids.ValueLong(1), ids.ValueLong(2)})
+    End Sub
+
+    ''' <summary>
+    ''' Without a trunked network the fleet network ids are not raised on read, so a read and a save
+    ''' leave them as stored.
+    ''' </summary>
+    <Fact>
+    Public Sub ReadAndSave_WithoutTrunkedNetworkKeepTheFleetNetworkIds()
+        Dim host As New Host()
+        Dim provider = New TM8200Data().
+            Item(106, "DSDBM_MPT_NETWORKS", initial:=0).Field("DSDBM_MPT_NETWORK_IDTRACKER").
+            Item(116, "DSDBM_MPT_ANN_FLEET", initial:=2).Field("DSDBM_MPT_ANN_FLEET_NETWORK_ID").
+            Item(1216, "DSDBM_MPT_ANN_FLEET_TEMP", initial:=0, uiids:=False).Field("DSDBM_MPT_ANN_FLEET_NETWORK_ID").
+            Provider(host)
+        Dim tier = TM8200.Tier(provider, host)
+        Dim ids = provider.Items(116).Fields("DSDBM_MPT_ANN_FLEET_NETWORK_ID")
+        ids.ValueLong(2) = 1
+
+        LocalTier().FleetIdentity.OnPostRead(tier)
+        LocalTier().FleetIdentity.OnPreWrite(tier)
+
+        Assert.Equal({0, 1}, {ids.ValueLong(1), ids.ValueLong(2)})
+    End Sub
+
+    ''' <summary>
+    ''' Without a trunked network the hunt and non-applicable channel network ids are not raised on
+    ''' read, so a read and a save leave them as stored.
+    ''' </summary>
+    <Fact>
+    Public Sub ReadAndSave_WithoutTrunkedNetworkKeepTheHuntChannelNetworkIds()
+        Dim host As New Host()
+        Dim provider = New TM8200Data().
+            Item(106, "DSDBM_MPT_NETWORKS", initial:=0).Field("DSDBM_MPT_NETWORK_IDTRACKER").
+            Item(109, "DSDBM_MPT_NORMAL_HUNT_CHANNELS", initial:=2).Field("DSDBM_MPT_NORMAL_HUNT_CHANNELS_NETWORK_ID").
+            Item(1209, "DSDBM_MPT_NORMAL_HUNT_CHANNELS_TEMP", initial:=0, uiids:=False).Field("DSDBM_MPT_NORMAL_HUNT_CHANNELS_NETWORK_ID").
+            Item(110, "DSDBM_MPT_NON_APPLICABLE_CHANNELS", initial:=2).Field("DSDBM_MPT_NON_APPLICABLE_CHANS_NETWORK_ID").
+            Item(1210, "DSDBM_MPT_NON_APPLICABLE_CHANNELS_TEMP", initial:=0, uiids:=False).Field("DSDBM_MPT_NON_APPLICABLE_CHANS_NETWORK_ID").
+            Provider(host)
+        Dim tier = TM8200.Tier(provider, host)
+        Dim huntIds = provider.Items(109).Fields("DSDBM_MPT_NORMAL_HUNT_CHANNELS_NETWORK_ID")
+        Dim nonApplicableIds = provider.Items(110).Fields("DSDBM_MPT_NON_APPLICABLE_CHANS_NETWORK_ID")
+        huntIds.ValueLong(2) = 1
+        nonApplicableIds.ValueLong(2) = 1
+
+        LocalTier().MPTHuntingParams.OnPostRead(tier)
+        LocalTier().MPTHuntingParams.OnPreWrite(tier)
+
+        Assert.Equal({0, 1, 0, 1}, {huntIds.ValueLong(1), huntIds.ValueLong(2), nonApplicableIds.ValueLong(1), nonApplicableIds.ValueLong(2)})
+    End Sub
+
+    ''' <summary>
+    ''' Fleet 6040 leaves 20 idents above its base, so an individual entry's highest number may be
+    ''' at most 40 (or 220): both entries fail, and on Yes each takes the lowest, 20, keeping its
+    ''' fleet-number digit.
+    ''' </summary>
+    <Fact>
+    Public Sub DiallingSchemeChange_RepairedLookupEntriesKeepTheirFleetNumberDigits()
+        Dim host As New Host()
+        Dim provider = New TM8200Data().
+            Item(1107, "DSDBM_INDEX").Field("DSDBM_CURRENT_MPT_NETWORK_ID", 1).
+            Item(115, "DSDBM_MPT_NETWORK_PARAMS").Field("DSDBM_MPT_DIALLING_SCHEME").
+            Item(1328, "DSDBM_MPT_5_DIGIT_LOOKUP_TEMP", initial:=2).Field("DSDBM_MPT_5D_HIGH_NUM_UI", 85).Field("DSDBM_MPT_5_DIGIT_LOOKUP_FLEET_TYPE").Field("DSDBM_MPT_5_DIGIT_LOOKUP_FLEET", 6040).Text("DSDBM_MPT_5_DIGIT_LOOKUP_ACCESS_STRING").
+            Provider(host)
+        Dim tier = TM8200.Tier(provider, host)
+        Dim accessStrings = provider.Field("DSDBM_MPT_5_DIGIT_LOOKUP_ACCESS_STRING")
+        accessStrings.ValueString(1) = "230NN"
+        accessStrings.ValueString(2) = "250NN"
+        host.Answers.Enqueue(MsgBoxResult.Yes)
+
+        Assert.True(LocalTier().FiveDigitLookup.ValidateAllHighestFleetNumber(tier, 0))
+
+        Assert.Single(host.Prompts)
+        Assert.Equal({20, 20}, {provider.Field("DSDBM_MPT_5D_HIGH_NUM_UI").ValueLong(1), provider.Field("DSDBM_MPT_5D_HIGH_NUM_UI").ValueLong(2)})
+        Assert.Equal({"230NN", "250NN"}, {accessStrings.ValueString(1), accessStrings.ValueString(2)})
+    End Sub
+
+End Class
