@@ -1,7 +1,6 @@
 Friend Module modPostDeleteProcessing
     ''' <summary>
-    ''' Only the Zones case returns its handler's result. Channels9000 always returns False after
-    ''' its cleanup.
+    ''' The Zones case returns its handler's result. Channels9000 returns True after its cleanup.
     ''' </summary>
     Public Function RecordDeleted(ByVal tier As Types.Itier, ByVal delegateTier As Types.Itier, ByVal provider As Types.Iprovider, ByVal gridId As String, ByVal uiid As String, ByVal deletedRecordNumber As Integer) As Boolean
         Dim blnDeleted As Boolean = False
@@ -12,6 +11,7 @@ Friend Module modPostDeleteProcessing
                 ' The emergency cleanup for deleted channels runs before the channel and zone
                 ' counts are taken.
                 AssertChannelItemsMatch(tier.CurrentProvider)
+                blnDeleted = True
 
             Case "Zones"
                 blnDeleted = gobjLocalTier.Zones.OnPostDeleteProcessingZone(tier, delegateTier, gridId, uiid, deletedRecordNumber)

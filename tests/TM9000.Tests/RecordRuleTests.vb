@@ -27,4 +27,20 @@ Public Class RecordRuleTests
         Assert.Equal(String.Format(Resources.KmfProfileId_Tk0_CannotBeDeletedAsItIsBeingUsedByOneOrMoreNetworks, 7), host.Prompts.Single())
     End Sub
 
+    <Fact>
+    Public Sub PostDeleteProcessing_ReportsTheChannelGridsCleanUpAsDone()
+        Dim host As New TM9000Host()
+        Dim provider = New TM8200Data().
+            Item(53, "DSDBM_EMERGENCY").Field("DSDBM_53_ZONE_ID").Field("DSDBM_53_CHANNEL_NUMBER").
+            Item(7, "DSDBM_CIB").Field("DSDBM_CIB_ZONE_ID").Field("DSDBM_CIB_CHANNEL_NUMBER").
+            Item(5, "DSDBM_CHANNELS").Text("ChannelLabel").
+            Item(1119, "DSDBM_CHANNELS_IN_ZONE_MAP").Field("ZoneID").
+            Item(1107, "DSDBM_WIZARD_VARIABLES").Field("CurrentZoneNr", 1).
+            Provider(host)
+        Dim tier = TM9000.Tier(provider, host)
+
+        Assert.True(tier.ProviderOwner.PostDeleteProcessing(provider, "Channels9000", "ChannelLabel", 2))
+        Assert.Empty(host.Prompts)
+    End Sub
+
 End Class

@@ -8,8 +8,8 @@ namespace Tiers.Tx9100
     internal static class Tx9100PostDeleteProcessing
     {
         /// <summary>
-        /// Channels9000 returns false even after its clean-up has run, because returnValue is never
-        /// set in that branch. Zones returns the zone helper's result.
+        /// Channels9000 returns true after its clean-up has run. Zones returns the zone helper's
+        /// result.
         /// </summary>
         public static bool RecordDeleted(Itier tier, Itier delegateTier, Iprovider provider, string gridId, string uiid, int deletedRecordNumber)
         {
@@ -19,6 +19,7 @@ namespace Tiers.Tx9100
                 case "Channels9000":
                     TierSupport.gobjLocalTier.Emergency.OnChannelPostDeleteProcessing(tier);
                     AssertChannelItemsMatch(tier.CurrentProvider);
+                    returnValue = true;
                     break;
 
                 case "Zones":
