@@ -188,7 +188,7 @@ Public Class clsRepeaterNetwork
                             End If
 
                             repeatOnNac = .Items(237).Fields("DSDBM_NETWORK_REPEAT_ON_NAC_HEX").ValueString(networkRecordNr)
-                            If repeatOnNac = .Items(5).Fields("DSDBM_CHANNEL_APCO_TX_NAC_HEX").ValueString(lngRepTxChannelRecordNr) Then
+                            If repeatOnNac = .Items(1123).Fields("DSDBM_CHANNEL_APCO_TX_NAC_HEX").ValueString(lngRepTxChannelRecordNr) Then
                                 struMessage = TerminalSupportSoftwareResources.Properties.Resources.TxNacValueForRepeaterProfileChannelCannotBeSameAsRepeatOnNacOfTheRepeaterProfile
                                 objTier.Messenger.MsgBox(struMessage, vbExclamation)
                                 Return False

@@ -104,6 +104,22 @@ Public Class ValidationTests
     End Sub
 
     <Fact>
+    Public Sub FinalValidation_RefusesABroadcastChannelWhoseTxNacIsTheRepeatOnNac()
+        Dim host As New TM9000Host()
+        ' Profile 4's only channel is a broadcast channel (item 1123); the stored channel (item 5) is another profile's.
+        Dim provider = New TM8200Data().
+            Item(200, "DSDBM_CHANNEL_PROFILES").Field("DSDBM_NETWORK_MODULATION_TYPE", 6).
+            Item(237, "DSDBM_APCO_REPEATER").Field("DSDBM_APCO_REPEATER_PROFILE_ID", 4).Text("DSDBM_NETWORK_REPEAT_ON_NAC_HEX", "293").
+            Item(5, "DSDBM_CHANNELS").Field("ChannelNetworkIdUI").Text("DSDBM_CHANNEL_APCO_TX_NAC_HEX", "F7E").
+            Item(1123, "DSDBM_CHANNELS_UI", uiids:=False).Field("ChannelNetworkIdUI", 4).Text("ChannelRxFreqUI").Text("ChannelTxFreqUI").Text("DSDBM_CHANNEL_APCO_TX_NAC_HEX", "293").Field("TxSignallingUI").
+            Provider(host)
+        Dim tier = TM9000.Tier(provider, host)
+
+        Assert.False(New Global.TM9000.clsRepeaterNetwork().FinalValidateCTCSSTones(tier, True))
+        Assert.Equal(Resources.TxNacValueForRepeaterProfileChannelCannotBeSameAsRepeatOnNacOfTheRepeaterProfile, host.Prompts.Single())
+    End Sub
+
+    <Fact>
     Public Sub FieldValidation_ANewKeyReferenceFollowsIntoEveryNetworkReference()
         Dim host As New TM9000Host()
         Dim provider = New TM8200Data().
