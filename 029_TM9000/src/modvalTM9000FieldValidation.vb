@@ -171,7 +171,7 @@ Module modvalTM9000FieldValidation
 
                 ' When the shared validator rejects the channel, OnChangeChannel is not run.
                 If Not delegateTier.Validator.ValidatingByUIID(uiid, value, recordNr) Then
-                    Exit Select
+                    Return False
                 End If
 
                 gobjLocalTier.Channels.OnChangeChannel(tier, CInt(value))

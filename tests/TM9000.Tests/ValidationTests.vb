@@ -36,6 +36,20 @@ Public Class ValidationTests
         Assert.Equal("00001", provider.Field("DSDBM_APCO_TRUNKED_HOME_WACN_ID_HEX").ValueString(1))
     End Sub
 
+    <Fact>
+    Public Sub FieldValidation_RefusesACurrentChannelTheSharedValidatorRefuses()
+        Dim host As New TM9000Host()
+        Dim provider = New TM8200Data().Item(1107, "DSDBM_WIZARD_VARIABLES").Field("CurrentChannelNr").Provider(host)
+        Dim tier = TM9000.Tier(provider, host)
+        Dim refusing = Make(Of ItierValidator)(Function(n, a) If(n = "ValidatingByUIID", CObj(False), NotCalled(n)))
+        Dim delegateTier = Make(Of Itier)(Function(n, a) If(n = "get_Validator", refusing, NotCalled(n)))
+        Dim validator As New Global.TM9000.clsTM9000TierValidator()
+        validator.Initialize(tier, delegateTier, Nothing)
+
+        Dim channel As Object = 2
+        Assert.False(validator.ValidatingByUIID("CurrentChannelNr", channel, 1))
+    End Sub
+
     ''' <summary>
     ''' Two function keys (item 1099) set to group scan: key 1 on the scan group in the zone, key 2
     ''' on nothing yet.
