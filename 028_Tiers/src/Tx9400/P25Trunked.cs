@@ -68,10 +68,10 @@ namespace Tiers.Tx9400
     {
       var profileTable = ((Types.IPartitionReader)provider).Items[(int)CommonDataSchema.dsdbm_ITEM_t.DSDBM_NETWORK_APCO_TRUNKED];
       var phase2Operation = profileTable[CommonDataSchema.dsdbm_DSD_FIELD_t.DSDBM_APCO_TRUNKED_PHASE2_OPERATION.ToString()];
-      var individualCalls = ((Types.IPartitionReader)provider).Items[(int)CommonDataSchema.dsdbm_ITEM_t.DSDBM_NETWORK_NXDN_TABLE_MAIN][CommonDataSchema.dsdbm_DSD_FIELD_t.DSDBM_NETWORK_INDIVIDUAL_CALL_TX_ENABLE.ToString()];
+      var individualCalls = ((Types.IPartitionReader)provider).Items[(int)XpaCore.dsdbm_items_main.DSDBM_NETWORK_CMN_ACTIVE_NETWORKS][CommonDataSchema.dsdbm_DSD_FIELD_t.DSDBM_NETWORK_INDIVIDUAL_CALL_TX_ENABLE.ToString()];
       var phoneCalls = ((Types.IPartitionReader)provider).Items[(int)CommonDataSchema.dsdbm_ITEM_t.DSDBM_NETWORK_APCO][CommonDataSchema.dsdbm_DSD_FIELD_t.DSDBM_NETWORK_APCO_PHONE_CALL.ToString()];
-      // One record number r indexes all three tables. This assumes that the APCO trunked, NXDN
-      // main and APCO tables line up record by record.
+      // One record number r indexes all three tables. This assumes that the APCO trunked, network
+      // and APCO tables line up record by record.
       if (phase2Operation.RecordNumbers.Any(r => phase2Operation.get_ValueLong(r) == (int) XpaCore.CommonTier.dsdbm_enable_t.true_ &&
         (individualCalls.get_ValueLong(r) == (int)XpaCore.CommonTier.dsdbm_enable_t.true_ || phoneCalls.get_ValueLong(r) != (int)XpaCore.CommonTier.networkAPCOPhoneCall_ec.networkAPCOPhoneCall_notallowed)))
       {
