@@ -18,7 +18,7 @@ namespace TxTriMode
   {
     public virtual bool IsPASpeakerMptMenuEnabled(Iprovider provider)
     {
-      return ((Menu) TierSupport.gobjLocalTier.Menu).IsMenuItemEnabled(provider, dsdbm_items_head.DSDBM_MENU_STRUCTURE_TRUNKED, uichwm_menuActionId_t.UCH_PROG_APCOPASPEAKER);
+      return ((Menu) TierSupport.gobjLocalTier.Menu).IsMenuItemEnabled(provider, dsdbm_items_head.DSDBM_MENU_STRUCTURE_TRUNKED, uichwm_menuActionId_t.UICMPA_ACTIONS_MENU_PA_SPEAKER_SELECT);
     }
 
     /// <summary>
