@@ -345,7 +345,7 @@ namespace DataProvider
 			return Field(strFieldName).CountMatchesLong(lngFind);
 		}
 
-		public int CountMatchesDouble(string strFieldName, int dblFind)
+		public int CountMatchesDouble(string strFieldName, double dblFind)
 		{
 			return Field(strFieldName).CountMatchesDouble(dblFind);
 		}

@@ -140,7 +140,7 @@ namespace Types
         /// <param name="strFieldName"></param>
         /// <param name="dblFind"></param>
         /// <returns></returns>
-        int CountMatchesDouble(string strFieldName, int dblFind);
+        int CountMatchesDouble(string strFieldName, double dblFind);
 
         /// <summary>
         /// determines how many records there are matching the given string

@@ -84,10 +84,9 @@ namespace Types
     int CountMatchesLong(string strFieldName, int lngFind);
 
     /// <summary>
-    /// The search value is an int despite the Double name, unlike the other Double methods, which
-    /// take double.
+    /// The search value is a double, as in the other Double methods.
     /// </summary>
-    int CountMatchesDouble(string strFieldName, int dblFind);
+    int CountMatchesDouble(string strFieldName, double dblFind);
 
     int CountMatchesString(string strFieldName, string strFind);
 
