@@ -1,3 +1,4 @@
+using System.Linq;
 using Types;
 using XpaCore.CommonTier.MptDmrTrunking;
 using Xunit;
@@ -24,6 +25,23 @@ namespace XpaCore.Tests
             Assert.Equal("E900 3F28 E951 7577 0201 503C 567D 90DD", keys.Item["DSDBM_DMR_CRYPTO_KEY_DATA_VIRTUAL"].get_ValueString(2));
             Assert.Equal((int)XpaCore.cpdmcr_cryptoKeyState_t.CPDMCR_KEY_STATE_VALID, keys.Item["DSDBM_DMR_CRYPTO_STATE"].get_ValueLong(2));
             Assert.Equal(string.Empty, keys.Item["DSDBM_DMR_CRYPTO_KEY_DATA_VIRTUAL"].get_ValueString(1));
+        }
+
+        [Fact]
+        public void ConvertingTo124KeepsTheTier2SystemIdOfEveryNetwork()
+        {
+            var source = new MemoryProvider("TM9300");
+            var networks = source.Add(85, "DMR networks", "DSDBM_NETWORK_DMR_T2_SYSTEM_ID");
+            networks.AddRecord();
+            networks.AddRecord();
+            networks.Item["DSDBM_NETWORK_DMR_T2_SYSTEM_ID"].set_ValueLong(1, 11);
+            networks.Item["DSDBM_NETWORK_DMR_T2_SYSTEM_ID"].set_ValueLong(2, 22);
+            var dest = new MemoryProvider("TM9300");
+            var tier2 = dest.Add(184, "DMR tier 2 crypto networks", "DSDBM_DMR_T2_CRYPTO_NETWORK_ID");
+
+            new DmrEncryption().Db123ToDb124(source.Provider, dest.Provider);
+
+            Assert.Equal(new[] { 11, 22 }, tier2.Item.RecordNumbers.Select(r => tier2.Item["DSDBM_DMR_T2_CRYPTO_NETWORK_ID"].get_ValueLong(r)));
         }
     }
 }

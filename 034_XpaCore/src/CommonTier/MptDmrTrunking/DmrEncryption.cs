@@ -591,9 +591,8 @@ namespace XpaCore.CommonTier.MptDmrTrunking
             // If a network has a tier 2 number, we want to preserve that setting.
             var source = sourceProvider.Items[85];
             var dest = destProvider.Items[184];
-            // Source records are read from index 0, and each one appends a Tier 2 record that
-            // carries over only the system ID.
-            for (var srcRec = 0; srcRec < sourceProvider.Items[85].RecordCount; srcRec++)
+            // Each source record appends a Tier 2 record that carries over only the system ID.
+            for (var srcRec = 1; srcRec <= sourceProvider.Items[85].RecordCount; srcRec++)
             {
                 var destRec = dest.AddRecord();
                 dest.Fields["DSDBM_DMR_T2_CRYPTO_NETWORK_ID"].set_ValueLong(destRec, source.Fields["DSDBM_NETWORK_DMR_T2_SYSTEM_ID"].get_ValueLong(srcRec));
