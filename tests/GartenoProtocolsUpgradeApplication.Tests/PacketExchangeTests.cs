@@ -1,5 +1,6 @@
 using System;
 using System.Threading;
+using System.Threading.Tasks;
 using Garteno.Protocols.Layering;
 using Garteno.Protocols.UpgradeApplication.Commander;
 using Garteno.Protocols.UpgradeApplication.Layers;
@@ -40,9 +41,21 @@ namespace GartenoProtocolsUpgradeApplication.Tests
             }
         }
 
+        [Fact]
+        public void AWaiterThatStartsAfterTheTimerFiredStillTimesOut()
+        {
+            var timer = new ManualTimer { FiresOnStart = true };
+            using (var transactor = new Transactor(null, new AnsweringLayer { Silent = true }))
+            {
+                var send = Task.Run(() => transactor.SendAndWait(new ConfirmReady(), timer));
+                var failure = Assert.Throws<AggregateException>(() => send.Wait(5000));
+                Assert.IsType<TimeoutException>(failure.InnerException);
+            }
+        }
+
         /// <summary>
-        /// A link whose radio answers every packet with Radio Ready at once; the send returns only
-        /// after the waiting side has had time to take the answer.
+        /// A link whose radio answers every packet with Radio Ready at once (none when Silent); the
+        /// send returns only after the waiting side has had time to take the answer.
         /// </summary>
         private sealed class AnsweringLayer : IUpgradeApplicationUpperLayer
         {
@@ -50,9 +63,11 @@ namespace GartenoProtocolsUpgradeApplication.Tests
 
             public BaudRate BaudRate { get; set; }
             public bool Closed { get; private set; }
+            public bool Silent { get; set; }
 
             public void Send(UpgradeApplicationPacket packet)
             {
+                if (Silent) return;
                 PacketHandler(this, new PacketReceivedEventArgs<UpgradeApplicationPacket>(this, new RadioReady()));
                 Thread.Sleep(500);
             }
@@ -65,12 +80,13 @@ namespace GartenoProtocolsUpgradeApplication.Tests
 
         private sealed class ManualTimer : IPacketTimer
         {
-            public event EventHandler<EventArgs> TimedOut { add { } remove { } }
+            public event EventHandler<EventArgs> TimedOut;
 
+            public bool FiresOnStart { get; set; }
             public bool HasStarted { get; private set; }
             public int TimeoutPeriod { get { return 2000; } }
 
-            public void StartTimer() { HasStarted = true; }
+            public void StartTimer() { HasStarted = true; if (FiresOnStart) TimedOut(this, EventArgs.Empty); }
             public void StopTimer() { HasStarted = false; }
             public void ResetTimer() { HasStarted = true; }
             public void Dispose() { }

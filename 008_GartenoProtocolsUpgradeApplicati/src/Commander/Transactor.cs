@@ -296,6 +296,9 @@ namespace Garteno.Protocols.UpgradeApplication.Commander
 
             this.PacketTimer = timer;
             this.PacketTimer.TimedOut += OnTimedOut;
+            // Cleared here, not by the waiter, so that a timeout from an earlier exchange does not
+            // end this wait, and this timer's timeout is seen by a waiter that starts after it fired.
+            this.IsTimedOut = false;
             this.PacketTimer.StartTimer();
             }
 
@@ -443,9 +446,6 @@ namespace Garteno.Protocols.UpgradeApplication.Commander
             UpgradeApplicationPacket packet = null;
             lock( this._waitOnReplyLock )
                 {
-                // Cleared here so that a timeout from an earlier exchange does not end this wait
-                // immediately.
-                this.IsTimedOut = false;
                 packet = WaitAndDequeue();
 
                 if( !Disposing )
