@@ -303,20 +303,25 @@ namespace UI
             // While set, Notify_Change ignores the change events raised by loading values into
             // controls. Without it, loading a form would push every value back to the CE.
             modProjectGlobals.blnInitialisingFields = true;
-            foreach (var ctrlItem in ctrlItems())
+            try
             {
-                InitialiseField(ctrlItem, recordNumber);
-            }
+                foreach (var ctrlItem in ctrlItems())
+                {
+                    InitialiseField(ctrlItem, recordNumber);
+                }
 
-            // The second pass walks the parent's direct children and their containers to set
-            // navigator positions and record numbers. It covers controls that are not on the field
-            // list, such as frames and tab pages.
-            foreach (Control userControl in Parent.Controls)
+                // The second pass walks the parent's direct children and their containers to set
+                // navigator positions and record numbers. It covers controls that are not on the field
+                // list, such as frames and tab pages.
+                foreach (Control userControl in Parent.Controls)
+                {
+                    SetUpField(userControl, recordNumber);
+                }
+            }
+            finally
             {
-                SetUpField(userControl, recordNumber);
+                modProjectGlobals.blnInitialisingFields = false;
             }
-
-            modProjectGlobals.blnInitialisingFields = false;
         }
 
         /// <summary>

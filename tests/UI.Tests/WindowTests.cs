@@ -216,6 +216,26 @@ namespace UI.Tests
         }
 
         [Fact]
+        public void AListPickedAfterThePageFailedToSetUpItsNavigatorReachesTheEngine()
+        {
+            Open(InFolder("TM8100.m8p"));
+            ShowPage("usrctlChannels");
+            // The engine answers "Undefined" for the navigator's position field, which stops the set-up with an error.
+            ((fldPageNavigator)Field<Control>("fldPageNavigator1")).PositionStorageUIID = "NoSuchField";
+            Assert.ThrowsAny<Exception>(() => ((Transformer.Iusrfrm)Window.LoadedUsrControl).Enabler().InitialiseFields());
+
+            var tab = Field<TabPage>("TabPage2");
+            ((TabControl)tab.Parent).SelectedTab = tab;
+            var list = Dialogs.All<ComboBox>(Field<Control>("TxPower_t9k")).Single();
+            list.Focus();
+            list.SelectedIndex = list.Items.Count - 1;
+            Pages.Focus();
+            Application.DoEvents();
+            Assert.Equal(Convert.ToString(Field<Transformer.Ifield>("TxPower_t9k").GetValue()), Convert.ToString(Transformer.GetValueByUIID("TxPower_t9k", 1)));
+            Assert.NotEqual("Off", list.Text);
+        }
+
+        [Fact]
         public void AValueRefusedOnTabbingToTheNextFieldIsRefusedOnceAndItsCorrectionIsKept()
         {
             Open(InFolder("TM8100.m8p"));
