@@ -117,10 +117,11 @@ namespace UI {
 		}
 
 		/// <summary>
-		/// This needs a selected item. With no selection the cast of a null SelectedItem to the
-		/// value type throws.
+		/// The selected item's display text; with no selection, the combo's own (empty) text.
 		/// </summary>
 		public override string GetTextValue() {
+			if (Combo1.SelectedItem == null)
+				return Combo1.Text;
 			var itm = (KeyValuePair<string, string>) Combo1.SelectedItem;
 			return itm.Value;
 		}

@@ -236,6 +236,15 @@ namespace UI.Tests
         }
 
         [Fact]
+        public void AListWithNoItemPickedGivesItsEmptyTextAsItsText()
+        {
+            Open(InFolder("TM8100.m8p"));
+            ShowPage("usrctlChannels");
+            Dialogs.All<ComboBox>(Field<Control>("TxPower_t9k")).Single().SelectedIndex = -1;
+            Assert.Equal(string.Empty, Field<Transformer.Ifield>("TxPower_t9k").GetTextValue());
+        }
+
+        [Fact]
         public void AValueRefusedOnTabbingToTheNextFieldIsRefusedOnceAndItsCorrectionIsKept()
         {
             Open(InFolder("TM8100.m8p"));
