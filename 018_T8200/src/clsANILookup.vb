@@ -448,6 +448,10 @@ Public Class clsANILookup
             ' record 1 gives it.
             dbiCallSig.EmptyItemByFilterLong("DSDBM_CONV_ANI_DECODE_NETWORK_ID", lngCurNetTracker, False)
             dbiCmnCallSig.CopyToItem(dbiCallSig)
+        Else
+            ' With every row deleted from 1143, the network being left still has its old rows in
+            ' 143; they are removed by the tracker of the current network, which is not yet moved.
+            dbiCallSig.EmptyItemByFilterLong("DSDBM_CONV_ANI_DECODE_NETWORK_ID", dbiSys.Fields("NetworkIdTracker").ValueLong(objTier.CurrentProvider.Field("CurrentNetworkNr").ValueLong(1)), False)
         End If
 
         ' Now, re-populate

@@ -30,6 +30,30 @@ Public Class LookupAndPostAddTests
     End Sub
 
     ''' <summary>
+    ''' ANI decode entries that the user deleted, all of them, from one network stay deleted when
+    ''' the navigator moves to another network and back.
+    ''' </summary>
+    <Fact>
+    Public Sub AniDecode_EntriesAllDeletedDoNotComeBackAfterMovingToAnotherNetwork()
+        Dim host As New Host()
+        Dim provider = New TM8200Data().
+            Item(1107, "DSDBM_INDEX").Field("CurrentNetworkNr", 1).
+            Item(21, "DSDBM_NETWORKS", initial:=2).Field("NetworkIdTracker").
+            Item(143, "DSDBM_CONV_ANI_DECODE_LOOKUP", initial:=2).Field("DSDBM_CONV_ANI_DECODE_NETWORK_ID").
+            Item(1143, "DSDBM_CONV_ANI_DECODE_CMN", initial:=0, uiids:=False).Field("DSDBM_CONV_ANI_DECODE_NETWORK_ID").
+            Provider(host)
+        Dim tier = TM8200.Tier(provider, host)
+        provider.Items(21).Fields("NetworkIdTracker").ValueLong(2) = 1
+        Dim aniDecode As New Global.T8200.clsANILookup()
+
+        aniDecode.OnChangeNetworkNavigator(tier, 2)
+        provider.Field("CurrentNetworkNr").ValueLong(1) = 2
+        aniDecode.OnChangeNetworkNavigator(tier, 1)
+
+        Assert.Equal({0, 0}, {provider.Items(143).RecordCount, provider.Items(1143).RecordCount})
+    End Sub
+
+    ''' <summary>
     ''' Building the alpha labels of a zone with one channel writes the null, zone and channel
     ''' labels and reports success.
     ''' </summary>

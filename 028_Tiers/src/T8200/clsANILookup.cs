@@ -370,6 +370,13 @@ namespace Tiers.T8200
 				objANILookup.EmptyItemByFilterLong("DSDBM_CONV_ANI_DECODE_NETWORK_ID", lngNetId, false);
 				objANIConv.CopyToItem(objANILookup);
 			}
+			else
+			{
+				// With every row deleted from 1143, the network being left still has its old rows
+				// in 143; they are removed by the tracker of the current network, not yet moved.
+				int lngCurNet = objTier.CurrentProvider.get_Field("CurrentNetworkNr").get_ValueLong(1);
+				objANILookup.EmptyItemByFilterLong("DSDBM_CONV_ANI_DECODE_NETWORK_ID", objTier.CurrentProvider.Items[21].Fields["NetworkIdTracker"].get_ValueLong(lngCurNet), false);
+			}
 			Types.IdbItem objNetIDs = objTier.CurrentProvider.Items[21];
 			int lngProfileId = objNetIDs.Fields["NetworkIdTracker"].get_ValueLong(destinationNetworkRecord);
 			// 1143 is cleared before the filtered copy so the destination network's rows do not
