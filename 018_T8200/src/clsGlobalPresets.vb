@@ -1511,7 +1511,7 @@ Public Class clsGlobalPresets
     End Function
 
     ''' <summary>
-    ''' Rebuilds the call sequence of every global presets record that uses the
+    ''' Rebuilds the call sequence of every selcall global presets record that uses the
     ''' signalling system whose Tx format has changed
     ''' </summary>
     ''' <param name="objTier">The tier object</param>
@@ -1527,7 +1527,10 @@ Public Class clsGlobalPresets
             objItemGlobalPresets = objTier.CurrentProvider.Items(dsdbm_items_main.ditm_global_presets)
             lngSigSys = .Items(dsdbm_items_main.ditm_network_signalling_formats).Fields("SignalSystemId").ValueLong(lngRecordNr)
             For intI = 1 To objItemGlobalPresets.RecordCount
-                If SigSysOfRecord(objItemGlobalPresets, intI, objTier) = lngSigSys Then
+                ' Only selcall entries take their call sequence from the Tx format; DTMF and line
+                ' patch entries on the same system keep their own.
+                If SigSysOfRecord(objItemGlobalPresets, intI, objTier) = lngSigSys _
+                  AndAlso GetGlobalPresetSignallingType(objItemGlobalPresets, intI) = pscvgp_globalPresetsSignallingType_t.pscvgp_selcall Then
                     ' The new format is passed in, so the sequence is built from it rather than
                     ' from the DerivedTxFormat stored for the system.
                     strSequence = SelcallSequence(objTier, objItemGlobalPresets, intI, Nothing, Nothing, strNewValue)

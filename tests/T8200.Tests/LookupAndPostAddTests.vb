@@ -54,6 +54,28 @@ Public Class LookupAndPostAddTests
     End Sub
 
     ''' <summary>
+    ''' A new Tx format of a signalling system rebuilds the call sequences of its selcall address
+    ''' book entries only: a DTMF entry (signalling type 3) on a channel of that system keeps its own.
+    ''' </summary>
+    <Fact>
+    Public Sub TxFormatChange_ADtmfAddressBookEntryKeepsItsSequence()
+        Dim host As New Host()
+        Dim provider = New TM8200Data().
+            Item(29, "DSDBM_SIGNAL_SYSTEMS").Field("SignalSystemId", 4).
+            Item(21, "DSDBM_NETWORKS").Field("NetworkIdTracker").
+            Item(20425, "DSDBM_CHANNEL_PROFILES", uiids:=False).Field("NetworkSignallingID", 4).
+            Item(5, "DSDBM_CHANNELS").Field("ZoneID", 1).Field("DSDBM_CHANNEL_CHANNEL_NUMBER", 1).Field("ChannelIDTracker", 7).Field("ChannelNetworkIdUI").
+            Item(80, "DSDBM_GLOBAL_PRESETS").Field("DSDBM_GLOBAL_PRESET_CHANNEL_TYPE", 1).Field("DSDBM_GLOBAL_PRESET_SIGNALLING_TYPE", 3).Field("DSDBM_GLOBAL_PRESET_ZONE", 1).Field("DSDBM_GLOBAL_PRESET_CHAN_GROUP", 1).
+                Text("DSDBM_GLOBAL_PRESET_CALL_SEQUENCE", "123").Text("RepeaterBurstSeq").Text("TXCallBurstSeq").Text("CallerIDBurstSeq").Text("StatusBurstSeq").
+            Provider(host)
+        Dim tier = TM8200.Tier(provider, host)
+
+        Call New Global.T8200.clsGlobalPresets().UpdateSequencesUsingSigSys(tier, "R", 1)
+
+        Assert.Equal("123", provider.Field("DSDBM_GLOBAL_PRESET_CALL_SEQUENCE").ValueString(1))
+    End Sub
+
+    ''' <summary>
     ''' Building the alpha labels of a zone with one channel writes the null, zone and channel
     ''' labels and reports success.
     ''' </summary>

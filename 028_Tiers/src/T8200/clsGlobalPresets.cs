@@ -1128,7 +1128,7 @@ namespace Tiers.T8200
 		}
 
 		/// <summary>
-		/// Rebuilds the call sequences of every entry on this signal system using the new Tx format
+		/// Rebuilds the call sequences of every selcall entry on this signal system using the new Tx format
 		/// given in strNewValue.
 		/// </summary>
 		public void UpdateSequencesUsingSigSys(Itier objTier, string strNewValue, int lngRecordNr)
@@ -1138,7 +1138,9 @@ namespace Tiers.T8200
 			int lngSigSysID = Provider.Items[(int)dsdbm_items_main.D3_0_DSDBM_SIGNAL_SYSTEMS_TM].Fields["SignalSystemId"].get_ValueLong(lngRecordNr);
 
 			for (int loopvar = 1; loopvar <= itmGP.RecordCount; loopvar++) {
-				if (SigSysOfRecord(itmGP, loopvar, objTier) == lngSigSysID) {
+				// Only selcall entries take their call sequence from the Tx format; DTMF and line
+				// patch entries on the same system keep their own.
+				if (SigSysOfRecord(itmGP, loopvar, objTier) == lngSigSysID && GetGlobalPresetSignallingType(itmGP, loopvar) == pscvgp_globalPresetsSignallingType_t.CVGP_GLOBAL_PRESET_SIGNALLING_TYPE_SELCALL) {
 					string newSel = SelcallSequence(objTier, itmGP, loopvar, null, null, strNewValue);
 					itmGP.Fields["DSDBM_GLOBAL_PRESET_CALL_SEQUENCE"].set_ValueString(loopvar, newSel);
 				}
