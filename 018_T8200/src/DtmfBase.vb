@@ -272,8 +272,8 @@ Public Class DtmfBase
                     If lngfindIndex > 0 Then
                         curSigSysId = gobjLocalTier.ChannelUtils.GetChannelSigSysId(objTier, lngfindIndex, lngZoneNumber, lngChannelNumber)
                         If curSigSysId = lngCurrentDtmfId And lngChannelNumber = 2 Then
-                            ' An empty old value skips the prompt, but the write below still
-                            ' happens.
+                            ' An empty old value is no reference: a preset call left without a
+                            ' sequence is not given the new one.
                             If strOldVal <> String.Empty Then
                                 If blnUserHasConfirmed = False Then
                                     strMessage = Resources.UpdatingThisSequenceWillAlsoUpdateAllReferencesToThisSequenceDoYouWishToContinue
@@ -283,9 +283,8 @@ Public Class DtmfBase
                                     Return False
                                 End If
                                 'If yes go ahead and change the sequence
+                                objField.ValueString(lngMatches(lngCounterindex)) = strNewVal
                             End If
-
-                            objField.ValueString(lngMatches(lngCounterindex)) = strNewVal
                         End If
                     End If
                 Next

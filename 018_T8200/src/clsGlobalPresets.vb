@@ -2867,9 +2867,11 @@ Public Class clsGlobalPresets
                     lngTempRec = SigSysOfRecord(objItemGlobalPresets, lngTempRec2, objTier)
                     lngSequenceType = GetGlobalPresetSignallingType(objItemGlobalPresets, lngTempRec2)
                     ' Matches DTMF entries on the current DTMF signalling system whose sequence
-                    ' equals the text before the edit.
+                    ' equals the text before the edit. An empty text is no reference: an entry
+                    ' left without a sequence is not given the new one.
                     If lngTempRec = lngSigSys _
                       And lngSequenceType = pscvgp_globalPresetsSignallingType_t.pscvgp_dtmf _
+                      AndAlso strCurrentValue <> String.Empty _
                       AndAlso StrComp(objItemGlobalPresets.Fields("DSDBM_GLOBAL_PRESET_DTMF_SEQUENCE").ValueString(lngTempRec2), strCurrentValue, CompareMethod.Binary) = 0 Then
                         ' strNewValue is the same for every match. So either the first match
                         ' refuses the change or all matches are renamed; there is never a partial

@@ -53,6 +53,33 @@ Public Class ValidationTests
     End Sub
 
     ''' <summary>
+    ''' A sequence typed into a new, empty DTMF preset sequence row is not given to the channel
+    ''' preset calls and DTMF address book entries left without a sequence.
+    ''' </summary>
+    <Fact>
+    Public Sub FieldValidation_ANewDtmfPresetSequenceLeavesCallsWithoutASequenceAlone()
+        Dim host As New Host()
+        Dim provider = New TM8200Data().
+            Item(1107, "DSDBM_INDEX").Field("CurrentDTMFNr", 4).
+            Item(65, "DSDBM_DTMF_CHANNEL_PRESETS").Text("DTMFPresetSequence").
+            Item(21, "DSDBM_NETWORKS").Field("NetworkIdTracker").Field("SignallingType", 2).Field("NetworkSignallingID", 4).
+            Item(20425, "DSDBM_CHANNEL_PROFILES", uiids:=False).Field("NetworkSignallingID", 4).
+            Item(5, "DSDBM_CHANNELS").Field("ZoneID", 1).Field("DSDBM_CHANNEL_CHANNEL_NUMBER", 1).Field("ChannelIDTracker", 7).Field("ChannelNetworkIdUI").
+            Item(1123, "DSDBM_CHANNELS_IN_ZONE", uiids:=False).Field("ZoneID", 1).Field("DSDBM_CHANNEL_CHANNEL_NUMBER", 1).Field("ChannelNetworkIdUI").
+            Item(1129, "DSDBM_DTMF_CHANNEL_PRESET_CALLS", uiids:=False).Field("DSDBM_PRESET_CALL_ZONE_REF", 1).Field("DSDBM_PRESET_CALL_CHANNEL_REF", 1).Text("DSDBM_DTMF_CHANNEL_PRESET_SEQ_SEQUENCE_UI").
+            Item(1125, "DSDBM_DTMF_CHANNEL_PRESET_CALLS_VIEW", initial:=0, uiids:=False).Text("DSDBM_DTMF_CHANNEL_PRESET_SEQ_SEQUENCE_UI").
+            Item(80, "DSDBM_GLOBAL_PRESETS").Field("DSDBM_GLOBAL_PRESET_CHANNEL_TYPE", 1).Field("DSDBM_GLOBAL_PRESET_SIGNALLING_TYPE", 3).Field("DSDBM_GLOBAL_PRESET_ZONE", 1).Field("DSDBM_GLOBAL_PRESET_CHAN_GROUP", 1).
+                Text("DSDBM_GLOBAL_PRESET_DTMF_SEQUENCE").Text("DSDBM_GLOBAL_PRESET_CALL_SEQUENCE").
+            Provider(host)
+        Dim tier = TM8200.Tier(provider, host)
+
+        Dim sequence As Object = "5#"
+        Assert.True(tier.Validator.ValidatingByUIID("DTMFPresetSequence", sequence, 1))
+        Assert.Equal({"", ""}, {provider.Items(1129).Fields("DSDBM_DTMF_CHANNEL_PRESET_SEQ_SEQUENCE_UI").ValueString(1), provider.Field("DSDBM_GLOBAL_PRESET_DTMF_SEQUENCE").ValueString(1)})
+        Assert.Empty(host.Prompts)
+    End Sub
+
+    ''' <summary>
     ''' A band change clears, after asking, a channel frequency more than 10 MHz outside the new band
     ''' (here B1, 136 to 174 MHz), even when the other frequency of the channel is in the band.
     ''' </summary>

@@ -253,10 +253,12 @@ namespace Tiers.T8200
 							}
 							if (!blnUserHasConfirmed)
 								return false;
-						}
 
-						//--- Update all references to this item with the new sequence ---
-						objField.set_ValueString(lngMatches[i], strNewVal);
+							//--- Update all references to this item with the new sequence ---
+							// An empty old value is no reference: a preset call left without a
+							// sequence is not given the new one.
+							objField.set_ValueString(lngMatches[i], strNewVal);
+						}
 
 					}
 				}

@@ -2019,8 +2019,9 @@ namespace Tiers.T8200
 					int gpSigSys = SigSysOfRecord(launchItem, gpLoop, objTier);
 					pscvgp_globalPresetsSignallingType_t gpSigType = GetGlobalPresetSignallingType(launchItem, gpLoop);
 					if (gpSigSys == currentDTMFSigSys & gpSigType == pscvgp_globalPresetsSignallingType_t.CVGP_GLOBAL_PRESET_SIGNALLING_TYPE_DTMF) {
-						// ** Found
-						if (Strings.StrComp(launchItem.Fields["DSDBM_GLOBAL_PRESET_DTMF_SEQUENCE"].get_ValueString(gpLoop), currentDTMFSequence, Microsoft.VisualBasic.CompareMethod.Binary) == 0) {
+						// ** Found. An empty sequence is no reference: an entry left without a
+						// sequence is not given the new one.
+						if (!string.IsNullOrEmpty(currentDTMFSequence) && Strings.StrComp(launchItem.Fields["DSDBM_GLOBAL_PRESET_DTMF_SEQUENCE"].get_ValueString(gpLoop), currentDTMFSequence, Microsoft.VisualBasic.CompareMethod.Binary) == 0) {
 							if (string.IsNullOrEmpty(newSequence)) {
 								// This is being changed, so we cannot delete it. Return False and 
 								// and leave to edit line to sort out what will happen as there is
