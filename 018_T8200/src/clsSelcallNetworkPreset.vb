@@ -1522,8 +1522,8 @@ Friend Class clsSelcallNetworkPreset
     End Function
 
     ''' <summary>
-    ''' Empties the main views and refills them from item 49. Each record's FreeFormSequence is
-    ''' regenerated from its numeric bursts first.
+    ''' Empties the main and sub views and refills the main views from item 49. Each record's
+    ''' FreeFormSequence is regenerated from its numeric bursts first.
     ''' </summary>
     Private Sub GenerateMainViews(ByRef objTier As Itier, ByRef objItem49 As IdbItem)
 
@@ -1544,7 +1544,7 @@ Friend Class clsSelcallNetworkPreset
 
         objProvider = objTier.CurrentProvider
 
-        For lngItemNum = 1075 To 1081
+        For lngItemNum = 1075 To 1082
             objProvider.Items(lngItemNum).EmptyItem(True)
         Next lngItemNum
 

@@ -131,4 +131,27 @@ Public Class SaveAndEditRuleTests
         Assert.Equal({"230NN", "250NN"}, {accessStrings.ValueString(1), accessStrings.ValueString(2)})
     End Sub
 
+    ''' <summary>
+    ''' Rebuilding the preset views empties the emergency sub view too: with no sequences in item
+    ''' 49 it keeps none of its old rows.
+    ''' </summary>
+    <Fact>
+    Public Sub PresetViewsRebuilt_EmergencySubViewKeepsNoOldRows()
+        Dim host As New Host()
+        Dim data = New TM8200Data().
+            Item(1107, "DSDBM_INDEX").Field("CurrentSelcallNumber", 1).
+            Item(29, "DSDBM_SELCALL", uiids:=False).Field("SelcallID", 1).
+            Item(73, "DSDBM_ALPHA_LABEL", uiids:=False).Text("DSDBM_ALPHA_LABEL_LABEL").
+            Item(49, "DSDBM_FREE_FORM", initial:=0, uiids:=False).Text("DSDBM_FREE_FORM_LABEL").Field("DSDBM_FREE_FORM_LABEL_REF")
+        For view = 1075 To 1082
+            data.Item(view, "DSDBM_VIEW_" & view, initial:=If(view = 1082, 2, 0), uiids:=False).Field("DSDBM_SELCALL_FREE_FORM_SIG_SYSTEM_ID", 1)
+        Next
+        Dim provider = data.Provider(host)
+        Dim tier = TM8200.Tier(provider, host)
+
+        Assert.True(LocalTier().SelcallNetworkPresets.ConstructFilteredPresetCalls(tier))
+
+        Assert.Equal(0, provider.Items(1082).RecordCount)
+    End Sub
+
 End Class

@@ -1683,7 +1683,7 @@ namespace Tiers.T8200
             Iprovider Provider = objTier.CurrentProvider;
 
             // ALL SLOTS ARE EMPTY
-            for (int lngRec = ITEM_PRESET_CALL_MAIN; lngRec <= ITEM_EMERGENCY_MAIN; lngRec++)
+            for (int lngRec = ITEM_PRESET_CALL_MAIN; lngRec <= ITEM_EMERGENCY_SUB; lngRec++)
             {
                 Provider.Items[lngRec].EmptyItem(true);
             }
