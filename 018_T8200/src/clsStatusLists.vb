@@ -146,7 +146,7 @@ Public Class clsStatusLists
                     'If pointer = 1 we keep the default value
                     GetChannelProfileLoneWorkerStatus = True
 
-                Case 2 To Provider.Items(XpaCore.dsdbm_items_main.DSDBM_ALPHA_LABEL).RecordCount
+                Case 2 To Provider.Items(XpaCore.dsdbm_items_main.DSDBM_ALPHA_LABELS).RecordCount
 
                     Provider.Field(strDerivedFieldID).ValueString(lngRecordNr) = Provider.Field("73.DSDBM_ALPHA_LABEL_LABEL").ValueString(lngStatusLabelPointer)
                     GetChannelProfileLoneWorkerStatus = True

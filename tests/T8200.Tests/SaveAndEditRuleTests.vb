@@ -154,4 +154,23 @@ Public Class SaveAndEditRuleTests
         Assert.Equal(0, provider.Items(1082).RecordCount)
     End Sub
 
+    ''' <summary>
+    ''' A network's lone worker status takes the alpha label its status ID member points to (a
+    ''' zero-based pointer: 1 is the second label).
+    ''' </summary>
+    <Fact>
+    Public Sub LoneWorkerStatusLabel_IsTheMembersAlphaLabel()
+        Dim host As New Host()
+        Dim provider = New TM8200Data().
+            Item(21, "DSDBM_NETWORKS").Field("DSDBM_NETWORK_STATUSID_SET_ID", 1).
+            Item(200, "DSDBM_APCO_NETWORK").Field("DSDBM_NETWORK_APCO_LONEWORKER_STATUS", 1).Text("DSDBM_NETWORK_APCO_VIRTUAL_LONEWORKER_STATUSIDLABEL").
+            Item(208, "DSDBM_STATUSID_MEMBER_SET", uiids:=False).Field("DSDBM_STATUSID_LABEL_POINTER", 1).Field("DSDBM_STATUSID_MEMBER_SET_ID", 1).Field("DSDBM_STATUS_ID", 1).
+            Item(73, "DSDBM_ALPHA_LABEL", initial:=2, uiids:=False).Text("DSDBM_ALPHA_LABEL_LABEL", "Man down").
+            Provider(host)
+
+        Assert.True(New Global.T8200.clsStatusLists().GetChannelProfileLoneWorkerStatus(Nothing, provider, "DSDBM_NETWORK_APCO_VIRTUAL_LONEWORKER_STATUSIDLABEL", 1))
+
+        Assert.Equal("Man down", provider.Field("DSDBM_NETWORK_APCO_VIRTUAL_LONEWORKER_STATUSIDLABEL").ValueString(1))
+    End Sub
+
 End Class
