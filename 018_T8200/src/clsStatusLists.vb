@@ -125,19 +125,21 @@ Public Class clsStatusLists
 
         Dim lngLoneWorkerStatusID As Integer
         Dim lngStatusLabelPointer As Integer
+        Dim lngMemberRecNr As Integer
 
         lngLoneWorkerStatusID = Provider.Field("DSDBM_NETWORK_APCO_LONEWORKER_STATUS").ValueLong(lngRecordNr)
 
         GetChannelProfileLoneWorkerStatus = False
 
-        ' Outside 1 to the member record count, nothing is read and the derived field is left
-        ' unchanged.
-        If lngLoneWorkerStatusID > 0 And lngLoneWorkerStatusID <= Provider.Items(XpaCore.dsdbm_items_main.DSDBM_STATUSID_MEMBER_SET).RecordCount Then
+        ' The member is the status ID in the network's status list. Without one, nothing is read
+        ' and the derived field is left unchanged.
+        lngMemberRecNr = GetStatusRecordByID(Provider, Provider.Field("DSDBM_NETWORK_STATUSID_SET_ID").ValueLong(lngRecordNr), lngLoneWorkerStatusID)
+        If lngMemberRecNr <> -1 Then
 
-            ' The status ID is used directly as a member record number. The stored label pointer
-            ' is zero-based, so one is added: 0 keeps the default, k reads alpha label record k +
-            ' 1, and -1 (set for new members) becomes 0, which matches no case and returns False.
-            lngStatusLabelPointer = Provider.Field("208.DSDBM_STATUSID_LABEL_POINTER").ValueLong(lngLoneWorkerStatusID) + 1
+            ' The stored label pointer is zero-based, so one is added: 0 keeps the default, k
+            ' reads alpha label record k + 1, and -1 (set for new members) becomes 0, which
+            ' matches no case and returns False.
+            lngStatusLabelPointer = Provider.Field("208.DSDBM_STATUSID_LABEL_POINTER").ValueLong(lngMemberRecNr) + 1
 
             Select Case lngStatusLabelPointer
 

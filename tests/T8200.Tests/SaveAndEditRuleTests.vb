@@ -173,4 +173,30 @@ Public Class SaveAndEditRuleTests
         Assert.Equal("Man down", provider.Field("DSDBM_NETWORK_APCO_VIRTUAL_LONEWORKER_STATUSIDLABEL").ValueString(1))
     End Sub
 
+    ''' <summary>
+    ''' Status IDs count from 1 in each list, so the member read is the one of the network's own
+    ''' list (2) with the lone worker status ID, not the member record of that number.
+    ''' </summary>
+    <Fact>
+    Public Sub LoneWorkerStatusLabel_IsReadFromTheNetworksOwnStatusList()
+        Dim host As New Host()
+        Dim provider = New TM8200Data().
+            Item(21, "DSDBM_NETWORKS").Field("DSDBM_NETWORK_STATUSID_SET_ID", 2).
+            Item(200, "DSDBM_APCO_NETWORK").Field("DSDBM_NETWORK_APCO_LONEWORKER_STATUS", 1).Text("DSDBM_NETWORK_APCO_VIRTUAL_LONEWORKER_STATUSIDLABEL").
+            Item(208, "DSDBM_STATUSID_MEMBER_SET", initial:=2, uiids:=False).Field("DSDBM_STATUSID_LABEL_POINTER").Field("DSDBM_STATUSID_MEMBER_SET_ID").Field("DSDBM_STATUS_ID", 1).
+            Item(73, "DSDBM_ALPHA_LABEL", initial:=3, uiids:=False).Text("DSDBM_ALPHA_LABEL_LABEL").
+            Provider(host)
+        Dim members = provider.Items(208)
+        members.Fields("DSDBM_STATUSID_MEMBER_SET_ID").ValueLong(1) = 1
+        members.Fields("DSDBM_STATUSID_LABEL_POINTER").ValueLong(1) = 2
+        members.Fields("DSDBM_STATUSID_MEMBER_SET_ID").ValueLong(2) = 2
+        members.Fields("DSDBM_STATUSID_LABEL_POINTER").ValueLong(2) = 1
+        provider.Items(73).Fields("DSDBM_ALPHA_LABEL_LABEL").ValueString(2) = "Man down"
+        provider.Items(73).Fields("DSDBM_ALPHA_LABEL_LABEL").ValueString(3) = "Other"
+
+        Assert.True(New Global.T8200.clsStatusLists().GetChannelProfileLoneWorkerStatus(Nothing, provider, "DSDBM_NETWORK_APCO_VIRTUAL_LONEWORKER_STATUSIDLABEL", 1))
+
+        Assert.Equal("Man down", provider.Field("DSDBM_NETWORK_APCO_VIRTUAL_LONEWORKER_STATUSIDLABEL").ValueString(1))
+    End Sub
+
 End Class
