@@ -30,6 +30,52 @@ Public Class LookupAndPostAddTests
     End Sub
 
     ''' <summary>
+    ''' ANI decode entries that the user deleted, all of them, from one network stay deleted when
+    ''' the navigator moves to another network and back.
+    ''' </summary>
+    <Fact>
+    Public Sub AniDecode_EntriesAllDeletedDoNotComeBackAfterMovingToAnotherNetwork()
+        Dim host As New Host()
+        Dim provider = New TM8200Data().
+            Item(1107, "DSDBM_INDEX").Field("CurrentNetworkNr", 1).
+            Item(21, "DSDBM_NETWORKS", initial:=2).Field("NetworkIdTracker").
+            Item(143, "DSDBM_CONV_ANI_DECODE_LOOKUP", initial:=2).Field("DSDBM_CONV_ANI_DECODE_NETWORK_ID").
+            Item(1143, "DSDBM_CONV_ANI_DECODE_CMN", initial:=0, uiids:=False).Field("DSDBM_CONV_ANI_DECODE_NETWORK_ID").
+            Provider(host)
+        Dim tier = TM8200.Tier(provider, host)
+        provider.Items(21).Fields("NetworkIdTracker").ValueLong(2) = 1
+        Dim aniDecode As New Global.T8200.clsANILookup()
+
+        aniDecode.OnChangeNetworkNavigator(tier, 2)
+        provider.Field("CurrentNetworkNr").ValueLong(1) = 2
+        aniDecode.OnChangeNetworkNavigator(tier, 1)
+
+        Assert.Equal({0, 0}, {provider.Items(143).RecordCount, provider.Items(1143).RecordCount})
+    End Sub
+
+    ''' <summary>
+    ''' A new Tx format of a signalling system rebuilds the call sequences of its selcall address
+    ''' book entries only: a DTMF entry (signalling type 3) on a channel of that system keeps its own.
+    ''' </summary>
+    <Fact>
+    Public Sub TxFormatChange_ADtmfAddressBookEntryKeepsItsSequence()
+        Dim host As New Host()
+        Dim provider = New TM8200Data().
+            Item(29, "DSDBM_SIGNAL_SYSTEMS").Field("SignalSystemId", 4).
+            Item(21, "DSDBM_NETWORKS").Field("NetworkIdTracker").
+            Item(20425, "DSDBM_CHANNEL_PROFILES", uiids:=False).Field("NetworkSignallingID", 4).
+            Item(5, "DSDBM_CHANNELS").Field("ZoneID", 1).Field("DSDBM_CHANNEL_CHANNEL_NUMBER", 1).Field("ChannelIDTracker", 7).Field("ChannelNetworkIdUI").
+            Item(80, "DSDBM_GLOBAL_PRESETS").Field("DSDBM_GLOBAL_PRESET_CHANNEL_TYPE", 1).Field("DSDBM_GLOBAL_PRESET_SIGNALLING_TYPE", 3).Field("DSDBM_GLOBAL_PRESET_ZONE", 1).Field("DSDBM_GLOBAL_PRESET_CHAN_GROUP", 1).
+                Text("DSDBM_GLOBAL_PRESET_CALL_SEQUENCE", "123").Text("RepeaterBurstSeq").Text("TXCallBurstSeq").Text("CallerIDBurstSeq").Text("StatusBurstSeq").
+            Provider(host)
+        Dim tier = TM8200.Tier(provider, host)
+
+        Call New Global.T8200.clsGlobalPresets().UpdateSequencesUsingSigSys(tier, "R", 1)
+
+        Assert.Equal("123", provider.Field("DSDBM_GLOBAL_PRESET_CALL_SEQUENCE").ValueString(1))
+    End Sub
+
+    ''' <summary>
     ''' Building the alpha labels of a zone with one channel writes the null, zone and channel
     ''' labels and reports success.
     ''' </summary>

@@ -131,4 +131,72 @@ Public Class SaveAndEditRuleTests
         Assert.Equal({"230NN", "250NN"}, {accessStrings.ValueString(1), accessStrings.ValueString(2)})
     End Sub
 
+    ''' <summary>
+    ''' Rebuilding the preset views empties the emergency sub view too: with no sequences in item
+    ''' 49 it keeps none of its old rows.
+    ''' </summary>
+    <Fact>
+    Public Sub PresetViewsRebuilt_EmergencySubViewKeepsNoOldRows()
+        Dim host As New Host()
+        Dim data = New TM8200Data().
+            Item(1107, "DSDBM_INDEX").Field("CurrentSelcallNumber", 1).
+            Item(29, "DSDBM_SELCALL", uiids:=False).Field("SelcallID", 1).
+            Item(73, "DSDBM_ALPHA_LABEL", uiids:=False).Text("DSDBM_ALPHA_LABEL_LABEL").
+            Item(49, "DSDBM_FREE_FORM", initial:=0, uiids:=False).Text("DSDBM_FREE_FORM_LABEL").Field("DSDBM_FREE_FORM_LABEL_REF")
+        For view = 1075 To 1082
+            data.Item(view, "DSDBM_VIEW_" & view, initial:=If(view = 1082, 2, 0), uiids:=False).Field("DSDBM_SELCALL_FREE_FORM_SIG_SYSTEM_ID", 1)
+        Next
+        Dim provider = data.Provider(host)
+        Dim tier = TM8200.Tier(provider, host)
+
+        Assert.True(LocalTier().SelcallNetworkPresets.ConstructFilteredPresetCalls(tier))
+
+        Assert.Equal(0, provider.Items(1082).RecordCount)
+    End Sub
+
+    ''' <summary>
+    ''' A network's lone worker status takes the alpha label its status ID member points to (a
+    ''' zero-based pointer: 1 is the second label).
+    ''' </summary>
+    <Fact>
+    Public Sub LoneWorkerStatusLabel_IsTheMembersAlphaLabel()
+        Dim host As New Host()
+        Dim provider = New TM8200Data().
+            Item(21, "DSDBM_NETWORKS").Field("DSDBM_NETWORK_STATUSID_SET_ID", 1).
+            Item(200, "DSDBM_APCO_NETWORK").Field("DSDBM_NETWORK_APCO_LONEWORKER_STATUS", 1).Text("DSDBM_NETWORK_APCO_VIRTUAL_LONEWORKER_STATUSIDLABEL").
+            Item(208, "DSDBM_STATUSID_MEMBER_SET", uiids:=False).Field("DSDBM_STATUSID_LABEL_POINTER", 1).Field("DSDBM_STATUSID_MEMBER_SET_ID", 1).Field("DSDBM_STATUS_ID", 1).
+            Item(73, "DSDBM_ALPHA_LABEL", initial:=2, uiids:=False).Text("DSDBM_ALPHA_LABEL_LABEL", "Man down").
+            Provider(host)
+
+        Assert.True(New Global.T8200.clsStatusLists().GetChannelProfileLoneWorkerStatus(Nothing, provider, "DSDBM_NETWORK_APCO_VIRTUAL_LONEWORKER_STATUSIDLABEL", 1))
+
+        Assert.Equal("Man down", provider.Field("DSDBM_NETWORK_APCO_VIRTUAL_LONEWORKER_STATUSIDLABEL").ValueString(1))
+    End Sub
+
+    ''' <summary>
+    ''' Status IDs count from 1 in each list, so the member read is the one of the network's own
+    ''' list (2) with the lone worker status ID, not the member record of that number.
+    ''' </summary>
+    <Fact>
+    Public Sub LoneWorkerStatusLabel_IsReadFromTheNetworksOwnStatusList()
+        Dim host As New Host()
+        Dim provider = New TM8200Data().
+            Item(21, "DSDBM_NETWORKS").Field("DSDBM_NETWORK_STATUSID_SET_ID", 2).
+            Item(200, "DSDBM_APCO_NETWORK").Field("DSDBM_NETWORK_APCO_LONEWORKER_STATUS", 1).Text("DSDBM_NETWORK_APCO_VIRTUAL_LONEWORKER_STATUSIDLABEL").
+            Item(208, "DSDBM_STATUSID_MEMBER_SET", initial:=2, uiids:=False).Field("DSDBM_STATUSID_LABEL_POINTER").Field("DSDBM_STATUSID_MEMBER_SET_ID").Field("DSDBM_STATUS_ID", 1).
+            Item(73, "DSDBM_ALPHA_LABEL", initial:=3, uiids:=False).Text("DSDBM_ALPHA_LABEL_LABEL").
+            Provider(host)
+        Dim members = provider.Items(208)
+        members.Fields("DSDBM_STATUSID_MEMBER_SET_ID").ValueLong(1) = 1
+        members.Fields("DSDBM_STATUSID_LABEL_POINTER").ValueLong(1) = 2
+        members.Fields("DSDBM_STATUSID_MEMBER_SET_ID").ValueLong(2) = 2
+        members.Fields("DSDBM_STATUSID_LABEL_POINTER").ValueLong(2) = 1
+        provider.Items(73).Fields("DSDBM_ALPHA_LABEL_LABEL").ValueString(2) = "Man down"
+        provider.Items(73).Fields("DSDBM_ALPHA_LABEL_LABEL").ValueString(3) = "Other"
+
+        Assert.True(New Global.T8200.clsStatusLists().GetChannelProfileLoneWorkerStatus(Nothing, provider, "DSDBM_NETWORK_APCO_VIRTUAL_LONEWORKER_STATUSIDLABEL", 1))
+
+        Assert.Equal("Man down", provider.Field("DSDBM_NETWORK_APCO_VIRTUAL_LONEWORKER_STATUSIDLABEL").ValueString(1))
+    End Sub
+
 End Class

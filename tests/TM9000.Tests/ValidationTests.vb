@@ -36,6 +36,20 @@ Public Class ValidationTests
         Assert.Equal("00001", provider.Field("DSDBM_APCO_TRUNKED_HOME_WACN_ID_HEX").ValueString(1))
     End Sub
 
+    <Fact>
+    Public Sub FieldValidation_RefusesACurrentChannelTheSharedValidatorRefuses()
+        Dim host As New TM9000Host()
+        Dim provider = New TM8200Data().Item(1107, "DSDBM_WIZARD_VARIABLES").Field("CurrentChannelNr").Provider(host)
+        Dim tier = TM9000.Tier(provider, host)
+        Dim refusing = Make(Of ItierValidator)(Function(n, a) If(n = "ValidatingByUIID", CObj(False), NotCalled(n)))
+        Dim delegateTier = Make(Of Itier)(Function(n, a) If(n = "get_Validator", refusing, NotCalled(n)))
+        Dim validator As New Global.TM9000.clsTM9000TierValidator()
+        validator.Initialize(tier, delegateTier, Nothing)
+
+        Dim channel As Object = 2
+        Assert.False(validator.ValidatingByUIID("CurrentChannelNr", channel, 1))
+    End Sub
+
     ''' <summary>
     ''' Two function keys (item 1099) set to group scan: key 1 on the scan group in the zone, key 2
     ''' on nothing yet.
@@ -101,6 +115,22 @@ Public Class ValidationTests
 
         Assert.False(zones.FinalValidateDistressFrequencies(tier))
         Assert.Equal({zones.GetMaritimeFrequencyWarning(156800000), zones.GetDistressBeaconFrequencyError(406050000)}, host.Prompts)
+    End Sub
+
+    <Fact>
+    Public Sub FinalValidation_RefusesABroadcastChannelWhoseTxNacIsTheRepeatOnNac()
+        Dim host As New TM9000Host()
+        ' Profile 4's only channel is a broadcast channel (item 1123); the stored channel (item 5) is another profile's.
+        Dim provider = New TM8200Data().
+            Item(200, "DSDBM_CHANNEL_PROFILES").Field("DSDBM_NETWORK_MODULATION_TYPE", 6).
+            Item(237, "DSDBM_APCO_REPEATER").Field("DSDBM_APCO_REPEATER_PROFILE_ID", 4).Text("DSDBM_NETWORK_REPEAT_ON_NAC_HEX", "293").
+            Item(5, "DSDBM_CHANNELS").Field("ChannelNetworkIdUI").Text("DSDBM_CHANNEL_APCO_TX_NAC_HEX", "F7E").
+            Item(1123, "DSDBM_CHANNELS_UI", uiids:=False).Field("ChannelNetworkIdUI", 4).Text("ChannelRxFreqUI").Text("ChannelTxFreqUI").Text("DSDBM_CHANNEL_APCO_TX_NAC_HEX", "293").Field("TxSignallingUI").
+            Provider(host)
+        Dim tier = TM9000.Tier(provider, host)
+
+        Assert.False(New Global.TM9000.clsRepeaterNetwork().FinalValidateCTCSSTones(tier, True))
+        Assert.Equal(Resources.TxNacValueForRepeaterProfileChannelCannotBeSameAsRepeatOnNacOfTheRepeaterProfile, host.Prompts.Single())
     End Sub
 
     <Fact>
