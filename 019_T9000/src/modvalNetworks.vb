@@ -806,9 +806,9 @@ Module modvalNetworks
 
                 ' The three inhibit-when-inactive settings go back to their defaults whenever call
                 ' mute is turned off.
-                .Field("InhibitPTTWhenCallInactive_t9k").ResetToDefault(1)
-                .Field("InhibitEPTT1WhenCallInactive_t9k").ResetToDefault(1)
-                .Field("InhibitEPTT2WhenCallInactive_t9k").ResetToDefault(1)
+                .Field("InhibitPTTWhenCallInactive_t9k").ResetToDefault(RecordNr)
+                .Field("InhibitEPTT1WhenCallInactive_t9k").ResetToDefault(RecordNr)
+                .Field("InhibitEPTT2WhenCallInactive_t9k").ResetToDefault(RecordNr)
             End With
 
         End If

@@ -77,6 +77,27 @@ Public Class NetworkAndSpecificationRuleTests
     End Sub
 
     <Fact>
+    Public Sub CallMuteOff_ResetsTheInhibitsOfThisNetworkOnly()
+        Dim db As New FakeDb()
+        Dim msg As New FakeMessenger()
+        db.AddItem(0, 1, "CurrentNetworkNr")
+        Dim inhibits = {"InhibitPTTWhenCallInactive_t9k", "InhibitEPTT1WhenCallInactive_t9k", "InhibitEPTT2WhenCallInactive_t9k"}
+        Dim networks = db.AddItem(21, 2, {"HookswitchMonitorOverrides_t9k", "MonitorOverrides_t9k"}.Concat(inhibits).ToArray())
+        For r = 1 To 2
+            For Each name In networks.Fields.Keys
+                networks.Field(name)(r) = 1
+            Next
+        Next
+        Dim tier = PrimaryTM8100(db, msg)
+        Dim off As Object = 0
+
+        Assert.True(tier.Validator.ValidatingByUIID("CallMute", off, 2))
+        Assert.Empty(msg.Prompts)
+        Assert.All(inhibits, Sub(n) Assert.Equal(1, CInt(networks.Field(n)(1))))
+        Assert.All(inhibits, Sub(n) Assert.Null(networks.Field(n)(2)))
+    End Sub
+
+    <Fact>
     Public Sub BandChange_ChecksFractionalFrequenciesAndKeepsAllOnNo()
         Dim db As New FakeDb()
         Dim msg As New FakeMessenger()
