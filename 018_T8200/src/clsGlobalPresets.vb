@@ -864,7 +864,7 @@ Public Class clsGlobalPresets
                         Dim lngCount As Integer = 0
                         For x = 0 To intMaxStatus - 1
                             bftemp = False
-                            For lngTempRec2 = LBound(intTempArray) To UBound(intTempArray)
+                            For lngTempRec2 = 1 To UBound(intTempArray)
                                 If intTempArray(lngTempRec2) = x Then
                                     bftemp = True
                                     Exit For

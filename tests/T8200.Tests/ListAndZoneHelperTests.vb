@@ -26,6 +26,30 @@ Public Class ListAndZoneHelperTests
         Assert.Empty(host.Prompts)
     End Sub
 
+    ''' <summary>
+    ''' A selcall address book entry on a format with one S is offered statuses 0 to 15 when its
+    ''' signalling system has no escape codes: status 0 is among them.
+    ''' </summary>
+    <Fact>
+    Public Sub NewStatuses_ASelcallEntryIsOfferedStatusZero()
+        Dim host As New Host()
+        Dim provider = New TM8200Data().
+            Item(80, "DSDBM_GLOBAL_PRESETS").Field("DSDBM_GLOBAL_PRESET_CHANNEL_TYPE", 1).Field("DSDBM_GLOBAL_PRESET_SIGNALLING_TYPE", 1).Field("DSDBM_GLOBAL_PRESET_ZONE", 1).Field("DSDBM_GLOBAL_PRESET_CHAN_GROUP", 1).
+            Item(5, "DSDBM_CHANNELS").Field("ZoneID", 1).Field("DSDBM_CHANNEL_CHANNEL_NUMBER", 1).Field("ChannelIDTracker", 7).Field("ChannelNetworkIdUI").
+            Item(21, "DSDBM_NETWORKS").Field("NetworkIdTracker").Field("SignallingType", 1).
+            Item(20425, "DSDBM_CHANNEL_PROFILES", uiids:=False).Field("NetworkSignallingID", 4).
+            Item(29, "DSDBM_SIGNAL_SYSTEMS").Field("SignalSystemId", 4).Text("TxFormat_t9k", "S").
+            Item(20432, "DSDBM_SELCALL_ESCAPE_CODES", initial:=0, uiids:=False).Field("SignalSystemId").Field("Value").
+            Provider(host)
+        provider.Field("TxFormat_t9k").Validation = "S"
+        Dim tier = TM8200.Tier(provider, host)
+        Dim statuses As New List(Of String)
+
+        Call New Global.T8200.clsGlobalPresets().GetNewStatuses(tier, provider, 1, statuses)
+
+        Assert.Equal({""}.Concat(Enumerable.Range(0, 16).Select(Function(n) CStr(n))), statuses)
+    End Sub
+
     <Fact>
     Public Sub ChannelsInZone_AZoneWithoutChannelsOffersNone()
         Dim host As New Host()
