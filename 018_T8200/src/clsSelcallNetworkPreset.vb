@@ -114,7 +114,7 @@ Friend Class clsSelcallNetworkPreset
         ' Each record's label text is refreshed through its label reference before the views are
         ' generated, so the preset views show current labels.
         For lngRec = 1 To objItemDescriptions.RecordCount
-            objItemDescriptions.Fields("DSDBM_FREE_FORM_LABEL").ValueString(lngRec) = objItemBuild.Fields("DSDBM_ALPHA_LABEL_LABEL").ValueString(objItemDescriptions.Fields("DSDBM_FREE_FORM_LABEL_REF").ValueLong(lngRec))
+            objItemDescriptions.Fields("DSDBM_FREE_FORM_LABEL").ValueString(lngRec) = objItemBuild.Fields("DSDBM_ALPHA_LABEL_LABEL").ValueString(objItemDescriptions.Fields("DSDBM_FREE_FORM_LABEL_REF").ValueLong(lngRec) + 1)
         Next lngRec
 
         GenerateMainViews(objTier, objItemDescriptions)

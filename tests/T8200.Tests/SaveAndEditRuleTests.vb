@@ -155,6 +155,31 @@ Public Class SaveAndEditRuleTests
     End Sub
 
     ''' <summary>
+    ''' Rebuilding the preset views refreshes each sequence's label from its zero-based label
+    ''' reference: 1 is the second alpha label.
+    ''' </summary>
+    <Fact>
+    Public Sub PresetViewsRebuilt_ASequenceTakesTheLabelItsReferencePointsTo()
+        Dim host As New Host()
+        Dim data = New TM8200Data().
+            Item(1107, "DSDBM_INDEX").Field("CurrentSelcallNumber", 1).
+            Item(29, "DSDBM_SELCALL", uiids:=False).Field("SelcallID", 1).Text("DerivedTxFormat").
+            Item(73, "DSDBM_ALPHA_LABEL", initial:=2, uiids:=False).Text("DSDBM_ALPHA_LABEL_LABEL").
+            Item(49, "DSDBM_FREE_FORM", uiids:=False).Text("DSDBM_FREE_FORM_LABEL").Field("DSDBM_FREE_FORM_LABEL_REF", 1).Field("FreeFormSigSysID", 1).Field("FreeFormSeqID").Text("FreeFormSequence")
+        For view = 1075 To 1082
+            data.Item(view, "DSDBM_VIEW_" & view, initial:=0, uiids:=False).Field("DSDBM_SELCALL_FREE_FORM_SIG_SYSTEM_ID", 1)
+        Next
+        Dim provider = data.Provider(host)
+        Dim tier = TM8200.Tier(provider, host)
+        provider.Items(73).Fields("DSDBM_ALPHA_LABEL_LABEL").ValueString(1) = "INVALID"
+        provider.Items(73).Fields("DSDBM_ALPHA_LABEL_LABEL").ValueString(2) = "Depot"
+
+        Assert.True(LocalTier().SelcallNetworkPresets.ConstructFilteredPresetCalls(tier))
+
+        Assert.Equal("Depot", provider.Items(49).Fields("DSDBM_FREE_FORM_LABEL").ValueString(1))
+    End Sub
+
+    ''' <summary>
     ''' A network's lone worker status takes the alpha label its status ID member points to (a
     ''' zero-based pointer: 1 is the second label).
     ''' </summary>
