@@ -3130,10 +3130,10 @@ Public Class clsGlobalPresets
         Dim blnReturn As Boolean = False
 
         eChannelType = GetGlobalPresetChannelType(globalPresets, lngGPRecordNr)
-        ' True for group entries with this group number whose signalling is neither line patch nor
-        ' other.
+        ' True for group entries with this zone and group number whose signalling is neither line
+        ' patch nor other.
         If eChannelType = pscmgp_globalPresetsChannelType_t.pscm_globalpresetschan_type_groups Then
-            If globalPresets.Fields(cFIELD_GP_CHAN_GROUP).ValueLong(lngGPRecordNr) = lngGroupNr Then
+            If globalPresets.Fields(cFIELD_GP_ZONE).ValueLong(lngGPRecordNr) = lngZone And globalPresets.Fields(cFIELD_GP_CHAN_GROUP).ValueLong(lngGPRecordNr) = lngGroupNr Then
                 eSignallingType = GetGlobalPresetSignallingType(globalPresets, lngGPRecordNr)
                 blnReturn = (eSignallingType <> pscvgp_globalPresetsSignallingType_t.pscvgp_line_patch) And _
                             (eSignallingType <> pscvgp_globalPresetsSignallingType_t.pscvgp_other)

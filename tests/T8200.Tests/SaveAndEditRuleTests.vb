@@ -224,4 +224,31 @@ Public Class SaveAndEditRuleTests
         Assert.Equal("Man down", provider.Field("DSDBM_NETWORK_APCO_VIRTUAL_LONEWORKER_STATUSIDLABEL").ValueString(1))
     End Sub
 
+    ''' <summary>
+    ''' Changing the preset channel of group 1 in zone 1 resets, on Yes, the signalling of the
+    ''' address book entries on that group only: an entry on group 1 of zone 2 keeps its selcall.
+    ''' </summary>
+    <Fact>
+    Public Sub PresetChannelChange_EntriesOnTheSameGroupNumberOfAnotherZoneKeepTheirSignalling()
+        Dim host As New Host()
+        Dim provider = New TM8200Data().
+            Item(16, "DSDBM_GROUP", initial:=2, uiids:=False).Field("GroupIDTracker").Field("DSDBM_GROUP_GROUP_NUMBER_UI", 1).Field("ZoneID").
+            Item(80, "DSDBM_GLOBAL_PRESETS", initial:=2).Field("DSDBM_GLOBAL_PRESET_CHANNEL_TYPE", 2).Field("DSDBM_GLOBAL_PRESET_SIGNALLING_TYPE", 1).Field("DSDBM_GLOBAL_PRESET_ZONE").Field("DSDBM_GLOBAL_PRESET_CHAN_GROUP", 1).
+                Text("DSDBM_GLOBAL_PRESET_STATUS_VALUE_VIRTUAL").Text("DSDBM_GLOBAL_PRESET_CALL_SEQUENCE").Text("RepeaterBurstSeq").Text("CallerIDBurstSeq").Text("TXCallBurstSeq").Text("StatusBurstSeq").
+                Text("DSDBM_GLOBAL_PRESET_LINE_CAPTURE").Text("DSDBM_GLOBAL_PRESET_PATCH_SEQUENCE").Text("DSDBM_GLOBAL_PRESET_LINE_RELEASE").Text("DSDBM_GLOBAL_PRESET_DTMF_SEQUENCE").
+            Provider(host)
+        Dim tier = TM8200.Tier(provider, host)
+        For record = 1 To 2
+            provider.Items(16).Fields("GroupIDTracker").ValueLong(record) = record
+            provider.Items(16).Fields("ZoneID").ValueLong(record) = record
+            provider.Field("DSDBM_GLOBAL_PRESET_ZONE").ValueLong(record) = record
+        Next
+        host.Answers.Enqueue(MsgBoxResult.Yes)
+
+        Assert.True(New Global.T8200.clsGlobalPresets().ValidatePresetChannel(tier, 1))
+
+        Assert.Single(host.Prompts)
+        Assert.Equal({0, 1}, {provider.Field("DSDBM_GLOBAL_PRESET_SIGNALLING_TYPE").ValueLong(1), provider.Field("DSDBM_GLOBAL_PRESET_SIGNALLING_TYPE").ValueLong(2)})
+    End Sub
+
 End Class
