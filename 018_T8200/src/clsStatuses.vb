@@ -313,7 +313,7 @@ Friend Class clsStatuses
     ' When no system uses status labels, nothing is built and the call still succeeds.
     If blnFound = False Then Return True
 
-    testSel = xProvider.Items(29).Fields("SelcallID").ValueLong(lngSel)
+    testSel = xProvider.Items(29).Fields("SignalSystemId").ValueLong(lngSel)
 
     xItemHomeStatControlHome = xProvider.Items(77)
     'Auto ack alpha and ref data

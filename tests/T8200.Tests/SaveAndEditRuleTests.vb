@@ -251,4 +251,31 @@ Public Class SaveAndEditRuleTests
         Assert.Equal({0, 1}, {provider.Field("DSDBM_GLOBAL_PRESET_SIGNALLING_TYPE").ValueLong(1), provider.Field("DSDBM_GLOBAL_PRESET_SIGNALLING_TYPE").ValueLong(2)})
     End Sub
 
+    ''' <summary>
+    ''' On read, the home label whose value a digital output control status (type 3, output 1 on)
+    ''' of the home system uses moves into item 1132: the control statuses carry the system's
+    ''' signal system id (2), not its selcall id (5).
+    ''' </summary>
+    <Fact>
+    Public Sub HomeStatuses_DigitalOutputLabelMovesForTheSystemsSignalSystemId()
+        Dim host As New Host()
+        Dim data = New TM8200Data().
+            Item(29, "DSDBM_SELCALL", uiids:=False).Field("DSDBM_SELCALL_USE_STATUS_LABELS", 1).Field("SelcallID", 5).Field("SignalSystemId", 2).
+            Item(32, "DSDBM_SELCALL_CONTROL_STATUS", uiids:=False).Field("SignalSystemId", 2).Field("Type", 3).Field("Value", 4).
+            Item(77, "DSDBM_HOME_STATUS_LABELS", uiids:=False).Field("DSDBM_HOME_STATUS_LABELS_VALUE", 4).Text("DSDBM_HOME_STATUS_LABELS_LABEL").Field("DSDBM_HOME_STATUS_LABELS_ALPHA_REF").
+            Item(73, "DSDBM_ALPHA_LABEL", uiids:=False).Text("DSDBM_ALPHA_LABEL_LABEL", "Gate open").
+            Item(1115, "DSDBM_ITEM_1115", initial:=0, uiids:=False).Field("ValueTracker").
+            Item(1130, "DSDBM_ITEM_1130", initial:=0, uiids:=False).Field("DSDBM_HOME_STATUS_VALUE").Text("DSDBM_HOME_STATUS_LABEL")
+        For view = 1131 To 1132
+            data.Item(view, "DSDBM_ITEM_" & view, initial:=0, uiids:=False).Field("DSDBM_HOME_PROGIO_STATUS_VALUE").Text("DSDBM_HOME_PROGIO_STATUS_LABEL").Field("DSDBM_SELCALL_CTRL_STATUS_TYPE")
+        Next
+        Dim provider = data.Provider(host)
+        Dim tier = TM8200.Tier(provider, host)
+
+        Assert.True(LocalTier().Statuses.ConstructHomeStatuses(tier))
+
+        Assert.Equal(0, provider.Items(77).RecordCount)
+        Assert.Equal("Gate open", provider.Items(1132).Fields("DSDBM_HOME_PROGIO_STATUS_LABEL").ValueString(1))
+    End Sub
+
 End Class

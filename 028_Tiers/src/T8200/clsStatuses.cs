@@ -305,7 +305,7 @@ namespace Tiers.T8200
 				return;
 			}
 
-			int lngSigSysID = objProvider.Items[29].Fields["SelcallID"].get_ValueLong(lngCurSel);
+			int lngSigSysID = objProvider.Items[29].Fields["SignalSystemId"].get_ValueLong(lngCurSel);
 
 			IdbItem objStatusLabelsTable = objProvider.Items[77];
 			IdbItem objAlphaLabelsTable = objProvider.Items[73];
