@@ -419,8 +419,8 @@ Friend Class clsStatuses
     With objTier.CurrentProvider
       xItemProgIo = .Items(32)
       lngSelcallRecord = .Field("CurrentSelcallNumber").ValueLong(1)
-      lngSelcallID = .Items(29).Fields("SelcallID").ValueLong(lngSelcallRecord)
-      If (xItemProgIo.FindMatchesLong("SelcallID", lngSelcallID, lngiProgIOCtrlStatForSelcall)) = True Then
+      lngSelcallID = .Items(29).Fields("SignalSystemId").ValueLong(lngSelcallRecord)
+      If (xItemProgIo.FindMatchesLong("SignalSystemId", lngSelcallID, lngiProgIOCtrlStatForSelcall)) = True Then
         With xItemProgIo
           For lngSelcallRecord = 0 To VB6ArrayMethods.UBound6(lngiProgIOCtrlStatForSelcall, 1)
             If IsDigitalOutputControlStatus(.Fields("Type").ValueLong(lngiProgIOCtrlStatForSelcall(lngSelcallRecord))) = True Then

@@ -98,4 +98,24 @@ Public Class LookupAndPostAddTests
         Assert.Equal({"INVALID", "North", "Depot"}, Enumerable.Range(1, labels.RecordCount).Select(Function(r) labels.ValueString(r)))
     End Sub
 
+    ''' <summary>
+    ''' The digital output status combo lists the current system's digital output control status
+    ''' values (type 3, output 1 on), found by its signal system id (2), not its selcall id (5).
+    ''' </summary>
+    <Fact>
+    Public Sub DigitalOutputStatuses_AreThoseOfTheCurrentSystemsSignalSystemId()
+        Dim host As New Host()
+        Dim provider = New TM8200Data().
+            Item(1107, "DSDBM_INDEX").Field("CurrentSelcallNumber", 1).
+            Item(29, "DSDBM_SELCALL", uiids:=False).Field("SelcallID", 5).Field("SignalSystemId", 2).
+            Item(32, "DSDBM_SELCALL_CONTROL_STATUS", uiids:=False).Field("SignalSystemId", 2).Field("Type", 3).Field("Value", 4).
+            Item(1131, "DSDBM_ITEM_1131").Field("DSDBM_HOME_PROGIO_STATUS_VALUE", mapping:=629).
+            Provider(host)
+        Dim tier = TM8200.Tier(provider, host)
+
+        Dim values As New List(Of String)
+        Assert.True(tier.ProviderOwner.GetComboItemsByUIID(provider, "DSDBM_HOME_PROGIO_STATUS_VALUE", 1, values))
+        Assert.Equal({"4"}, values)
+    End Sub
+
 End Class
