@@ -910,10 +910,10 @@ Public Class clsStatusLists
 
         With objTier.CurrentProvider
 
-            ' Labels are unique only within one list, so a label shared by several lists resolves
-            ' to its first record in member set order. If no label matches, the field is left
-            ' unchanged and False is returned.
-            If .Items(XpaCore.dsdbm_items_main.DSDBM_STATUSID_MEMBER_SET).FindMatchesString("DSDBM_STATUSID_VFIELD_LABEL", value, larRecNrs) Then
+            ' Labels are unique only within one list, so the label is looked up in the network's
+            ' own status list. If no label matches, the field is left unchanged and False is
+            ' returned.
+            If .Items(XpaCore.dsdbm_items_main.DSDBM_STATUSID_MEMBER_SET).FindMatches({"DSDBM_STATUSID_MEMBER_SET_ID", "DSDBM_STATUSID_VFIELD_LABEL"}, New Object() {.Field("DSDBM_NETWORK_STATUSID_SET_ID").ValueLong(recordNumber), value}, larRecNrs) Then
 
                 lngID = .Field("208.DSDBM_STATUS_ID").ValueLong(larRecNrs(0))
                 .Field("DSDBM_NETWORK_APCO_LONEWORKER_STATUS").ValueLong(recordNumber) = lngID

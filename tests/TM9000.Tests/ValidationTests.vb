@@ -185,4 +185,28 @@ Public Class ValidationTests
         Assert.Empty(host.Prompts)
     End Sub
 
+    ''' <summary>
+    ''' The lone worker status label is looked up in the network's own status list (2), so the
+    ''' status ID taken is 7, not 3, the ID of the same label in list 1.
+    ''' </summary>
+    <Fact>
+    Public Sub FieldValidation_TakesTheLoneWorkerStatusIdOfTheNetworksOwnStatusList()
+        Dim host As New TM9000Host()
+        Dim provider = New TM8200Data().
+            Item(21, "DSDBM_NETWORKS").Field("DSDBM_NETWORK_STATUSID_SET_ID", 2).
+            Item(200, "DSDBM_CHANNEL_PROFILES").Field("DSDBM_NETWORK_APCO_LONEWORKER_STATUS").Text("DSDBM_NETWORK_APCO_VIRTUAL_LONEWORKER_STATUSIDLABEL").
+            Item(208, "DSDBM_STATUSID_MEMBER_SET", initial:=2, uiids:=False).Field("DSDBM_STATUSID_MEMBER_SET_ID").Field("DSDBM_STATUS_ID").Text("DSDBM_STATUSID_VFIELD_LABEL", "Man down").
+            Provider(host)
+        Dim members = provider.Items(208)
+        members.Fields("DSDBM_STATUSID_MEMBER_SET_ID").ValueLong(1) = 1
+        members.Fields("DSDBM_STATUS_ID").ValueLong(1) = 3
+        members.Fields("DSDBM_STATUSID_MEMBER_SET_ID").ValueLong(2) = 2
+        members.Fields("DSDBM_STATUS_ID").ValueLong(2) = 7
+        Dim tier = TM9000.Tier(provider, host)
+
+        Dim label As Object = "Man down"
+        Assert.True(tier.Validator.ValidatingByUIID("DSDBM_NETWORK_APCO_VIRTUAL_LONEWORKER_STATUSIDLABEL", label, 1))
+        Assert.Equal(7, provider.Field("DSDBM_NETWORK_APCO_LONEWORKER_STATUS").ValueLong(1))
+    End Sub
+
 End Class
