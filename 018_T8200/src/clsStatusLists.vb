@@ -180,10 +180,10 @@ Public Class clsStatusLists
         Dim lngItr As Integer
 
         objItem208 = objProvider.Items(XpaCore.dsdbm_items_main.DSDBM_STATUSID_MEMBER_SET)
-        lngListSetID = 1
+        lngListSetID = objProvider.Field("DSDBM_NETWORK_STATUSID_SET_ID").ValueLong(lngRecordNr)
 
-        ' Always reads list ID 1. The combo list is cleared only when members are found; otherwise
-        ' it is left as it was and False is returned.
+        ' Reads the network's own status list. The combo list is cleared only when members are
+        ' found; otherwise it is left as it was and False is returned.
         If objItem208.FindMatchesLong("DSDBM_STATUSID_MEMBER_SET_ID", lngListSetID, larMemberRecNrs) Then
             xarComboItems.Clear()
 
