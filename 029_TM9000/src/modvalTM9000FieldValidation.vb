@@ -1226,8 +1226,9 @@ Module modvalTM9000FieldValidation
                     If Not blnValid Then
                         ' Do not allow to disable repeater if any terminal repeater channelprofile exists
                         tier.Messenger.MsgBox(TerminalSupportSoftwareResources.Properties.Resources.CannotUncheckPermitRepeaterOperationsIfAtLeastOneTerminalRepeaterProfileExists, vbExclamation)
+                    Else
+                        gobjLocalTier.RepeaterNetwork.DisableTerminalRepeater(tier)
                     End If
-                    gobjLocalTier.RepeaterNetwork.DisableTerminalRepeater(tier)
 
                 Else
                     ' enabling Terminal Repeater Operations

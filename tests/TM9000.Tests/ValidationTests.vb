@@ -152,6 +152,22 @@ Public Class ValidationTests
         Assert.Empty(host.Prompts)
     End Sub
 
+    <Fact>
+    Public Sub FieldValidation_KeepsTheRepeaterSoftKeyWhenPermitRepeaterCannotBeUnchecked()
+        Dim host As New TM9000Host()
+        Dim provider = New TM8200Data().
+            Item(200, "DSDBM_CHANNEL_PROFILES").Field("DSDBM_NETWORK_MODULATION_TYPE", 6).
+            Item(1108, "DSDBM_DIGITAL_IO").Text("Action").
+            HeadItem(83, "DSDBM_CONV_LSK").Field("DSDBM_CONV_LSK_ACCESS_MENU", 19).
+            Provider(host)
+        Dim tier = TM9000.Tier(provider, host)
+
+        Dim unchecked As Object = 0
+        Assert.False(tier.Validator.ValidatingByUIID("DSDBM_SPECS_PERMIT_REPEATER_OPERATIONS", unchecked, 1))
+        Assert.Equal(Resources.CannotUncheckPermitRepeaterOperationsIfAtLeastOneTerminalRepeaterProfileExists, host.Prompts.Single())
+        Assert.Equal(19, provider.HeadPartition.Items(83).Fields("DSDBM_CONV_LSK_ACCESS_MENU").ValueLong(1))
+    End Sub
+
     ''' <summary>
     ''' The four audio tap records of the Prog I/O screen (item 59).
     ''' </summary>
