@@ -618,7 +618,7 @@ Public Class clsRepeaterNetwork
         gobjLocalTier.MenuEdit.DisableTerminalRepeaterMenuItems(objTier)
 
         If IsMobileTier(objTier.CurrentTierInfo.TierName) Then
-            gobjLocalTier.ProgIO.DisableInputActionIfPresent(objTier, CType(49, uiprio_inputTriggeredActions_t))
+            gobjLocalTier.ProgIO.DisableInputActionIfPresent(objTier, uiprio_inputTriggeredActions_t.IT_ACTIVATE_REPEATER)
         End If
     End Sub
 

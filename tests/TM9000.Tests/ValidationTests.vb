@@ -168,6 +168,21 @@ Public Class ValidationTests
         Assert.Equal(19, provider.HeadPartition.Items(83).Fields("DSDBM_CONV_LSK_ACCESS_MENU").ValueLong(1))
     End Sub
 
+    <Fact>
+    Public Sub FieldValidation_UncheckingPermitRepeaterClearsTheInputThatActivatesTheRepeater()
+        Dim host As New TM9000Host()
+        Dim provider = New TM8200Data().
+            Item(200, "DSDBM_CHANNEL_PROFILES").Field("DSDBM_NETWORK_MODULATION_TYPE").
+            Item(1108, "DSDBM_DIGITAL_IO").Text("Label").Text("Direction").Text("ActiveState").Text("Action", Resources.ActivateRepeater).Text("DebounceTime").Text("MirroredTo").
+            HeadItem(83, "DSDBM_CONV_LSK").Field("DSDBM_CONV_LSK_ACCESS_MENU").
+            Provider(host)
+        Dim tier = TM9000.Tier(provider, host)
+
+        Dim unchecked As Object = 0
+        Assert.True(tier.Validator.ValidatingByUIID("DSDBM_SPECS_PERMIT_REPEATER_OPERATIONS", unchecked, 1))
+        Assert.Equal(Resources.NoAction, provider.Items(1108).Fields("Action").ValueString(1))
+    End Sub
+
     ''' <summary>
     ''' The four audio tap records of the Prog I/O screen (item 59).
     ''' </summary>
