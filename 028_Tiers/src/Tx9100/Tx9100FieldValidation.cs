@@ -1141,7 +1141,7 @@ namespace Tiers.Tx9100
                 #region case "DSDBM_SPECS_PERMIT_REPEATER_OPERATIONS":
                 case "DSDBM_SPECS_PERMIT_REPEATER_OPERATIONS":
                     // Disabling is refused while any terminal repeater profile exists.
-                    // DisableTerminalRepeater still runs in both outcomes.
+                    // DisableTerminalRepeater runs only when disabling is accepted.
                     if ((dsdbm_enable_t)value == dsdbm_enable_t.dsdbm_disabled)
                     {
                         bool hasRepeaterProfile = TierSupport.gobjLocalTier.RepeaterNetwork.AtleastOneRepeaterNetworkExists(tier.CurrentProvider);
@@ -1151,7 +1151,10 @@ namespace Tiers.Tx9100
                             tier.Messenger.MsgBox(Resources.CannotUncheckPermitRepeaterOperationsIfAtLeastOneTerminalRepeaterProfileExists,
                                 MsgBoxStyle.Exclamation, new string[0]);
                         }
-                        TierSupport.gobjLocalTier.RepeaterNetwork.DisableTerminalRepeater(tier);
+                        else
+                        {
+                            TierSupport.gobjLocalTier.RepeaterNetwork.DisableTerminalRepeater(tier);
+                        }
                         break;
                     }
                     // Enabling requires valid CCDI UART and GPS serial ports. If both are valid, a
