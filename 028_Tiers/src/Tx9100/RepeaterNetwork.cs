@@ -427,9 +427,9 @@ namespace Tiers.Tx9100
         {
             IdbPartition dbPartition = objTier.CurrentProvider.HeadPartition;
 
-            if (TierSupport.gobjLocalTier.KeySettings.IsFunctionAssignedToConventionalLSK(objTier, uichwm_convLskAccessMenu_t.uichwm_convLskAccessMenu_speed_dial))
+            if (TierSupport.gobjLocalTier.KeySettings.IsFunctionAssignedToConventionalLSK(objTier, uichwm_convLskAccessMenu_t.UICHWM_APCO_LSK_TERMINAL_REPEATER))
             {
-                dbPartition.Items[83].Fields["DSDBM_CONV_LSK_ACCESS_MENU"].set_ValueLong(1, (int)uichwm_convLskAccessMenu_t.uichwm_convLskAccessMenu_none);
+                dbPartition.Items[83].Fields["DSDBM_CONV_LSK_ACCESS_MENU"].set_ValueLong(1, (int)uichwm_convLskAccessMenu_t.UICHWM_CONV_LSK_ACCESS_MENU_DISABLED);
             }
 
             TierSupport.gobjLocalTier.KeySettings.ResetConventionalOrP25FunctionKeysToNone(objTier.CurrentProvider, pcapps_functionKey_t.pcapps_functionKey_routeTrunkedRepeater2);
