@@ -571,7 +571,6 @@ namespace TxDmr
         private IEnumerable<int> GetAllUserDefinedZoneSubscriptionRecords(IdbItem groupAddresses, IEnumerable<int> networkIdsUsingZoneSubscriptions)
         {
             var allZoneSubscriptionRecordsGroupedByNetwork = from subscriptionRecord in groupAddresses.RecordNumbers
-                                                             where groupAddresses.Fields[dsdbm_items_dmr_group_assignments_virtual_fieldnames.DSDBM_MPT_GROUP_IS_SUBSCRIBED].get_ValueLong(subscriptionRecord) != 0
                                                              let records = new { subscriptionRecord, networkID = groupAddresses.Fields[dsdbm_items_mpt_groups_fieldnames.DSDBM_MPT_GROUPS_NETWORK_ID].get_ValueLong(subscriptionRecord) }
                                                              where networkIdsUsingZoneSubscriptions.Contains(records.networkID)
                                                              group records.subscriptionRecord by records.networkID;
@@ -581,7 +580,7 @@ namespace TxDmr
             foreach (var wibble in allZoneSubscriptionRecordsGroupedByNetwork)
             {
                 // Skip the first two subscriptions of each network
-                arrayOfUserDefinedZoneSubscriptions.AddRange(wibble.Skip(2));
+                arrayOfUserDefinedZoneSubscriptions.AddRange(wibble.Skip(2).Where(subscriptionRecord => groupAddresses.Fields[dsdbm_items_dmr_group_assignments_virtual_fieldnames.DSDBM_MPT_GROUP_IS_SUBSCRIBED].get_ValueLong(subscriptionRecord) != 0));
             }
 
             // Sorting in ascending order and then reversing gives descending record numbers. The

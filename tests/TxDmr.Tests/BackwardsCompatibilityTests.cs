@@ -36,6 +36,30 @@ namespace TxDmr.Tests
             Assert.Equal(Resources.NonGroupAssignmentsWouldBeDeletedInHiddenWorkgroup, Assert.Single(host.Prompts));
         }
 
+        [Fact]
+        public void Upgrade52To53_ChecksTheFirstUserSubscriptionWhenTheStartupRecordIsNotSubscribed()
+        {
+            var host = new Host();
+            Itier tier = host.Start("TM9300");
+            Iprovider provider = tier.CurrentProvider;
+            // Network 0 uses zone subscriptions; its stored records are startup (not subscribed),
+            // home and one user subscription, and no group assignment exists for any of them.
+            IdbItem radioUnitIds = provider.Items[20133];
+            int network = radioUnitIds.AddRecord();
+            radioUnitIds.Fields["DSDBM_MPT_USE_ZONE_SUBSCRIPTIONS"].set_ValueLong(network, 1);
+            IdbItem subscriptions = provider.Items[20132];
+            foreach (int subscribed in new[] { 0, 2, 2 })
+            {
+                int record = subscriptions.AddRecord();
+                subscriptions.Fields["DSDBM_MPT_GROUP_IS_SUBSCRIBED"].set_ValueLong(record, subscribed);
+            }
+
+            Assert.True(tier.ProviderOwner.RunBackwardsCompatibility(tier, "TM9300.0052", provider, "TM9300.0053", provider, false));
+
+            Assert.Equal(2, subscriptions.RecordCount);
+            Assert.Equal(string.Format(Resources.InvalidWorkgroupSubscriptionsDeletedInNetwork_Tk0, "1"), Assert.Single(host.Prompts));
+        }
+
         private static void AddWorkgroup(IdbItem workgroups, string name, dsdbm_enable_t hidden)
         {
             int record = workgroups.AddRecord();

@@ -675,11 +675,10 @@ namespace Tiers.TxDmr
             // Only rows whose subscribed flag is not OFF, in networks that use zone subscriptions,
             // are considered.
             IEnumerable<IEnumerable<int>> zoneSubscriptions = groupAddresses.RecordNumbers
-                .Where(subscriptionRecord => groupAddresses.Fields["DSDBM_MPT_GROUP_IS_SUBSCRIBED"].ValueLong[subscriptionRecord] != (int)dsdbm_mptGroupIsSubscribed_t.OFF)
                 .Select(subscriptionRecord => new { subscriptionRecord, networkID = groupAddresses.Fields["DSDBM_MPT_GROUPS_NETWORK_ID"].ValueLong[subscriptionRecord] })
                 .Where(_ => networkIdsUsingZoneSubscriptions.Contains(_.networkID))
                 .GroupBy(_ => _.networkID, _ => _.subscriptionRecord)
-                .Select(wibble => wibble.Skip(2)); //Throw the startup and home records away
+                .Select(wibble => wibble.Skip(2).Where(subscriptionRecord => groupAddresses.Fields["DSDBM_MPT_GROUP_IS_SUBSCRIBED"].ValueLong[subscriptionRecord] != (int)dsdbm_mptGroupIsSubscribed_t.OFF)); //Throw the startup and home records away
 
             List<int> recordsToCopy = new List<int>();
             foreach (IEnumerable<int> recordList in zoneSubscriptions)
