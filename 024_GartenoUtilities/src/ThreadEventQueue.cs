@@ -52,6 +52,7 @@ namespace Garteno.Utilities
 			_thread.IsBackground = true;
             _data = new SynchronisedQueue<T>(_thread.Name, comparer, instrumentation);
             _processItem = processItem;
+            _terminated = false;
 			_thread.Start();
 		}
 
@@ -81,7 +82,6 @@ namespace Garteno.Utilities
 
 		private void ServiceQueue()
 		{
-            _terminated = false;
             while (!_terminated)
             {
                 T item = _data.Dequeue(_waitTime);

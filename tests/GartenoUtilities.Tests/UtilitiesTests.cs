@@ -1,5 +1,7 @@
+using System;
 using System.Linq;
 using System.Text;
+using System.Threading.Tasks;
 using Garteno.Utilities;
 using Xunit;
 
@@ -33,6 +35,22 @@ namespace GartenoUtilities.Tests
             queue.Enqueue("only");
             Assert.Equal("only", queue.FindAndRemoveFirst(s => s == "only"));
             Assert.Null(queue.Dequeue(100));
+        }
+
+        /// <summary>
+        /// Disposed at once, before its thread has run: the thread still stops, and Dispose returns.
+        /// </summary>
+        [Fact]
+        public void AThreadEventQueueDisposedAtOnceStops()
+        {
+            var disposing = Task.Run(() =>
+            {
+                for (int i = 0; i < 200; i++)
+                {
+                    new ThreadEventQueue<string>("test", s => 0).Dispose();
+                }
+            });
+            Assert.True(disposing.Wait(TimeSpan.FromSeconds(20)));
         }
     }
 }
