@@ -1336,7 +1336,12 @@ public class clsDbField : IdbField
             case VType.VTLong:
                 if (IsNumeric(value) && modProjectGlobals.DoesDoubleFitInLong(Convert.ToDouble(value)))
                 {
+                    int oldValue = this.mvlTemp[lngRecordNr];
                     this.mvlTemp[lngRecordNr] = Convert.ToInt32(value);
+                    if ((this.mblnUpdatesOtherFields))
+                    {
+                        this.ChangeValue(oldValue, this.mvlTemp[lngRecordNr]);
+                    }
                 }
                 break;
             case VType.VTString:

@@ -1030,6 +1030,7 @@ Err_ValueNumList:
         End Get
         Set(ByVal strVal As String)
             Dim dblNewIDValue As Double
+            Dim lngOldIDValue As Integer
 
             ' A text of Nothing is stored as "".
             If strVal = Nothing Then strVal = ""
@@ -1042,7 +1043,11 @@ Err_ValueNumList:
                         ' The text is first checked as a Double so that text beyond Integer range
                         ' is skipped rather than overflowing CInt.
                         If doesDoubleFitInLong(dblNewIDValue) Then
+                            lngOldIDValue = mvlTemp(lngRecordNr)
                             mvlTemp(lngRecordNr) = CInt(strVal)
+                            If mblnUpdatesOtherFields Then
+                                ChangeValue(lngOldIDValue, CInt(strVal))
+                            End If
                         End If
                     End If
                 Case VType.VTDouble

@@ -94,6 +94,22 @@ namespace DataProvider.Tests
             Assert.NotEqual(-1, tracker.UsedIDs.Find(7));
         }
 
+        /// <summary>
+        /// A channel number written as text moves in the tracker as one written as a number does.
+        /// </summary>
+        [Fact]
+        public void AnIdWrittenAsTextIsTracked()
+        {
+            var provider = TM8100.Provider(_messenger, TM8100.DataFile);
+            var field = (clsDbField)provider.get_Field("DSDBM_CHANNEL_CHANNEL_NUMBER");
+            int old = field.get_ValueLong(2);
+            Assert.Equal(-1, field.UnusedIDs.Find(old));
+            field.set_ValueString(2, "40");
+            Assert.Equal(-1, field.UnusedIDs.Find(40));
+            Assert.NotEqual(-1, field.UsedIDs.Find(40));
+            Assert.NotEqual(-1, field.UnusedIDs.Find(old));
+        }
+
         [Fact]
         public void RefusesAFileWithAnotherPasswordOrACorruptPacket()
         {
