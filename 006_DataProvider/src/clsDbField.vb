@@ -860,6 +860,7 @@ Public Class clsDbField
                     mvdTemp(lngRecordNr) = dblVal
                 Case VType.VTLong
                     If modProjectGlobals.doesDoubleFitInLong(dblVal) Then
+                        lngOldIDValue = mvlTemp(lngRecordNr)
                         mvlTemp(lngRecordNr) = CInt(dblVal)
                     End If
                 Case VType.vchar
