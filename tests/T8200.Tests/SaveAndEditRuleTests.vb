@@ -155,6 +155,31 @@ Public Class SaveAndEditRuleTests
     End Sub
 
     ''' <summary>
+    ''' Rebuilding the preset views refreshes each sequence's label from its zero-based label
+    ''' reference: 1 is the second alpha label.
+    ''' </summary>
+    <Fact>
+    Public Sub PresetViewsRebuilt_ASequenceTakesTheLabelItsReferencePointsTo()
+        Dim host As New Host()
+        Dim data = New TM8200Data().
+            Item(1107, "DSDBM_INDEX").Field("CurrentSelcallNumber", 1).
+            Item(29, "DSDBM_SELCALL", uiids:=False).Field("SelcallID", 1).Text("DerivedTxFormat").
+            Item(73, "DSDBM_ALPHA_LABEL", initial:=2, uiids:=False).Text("DSDBM_ALPHA_LABEL_LABEL").
+            Item(49, "DSDBM_FREE_FORM", uiids:=False).Text("DSDBM_FREE_FORM_LABEL").Field("DSDBM_FREE_FORM_LABEL_REF", 1).Field("FreeFormSigSysID", 1).Field("FreeFormSeqID").Text("FreeFormSequence")
+        For view = 1075 To 1082
+            data.Item(view, "DSDBM_VIEW_" & view, initial:=0, uiids:=False).Field("DSDBM_SELCALL_FREE_FORM_SIG_SYSTEM_ID", 1)
+        Next
+        Dim provider = data.Provider(host)
+        Dim tier = TM8200.Tier(provider, host)
+        provider.Items(73).Fields("DSDBM_ALPHA_LABEL_LABEL").ValueString(1) = "INVALID"
+        provider.Items(73).Fields("DSDBM_ALPHA_LABEL_LABEL").ValueString(2) = "Depot"
+
+        Assert.True(LocalTier().SelcallNetworkPresets.ConstructFilteredPresetCalls(tier))
+
+        Assert.Equal("Depot", provider.Items(49).Fields("DSDBM_FREE_FORM_LABEL").ValueString(1))
+    End Sub
+
+    ''' <summary>
     ''' A network's lone worker status takes the alpha label its status ID member points to (a
     ''' zero-based pointer: 1 is the second label).
     ''' </summary>
@@ -197,6 +222,60 @@ Public Class SaveAndEditRuleTests
         Assert.True(New Global.T8200.clsStatusLists().GetChannelProfileLoneWorkerStatus(Nothing, provider, "DSDBM_NETWORK_APCO_VIRTUAL_LONEWORKER_STATUSIDLABEL", 1))
 
         Assert.Equal("Man down", provider.Field("DSDBM_NETWORK_APCO_VIRTUAL_LONEWORKER_STATUSIDLABEL").ValueString(1))
+    End Sub
+
+    ''' <summary>
+    ''' Changing the preset channel of group 1 in zone 1 resets, on Yes, the signalling of the
+    ''' address book entries on that group only: an entry on group 1 of zone 2 keeps its selcall.
+    ''' </summary>
+    <Fact>
+    Public Sub PresetChannelChange_EntriesOnTheSameGroupNumberOfAnotherZoneKeepTheirSignalling()
+        Dim host As New Host()
+        Dim provider = New TM8200Data().
+            Item(16, "DSDBM_GROUP", initial:=2, uiids:=False).Field("GroupIDTracker").Field("DSDBM_GROUP_GROUP_NUMBER_UI", 1).Field("ZoneID").
+            Item(80, "DSDBM_GLOBAL_PRESETS", initial:=2).Field("DSDBM_GLOBAL_PRESET_CHANNEL_TYPE", 2).Field("DSDBM_GLOBAL_PRESET_SIGNALLING_TYPE", 1).Field("DSDBM_GLOBAL_PRESET_ZONE").Field("DSDBM_GLOBAL_PRESET_CHAN_GROUP", 1).
+                Text("DSDBM_GLOBAL_PRESET_STATUS_VALUE_VIRTUAL").Text("DSDBM_GLOBAL_PRESET_CALL_SEQUENCE").Text("RepeaterBurstSeq").Text("CallerIDBurstSeq").Text("TXCallBurstSeq").Text("StatusBurstSeq").
+                Text("DSDBM_GLOBAL_PRESET_LINE_CAPTURE").Text("DSDBM_GLOBAL_PRESET_PATCH_SEQUENCE").Text("DSDBM_GLOBAL_PRESET_LINE_RELEASE").Text("DSDBM_GLOBAL_PRESET_DTMF_SEQUENCE").
+            Provider(host)
+        Dim tier = TM8200.Tier(provider, host)
+        For record = 1 To 2
+            provider.Items(16).Fields("GroupIDTracker").ValueLong(record) = record
+            provider.Items(16).Fields("ZoneID").ValueLong(record) = record
+            provider.Field("DSDBM_GLOBAL_PRESET_ZONE").ValueLong(record) = record
+        Next
+        host.Answers.Enqueue(MsgBoxResult.Yes)
+
+        Assert.True(New Global.T8200.clsGlobalPresets().ValidatePresetChannel(tier, 1))
+
+        Assert.Single(host.Prompts)
+        Assert.Equal({0, 1}, {provider.Field("DSDBM_GLOBAL_PRESET_SIGNALLING_TYPE").ValueLong(1), provider.Field("DSDBM_GLOBAL_PRESET_SIGNALLING_TYPE").ValueLong(2)})
+    End Sub
+
+    ''' <summary>
+    ''' On read, the home label whose value a digital output control status (type 3, output 1 on)
+    ''' of the home system uses moves into item 1132: the control statuses carry the system's
+    ''' signal system id (2), not its selcall id (5).
+    ''' </summary>
+    <Fact>
+    Public Sub HomeStatuses_DigitalOutputLabelMovesForTheSystemsSignalSystemId()
+        Dim host As New Host()
+        Dim data = New TM8200Data().
+            Item(29, "DSDBM_SELCALL", uiids:=False).Field("DSDBM_SELCALL_USE_STATUS_LABELS", 1).Field("SelcallID", 5).Field("SignalSystemId", 2).
+            Item(32, "DSDBM_SELCALL_CONTROL_STATUS", uiids:=False).Field("SignalSystemId", 2).Field("Type", 3).Field("Value", 4).
+            Item(77, "DSDBM_HOME_STATUS_LABELS", uiids:=False).Field("DSDBM_HOME_STATUS_LABELS_VALUE", 4).Text("DSDBM_HOME_STATUS_LABELS_LABEL").Field("DSDBM_HOME_STATUS_LABELS_ALPHA_REF").
+            Item(73, "DSDBM_ALPHA_LABEL", uiids:=False).Text("DSDBM_ALPHA_LABEL_LABEL", "Gate open").
+            Item(1115, "DSDBM_ITEM_1115", initial:=0, uiids:=False).Field("ValueTracker").
+            Item(1130, "DSDBM_ITEM_1130", initial:=0, uiids:=False).Field("DSDBM_HOME_STATUS_VALUE").Text("DSDBM_HOME_STATUS_LABEL")
+        For view = 1131 To 1132
+            data.Item(view, "DSDBM_ITEM_" & view, initial:=0, uiids:=False).Field("DSDBM_HOME_PROGIO_STATUS_VALUE").Text("DSDBM_HOME_PROGIO_STATUS_LABEL").Field("DSDBM_SELCALL_CTRL_STATUS_TYPE")
+        Next
+        Dim provider = data.Provider(host)
+        Dim tier = TM8200.Tier(provider, host)
+
+        Assert.True(LocalTier().Statuses.ConstructHomeStatuses(tier))
+
+        Assert.Equal(0, provider.Items(77).RecordCount)
+        Assert.Equal("Gate open", provider.Items(1132).Fields("DSDBM_HOME_PROGIO_STATUS_LABEL").ValueString(1))
     End Sub
 
 End Class
