@@ -28,6 +28,25 @@ namespace XpaCore.Tests
         }
 
         [Fact]
+        public void ChangingAKeyIdMovesTheTier2NetworksThatUseItToTheNewId()
+        {
+            var memory = new MemoryProvider("TM9300");
+            var keys = memory.Add(179, "DMR crypto keys", "DSDBM_DMR_CRYPTO_KEY_ID");
+            keys.AddRecord();
+            keys.Item["DSDBM_DMR_CRYPTO_KEY_ID"].set_ValueLong(1, 7);
+            memory.Add(169, "DMR crypto networks", "DSDBM_DMR_CRYPTO_NETWORK_KEY_ID").AddRecord();
+            var tier2 = memory.Add(184, "DMR tier 2 crypto networks", "DSDBM_DMR_T2_CRYPTO_NETWORK_KEY_ID");
+            tier2.AddRecord();
+            tier2.AddRecord();
+            tier2.Item["DSDBM_DMR_T2_CRYPTO_NETWORK_KEY_ID"].set_ValueLong(1, 3);
+            tier2.Item["DSDBM_DMR_T2_CRYPTO_NETWORK_KEY_ID"].set_ValueLong(2, 4);
+
+            new DmrEncryption().OnKeyIdChanged(memory.Provider, 1, 3);
+
+            Assert.Equal(new[] { 7, 4 }, tier2.Item.RecordNumbers.Select(r => tier2.Item["DSDBM_DMR_T2_CRYPTO_NETWORK_KEY_ID"].get_ValueLong(r)));
+        }
+
+        [Fact]
         public void ConvertingTo124KeepsTheTier2SystemIdOfEveryNetwork()
         {
             var source = new MemoryProvider("TM9300");

@@ -161,14 +161,26 @@ namespace XpaCore.CommonTier.MptDmrTrunking
 
             var networkItem = provider.Items[169];
             var networkRecords = networkItem.RecordNumbers;
-            // Networks that referred to the old ID follow the key to its new ID. The Tier 2
-            // network item 184 is not updated here.
+            // Networks that referred to the old ID follow the key to its new ID, and so do the
+            // Tier 2 networks in item 184.
             foreach (var networkRecord in networkRecords)
             {
                 var currKeyId = networkItem["DSDBM_DMR_CRYPTO_NETWORK_KEY_ID"].get_ValueLong(networkRecord);
                 if (currKeyId == oldValue)
                 {
                     networkItem["DSDBM_DMR_CRYPTO_NETWORK_KEY_ID"].set_ValueLong(networkRecord, newKeyId);
+                }
+            }
+
+            if (tier2ItemsExist(provider))
+            {
+                var tier2Item = provider.Items[184];
+                foreach (var networkRecord in tier2Item.RecordNumbers)
+                {
+                    if (tier2Item["DSDBM_DMR_T2_CRYPTO_NETWORK_KEY_ID"].get_ValueLong(networkRecord) == oldValue)
+                    {
+                        tier2Item["DSDBM_DMR_T2_CRYPTO_NETWORK_KEY_ID"].set_ValueLong(networkRecord, newKeyId);
+                    }
                 }
             }
         }
