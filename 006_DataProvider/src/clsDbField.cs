@@ -1472,7 +1472,8 @@ public class clsDbField : IdbField
             lngLoc = Strings.InStr(1, strResult, "-");
             while (lngLoc != 0)
             {
-                if (lngLoc != 0)
+                // A dash that is the first or last character is a literal, not a range.
+                if (lngLoc > 1 && lngLoc < strResult.Length)
                 {
                     // find "-"
                     if (lngLoc > 1)
@@ -1485,8 +1486,6 @@ public class clsDbField : IdbField
                         lastVal = Strings.Asc(Strings.Mid(strResult, lngLoc + 1, 1));
                     }
 
-                    // firstVal keeps its value from an earlier pass when the dash is the first
-                    // character, because it is only set when lngLoc is greater than 1.
                     if (firstVal == Strings.Asc("\\"))
                     {
                         // process "\-"

@@ -1160,7 +1160,8 @@ Err_ValueNumList:
             End If
             intLast = InStr(1, strWorking, "-")
             Do Until intLast = 0
-                If intLast Then
+                ' A hyphen that is the first or last character is a literal, not a range.
+                If intLast > 1 And intLast < Len6(strWorking) Then
                     If intLast > 1 Then
                         intFirst = Asc(Mid(strWorking, intLast - 1, 1))
                     End If

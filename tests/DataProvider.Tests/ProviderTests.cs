@@ -110,6 +110,20 @@ namespace DataProvider.Tests
             Assert.NotEqual(-1, field.UnusedIDs.Find(old));
         }
 
+        /// <summary>
+        /// A hyphen at the start or end of a bracketed validation class is a character the field
+        /// allows, not the end of a range.
+        /// </summary>
+        [Theory]
+        [InlineData("[-a]", "-a")]
+        [InlineData("[ab-]", "ab-")]
+        [InlineData("[a-c-]", "abc-")]
+        public void AHyphenAtAValidationClassEdgeIsAllowed(string pattern, string allowed)
+        {
+            var field = new clsDbField { Validation = pattern };
+            Assert.Equal(allowed, field.Validation);
+        }
+
         [Fact]
         public void RefusesAFileWithAnotherPasswordOrACorruptPacket()
         {
