@@ -1784,9 +1784,7 @@ public class clsDbField : IdbField
         newVersion.Step = this.mdblStep;
         newVersion.UIID = this.mstrUIID;
         newVersion.Units = this.mstrUnits;
-        // Validation is set from the already-expanded pattern, so the clone's stored pattern is
-        // the decoded form.
-        newVersion.Validation = this.DecodeRegEx(this.mstrValidation);
+        newVersion.Validation = this.mstrValidation;
 
         switch (newVersion.VectorType)
         {

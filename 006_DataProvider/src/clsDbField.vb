@@ -1397,7 +1397,7 @@ Err_ValueNumList:
             defaultField.Step = Me.mdblStep
             defaultField.UIID = Me.mstrUIID
             defaultField.Units = Me.mstrUnits
-            defaultField.Validation = DecodeRegEx(Me.mstrValidation)
+            defaultField.Validation = Me.mstrValidation
 
             Select Case defaultField.VectorType
                 Case VType.VTLong
