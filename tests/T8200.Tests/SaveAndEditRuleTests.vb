@@ -278,4 +278,29 @@ Public Class SaveAndEditRuleTests
         Assert.Equal("Gate open", provider.Items(1132).Fields("DSDBM_HOME_PROGIO_STATUS_LABEL").ValueString(1))
     End Sub
 
+    ''' <summary>
+    ''' On read, an address book entry on a channel takes the network ID of the channel's network
+    ''' (its NetworkIDTracker, 5), not the network's record number (2).
+    ''' </summary>
+    <Fact>
+    Public Sub ReadGlobalPresets_AChannelEntryTakesItsNetworksId()
+        Dim host As New Host()
+        Dim provider = New TM8200Data().
+            Item(21, "DSDBM_NETWORKS", initial:=2, uiids:=False).Field("NetworkIDTracker").
+            Item(5, "DSDBM_CHANNELS", uiids:=False).Field("ChannelNetworkIdUI", 5).
+            Item(7, "DSDBM_CHANNEL_IN_ZONE", uiids:=False).Field("DSDBM_CIB_CHANNEL_NUMBER", 1).Field("DSDBM_CIB_ZONE_ID", 1).Field("CibChannelRec").
+            Item(68, "DSDBM_PATCH_AND_DTMF_SEQUENCE", initial:=0, uiids:=False).Field("DTMFPatchSeqSequenceType").
+            Item(76, "DSDBM_SELCALL_CALL_FORMAT", initial:=0, uiids:=False).Field("DSDBM_SELCALL_FIXED_FORMAT_SEQ_TYPE").
+            Item(80, "DSDBM_GLOBAL_PRESETS").Field("DSDBM_GLOBAL_PRESET_CHANNEL_TYPE", 4).Field("DSDBM_GLOBAL_PRESET_SIGNALLING_TYPE").Field("DSDBM_GLOBAL_PRESET_DEFAULT_CHANNEL").Field("DSDBM_GLOBAL_PRESET_STATUS_VALUE").
+                Text("DSDBM_GLOBAL_PRESET_STATUS_VALUE_VIRTUAL").Field("DSDBM_GLOBAL_PRESET_CHAN_GROUP").Field("DSDBM_GLOBAL_PRESET_ZONE").Field("DSDBM_GLOBAL_PRESET_NETWORK_ID").
+            Provider(host)
+        Dim tier = TM8200.Tier(provider, host)
+        provider.Items(21).Fields("NetworkIDTracker").ValueLong(1) = 1
+        provider.Items(21).Fields("NetworkIDTracker").ValueLong(2) = 5
+
+        Call New Global.T8200.clsGlobalPresets().LoadVirtualFields(provider, tier)
+
+        Assert.Equal(5, provider.Field("DSDBM_GLOBAL_PRESET_NETWORK_ID").ValueLong(1))
+    End Sub
+
 End Class
