@@ -729,7 +729,7 @@ namespace Tiers.T8200
 							// 5 is passed where D1_4_CHANNELS is passed elsewhere, so it has to
 							// match that item number.
 							int newNetworkRecNo = TierSupport.gobjLocalTier.ChannelUtils.GetChannelNetworkRec(objTier, channelNetworkNr, 5);
-							globalPresets.Fields["DSDBM_GLOBAL_PRESET_NETWORK_ID"].set_ValueLong(recordIndex, newNetworkRecNo);
+							globalPresets.Fields["DSDBM_GLOBAL_PRESET_NETWORK_ID"].set_ValueLong(recordIndex, Provider.Items[21].Fields["NetworkIDTracker"].get_ValueLong(newNetworkRecNo));
 							break;
 						}
 					case pscmgp_globalPresetsChannelType_t.CMGP_GLOBAL_PRESET_CHANNEL_TYPE_SCAN_GROUP: {
