@@ -1019,7 +1019,7 @@ Public Class clsGlobalPresets
                                       ".CibChannelRec").ValueLong(lngCIBchannel) + 1)
 
                         lngNetworkRec = gobjLocalTier.ChannelUtils.GetChannelNetworkRec(objTier, lngCibRec, dsdbm_items_main.ditm_channels)
-                        .Fields(cFIELD_GP_NETWORK_ID).ValueLong(intRecordNr) = Provider.Items(21).Fields("NetworkIDTracker").ValueLong(lngNetworkRec)
+                        .Fields(cFIELD_GP_NETWORK_ID).ValueLong(intRecordNr) = Provider.Items(dsdbm_items_main.ditm_channel_profiles).Fields("NetworkIDTracker").ValueLong(lngNetworkRec)
                     Case pscmgp_globalPresetsChannelType_t.pscm_globalpresetschan_type_groups
                         objItemGroup = Provider.Items(dsdbm_items_main.ditm_groups)
                         ' A stored group index past the end is clamped to the last group.

@@ -866,7 +866,7 @@ namespace XpaCore
         ditm_Programmable_Actions = 20422,
         ditm_TxCallerIDLookups = 20423,
         ditm_burst_sequence = 20424,
-        ditm_channel_profiles = 20425,
+        ditm_channel_profiles = 21,
         ditm_dtmf_channel_presets = 20426,
         ditm_dtmf_onet_channel_sequences = 20427,
         ditm_dtmf_stag_channel_sequences = 20428,

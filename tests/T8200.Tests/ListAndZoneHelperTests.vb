@@ -36,8 +36,7 @@ Public Class ListAndZoneHelperTests
         Dim provider = New TM8200Data().
             Item(80, "DSDBM_GLOBAL_PRESETS").Field("DSDBM_GLOBAL_PRESET_CHANNEL_TYPE", 1).Field("DSDBM_GLOBAL_PRESET_SIGNALLING_TYPE", 1).Field("DSDBM_GLOBAL_PRESET_ZONE", 1).Field("DSDBM_GLOBAL_PRESET_CHAN_GROUP", 1).
             Item(5, "DSDBM_CHANNELS").Field("ZoneID", 1).Field("DSDBM_CHANNEL_CHANNEL_NUMBER", 1).Field("ChannelIDTracker", 7).Field("ChannelNetworkIdUI").
-            Item(21, "DSDBM_NETWORKS").Field("NetworkIdTracker").Field("SignallingType", 1).
-            Item(20425, "DSDBM_CHANNEL_PROFILES", uiids:=False).Field("NetworkSignallingID", 4).
+            Item(21, "DSDBM_NETWORKS").Field("NetworkIdTracker").Field("SignallingType", 1).Field("NetworkSignallingID", 4).
             Item(29, "DSDBM_SIGNAL_SYSTEMS").Field("SignalSystemId", 4).Text("TxFormat_t9k", "S").
             Item(20432, "DSDBM_SELCALL_ESCAPE_CODES", initial:=0, uiids:=False).Field("SignalSystemId").Field("Value").
             Provider(host)

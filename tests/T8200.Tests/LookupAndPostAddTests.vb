@@ -62,8 +62,7 @@ Public Class LookupAndPostAddTests
         Dim host As New Host()
         Dim provider = New TM8200Data().
             Item(29, "DSDBM_SIGNAL_SYSTEMS").Field("SignalSystemId", 4).
-            Item(21, "DSDBM_NETWORKS").Field("NetworkIdTracker").
-            Item(20425, "DSDBM_CHANNEL_PROFILES", uiids:=False).Field("NetworkSignallingID", 4).
+            Item(21, "DSDBM_NETWORKS").Field("NetworkIdTracker").Field("NetworkSignallingID", 4).
             Item(5, "DSDBM_CHANNELS").Field("ZoneID", 1).Field("DSDBM_CHANNEL_CHANNEL_NUMBER", 1).Field("ChannelIDTracker", 7).Field("ChannelNetworkIdUI").
             Item(80, "DSDBM_GLOBAL_PRESETS").Field("DSDBM_GLOBAL_PRESET_CHANNEL_TYPE", 1).Field("DSDBM_GLOBAL_PRESET_SIGNALLING_TYPE", 3).Field("DSDBM_GLOBAL_PRESET_ZONE", 1).Field("DSDBM_GLOBAL_PRESET_CHAN_GROUP", 1).
                 Text("DSDBM_GLOBAL_PRESET_CALL_SEQUENCE", "123").Text("RepeaterBurstSeq").Text("TXCallBurstSeq").Text("CallerIDBurstSeq").Text("StatusBurstSeq").

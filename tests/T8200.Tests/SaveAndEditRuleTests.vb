@@ -303,4 +303,24 @@ Public Class SaveAndEditRuleTests
         Assert.Equal(5, provider.Field("DSDBM_GLOBAL_PRESET_NETWORK_ID").ValueLong(1))
     End Sub
 
+    ''' <summary>
+    ''' A new channel for an address book entry stores the network ID of the channel's network
+    ''' (its NetworkIDTracker in the networks item, 5).
+    ''' </summary>
+    <Fact>
+    Public Sub UpdateNetworkId_StoresTheNetworkIdOfTheChannelsNetwork()
+        Dim host As New Host()
+        Dim provider = New TM8200Data().
+            Item(21, "DSDBM_NETWORKS", initial:=2, uiids:=False).Field("NetworkIDTracker").
+            Item(5, "DSDBM_CHANNELS", uiids:=False).Field("ZoneID", 1).Field("DSDBM_CHANNEL_CHANNEL_NUMBER", 1).Field("ChannelIDTracker", 7).Field("ChannelNetworkIdUI", 5).
+            Item(80, "DSDBM_GLOBAL_PRESETS").Field("DSDBM_GLOBAL_PRESET_NETWORK_ID").
+            Provider(host)
+        Dim tier = TM8200.Tier(provider, host)
+        provider.Items(21).Fields("NetworkIDTracker").ValueLong(1) = 1
+        provider.Items(21).Fields("NetworkIDTracker").ValueLong(2) = 5
+
+        Assert.True(New Global.T8200.clsGlobalPresets().UpdateNetworkId(tier, 1, 1, Garteno.DataSchema.pscmgp_globalPresetsChannelType_t.pscm_globalpresetschan_type_channels_Only, provider.Items(80), 1))
+        Assert.Equal(5, provider.Field("DSDBM_GLOBAL_PRESET_NETWORK_ID").ValueLong(1))
+    End Sub
+
 End Class

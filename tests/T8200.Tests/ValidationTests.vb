@@ -63,7 +63,6 @@ Public Class ValidationTests
             Item(1107, "DSDBM_INDEX").Field("CurrentDTMFNr", 4).
             Item(65, "DSDBM_DTMF_CHANNEL_PRESETS").Text("DTMFPresetSequence").
             Item(21, "DSDBM_NETWORKS").Field("NetworkIdTracker").Field("SignallingType", 2).Field("NetworkSignallingID", 4).
-            Item(20425, "DSDBM_CHANNEL_PROFILES", uiids:=False).Field("NetworkSignallingID", 4).
             Item(5, "DSDBM_CHANNELS").Field("ZoneID", 1).Field("DSDBM_CHANNEL_CHANNEL_NUMBER", 1).Field("ChannelIDTracker", 7).Field("ChannelNetworkIdUI").
             Item(1123, "DSDBM_CHANNELS_IN_ZONE", uiids:=False).Field("ZoneID", 1).Field("DSDBM_CHANNEL_CHANNEL_NUMBER", 1).Field("ChannelNetworkIdUI").
             Item(1129, "DSDBM_DTMF_CHANNEL_PRESET_CALLS", uiids:=False).Field("DSDBM_PRESET_CALL_ZONE_REF", 1).Field("DSDBM_PRESET_CALL_CHANNEL_REF", 1).Text("DSDBM_DTMF_CHANNEL_PRESET_SEQ_SEQUENCE_UI").
