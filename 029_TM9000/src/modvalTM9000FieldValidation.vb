@@ -682,7 +682,7 @@ Module modvalTM9000FieldValidation
                 blnValid = delegateTier.Validator.ValidatingByUIID(uiid, value, recordNr)
 
                 ' examine for control + - power button
-                If IsPortableTier(tier.CurrentTierInfo.TierName) = True Then
+                If blnValid AndAlso IsPortableTier(tier.CurrentTierInfo.TierName) = True Then
 
                     Return gobjLocalTier.KeySettings.OnChangeBacklightMode(tier, value, recordNr)
 

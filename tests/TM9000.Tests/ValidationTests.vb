@@ -50,6 +50,21 @@ Public Class ValidationTests
         Assert.False(validator.ValidatingByUIID("CurrentChannelNr", channel, 1))
     End Sub
 
+    <Fact>
+    Public Sub FieldValidation_RefusesAPortableBacklightModeTheSharedValidatorRefuses()
+        Dim host As New TM9000Host()
+        Dim provider = New TM8200Data().Item(1099, "DSDBM_FUNCTION_KEYS").Field("BacklightMode", 1).Field("FunctionKey5").Field("FunctionKey6").Provider(host)
+        Dim tier = TM9000.Tier(provider, host, "TP9000")
+        Dim refusing = Make(Of ItierValidator)(Function(n, a) If(n = "ValidatingByUIID", CObj(False), NotCalled(n)))
+        Dim delegateTier = Make(Of Itier)(Function(n, a) If(n = "get_Validator", refusing, NotCalled(n)))
+        Dim validator As New Global.TM9000.clsTM9000TierValidator()
+        validator.Initialize(tier, delegateTier, Nothing)
+
+        Dim mode As Object = 0
+        Assert.False(validator.ValidatingByUIID("BacklightMode", mode, 1))
+        Assert.Empty(host.Prompts)
+    End Sub
+
     ''' <summary>
     ''' Two function keys (item 1099) set to group scan: key 1 on the scan group in the zone, key 2
     ''' on nothing yet.
