@@ -985,11 +985,11 @@ namespace XpaCore.CommonTier
         }
 
         /// <summary>
-        /// Always reads the 1343 prefix from the edited MPT copy, even when validating stored rows.
+        /// Reads the 1343 prefix from the same record of the MPT item being validated, by default the edited copy.
         /// </summary>
-        public virtual ValidationResult ValidateMpt1343Fleet(Iprovider provider, int fleet, int recordNumber, MptDmrTrunkedNetworks networks)
+        public virtual ValidationResult ValidateMpt1343Fleet(Iprovider provider, int fleet, int recordNumber, MptDmrTrunkedNetworks networks, dsdbm_items_main itemNumber = dsdbm_items_main.DSDBM_ADDRESS_BOOK_MPT_ENTRIES_TEMP_4)
         {
-            var addressBookMPTitem = provider.Items[(int)dsdbm_items_main.DSDBM_ADDRESS_BOOK_MPT_ENTRIES_TEMP_4];
+            var addressBookMPTitem = provider.Items[(int)itemNumber];
             var prefixField = addressBookMPTitem.Fields["DSDBM_ADDRESS_BOOK_MPT_1343_PREFIX_VIRTUAL"];
             return networks.ValidateMpt1343Fleet(provider, prefixField, fleet, recordNumber);
         }
@@ -1341,7 +1341,7 @@ namespace XpaCore.CommonTier
                 return ValidationResult.Failure(string.Format(Resources.TheMPTEntryForNetwork_IsNotValid, networkId, networkLabel, validationResult.ErrorMessage));
             }
 
-            validationResult = ValidateMpt1343Fleet(provider, mptFleet, recordNumber, trunkedNetworks);
+            validationResult = ValidateMpt1343Fleet(provider, mptFleet, recordNumber, trunkedNetworks, itemNumber);
             if (!validationResult.Successful)
             {
                 return ValidationResult.Failure(string.Format(Resources.TheMPT1343FleetForNetwork_IsNotValid, networkId, networkLabel, validationResult.ErrorMessage));
