@@ -1,3 +1,6 @@
+using System;
+using System.Collections.Generic;
+using System.Linq;
 using Garteno.DataSchema;
 using XpaCore.CommonTier;
 using XpaCore.CommonTier.MptDmrTrunking;
@@ -33,6 +36,43 @@ namespace XpaCore.Tests
                 dsdbm_items_main.DSDBM_ADDRESS_BOOK_MPT_ENTRY, 1);
 
             Assert.True(result.Successful, result.ErrorMessage);
+        }
+
+        [Fact]
+        public void MovingToAnEntryKeepsTheStoredRowsAndLoadsThatEntrysRowsIntoTheEditedCopies()
+        {
+            var memory = new MemoryProvider("TM9480");
+            var entries = memory.Add((int)dsdbm_items_main.DSDBM_ADDRESS_BOOK_ENTRIES_POINTERS, "Entries", "DSDBM_ADDRESS_BOOK_ENTRY_ID");
+            var positions = memory.Add((int)dsdbm_items_main.DSDBM_CURRENT_ADDRESS_BOOK_ENTRY_NR, "Positions", "DSDBM_CURRENT_ADDRESS_BOOK_ENTRY_NR");
+            positions.Item.AddRecord();
+            positions.FieldsByName["DSDBM_CURRENT_ADDRESS_BOOK_ENTRY_NR"].set_ValueLong(1, 2);
+            // The stored items and their edited copies as the schema numbers them.
+            var pairs = new[]
+            {
+                Tuple.Create((int)dsdbm_items_main.DSDBM_ADDRESS_BOOK_MPT_ENTRIES_POINTERS, (int)Garteno.DataSchema.dsdbm_items_main.DSDBM_VIRTUAL_ADDRESS_BOOK_MPT, "DSDBM_ADDRESS_BOOK_MPT_ENTRY_ID"),
+                Tuple.Create((int)dsdbm_items_main.DSDBM_GLOBAL_PRESETS_POINTERS, (int)Garteno.DataSchema.dsdbm_items_main.DSDBM_GLOBAL_PRESETS_VIRTUAL, "DSDBM_GLOBAL_PRESET_ADDRESS_BOOK_ENTRY_ID")
+            };
+            foreach (var pair in pairs)
+            {
+                var stored = memory.Add(pair.Item1, "Stored", pair.Item3);
+                memory.Add(pair.Item2, "Edited", pair.Item3);
+                for (int id = 1; id <= 2; id++)
+                {
+                    stored.FieldsByName[pair.Item3].set_ValueLong(stored.Item.AddRecord(), id);
+                }
+            }
+            for (int id = 1; id <= 2; id++)
+            {
+                entries.FieldsByName["DSDBM_ADDRESS_BOOK_ENTRY_ID"].set_ValueLong(entries.Item.AddRecord(), id);
+            }
+
+            new AddressBookEntry().OnNavigatorPositionChanged(memory.Provider, new MemoryMessenger(memory, new Dictionary<string, string>(), new Dictionary<string, int>()).Messenger);
+
+            foreach (var pair in pairs)
+            {
+                Assert.Equal(new[] { 1, 2 }, memory.ItemsByNumber[pair.Item1].Records.Select(r => Convert.ToInt32(r[pair.Item3])));
+                Assert.Equal(new[] { 2 }, memory.ItemsByNumber[pair.Item2].Records.Select(r => Convert.ToInt32(r[pair.Item3])));
+            }
         }
     }
 }

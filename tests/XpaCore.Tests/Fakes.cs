@@ -79,6 +79,7 @@ namespace XpaCore.Tests
         public IcolDbFields get_Fields() { return Fake.Of<IcolDbFields>(new MemoryFields(this)); }
         public IdbField get_Item(string key) { return FieldsByName[key]; }
         public void EmptyItem(bool rebuildIdTrackers) { Records.Clear(); }
+        public void RefreshUi() { }
         public void add_RecordCountChanged(EventHandler<EventArgs> handler) { }
         public void remove_RecordCountChanged(EventHandler<EventArgs> handler) { }
 
