@@ -23,8 +23,9 @@ namespace XpaCore.Tests
             trunked.FieldsByName["DSDBM_MPT_DIALLING_SCHEME"].set_ValueLong(1, (int)dsdbm_diallingScheme_t.DSDBM_DIALLING_SCHEME_MPT1343);
             string[] mptFields = { "DSDBM_ADDRESS_BOOK_MPT_ENTRY_NETWORK_ID", "DSDBM_ADDRESS_BOOK_MPT_ENTRY_TYPE", "DSDBM_ADDRESS_BOOK_MPT_PREFIX", "DSDBM_ADDRESS_BOOK_MPT_IDENT",
                 "DSDBM_ADDRESS_BOOK_MPT_NUMBER_VIRTUAL", "DSDBM_ADDRESS_BOOK_MPT_1343_PREFIX_VIRTUAL", "DSDBM_ADDRESS_BOOK_MPT_1343_FLEET_VIRTUAL" };
-            // The row under test gives prefix/ident only; the edited copy holds another entry's row with a 1343 prefix.
-            var rows = memory.Add((int)dsdbm_items_main.DSDBM_ADDRESS_BOOK_MPT_ENTRY, "MPT rows", mptFields);
+            // The stored row under test (as the check before a write reads it) gives prefix/ident only; the edited copy
+            // holds another entry's row with a 1343 prefix.
+            var rows = memory.Add((int)dsdbm_items_main.DSDBM_ADDRESS_BOOK_MPT_ENTRIES_POINTERS, "MPT rows", mptFields);
             rows.Item.AddRecord();
             rows.FieldsByName["DSDBM_ADDRESS_BOOK_MPT_ENTRY_NETWORK_ID"].set_ValueLong(1, 1);
             rows.FieldsByName["DSDBM_ADDRESS_BOOK_MPT_IDENT"].set_ValueLong(1, 5);
@@ -33,7 +34,7 @@ namespace XpaCore.Tests
             editedCopy.FieldsByName["DSDBM_ADDRESS_BOOK_MPT_1343_PREFIX_VIRTUAL"].set_ValueLong(1, 250);
 
             var result = new AddressBookEntry().Validate1343Entry(memory.Provider, new FleetIdentity(), new MptDmrTrunkedNetworks(),
-                dsdbm_items_main.DSDBM_ADDRESS_BOOK_MPT_ENTRY, 1);
+                dsdbm_items_main.DSDBM_ADDRESS_BOOK_MPT_ENTRIES_POINTERS, 1);
 
             Assert.True(result.Successful, result.ErrorMessage);
         }
