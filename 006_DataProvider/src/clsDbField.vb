@@ -1160,7 +1160,8 @@ Err_ValueNumList:
             End If
             intLast = InStr(1, strWorking, "-")
             Do Until intLast = 0
-                If intLast Then
+                ' A hyphen that is the first or last character is a literal, not a range.
+                If intLast > 1 And intLast < Len6(strWorking) Then
                     If intLast > 1 Then
                         intFirst = Asc(Mid(strWorking, intLast - 1, 1))
                     End If
@@ -1396,7 +1397,7 @@ Err_ValueNumList:
             defaultField.Step = Me.mdblStep
             defaultField.UIID = Me.mstrUIID
             defaultField.Units = Me.mstrUnits
-            defaultField.Validation = DecodeRegEx(Me.mstrValidation)
+            defaultField.Validation = Me.mstrValidation
 
             Select Case defaultField.VectorType
                 Case VType.VTLong
